@@ -1,0 +1,522 @@
+Imports System.Drawing.Printing
+Partial Public Class ImprimirVF_R
+    Dim c49ac87b6a4912aeebe4a49d0aaae9404 As String
+    Dim cddaa45dd4d50eb06eb12e0adbb331a70 As String
+    Dim c36f75c4acb04087b3dafe4433aafa177 As Integer
+    Dim cf2e2dcd7a456657d97c854e01868580a As String
+    Dim cd81fa5a26c06b6a3144aad18345091b6 As String
+    Dim cfac023fc71c5fefc26335072f8d9affe As Image
+    Dim c35f055a6474a179a6a1e99eeb526373d As Point
+    Private c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Dim cb39252f2497bc30b14612f877c3e1765 As Integer
+    Dim c5b8dd322f962582f4d21aaa938f3030b As String
+    Dim c5d0c393f9e72ffd79513e886a2a4c1a1 As Integer
+    Dim c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean
+    Dim ccbcda077360d3ec160628e90560c7bf2 As PictureBox
+    Dim c7cf341fb552d01de62821ceb3f46f529 As String
+    Dim c8bfa438ad6265d85f87fd3e652a2796d As Single
+    Dim caaf357d70830c5110a75dec73eea8310 As Single
+
+
+#Region "Imprimir"
+
+    ''' <summary>
+    ''' PrintPage handler that draws the sale ticket header. Each line advances y before drawing, so
+    ''' the first line already sits one spacing below the top of the page.
+    ''' </summary>
+    Private Sub ImprimirVenta(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        c7cf341fb552d01de62821ceb3f46f529 = c47adc03c5a741a925b441418b47b952c()
+
+        ' Font sizes are in tenths of a point. 160 gives a 16-point size for fn and fn2, and a
+        ' value of 85 from the call below gives 8.5 points for fn1 and fn3.
+        c8bfa438ad6265d85f87fd3e652a2796d = 160
+        c8bfa438ad6265d85f87fd3e652a2796d = c8bfa438ad6265d85f87fd3e652a2796d / 10
+        c8bfa438ad6265d85f87fd3e652a2796d = Convert.ToSingle(c8bfa438ad6265d85f87fd3e652a2796d)
+        caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(cacd3b666ef40f41ed2ddafb2f1e12c79())
+        caaf357d70830c5110a75dec73eea8310 = caaf357d70830c5110a75dec73eea8310 / 10
+        caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(caaf357d70830c5110a75dec73eea8310)
+
+        Dim x, y As Single
+
+        x = 0.0
+        y = 0.0
+        Dim fn As New Font(c7cf341fb552d01de62821ceb3f46f529, c8bfa438ad6265d85f87fd3e652a2796d)
+        Dim fn1 As New Font(c7cf341fb552d01de62821ceb3f46f529, caaf357d70830c5110a75dec73eea8310)
+        Dim fn2 As New Font(c7cf341fb552d01de62821ceb3f46f529, c8bfa438ad6265d85f87fd3e652a2796d, FontStyle.Bold)
+        Dim fn3 As New Font(c7cf341fb552d01de62821ceb3f46f529, caaf357d70830c5110a75dec73eea8310, FontStyle.Bold)
+
+        Dim d11 As New StringFormat()
+        d11.Alignment = StringAlignment.Center
+        Dim miny As Integer = 10
+        ' Line spacing follows the small font size. Up to 7 gives 10, up to 8 gives 12, up to 9
+        ' gives 14, and above 9 gives 15. For example, 8.5 gives 14.
+        If caaf357d70830c5110a75dec73eea8310 <= 7 Then
+            miny = 10
+        ElseIf caaf357d70830c5110a75dec73eea8310 > 7 And caaf357d70830c5110a75dec73eea8310 <= 8 Then
+            miny = 12
+        ElseIf caaf357d70830c5110a75dec73eea8310 > 8 And caaf357d70830c5110a75dec73eea8310 <= 9 Then
+            miny = 14
+        ElseIf caaf357d70830c5110a75dec73eea8310 > 9 Then
+            miny = 15
+        End If
+
+        ' This changes the field itself, not a local copy, so every call lowers the value again by
+        ' 1 or 3.
+        If c7cf341fb552d01de62821ceb3f46f529 = "Lucida Console" Then
+            c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 1
+        Else
+            c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 3
+        End If
+
+
+        Dim textoAImprimir As String = ""
+
+        Dim cadena2 As String = ""
+        Dim dataReaderDim As DataTableReader
+        Dim igic_ As String = ""
+        ' Only the first row is read. With no row or a null name, the shop name stays empty.
+        dataReaderDim = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select Nombre from Tiendas")
+        If dataReaderDim.Read Then
+            igic_ = IIf(IsDBNull(dataReaderDim.Item("Nombre")) = True, "", dataReaderDim.Item("Nombre"))
+        End If
+
+        textoAImprimir = "VENTA: "
+        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
+
+        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(c36f75c4acb04087b3dafe4433aafa177)
+        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
+
+        y = y + miny
+
+        y = y + miny
+
+        textoAImprimir = "Fecha " & DateTime.Now.ToShortDateString & " - " & DateTime.Now.ToShortTimeString
+
+        y = y + miny
+        e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
+
+        y = y + miny
+        textoAImprimir = "Terminal: " & cddaa45dd4d50eb06eb12e0adbb331a70
+        y = y + miny
+        e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
+
+        textoAImprimir = " Dependienta: " & c49ac87b6a4912aeebe4a49d0aaae9404
+        y = y + miny + miny 'ponemos esta doble porque como siempre necesita mas de una fila la primera fila del encabezado se dejaba un buen hueco en blanco
+        e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
+
+        textoAImprimir = c257f0848397b5422b97f3c383fa7914d(igic_)
+        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny
+        e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
+
+        textoAImprimir = "Cliente"
+        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny
+        y = y + miny
+        e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
+
+        textoAImprimir = ""
+        y = y + miny
+        e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
+
+        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(c36f75c4acb04087b3dafe4433aafa177)
+        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny
+        e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
+
+
+        ' When this field is not empty, four yellow "continues" lines are drawn, then "PÁGINA 1".
+        If cf2e2dcd7a456657d97c854e01868580a.Length > 0 Then
+
+            For i As Integer = 1 To 5
+                y = y + miny
+                If i = 5 Then
+                    textoAImprimir = "PÁGINA 1"
+                Else
+                    textoAImprimir = "(..... CONTINUA EN SIGUIENTE PÁGINA)"
+                End If
+                e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Yellow, x, y)
+            Next
+
+
+        End If
+
+
+        x = 0
+    End Sub
+
+    ''' <summary>
+    ''' Builds the same header as plain CRLF-separated text, with the shop name written twice.
+    ''' </summary>
+    Private Function ObtenerTextoImagen(ByVal numCaracteres As Integer, ByVal numVenta As String, ByVal Terminal As String, ByVal Usuario As String) As String
+        Dim textoImagen As String = ""
+
+        Dim cadena As String = ""
+
+        Dim dataReaderDim As DataTableReader
+        Dim igic_ As String = ""
+        dataReaderDim = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select Nombre from Tiendas")
+        If dataReaderDim.Read Then
+            igic_ = IIf(IsDBNull(dataReaderDim.Item("Nombre")) = True, "", dataReaderDim.Item("Nombre"))
+        End If
+
+        textoImagen = textoImagen & "                          VENTA: "
+        textoImagen = textoImagen & c871d146ad48fbb04bd957588057c41cf(numCaracteres) & vbCrLf
+        textoImagen = textoImagen & c678ead7fa553a46e863ab43379528aae(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
+
+        textoImagen = textoImagen & vbCrLf
+        textoImagen = textoImagen & vbCrLf
+
+        textoImagen = textoImagen & "Fecha " & DateTime.Now.ToShortDateString & " - " & DateTime.Now.ToShortTimeString & vbCrLf
+        textoImagen = textoImagen & vbCrLf
+        textoImagen = textoImagen & "Terminal: " & Terminal & vbCrLf
+        textoImagen = textoImagen & vbCrLf
+        textoImagen = textoImagen & " Dependiente: " & Usuario & vbCrLf
+        textoImagen = textoImagen & vbCrLf
+        textoImagen = textoImagen & c678ead7fa553a46e863ab43379528aae(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
+
+        textoImagen = textoImagen & "Cliente."
+        textoImagen = textoImagen & vbCrLf
+        textoImagen = textoImagen & c871d146ad48fbb04bd957588057c41cf(numCaracteres) & vbCrLf
+        textoImagen = textoImagen & vbCrLf
+        textoImagen = textoImagen & vbCrLf
+
+        ObtenerTextoImagen = textoImagen
+
+    End Function
+    ''' <summary>
+    ''' Raw-text refund or delivery-note ticket. Abono changes the sections and adds a second
+    ''' trailing marker; albaran only reaches the last section.
+    ''' </summary>
+    Sub ImprimirAbono(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal entrega As String, ByVal cambio As String, ByVal secuenciaCorte As String, ByVal puerto As String, Optional ByVal Abono As Boolean = False, Optional ByVal albaran As Boolean = False)
+        Dim es_generico As Boolean
+        ' This result decides whether the trailing marker is added, and it is passed on to the
+        ' send routine.
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, albaran, entrega, cambio)
+
+        If es_generico = False Then
+            ' VB does not process escape sequences, so this appends the four literal characters
+            ' backslash, x, 0, c, not a single control character.
+            str_print = str_print & "\x0c"
+
+
+            If Abono Then
+                str_print = str_print & "\x0c"
+            End If
+
+        End If
+
+
+        ' An empty printer name sends nothing and shows no message. A Nothing name throws here
+        ' because Length is read directly.
+        If impresora.Length > 0 Then
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+        End If
+    End Sub
+
+    Sub ImprimirBoleta(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal entrega As String, ByVal cambio As String, ByVal secuenciaCorte As String, ByVal puerto As String)
+        ' When this flag is set, the ticket goes through the other routine with the picture box
+        ' image, or with Nothing if there is no picture box.
+        If c58a7cbacdbedd0a85a67fdf0c4b1d658 Then
+            Dim imag As Image = Nothing
+            If IsNothing(ccbcda077360d3ec160628e90560c7bf2) = False Then imag = ccbcda077360d3ec160628e90560c7bf2.Image
+            Dim numalbaran As Integer
+            ' CInt throws OverflowException for sale numbers outside the Integer range.
+            numalbaran = CInt(numVenta)
+            c52d866fd4b0dd5eaf80ec54a04fb9a18(impresora, numCaracteres, secuenciaCorte, numalbaran, "Venta", entrega, cambio, imag)
+            Exit Sub
+        End If
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+
+        Dim str_print As String = c7d2b042e8eb1c6cffce6cc9b59fdadbd(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765) & c362241311091dc3fe7663c6f1867cf3f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765) & cffb5f0587a83c4d71c6ac2db64d4b740(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, entrega, cambio)
+
+        If es_generico = False Then
+            str_print = str_print & "\x0c"
+        End If
+
+        If impresora.Length > 0 Then
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Debt-payment receipt. All amounts arrive already formatted as strings and are passed through
+    ''' unchanged.
+    ''' </summary>
+    Public Sub ImprimirTicketCobroDeuda(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal deudainicial As String, ByVal deudapagada As String, ByVal pagadohoy As String, ByVal pendienteporpagar As String, ByVal secuenciaCorte As String, ByVal puerto As String)
+
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
+
+        If es_generico = False Then
+            str_print = str_print & "\x0c"
+        End If
+
+        If impresora.Length > 0 Then
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+        End If
+    End Sub
+
+
+    Public Sub ImprimirTicketRegalo(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal ListaProductosTicket As List(Of String), ByVal secuenciaCorte As String, ByVal puerto As String, ByVal Temporal As Boolean)
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        ' The header, the product lines and the footer are joined in that order into one raw
+        ' string.
+        Dim str_print As String = c7b722cf86107dc5d5c9d4900a4c66115(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Temporal) & c147e975d4a6c783f571e7fd1ad0f9dec(numCaracteres, ListaProductosTicket) & ce4cd1e8d52b771e8c1c559f23eee1b1a(numCaracteres)
+
+        If es_generico = False Then
+            str_print = str_print & "\x0c"
+        End If
+
+        If impresora.Length > 0 Then
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+        End If
+    End Sub
+
+
+    Sub ImprimirValeDescuento(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numvale As Long, ByVal descuento As String, ByVal fechahasta As String, ByVal minproximaCompra As String, ByVal secuenciaCorte As String, ByVal puerto As String)
+
+
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        Dim str_print As String = cd1b190b6cfe447f334eb20ccf2e81f9c(numCaracteres, descuento, fechahasta, numvale, minproximaCompra)
+
+
+        ' Vouchers ignore es_generico for the trailing marker. It is added only when the printer
+        ' name contains "nitrogeno", in any case.
+        If LCase(impresora).Contains("nitrogeno") Then
+            str_print = str_print & "\x0c"
+        End If
+
+        ' This runs after the voucher text is built, so a -1 still appears in the text; only the
+        ' send routine receives 9999.
+        If numvale = -1 Then
+            numvale = 9999
+        End If
+
+
+        If impresora.Length > 0 Then
+            ' True is always passed here, whatever es_generico returned.
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, True, numvale, Nothing, 0)
+        End If
+    End Sub
+
+
+    Public Sub ImprimirTarjetaRegalo(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numTarjetaRegalo As Long, ByVal secuenciaCorte As String, ByVal puerto As String)
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        Dim str_print As String = c112118c695facb5357c7de582003b9e4(numCaracteres, numTarjetaRegalo)
+
+        If LCase(impresora).Contains("nitrogeno") Then
+            str_print = str_print & "\x0c"
+        End If
+
+
+        If impresora.Length > 0 Then
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, True, numTarjetaRegalo, Nothing, 0)
+        End If
+
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Repair slip. The trailing markers are added by BajoNivelRawString, not here.
+    ''' </summary>
+    Public Sub imprimirResguardoArreglo(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal fechaRecogida As Date, ByVal cliente As String, ByVal telefono As String, ByVal num_arreglo As Long, ByVal secuenciaCorte As String, ByVal puerto As String)
+
+        Dim str_print As String = c92caa029a98c50a4171b0549b6c45755(numCaracteres, numVenta, fechaRecogida, cliente, telefono) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, num_arreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, num_arreglo)
+
+        If impresora.Length > 0 Then
+            BajoNivelRawString(impresora, str_print, numVenta, secuenciaCorte, puerto)
+        End If
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Both checks are independent, so a non-generic printer whose name contains "nitrogeno" gets
+    ''' the marker twice.
+    ''' </summary>
+    Private Sub BajoNivelRawString(ByVal GlobalImpresora As String, ByVal Str As String, ByVal globalnumVenta As Long, ByVal GlobalSecuenciaCorte As String, ByVal GlobalPuerto As String)
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        If es_generico = False Then
+            Str = Str & "\x0c"
+        End If
+
+        If LCase(GlobalImpresora).Contains("nitrogeno") Then
+            Str = Str & "\x0c"
+        End If
+
+        c78a122ccdfbacca1de43f1bcae4a5e5a(Str, GlobalImpresora, GlobalSecuenciaCorte, es_generico, globalnumVenta, Nothing, 0)
+
+    End Sub
+
+    Public Sub ImprimirTrabajoTaller(ByVal numCopias As Integer, ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal fechaRecogida As Date, ByVal cliente As String, ByVal telefono As String, ByVal taller As String, ByVal numArreglo As Long, ByVal secuenciaCorte As String, ByVal puerto As String)
+        Dim strRawConEspacio As String
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+        strRawConEspacio = c7b3ea603ce819921d982eaccad9e2b74(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
+
+        If es_generico = False Then
+            strRawConEspacio = strRawConEspacio & "\x0c"
+        End If
+        If LCase(impresora).Contains("nitrogeno") Then
+            strRawConEspacio = strRawConEspacio & "\x0c"
+        End If
+
+
+        If impresora.Length > 0 Then
+            ' The same string is sent once per copy. A numCopias of zero or less sends nothing.
+            For i As Integer = 1 To numCopias
+                c78a122ccdfbacca1de43f1bcae4a5e5a(strRawConEspacio, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+            Next
+        End If
+    End Sub
+    Public Sub ImprimirAlbaran(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal secuenciaCorte As String, ByVal puerto As String)
+
+        If c58a7cbacdbedd0a85a67fdf0c4b1d658 Then
+            ' The two zeros stand in for the cash amounts, which the delivery-note path does not
+            ' use.
+            c52d866fd4b0dd5eaf80ec54a04fb9a18(impresora, numCaracteres, secuenciaCorte, numVenta, "Albaran", 0, 0, ccbcda077360d3ec160628e90560c7bf2.Image)
+            Exit Sub
+        End If
+
+        Dim es_generico As Boolean
+        es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
+
+
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, True) & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765)
+
+        If es_generico = False Then
+            str_print = str_print & "\x0c"
+        End If
+
+        If LCase(impresora).Contains("nitrogeno") Then
+            str_print = str_print & "\x0c"
+        End If
+
+
+        If impresora.Length > 0 Then
+            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Printers whose name contains "nitrogeno" are skipped silently, while an empty name shows a
+    ''' message.
+    ''' </summary>
+    Private Sub ImprimirTexto(ByVal GlobalImpresora As String, ByVal globalnumVenta As Long)
+
+        If GlobalImpresora.Length > 0 Then 'Si no es vacío'
+
+            If Not LCase(GlobalImpresora).Contains("nitrogeno") Then
+                ' The text must be stored in the field before Print, because the PrintPage handler
+                ' reads it from there.
+                cd81fa5a26c06b6a3144aad18345091b6 = cb304fdb0943210454ffc36bad9878996(globalnumVenta.ToString())
+                Dim prnDoc As New PrintDocument()
+                AddHandler prnDoc.PrintPage, AddressOf c98ffc4e7660088d766f391e6b2e95697
+                prnDoc.PrinterSettings.PrinterName = GlobalImpresora
+                ' StandardPrintController prints without the WinForms progress dialog.
+                prnDoc.PrintController = New StandardPrintController()
+                prnDoc.Print()
+                prnDoc.Dispose()
+            End If
+
+        Else
+            MsgBox("No hay impresora seleccionada.", MsgBoxStyle.Information)
+
+
+        End If
+
+    End Sub
+
+    Sub ImprimirImagen(ByVal impresora As String, ByVal _imagen As Image)
+        If impresora.Length > 0 Then 'Si no es vacío
+            If Not LCase(impresora).Contains("nitrogeno") Then
+
+                Dim prnDoc As New PrintDocument()
+                prnDoc.PrinterSettings.PrinterName = impresora
+                prnDoc.PrintController = New StandardPrintController()
+                ' The PrintPage handler draws this field, so it must be set before Print is
+                ' called.
+                cfac023fc71c5fefc26335072f8d9affe = _imagen
+
+
+                ' The paper source is chosen by raw kind only; the source name is left empty.
+                Dim SourceLogo As New PaperSource
+                SourceLogo.SourceName = ""
+                SourceLogo.RawKind = 276
+                prnDoc.DefaultPageSettings.PaperSource = SourceLogo
+                AddHandler prnDoc.PrintPage, AddressOf cf61cf0f9fbc2f9aa2cc3165c16d9424d
+                prnDoc.Print()
+                prnDoc.Dispose()
+
+            End If
+        Else
+            MsgBox("No hay impresora seleccionada.", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Prints an image and a text block on the same page. _PosImagen is the image's horizontal
+    ''' offset, and its top is always at y = 0.
+    ''' </summary>
+    Sub ImprimirTexto_Imagen(ByVal impresora As String, ByVal _imagen As Image, ByVal _PosImagen As Integer, ByVal texto As String)
+        If impresora.Length > 0 Then 'Si no es vacío
+            If Not LCase(impresora).Contains("nitrogeno") Then
+                ' The text and the image position are handed to the PrintPage handlers through
+                ' fields, so they must be set before Print.
+                c5b8dd322f962582f4d21aaa938f3030b = texto
+
+                cfac023fc71c5fefc26335072f8d9affe = _imagen
+
+                c35f055a6474a179a6a1e99eeb526373d = New Point(_PosImagen, 0)
+
+
+                Dim prnDoc As New PrintDocument()
+
+                'inici Modificació alçada del paper
+                If c5d0c393f9e72ffd79513e886a2a4c1a1 <> 0 Then
+                    Dim cm As Single
+                    ' PaperSize works in hundredths of an inch, and 1 cm is 39.3701 of them. This
+                    ' value is therefore hundredths of an inch, not centimetres. For example, 20
+                    ' gives 787.4, stored as 787.
+                    cm = c5d0c393f9e72ffd79513e886a2a4c1a1 * 39.3701
+                    Dim costatCurt As Single
+                    ' Only the height changes; the width is kept from the driver's default paper
+                    ' size. A value of 0 leaves the default size untouched.
+                    costatCurt = prnDoc.DefaultPageSettings.PaperSize.Width
+                    prnDoc.DefaultPageSettings.PaperSize = New PaperSize("", costatCurt, cm)
+                End If
+                'fi modificicació
+
+                AddHandler prnDoc.PrintPage, AddressOf cf61cf0f9fbc2f9aa2cc3165c16d9424d
+                ' Handlers run in the order they were added, so the image is drawn first and the
+                ' text is drawn over it.
+                AddHandler prnDoc.PrintPage, AddressOf c8bfa9bc7bb500eff62b420d95c4e18bc
+                prnDoc.PrinterSettings.PrinterName = impresora
+                prnDoc.PrintController = New StandardPrintController()
+                prnDoc.Print()
+                prnDoc.Dispose()
+
+            End If
+        Else
+            MsgBox("No hay impresora seleccionada.", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+
+#End Region
+End Class

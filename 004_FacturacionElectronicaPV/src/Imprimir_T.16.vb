@@ -1,0 +1,330 @@
+Partial Public Class Imprimir_T
+
+    ''' <summary>
+    ''' Set just before printing and read by the PrintPage handler, which draws this image.
+    ''' </summary>
+    Private cfac023fc71c5fefc26335072f8d9affe As Image  'clase imagen to print
+
+
+    ' *********************************************************************************
+    ' Formato ticket
+
+    Private Function c112118c695facb5357c7de582003b9e4(ByVal ancho As Integer,
+                               ByVal numero As Long) As String
+
+        ' Builds the ticket for invoice numero, padded to ancho columns. Stays empty when
+        ' Configuraciones has no row or the column is null.
+        Dim nombreFantasia As String = ""
+
+
+        Dim ticket As String = ""
+
+        Dim drDatos As DataTableReader
+
+        'Nombre Fantasía
+        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT Empresa_fantas FROM Configuraciones")
+
+        If drDatos.Read Then
+
+            nombreFantasia = IIf(IsDBNull(drDatos("Empresa_fantas")), "", drDatos("Empresa_fantas"))
+
+        End If
+        drDatos.Close()
+
+
+        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT EmpresasID FROM Empresas")
+
+        Dim resaltado As Boolean
+
+        If drDatos.Read Then
+
+
+            resaltado = drDatos("EmpresasID")
+
+            'Nombre
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Nombre")), "", drDatos("Empresas_Nombre")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+            'domicilio
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_domicilio")), "", drDatos("Empresas_domicilio")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+            'Ubicacion
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Ubicacion")), "", drDatos("Empresas_Ubicacion")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+            'Telefono
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Telefono1")), "", drDatos("Empresas_Telefono1")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+            'Cuit
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_CUIT")), "", drDatos("Empresas_CUIT")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+            'IngB
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Ingresos")), "", drDatos("Empresas_Ingresos")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            'Inicio Actividades
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Inicio_actividades")), "", drDatos("Empresas_Inicio_actividades")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("")), "", drDatos("")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+
+        End If
+        drDatos.Close()
+
+        ticket &= c679cf273b86a88113767c4ae289848e9
+
+
+        '*********************
+        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT m_Total FROM Maestro WHERE Maestro_tipo like 'FT%'  And m_Numero=" & numero)
+        ' Total and the cancellation date keep these defaults when no row matches numero.
+        Dim total As Double = 0
+        ' 1900-01-01 means not cancelled: only a later stored date adds the cancellation mark
+        ' below.
+        Dim fechaCancelacion As DateTime = New DateTime(1900, 1, 1)
+        If drDatos.Read Then
+
+            total = drDatos("m_Total")
+            fechaCancelacion = drDatos("m_Fec_cancelacion")
+
+        End If
+        drDatos.Close()
+        ticket &= cd019117115b52243aa0e1288d7a27ec0("            TOTAL:", ancho) & c679cf273b86a88113767c4ae289848e9
+
+        Dim separador As String = "Subtotal"
+
+        ticket &= cd019117115b52243aa0e1288d7a27ec0(separador, ancho) & c679cf273b86a88113767c4ae289848e9
+
+        ticket &= cd019117115b52243aa0e1288d7a27ec0("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
+
+        ' FormatNumber applies the current culture's separators.
+        Dim totalFormateado As String = FormatNumber(total, cb39252f2497bc30b14612f877c3e1765)
+        ' "Subtotal" has 8 characters, so the width passed here is 6.
+        totalFormateado = cd019117115b52243aa0e1288d7a27ec0(totalFormateado, separador.Length - 2)
+        totalFormateado = "" & totalFormateado & ""
+        ticket &= cd019117115b52243aa0e1288d7a27ec0(totalFormateado, ancho) & c679cf273b86a88113767c4ae289848e9
+
+        ticket &= cd019117115b52243aa0e1288d7a27ec0("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= cd019117115b52243aa0e1288d7a27ec0(separador, ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= cd019117115b52243aa0e1288d7a27ec0("Factura: " & numero, ancho) & c679cf273b86a88113767c4ae289848e9
+
+        Dim pieFactura As String = c52c5db99203253b26f300baf3cf764e4()
+
+
+        ' An empty configured footer selects the fixed tax-status notice with the trade name
+        ' instead.
+        If pieFactura.Length = 0 Then
+            ticket &= ""
+            ticket &= ""
+            ticket &= "IVA RESPONSABLE INSCRIPTO C.U.I.T.: " & nombreFantasia & c679cf273b86a88113767c4ae289848e9
+            ticket &= c679cf273b86a88113767c4ae289848e9
+            ticket &= ""
+        Else
+            ticket &= c8d92dbc11ea1b4d77020e097ef8a0629(ancho, pieFactura)
+
+        End If
+        ticket &= c679cf273b86a88113767c4ae289848e9
+
+
+        ' Strictly later than the default date, so the default itself never marks the ticket.
+        If fechaCancelacion > New DateTime(1900, 1, 1) Then
+            ticket &= ""
+            ticket &= "ANULADO " & vbCrLf & DateTime.Now.ToShortDateString & " " & fechaCancelacion & ""
+        End If
+
+
+        ' Adds nothing when the count is less than 1.
+        For i As Integer = 1 To c6242f4d18b3e9bf8e52395e3919b39c9()
+            ticket &= c679cf273b86a88113767c4ae289848e9
+        Next
+
+        Return ticket
+    End Function
+
+    ''' <summary>
+    ''' Returns exactly ancho underscores, or an empty string when ancho is 0 or less.
+    ''' </summary>
+    Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ancho As Integer) As String
+        Dim linea As String = ""
+        While linea.Length < ancho
+            linea &= "_"
+        End While
+
+        Return linea
+    End Function
+
+    ''' <summary>
+    ''' Cuts text to ancho characters. Shorter text comes back unchanged, without padding.
+    ''' </summary>
+    Private Function c6b5b15e49fb3aa014664dfc21c4af31d(ByVal texto As String, ByVal ancho As Integer) As String
+        If texto.Length > ancho Then
+            Return texto.Substring(0, ancho)
+        Else
+            Return texto
+        End If
+    End Function
+
+    Private Function c2385320f3f4b27df05c12941b9952d0b(ByVal izquierda As String, ByVal centro As String, ByVal derecha As String, ByVal ancho As Integer) As String
+
+
+        ' The left column takes 40% of the width and the centre and right columns 30% each, both
+        ' right-aligned. With ancho 40 that gives 16 + 12 + 12 = 40 columns.
+        While Len(izquierda) < (ancho * 0.4)
+            izquierda &= " "
+        End While
+
+        While Len(centro) < (ancho * 0.3)
+            centro = " " & centro
+        End While
+
+
+        While Len(derecha) < (ancho * 0.3)
+            derecha = " " & derecha
+        End While
+
+        Dim resultado As String = (izquierda & centro) & derecha
+
+        ' Rounding the fractions up can overrun the width: ancho 41 gives 17 + 13 + 13 = 43. Only
+        ' one leading space is dropped from the centre, so the result can still be longer than
+        ' ancho.
+        If (Len((resultado)) > ancho) Then
+            If (" " = Mid(centro, 1, 1)) Then
+                centro = Mid(centro, 2)
+            End If
+            resultado = izquierda & centro & derecha
+        End If
+
+        Return resultado
+    End Function
+    ''' <summary>
+    ''' Returns the configured value, or the fixed default when there is no row or the column is
+    ''' null.
+    ''' </summary>
+    Private Function c0129ce2a1c2a2bd7a4f82eb83bc4cc5e() As String
+        Dim clave As String = "CAMBIAR_CLAVE"
+
+        Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT Config_Facturacion_cancelarUltimo FROM Configuraciones")
+        If drConfig.Read Then
+            If Not IsDBNull(drConfig("Config_Facturacion_cancelarUltimo")) Then
+                clave = drConfig("Config_Facturacion_cancelarUltimo")
+            End If
+        End If
+        drConfig.Close()
+
+        Return clave
+    End Function
+
+    ''' <summary>
+    ''' True only when the invoice row exists and its checksum is greater than 0. No row gives
+    ''' False.
+    ''' </summary>
+    Private Function cb216c5c22516f8f50c8f37955911c70a(ByVal numero As Long) As Boolean
+        Dim tieneChecksum As Boolean = False
+        ' se verifica que si tiene integrigy_checksum se imprime, verificacion de cadena
+        Dim drChecksum As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select m_factura_recibo_integrity_checksum from maestro where m_numero=" & numero)
+        If drChecksum.Read Then
+            If (drChecksum.Item("m_factura_recibo_integrity_checksum") > 0) Then tieneChecksum = True
+        End If
+        drChecksum.Close()
+        Return tieneChecksum
+    End Function
+
+    ''' <summary>
+    ''' Empty string when there is no row or the column is null.
+    ''' </summary>
+    Private Function c52c5db99203253b26f300baf3cf764e4() As String
+
+        Dim texto As String = ""
+
+        Dim consulta As String = "SELECT Config_Facturacion_pie_factura_1 FROM Configuraciones"
+        Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        If drConfig.Read Then
+            If Not IsDBNull(drConfig("Config_Facturacion_pie_factura_1")) Then
+                texto = drConfig("Config_Facturacion_pie_factura_1")
+            End If
+        End If
+        drConfig.Close()
+
+
+        Return texto
+    End Function
+
+    Private Function c1574e4ff904599ee2d82105c468e7b47() As String
+
+        Dim texto As String = ""
+
+        Dim consulta As String = "SELECT Config_Facturacion_encabezado_2 FROM Configuraciones"
+        Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        If drConfig.Read Then
+            If Not IsDBNull(drConfig("Config_Facturacion_pie_factura_1")) Then
+                texto = drConfig("Config_Facturacion_pie_factura_1")
+            End If
+        End If
+        drConfig.Close()
+
+
+        Return texto
+    End Function
+
+    Private Sub cf61cf0f9fbc2f9aa2cc3165c16d9424d(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        ' Centres the image horizontally from the top edge: printable width 280 and image width
+        ' 200 give x = 40.
+        Dim posicionX As Single = e.PageSettings.PrintableArea.Width / 2 - cfac023fc71c5fefc26335072f8d9affe.Width / 2
+        e.Graphics.DrawImage(cfac023fc71c5fefc26335072f8d9affe, posicionX, 0.0F)
+    End Sub
+
+    Public Sub ImprimirImagen(ByVal impresora As String, ByVal _imagen As Image)
+
+        ' An empty printer name only shows a notice. A name containing "ninguna" in any letter
+        ' case skips printing without a message.
+        If impresora.Length > 0 Then
+            If Not LCase(impresora).Contains("ninguna") Then
+                Dim documento As New Drawing.Printing.PrintDocument
+                documento.PrinterSettings.PrinterName = impresora
+                ' StandardPrintController prints without the progress dialog.
+                documento.PrintController = New Drawing.Printing.StandardPrintController
+
+                ' Must be assigned before Print, because the handler draws this field.
+                cfac023fc71c5fefc26335072f8d9affe = _imagen
+                Dim papelAImprimir As New System.Drawing.Printing.PaperSource
+                papelAImprimir.SourceName = "Predeterminada"
+                papelAImprimir.RawKind = 276
+                documento.DefaultPageSettings.PaperSource = papelAImprimir
+
+                AddHandler documento.PrintPage, AddressOf cf61cf0f9fbc2f9aa2cc3165c16d9424d
+
+                documento.Print()
+            End If
+        Else
+            MsgBox("Aviso! No hay impresora configurada para este punto de venta, comuniquese con el administrador.", vbInformation)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Right-aligns text in exactly ancho columns, dropping characters past ancho from the end.
+    ''' "12,50" with ancho 8 gives "   12,50".
+    ''' </summary>
+    Private Function cc5195bfb88569eb58d481946c025a865(ByVal texto As String, ByVal ancho As Integer) As String
+        'recorto la cadena original si es necesario
+        Dim resultado As String = ""
+        Dim largo As Integer = texto.Length
+        If largo > ancho Then
+            Dim sobrante As Integer = largo - ancho
+            resultado = texto.Remove(ancho, sobrante)
+        Else
+            resultado = texto
+        End If
+        largo = ancho - resultado.Length
+        For i As Integer = 1 To largo
+            resultado = " " & resultado
+        Next
+
+        Return resultado
+    End Function
+
+    ''' <summary>
+    ''' Left-pads valor so that label and value fill ancho. Nothing is trimmed when they are already
+    ''' longer.
+    ''' </summary>
+    Private Function c3b4fe56683e682a8a7cd47ad0fd986a9(ByVal ancho As Integer, ByVal etiqueta As String, ByVal valor As String) As String
+        While Len(valor) < (ancho - Len(etiqueta))
+            valor = " " & valor
+        End While
+        Return etiqueta & valor
+    End Function
+
+End Class

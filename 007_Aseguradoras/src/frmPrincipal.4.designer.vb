@@ -1,0 +1,53 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label51 As Label
+    Friend WithEvents cmdRedes As Button
+    Friend WithEvents picEnviarCorreo1 As PictureBox
+    Friend WithEvents frEnviarEmail As Panel
+    Friend WithEvents lblCaracteres As Label
+    Friend WithEvents Label59 As Label
+    Friend WithEvents cmdCancelarEmail As Button
+    Friend WithEvents cmdEnviarEmail As Button
+    Friend WithEvents txtMensajeCorreo As TextBox
+    Friend WithEvents Label55 As Label
+    Friend WithEvents txtDirEnvio As TextBox
+    Friend WithEvents Label57 As Label
+    Friend WithEvents Label58 As Label
+    Friend WithEvents txtAsunto As TextBox
+    Friend WithEvents Label56 As Label
+    Friend WithEvents cmdYoutube As Button
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents picImagenTPV As PictureBox
+    Friend WithEvents Label28 As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents picColorTPV As Windows.Forms.Button
+    Friend WithEvents cif As DataGridViewTextBoxColumn
+    Friend WithEvents color As DataGridViewTextBoxColumn
+    Friend WithEvents imagen As DataGridViewTextBoxColumn
+    Friend WithEvents email2 As DataGridViewTextBoxColumn
+    Friend WithEvents facebook As DataGridViewTextBoxColumn
+    Friend WithEvents twitter As DataGridViewTextBoxColumn
+    Friend WithEvents youtube As DataGridViewTextBoxColumn
+    Friend WithEvents whatsapp As DataGridViewTextBoxColumn
+    Friend WithEvents line As DataGridViewTextBoxColumn
+    Friend WithEvents observaciones As DataGridViewTextBoxColumn
+    Friend WithEvents nombre As DataGridViewTextBoxColumn
+    Friend WithEvents codigo_prov As DataGridViewTextBoxColumn
+    Friend WithEvents telefono As DataGridViewTextBoxColumn
+    Friend WithEvents direccion As DataGridViewTextBoxColumn
+    Friend WithEvents poblacion As DataGridViewTextBoxColumn
+    Friend WithEvents provincia As DataGridViewTextBoxColumn
+    Friend WithEvents cp As DataGridViewTextBoxColumn
+    Friend WithEvents pais As DataGridViewTextBoxColumn
+    Friend WithEvents web As DataGridViewTextBoxColumn
+    Friend WithEvents nomcontacto As DataGridViewTextBoxColumn
+    Friend WithEvents emailcontacto As DataGridViewTextBoxColumn
+    Friend WithEvents movilcontacto As DataGridViewTextBoxColumn
+    Friend WithEvents nombanco As DataGridViewTextBoxColumn
+    Friend WithEvents iban As DataGridViewTextBoxColumn
+    Friend WithEvents cuenta1 As DataGridViewTextBoxColumn
+    Friend WithEvents swift As DataGridViewTextBoxColumn
+    Friend WithEvents cmdQuitarImagen As Button
+    Friend WithEvents cmdQuitarColor As Button
+End Class

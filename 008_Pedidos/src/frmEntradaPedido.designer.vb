@@ -1,0 +1,50 @@
+Partial Class frmEntradaPedido
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents frDatosProducto As System.Windows.Forms.Panel
+    Friend WithEvents txtPedido As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents txtUnidades As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cmdAceptar As System.Windows.Forms.Button
+    Friend WithEvents txtCoste As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents frPedidos As System.Windows.Forms.Panel
+    Friend WithEvents gridPedidos As System.Windows.Forms.DataGridView
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents frProveedores As System.Windows.Forms.Panel
+    Friend WithEvents panelProveedor As PanelTactil.PanelTactil
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents picBuscaProveedor As System.Windows.Forms.PictureBox
+    Friend WithEvents picNuevoProveedor As System.Windows.Forms.PictureBox
+    Friend WithEvents fr_botones As System.Windows.Forms.Panel
+    Friend WithEvents cmdAyuda As System.Windows.Forms.Button
+    Friend WithEvents cmd_Salir As System.Windows.Forms.Button
+    Friend WithEvents fr_cabecera As System.Windows.Forms.Panel
+    Friend WithEvents lblTitulo As System.Windows.Forms.Label
+    Friend WithEvents txtEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblNomProducto As System.Windows.Forms.Label
+    Friend WithEvents txtObservaciones As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmdImprimir As System.Windows.Forms.Button
+    Friend WithEvents cmdCerrarPedido As System.Windows.Forms.Button
+    Friend WithEvents frDetallesPedido As System.Windows.Forms.Panel
+    Friend WithEvents gridDetallesPedido As System.Windows.Forms.DataGridView
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents tmrBajaDatosProd As System.Windows.Forms.Timer
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents tmrSubeDetallesPedido As System.Windows.Forms.Timer
+    Friend WithEvents frEntrada As System.Windows.Forms.Panel
+    Friend WithEvents gridEntrada As System.Windows.Forms.DataGridView
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents txtCodProducto As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmdSinPedido As System.Windows.Forms.Button
+    Friend WithEvents tmrResaltoProveedor As System.Windows.Forms.Timer
+End Class

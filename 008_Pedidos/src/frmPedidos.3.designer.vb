@@ -1,0 +1,4 @@
+Partial Class frmPedidos
+    Inherits System.Windows.Forms.Form
+
+End Class

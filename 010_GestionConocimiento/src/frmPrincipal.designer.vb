@@ -1,0 +1,56 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblNomCliente As System.Windows.Forms.Label
+    Friend WithEvents frBotones As System.Windows.Forms.Panel
+    Friend WithEvents frSeleccionRespuesta As System.Windows.Forms.Panel
+    Friend WithEvents cmdSalir As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cmdNuevo As System.Windows.Forms.Button
+    Friend WithEvents frEliminar As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents cmdEliminarProveedor As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cmdCancelarEliminar As System.Windows.Forms.Button
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents lblDescripcion As System.Windows.Forms.Label
+    Friend WithEvents frOkCancel As System.Windows.Forms.Panel
+    Friend WithEvents cmdCancelar As System.Windows.Forms.Button
+    Friend WithEvents cmdGuardar As System.Windows.Forms.Button
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents txtBuscaRespuesta As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cmdEnviar As System.Windows.Forms.Button
+    Friend WithEvents txtRespuestaCliente As System.Windows.Forms.TextBox
+    Friend WithEvents lblTitRespuesta As System.Windows.Forms.Label
+    Friend WithEvents txtPreguntaCliente As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtEmail As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtPregunta As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents frNuevaRespuesta As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents cmdColorFondo As Button
+    Friend WithEvents cmdColorLetra As Button
+    Friend WithEvents cmdSubrayado As Button
+    Friend WithEvents cmdNegrita As Button
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents ColorDialog1 As ColorDialog
+    Friend WithEvents Button1 As Button
+    Friend WithEvents FontDialog1 As FontDialog
+    Friend WithEvents txtRespuesta As TextBox
+    Friend WithEvents gridRespuestas As DataGridView
+    Friend WithEvents cmdBuscarRespuesta As Button
+    Friend WithEvents cmdBuscarCliente As Button
+    Friend WithEvents frFirmasSolver As GroupBox
+    Friend WithEvents optTPV As RadioButton
+    Friend WithEvents optSolver As RadioButton
+End Class

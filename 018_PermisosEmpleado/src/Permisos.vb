@@ -1,0 +1,25 @@
+Public Class Permisos
+    Implements IEquatable(Of Permisos)
+    Property extension As String
+    Property formulario As String
+    Property boton As String
+
+    Public Sub New(_extension As String, _formulario As String, _boton As String)
+        Me.extension = _extension
+        Me.formulario = _formulario
+        Me.boton = _boton
+    End Sub
+
+    ''' <summary>
+    ''' Other must not be Nothing; all three fields must match.
+    ''' </summary>
+    Public Overloads Function Equals(other As Permisos) As Boolean Implements IEquatable(Of Permisos).Equals
+        ' VB string "=" treats Nothing and "" as equal, and its case-sensitivity follows Option
+        ' Compare.
+        If Me.extension = other.extension AndAlso Me.formulario = other.formulario AndAlso Me.boton = other.boton Then
+            Return True
+        Else
+            Return False
+        End If
+    End Function
+End Class

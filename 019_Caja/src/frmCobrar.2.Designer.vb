@@ -1,0 +1,51 @@
+Partial Class frmCobrar
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents frFormasPago As System.Windows.Forms.Panel
+    Friend WithEvents lblNomFPago As System.Windows.Forms.Label
+    Friend WithEvents panelFormasPago As PanelTactil.PanelTactil
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents fr_SeparacionH2 As System.Windows.Forms.Panel
+    Friend WithEvents fr_SeparacionH1 As System.Windows.Forms.Panel
+    Friend WithEvents fr_SeparacionV As System.Windows.Forms.Panel
+    Friend WithEvents cmdTerminarVenta As System.Windows.Forms.Button
+    Friend WithEvents cmdSalirCobrar As System.Windows.Forms.Button
+    Friend WithEvents fr_Venta As System.Windows.Forms.Panel
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents chk_Cajetin As System.Windows.Forms.CheckBox
+    Friend WithEvents txtCambio As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtTotal As System.Windows.Forms.TextBox
+    Friend WithEvents tmrFormasPago As System.Windows.Forms.Timer
+    Friend WithEvents cmdDeuda As System.Windows.Forms.Button
+    Friend WithEvents frAbonoInfo As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents frInfoDinDep As System.Windows.Forms.Panel
+    Friend WithEvents lblNomclienteDindep As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents txtDinDep As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmdCancelarDinDep As System.Windows.Forms.Button
+    Friend WithEvents cmdAceptarDinDep As System.Windows.Forms.Button
+    Friend WithEvents lblNomCliente As System.Windows.Forms.Label
+    Friend WithEvents frObservacionesVenta As System.Windows.Forms.Panel
+    Friend WithEvents txtObsVenta As System.Windows.Forms.TextBox
+    Friend WithEvents lblCaracteresObsVenta As System.Windows.Forms.Label
+End Class

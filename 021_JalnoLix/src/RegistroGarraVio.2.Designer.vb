@@ -1,0 +1,54 @@
+Partial Class RegistroGarraVio
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents lblPrograma As System.Windows.Forms.Label
+    Friend WithEvents cmdCambiarPrograma As System.Windows.Forms.Button
+    Friend WithEvents fr123 As System.Windows.Forms.Panel
+    Friend WithEvents cmdCompleta As System.Windows.Forms.Button
+    Friend WithEvents cmdBasica As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents lblProgramaRegistrar As System.Windows.Forms.Label
+    Friend WithEvents dtpHasta As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtReg1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblRecargo As System.Windows.Forms.Label
+    Friend WithEvents txtReg2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtReg3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtReg5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtReg4 As System.Windows.Forms.TextBox
+    Friend WithEvents lblDisco As System.Windows.Forms.Label
+    Friend WithEvents lblProcesador As System.Windows.Forms.Label
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents frSolver As System.Windows.Forms.Panel
+    Friend WithEvents cmdDefinitivo As System.Windows.Forms.Button
+    Friend WithEvents cmdMantenimiento As System.Windows.Forms.Button
+    Friend WithEvents cmdAnual As System.Windows.Forms.Button
+    Friend WithEvents frDatosRegistro As System.Windows.Forms.Panel
+    Friend WithEvents frProgramas As System.Windows.Forms.Panel
+    Friend WithEvents panelProgramas As PanelTactil.PanelTactil
+    Friend WithEvents cmdCancelarProg As System.Windows.Forms.Button
+    Friend WithEvents cmdAceptarProg As System.Windows.Forms.Button
+    Friend WithEvents lblAvisoCrack As System.Windows.Forms.Label
+    Friend WithEvents txtVersion As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents picEnviarCorreo1 As System.Windows.Forms.PictureBox
+    Friend WithEvents txtLocal As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents picCopiar As System.Windows.Forms.PictureBox
+    Friend WithEvents txtID As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents frRegistro2015 As System.Windows.Forms.Panel
+    Friend WithEvents txtR15_1 As System.Windows.Forms.TextBox
+    Friend WithEvents picCopiar15 As System.Windows.Forms.PictureBox
+    Friend WithEvents picEnviarCorreo15 As System.Windows.Forms.PictureBox
+    Friend WithEvents txtR15_5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtR15_4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtR15_3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtR15_2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblProgramaAux As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lblCaducidad As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lblVersion As System.Windows.Forms.Label
+    Friend WithEvents lblVersionAnterior As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmClientes
+    Inherits System.Windows.Forms.Form
+
+End Class

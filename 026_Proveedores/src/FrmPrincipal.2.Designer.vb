@@ -1,0 +1,50 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdRedes As System.Windows.Forms.Button
+    Friend WithEvents picEnviarCorreo1 As System.Windows.Forms.PictureBox
+    Friend WithEvents frEnviarEmail As System.Windows.Forms.Panel
+    Friend WithEvents lblCaracteres As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents cmdCancelarEmail As System.Windows.Forms.Button
+    Friend WithEvents cmdEnviarEmail As System.Windows.Forms.Button
+    Friend WithEvents txtMensajeCorreo As System.Windows.Forms.TextBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents txtDirEnvio As System.Windows.Forms.TextBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents txtAsunto As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents cmdYoutube As System.Windows.Forms.Button
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents picImagenTPV As System.Windows.Forms.PictureBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents picColorTPV As System.Windows.Forms.Button
+    Friend WithEvents cif As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents color As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents imagen As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents email2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents facebook As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents twitter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents youtube As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents whatsapp As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents line As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents observaciones As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nombre As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents codigo_prov As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents telefono As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents direccion As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents poblacion As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents provincia As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cp As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents pais As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents web As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nomcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents emailcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents movilcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nombanco As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents iban As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cuenta1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents swift As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

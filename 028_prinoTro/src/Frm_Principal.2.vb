@@ -1,0 +1,7 @@
+Imports ConexionBD.ConectionBD
+Imports System.Data.SqlClient
+Imports Utilidades
+
+Partial Public Class frm_Principal
+
+End Class

@@ -1,0 +1,4 @@
+Imports System.Data.SqlClient
+Public Class frmRecuperar
+
+End Class

@@ -1,0 +1,91 @@
+Option Explicit On
+Public Class msCounter
+    'PROTECCION ANTIPIRATA - EXCEL
+    Public Function Comprobacion(ByVal cadena As String, ByVal cadenaR As String) As Boolean
+        Comprobacion = False
+
+        '-------------------------------------------------------------------
+        Dim altCad As String
+        Dim cr, ctr As Integer
+
+        '------------ EFECTUA VERIFICACION ------------------
+
+        'OBTIENE EL CRC GUARDADO EN LA CADENA
+        cr = Right(cadena, 13)
+        ctr = Right(Left(cadena, 18), 5)
+        cadena = Mid(cadena, 23, 12)               'OBTIENE CADENA GUARDADA EN BASE DE DATOS
+        altCad = cadenaR
+        cadenaR = Mid(altCad, Len(altCad) - 19) & Mid(altCad, 3, 3)    'CADENA DE INFORMACION PUES RESULTADO
+
+        cadena = tipoCalculo(cadena, cr, ctr)
+
+        If cadena = cadenaR Then
+            Comprobacion = True
+        End If
+
+    End Function
+
+
+    Private Function tipoCalculo(ByVal texto As String, ByVal valor1 As Integer, ByVal valor2 As Integer) As String
+        Dim cant As Integer = longitud(texto) + valor1 + valor2
+        If (cant > 1000) Then
+            cant = longitud(cant)
+        End If
+
+        tipoCalculo = complementar(texto, cant)
+
+    End Function
+
+
+    Private Function longitud(ByVal texto As String) As Integer
+        Dim cant As Integer = 0
+        Dim z As Integer
+
+        For z = 1 To Len(texto)
+            cant = cant + (Mid(texto, z, 1))
+        Next z
+
+        texto = cant
+
+        While Len(texto) > 1
+
+            cant = 0
+            For z = 1 To Len(texto)
+                cant = cant + Mid(texto, z, 1)
+            Next z
+            texto = cant
+
+        End While
+        If texto = 0 Then
+            texto = texto + 9
+        End If
+        If texto = 0 Then
+            texto = texto + 9
+        End If
+        longitud = texto
+
+    End Function
+
+
+    Private Function complementar(ByVal texto As String, ByVal factor As Integer) As String
+        Dim x As Integer
+        Dim encriptado As String = ""
+
+        If Len(texto) < 12 Then
+            Dim sig As String = ""
+            For x = 0 To 11
+                sig = sig & texto
+            Next x
+            texto = sig
+            For x = 0 To 11
+                Dim auxmul As Integer
+                auxmul = factor * x
+                encriptado = encriptado & Mid(texto, auxmul, 1)
+            Next x
+
+        End If
+        complementar = encriptado
+
+    End Function
+
+End Class

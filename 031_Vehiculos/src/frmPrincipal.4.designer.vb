@@ -1,0 +1,4 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmListadoClientesGestion
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents frEspera As Panel
+    Friend WithEvents lblCuentaEnvios As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents progreso As ProgressBar
+    Friend WithEvents cmdEnviarEmail As Button
+    Friend WithEvents chkMarcarTodos As CheckBox
+    Friend WithEvents frHijo As Panel
+    Friend WithEvents cmdMostrarTodos As Button
+    Friend WithEvents txtEmailsSeleccionados As TextBox
+    Friend WithEvents cmdMostrarSeleccionados As Button
+    Friend WithEvents cmdCopiarEmails As Button
+    Friend WithEvents cmdSoloValidos As Button
+    Friend WithEvents Label2 As Label
+    Friend WithEvents txtCantidad As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents grid_Clientes As DataGridView
+    Friend WithEvents cmd_Ayuda As Button
+    Friend WithEvents cabecera As Panel
+    Friend WithEvents fr_SeparacionH1 As Panel
+    Friend WithEvents Label5 As Label
+    Friend WithEvents lblEnviados As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents lblDisponibles As Label
+    Friend WithEvents frListaCorreos As Panel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents txtSeleccionados As TextBox
+    Friend WithEvents botones As Panel
+    Friend WithEvents cmd_Salir As Button
+    Friend WithEvents cmdAyudaHtml As Button
+    Friend WithEvents Bandera As PictureBox
+    Friend WithEvents lblTitulo As Label
+    Friend WithEvents tmrEnvios As Timer
+    Friend WithEvents tmrEspera As Timer
+    Friend WithEvents cbTipoPrograma As ComboBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txtNroEnvios As TextBox
+    Friend WithEvents txtEnviados As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents txtEmailPrueba As TextBox
+    Friend WithEvents frCargando As Panel
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents ProgressBar1 As ProgressBar
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txtNroRegistros As TextBox
+End Class

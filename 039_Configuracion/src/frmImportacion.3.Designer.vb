@@ -1,0 +1,4 @@
+Partial Class frmImportacion
+    Inherits System.Windows.Forms.Form
+
+End Class

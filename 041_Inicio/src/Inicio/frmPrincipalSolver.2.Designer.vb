@@ -1,0 +1,6 @@
+Namespace Inicio
+Partial Class frmPrincipalSolver
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

@@ -1,0 +1,49 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cbSeccionBusca As ComboBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents txtStockMinimo As TextBox
+    Friend WithEvents txtStock As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label18 As Label
+    Friend WithEvents frOkCancel As Panel
+    Friend WithEvents cmdCancelar As Button
+    Friend WithEvents cmdGuardar As Button
+    Friend WithEvents PictureBox3 As PictureBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents frProveedores As Panel
+    Friend WithEvents cmdAddProveedor As Button
+    Friend WithEvents cmdSalirProveedor As Button
+    Friend WithEvents gridProveedores As DataGridView
+    Friend WithEvents txtCosteAux As TextBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents PictureBox4 As PictureBox
+    Friend WithEvents cbProveedorAux As ComboBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents cmdOtrosProveedores As Button
+    Friend WithEvents codProveedorAux As DataGridViewTextBoxColumn
+    Friend WithEvents NomProveedorAux As DataGridViewTextBoxColumn
+    Friend WithEvents CosteAux As DataGridViewTextBoxColumn
+    Friend WithEvents Label22 As Label
+    Friend WithEvents cmdCambioPrecios As Button
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents picImagenTPV As PictureBox
+    Friend WithEvents Label28 As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents picColorTPV As Button
+    Friend WithEvents cmdYoutube As Button
+    Friend WithEvents chkActivo As CheckBox
+    Friend WithEvents cmdCopiarProducto As Button
+    Friend WithEvents lblDescClonar As Label
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents optPeso As RadioButton
+    Friend WithEvents optUnidades As RadioButton
+    Friend WithEvents Label23 As Label
+    Friend WithEvents fr_NuevoCodigo As Panel
+    Friend WithEvents fr_NuevoCodigo_2 As Panel
+    Friend WithEvents Label30 As Label
+    Friend WithEvents lblProducto As Label
+    Friend WithEvents cmdCancelarCod As Button
+End Class

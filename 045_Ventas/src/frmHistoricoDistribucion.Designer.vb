@@ -1,0 +1,56 @@
+Partial Class frmHistoricoDistribucion
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdCopiar As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents frDatos As System.Windows.Forms.Panel
+    Friend WithEvents cmdConvertir As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblCliente As System.Windows.Forms.Label
+    Friend WithEvents lblImporte As System.Windows.Forms.Label
+    Friend WithEvents lblFecha As System.Windows.Forms.Label
+    Friend WithEvents lblNumero As System.Windows.Forms.Label
+    Friend WithEvents lblSubTitulo As System.Windows.Forms.Label
+    Friend WithEvents frAcciones As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdMovimientos As System.Windows.Forms.Button
+    Friend WithEvents cmdEnviar As System.Windows.Forms.Button
+    Friend WithEvents cmdImprimir As System.Windows.Forms.Button
+    Friend WithEvents cmdEliminar As System.Windows.Forms.Button
+    Friend WithEvents cmdModificar As System.Windows.Forms.Button
+    Friend WithEvents NomEmpleado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewImageColumn1 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents num_pago As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents num_Abono As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblTotalSaldo As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents lblNumFacturaCobro As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents lblNumFilas As System.Windows.Forms.Label
+    Friend WithEvents lblInfoUltimas As System.Windows.Forms.Label
+    Friend WithEvents gridVentas As System.Windows.Forms.DataGridView
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmdYoutube As System.Windows.Forms.Button
+    Friend WithEvents cmdAyuda As System.Windows.Forms.Button
+    Friend WithEvents cmdAbreFiltros As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents cmdBuscarNumero As System.Windows.Forms.Button
+    Friend WithEvents cmdDevueltos As System.Windows.Forms.Button
+    Friend WithEvents cmdParciales As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalDevuelto As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalPendiente As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalPagado As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalParcial As System.Windows.Forms.TextBox
+    Friend WithEvents cmdSalir As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblTitulo As System.Windows.Forms.Label
+End Class

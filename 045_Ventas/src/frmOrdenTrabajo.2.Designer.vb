@@ -1,0 +1,56 @@
+Partial Class frmOrdenTrabajo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblBuscaCodBarras As System.Windows.Forms.Label
+    Friend WithEvents cmdNuevoServ As System.Windows.Forms.Button
+    Friend WithEvents gridServicios As System.Windows.Forms.DataGridView
+    Friend WithEvents codigobarrasServ As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DescripcionServ As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PrecioServ As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents codigoServ As DataGridViewTextBoxColumn
+    Friend WithEvents impuestoServ As DataGridViewTextBoxColumn
+    Friend WithEvents seccion_serv As DataGridViewTextBoxColumn
+    Friend WithEvents subseccion_serv As DataGridViewTextBoxColumn
+    Friend WithEvents lblSelProd As Label
+    Friend WithEvents lblListaProd As Label
+    Friend WithEvents cmdRegresar As Button
+    Friend WithEvents cmdNuevoProd As Button
+    Friend WithEvents frAddItem As Panel
+    Friend WithEvents Button4 As Button
+    Friend WithEvents Label11 As Label
+    Friend WithEvents lblGenerico As Label
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents btnNuevoVehiculo As Button
+    Friend WithEvents cmdBuscaCliente As Button
+    Friend WithEvents cmdNuevoPresupuesto As Button
+    Friend WithEvents cmdHistorico As Button
+    Friend WithEvents Button1 As Button
+    Friend WithEvents cmdGuardar As Button
+    Friend WithEvents txtBuscaProducto As TextBox
+    Friend WithEvents cmdAbono As Button
+    Friend WithEvents cmdImprimir As Button
+    Friend WithEvents valirpf As DataGridViewTextBoxColumn
+    Friend WithEvents frSelProducto As Panel
+    Friend WithEvents lblInfoSubSeccion As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents panelSubSecciones As PanelTactil.PanelTactil
+    Friend WithEvents gridProductos As DataGridView
+    Friend WithEvents codigoBarrasProd As DataGridViewTextBoxColumn
+    Friend WithEvents DescripcionProd As DataGridViewTextBoxColumn
+    Friend WithEvents Stock As DataGridViewTextBoxColumn
+    Friend WithEvents PrecioProd As DataGridViewTextBoxColumn
+    Friend WithEvents codigo As DataGridViewTextBoxColumn
+    Friend WithEvents coste As DataGridViewTextBoxColumn
+    Friend WithEvents impuestoprod As DataGridViewTextBoxColumn
+    Friend WithEvents seccion_prod As DataGridViewTextBoxColumn
+    Friend WithEvents subseccion_prod As DataGridViewTextBoxColumn
+    Friend WithEvents lblInfoSeccion As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents panelSecciones As PanelTactil.PanelTactil
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents lblEscribaProd As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Label30 As Label
+    Friend WithEvents frDatosVehiculo As Panel
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmOrdenTrabajo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkIRPF As System.Windows.Forms.RadioButton
+    Friend WithEvents lblREquiv As System.Windows.Forms.Label
+    Friend WithEvents lblValREquiv As System.Windows.Forms.Label
+    Friend WithEvents lblValIRPF As System.Windows.Forms.Label
+    Friend WithEvents txtIrpf As System.Windows.Forms.TextBox
+    Friend WithEvents txtREquiv As System.Windows.Forms.TextBox
+    Friend WithEvents lblirpf As System.Windows.Forms.Label
+    Friend WithEvents chkREquiv As System.Windows.Forms.RadioButton
+    Friend WithEvents lblInfoPago As System.Windows.Forms.Label
+    Friend WithEvents cmdDatosFact As System.Windows.Forms.Button
+    Friend WithEvents frInfoVenta As System.Windows.Forms.Panel
+    Friend WithEvents frInfoEstado As System.Windows.Forms.Panel
+    Friend WithEvents lblNumPresupuesto As System.Windows.Forms.Label
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents lblEstado As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TotalBruto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TotalDescuento As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Neto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents IRPF As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents REquiv As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ImpTotal As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents totalGeneral As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblTitulo As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents cmdEnviarEmail As System.Windows.Forms.Button
+    Friend WithEvents cmdAyuda As System.Windows.Forms.Button
+    Friend WithEvents cmdPasarAFactura As System.Windows.Forms.Button
+    Friend WithEvents cmdSalir As System.Windows.Forms.Button
+    Friend WithEvents cmdYoutube As System.Windows.Forms.Button
+    Friend WithEvents frCliente As System.Windows.Forms.Panel
+    Friend WithEvents lbClientes As System.Windows.Forms.ListBox
+    Friend WithEvents txtBuscaCliente As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents cmdPendientes As System.Windows.Forms.Button
+    Friend WithEvents cmdPagadas As System.Windows.Forms.Button
+    Friend WithEvents cmdBuscar As System.Windows.Forms.Button
+    Friend WithEvents frInfoPagadas As System.Windows.Forms.Panel
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents lblInfoPagadas As System.Windows.Forms.Label
+    Friend WithEvents cmdPagadasFecha As System.Windows.Forms.Button
+    Friend WithEvents gridVentas As System.Windows.Forms.DataGridView
+    Friend WithEvents borrar As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents numero As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents fecha As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents datoscliente As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cliente As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMovimientos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents fr_cabecera As System.Windows.Forms.Panel
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents cmd_Salir As System.Windows.Forms.Button
+    Friend WithEvents cmdAyuda As System.Windows.Forms.Button
+    Friend WithEvents cmdLimpiar As System.Windows.Forms.Button
+    Friend WithEvents cmdBuscar As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpHasta As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDesde As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblTitulo As System.Windows.Forms.Label
+    Friend WithEvents lblNomProducto As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents frHijo As System.Windows.Forms.Panel
+    Friend WithEvents cmdDeshacerFiltro As System.Windows.Forms.Button
+    Friend WithEvents frStockActual As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents gridStockActual As System.Windows.Forms.DataGridView
+    Friend WithEvents gridStock As System.Windows.Forms.DataGridView
+    Friend WithEvents cmdStock As System.Windows.Forms.Button
+    Friend WithEvents cmdBajaConsumo As System.Windows.Forms.Button
+    Friend WithEvents cmdDevConsumo As System.Windows.Forms.Button
+    Friend WithEvents cmdTraspasos As System.Windows.Forms.Button
+    Friend WithEvents cmdDevProv As System.Windows.Forms.Button
+    Friend WithEvents cmdInventarios As System.Windows.Forms.Button
+    Friend WithEvents cmdRegularizaciones As System.Windows.Forms.Button
+    Friend WithEvents cmdDevVentas As System.Windows.Forms.Button
+    Friend WithEvents cmdVentas As System.Windows.Forms.Button
+    Friend WithEvents cmdEntradas As System.Windows.Forms.Button
+    Friend WithEvents Codigo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ProductoActual As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Stock As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CosteActual As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Valor As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents codInterno As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nombreTipo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Ticket As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Fecha As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Producto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Cantidad As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Coste As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Tipo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Generado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Pedido As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NomEmpleado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents codEmpleado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents tipoMov As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents observacion As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cmdYoutube As System.Windows.Forms.Button
+End Class
