@@ -1,19 +1,226 @@
-// Stand-in for System.Data.OleDb (the Access engine is not to be had under Mono): placeholder, filled in by the stand-in's own work.
+// Stand-in for the Access engine behind System.Data.OleDb, which Mono lacks. An OleDbConnection
+// opens the SQLite file that its connection string's Data Source names (an .accdb/.mdb path) and
+// hands every command on to Mono.Data.Sqlite, after AccessSql has turned the Access SQL into SQLite's.
+using System.Collections.Generic;
+using System.Data.Common;
+using System.IO;
+using Mono.Data.Sqlite;
+
 namespace System.Data.OleDb
 {
-    public sealed class OleDbConnection : System.Data.Common.DbConnection
+    public sealed class OleDbConnection : DbConnection, ICloneable
     {
+        private string connectionString = "";
+        private SqliteConnection inner;
+
         public OleDbConnection() { }
-        public OleDbConnection(string connectionString) { ConnectionString = connectionString; }
-        public override string ConnectionString { get; set; }
-        public override string Database { get { return ""; } }
-        public override string DataSource { get { return ""; } }
-        public override string ServerVersion { get { return ""; } }
-        public override ConnectionState State { get { return ConnectionState.Closed; } }
-        public override void ChangeDatabase(string databaseName) { }
-        public override void Close() { }
-        public override void Open() { throw new InvalidOperationException("not yet"); }
-        protected override System.Data.Common.DbTransaction BeginDbTransaction(IsolationLevel isolationLevel) { throw new NotSupportedException(); }
-        protected override System.Data.Common.DbCommand CreateDbCommand() { throw new NotSupportedException(); }
+
+        public OleDbConnection(string connectionString)
+        {
+            ConnectionString = connectionString;
+        }
+
+        public override string ConnectionString
+        {
+            get { return connectionString; }
+            set { connectionString = value ?? ""; }
+        }
+
+        /// <summary>The value of one key of the connection string ("" when absent).</summary>
+        internal string Setting(string key)
+        {
+            foreach (string part in connectionString.Split(';'))
+            {
+                int eq = part.IndexOf('=');
+                if (eq > 0 && string.Equals(part.Substring(0, eq).Trim(), key, StringComparison.OrdinalIgnoreCase))
+                    return part.Substring(eq + 1).Trim().Trim('"');
+            }
+            return "";
+        }
+
+        public override string DataSource { get { return Setting("Data Source"); } }
+        public string Provider { get { return Setting("Provider"); } }
+        public override string Database { get { return Path.GetFileNameWithoutExtension(LocalPath(DataSource)); } }
+        public override string ServerVersion { get { return inner == null ? "" : inner.ServerVersion; } }
+        public override int ConnectionTimeout { get { return 15; } }
+
+        public override ConnectionState State
+        {
+            get { return inner == null ? ConnectionState.Closed : inner.State; }
+        }
+
+        internal SqliteConnection Inner
+        {
+            get
+            {
+                if (inner == null || inner.State != ConnectionState.Open)
+                    throw new InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.");
+                return inner;
+            }
+        }
+
+        /// <summary>A Windows path (backslashes) as a path of this machine.</summary>
+        internal static string LocalPath(string path)
+        {
+            return (path ?? "").Replace('\\', Path.DirectorySeparatorChar);
+        }
+
+        public override void Open()
+        {
+            if (State == ConnectionState.Open)
+                throw new InvalidOperationException("The connection was not closed. The connection's current state is open.");
+            string file = LocalPath(DataSource);
+            if (file.Length == 0 || !File.Exists(file))
+                throw new OleDbException("Could not find file '" + DataSource + "'.", -2147467259);
+            var builder = new SqliteConnectionStringBuilder();
+            builder.DataSource = file;
+            builder.FailIfMissing = true;
+            builder.DateTimeFormat = SQLiteDateFormats.ISO8601;
+            inner = new SqliteConnection(builder.ConnectionString);
+            inner.Open();
+            AccessSql.RegisterFunctions(inner);
+        }
+
+        public override void Close()
+        {
+            if (inner != null)
+            {
+                inner.Close();
+                inner.Dispose();
+                inner = null;
+            }
+        }
+
+        public override void ChangeDatabase(string databaseName)
+        {
+            throw new NotSupportedException();
+        }
+
+        public new OleDbTransaction BeginTransaction()
+        {
+            return new OleDbTransaction(this, Inner.BeginTransaction());
+        }
+
+        public new OleDbTransaction BeginTransaction(IsolationLevel isolationLevel)
+        {
+            return new OleDbTransaction(this, Inner.BeginTransaction());
+        }
+
+        protected override DbTransaction BeginDbTransaction(IsolationLevel isolationLevel)
+        {
+            return BeginTransaction(isolationLevel);
+        }
+
+        public new OleDbCommand CreateCommand()
+        {
+            return new OleDbCommand("", this);
+        }
+
+        protected override DbCommand CreateDbCommand()
+        {
+            return CreateCommand();
+        }
+
+        public object Clone()
+        {
+            return new OleDbConnection(connectionString);
+        }
+
+        /// <summary>The schema rows OleDb gives for tables (TABLE_NAME, TABLE_TYPE) and columns (TABLE_NAME, COLUMN_NAME, DATA_TYPE);
+        /// restrictions follow OleDb's order: catalog, schema, table name, then table type or column name.</summary>
+        public DataTable GetOleDbSchemaTable(Guid schema, object[] restrictions)
+        {
+            string tableRestriction = Restriction(restrictions, 2);
+            string fourth = Restriction(restrictions, 3);
+            var result = new DataTable("Schema");
+            result.Columns.Add("TABLE_CATALOG", typeof(string));
+            result.Columns.Add("TABLE_SCHEMA", typeof(string));
+            result.Columns.Add("TABLE_NAME", typeof(string));
+            var tables = new List<string[]>();
+            using (var cmd = new SqliteCommand("SELECT name, type FROM sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite_%' ORDER BY name", Inner))
+            using (var reader = cmd.ExecuteReader())
+            {
+                while (reader.Read())
+                    tables.Add(new[] { reader.GetString(0), reader.GetString(1) == "view" ? "VIEW" : "TABLE" });
+            }
+            if (schema == OleDbSchemaGuid.Columns)
+            {
+                result.Columns.Add("COLUMN_NAME", typeof(string));
+                result.Columns.Add("ORDINAL_POSITION", typeof(long));
+                result.Columns.Add("DATA_TYPE", typeof(int));
+                foreach (string[] table in tables)
+                {
+                    if (tableRestriction != null && !string.Equals(table[0], tableRestriction, StringComparison.OrdinalIgnoreCase))
+                        continue;
+                    using (var cmd = new SqliteCommand("PRAGMA table_info(\"" + table[0].Replace("\"", "\"\"") + "\")", Inner))
+                    using (var reader = cmd.ExecuteReader())
+                    {
+                        while (reader.Read())
+                        {
+                            string column = reader.GetString(1);
+                            if (fourth != null && !string.Equals(column, fourth, StringComparison.OrdinalIgnoreCase))
+                                continue;
+                            result.Rows.Add(null, null, table[0], column, reader.GetInt64(0) + 1, (int)AccessSql.OleDbTypeOf(reader.GetString(2)));
+                        }
+                    }
+                }
+                return result;
+            }
+            result.Columns.Add("TABLE_TYPE", typeof(string));
+            foreach (string[] table in tables)
+            {
+                if (tableRestriction != null && !string.Equals(table[0], tableRestriction, StringComparison.OrdinalIgnoreCase))
+                    continue;
+                if (fourth != null && !string.Equals(table[1], fourth, StringComparison.OrdinalIgnoreCase))
+                    continue;
+                result.Rows.Add(null, null, table[0], table[1]);
+            }
+            return result;
+        }
+
+        private static string Restriction(object[] restrictions, int index)
+        {
+            if (restrictions == null || restrictions.Length <= index || restrictions[index] == null || restrictions[index] is DBNull)
+                return null;
+            return Convert.ToString(restrictions[index]);
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+                Close();
+            base.Dispose(disposing);
+        }
+    }
+
+    public sealed class OleDbTransaction : DbTransaction
+    {
+        private readonly OleDbConnection connection;
+        internal readonly SqliteTransaction Inner;
+
+        internal OleDbTransaction(OleDbConnection connection, SqliteTransaction inner)
+        {
+            this.connection = connection;
+            Inner = inner;
+        }
+
+        public new OleDbConnection Connection { get { return connection; } }
+        protected override DbConnection DbConnection { get { return connection; } }
+        public override IsolationLevel IsolationLevel { get { return Inner.IsolationLevel; } }
+        public override void Commit() { Inner.Commit(); }
+        public override void Rollback() { Inner.Rollback(); }
+    }
+
+    public static class OleDbSchemaGuid
+    {
+        public static readonly Guid Tables = new Guid("c8b52229-5cf3-11ce-ade5-00aa0044773d");
+        public static readonly Guid Columns = new Guid("c8b52214-5cf3-11ce-ade5-00aa0044773d");
+    }
+
+    [Serializable]
+    public sealed class OleDbException : DbException
+    {
+        public OleDbException(string message, int errorCode) : base(message, errorCode) { }
+        internal OleDbException(string message, Exception inner) : base(message, inner) { }
     }
 }

@@ -1,0 +1,20 @@
+-- The program's database: the tables and columns that the jobs' plain SQL uses, in the plainest
+-- working form. Run by the OleDb stand-in's SQLite (stubs/System.Data.OleDb); the tests build their
+-- database from this file. Access types are kept by name (SQLite takes them as declared types).
+
+CREATE TABLE INCIDENCIAS (
+    ID_INCIDENCIA INTEGER PRIMARY KEY AUTOINCREMENT,
+    FECHA_INCIDENCIA DATETIME,
+    HORA_INCIDENCIA TEXT,
+    COD_INCIDENCIA TEXT,
+    ID_TABLA_AFECTADA TEXT,
+    CONDICION_CAMBIO TEXT,
+    CAMPO_PRIMARY_KEY TEXT,
+    valor_CampoPK TEXT,
+    CAMPO_CAMBIADO TEXT,
+    VALOR_CAMPO_INICIAL TEXT,
+    CAMPO_CAMBIADO2 TEXT,
+    VALOR_CAMPO_INICIAL2 TEXT,
+    textolibre TEXT,
+    CODIGO_EMPLEADO_AUTOR INTEGER
+);
