@@ -5,6 +5,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data.Common;
+using System.Text.RegularExpressions;
 using Mono.Data.Sqlite;
 
 namespace System.Data.OleDb
@@ -65,7 +66,7 @@ namespace System.Data.OleDb
             string text = CommandType == CommandType.TableDirect ? "SELECT * FROM [" + commandText + "]" : commandText;
             int parameterIndex = 0;
             var commands = new List<SqliteCommand>();
-            foreach (string statement in AccessSql.Translate(text))
+            foreach (string statement in AccessSql.Translate(text, connection.DateColumns))
             {
                 int count;
                 string sql = AccessSql.NumberPlaceholders(statement, parameterIndex, out count);
@@ -83,22 +84,36 @@ namespace System.Data.OleDb
             return commands;
         }
 
-        private static Exception Wrap(Exception ex)
+        /// <summary>The OleDbException for a SQLite error, with the error code Access gives: a refused date
+        /// (type mismatch), a broken constraint (E_FAIL, as for a duplicate key) or an error in the command.</summary>
+        internal static OleDbException Wrap(SqliteException ex)
         {
-            return ex is SqliteException ? new OleDbException(ex.Message, ex) : ex;
+            int code = ex.Message.Contains(AccessSql.TypeMismatch) ? -2147217913
+                : ex.ErrorCode == SQLiteErrorCode.Constraint ? -2147467259 : -2147217900;
+            return new OleDbException(ex.Message, code, ex);
+        }
+
+        /// <summary>Runs one statement that returns no rows; after a CREATE, ALTER or DROP the connection reads its date columns again.</summary>
+        private int Execute(SqliteCommand cmd)
+        {
+            using (cmd)
+            {
+                try
+                {
+                    int count = cmd.ExecuteNonQuery();
+                    if (Regex.IsMatch(cmd.CommandText, @"^\s*(CREATE|ALTER|DROP)\b", RegexOptions.IgnoreCase))
+                        connection.ReadDateColumns();
+                    return count;
+                }
+                catch (SqliteException ex) { throw Wrap(ex); }
+            }
         }
 
         public override int ExecuteNonQuery()
         {
             int total = 0;
             foreach (SqliteCommand cmd in Build())
-            {
-                using (cmd)
-                {
-                    try { total += cmd.ExecuteNonQuery(); }
-                    catch (SqliteException ex) { throw Wrap(ex); }
-                }
-            }
+                total += Execute(cmd);
             return total;
         }
 
@@ -119,13 +134,7 @@ namespace System.Data.OleDb
         {
             List<SqliteCommand> commands = Build();
             for (int i = 0; i < commands.Count - 1; i++)
-            {
-                using (commands[i])
-                {
-                    try { commands[i].ExecuteNonQuery(); }
-                    catch (SqliteException ex) { throw Wrap(ex); }
-                }
-            }
+                Execute(commands[i]);
             SqliteCommand last = commands[commands.Count - 1];
             try
             {

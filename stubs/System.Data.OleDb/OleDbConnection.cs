@@ -76,9 +76,62 @@ namespace System.Data.OleDb
             builder.DataSource = file;
             builder.FailIfMissing = true;
             builder.DateTimeFormat = SQLiteDateFormats.ISO8601;
+            AccessSql.RegisterFunctions();
             inner = new SqliteConnection(builder.ConnectionString);
             inner.Open();
-            AccessSql.RegisterFunctions(inner);
+            ReadDateColumns();
+        }
+
+        /// <summary>The names of the date columns of the database's tables (case aside).</summary>
+        internal HashSet<string> DateColumns = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+
+        /// <summary>Notes the date columns of every table, and gives each table that has some the temporary
+        /// triggers that store a date written as text as ISO text: an Access date field takes text in the
+        /// current culture's format (as the program writes Now.ToShortDateString), and refuses text that is no date.</summary>
+        internal void ReadDateColumns()
+        {
+            var dates = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+            var triggers = new System.Text.StringBuilder();
+            var tables = new List<string>();
+            using (var cmd = new SqliteCommand("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite_%'", inner))
+            using (var reader = cmd.ExecuteReader())
+                while (reader.Read()) tables.Add(reader.GetString(0));
+            foreach (string table in tables)
+            {
+                var columns = new List<string>();
+                using (var cmd = new SqliteCommand("PRAGMA table_info(" + Quote(table) + ")", inner))
+                using (var reader = cmd.ExecuteReader())
+                    while (reader.Read())
+                        if (AccessSql.OleDbTypeOf(reader.GetString(2)) == OleDbType.Date) columns.Add(reader.GetString(1));
+                if (columns.Count == 0) continue;
+                dates.UnionWith(columns);
+                string refused = "", changed = "", set = "", names = "";
+                foreach (string column in columns)
+                {
+                    string c = Quote(column);
+                    refused += (refused.Length > 0 ? " OR " : "") + "(NEW." + c + " IS NOT NULL AND access_date(NEW." + c + ") IS NULL)";
+                    changed += (changed.Length > 0 ? " OR " : "") + c + " IS NOT access_date(" + c + ")";
+                    set += (set.Length > 0 ? ", " : "") + c + " = access_date(" + c + ")";
+                    names += (names.Length > 0 ? ", " : "") + c;
+                }
+                string body = " ON main." + Quote(table) + " BEGIN SELECT RAISE(ABORT, '" + AccessSql.TypeMismatch + "') WHERE " + refused
+                    + "; UPDATE " + Quote(table) + " SET " + set + " WHERE rowid = NEW.rowid AND (" + changed + "); END;";
+                foreach (string when in new[] { "INSERT", "UPDATE OF " + names })
+                {
+                    string trigger = Quote("access_dates_" + when.Substring(0, 6) + "_" + table);
+                    triggers.Append("DROP TRIGGER IF EXISTS temp.").Append(trigger).Append("; CREATE TEMP TRIGGER ").Append(trigger)
+                            .Append(" AFTER ").Append(when).Append(body);
+                }
+            }
+            if (triggers.Length > 0)
+                using (var cmd = new SqliteCommand(triggers.ToString(), inner))
+                    cmd.ExecuteNonQuery();
+            DateColumns = dates;
+        }
+
+        private static string Quote(string name)
+        {
+            return "\"" + name.Replace("\"", "\"\"") + "\"";
         }
 
         public override void Close()
@@ -178,6 +231,19 @@ namespace System.Data.OleDb
             return result;
         }
 
+        /// <summary>DataSourceInformation, which the command builder reads: parameters are positional (?), not named.</summary>
+        public override DataTable GetSchema(string collectionName)
+        {
+            if (!string.Equals(collectionName, DbMetaDataCollectionNames.DataSourceInformation, StringComparison.OrdinalIgnoreCase))
+                return base.GetSchema(collectionName);
+            var result = new DataTable(collectionName);
+            result.Columns.Add(DbMetaDataColumnNames.ParameterMarkerFormat, typeof(string));
+            result.Columns.Add(DbMetaDataColumnNames.ParameterNamePattern, typeof(string));
+            result.Columns.Add(DbMetaDataColumnNames.ParameterNameMaxLength, typeof(int));
+            result.Rows.Add("?", "", 0);
+            return result;
+        }
+
         private static string Restriction(object[] restrictions, int index)
         {
             if (restrictions == null || restrictions.Length <= index || restrictions[index] == null || restrictions[index] is DBNull)
@@ -221,6 +287,6 @@ namespace System.Data.OleDb
     public sealed class OleDbException : DbException
     {
         public OleDbException(string message, int errorCode) : base(message, errorCode) { }
-        internal OleDbException(string message, Exception inner) : base(message, inner) { }
+        internal OleDbException(string message, int errorCode, Exception inner) : base(message, inner) { HResult = errorCode; }
     }
 }

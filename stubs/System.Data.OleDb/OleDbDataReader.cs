@@ -50,7 +50,7 @@ namespace System.Data.OleDb
         public override decimal GetDecimal(int ordinal) { return Convert.ToDecimal(GetValue(ordinal)); }
         public override double GetDouble(int ordinal) { return Convert.ToDouble(GetValue(ordinal)); }
         public override IEnumerator GetEnumerator() { return new DbEnumerator(this, (behavior & CommandBehavior.CloseConnection) != 0); }
-        public override Type GetFieldType(int ordinal) { return inner.GetFieldType(ordinal); }
+        public override Type GetFieldType(int ordinal) { return AccessSql.FieldType(inner, ordinal); }
         public override float GetFloat(int ordinal) { return Convert.ToSingle(GetValue(ordinal)); }
         public override Guid GetGuid(int ordinal) { return inner.GetGuid(ordinal); }
         public override short GetInt16(int ordinal) { return Convert.ToInt16(GetValue(ordinal)); }
@@ -58,7 +58,13 @@ namespace System.Data.OleDb
         public override long GetInt64(int ordinal) { return Convert.ToInt64(GetValue(ordinal)); }
         public override string GetName(int ordinal) { return inner.GetName(ordinal); }
         public override int GetOrdinal(string name) { return inner.GetOrdinal(name); }
-        public override DataTable GetSchemaTable() { return inner.GetSchemaTable(); }
+        public override DataTable GetSchemaTable()
+        {
+            DataTable schema = inner.GetSchemaTable();
+            foreach (DataRow row in schema.Rows)
+                row["DataType"] = GetFieldType(Convert.ToInt32(row["ColumnOrdinal"]));
+            return schema;
+        }
         public override string GetString(int ordinal) { return Convert.ToString(GetValue(ordinal)); }
 
         public override object GetValue(int ordinal)
@@ -76,7 +82,11 @@ namespace System.Data.OleDb
 
         public override bool IsDBNull(int ordinal) { return inner.IsDBNull(ordinal); }
         public override bool NextResult() { return inner.NextResult(); }
-        public override bool Read() { return inner.Read(); }
+        public override bool Read()
+        {
+            try { return inner.Read(); }
+            catch (SqliteException ex) { throw OleDbCommand.Wrap(ex); }
+        }
 
         protected override void Dispose(bool disposing)
         {
