@@ -5,8 +5,8 @@ Partial Friend Class LicenseManager
 
 #Region "Nuevos sectores"
     Friend Sub ShowWarnings()
-        ProcessRecord(StringTable.ReadEncodedString(3226))
-        ProcessRecord(StringTable.ReadEncodedString(35441))
+        LogActivity(StringTable.ReadEncodedString(3226))
+        LogActivity(StringTable.ReadEncodedString(35441))
 
         Me.ExportLicenseFile()
     End Sub

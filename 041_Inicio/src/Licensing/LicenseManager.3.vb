@@ -10,7 +10,7 @@ Friend Partial Class LicenseManager
     ''' inserts it with the product, serial and counter values for the table chosen by the access
     ''' key.
     ''' </summary>
-    Private Sub InsertRecord(ByVal accessKey As String)
+    Private Sub LogActivity(ByVal accessKey As String)
 
         Dim consulta_sql As String
         Dim Fecha_final As Date

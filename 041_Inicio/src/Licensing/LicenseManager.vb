@@ -46,8 +46,8 @@ Partial Friend Class LicenseManager
         If IsLicenseRegistered() Then
             LogActivity(StringTable.ReadEncodedString(3226))
             LogActivity(StringTable.ReadEncodedString(35441))
-            WriteRegistrationEntry(StringTable.ReadEncodedString(3226))
-            WriteRegistrationEntry(StringTable.ReadEncodedString(35441))
+            WriteLog(StringTable.ReadEncodedString(3226))
+            WriteLog(StringTable.ReadEncodedString(35441))
             ExportLicenseFile()
             If UCase(TerminalName).Contains(StringTable.ReadEncodedString(25679)) Or UCase(TerminalName).Contains(StringTable.ReadEncodedString(2756)) Or UCase(TerminalName).Contains(StringTable.ReadEncodedString(35458)) Then RegisterTrialRecords()
         End If
@@ -135,7 +135,7 @@ Partial Friend Class LicenseManager
         Return result
     End Function
 
-    Private Function HasValidLicenseType() As Boolean
+    Private Function IsLicensed() As Boolean
         Dim result As Boolean = NumericConstants.GetValue(24912)
         Dim licenseType As String = _utilities.ObtenerTipoLic()
         If StrComp(licenseType, StringTable.ReadEncodedString(3571), If(CBool(NumericConstants.GetValue(24916)), CompareMethod.Text, CompareMethod.Binary)) = NumericConstants.GetValue(24920) Or StrComp(licenseType, StringTable.ReadEncodedString(35541), If(CBool(NumericConstants.GetValue(24924)), CompareMethod.Text, CompareMethod.Binary)) = NumericConstants.GetValue(24928) Or StrComp(licenseType, StringTable.ReadEncodedString(3568), If(CBool(NumericConstants.GetValue(24932)), CompareMethod.Text, CompareMethod.Binary)) = NumericConstants.GetValue(24936) Then
