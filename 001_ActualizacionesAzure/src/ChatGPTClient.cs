@@ -23,7 +23,7 @@ public class ChatGPTClient
     public ChatGPTClient(string apiKey, string systemContext)
     {
         this.apiKey = apiKey;
-        client = new RestClient("https://api.openai.com/v1/chat/completions");
+        client = new RestClient(ChatAsistente.My.MySettings.Default.UrlServicioChat);
 
         // Agregar los mensajes de sistema iniciales con el rol y el contexto
         messageHistory = new List<object>
@@ -50,7 +50,6 @@ public class ChatGPTClient
         {
             model = "gpt-4o-mini",
             temperature = 0.0,
-            max_completion_tokens = 1,
             messages = messageHistory.ToArray()
         };
         request.AddJsonBody(body);
@@ -74,23 +73,18 @@ public class ChatGPTClient
     }
 
     /// <summary>
-    /// Only the first system message survives, which is rolAsistente; the document text added as
-    /// the second system message is dropped.
+    /// Drops the conversation and keeps the system messages: the assistant's role and the document text.
     /// </summary>
     public void ClearHistory()
     {
-        // Guardar el mensaje de sistema actual
-        var systemMessage = messageHistory.FirstOrDefault(m => 
-            ((dynamic)m).role == "system");
-        string systemContent = systemMessage != null ? (string)((dynamic)systemMessage).content : null;
+        // Guardar los mensajes de sistema actuales
+        var systemMessages = messageHistory.Where(m => 
+            ((dynamic)m).role == "system").ToList();
 
         // Limpiar el historial
         messageHistory.Clear();
 
-        // Restaurar solo el mensaje de sistema
-        if (!string.IsNullOrEmpty(systemContent))
-        {
-            messageHistory.Add(new { role = "system", content = systemContent });
-        }
+        // Restaurar solo los mensajes de sistema
+        messageHistory.AddRange(systemMessages);
     }
 }

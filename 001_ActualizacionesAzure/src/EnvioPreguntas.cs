@@ -32,7 +32,7 @@ public class EnvioPreguntas
         try
         {
             BasicHttpBinding binding = new BasicHttpBinding();
-            EndpointAddress endpoint = new EndpointAddress("http://preguntas-service.example/Service1.svc");
+            EndpointAddress endpoint = new EndpointAddress(ChatAsistente.My.MySettings.Default.UrlServicioPreguntas);
 
             channelFactory = new ChannelFactory<IService1>(binding, endpoint);
             IService1 channel = channelFactory.CreateChannel(); 

@@ -1,0 +1,68 @@
+Imports System.IO
+Imports System.Runtime.InteropServices
+Imports BaseRestaurarCopiaSeguridad
+
+''' <summary>The restore tool (002): its form restores the database from a .zip into the folder the tool starts from.</summary>
+Public Class RestaurarCopiaSeguridadPruebas
+
+    ' Mono's own call that sets the process's arguments: Application.StartupPath is the folder of the first one.
+    <DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(argc As Integer, argv As String()) As Integer
+    End Function
+
+    <Fact>
+    Public Sub AceptarRestauraElZipYGuardaLaBaseAnterior()
+        Dim argumentos As String() = Environment.GetCommandLineArgs()
+        Dim carpeta As String = Path.Combine(Path.GetTempPath(), "restaurar_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(carpeta)
+        mono_runtime_set_main_args(1, {Path.Combine(carpeta, "BaseRestaurarCopiaSeguridad.exe")})
+        Try
+            ' The tool's database is <its folder>\<its product name>.accdb; with no AssemblyProduct its product name is its namespace.
+            Dim base As String = Path.Combine(carpeta, "BaseRestaurarCopiaSeguridad.accdb")
+            File.WriteAllText(base, "base actual")
+            Dim zip As String = Path.Combine(carpeta, "copia.zip")
+            Using copia As New Ionic.Zip.ZipFile()
+                copia.AddEntry("BaseRestaurarCopiaSeguridad.accdb", "base de la copia")
+                copia.Save(zip)
+            End Using
+
+            Dim form As New frm_Principal()
+            form.Show()
+            Using reloj As Timer = ResponderDialogos(zip)
+                CType(form.Controls.Find("cmdAceptar", True)(0), Button).PerformClick()
+            End Using
+
+            Assert.True(form.IsDisposed) ' the success path closes the form
+            Assert.Equal("base de la copia", File.ReadAllText(base))
+            Assert.Equal("base actual", File.ReadAllText(Path.Combine(carpeta, "BaseRestaurarCopiaSeguridad_anterior.accdb")))
+        Finally
+            mono_runtime_set_main_args(argumentos.Length, argumentos)
+            Directory.Delete(carpeta, True)
+        End Try
+    End Sub
+
+    ''' <summary>Answers the dialogs the tool opens while it works: the file dialog gets the .zip, each message its OK.</summary>
+    Private Shared Function ResponderDialogos(zip As String) As Timer
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick,
+            Sub()
+                For Each dialogo As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    Dim nombre As ComboBox = Controles(dialogo).OfType(Of ComboBox)().FirstOrDefault(
+                        Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                    If nombre IsNot Nothing Then nombre.Text = zip
+                    dialogo.AcceptButton.PerformClick()
+                Next
+            End Sub
+        reloj.Start()
+        Return reloj
+    End Function
+
+    Private Shared Iterator Function Controles(padre As Control) As IEnumerable(Of Control)
+        For Each hijo As Control In padre.Controls
+            Yield hijo
+            For Each nieto As Control In Controles(hijo)
+                Yield nieto
+            Next
+        Next
+    End Function
+End Class
