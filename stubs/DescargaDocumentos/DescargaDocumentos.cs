@@ -21,8 +21,15 @@ namespace DescargaDocumentos
             {
                 while (listener.IsListening)
                 {
-                    try { Responder(listener.GetContext(), carpeta); }
-                    catch (Exception) when (!listener.IsListening) { }
+                    HttpListenerContext contexto;
+                    try { contexto = listener.GetContext(); }
+                    catch (Exception) { return; }
+                    try { Responder(contexto, carpeta); }
+                    catch (Exception)
+                    {
+                        contexto.Response.StatusCode = 400;
+                        contexto.Response.Close();
+                    }
                 }
             }) { IsBackground = true }.Start();
             return listener;

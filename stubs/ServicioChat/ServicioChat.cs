@@ -27,8 +27,15 @@ namespace ServicioChat
             {
                 while (listener.IsListening)
                 {
-                    try { Responder(listener.GetContext()); }
-                    catch (Exception) when (!listener.IsListening) { }
+                    HttpListenerContext contexto;
+                    try { contexto = listener.GetContext(); }
+                    catch (Exception) { return; }
+                    try { Responder(contexto); }
+                    catch (Exception)
+                    {
+                        contexto.Response.StatusCode = 400;
+                        contexto.Response.Close();
+                    }
                 }
             }) { IsBackground = true }.Start();
             return listener;
