@@ -80,7 +80,7 @@ namespace System.Data.OleDb
             return n;
         }
 
-        public override bool IsDBNull(int ordinal) { return inner.IsDBNull(ordinal); }
+        public override bool IsDBNull(int ordinal) { return GetValue(ordinal) is DBNull; }
         public override bool NextResult() { return inner.NextResult(); }
         public override bool Read()
         {
