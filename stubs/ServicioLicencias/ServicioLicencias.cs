@@ -1,5 +1,6 @@
 // Stand-in for the vendor's licence web service (WCF, contract IService1 of http://tempuri.org/). It
-// refuses every licence: ComprobarLicencia answers False and grants nothing back. The clients reach it
+// refuses every licence: ComprobarLicencia and LicenciaActiva answer False and grant nothing back
+// (EstaActivo answers True: the service is up). The clients reach it
 // through their endpoint setting, pointed at this machine. Only the operations the program calls.
 using System;
 using System.ServiceModel;
@@ -11,6 +12,12 @@ namespace ServicioLicencias
     {
         [OperationContract]
         bool ComprobarLicencia(string registro, string disco, string procesador, string programa, long nroAccesos, string direccion, string ciudad, string pais, string email, string version, long nroFacturas, string Nombre, string telefono, ref string DatoTPV);
+
+        [OperationContract]
+        bool EstaActivo();
+
+        [OperationContract]
+        bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje);
     }
 
     public class Servicio : IService1
@@ -18,6 +25,16 @@ namespace ServicioLicencias
         public bool ComprobarLicencia(string registro, string disco, string procesador, string programa, long nroAccesos, string direccion, string ciudad, string pais, string email, string version, long nroFacturas, string Nombre, string telefono, ref string DatoTPV)
         {
             DatoTPV = "";
+            return false;
+        }
+
+        public bool EstaActivo()
+        {
+            return true;
+        }
+
+        public bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje)
+        {
             return false;
         }
 
