@@ -1,7 +1,6 @@
 Imports System.Drawing.Printing
 
 Partial Public Class Imprimir
-    Dim nomMoneda As String
 
     ''' <summary>
     ''' Print-page handler for one discount voucher. The vertical position y only grows, and each

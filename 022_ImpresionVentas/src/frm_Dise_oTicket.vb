@@ -107,7 +107,6 @@ Partial Public Class frm_DiseñoTicket
 
     Dim imp As Imprimir
 
-    Dim puerto As String
 
     ''' <summary>
     ''' Until a font is assigned, this is Nothing, and drawing text with it throws an exception.
