@@ -97,7 +97,7 @@ Public Class AbonoFacturaPV_R
     Dim MostrarQRFactura_EnImpresion As String = "NO"
     Dim tipoLista_Original As String = "0"
 
-    Sub New(_bd As Conexion.ConexionNet, _numAbono As String, numero As String, _esboleta As Boolean)
+    Sub New(_bd As ConexionNet, _numAbono As String, numero As String, _esboleta As Boolean)
         Principal.bd = _bd
         Principal.con = Principal.bd._conexion
         numFactura = numero
@@ -122,7 +122,7 @@ Public Class AbonoFacturaPV_R
 
     End Sub
 
-    Sub New(_bd As Conexion.ConexionNet, _numAbono As String, _impresora As String, _numCaracteres As Integer, numVenta As Long, _entrega As String, _cambio As String, _secuenciaCorte As String, _puerto As String, _numDecimales As Integer, _iderminal As String, Optional boleta As Boolean = False, Optional _nroCopias As Integer = 1, Optional _imprimir As Boolean = False)
+    Sub New(_bd As ConexionNet, _numAbono As String, _impresora As String, _numCaracteres As Integer, numVenta As Long, _entrega As String, _cambio As String, _secuenciaCorte As String, _puerto As String, _numDecimales As Integer, _iderminal As String, Optional boleta As Boolean = False, Optional _nroCopias As Integer = 1, Optional _imprimir As Boolean = False)
         Principal.bd = _bd
         Principal.con = Principal.bd._conexion
 

@@ -19,7 +19,7 @@ Imports System.IO.Compression
 ''' gets an empty reply leaves earlier values in place.
 ''' </summary>
 Public Class ComunicacionLROE
-    Public Property xmlRespuesta As Xml.XmlDocument
+    Public Property xmlRespuesta As System.Xml.XmlDocument
     Public Property jsonEnvio As String = ""
     Public Property jsonRespuesta As String = ""
     Public Property mensajeRespuesta As String = ""

@@ -382,12 +382,6 @@ Partial Module FuncionesComunes
         Return Ubicacion
     End Function
 
-    Public NombrecertificadoVeriFactu As String
-    Public dniVeriFactu As String
-    Public ProvinciaVeriFactu As String
-    Public CiudadVeriFactu As String
-    Public tlfVeriFactu As String
-
     Public Sub CargarDatosVeriFactu(ByVal bd As ConexionNet)
 
         crearTablaVeriFactu(bd._conexion, bd)

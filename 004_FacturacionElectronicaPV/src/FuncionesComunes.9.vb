@@ -103,11 +103,11 @@ Partial Public Module FuncionesComunes
 
     Public Function LoadXmlWithRetry(path As String,
                                      Optional retries As Integer = 5,
-                                     Optional delayMs As Integer = 200) As Xml.XmlDocument
+                                     Optional delayMs As Integer = 200) As System.Xml.XmlDocument
 
         For i = 1 To retries
             Try
-                Dim doc As New Xml.XmlDocument()
+                Dim doc As New System.Xml.XmlDocument()
                 Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                     doc.Load(fs)
                 End Using
@@ -120,7 +120,7 @@ Partial Public Module FuncionesComunes
         Next
 
         ' As with saving, this runs only when retries is less than 1.
-        Dim lastDoc As New Xml.XmlDocument()
+        Dim lastDoc As New System.Xml.XmlDocument()
         Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             lastDoc.Load(fs)
         End Using
@@ -189,7 +189,7 @@ Partial Public Module FuncionesComunes
         Return TryGetSoapFault(xml, faultMessage, numericCode)
     End Function
 
-    Public Function TryGetSoapFault(doc As Xml.XmlDocument,
+    Public Function TryGetSoapFault(doc As System.Xml.XmlDocument,
                                     ByRef faultMessage As String,
                                     ByRef numericCode As Integer?) As Boolean
         faultMessage = Nothing

@@ -1,9 +1,4 @@
 Partial Public Module FuncionesComunes
-    Public NombrecertificadoTicketbai As String
-    Public dniTicketbai As String
-    Public ProvinciaTicketbai As String
-    Public CiudadTicketbai As String
-    Public tlfTicketbai As String
 
 
     ''' <summary>

@@ -52,11 +52,4 @@ Partial Public Module FuncionesHistorialModificacioes
     ''' Doubles single quotes so the value stays inside its quoted SQL literal, e.g. it's becomes
     ''' it''s; Nothing and DBNull give an empty string.
     ''' </summary>
-    Private Function TextoSQL(ByVal valor As Object) As String
-        If valor Is Nothing OrElse IsDBNull(valor) Then
-            Return ""
-        End If
-        Return CStr(valor).Replace("'", "''")
-    End Function
-
 End Module

@@ -53,10 +53,4 @@ Partial Public Module FuncionesHistorialModificacioes
         rsSelect.Close()
     End Sub
 
-    Private Function TextoSql(ByVal valor As Object) As String
-        ' Single quotes are doubled so each value stays inside its quoted SQL literal.
-        Dim texto As String = CStr("" & valor)
-        Return texto.Replace("'", "''")
-    End Function
-
 End Module

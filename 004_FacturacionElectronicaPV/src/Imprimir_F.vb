@@ -17,7 +17,6 @@ Partial Public Class Imprimir_F
     Private totalesTicket As String
     Private imagenLogo As System.Drawing.Image
     Private rutaLogo As String
-    Private codigoQR As String = ""
     Private imagenQR As System.Drawing.Image
     Private posicionLogo As System.Drawing.Point
     Private tamanoLogo As System.Drawing.Size

@@ -3,8 +3,6 @@ Imports System.Drawing.Text
 
 Partial Public Class Imprimir_R
     Private cd3c0923b3a8bb3308d861fa05f235977 As String
-    Private c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
-    Private cb39252f2497bc30b14612f877c3e1765 As Integer
     Private c7cf341fb552d01de62821ceb3f46f529 As String
     Private caaf357d70830c5110a75dec73eea8310 As Single
 

@@ -69,7 +69,7 @@ Public Class SubsanacionAltaPV_R
     Dim mostrar As String = "0"
     Dim renovar As String = "SN"
 
-    Public Sub New(ByVal _bd As ComunicacionBD.ConexionNet, ByVal numero As String, ByVal _esboleta As Boolean, ByVal _accion As String)
+    Public Sub New(ByVal _bd As ConexionNet, ByVal numero As String, ByVal _esboleta As Boolean, ByVal _accion As String)
         Principal.bd = _bd
         Principal.con = Principal.bd._conexion
         num_FE = numero
@@ -91,7 +91,7 @@ Public Class SubsanacionAltaPV_R
     End Sub
 
 
-    Public Sub New(ByVal _bd As ComunicacionBD.ConexionNet, _impresora As String, _numCaracteres As Integer, numVenta As Long, _entrega As String, _cambio As String, _secuenciaCorte As String, _puerto As String, ByVal _numDecimales As Integer, _iderminal As String, Optional boleta As Boolean = False, Optional _nroCopias As Integer = 1, Optional _imprimir As Boolean = False)
+    Public Sub New(ByVal _bd As ConexionNet, _impresora As String, _numCaracteres As Integer, numVenta As Long, _entrega As String, _cambio As String, _secuenciaCorte As String, _puerto As String, ByVal _numDecimales As Integer, _iderminal As String, Optional boleta As Boolean = False, Optional _nroCopias As Integer = 1, Optional _imprimir As Boolean = False)
         Principal.bd = _bd
         Principal.con = Principal.bd._conexion
         ' The Long sale number is stored as text and later concatenated into SQL filters and file

@@ -13,7 +13,7 @@ Public Class frmAvisoIRPF
     Dim anchura_orig As Double
     Dim DiscoProc_Redimen As String
     Dim bd_central As String
-    Dim IdiomaTraducir As Idiomas.IdiomasNet
+    Dim IdiomaTraducir As IdiomasNet
     Dim idiomaTrad As String
 
     Public Sub New(ByVal conexion As OleDbConnection, disco As String, proc As String, idiomaTrad As String, posicion As Point, tamañofORM As Size)
@@ -39,7 +39,7 @@ Public Class frmAvisoIRPF
 
     Private Sub TraducirFormulario()
         If Me.idiomaTrad <> "ESP" Then
-            IdiomaTraducir = New Idiomas.IdiomasNet
+            IdiomaTraducir = New IdiomasNet
             IdiomaTraducir.TraducirFormulario(Me.conexion, Me)
         End If
 

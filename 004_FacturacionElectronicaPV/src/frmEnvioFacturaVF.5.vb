@@ -90,7 +90,7 @@ Partial Public Class frmEnvioFacturaVF
 
     End Sub
 
-    Private Sub Grid_Facturas_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub Grid_Facturas_CellClickEstado(sender As Object, e As DataGridViewCellEventArgs) Handles grid_Facturas.CellClick
 
         Dim cantidExras As Integer = IIf(txtEmailsSeleccionados.Text.Length = 0, 0, txtEmailsSeleccionados.Text)
 

@@ -1,0 +1,2 @@
+Public Class ColorearNet
+End Class

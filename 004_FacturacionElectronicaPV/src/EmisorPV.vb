@@ -1,0 +1,2 @@
+Public Class EmisorPV
+End Class

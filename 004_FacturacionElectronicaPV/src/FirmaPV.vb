@@ -1,0 +1,2 @@
+Public Class FirmaPV
+End Class

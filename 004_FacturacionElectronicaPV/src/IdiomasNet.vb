@@ -1,0 +1,2 @@
+Public Class IdiomasNet
+End Class

@@ -1,0 +1,2 @@
+Public Class RawPrinterHelper
+End Class

@@ -1,0 +1,2 @@
+Public Class RecepcionPV
+End Class

@@ -1,0 +1,2 @@
+Public Class RedimensionarNet
+End Class

@@ -1,0 +1,2 @@
+Public Class TokenHaciendaPV
+End Class

@@ -1,0 +1,4 @@
+Namespace clases
+    Public Class DatosListados
+    End Class
+End Namespace

@@ -1,0 +1,3 @@
+Public Class frmTicketPantalla
+    Inherits Form
+End Class
