@@ -1,3 +1,26 @@
+''' <summary>
+''' Shows a ticket's text on screen instead of printing it, in a fixed-width font so its columns
+''' line up as on paper.
+''' </summary>
 Public Class frmTicketPantalla
     Inherits Form
+
+    Friend WithEvents txtTicket As TextBox
+    Friend WithEvents cmdCerrar As Button
+
+    Public Sub New(ByVal texto As String)
+        txtTicket = New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical,
+                                      .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9.0!),
+                                      .Text = Replace(texto, vbLf, vbCrLf).Replace(vbCr & vbCrLf, vbCrLf)}
+        cmdCerrar = New Button With {.Text = "Cerrar", .Dock = DockStyle.Bottom, .Height = 40}
+        Controls.Add(txtTicket)
+        Controls.Add(cmdCerrar)
+        Text = "Ticket"
+        Size = New Size(420, 600)
+        StartPosition = FormStartPosition.CenterScreen
+    End Sub
+
+    Private Sub cmdCerrar_Click(sender As Object, e As EventArgs) Handles cmdCerrar.Click
+        Close()
+    End Sub
 End Class
