@@ -363,7 +363,7 @@ Public Class AnulacionFacturaVF_F
         Dim rutaFichero = System.IO.Path.Combine(rutaGuardado, nombreFichero & ".xml")
 
         ' Up to 5 attempts, 200 ms apart.
-        FuncionesComunes.SaveXmlWithRetry(xmlFactura, rutaFichero, maxTries:=5, delayMs:=200)
+        FuncionesComunes.SaveXmlWithRetry(xmlFactura, rutaFichero, retries:=5, delayMs:=200)
 
         Dim rutaCertificado As String = System.IO.Path.Combine(Application.StartupPath, ficherop12)
 
@@ -374,7 +374,7 @@ Public Class AnulacionFacturaVF_F
         firma_xades_net.FirmaXML_Verifactu(System.IO.Path.Combine(rutaGuardado, nombreFichero), rutaCertificado, False, passwordp12)
 
         Dim rutaFicheroFirmado = System.IO.Path.Combine(rutaGuardado, nombreFichero & "_firmado.xml")
-        Dim docFacturaElectronicaFirmado = FuncionesComunes.LoadXmlWithRetry(rutaFicheroFirmado, maxTries:=5, delayMs:=200)
+        Dim docFacturaElectronicaFirmado = FuncionesComunes.LoadXmlWithRetry(rutaFicheroFirmado, retries:=5, delayMs:=200)
 
         'ENVIO DEL XML A VERIFACTU
         Dim ok As Boolean = True

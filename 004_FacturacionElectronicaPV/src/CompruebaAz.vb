@@ -124,7 +124,7 @@ Public Class CompruebaAz
                 bd_Conexion.GrabacionBD(LlaveSecApp(1940) & CStr(Precio) & LlaveSecApp(1541))
             End If
 
-            Dim clientChannel = CType(iProxy, System.ServiceModel.Channels.IClientChannel)
+            Dim clientChannel = CType(iProxy, System.ServiceModel.IClientChannel)
             clientChannel.Close()
         Catch ex As Exception
 
@@ -219,7 +219,7 @@ Public Class CompruebaAz
                         End If
                     End If
                 End If
-                Dim clientChannel = CType(iProxy, System.ServiceModel.Channels.IClientChannel)
+                Dim clientChannel = CType(iProxy, System.ServiceModel.IClientChannel)
                 clientChannel.Close()
             Catch ex As Exception
 
@@ -290,7 +290,7 @@ Public Class CompruebaAz
                         End If
                     End If
                 End If
-                Dim clientChannel = CType(iProxy, System.ServiceModel.Channels.IClientChannel)
+                Dim clientChannel = CType(iProxy, System.ServiceModel.IClientChannel)
                 clientChannel.Close()
             Catch ex As Exception
 
@@ -320,7 +320,7 @@ Public Class CompruebaAz
             Dim cf = New ChannelFactory(Of FacturacionElectronicaPV.ActualizacionesAzure.IService1)(bind, ep)
             Dim iProxy = cf.CreateChannel()
             respuestadevuelta = iProxy.ObtenerLicencia_X_LicenciaTemporal(ClavePrivada, cod_programa)
-            Dim clientChannel = CType(iProxy, System.ServiceModel.Channels.IClientChannel)
+            Dim clientChannel = CType(iProxy, System.ServiceModel.IClientChannel)
             clientChannel.Close()
         Catch ex As Exception
             respuestadevuelta = ""
@@ -447,7 +447,7 @@ Public Class CompruebaAz
             If activo Then
                 iProxy.GuardarEstadoPromocion(txprecioBasico, Promocion, CLng(numero))
             End If
-            Dim clientChannel = CType(iProxy, System.ServiceModel.Channels.IClientChannel)
+            Dim clientChannel = CType(iProxy, System.ServiceModel.IClientChannel)
             clientChannel.Close()
         Catch ex As Exception
 

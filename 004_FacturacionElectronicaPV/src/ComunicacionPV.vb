@@ -65,7 +65,7 @@ Public Class ComunicacionPV
                 End Select
             End If
 
-            Dim certificate As New Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
+            Dim certificate As New System.Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
             ' The length is counted in UTF-8 bytes, not characters: "ñ" is 1 character but 2
             ' bytes.
             Dim postBytes As Byte() = Text.Encoding.UTF8.GetBytes(objRecepcion.comprobanteXml.ToString)
@@ -129,7 +129,7 @@ Public Class ComunicacionPV
                 End Select
             End If
 
-            Dim certificate As New Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
+            Dim certificate As New System.Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
             Dim postBytes As Byte() = Text.Encoding.UTF8.GetBytes(objRecepcion.comprobanteXml.ToString)
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Dim request As HttpWebRequest = WebRequest.Create(UrlServicio)
@@ -178,7 +178,7 @@ Public Class ComunicacionPV
                 End Select
             End If
 
-            Dim certificate As New Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
+            Dim certificate As New System.Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
             Dim postBytes As Byte() = Text.Encoding.UTF8.GetBytes(objRecepcion.comprobanteXml.ToString)
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Dim request As HttpWebRequest = WebRequest.Create(UrlServicio)
@@ -225,7 +225,7 @@ Public Class ComunicacionPV
                 End Select
             End If
 
-            Dim certificate As New Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
+            Dim certificate As New System.Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
             Dim postBytes As Byte() = Text.Encoding.UTF8.GetBytes(objRecepcion.comprobanteXml.ToString)
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Dim request As HttpWebRequest = WebRequest.Create(UrlServicio)
@@ -274,7 +274,7 @@ Public Class ComunicacionPV
                 End Select
             End If
 
-            Dim certificate As New Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
+            Dim certificate As New System.Security.Cryptography.X509Certificates.X509Certificate2(certificado, clave)
             Dim postBytes As Byte() = Text.Encoding.UTF8.GetBytes(objRecepcion.comprobanteXml.ToString)
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Dim request As HttpWebRequest = WebRequest.Create(UrlServicio)

@@ -120,7 +120,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
             Me.ProgressBar1.Refresh()
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim enviarVF As New EnviarFacturaVF_R(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=False)
+                Dim enviarVF As New EnviarFacturaVF_R(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=False)
                 enviarVF.Enviar()
                 ' A server error ends the whole routine. Pending corrections and cancellations are
                 ' left for a later run, and the bar is not filled.
@@ -151,10 +151,10 @@ Public Class FrmEnviosPendientesVF
                 ' AbonoFacturaVF_* take anyoF before numfactura, ModificacionFacturaVF_* take
                 ' numfactura first; keep that order when editing these calls.
                 If esAbono(res.Item("anyoF"), False) Then
-                    Dim abonoVF As New AbonoFacturaVF_R(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), esBoleta:=False)
+                    Dim abonoVF As New AbonoFacturaVF_R(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), _esboleta:=False)
                     abonoVF.Enviar()
                 Else
-                    Dim modificacionVF As New ModificacionFacturaVF_R(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), esBoleta:=False)
+                    Dim modificacionVF As New ModificacionFacturaVF_R(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), _esboleta:=False)
                     modificacionVF.Enviar()
                 End If
 
@@ -177,7 +177,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
 
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim anulacionVF As New AnulacionFacturaVF_R(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=False)
+                Dim anulacionVF As New AnulacionFacturaVF_R(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=False)
                 anulacionVF.Enviar()
 
             End If
@@ -209,7 +209,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
             Me.ProgressBar1.Refresh()
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim enviarVF As New EnviarFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=False)
+                Dim enviarVF As New EnviarFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=False)
                 enviarVF.Enviar()
                 If enviarVF.ErrorServidor Then
                     Exit Sub
@@ -235,7 +235,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.Refresh()
 
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim enviarVF As New EnviarFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=True)
+                Dim enviarVF As New EnviarFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=True)
                 enviarVF.Enviar()
 
             End If
@@ -256,10 +256,10 @@ Public Class FrmEnviosPendientesVF
 
             If Not IsDBNull(res.Item("numfactura")) And Not IsDBNull(res.Item("anyoF")) Then
                 If esAbono(res.Item("anyoF"), False) Then
-                    Dim abonoVF As New AbonoFacturaVF_F(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), esBoleta:=False)
+                    Dim abonoVF As New AbonoFacturaVF_F(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), _esboleta:=False)
                     abonoVF.Enviar()
                 Else
-                    Dim modificacionVF As New ModificacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), esBoleta:=False)
+                    Dim modificacionVF As New ModificacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), _esboleta:=False)
                     modificacionVF.Enviar()
                 End If
 
@@ -282,10 +282,10 @@ Public Class FrmEnviosPendientesVF
             If Not IsDBNull(res.Item("numfactura")) And Not IsDBNull(res.Item("anyoF")) Then
                 ' esBoleta True makes esAbono look in fac_boletas instead of fac_facturas.
                 If esAbono(res.Item("anyoF"), True) Then
-                    Dim abonoVF As New AbonoFacturaVF_F(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), esBoleta:=True)
+                    Dim abonoVF As New AbonoFacturaVF_F(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), _esboleta:=True)
                     abonoVF.Enviar()
                 Else
-                    Dim modificacionVF As New ModificacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), esBoleta:=True)
+                    Dim modificacionVF As New ModificacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), _esboleta:=True)
                     modificacionVF.Enviar()
                 End If
 
@@ -305,7 +305,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
 
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim anulacionVF As New AnulacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=False)
+                Dim anulacionVF As New AnulacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=False)
                 anulacionVF.Enviar()
 
             End If
@@ -325,7 +325,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
 
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim anulacionVF As New AnulacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=True)
+                Dim anulacionVF As New AnulacionFacturaVF_F(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=True)
                 anulacionVF.Enviar()
 
             End If
@@ -355,7 +355,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
             Me.ProgressBar1.Refresh()
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim enviarVF As New EnviarFacturaVF_T(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=False)
+                Dim enviarVF As New EnviarFacturaVF_T(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=False)
                 enviarVF.Enviar()
                 If enviarVF.ErrorServidor Then
                     Exit Sub
@@ -380,10 +380,10 @@ Public Class FrmEnviosPendientesVF
 
             If Not IsDBNull(res.Item("numfactura")) And Not IsDBNull(res.Item("anyoF")) Then
                 If esAbono(res.Item("anyoF"), False) Then
-                    Dim abonoVF As New AbonoFacturaVF_T(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), esBoleta:=False)
+                    Dim abonoVF As New AbonoFacturaVF_T(conBDsegundoPlano, res.Item("anyoF"), res.Item("numfactura"), _esboleta:=False)
                     abonoVF.Enviar()
                 Else
-                    Dim modificacionVF As New ModificacionFacturaVF_T(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), esBoleta:=False)
+                    Dim modificacionVF As New ModificacionFacturaVF_T(conBDsegundoPlano, res.Item("numfactura"), res.Item("anyoF"), _esboleta:=False)
                     modificacionVF.Enviar()
                 End If
 
@@ -404,7 +404,7 @@ Public Class FrmEnviosPendientesVF
             Me.ProgressBar1.PerformStep()
 
             If Not IsDBNull(res.Item("numfactura")) Then
-                Dim anulacionVF As New AnulacionFacturaVF_T(conBDsegundoPlano, res.Item("numfactura"), esBoleta:=False)
+                Dim anulacionVF As New AnulacionFacturaVF_T(conBDsegundoPlano, res.Item("numfactura"), _esboleta:=False)
                 anulacionVF.Enviar()
 
             End If

@@ -67,7 +67,7 @@ Partial Public Module FuncionesComunes
         End If
 
         ' UTF8Encoding(False) writes the file without a byte order mark.
-        Dim settings As New Xml.XmlWriterSettings() With {
+        Dim settings As New System.Xml.XmlWriterSettings() With {
         .Encoding = New Text.UTF8Encoding(False),
         .Indent = True
     }
@@ -197,13 +197,13 @@ Partial Public Module FuncionesComunes
 
         If doc Is Nothing OrElse doc.DocumentElement Is Nothing Then Return False
 
-        Dim ns As New Xml.XmlNamespaceManager(doc.NameTable)
+        Dim ns As New System.Xml.XmlNamespaceManager(doc.NameTable)
         ns.AddNamespace("soapenv", "http://schemas.xmlsoap.org/soap/envelope/")
         ns.AddNamespace("soap", "http://www.w3.org/2003/05/soap-envelope")
 
         ' "//" searches the whole document. The SOAP 1.1 envelope namespace is tried before SOAP
         ' 1.2.
-        Dim fault As Xml.XmlNode = doc.SelectSingleNode("//soapenv:Fault", ns)
+        Dim fault As System.Xml.XmlNode = doc.SelectSingleNode("//soapenv:Fault", ns)
         If fault Is Nothing Then fault = doc.SelectSingleNode("//soap:Fault", ns)
         If fault Is Nothing Then Return False
 
@@ -211,7 +211,7 @@ Partial Public Module FuncionesComunes
         ' faultstring.
         Dim msg As String = fault.SelectSingleNode("faultstring")?.InnerText
         If String.IsNullOrWhiteSpace(msg) Then
-            Dim detailText As Xml.XmlNode = fault.SelectSingleNode("detail/errorVerifactu", ns)
+            Dim detailText As System.Xml.XmlNode = fault.SelectSingleNode("detail/errorVerifactu", ns)
             If detailText IsNot Nothing Then msg = detailText.InnerText
         End If
         If msg Is Nothing Then msg = ""

@@ -70,7 +70,7 @@ Partial Public Class GenerarListado
         ' accumulate across all of them.
         While Reader.Read
 
-            Dim DatosCliente As New clases.DatosListados
+            Dim DatosCliente As New DatosListados
             DatosCliente.Numerico1 = NumeroVentaImprimir
             DatosCliente.Texto18 = Reader.Item("txtCodigoPostal")
 
@@ -176,7 +176,7 @@ Partial Public Class GenerarListado
 
             ' Every line receives the same totals, discount, date and company data, because
             ' the report repeats them per row.
-            For Each DatosCliente As clases.DatosListados In listadoDatosCliente
+            For Each DatosCliente As DatosListados In listadoDatosCliente
 
                 DatosCliente.Texto31 = IIf(esCorrecta = True, constSoporte, constVenta)
                 DatosCliente.Numerico30 = eliminarDecimalesTotal
@@ -333,7 +333,7 @@ Partial Public Class GenerarListado
 
         End If
 
-        Dim listadoSubinfome As New List(Of clases.DatosListados)
+        Dim listadoSubinfome As New List(Of DatosListados)
 
         ' Both queries return the same columns by name and differ only in order, so the reader
         ' below works with either.
@@ -351,7 +351,7 @@ Partial Public Class GenerarListado
         ' the decimal setting.
         While Reader.Read
 
-            Dim DatosSub As New clases.DatosListados
+            Dim DatosSub As New DatosListados
             DatosSub.Numerico1 = Reader.Item("Numero_Cliente")
             DatosSub.Numerico2 = Reader.Item("idRecibo")
             DatosSub.Numerico3 = Reader.Item("importe")
@@ -431,7 +431,7 @@ Partial Public Class GenerarListado
                 ' MuestraPagos relabels every line as "Pagos", replacing the invoice/quote
                 ' label set earlier.
                 If MuestraPagos Then
-                    For Each DatosCliente As clases.DatosListados In listadoDatosCliente
+                    For Each DatosCliente As DatosListados In listadoDatosCliente
                         DatosCliente.Texto16 = "Pagos"
                     Next
                 End If
@@ -480,7 +480,7 @@ Partial Public Class GenerarListado
                     ' The identifier is only copied to the lines when the TicketBAI row has a
                     ' non-empty value.
                     If IdentificadorTBAI.Length > 0 Then
-                        For Each DatosCliente As clases.DatosListados In listadoDatosCliente
+                        For Each DatosCliente As DatosListados In listadoDatosCliente
                             DatosCliente.Texto32 = IdentificadorTBAI
                         Next
                     End If
@@ -510,7 +510,7 @@ Partial Public Class GenerarListado
                             alturaQR = imagenQR.Height
                             imagenQR.Save(System.Windows.Forms.Application.StartupPath & "\QRTicketBAI.png", System.Drawing.Imaging.ImageFormat.Png)
 
-                            For Each DatosCliente As clases.DatosListados In listadoDatosCliente
+                            For Each DatosCliente As DatosListados In listadoDatosCliente
                                 DatosCliente.Texto33 = System.Windows.Forms.Application.StartupPath & "\QRTicketBAI.png"
                             Next
                         Catch ex As Exception
@@ -524,7 +524,7 @@ Partial Public Class GenerarListado
 
         ' These translated labels are written last, so they replace the Texto31 set from
         ' esCorrecta and the Texto45 copied from Pie2 or ventas_multicliente earlier.
-        For Each DatosCliente As clases.DatosListados In listadoDatosCliente
+        For Each DatosCliente As DatosListados In listadoDatosCliente
             DatosCliente.Texto48 = traducirTexto(ConsultaDB, "formadePago")
             DatosCliente.Texto51 = traducirTexto(ConsultaDB, "formadePagoCorta")
             DatosCliente.Texto29 = traducirTexto(ConsultaDB, "CondicionPago")

@@ -1,0 +1,47 @@
+Partial Class AbonoFacturaVF_F
+
+    ' Fields the files read and set here but that no file declares.
+    Private Asiento1 As Object
+    Private Asiento1v1 As Object
+    Private cIdMovimiento As Object
+    Private ESTRUCTURAV1 As Object
+    Private StrDonanIdMovimiento As Object
+    Private StrFiltroFactura As Object
+    Private StrFiltroFacturaMonitoreo As Object
+    Private strIdFactura As Object
+    Private strIdFacturaMonitoreo As Object
+    Private Strsql1 As Object
+    Private SubtotalAbono As Object
+    Private TotalAbono As Object
+    Private TotalAbonoConExento As Object
+    Private TotalAcuerdoNegativo As Object
+    Private TotalAcuerdoPositivo As Object
+    Private TotalExentoLineas As Object
+    Private TotalNegativo As Object
+    Private TotalPositivo As Object
+    Private TotalPrecioLineas As Object
+    Private TotalRestaNegativo As Object
+    Private TotalRestaPositivo As Object
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function obtenerDesglose(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDetalleLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerEmisor(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerIvaLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerIvaObservaciones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerObservaciones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+End Class

@@ -1,0 +1,7 @@
+Partial Class EnviarFacturaVF_R
+
+    ' Fields the files read and set here but that no file declares.
+    Private ClienteVarios As Object
+    Private DirectoryV As Object
+
+End Class

@@ -1,0 +1,470 @@
+Partial Class ImprimirVF_F
+
+    ' Fields the files read and set here but that no file declares.
+    Private _origen As Object
+    Private bFormatoAmplio As Object
+    Private bmpLogoCanvas As Object
+    Private CharEstandarCodigosBarra As Object
+    Private CharEstandarNoImprimir As Object
+    Private CharEstandarSoloTxt As Object
+    Private conexionBD As ConexionNet
+    Private ConfigImp As Object
+    Private espacio As Object
+    Private formaPago As Object
+    Private formatoAncho As Object
+    Private getFuente As Object
+    Private getTamLetraCabecera As Object
+    Private getTamLetraDetalle As Object
+    Private Globales As ConexionNet
+    Private gsMonedaLetras As Object
+    Private img_h As Object
+    Private img_w As Object
+    Private importeCambio As String
+    Private importeEfectivo As String
+    Private importeEntregado As String
+    Private ImprimirTarjetaRegaloRaw_event_PrintPage As Object
+    Private limiteCaracteresPorLineaProducto As Object
+    Private logoAltoDestino As Object
+    Private logoAnchoDestino As Object
+    Private logoEmpresa As Object
+    Private Moneda As Object
+    Private monedaFactura As Object
+    Private nombreMoneda As Object
+    Private Numerador As Object
+    Private numerador_habilitado As Object
+    Private numeroLineasFactura As Object
+    Private numeroRecibi As Object
+    Private NumFac As Object
+    Private objConexion As ConexionNet
+    Private omitirCifNifEmpresa As Object
+    Private PrintHandler As Object
+    Private PrintPageCodigoBarras As Object
+    Private PrintPageImagen As Object
+    Private soloFechaFactura As Object
+    Private textoFinalTicket As String
+    Private textoFirma As String
+    Private tipoDocumento As Object
+    Private tipoPresupuesto As Object
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function AdaptaLineaTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Ajustar_Texto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTextoRecuadro(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function alinDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AlineadoRight(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AlinearTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Cabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraImpresionTrabajoArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cabeceraTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraVF_F(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraVF_F_Termi(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CentraLinea(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrar(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrar_Texto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Centrar_Texto_Punteado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CodigoSubArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComponerLineaTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComprobarSiTextoFacturaQuedaAncho(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Conectar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsultaBD_DataTableReader(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cont(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CorrigarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CP_CreaLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CuerpoVF_F_Termi(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirLineaCiudad(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DefinirTrozoTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function dev_ModuloAbonoCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DividirTextoEnLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsFacturaRectificativa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsFacturaSimplificada(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EtiquetaImporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FilaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FilaImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FilaLeyenda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormasDePago(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormateaLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearCabeceraDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaVacia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearNumVentaLeyendaArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarSeparadorDashes(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function GenerarTarjetaRegaloFormateado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function getCopiasTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetLineasPieFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function grDrtoEmite18(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function HayModuloCabeceraNuevo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImagenCodigoFolio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirClienteEnFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirClienteEnTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function IsEncryptNumVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Justificar_Texto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaEncabezado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineasVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LTCaracteresN(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function ModificacionBANCO1(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Modulo_ValeDescuento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ModuloTicketCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MostrarTextoRecibi(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumeroSaltosLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Numerotext(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_ImpresionTextoTicketCabeceraCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_ImpresionTextoTicketCabeceraClienteCopia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_ImpresionTextoTicketCabeceraNumeroVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_ImpresionTextoTicketCabeceraNumeroVentaCopia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_Num_Arreglos_Pedido(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_ReglasOpercaionales_Impresion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCadenaFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerCadenaLineaHorizontal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCadenaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoVerificacion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescripcionTipoComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDiferencia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteAnticipos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineaDesdeTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineaEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineaTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerMostrarSerie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNombreEmpresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPieRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerReferenciaArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamañoFuenteDetalles(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamañoFuenteTitulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoDescClientes(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoPieValeDevolucion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoRegistro(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoTarjetaRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtieneFolio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PartirTextoEnLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PasarCaracteresExtranyosImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PieImpresionTrabajoTaller(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PieNoFiscal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PonerEnRenglones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PonerPalabrasEnTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ProcesarLineaAlineada(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function ProcesarLineaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ProcesarSeparador(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function ProcesarTextoAlineado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RequiereNCF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function rutinasImpresion_GetMidaFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function rutinasImpresion_GetMidaFuenteMd(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function rutinasImpresion_GetMidaFuenteSm(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TamañoArea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TamañoNormal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TamañoTextoFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TestImpresionTxt(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoEs_nFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function textosalida(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TicketPedidoArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TicketTraslado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TratarDatosEmpresaTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function UnirEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function UsaPrescripcionImpresaSegunFechaVigencia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function vCodeSecurity(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function VF_Fijo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub AlineadoSize(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub CortarTicketNumero(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub CuerpoVF_F(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub dev_ModuloAbonoProductos(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub dev_ModuloAbonoTotales(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub EmpresaVF_F(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub Imprimirdocumento(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirImagenAlbaran(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTermiVeriFactu(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTexto(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTextoValeDPDF(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTicketGenerica(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTickets(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ModuloLineasProductos(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ModuloLineasTotales(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ModuloTicketCobroDeuda(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ModuloTicketRegalo(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ObtenerCabeceraComprobante(ByVal ParamArray valores() As Object)
+    End Sub
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function Obtener_Text_Documento_Formateado(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function ObtenerTexto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class

@@ -1,0 +1,586 @@
+Partial Class ImprimirVF_R
+
+    ' Fields the files read and set here but that no file declares.
+    Private C16 As Object
+    Private c8bfa9bc7bb500eff62b420d95c4e18bc As Object
+    Private c98ffc4e7660088d766f391e6b2e95697 As Object
+    Private cabecera As ConexionNet
+    Private CADENA_TEXTO_COMANDA_ETIQ As Object
+    Private CADENA_TEXTO_COMANDA_ETIQ_ As Object
+    Private CADENA_TEXTO_COMANDA_TITU As Object
+    Private CADENA_TEXTO_NEGRITA As Object
+    Private CADENA_TEXTO_NEGRITA_ANAQUELES As Object
+    Private CADENA_TEXTO_NEGRITA_REST As Object
+    Private CADENA_TEXTO_NORMAL As Object
+    Private CADENA_TEXTO_NORMAL_ As Object
+    Private CADENA_TEXTO_NORMAL_MARKET As Object
+    Private carpagina As Object
+    Private cf61cf0f9fbc2f9aa2cc3165c16d9424d As Object
+    Private ClienteTitulo As Object
+    Private CODIGO_NEGOCIO_FARMACIA As Object
+    Private CODIGO_NEGOCIO_MARKET As Object
+    Private codMoneda As Object
+    Private columnasAnchas As Object
+    Private conexionBD As ConexionNet
+    Private CteVIP As Object
+    Private cx As ConexionNet
+    Private Deimpvf As Object
+    Private doc_PrintPaymentRopaOK As Object
+    Private EnvioCocina_PrintPage As Object
+    Private esImpresoraCocina As Object
+    Private FacturaEnvioRestaurante As Object
+    Private FAMILIA_DEL_PRODUCTO As Object
+    Private gCadenaSaltoLinea As Object
+    Private gCodigoCliente As Object
+    Private gCodigoNegocio As String
+    Private gFechaDocumento As Object
+    Private gIdEnvioCocina As Object
+    Private gNumeroCaja As Object
+    Private gNumeroComanda As Object
+    Private gNumeroMesa As String
+    Private gNumeroTransaccion As Object
+    Private gTipoDocFiscal As String
+    Private gTrazaFechasEnvio As Object
+    Private HabilitarBusquedasNumVenta As String
+    Private ID_GRUPO_COCINA_DEFECTO As Object
+    Private imagenlogo As Object
+    Private ImprimirEnDolares As Object
+    Private ImprimirEnEuros As Object
+    Private ImprimirEnOtraMoneda As Object
+    Private ImprimirEnvioCocinaImp As Object
+    Private IncluyeQR As Object
+    Private LineaPuntos As String
+    Private LineasEnBlanco As Object
+    Private longitudLineaDetalleImpresionLocalCocina As Object
+    Private LopdActivado As Object
+    Private lRs As Object
+    Private MaxCaracterDecimales As Object
+    Private modoCompacto As Object
+    Private monedaLetras As Object
+    Private MostrarPagoPendiente As Object
+    Private NuevoDocumento As Object
+    Private numeroControlNotaCreditoStr As Object
+    Private numeroPersonas As Object
+    Private NumFact As Object
+    Private OcultarDatosCliente As Object
+    Private PageToPrintEventHandlerPD As Object
+    Private SaltoLineaPendiente As Object
+    Private SC_NC_TIPO_Corto As Object
+    Private SC_NC_TITULO_Corto As Object
+    Private SC_NO_DEFINIDO As Object
+    Private SC_VF_Factura_TIPO As Object
+    Private SC_VF_Factura_TIPO_Electronica As Object
+    Private SC_VF_Factura_TITULO As Object
+    Private SC_VF_Formato_Fecha_NET As Object
+    Private Soles As Object
+    Private Sp01 As Object
+    Private Sp02 As Object
+    Private Sp03 As Object
+    Private Sp12 As Object
+    Private SqlFacBoleta1 As Object
+    Private SqlFacBoleta2 As Object
+    Private SqlFacSoloCliente1 As Object
+    Private SqlFacSoloCliente2 As Object
+    Private SqlParametroFAB As Object
+    Private SqlSoloVentas As Object
+    Private SqlTituloEncabezado As Object
+    Private textofinal As String
+    Private TextoPie1 As Object
+    Private TextoPie2 As Object
+    Private TipoFacturaName As String
+    Private usarTituloAlterno As Object
+    Private variableEncabHeight As Object
+    Private variableEncabwidth As Object
+    Private vigFormatoAncho As Object
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function AddTAbuladores(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Ajustar_Ancho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function Ajustar_Ancho_Texto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function ajustaTexto_Rfcm(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function alineaDerecha_Rfcm(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function Alinear_Izquierda_Derecha(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AlinearCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function AlinearExtremos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function AsignaSiguienteEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AvisoLCD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c112118c695facb5357c7de582003b9e4(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c147e975d4a6c783f571e7fd1ad0f9dec(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c362241311091dc3fe7663c6f1867cf3f(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c3aa6df111ad8eef4326f4be212104ce6(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c47adc03c5a741a925b441418b47b952c(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c678ead7fa553a46e863ab43379528aae(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c7b722cf86107dc5d5c9d4900a4c66115(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c7d2b042e8eb1c6cffce6cc9b59fdadbd(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c9724f3c97765eaef5296f0517261ad97(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraEmpresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Cad(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CADENAAIMPRIMIRNEW(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cadenaComandosRopa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaFormatoDevuelve(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaImpresionEnvioCocina(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function calcularCantidadFinales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cb304fdb0943210454ffc36bad9878996(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cc6ae1a3d863510c4cf122611a3981ea8(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cd1b190b6cfe447f334eb20ccf2e81f9c(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ce4cd1e8d52b771e8c1c559f23eee1b1a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CentraCadena(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrar(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrar_Texto(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function CentrarCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CentrarCodigoYNombreArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CentrarEncabezado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function centraTexto_Rfcm(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function cf1c7205da326c9546b70b9de12e59a6a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cffb5f0587a83c4d71c6ac2db64d4b740(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConfidencialidadReferencia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsCantCreditos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsCitaClinica(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConstruirFinPrint(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function crearCelda(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function crearFilaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function crearFilaEncabezado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function crearFilaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function crearLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function crearLineaTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DocumentoImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Eliminar_caracteres_no_ASCII(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EncabezadatoLinea1(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EncabezadoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function esPVTU(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Fecha_Hora_Ticket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Felina(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Formatear_Numero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Formatear_PuntoVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearDetalleTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaVacia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearRenglonDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearRenglonImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTitulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FuenteImpresion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Generar_Linea_Separacion_2(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function GenerarLineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function GenerarTextoCentrado(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function GenerarTextoEnvioCocina(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimeNombreArticulos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirCB(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirWifi(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function JustificaCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function linea_Resumen01_Rfcm(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function linea_Resumen_eanCod(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Linea_Separacion(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function lineaAsteriscos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function lineaGuiones(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function Lineas_Pie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineaSeparadoraComanda(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineasFinTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function longFilaImprimi(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Margen_Izquierdo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function mostrarLogoPrimero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NombreEmpTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NombrePersonalReparto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumeroTextoMilesSalon(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerCodigoArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCuerpoTicketCom(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCuerpoTicketDoc(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCuerpoTicketPago(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescripcionEnvioCocina(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDetalleServicio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDiseñoImpresion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerEntradaMercancia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerFuenteBoton(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerImagenCodigo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLugarEntrega(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNombreSalon(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerProximaFila(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerRaya45(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerReferenciaDocumento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerSizeBoton(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamañoFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function pintaLineaFactR_Rfcm(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ProcNombre(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RectificativaEntrega(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function reemplazarVariablesTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RegistroResolucion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenaDescripcion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenaLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenaString(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Sangria(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoEmpleado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoFinal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaDireccion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaEmpresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaFechaHora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaFolio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaNota(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaTelefono(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SQLInfoEncabezadoVentaVisita(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Sustituir_Variables(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TamLetraPV(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TamLetraVF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoAlineadoIzquierdo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoCabeceraDetalleComanda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoLineaDetalleComanda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TieneFolioFiscal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function VerificarSiEsCanastillaOMaletin(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub c52d866fd4b0dd5eaf80ec54a04fb9a18(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub CuerpoTicket(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImpresionTicketPorPuerto(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub Imprimir(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirCodigoQRTicket(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTextoDirecto(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub PreImprimirDocumento(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ScriptImprimir(ByVal ParamArray valores() As Object)
+    End Sub
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function AString(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class

@@ -1,0 +1,525 @@
+Partial Class ImprimirVF_T
+
+    ' Fields the files read and set here but that no file declares.
+    Private AbreNegrita As Object
+    Private altoLogo As Object
+    Private ancho As Object
+    Private anchoLogo As Object
+    Private bDetalleAncho As Object
+    Private ByteImageLogotipo As Object
+    Private Cambio As Object
+    Private CodigoBarras As Object
+    Private columnaExtendida As Object
+    Private columnasMaximoLineas As Object
+    Private ComunicacionBD As ConexionNet
+    Private ConfiguracionTicket As String
+    Private ConstanteDescuento As Object
+    Private ConstanteDescuento2 As Object
+    Private ConstanteEspacioLibre As Object
+    Private ConstanteEtiquetaErrores As Object
+    Private ConstanteMarcaEntidad As Object
+    Private ConstanteNegrita As Object
+    Private ConstanteNull As Object
+    Private ConstantePago As Object
+    Private ConstantePagoDev As Object
+    Private ConstantePrefijoReferencia As Object
+    Private ConstanteSaltoDeLinea As Object
+    Private ConstantesAnularNegrita As Object
+    Private ConstantesAnularSaltarComa As Object
+    Private ConstantesAnularSaltarUn As Object
+    Private ConstanteSeparadorDescripcion As Object
+    Private ConstanteSimboloErrores As Object
+    Private ConstanteSimboloSerie As Object
+    Private ConstanteSimboloSinValor As Object
+    Private ConstanteStringMenos As Object
+    Private ConstanteStringPago As Object
+    Private ConstanteTituloDescripcionFactura As Object
+    Private cuantos_decimales As Object
+    Private Efectivo As String
+    Private firmaCliente As String
+    Private Folio As Object
+    Private GetNumNLinesTicketPie As Object
+    Private GetTamFuenteImpresora1 As Object
+    Private GetTamFuenteImpresora2 As Object
+    Private identificadorEmpresa As String
+    Private importeCambio As Object
+    Private importeEntregado As String
+    Private imprimirfra_tiket As Object
+    Private ImprimirPDPersonalizada As Object
+    Private Letra7 As Object
+    Private LineaBlanco As Object
+    Private LineaDomi As Object
+    Private LineaSeparadoraCortaSimple As Object
+    Private logo As Object
+    Private Moneda As Object
+    Private MostrarPrecioUnitario As Object
+    Private nombreMoneda As Object
+    Private numFactura As Object
+    Private oConexionBD As ConexionNet
+    Private PBX As Object
+    Private PBY As Object
+    Private PuntosSuspensivos As Object
+    Private sMoneda As Object
+    Private sNombreBaseDatos As String
+    Private TextoCorte As String
+    Private tipoDocumento As Object
+    Private wIncluyeDescuentoLinea As Object
+    Private wMonedaLetras As Object
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function _textoDetalleLinea_PD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function _textoDetallePB_PD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Ajustar_linea(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarLinea(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AlinearTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cabeceracaja(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraResumen(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Cadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cadenadeimprimirvale(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cadenaimprimible(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cAlinearDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function cCentrarTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function cen(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Centrado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Centrar(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function CentrarCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function CFDObservacionesTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cFormatearCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComponerTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConfiguracionFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsultaBD_DataTableReader(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsultaFamiliaAlbaran(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CptoGeneralAnexoFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Crearlineaguiones(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function CriptarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DecodificarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DividirCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EliminarTildes(ByVal a0) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+    Private Function Escape_serialPrinter(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsComprobanteRectificado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsFinVariable(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsPeru(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function esTextoGraficoCaracteristicasImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsVariable(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FooterHelper(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearCabeceraLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineamientoFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTextoFicha(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearTextoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormateaTextoCorrecto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormateaTextoFraVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoFormaPago(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoLineaEncabezado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoLineaItem(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoLineaProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoLineaSinDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function formatostring(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FuncionesComunesImpresionFichaTecnica(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FuncionesComunesImpresionTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GeneraLineasCentrado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCadenaCentrado(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function GenerarCuerpoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarDetallesTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetFuenteImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImagenQR(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionCambio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionCodigoQr(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionCodigoQrCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionImporteVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionResguardoArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionTicketFooter(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function impresionTrabajoTaller(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimeEnElTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirLineaTextoExtra(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTamaño(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function JustificarCadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaAsteriscos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaComprobanteYFecha(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaEtiquetaValor(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Lineas_Salto_Papel(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineasRellenoPiePagina(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function listenerReader_lineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function mostrarFacturasDeUnaFacturaVentaCredito(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MostrarLeyendaDeClienteEnTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function numeroCopiasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumeroDocumento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumeroLineasDeGastoDePapel(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumLongitudLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerCadenaCodigoQr(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoBarras(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescuentos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFactorLetra(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerFacturasDeUnaFacturaVentaCredito(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFolioFiscal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerFuenteImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteAnticipo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteVales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerLineasTicketGenerico_ValoresDesc(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerMontoCredito(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerMontoOtrosPagos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroLineasFinales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPrefijoProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPromociones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerReferenciaArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamanioFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamanioFuente2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamanoLetra(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamFuenteImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamFuenteLineaImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTEXTO_CABECERAGenericoValoresDesc(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoFacturaCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoFacturaPieV2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoPago(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtienefuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtieneFuentePredeterminada(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PartirTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PrintReportSerial(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ProcesarTextoLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function quitarAcentosString(ByVal a0) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+    Private Function QuitarLineasExcess(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ReemplazarEtiquetas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function reemplazarVariable(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function sCabCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function sCabTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function sDetalleBoletaVF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function sDetalleTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function sStrCentrado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function stringBuilder(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Trim_salto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub AbrirCajonEImprimir_NET(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ComandosImpresora(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub enviarImprimir(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub GenerarDetallesTicket(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub GeneraTextoTotales_Cobro_Deuda(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub Imprimir_Documento(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirGraficoNoVF(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirGraficoVF(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTicketComanda2(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ObtenerTextoFacturaPie(ByVal ParamArray valores() As Object)
+    End Sub
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function rbConsultaBD(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class

@@ -1,0 +1,461 @@
+Partial Class Imprimir_F
+
+    ' Fields the files read and set here but that no file declares.
+    Private _dbManager As ConexionNet
+    Private _monedaActual As Object
+    Private _mostrarColumnaExtra As Object
+    Private _numDecimales As Object
+    Private _Tipo_Letra As Object
+    Private AplicarFormatoFecha As Object
+    Private bCuatroDecimalesEnPrecios As Object
+    Private bParamFechaCorte As Object
+    Private C_CLEAR_FONT As Object
+    Private C_SALTO As Object
+    Private Caracter_Centrar As Object
+    Private caracterEspacio As Object
+    Private CD_TIPOTRIBUTO_DESCRIPCION As Object
+    Private cod_factura As Object
+    Private cod_impresion As Object
+    Private cod_Imprimir As String
+    Private colCodigo As Object
+    Private colNombre As Object
+    Private ColumnasPorLinea As Object
+    Private consultaEmpresas As Object
+    Private consultaPOSPagos As Object
+    Private formatoAncho As Object
+    Private iAltoImagen As Object
+    Private iAnchoImagen As Object
+    Private iCaracteresLinea1 As Object
+    Private IdiomaSegundario As Object
+    Private img_logo As Object
+    Private img_logo_height As Object
+    Private img_logo_width As Object
+    Private ImprimirTextoTicketPD As Object
+    Private keyImage As Object
+    Private MENSAJE_ESPANIOL As String
+    Private MENSAJE_SEGUNDARIO As String
+    Private monedaEnLetras As Object
+    Private oAccesoDatos As ConexionNet
+    Private oImagenReporte As Object
+    Private ParamNumAbonoImpresionF As Object
+    Private pd_imprimirEtiquetaA As Object
+    Private pr_ImprimirImagenTicket As Object
+    Private pr_ImprimirTicketCodigoBarras As Object
+    Private RegimenSimple As String
+    Private REMPLAZAR_CARACTER_NEWLINE As Object
+    Private Reporte As Object
+    Private Representante_Segunda_Linea_Mensaje_Two As Object
+    Private Resaltar_Completo As Object
+    Private retorneLinea As Object
+    Private sEmpresaFacturacion As String
+    Private sFormatoNumero As Object
+    Private sMonedaImporteLetras As Object
+    Private sParamOpcionPortugal As Object
+    Private sTextoOrigen As String
+    Private sTextoPagos As String
+    Private sTotalPagar As String
+    Private TotDesct As String
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AlguienTieneValorEnDom(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function alineaExtremos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AlinearEtiquetaValor(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function alinearRigthTextoxLineaImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function armaLinea(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function cabeceraAlbaran(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cabeceraResguardoArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cabeceraTrabajoTaller(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaLibreDocumento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cadenaParaImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CalcularListaipDescuentoF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CalcularListaipTotalF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Centrar(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Centrar_Izquierda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CentraTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function CNCI(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CNLD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CNLI(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CNLM(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CodigoBarraLeido(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CompletarTextoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function compruebaBalanzaVGApOBT(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Concatenar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsultarFolioImage(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ContenidoTicketTarjetaRegalo_PdfFactory(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CortarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CrearCadena_Cita(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function detalleAlbaran(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function detalleArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EscribirNumeroClientes(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsUsuarioAdministrador(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EtiquetaConValor(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function fAlinearCentro(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function fFormatearLineaEncabezado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function fFormatearLineaLeyenda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FilaImpresionFormateadaF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FiltroCaracteresEspecialesImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function fObtenerLeyendaRecibo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function fObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormateaLineaDescripcionColumnasF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormateaLineaDescripcionImpresionF(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Formatear_Cadena(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearCelda(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearColumnasImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearEtiquetaImporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatoLineaDev(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCodigo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function generarCodigoBarras(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function getEsBrasil(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function getEsPortugal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function IdCustomer_profesional(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirCodigoVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImpuestoConsumo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Justificar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Letra(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Letra_endatos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Letras_Cero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Letras_Espacio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Letras_Guion_Separacion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Letras_Pipe(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function limpiarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaAviso(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineasDetalleFinFacturaF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineasEncabezadoColumnasImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineasImpuestoIncluidoF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MontaLineaImprimiblePrint(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NombreFuenteTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NombreImporteTotalPagarImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumeroSaltos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NumFoliosImpresosEmpresas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCadenaLibreTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFirmaDigital(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerLetraImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNombreProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPrefijoLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerRecepcionVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamanioLetraLineasTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamanioLetraTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamañoLetraImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamañoLetraImpresionFPie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoCabeceraBoleta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoCabeceraRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoValeDescuento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenFuenteTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenLineasPieTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenNumeroAutorizacion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenTamFuenteProductosTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenTamFuenteTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function partirNumeroAutorizacion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function pieAlbaran(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function pieArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PortaCaptura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ReemplazarVariables(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function rellenarString(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function rellenarStringDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function ReportarColombia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ReportarDelega(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function STA(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Tamaño_reporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoCodigoBarras(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function textoEntregaCambioDefecto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function textoEntregaCambioSolicitud(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoTicketSolicitud(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextWrapImpresionF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Tildes(ByVal a0) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+    Private Function TraerDetalle_Renglon(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Using_ticket_facturacion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function VisualizarTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub imprimirNumVenta(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTexto(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub imprimirTextoTicket(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTicketImagen(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirValeDescuentoPD(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub obtenerTextoCuerpo(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub obtenerTextoCuerpoBoleta(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub obtenerTextoPieBoleta(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub obtenerTextoPieCobroDeuda(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub obtenerTextoPieRegalo(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub obtenerTextoProductosRegalo(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub pr_imprimirTexto(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub pr_imprimirTextoConImagen(ByVal ParamArray valores() As Object)
+    End Sub
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function Descifrar(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class

@@ -1,0 +1,586 @@
+Partial Class Imprimir_R
+
+    ' Fields the files read and set here but that no file declares.
+    Private _LineasTicket As Object
+    Private _Nombre_Columna_Nombre_Empresa As Object
+    Private _Sentencia_Datos_Empresa As Object
+    Private accesoBD As ConexionNet
+    Private AltoLogo As Object
+    Private anchoLogo As Object
+    Private anchoTicket As Object
+    Private APP_MULTI As Object
+    Private bloqueoCodigoNotasPresencialesEnvioCocina As Object
+    Private bnd_alineacionDerecha As Object
+    Private Campo_Articulos As Object
+    Private Campo_CampoTienda As Object
+    Private Campo_Descripcion As Object
+    Private Campo_PrecioArticulo As Object
+    Private Campo_RazonSocial As Object
+    Private Campo_TimeStamp As Object
+    Private cCampoDireccion As Object
+    Private cCampoFijo As Object
+    Private cCampoImpresoraModo As Object
+    Private cCampoMovilesAtencionCliente As Object
+    Private cCampoNIF As Object
+    Private cCampoNombreEmpresa As Object
+    Private cCampoNulo As Object
+    Private cCampoTelefono As Object
+    Private cCampoValor As Object
+    Private cFinCampo As Object
+    Private CHR_0_167_A3 As Object
+    Private CHR_10 As Object
+    Private CHR_2 As Object
+    Private CHR_27_116 As Object
+    Private CHR_27_264_CHR_2 As Object
+    Private CHR_27_77 As Object
+    Private cIntroducidoPor As Object
+    Private Cmd_codigoNP As Object
+    Private CodClienteSeleccionado As Object
+    Private codigoCliente As Object
+    Private columnasAnchas As Object
+    Private ConexionBDLocal As ConexionNet
+    Private ConstCorte As Object
+    Private cPDF As Object
+    Private cPuntoYComa As Object
+    Private cRecibo As Object
+    Private cTablaTempTicket As Object
+    Private ENTER As Object
+    Private EsFacMN As Object
+    Private esReimpresion As Object
+    Private EsSerieTicket As Object
+    Private FacturaOriginal As Object
+    Private font_Family As Object
+    Private formaPago As Object
+    Private IdentificadorTerminal As String
+    Private idPedido As Object
+    Private idPuntoVenta As Object
+    Private ImporteDolares As Object
+    Private ImporteEuros As Object
+    Private ImporteOtro As Object
+    Private ImportePersonas As Object
+    Private ImportePorPersona As Object
+    Private ImpresionTicketResguardoRopero As Object
+    Private Imprimir_PrintPage As Object
+    Private ImprimirCodigoVenta As Object
+    Private ImprimirImg As Object
+    Private ImprimirTextoImagen As Object
+    Private In32 As Object
+    Private linea_base As Object
+    Private linea_cab_cant As Object
+    Private linea_cab_dia As Object
+    Private linea_cab_fech As Object
+    Private linea_cab_IVA As Object
+    Private linea_empleado As Object
+    Private linea_hora As Object
+    Private linea_iva As Object
+    Private linea_producto As Object
+    Private linea_pvp As Object
+    Private linea_pvp_sin_iva As Object
+    Private linea_pvp_total As Object
+    Private linea_referencia As Object
+    Private lMaxCaracteres As Object
+    Private Logo As Object
+    Private ls_cn_MO As Object
+    Private ls_cn_mysql As Object
+    Private ls_cn_mysql_Atendido As Object
+    Private ls_cn_Referencia As String
+    Private ls_cn_RV As String
+    Private ls_obtenerIdEnviococina As Object
+    Private MAX_CARACT_X_LINEA As Object
+    Private modoCompacto As Object
+    Private moneda As Object
+    Private moneda_1 As Object
+    Private msg_Articulos_PagadosEnEstaTienda As Object
+    Private msg_Cierre As Object
+    Private msg_Cifra_Pagada As Object
+    Private msg_Cliente As Object
+    Private msg_Descripcion As Object
+    Private msg_Descripcion_Defecto As Object
+    Private msg_Descuento As Object
+    Private msg_Devolucion As Object
+    Private msg_Establecimiento As Object
+    Private msg_Establecimiento_Devolucion As Object
+    Private msg_Fecha_Devolucion As Object
+    Private msg_Fecha_Impresion As Object
+    Private msg_FechaNC As Object
+    Private msg_No_Identificacion As Object
+    Private msg_No_Unidades As Object
+    Private msg_No_Unidades_Devueltas As Object
+    Private msg_Observaciones As Object
+    Private msg_Separador_Fecha As Object
+    Private msg_Total_Pagado As Object
+    Private new_line As Object
+    Private numeroComensales As Object
+    Private numeroPedido As Object
+    Private observacionesDespuesReferencia As Object
+    Private Param2 As Object
+    Private pd_imprimirticket_Piepagina As Object
+    Private PrimeraLineaTicket As Object
+    Private Recibo1 As Object
+    Private Reimprimir_EnvioCocina As Object
+    Private s_Detalle As String
+    Private SaltoLinea As Object
+    Private secuenciaEnvioCocina As Object
+    Private Serie As String
+    Private showPrice As Object
+    Private SQL_Articulos_Devueltos As Object
+    Private SQL_Articulos_Pagados As Object
+    Private SQL_Datos_Ticket_Carrito As Object
+    Private SQL_Detalle_Ticket As Object
+    Private SQL_From_DatosFiscales As Object
+    Private SQL_Texto_Descripcion As Object
+    Private SQLObtenerCodigoLocalCOCI As Object
+    Private TextoFormaPago As Object
+    Private textoTextoFinalTicket As String
+    Private ticketera As Object
+    Private Tiquet_Selecionado As Object
+    Private Titulo As Object
+    Private UsuarioNombre As String
+    Private vm_font_address_size As Object
+    Private vm_font_size As Object
+    Private vm_Verificar_2DO_Print_DatosCliente As Object
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function AjustarDetalle(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarLinea(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustaTextoAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AlinearTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AlinearTextoDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function ArmaCodigoComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function bConFirmav2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c6242f4d18b3e9bf8e52395e3919b39c9(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c9dddaf8f060739789da10709d33e071a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Cabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Cabecera32(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraResguardoTrabajoTaller(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraSinDatos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraTicketTarjetaRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraTicketVale(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraTrabajoTaller(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaNumeroComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaNumeroCompSinPV(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CalcularIva(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargaIvas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargartotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CentrarTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function cFormatTk(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CitaTirilla(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CompletarLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComprobarClienteConMarcador(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComprobarImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function concatenarEspacios(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DevuelveProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DividirEnLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ESC(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function esCoctelConAlcohol(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsDiseñoEcuador(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Espacio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function esProdGranel(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EstablecerTicketResguardoRopero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FdoNumLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FilaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FirmaTaller(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaCantidad(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaItem(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearNombreEmpresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearRenglon(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTextoHtml(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCaracteres(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCodigoBarras(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarFilaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarFilaVacia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarTextoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function getCodItemCAF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirDetallefactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function imprimirEnvioCocinaGrafico(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirFacturaA4_PrefacturaFinNue(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirFacturaA4_PrefacturaNue(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirFila_Totales_Tiquete(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirLogoLineaInferior(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTicket_PrefacturaNue(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InfoArreglo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InfoTotales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InfoTotalesAbono(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InfoTotalesDeuda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function justificado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function JustificarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LimpiaTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Linea_Separacion(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineaFinal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaGuiones(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineaInferiorTkReg(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaPorCaracteresEspaciosIguales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaPorCaracteresGuiones(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function lineaProductoPresentaCtoCo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaResaltada(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineasFinalTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineasPorLargo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MargenIzquierdo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MID_STRING(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MiTrimString(ByVal a0) As String
+        Return Trim(CStr(If(a0, "")))
+    End Function
+    Private Function NumeroComprobanteLbl(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Obtener_Lineas_Finales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescripcionComanda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescripcionServicio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerEspaciadoEntreLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFSCuerpoFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFSTitulosFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFuenteFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFuenteTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerIncrementoAlturaPedidoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerInfoDesgloseLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerIPImpresora_Via_IP(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerMontoAnticipo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerQuery_VentasDetalles_NN_X_IdWWWS(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerReferencia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoPedido(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PrefijoDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PrefijoItem(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ProcesarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ProdTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ReemplazarVariables(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ReemplazarVariablesLeyenda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function repetirCaracteres(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function seleccionarTipoLetraTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function size_Logo_Empresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TamanoLetraPieTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function tamañoLetraEmp(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TextoPOS(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function tipoLetraEmp(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TotalDiferenciaLineasGiftCard(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Tx_CentrarTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Tx_ConvStrWI_RE(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Tx_LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function UsaNumeracionPropia(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function VerificarImprimirFechas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function VerificarValoresCampo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub ca85dcfdd28bfd56a73ae9d1c10e405c0(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub cf3374622dd7e9b6247f28766f02a44c5(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub DatosAconsultar(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub EnviarEscpos(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImpresionNormalPreview(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub imprimir(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTicketResumen(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub SendStringToPrinter(ByVal ParamArray valores() As Object)
+    End Sub
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class

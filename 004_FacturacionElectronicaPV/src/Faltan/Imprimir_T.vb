@@ -1,0 +1,500 @@
+Partial Class Imprimir_T
+
+    ' Fields the files read and set here but that no file declares.
+    Private AltoLogo As Object
+    Private AnchoLogo As Object
+    Private c679cf273b86a88113767c4ae289848e9 As Object
+    Private CadenaConfiguracion As String
+    Private CadenaOpciones As String
+    Private CantCaracterxLinea As Object
+    Private cLanzaComprobantes As ConexionNet
+    Private ClsP_LimpiaRepLegacy_LencezuelasActivas As Object
+    Private ClsP_LimpiaRepLegacy_TipoMoneda As Object
+    Private ColumnasAnchas As Object
+    Private FirmaCliente As String
+    Private IdDocumento As Object
+    Private Img_LogoAVerFin As Object
+    Private Img_LogoAVerIni As Object
+    Private Img_Prin As Object
+    Private ImporteCambio As Object
+    Private ImporteEntregado As String
+    Private ImprimirFacturaRegalo As Object
+    Private LogoFact As Object
+    Private Moneda As Object
+    Private MostrarColumnaExtra As Object
+    Private NomMoneda As Object
+    Private NumAbono As Object
+    Private numMaxCaracPrinter As Object
+    Private oBD As ConexionNet
+    Private p_nomAbrTipoCompr As String
+    Private p_NomMoneda As Object
+    Private printDoc_PrintTicketBaiPD As Object
+    Private PrintPageTarjetaRegalo As Object
+    Private PrintPageVale As Object
+    Private Selecto As Object
+    Private TablaDocumento As Object
+    Private TextoAdicional As String
+    Private TipoFactura As String
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function AdicionesBoleta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AdicionesTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function AjustarDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function ArmarLineaTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function BuscaValestaxt(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c3aa6df111ad8eef4326f4be212104ce6(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c47adc03c5a741a925b441418b47b952c(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c6242f4d18b3e9bf8e52395e3919b39c9(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c678ead7fa553a46e863ab43379528aae(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c8bb8a2be804196ee7e54a31d9247f6af(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraFacturaP(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CabeceraTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaCita(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CadenaFichaTecnica(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CalcularNumDatosAdicionales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cb304fdb0943210454ffc36bad9878996(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cc6ae1a3d863510c4cf122611a3981ea8(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ccd2e6da109c6c02a0866449d4293ea3b(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function centrarEnCaracteres(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function centrarVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function centraTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function comentarioValeSesion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function completaEspacios(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConstruirCuerpoTicketVale(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function construirPiePagina(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsultaBD_DataTableReader(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CortarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CrearSubLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DarFormatoDecimales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DatosProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EliminarAcentos(ByVal a0) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+    Private Function esFinEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function esInicioEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsVentaDomicilio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EsVentaMesa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ExisteFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaSinDatos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaSinDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearLineaTresColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTextoPie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_AjustarTexto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function func_EtiquetaValor(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_FormatoLinea(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function func_FormatoRenglon(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_FormatoRenglonVacio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_GenerarCodigo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function func_ObtenerFolio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_RenglonImpuesto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function func_TextoTotal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarCodigoBarras(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetCabeceraTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetCabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetCadenaPedido(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetCadenaPedidoRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetCadenaPosPedido(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetNumSaltos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetPrefijoIva(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirFacturaPointMedidaLetraNoFiscal(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirFacturaPointMedidaLetraPrimerTitulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function insertaLinea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function insertarSaltos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function justificarTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function line80(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Linea(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function MapearTicketParaImpresoraTermicaTarjetaRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MormatearStringResponsivo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MostrarDatosCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MostrarTipoServicio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function NoCadenas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function normalizarString(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function numeroLineasFinales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerCabeceraProveedorPT(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCabeceraTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoBarras(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCodigoProducto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerConsulta2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerCuerpoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescuento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescuento2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDescuento3(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerDetalleCliPT(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerDetallePT(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerEncabezadoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteCargo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteDescuento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerMensajePie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNombreAtendio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNomTipoLetra(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNroComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumeroFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPagoAnticipos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPagoCreditos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPagoCupones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPieTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerPrefijoArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamano(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTamanoGrande(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamañoFuenteGrande(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamañoFuentePequeño(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamLetraDetalle(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTamLetraTitulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerValorEtiqueta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PedirValidodiasArticulo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function pieImagen(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Plantilla_PD_es(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ReemplazarVariables(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Repeticion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function s3(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SustituirVariables(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Texto_BaiPD_es(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TipoLetraPrint(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function TituloDesglose(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Traduccirtextambcirftc_idioma(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function zAlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function zLineasAvance(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function zNombreLineas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function zPuntoVentas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ComandoTicketera(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub EnviaAImpresora(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub GetCadenaCobroDeuda(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImpresionHTML(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImpresionHTMLBai(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImpresionTicket(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub imprimir(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTexto(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub imprimirTextoEnImpresora(ByVal ParamArray valores() As Object)
+    End Sub
+    Private Sub ImprimirTextoPD(ByVal ParamArray valores() As Object)
+    End Sub
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function Cadena(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function L(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function ObtenerCadena(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function ObtenerConsulta(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
