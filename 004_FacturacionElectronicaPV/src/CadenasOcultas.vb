@@ -216,6 +216,10 @@ Friend Class c8bc10cb5d25b7161c1a6f181b2f5607a
 End Class
 
 Friend Class Cadenas
+    ' Also reached as Cadenas.c2116...(n) where a file aliases Cadenas to A.c8bc10...: this class hides the alias.
+    Public Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
     Public Shared Function GTS(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
@@ -987,6 +991,12 @@ Friend Class TablasBDFacturacionElectronica
 End Class
 
 Friend Class Textos
+    ' Imprimir_F also reads these texts as Textos(n), through an instance.
+    Default Public ReadOnly Property Item(ByVal clave As Integer) As String
+        Get
+            Return ""
+        End Get
+    End Property
     Public Class Cadenas
         Public Shared Function Obtener(ByVal ParamArray valores() As Object) As String
             Return ""

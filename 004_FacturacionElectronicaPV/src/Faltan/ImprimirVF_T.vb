@@ -1,5 +1,17 @@
 Partial Class ImprimirVF_T
 
+    ' Stand-in for the hidden strings ImprimirVF_T.2.vb reads as VB.frmPrincipal.modcontrol.RecuperarValor(n):
+    ' each returns the empty string; nothing is decoded.
+    Private Class VB
+        Public Class frmPrincipal
+            Public Class modcontrol
+                Public Shared Function RecuperarValor(ByVal ParamArray valores() As Object) As String
+                    Return ""
+                End Function
+            End Class
+        End Class
+    End Class
+
     ' Fields the files read and set here but that no file declares.
     Private AbreNegrita As Object
     Private altoLogo As Object

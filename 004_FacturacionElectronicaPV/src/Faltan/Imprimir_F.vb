@@ -1,5 +1,8 @@
 Partial Class Imprimir_F
 
+    ' imprimir_F.22.vb reads the hidden texts as Textos(n).
+    Private ReadOnly Textos As New Textos()
+
     ' Fields the files read and set here but that no file declares.
     Private _dbManager As ConexionNet
     Private _monedaActual As Object
