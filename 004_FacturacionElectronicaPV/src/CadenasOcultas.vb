@@ -700,6 +700,7 @@ End Class
 
 Friend Class EnumIdiomas
     Public Shared ReadOnly Espa As String = ""
+    Public Shared ReadOnly Español As String = ""
 End Class
 
 Friend Class F

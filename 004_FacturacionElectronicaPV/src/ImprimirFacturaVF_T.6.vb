@@ -42,7 +42,7 @@ Partial Public Class ImprimirFacturaVF_T
         dap1.Fill(dtC)
 
         SQL = "Select * From AlbaranesVenta a where a.numalbaran=" & numero
-        dts = conexion.ConsultaBD_DataTableReader(SQL)
+        dts = New ConexionNet(conexion).ConsultaBD_DataTableReader(SQL)
         If dts.Read Then
             fechaAlbaran = dts("fechaAlbaran")
             ' A null IMPORTE becomes 0 only in imprimirReferencia. dataobserva17 still takes the
@@ -53,7 +53,7 @@ Partial Public Class ImprimirFacturaVF_T
                 SQL = "SELECT * FROM Clientes c WHERE c.codcliente=" & dts("codCliente")
                 ' This replaces the delivery-note reader with the customer reader, so the note has
                 ' to be queried again before the loop.
-                dts = conexion.ConsultaBD_DataTableReader(SQL)
+                dts = New ConexionNet(conexion).ConsultaBD_DataTableReader(SQL)
                 If dts.Read Then
                     cliente1 = dts("Nombre") & "," & dts("nombre3")
                     cliente2 = IIf(IsDBNull(dts("nombre2")), "", dts("nombre2"))
@@ -70,7 +70,7 @@ Partial Public Class ImprimirFacturaVF_T
         ' The first reader ended on the customer row, so the delivery note is read again here to
         ' fill the cache.
         SQL = "Select * From AlbaranesVenta a where a.numalbaran=" & numero
-        dts = conexion.ConsultaBD_DataTableReader(SQL)
+        dts = New ConexionNet(conexion).ConsultaBD_DataTableReader(SQL)
         ' One cache row is added for each matching note row. All of them share the customer data
         ' read above.
         While dts.Read

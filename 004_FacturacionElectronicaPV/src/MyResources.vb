@@ -51,6 +51,9 @@ Namespace My.Resources
     End Module
 
     Friend Module Resource
+        Friend ReadOnly Property Español As String = ""
+        Friend ReadOnly Property FormatoFechaDia_mes_año As String = ""
+        Friend ReadOnly Property Idioma_Español As String = ""
         Friend ReadOnly Property AltaTBAI10 As String = ""
         Friend ReadOnly Property AltaTBAI100 As String = ""
         Friend ReadOnly Property AltaTBAI101 As String = ""
@@ -313,7 +316,15 @@ Namespace My.Resources
         Friend ReadOnly Property VariableFRCOLeft98 As String = ""
     End Module
 
-    Friend Module Resource1
+    Friend Module resource1
+        Friend ReadOnly Property strAceptadosConErrores As String = ""
+        Friend ReadOnly Property strErrorFichero As String = ""
+        Friend ReadOnly Property strEstadoErrorDatos As String = ""
+        Friend ReadOnly Property strEstadoPendiente As String = ""
+        Friend ReadOnly Property strOK As String = ""
+        Friend ReadOnly Property Tpv_Rapid As String = ""
+        Friend ReadOnly Property Tpv_Tiqan As String = ""
+        Friend ReadOnly Property Tpv_Trans As String = ""
         Friend ReadOnly Property FormatoFechaBD As String = ""
         Friend ReadOnly Property msg_EnviadoCorrectamente As String = ""
         Friend ReadOnly Property sqlFacturasVenta As String = ""

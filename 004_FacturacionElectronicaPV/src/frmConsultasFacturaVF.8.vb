@@ -55,15 +55,15 @@ Partial Public Class frmConsultasFacturaVF
             'Pasamos a minuscula para comparar el estado del fichero
             Dim estado_fichero As String = IIf(IsDBNull(data("ESTADO_FICHERO")), "", data("ESTADO_FICHERO"))
             If estado_fichero.Length > 0 Then
-                If estado_fichero.ToLower = Resources.resource1.strErrorFichero Then
+                If estado_fichero.ToLower = My.Resources.resource1.strErrorFichero Then
                     If Not ConsultaComprobarWeb Then
-                        estado_fichero = Resources.resource1.strEstadoPendiente
+                        estado_fichero = My.Resources.resource1.strEstadoPendiente
                     Else
-                        estado_fichero = Resources.resource1.strEstadoErrorDatos
+                        estado_fichero = My.Resources.resource1.strEstadoErrorDatos
                     End If
-                ElseIf estado_fichero.ToLower = Resources.resource1.strAceptadosConErrores Then
+                ElseIf estado_fichero.ToLower = My.Resources.resource1.strAceptadosConErrores Then
                 Else
-                    If estado_fichero.ToLower.Contains(Resources.resource1.strOK) Then
+                    If estado_fichero.ToLower.Contains(My.Resources.resource1.strOK) Then
                         grid_Facturas.Rows(RowIdx).DefaultCellStyle.BackColor = Color.LightGreen
                     Else
                         grid_Facturas.Rows(RowIdx).DefaultCellStyle.BackColor = Color.LightSalmon
@@ -77,7 +77,7 @@ Partial Public Class frmConsultasFacturaVF
             grid_Facturas.Rows(RowIdx).Cells("COL_Descripcion").Value = IIf(IsDBNull(data("COL_Descripcion")), "", data("COL_Descripcion"))
             grid_Facturas.Rows(RowIdx).Cells("COL_Nombre").Value = IIf(IsDBNull(data("COL_Nombre")), "", data("COL_Nombre"))
 
-            If Principal.tipo_programa.ToLower.Contains(Resources.resource1.Tpv_Trans) Or Principal.tipo_programa.ToLower.Contains(Resources.resource1.Tpv_Tiqan) Or Principal.tipo_programa.ToLower.Contains(Resources.resource1.Tpv_Rapid) Then
+            If Principal.tipo_programa.ToLower.Contains(My.Resources.resource1.Tpv_Trans) Or Principal.tipo_programa.ToLower.Contains(My.Resources.resource1.Tpv_Tiqan) Or Principal.tipo_programa.ToLower.Contains(My.Resources.resource1.Tpv_Rapid) Then
                 If data("FACTURA_CODIGO") = 0 Then
                     grid_Facturas.Rows(RowIdx).Cells("COL_Importe").Value = (IIf(IsDBNull(data("COL_Importe")), 0, data("COL_Importe")) - TotalImporte + IIf(IsDBNull(data("COL_Importe_Impuesto")), 0, data("COL_Importe_Impuesto")))
                 Else
@@ -175,9 +175,9 @@ Partial Public Class frmConsultasFacturaVF
 
                 Dim _sql As String = "update FACTURAS SET Fichero='' where FACTURA_CODIGO=" & Codigo_trabajo & " and FACT_DIURNO=" & IIf(Not IsFacturasVenta_Consumo, 1, 2)
 
-                Principal.bd.Update_BD_Local("2", Resources.resource1.strEstadoPendiente, "", False, _sql, False)
+                Principal.bd.Update_BD_Local("2", My.Resources.resource1.strEstadoPendiente, "", False, _sql, False)
 
-                If Principal.tipo_programa.ToLower.Contains(Resources.resource1.Tpv_Trans) Or Principal.tipo_programa.ToLower.Contains(Resources.resource1.Tpv_Tiqan) Or Principal.tipo_programa.ToLower.Contains(Resources.resource1.Tpv_Rapid) Then
+                If Principal.tipo_programa.ToLower.Contains(My.Resources.resource1.Tpv_Trans) Or Principal.tipo_programa.ToLower.Contains(My.Resources.resource1.Tpv_Tiqan) Or Principal.tipo_programa.ToLower.Contains(My.Resources.resource1.Tpv_Rapid) Then
                     EnvioAutomaticoVeriFactu(Codigo_trabajo, SERIE, IsFacturasVenta_Consumo)
                 ElseIf Principal.tipo_programa.ToLower.Contains("fac_trans") Or Principal.tipo_programa.ToLower.Contains("fac_tiqan") Or Principal.tipo_programa.ToLower.Contains("fac_rapid") Then
                     EnvioAutomaticoVeriFactu_Facturacion(Codigo_trabajo, SERIE, IsFacturasVenta_Consumo)

@@ -44,4 +44,10 @@ Partial Class AbonoFacturaVF_F
         Return Nothing
     End Function
 
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Friend Function obtenerImpuestos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
 End Class

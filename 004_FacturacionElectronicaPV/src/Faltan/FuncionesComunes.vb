@@ -13,4 +13,8 @@ Partial Module FuncionesComunes
         Return Nothing
     End Function
 
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Friend IVA_VDI As Object
+
 End Module

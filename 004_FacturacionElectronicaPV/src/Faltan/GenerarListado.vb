@@ -464,4 +464,36 @@ Partial Class GenerarListado
         Return ""
     End Function
 
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Friend CodigoDocumento As Object
+    Friend Usuario_Persona1 As Object
+    Friend Usuario_Persona2 As Object
+    Friend Usuario_Persona3 As Object
+    Friend btnPrespuestoTaller As Object
+    Friend formatoImpresion As Object
+    Friend logo_trazar As Object
+    Friend numDecimal8 As Object
+    Friend tmpColor As Object
+    Friend tmpMarca As Object
+    Friend tmpMatricula As Object
+    Friend tmpModelo As Object
+    Friend tmpNombrefichero As Object
+    Friend tmpNumBastidor As Object
+    Friend tmpSerieContrato As Object
+    Friend tmxBastidor As Object
+    Friend tmxColor As Object
+    Friend tmxMarca As Object
+    Friend tmxMatricula As Object
+    Friend tmxModelo As Object
+    Friend usuario_codigopostal As Object
+    Friend usuario_correo As Object
+    Friend usuario_direccion As Object
+    Friend usuario_dni As Object
+    Friend usuario_marca As Object
+    Friend usuario_modelo As Object
+    Friend usuario_poblacion As Object
+    Friend usuario_provincia As Object
+    Friend usuario_vendedor As Object
+
 End Class

@@ -266,4 +266,9 @@ Partial Class GenerarListadoVF
         Return ""
     End Function
 
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Friend CrearListadoRecogida As Object
+    Friend IdCliente As Object
+
 End Class

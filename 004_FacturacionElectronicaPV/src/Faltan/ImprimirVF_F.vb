@@ -22,7 +22,6 @@ Partial Class ImprimirVF_F
     Private importeCambio As String
     Private importeEfectivo As String
     Private importeEntregado As String
-    Private ImprimirTarjetaRegaloRaw_event_PrintPage As Object
     Private limiteCaracteresPorLineaProducto As Object
     Private logoAltoDestino As Object
     Private logoAnchoDestino As Object
@@ -37,9 +36,6 @@ Partial Class ImprimirVF_F
     Private NumFac As Object
     Private objConexion As ConexionNet
     Private omitirCifNifEmpresa As Object
-    Private PrintHandler As Object
-    Private PrintPageCodigoBarras As Object
-    Private PrintPageImagen As Object
     Private soloFechaFactura As Object
     Private textoFinalTicket As String
     Private textoFirma As String
@@ -465,6 +461,21 @@ Partial Class ImprimirVF_F
     End Function
     Private Shared Function ObtenerTexto(ByVal ParamArray valores() As Object) As String
         Return ""
+    End Function
+
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Private Sub ImprimirTarjetaRegaloRaw_event_PrintPage()
+    End Sub
+    Private Sub PrintHandler()
+    End Sub
+    Private Sub PrintPageCodigoBarras()
+    End Sub
+    Private Sub PrintPageImagen()
+    End Sub
+    Friend CuerpoTextoVeriFactuPDNEW As Object
+    Friend Function GenerarTicketCita(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
     End Function
 
 End Class

@@ -2,8 +2,6 @@ Partial Class ImprimirVF_R
 
     ' Fields the files read and set here but that no file declares.
     Private C16 As Object
-    Private c8bfa9bc7bb500eff62b420d95c4e18bc As Object
-    Private c98ffc4e7660088d766f391e6b2e95697 As Object
     Private cabecera As ConexionNet
     Private CADENA_TEXTO_COMANDA_ETIQ As Object
     Private CADENA_TEXTO_COMANDA_ETIQ_ As Object
@@ -15,7 +13,6 @@ Partial Class ImprimirVF_R
     Private CADENA_TEXTO_NORMAL_ As Object
     Private CADENA_TEXTO_NORMAL_MARKET As Object
     Private carpagina As Object
-    Private cf61cf0f9fbc2f9aa2cc3165c16d9424d As Object
     Private ClienteTitulo As Object
     Private CODIGO_NEGOCIO_FARMACIA As Object
     Private CODIGO_NEGOCIO_MARKET As Object
@@ -25,8 +22,6 @@ Partial Class ImprimirVF_R
     Private CteVIP As Object
     Private cx As ConexionNet
     Private Deimpvf As Object
-    Private doc_PrintPaymentRopaOK As Object
-    Private EnvioCocina_PrintPage As Object
     Private esImpresoraCocina As Object
     Private FacturaEnvioRestaurante As Object
     Private FAMILIA_DEL_PRODUCTO As Object
@@ -47,7 +42,6 @@ Partial Class ImprimirVF_R
     Private ImprimirEnDolares As Object
     Private ImprimirEnEuros As Object
     Private ImprimirEnOtraMoneda As Object
-    Private ImprimirEnvioCocinaImp As Object
     Private IncluyeQR As Object
     Private LineaPuntos As String
     Private LineasEnBlanco As Object
@@ -63,7 +57,6 @@ Partial Class ImprimirVF_R
     Private numeroPersonas As Object
     Private NumFact As Object
     Private OcultarDatosCliente As Object
-    Private PageToPrintEventHandlerPD As Object
     Private SaltoLineaPendiente As Object
     Private SC_NC_TIPO_Corto As Object
     Private SC_NC_TITULO_Corto As Object
@@ -582,5 +575,48 @@ Partial Class ImprimirVF_R
     Private Shared Function AString(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
+
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Private Sub EnvioCocina_PrintPage()
+    End Sub
+    Private Sub ImprimirEnvioCocinaImp()
+    End Sub
+    Private Sub PageToPrintEventHandlerPD()
+    End Sub
+    Private Sub c8bfa9bc7bb500eff62b420d95c4e18bc()
+    End Sub
+    Private Sub c98ffc4e7660088d766f391e6b2e95697()
+    End Sub
+    Private Sub cf61cf0f9fbc2f9aa2cc3165c16d9424d()
+    End Sub
+    Private Sub doc_PrintPaymentRopaOK()
+    End Sub
+    Friend c04afefdc47bb9e6b124b77c86c7f3850 As Object
+    Friend c232e87f18fad1594db9008eedf8e193d As Object
+    Friend c41ee3b7a12b06dee3539336cbe7a8f98 As Object
+    Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend c51df7c9a2079c88fbb27f1f45cefcd7b As Object
+    Friend c608eefc0dcfd66ef02107a44805938ef As Object
+    Friend c67549401bae699e488cdc3696b7c29f5 As Object
+    Friend Function c7102ad21f291778c9b65d160e047bfbb(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend c83a9cf42330a27a4c17c57f758a365c4 As Object
+    Friend Function c8dca2e82d79f20fc7b0698676f815d4e(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend c93960e7be17fa48c854f5c3beaea418d As Object
+    Friend c95cdf29b18215fc99ecad53e52e32157 As Object
+    Friend Function ca67b90ba78000054be9294f4201bd9a8(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function cbc20b31c599cc45b04d6e85c7cfbf9f6(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend cc544c9419009f854645d4e111855f984 As Object
+    Friend cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
 
 End Class

@@ -1,17 +1,5 @@
 Partial Class ImprimirVF_T
 
-    ' Stand-in for the hidden strings ImprimirVF_T.2.vb reads as VB.frmPrincipal.modcontrol.RecuperarValor(n):
-    ' each returns the empty string; nothing is decoded.
-    Private Class VB
-        Public Class frmPrincipal
-            Public Class modcontrol
-                Public Shared Function RecuperarValor(ByVal ParamArray valores() As Object) As String
-                    Return ""
-                End Function
-            End Class
-        End Class
-    End Class
-
     ' Fields the files read and set here but that no file declares.
     Private AbreNegrita As Object
     Private altoLogo As Object
@@ -56,8 +44,6 @@ Partial Class ImprimirVF_T
     Private identificadorEmpresa As String
     Private importeCambio As Object
     Private importeEntregado As String
-    Private imprimirfra_tiket As Object
-    Private ImprimirPDPersonalizada As Object
     Private Letra7 As Object
     Private LineaBlanco As Object
     Private LineaDomi As Object
@@ -533,5 +519,22 @@ Partial Class ImprimirVF_T
     Private Shared Function rbConsultaBD(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
+
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Private Sub ImprimirPDPersonalizada()
+    End Sub
+    Private Sub imprimirfra_tiket()
+    End Sub
+    Friend Function EsPedido(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function EsServicioDomicilio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Sub PrintDocument1_PrintPage()
+    End Sub
+    Friend Sub printDocument_PrintPageValeDescuento()
+    End Sub
 
 End Class

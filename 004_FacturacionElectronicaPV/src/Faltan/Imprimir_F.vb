@@ -33,7 +33,6 @@ Partial Class Imprimir_F
     Private img_logo As Object
     Private img_logo_height As Object
     Private img_logo_width As Object
-    Private ImprimirTextoTicketPD As Object
     Private keyImage As Object
     Private MENSAJE_ESPANIOL As String
     Private MENSAJE_SEGUNDARIO As String
@@ -41,9 +40,6 @@ Partial Class Imprimir_F
     Private oAccesoDatos As ConexionNet
     Private oImagenReporte As Object
     Private ParamNumAbonoImpresionF As Object
-    Private pd_imprimirEtiquetaA As Object
-    Private pr_ImprimirImagenTicket As Object
-    Private pr_ImprimirTicketCodigoBarras As Object
     Private RegimenSimple As String
     Private REMPLAZAR_CARACTER_NEWLINE As Object
     Private Reporte As Object
@@ -460,5 +456,56 @@ Partial Class Imprimir_F
     Private Shared Function Descifrar(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
+
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Private Sub ImprimirTextoTicketPD()
+    End Sub
+    Private Sub pd_imprimirEtiquetaA()
+    End Sub
+    Private Sub pr_ImprimirImagenTicket()
+    End Sub
+    Private Sub pr_ImprimirTicketCodigoBarras()
+    End Sub
+    Friend Function Ajusta_Texto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function Alinea_Columnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function Alinea_Izquierda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function Centrar_Texto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function Interlineado_Despues_Final_Total(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function Linea_Separadora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function Sangria(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function TipoImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function cardinalDir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function eArmarDetalleTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function eArmarDetalleVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function eArmarLinea_Pto_4(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function eArmarLinea_Pto_44(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend imprime_Document_PdfFactory As Object
 
 End Class

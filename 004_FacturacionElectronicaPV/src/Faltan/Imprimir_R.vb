@@ -59,11 +59,6 @@ Partial Class Imprimir_R
     Private ImporteOtro As Object
     Private ImportePersonas As Object
     Private ImportePorPersona As Object
-    Private ImpresionTicketResguardoRopero As Object
-    Private Imprimir_PrintPage As Object
-    Private ImprimirCodigoVenta As Object
-    Private ImprimirImg As Object
-    Private ImprimirTextoImagen As Object
     Private In32 As Object
     Private linea_base As Object
     Private linea_cab_cant As Object
@@ -114,7 +109,6 @@ Partial Class Imprimir_R
     Private numeroPedido As Object
     Private observacionesDespuesReferencia As Object
     Private Param2 As Object
-    Private pd_imprimirticket_Piepagina As Object
     Private PrimeraLineaTicket As Object
     Private Recibo1 As Object
     Private Reimprimir_EnvioCocina As Object
@@ -581,6 +575,27 @@ Partial Class Imprimir_R
     ' nothing is decoded.
     Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
         Return ""
+    End Function
+
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Private Sub ImpresionTicketResguardoRopero()
+    End Sub
+    Private Sub ImprimirCodigoVenta()
+    End Sub
+    Private Sub ImprimirImg()
+    End Sub
+    Private Sub ImprimirTextoImagen()
+    End Sub
+    Private Sub Imprimir_PrintPage()
+    End Sub
+    Private Sub pd_imprimirticket_Piepagina()
+    End Sub
+    Friend Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
     End Function
 
 End Class

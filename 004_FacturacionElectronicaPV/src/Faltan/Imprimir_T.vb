@@ -18,7 +18,6 @@ Partial Class Imprimir_T
     Private Img_Prin As Object
     Private ImporteCambio As Object
     Private ImporteEntregado As String
-    Private ImprimirFacturaRegalo As Object
     Private LogoFact As Object
     Private Moneda As Object
     Private MostrarColumnaExtra As Object
@@ -28,9 +27,6 @@ Partial Class Imprimir_T
     Private oBD As ConexionNet
     Private p_nomAbrTipoCompr As String
     Private p_NomMoneda As Object
-    Private printDoc_PrintTicketBaiPD As Object
-    Private PrintPageTarjetaRegalo As Object
-    Private PrintPageVale As Object
     Private Selecto As Object
     Private TablaDocumento As Object
     Private TextoAdicional As String
@@ -496,5 +492,16 @@ Partial Class Imprimir_T
     Private Shared Function ObtenerConsulta(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
+
+    ' Members the other files reach here (by name, through Me or the class) that no file holds;
+    ' handlers the files hand to AddressOf print nothing until their work is written.
+    Private Sub ImprimirFacturaRegalo()
+    End Sub
+    Private Sub PrintPageTarjetaRegalo()
+    End Sub
+    Private Sub PrintPageVale()
+    End Sub
+    Private Sub printDoc_PrintTicketBaiPD()
+    End Sub
 
 End Class
