@@ -17,7 +17,7 @@ Public Class FirmaPV
             cert = New X509Certificate2(certificado, clave)
         End If
         Dim parametros As New SignatureParameters With {
-            .SignaturePackaging = SignaturePackaging.ENVELOPED,
+            .SignaturePackaging = FirmaXadesNet.Signature.Parameters.SignaturePackaging.ENVELOPED,
             .DataFormat = New DataFormat(),
             .Signer = New FirmaXadesNet.Crypto.Signer(cert)
         }

@@ -31,6 +31,7 @@ Friend Module FormatoTexto
 
     ''' <summary>The callers give the text and the width in either order.</summary>
     Public Function Centrar(ByVal a As Object, Optional ByVal b As Object = Nothing) As String
+        If a Is Nothing Then Return ""
         If b Is Nothing Then Return AlinearTexto(a, CStr(If(a, "")).Length, False, HorizontalAlignment.Center)
         If TypeOf a Is String Then Return AlinearTexto(a, b, False, HorizontalAlignment.Center)
         Return AlinearTexto(b, a, False, HorizontalAlignment.Center)

@@ -79,7 +79,7 @@ Partial Public Module FuncionesComunes
                 ' FileMode.Create truncates an existing file, and FileShare.None keeps readers out
                 ' until the write completes.
                 Using fs As New IO.FileStream(ruta, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-                    Using writer = Xml.XmlWriter.Create(fs, settings)
+                    Using writer = System.Xml.XmlWriter.Create(fs, settings)
                         doc.Save(writer)
                     End Using
                 End Using
@@ -95,7 +95,7 @@ Partial Public Module FuncionesComunes
         ' Reached only when retries is less than 1, because every earlier attempt either returns
         ' or throws.
         Using fs As New IO.FileStream(ruta, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Using writer = Xml.XmlWriter.Create(fs, settings)
+            Using writer = System.Xml.XmlWriter.Create(fs, settings)
                 doc.Save(writer)
             End Using
         End Using

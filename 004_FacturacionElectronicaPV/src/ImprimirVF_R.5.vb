@@ -138,7 +138,7 @@ Partial Public Class ImprimirVF_R
                 End If
             End If
         Next
-        If Left(acumulado, 1) = " " Then
+        If Strings.Left(acumulado, 1) = " " Then
             acumulado = Mid(acumulado, 2)
         End If
         ' "BLANCO" is only produced for "*IMPORTE*" in title mode, and it suppresses the whole
@@ -147,14 +147,14 @@ Partial Public Class ImprimirVF_R
         Return acumulado
     End Function
     Private Function EsCodigoFormato(ByVal linea As String) As Boolean
-        If Left(linea, 1) = "<" Then
+        If Strings.Left(linea, 1) = "<" Then
             Return True
         Else
             Return False
         End If
     End Function
     Private Function esCodigoDeCentrar(ByVal linea As String) As Boolean
-        If Right(linea, 1) = ">" Then
+        If Strings.Right(linea, 1) = ">" Then
             Return True
         Else
             Return False

@@ -217,7 +217,7 @@ Partial Public Class ImprimirVF_T
             ' Linea de asteriscos
             resp = resp & LineaAsteriscos(longitud) & Chr(27) + Chr(77) + Chr(1)
 
-            Dim LineasIva As String = LineaTresColumnas("" & SimboloMoneda(), "", "", longitud)
+            Dim LineasIva As String = LineaTresColumnas("" & SimboloMoneda, "", "", longitud)
             Dim Consulta As String = ""
             Consulta = "" & CStr(Id) & ""
             Tre = ComunicacionBD.ConsultaBD_DataTableReader(Consulta)

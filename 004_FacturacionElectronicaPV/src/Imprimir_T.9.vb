@@ -239,7 +239,7 @@ Partial Public Class Imprimir_T
                 ' DrawString prints every line in one call. The loop only reserves the space, so a
                 ' 3-line result moves posY down by 4 × interlineado including the advance above.
                 Dim lineas() As String = textoLineas.Split(Chr(13))
-                For Each linea In lineas
+                For Each linea As String In lineas
                     posY += interlineado
                 Next
             End If

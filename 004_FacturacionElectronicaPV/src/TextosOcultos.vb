@@ -8,3 +8,11 @@ Friend Module TextosOcultos
         Return ""
     End Function
 End Module
+
+' The budget table's name for a budget, the invoice table's otherwise.
+Friend Module EleccionTabla
+    <Extension()>
+    Public Function Presupuesto_Factura(ByVal esPresupuesto As Boolean, ByVal siPresupuesto As String, ByVal siFactura As String) As String
+        Return If(esPresupuesto, siPresupuesto, siFactura)
+    End Function
+End Module

@@ -30,7 +30,7 @@ Partial Class AnulacionFacturaPV_F
     Private _ESTADO As Object
     Private _ESTADO_ENVIADO As Object
     Private _ESTADO_FIRMA_XML As Object
-    Private _EXTENSIONXML As Object
+    Private _EXTENSIONXML As String
     Private _FIN_CAMPO As Object
     Private _FORMATO_FECHASTRING As Object
     Private _FORMATO_FECHAV1 As Object

@@ -5,6 +5,10 @@ Partial Public Class ConexionNet
         Return If(conexion Is Nothing, Nothing, New ConexionNet(conexion))
     End Operator
 
+    Public Shared Narrowing Operator CType(ByVal conexion As ConexionNet) As OleDb.OleDbConnection
+        Return If(conexion Is Nothing, Nothing, conexion._conexion)
+    End Operator
+
     ' Stand-ins for the hidden SQL texts, column names and ticket captions the printers and listings
     ' read through the connection: each is the empty string; nothing is decoded.
     Public ReadOnly Property Global1 As String = ""

@@ -68,7 +68,8 @@ Partial Class FacturaElectronicaVF
     Private prefijo860 As Object
     Private tabla636 As Object
 
-    Private Sub CrearXmlFacturaElectronica(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function CrearXmlFacturaElectronica(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

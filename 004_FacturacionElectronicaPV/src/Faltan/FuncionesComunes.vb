@@ -17,4 +17,7 @@ Partial Module FuncionesComunes
     ' handlers the files hand to AddressOf print nothing until their work is written.
     Friend IVA_VDI As Object
 
+    ' Stand-in for the hidden default version text ObtenerVersion starts from: empty; nothing is decoded.
+    Private Version As String = ""
+
 End Module

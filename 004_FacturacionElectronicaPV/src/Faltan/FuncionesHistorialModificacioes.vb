@@ -7,4 +7,6 @@ Partial Module FuncionesHistorialModificacioes
     Private escmdld As Object
     Private escovcan As Object
 
+    Private gc As Object
+
 End Module

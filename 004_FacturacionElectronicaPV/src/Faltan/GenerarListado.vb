@@ -433,30 +433,42 @@ Partial Class GenerarListado
         Return Nothing
     End Function
 
-    Private Sub aplicarHeaderFooter(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CalcularRegularizaciones(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargarDatosVehiculo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CerrarConexion(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CerrarLectura(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ComprobarIRPF(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ComprobarPagadopor(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CuadrarIvaHostelero(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EstablecerComplemento(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub GenerarListadoMotivoRectifAno(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ObtenerFacturasRetenidas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub vaciarAlbaranes(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function aplicarHeaderFooter(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CalcularRegularizaciones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargarDatosVehiculo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CerrarConexion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CerrarLectura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComprobarIRPF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComprobarPagadopor(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CuadrarIvaHostelero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EstablecerComplemento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarListadoMotivoRectifAno(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerFacturasRetenidas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function vaciarAlbaranes(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.

@@ -241,24 +241,33 @@ Partial Class GenerarListadoVF
         Return Nothing
     End Function
 
-    Private Sub AnadirIrpfLista(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargarDatosCliente(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CerrarConexion(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CerrarConexionBD(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub InicializarObservaciones(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub InserAnchoPdf(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub InsertarColumnasListados(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub leer_fpago_Texto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub QuitarOrdenTrabajo(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function AnadirIrpfLista(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargarDatosCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CerrarConexion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CerrarConexionBD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InicializarObservaciones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InserAnchoPdf(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InsertarColumnasListados(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function leer_fpago_Texto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function QuitarOrdenTrabajo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -268,7 +277,8 @@ Partial Class GenerarListadoVF
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.
-    Friend CrearListadoRecogida As Object
+    Friend Sub CrearListadoRecogida()
+    End Sub
     Friend IdCliente As Object
 
 End Class

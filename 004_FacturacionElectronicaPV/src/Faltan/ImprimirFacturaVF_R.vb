@@ -3,7 +3,7 @@ Partial Class ImprimirFacturaVF_R
     ' Fields the files read and set here but that no file declares.
     Private cCodigo As Object
     Private cDineroEntregado As Object
-    Private cnComprobante As Object
+    Private cnComprobante As String
     Private cNumero As Object
     Private ComunicacionSQLite As ConexionNet
     Private ConexionComprobante As ConexionNet
@@ -43,19 +43,28 @@ Partial Class ImprimirFacturaVF_R
         Return Nothing
     End Function
 
-    Private Sub AbrirInforme(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub FacturaSimplificadaCrearAbonoSimplificado(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub GenerarReportes(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimeDatosFC(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirReporte(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub LanzarReportFacA5(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RealizarImpresionFactura(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function AbrirInforme(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FacturaSimplificadaCrearAbonoSimplificado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarReportes(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimeDatosFC(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirReporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LanzarReportFacA5(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RealizarImpresionFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private PV As Object
 
 End Class

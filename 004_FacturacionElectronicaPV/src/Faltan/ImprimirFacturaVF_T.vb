@@ -2,7 +2,7 @@ Partial Class ImprimirFacturaVF_T
 
     ' Fields the files read and set here but that no file declares.
     Private BDLocal As ConexionNet
-    Private CadenaConexionLocal As Object
+    Private CadenaConexionLocal As String
     Private CajaActiva As Object
     Private cfdi33 As Object
     Private cm_BD As ConexionNet
@@ -41,21 +41,30 @@ Partial Class ImprimirFacturaVF_T
         Return Nothing
     End Function
 
-    Private Sub ImprimirTicketAbono_T(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub InformacionEmpresa(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub InsertarTextosEurosFactura(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub MostrarInforme(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarImprimir(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function ImprimirTicketAbono_T(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InformacionEmpresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function InsertarTextosEurosFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MostrarInforme(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
     Private Shared Function LogSCP(ByVal ParamArray valores() As Object) As String
         Return ""
+    End Function
+
+    Private Function generarQR(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
     End Function
 
 End Class

@@ -9,17 +9,23 @@ Partial Class ImprimirFactura_R
         Return Nothing
     End Function
 
-    Private Sub ActualizarImpFactura(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub c9df504acf99e15c21c151e64ead1c3e2(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub GrabacionBD(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirReporte(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirReporte90(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub llenarReportSubReport(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function ActualizarImpFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c9df504acf99e15c21c151e64ead1c3e2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GrabacionBD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirReporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirReporte90(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function llenarReportSubReport(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

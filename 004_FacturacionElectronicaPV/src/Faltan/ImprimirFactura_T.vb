@@ -51,7 +51,7 @@ Partial Class ImprimirFactura_T
     Private razonSocial As Object
     Private RFC_EMPRESA As Object
     Private sCn As ConexionNet
-    Private sCnOleDb As Object
+    Private sCnOleDb As String
     Private serieDocumento As Object
     Private sLog As ConexionNet
     Private SQL_SELECT_TXT_PRO_DATOS As Object
@@ -91,15 +91,20 @@ Partial Class ImprimirFactura_T
         Return Nothing
     End Function
 
-    Private Sub c9df504acf99e15c21c151e64ead1c3e2(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EnviarAImpresora(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirInforme(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirReporte(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub LanzarInforme(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function c9df504acf99e15c21c151e64ead1c3e2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EnviarAImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirInforme(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirReporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LanzarInforme(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

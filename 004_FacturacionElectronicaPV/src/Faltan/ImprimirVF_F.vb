@@ -83,10 +83,10 @@ Partial Class ImprimirVF_F
     Private Function CabeceraVF_F_Termi(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CentraLinea(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function CentraLinea(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
-    Private Function Centrar(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function Centrar_Texto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
@@ -414,42 +414,60 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
 
-    Private Sub AlineadoSize(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CortarTicketNumero(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CuerpoVF_F(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub dev_ModuloAbonoProductos(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub dev_ModuloAbonoTotales(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EmpresaVF_F(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub Imprimirdocumento(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirImagenAlbaran(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTermiVeriFactu(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTexto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTextoValeDPDF(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTicketGenerica(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTickets(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ModuloLineasProductos(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ModuloLineasTotales(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ModuloTicketCobroDeuda(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ModuloTicketRegalo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ObtenerCabeceraComprobante(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function AlineadoSize(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CortarTicketNumero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CuerpoVF_F(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function dev_ModuloAbonoProductos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function dev_ModuloAbonoTotales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EmpresaVF_F(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Imprimirdocumento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirImagenAlbaran(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTermiVeriFactu(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTextoValeDPDF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTicketGenerica(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTickets(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ModuloLineasProductos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ModuloLineasTotales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ModuloTicketCobroDeuda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ModuloTicketRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerCabeceraComprobante(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -473,9 +491,14 @@ Partial Class ImprimirVF_F
     End Sub
     Private Sub PrintPageImagen()
     End Sub
-    Friend CuerpoTextoVeriFactuPDNEW As Object
+    Friend Sub CuerpoTextoVeriFactuPDNEW()
+    End Sub
     Friend Function GenerarTicketCita(ByVal ParamArray valores() As Object) As Object
         Return Nothing
+    End Function
+
+    Private Function AlinearDerecha(ByVal texto As Object, ByVal ancho As Object) As String
+        Return FormatoTexto.AlinearDerecha(texto, ancho)
     End Function
 
 End Class

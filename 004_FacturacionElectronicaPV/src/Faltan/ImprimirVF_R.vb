@@ -214,13 +214,13 @@ Partial Class ImprimirVF_R
     Private Function ce4cd1e8d52b771e8c1c559f23eee1b1a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CentraCadena(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function CentraCadena(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
-    Private Function Centrar(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
-    Private Function Centrar_Texto(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function Centrar_Texto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function CentrarCadena(ByVal ParamArray valores() As Object) As Object
@@ -232,7 +232,7 @@ Partial Class ImprimirVF_R
     Private Function CentrarEncabezado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function centraTexto_Rfcm(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function centraTexto_Rfcm(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function cf1c7205da326c9546b70b9de12e59a6a(ByVal ParamArray valores() As Object) As Object
@@ -331,7 +331,7 @@ Partial Class ImprimirVF_R
     Private Function GenerarLineaSeparadora(ByVal a0) As String
         Return FormatoTexto.LineaSeparadora(a0)
     End Function
-    Private Function GenerarTextoCentrado(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function GenerarTextoCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function GenerarTextoEnvioCocina(ByVal ParamArray valores() As Object) As Object
@@ -551,24 +551,33 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
 
-    Private Sub c52d866fd4b0dd5eaf80ec54a04fb9a18(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CuerpoTicket(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImpresionTicketPorPuerto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub Imprimir(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirCodigoQRTicket(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTextoDirecto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub PreImprimirDocumento(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ScriptImprimir(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function c52d866fd4b0dd5eaf80ec54a04fb9a18(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CuerpoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImpresionTicketPorPuerto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Imprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirCodigoQRTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTextoDirecto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PreImprimirDocumento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ScriptImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -618,5 +627,13 @@ Partial Class ImprimirVF_R
     End Function
     Friend cc544c9419009f854645d4e111855f984 As Object
     Friend cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
+
+    Private Function armarLinea(ByVal texto As String, ByVal anchoPapel As Integer) As String
+        Return armarLinea(texto, "", "", anchoPapel)
+    End Function
+
+    Private Function Formatear(ByVal descripcion As String, ByVal columnnas As Integer) As String
+        Return Formatear(descripcion, columnnas, False)
+    End Function
 
 End Class

@@ -108,7 +108,7 @@ Partial Class ImprimirVF_T
     Private Function cAlinearDerecha(ByVal a0, ByVal a1) As String
         Return FormatoTexto.AlinearDerecha(a0, a1)
     End Function
-    Private Function cCentrarTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function cCentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function cen(ByVal ParamArray valores() As Object) As Object
@@ -117,7 +117,7 @@ Partial Class ImprimirVF_T
     Private Function Centrado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
         Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
-    Private Function Centrar(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function CentrarCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
@@ -246,7 +246,7 @@ Partial Class ImprimirVF_T
     Private Function GenerarCabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function GenerarCadenaCentrado(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function GenerarCadenaCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function GenerarCuerpoTicket(ByVal ParamArray valores() As Object) As Object
@@ -493,26 +493,36 @@ Partial Class ImprimirVF_T
         Return Nothing
     End Function
 
-    Private Sub AbrirCajonEImprimir_NET(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ComandosImpresora(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub enviarImprimir(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub GenerarDetallesTicket(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub GeneraTextoTotales_Cobro_Deuda(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub Imprimir_Documento(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirGraficoNoVF(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirGraficoVF(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTicketComanda2(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ObtenerTextoFacturaPie(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function AbrirCajonEImprimir_NET(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComandosImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function enviarImprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GenerarDetallesTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GeneraTextoTotales_Cobro_Deuda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Imprimir_Documento(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirGraficoNoVF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirGraficoVF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTicketComanda2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerTextoFacturaPie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -535,6 +545,16 @@ Partial Class ImprimirVF_T
     Friend Sub PrintDocument1_PrintPage()
     End Sub
     Friend Sub printDocument_PrintPageValeDescuento()
+    End Sub
+
+    Private Function EsPeruChile() As Boolean
+        Return Principal.EsPeruChile(Principal.bd)
+    End Function
+
+    ' Sends a ready ticket text to the printer, followed by its cut sequence.
+    Private Sub ImprimirTicket(ByVal texto As String, ByVal impresora As String, ByVal secuenciaCorte As String,
+                               ByVal abrirCajon As Boolean, ByVal numero As Object, ByVal logo As Object)
+        RawPrinterHelper.SendStringToPrinter(impresora, texto & secuenciaCorte)
     End Sub
 
 End Class

@@ -108,7 +108,7 @@ Partial Class Imprimir_F
     Private Function Centrar_Izquierda(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CentraTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function CentraTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function CNCI(ByVal ParamArray valores() As Object) As Object
@@ -162,7 +162,7 @@ Partial Class Imprimir_F
     Private Function EtiquetaConValor(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function fAlinearCentro(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function fAlinearCentro(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function fFormatearLineaEncabezado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
@@ -424,32 +424,45 @@ Partial Class Imprimir_F
         Return Nothing
     End Function
 
-    Private Sub imprimirNumVenta(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTexto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub imprimirTextoTicket(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTicketImagen(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirValeDescuentoPD(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub obtenerTextoCuerpo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub obtenerTextoCuerpoBoleta(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub obtenerTextoPieBoleta(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub obtenerTextoPieCobroDeuda(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub obtenerTextoPieRegalo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub obtenerTextoProductosRegalo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub pr_imprimirTexto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub pr_imprimirTextoConImagen(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function imprimirNumVenta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function imprimirTextoTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTicketImagen(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirValeDescuentoPD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoCuerpo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoCuerpoBoleta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoPieBoleta(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoPieCobroDeuda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoPieRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function obtenerTextoProductosRegalo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function pr_imprimirTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function pr_imprimirTextoConImagen(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -506,6 +519,11 @@ Partial Class Imprimir_F
     Friend Function eArmarLinea_Pto_44(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend imprime_Document_PdfFactory As Object
+    Friend Sub imprime_Document_PdfFactory()
+    End Sub
+
+    Private Function CentrarTexto(ByVal texto As Object, ByVal ancho As Object) As String
+        Return FormatoTexto.Centrar(texto, ancho)
+    End Function
 
 End Class

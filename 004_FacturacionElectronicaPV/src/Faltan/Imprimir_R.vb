@@ -49,7 +49,7 @@ Partial Class Imprimir_R
     Private esReimpresion As Object
     Private EsSerieTicket As Object
     Private FacturaOriginal As Object
-    Private font_Family As Object
+    Private font_Family As String
     Private formaPago As Object
     Private IdentificadorTerminal As String
     Private idPedido As Object
@@ -232,7 +232,7 @@ Partial Class Imprimir_R
     Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CentrarTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function CentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function cFormatTk(ByVal ParamArray valores() As Object) As Object
@@ -535,7 +535,7 @@ Partial Class Imprimir_R
     Private Function TotalDiferenciaLineasGiftCard(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Tx_CentrarTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function Tx_CentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function Tx_ConvStrWI_RE(ByVal ParamArray valores() As Object) As Object
@@ -554,22 +554,30 @@ Partial Class Imprimir_R
         Return Nothing
     End Function
 
-    Private Sub ca85dcfdd28bfd56a73ae9d1c10e405c0(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub cf3374622dd7e9b6247f28766f02a44c5(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub DatosAconsultar(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EnviarEscpos(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImpresionNormalPreview(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub imprimir(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTicketResumen(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub SendStringToPrinter(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function ca85dcfdd28bfd56a73ae9d1c10e405c0(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cf3374622dd7e9b6247f28766f02a44c5(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DatosAconsultar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EnviarEscpos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImpresionNormalPreview(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function imprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTicketResumen(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function SendStringToPrinter(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -596,6 +604,10 @@ Partial Class Imprimir_R
     End Function
     Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
+    End Function
+
+    Private Function ObtenerNomRepartidor(ByVal codRepartidor As Long) As String
+        Return ObtenerNomRepartidor(bd, codRepartidor)
     End Function
 
 End Class

@@ -124,13 +124,13 @@ Partial Class Imprimir_T
     Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function centrarEnCaracteres(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function centrarEnCaracteres(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function centrarVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function centraTexto(ByVal a0, Optional ByVal a1 = Nothing) As String
+    Private Function centraTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function comentarioValeSesion(ByVal ParamArray valores() As Object) As Object
@@ -455,28 +455,39 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
 
-    Private Sub c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ComandoTicketera(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EnviaAImpresora(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub GetCadenaCobroDeuda(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImpresionHTML(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImpresionHTMLBai(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImpresionTicket(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub imprimir(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTexto(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub imprimirTextoEnImpresora(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ImprimirTextoPD(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ComandoTicketera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EnviaAImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GetCadenaCobroDeuda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImpresionHTML(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImpresionHTMLBai(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImpresionTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function imprimir(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTexto(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function imprimirTextoEnImpresora(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirTextoPD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
@@ -503,5 +514,9 @@ Partial Class Imprimir_T
     End Sub
     Private Sub printDoc_PrintTicketBaiPD()
     End Sub
+
+    Private Function FormatearLinea(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object, ByVal a4 As Object, ByVal a5 As Object, ByVal a6 As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

@@ -10,33 +10,47 @@ Partial Class frmConsultaFacturas
     Private LLAMADA_EmiteAnulacionFactura As Object
     Private LLAMADA_EmiteFactura As Object
 
-    Private Sub AbrirFichero(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub bajarColores(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub calculaSubTotalConsultaFacturas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargaClientes(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargaClientesFE(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub cargaGridAFacturar(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargarSeries(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargarTicketsNoEnviados(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub centrarColumnas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub MuestraFacturasAEnviar(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub MuestraFacturasPendientes_R(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub MuestraFacturasPendientesTPV_R(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub MuestraTicketsPendientes_R(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub recargaNumFacturas(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function AbrirFichero(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function bajarColores(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function calculaSubTotalConsultaFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargaClientes(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargaClientesFE(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargaGridAFacturar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargarSeries(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargarTicketsNoEnviados(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function centrarColumnas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MuestraFacturasAEnviar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MuestraFacturasPendientes_R(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MuestraFacturasPendientesTPV_R(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function MuestraTicketsPendientes_R(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function recargaNumFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

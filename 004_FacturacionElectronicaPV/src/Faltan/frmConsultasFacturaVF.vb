@@ -49,33 +49,47 @@ Partial Class frmConsultasFacturaVF
     Private venganza As Object
     Private ZelGordaMala As Object
 
-    Private Sub AlingCenterHeader(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub cargarMediosPagoFactura(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CompararGrilla(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ObtenerDatosFacturasCabecera(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ObtenerDatosTicketCabecera(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridCabeceraFacturas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridConceptosFacturas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridConceptosTicket(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridFacturas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridFacturasMF(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridFacturasWS(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridTicketsCabeceraClasico(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RellenarGridTicketTotales(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub RestaNotasCredito(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function AlingCenterHeader(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargarMediosPagoFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CompararGrilla(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDatosFacturasCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDatosTicketCabecera(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridCabeceraFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridConceptosFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridConceptosTicket(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridFacturasMF(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridFacturasWS(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridTicketsCabeceraClasico(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RellenarGridTicketTotales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function RestaNotasCredito(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

@@ -7,11 +7,14 @@ Partial Class frmDatosPV
     Private MODO_DEMO As Object
     Private MOSTRAR_PASS As Object
 
-    Private Sub Cargar_Empresa(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub Comprobar_Toda_La_Información(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub deshabilitarCajas(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function Cargar_Empresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Comprobar_Toda_La_Información(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function deshabilitarCajas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

@@ -6,17 +6,23 @@ Partial Class frmDatosVF
         Return Nothing
     End Function
 
-    Private Sub ComboSerie(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ConfigurarRecursosIdiomaControles(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CrearDirectorio(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub grabarCambios(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ObtenerNumSerie(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub PonerDatosIniciales(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function ComboSerie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConfigurarRecursosIdiomaControles(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CrearDirectorio(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function grabarCambios(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerNumSerie(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function PonerDatosIniciales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
 End Class

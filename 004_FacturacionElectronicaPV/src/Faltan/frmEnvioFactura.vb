@@ -11,24 +11,33 @@ Partial Class frmEnvioFactura
     Private Sql_RecRectificativa_abono As Object
     Private SQL_RecRectificativasAnulacion As Object
 
-    Private Sub calculo_totales(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargaFacturas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargarTickets(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub CargaTicketsFacturas(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub ColorearControles(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub DevueltoMasivo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EnviarMasivo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub EnviarMasivoTickets(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub FormatearGrid(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function calculo_totales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargaFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargarTickets(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargaTicketsFacturas(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ColorearControles(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function DevueltoMasivo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EnviarMasivo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function EnviarMasivoTickets(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearGrid(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.

@@ -13,22 +13,30 @@ Partial Class frmEnvioFacturaVF
     Private SELECT_CODCLI_VFS As Object
     Private TipoFacturaFormato As Object
 
-    Private Sub buscarColumnasConDecimales(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub cargarTickets_Terminar(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub cargarTicketsPuro(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub cmdMostrarReporte(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub definirCliente(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub definirCorreccion(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub definirPeriodo(ByVal ParamArray valores() As Object)
-    End Sub
-    Private Sub FormatearCabeceraGrid(ByVal ParamArray valores() As Object)
-    End Sub
+    Private Function buscarColumnasConDecimales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargarTickets_Terminar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargarTicketsPuro(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cmdMostrarReporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirCorreccion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirPeriodo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearCabeceraGrid(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
