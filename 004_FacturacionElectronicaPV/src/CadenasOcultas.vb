@@ -352,6 +352,7 @@ Friend Class ConsClave31
 End Class
 
 Friend Class Constantes
+    Public Shared ReadOnly Contraseña As String = ""
     Public Class Almacen
         Public Shared ReadOnly Tienda As String = ""
     End Class
@@ -388,6 +389,7 @@ Friend Class Constantes
     Public Shared ReadOnly literalreprints_nombrecomercio As String = ""
     Public Shared ReadOnly literalReprints_numEXP As String = ""
     Public Class Mensajes
+        Public Shared ReadOnly IntroducirContraseña As String = ""
         Public Shared ReadOnly Informacion As String = ""
         Public Shared ReadOnly IntroducirContrase As String = ""
         Public Shared ReadOnly NoFacturaVeriFact As String = ""

@@ -295,7 +295,7 @@ Partial Public Class GenerarListado
                 reg.Texto6 = IIf(textoCabecera6.Length = 0, Cadenas.Texto(26514), textoCabecera6)
                 reg.Texto4 = IIf(direccionEmpresa.Length = 0, "", direccionEmpresa)        'dir
                 reg.Texto5 = IIf(poblacionEmpresa.Length = 0, Cadenas.Texto(26556), poblacionEmpresa)        'pob
-                reg.Texto25 = IIf(NumDecimales.Length = 0, "", NumDecimales)
+                reg.Texto25 = IIf(CStr(NumDecimales).Length = 0, "", NumDecimales)
                 reg.Texto26 = IIf(telefonoEmpresa.Length = 0, "", telefonoEmpresa) 'tel
                 reg.Texto27 = IIf(emailEmpresa.Length = 0, "", emailEmpresa) 'email
                 reg.Texto34 = textoGeneral

@@ -214,7 +214,7 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
                 _valor = _comando.Item("CABECERA_CITA_ONLINE_L1")
                 ' The QR substitution applies only with a non-empty ImagenQR, a single-person
                 ' ticket, UsarEspaniol off, and a line break in the title.
-                If Me.ImagenQR.Length > 0 And Not ImprimirVariasPersonas And Not UsarEspaniol And InStr(_valor, vbNewLine) Then
+                If Me.ImagenQR IsNot Nothing And Not ImprimirVariasPersonas And Not UsarEspaniol And InStr(_valor, vbNewLine) Then
                     _valor = _valor.Replace(vbNewLine, Me.ImagenQR & Representante_Segunda_Linea_Mensaje_Two)
                     ' Every original line break was just replaced, so this branch runs only if
                     ' ImagenQR or Representante_Segunda_Linea_Mensaje_Two itself contains one.

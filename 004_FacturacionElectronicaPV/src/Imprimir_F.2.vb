@@ -153,7 +153,7 @@ Partial Public Class Imprimir_F
             ImprimirTextoTicketBai_Img(impresora, numCaracteres, secuenciaCorte, CInt(numVenta), impresionBBDD, entrega, cambio, imagenPublicidad)
         Else
             Dim ProlongarSegundaMitad = AlguienTieneValorEnDom()
-            Dim resultadoTicket As String = TextoTicket(numCaracteres, numVenta, _caja, Abono, False) & IdCustomer_profesional(numCaracteres, CInt(numVenta), _caja, Abono, False) & textoEntregaCambioDefecto(numCaracteres, CInt(numVenta), _caja, Abono, albaran, entrega, cambio)
+            Dim resultadoTicket As String = ObtenerTextoTicket(numCaracteres, numVenta, _caja, Abono, False) & IdCustomer_profesional(numCaracteres, CInt(numVenta), _caja, Abono, False) & textoEntregaCambioDefecto(numCaracteres, CInt(numVenta), _caja, Abono, albaran, entrega, cambio)
 
             ' Unless ProlongarSegundaMitad is set, a blank line is added at the end, and a refund
             ' gets a second one.

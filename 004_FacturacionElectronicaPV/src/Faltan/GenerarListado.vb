@@ -207,7 +207,7 @@ Partial Class GenerarListado
     Private NumBastidor As String
     Private numBYEmpresa As Object
     Private numClientePorEmpresa As Object
-    Private NumDecimales As String
+    Private NumDecimales As Integer
     Private NumeroApendFicha As Object
     Private NumeroDecimales As Object
     Private NumeroLineaImprimir As Object

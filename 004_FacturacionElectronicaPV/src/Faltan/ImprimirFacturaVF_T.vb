@@ -7,7 +7,7 @@ Partial Class ImprimirFacturaVF_T
     Private cfdi33 As Object
     Private cm_BD As ConexionNet
     Private cnd As ConexionNet
-    Private conexionOleDb As Object
+    Private conexionOleDb As OleDb.OleDbConnection
     Private cta_serie As Object
     Private descripcionCliente As Object
     Private domicilioCliente As Object

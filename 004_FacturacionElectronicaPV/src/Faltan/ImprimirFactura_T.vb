@@ -9,15 +9,15 @@ Partial Class ImprimirFactura_T
     Private BDLocal As ConexionNet
     Private c_CarpetaLogosCampanyas As Object
     Private c_CodigoClientePVDefecto As Object
-    Private CADENA_CONEXION As Object
+    Private CADENA_CONEXION As String
     Private campanya As Object
     Private cnt As Object
     Private COBRAR_IVA As Object
     Private CODIGO_QR As Object
-    Private conect_local As Object
+    Private conect_local As OleDb.OleDbConnection
     Private Conex As ConexionNet
     Private conexionBD As ConexionNet
-    Private conexionPos As Object
+    Private conexionPos As OleDb.OleDbConnection
     Private cpCliente As Object
     Private cuentaCliente As Object
     Private DatoCabecera1 As Object
