@@ -51,3 +51,10 @@ CREATE TABLE Aviso_Actual (
     disco TEXT,
     proc TEXT
 );
+
+-- 004_FacturacionElectronicaPV
+CREATE TABLE TEXTOS_TRADUCIDOS (
+    ID INTEGER,
+    ESPAÑOL TEXT,
+    TRADUCCION1 TEXT
+);
