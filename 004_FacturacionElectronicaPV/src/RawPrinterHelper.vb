@@ -1,9 +1,10 @@
 ''' <summary>
-''' Stand-in for raw printing (ESC/POS codes sent straight to a ticket printer through the Windows
-''' spooler), a device that can't be had here: nothing is sent and False is returned.
+''' Raw printing: ESC/POS codes and ticket text sent straight to a ticket printer, as the Windows
+''' spooler's RAW jobs do. The printer itself is a device not to be had here: the text goes to the
+''' printer stand-in (stubs/ImpresoraTickets), which keeps what would reach the printer.
 ''' </summary>
 Public Class RawPrinterHelper
     Public Shared Function SendStringToPrinter(ByVal szPrinterName As String, ByVal szString As String) As Boolean
-        Return False
+        Return ImpresoraTickets.Dispositivo.Escribir(szPrinterName, szString)
     End Function
 End Class

@@ -20,6 +20,15 @@ Public Class frmTicketPantalla
         StartPosition = FormStartPosition.CenterScreen
     End Sub
 
+    ''' <summary>
+    ''' A voucher or gift card on screen: its number in the title and the band colour of its kind.
+    ''' </summary>
+    Public Sub New(ByVal texto As String, ByVal numero As String, ByVal colorBanda As Color)
+        Me.New(texto)
+        If Trim(numero).Length > 0 Then Text = Text & " " & numero
+        cmdCerrar.BackColor = colorBanda
+    End Sub
+
     Private Sub cmdCerrar_Click(sender As Object, e As EventArgs) Handles cmdCerrar.Click
         Close()
     End Sub

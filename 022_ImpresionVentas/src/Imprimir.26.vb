@@ -17,7 +17,7 @@ Partial Public Class Imprimir
     ''' Builds one printer line from texto, optionally with a bold prefix, and always ends it with
     ''' the same suffix code; returns an empty string when nothing is built.
     ''' </summary>
-    Private Function AddTextoOnOff(texto As String, numcaracteres As Integer, enNegrita As Boolean, Optional ByVal Alineado As HorizontalAlignment = HorizontalAlignment.Left) As String
+    Private Function AddTextoOnOff(texto As String, numcaracteres As Integer, Optional enNegrita As Boolean = False, Optional ByVal Alineado As HorizontalAlignment = HorizontalAlignment.Left) As String
         Dim textoCadena As String = ""
         If IsDBNull(texto) Then texto = ""
 

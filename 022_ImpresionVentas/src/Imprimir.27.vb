@@ -119,25 +119,25 @@ Partial Public Class Imprimir
                 If lineaCliente.Length > numCaracteres Then
                     lineaCliente = lineaCliente.Substring(0, numCaracteres)
                 End If
-                codigo += AddTextoOnOff(lineaCliente, numCaracteres, False, alineacion:=HorizontalAlignment.Left)
+                codigo += AddTextoOnOff(lineaCliente, numCaracteres, False, Alineado:=HorizontalAlignment.Left)
 
                 Dim direccion1 As String = IIf(IsDBNull(dt("Fax2")), "", dt("Fax2")) & telCli & " " & IIf(IsDBNull(dt("Fax5")), "", dt("Fax5")) & direccionCliente
                 If direccion1.Length > numCaracteres Then
                     direccion1 = direccion1.Substring(0, numCaracteres)
                 End If
-                codigo += AddTextoOnOff(direccion1, numCaracteres, False, alineacion:=HorizontalAlignment.Left)
+                codigo += AddTextoOnOff(direccion1, numCaracteres, False, Alineado:=HorizontalAlignment.Left)
 
                 Dim direccion2 As String = IIf(IsDBNull(dt("Fax3")), "", dt("Fax3")) & dirEnvioCliente
                 ' The delivery address goes through CortarTextoLargo rather than a plain cut.
                 direccion2 = CortarTextoLargo(numCaracteres, direccion2)
-                codigo += AddTextoOnOff(direccion2, numCaracteres, False, alineacion:=HorizontalAlignment.Left)
+                codigo += AddTextoOnOff(direccion2, numCaracteres, False, Alineado:=HorizontalAlignment.Left)
 
                 ' Despite its name, this line holds Fax4 followed by the customer's note.
                 Dim telefono As String = IIf(IsDBNull(dt("Fax4")), "", dt("Fax4")) & notaCliente
                 If telefono.Length > numCaracteres Then
                     telefono = telefono.Substring(0, numCaracteres)
                 End If
-                codigo += AddTextoOnOff(telefono, numCaracteres, False, alineacion:=HorizontalAlignment.Left)
+                codigo += AddTextoOnOff(telefono, numCaracteres, False, Alineado:=HorizontalAlignment.Left)
 
             End If
             dt.Close()

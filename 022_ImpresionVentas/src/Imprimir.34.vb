@@ -174,7 +174,7 @@ Partial Public Class Imprimir
 
             ' An empty printer name shows the ticket in a modal window instead.
             If impresora.Length > 0 Then
-                imprimirTexto(ticket, impresora, secuenciaCorte, , numTarjetaRegalo, , puerto:=puerto)
+                imprimirTexto(ticket, impresora, secuenciaCorte, ImpCodBarras(), numTarjetaRegalo)
             Else
                 Dim frm As New frmTicketPantalla(ticket)
                 frm.ShowDialog()

@@ -121,7 +121,7 @@ Partial Public Class Imprimir
                     Dim ticket = CrearCabeceraTicketOnOffNuevo(numCaracteres, numVenta, numDecimales, tabla, impticket, entrega, cambio, conCodigoBarras, numVenta)
 
                 Else
-                    Dim ticket = CrearCabeceraTicketOnOffNuevo(numCaracteres, numVenta, numDecimales, tabla, impticket, entrega, cambio, conCodigoBarras, numVenta, True, _imagen:=imagen)
+                    Dim ticket = CrearCabeceraTicketOnOffNuevo(numCaracteres, numVenta, numDecimales, tabla, impticket, entrega, cambio, conCodigoBarras, numVenta, True, imagen:=imagen)
 
                 End If
             ElseIf (modoImpresion = 1) Then 'texto  

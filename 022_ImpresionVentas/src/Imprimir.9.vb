@@ -133,7 +133,7 @@ Partial Public Class Imprimir
 
         Return cadena
     End Function
-    Private Function GenerarLinea(cadena As String, numVenta As Long, numdecimales As Integer, abono As Boolean, albaran As Boolean, Optional Boleta As Boolean = False, Optional ByVal Venta_Temporal As Boolean = False) As String
+    Private Function GenerarLinea(cadena As String, numVenta As Long, numdecimales As Integer, Optional abono As Boolean = False, Optional albaran As Boolean = False, Optional Boleta As Boolean = False, Optional ByVal Venta_Temporal As Boolean = False) As String
         'Generamos las cadenas introducidas por el usuario en su formato de salida
         Dim i As Integer
         Dim anad As Boolean = 1

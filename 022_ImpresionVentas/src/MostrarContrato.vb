@@ -58,7 +58,7 @@ Public Class MostrarContrato
         End If
 
 
-        mustrarInforme.ReportViewer1.LocalReport.ReportEmbeddedResource = NombreInforme & "Report.rdlc"
+        mustrarInforme.NombreRecursoRdlc = NombreInforme & "Report.rdlc"
         mustrarInforme.ReportViewer1.SetDisplayMode(Microsoft.Reporting.WinForms.DisplayMode.PrintLayout)
         mustrarInforme.Show()
 
@@ -115,7 +115,7 @@ Public Class MostrarDescuento
         mustrarInforme.nomArchivo = ""
 
         Dim NombreInforme As String = "ImpresionVentas.vencimiento_descuento.rdlc"
-        mustrarInforme.ReportViewer1.LocalReport.ReportEmbeddedResource = NombreInforme & "Report.rdlc"
+        mustrarInforme.NombreRecursoRdlc = NombreInforme & "Report.rdlc"
         mustrarInforme.ReportViewer1.SetDisplayMode(Microsoft.Reporting.WinForms.DisplayMode.PrintLayout)
         mustrarInforme.Show()
 

@@ -31,7 +31,7 @@ Partial Class frmGrafico
         '
         'DatosListadosBindingSource
         '
-        Me.DatosListadosBindingSource.DataSource = GetType(ImpresionVentas.DatosListados)
+        Me.DatosListadosBindingSource.DataSource = GetType(FacturacionElectronicaPV.DatosListados)
         '
         'ReportViewer1
         '

@@ -9,7 +9,7 @@ Partial Public Class frmReimpresion
     ''' Order matters below: PeruChile must be known before the tipo branches, and the title is
     ''' rewritten only after txt has been chosen.
     ''' </summary>
-    Private Sub frmReimpresion_Load(sender As Object, e As EventArgs)
+    Private Sub frmReimpresion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' TicketBAI and VeriFactu are checked only on the Azure connection; otherwise
         ' VeriFactuActivado stays False.
         If bdAzure = True Then

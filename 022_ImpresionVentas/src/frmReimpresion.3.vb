@@ -8,10 +8,10 @@ Partial Public Class frmReimpresion
 
     Private Sub gridVentas_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridVentas.CellClick
         If e.RowIndex > -1 And gridVentas.Rows.Count > 0 Then
-            txtNumero.Text = gridVentas.Rows(e.RowIndex).Cells("NumFactura").Value
-            ' Only the Ticket_Regalo column opens the gift-ticket dialog; any other cell just
+            txtNumero.Text = gridVentas.Rows(e.RowIndex).Cells("numero").Value
+            ' Only the gift-ticket column (ImprimirTR) opens the gift-ticket dialog; any other cell just
             ' fills in the number.
-            If e.ColumnIndex = gridVentas.Columns("Ticket_Regalo").Index Then
+            If e.ColumnIndex = gridVentas.Columns("ImprimirTR").Index Then
                 Dim modoTicketRegalo As Boolean = False
                 ' Gift-ticket mode is set only for tickets (tipo 0).
                 If Me.tipo = 0 Then
@@ -20,7 +20,7 @@ Partial Public Class frmReimpresion
                 Dim point As Point = New Point(0, 0)
                 ' The dialog takes the primary screen's working area, placed at the origin.
                 Dim tam As Size = New Size(Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-                Dim frm As frmTicketRegalo = New frmTicketRegalo(Me.bd, Me.ut, tam, point, gridVentas.Rows(e.RowIndex).Cells("NumFactura").Value, False, modoTicketRegalo)
+                Dim frm As frmTicketRegalo = New frmTicketRegalo(Me.bd, Me.ut, tam, point, gridVentas.Rows(e.RowIndex).Cells("numero").Value, False, modoTicketRegalo)
                 frm.ShowDialog()
             End If
 

@@ -82,7 +82,7 @@ Partial Public Class frmReimpresion
 
 
         If TicketbaiActivado = True Then
-            crearTabla(bd)
+            crearTabla(bd.conexion, New FacturacionElectronicaPV.ConexionNet(bd.conexion))
             cad = "SELECT  [NombrecertificadoTicketbai] ,[clavecertificadoticketbai],Razon,Dni,Direccion,Provincia,Ciudad,Telefono1 FROM [EMPRESA2]"
             dtr = bd.ConsultaBD_DataTableReader(cad)
             If dtr.Read Then
@@ -156,7 +156,7 @@ Partial Public Class frmReimpresion
 
     End Sub
 
-    Private Sub frmReimpresion_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmReimpresion_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Drops the shared reference so a closed form is not handed out again.
         singleInstance = Nothing

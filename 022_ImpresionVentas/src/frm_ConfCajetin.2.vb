@@ -12,7 +12,7 @@ Partial Public Class frm_ConfCajetin
         gridCortePapel.Rows.Add({"ESC w", "", "Statud real time transmission"})
     End Sub
 
-    Private Sub grid_Otras_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub grid_Otras_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grid_Otras.CellClick
         fr_OtrasSecuencias.Visible = True
         ' Column 1 must hold a value, because ToString on a null cell throws.
         ' CargarOtrasSecuenciasCorte puts an empty string there.
@@ -22,7 +22,7 @@ Partial Public Class frm_ConfCajetin
         ' the serial, parallel or USB text boxes. Any other Tag fills no boxes, but the sequence
         ' is still sent and saved.
         Select Case fr_OtrasSecuencias.Tag
-            Case "Button1"
+            Case "cmdOtras"
                 If Info_Cols.Length > 0 Then
                     TextBox11.Text = Info_Cols(0)
                     If Info_Cols.Length > 1 Then
@@ -38,7 +38,7 @@ Partial Public Class frm_ConfCajetin
                         End If
                     End If
                 End If
-            Case "Button5"
+            Case "cmdOtras_2"
                 If Info_Cols.Length > 0 Then
                     TextBox16.Text = Info_Cols(0)
                     If Info_Cols.Length > 1 Then
@@ -54,7 +54,7 @@ Partial Public Class frm_ConfCajetin
                         End If
                     End If
                 End If
-            Case "Button7"
+            Case "cmdOtras_3"
                 If Info_Cols.Length > 0 Then
                     TextBox29.Text = Info_Cols(0)
                     If Info_Cols.Length > 1 Then
@@ -105,7 +105,7 @@ Partial Public Class frm_ConfCajetin
         Dim Cadena As String = Comando & "," & Inicial1 & "," & Inicial2 & "," & Final & "," & Final2
         GuardarConfiguracion(Cadena)
     End Sub
-    Private Sub gridCortePapel_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub gridCortePapel_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridCortePapel.CellClick
         frCortePapel.Visible = True
         Dim Info_Cols As String() = Split(gridCortePapel.CurrentRow.Cells(1).Value.ToString, "")
 
@@ -155,11 +155,11 @@ Partial Public Class frm_ConfCajetin
         Dim Cadena As String = Comando & "," & Inicial1 & "," & Inicial2 & "," & Final & "," & Final2
         GuardarConfiguracionCorte(Cadena)
     End Sub
-    Private Sub cmdOtras_Click(sender As Object, e As EventArgs)
+    Private Sub cmdOtras_Click(sender As Object, e As EventArgs) Handles cmdOtras.Click, cmdOtras_2.Click, cmdOtras_3.Click
         ' One handler serves several buttons, told apart by Name. The panel opens only if a port
         ' option matching that button's connection type is checked.
         Dim b As Button = sender
-        If (b.Name = "Button1") = True Then
+        If (b.Name = "cmdOtras") = True Then
             If opt_Com1.Checked Or opt_Com2.Checked Or opt_Com3.Checked Or opt_Com4.Checked Then
                 fr_OtrasSecuencias.Left = Label3.Left
                 fr_OtrasSecuencias.Top = Label2.Top
@@ -168,7 +168,7 @@ Partial Public Class frm_ConfCajetin
             Else
                 MsgBox("Debe Activar una Comunicación Serial (COM)", MsgBoxStyle.Information, Application.ProductName)
             End If
-        ElseIf (b.Name = "Button5") = True Then
+        ElseIf (b.Name = "cmdOtras_2") = True Then
             If opt_LPT1.Checked Or opt_LPT2.Checked Then
                 fr_OtrasSecuencias.Left = Label3.Left
                 fr_OtrasSecuencias.Top = Label2.Top
@@ -177,7 +177,7 @@ Partial Public Class frm_ConfCajetin
             Else
                 Dim msgres As MsgBoxResult = MsgBox("No ha Seleccionado puerto GTI para la Impresora", MsgBoxStyle.Information, Application.ProductName)
             End If
-        ElseIf (b.Name = "Button7") = True Then
+        ElseIf (b.Name = "cmdOtras_3") = True Then
             If opt_USB.Checked Then
                 fr_OtrasSecuencias.Left = Label3.Left
                 fr_OtrasSecuencias.Top = Label2.Top
@@ -188,7 +188,7 @@ Partial Public Class frm_ConfCajetin
             End If
         End If
     End Sub
-    Private Sub Button11_Click(sender As Object, e As EventArgs)
+    Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         ' Comparison binds tighter than Not, so this branch runs when the caption is anything
         ' other than "&Establecer". The ampersand marks the access key and must stay in the
         ' compared text.

@@ -101,7 +101,7 @@ Partial Public Class frm_ConfCajetin
     End Sub
 #End Region
 
-    Private Sub Button10_Click(sender As Object, e As EventArgs)
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         frCortePapel.Left = Label3.Left
         frCortePapel.Top = Label2.Top
         frCortePapel.Visible = True

@@ -19,7 +19,7 @@ Partial Public Class frm_ConfCajetin
 
         ' Single quotes in the terminal id are doubled so the value stays inside the quoted SQL
         ' literal.
-        Dim dtr As DataTableReader = DatabaseAccess.ConsultaBD_DataTableReader("SELECT datos_extra,impresora FROM terminales WHERE id_terminal='" & Replace(CStr(terminal), "'", "''") & "' ")
+        Dim dtr As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT datos_extra,impresora FROM terminales WHERE id_terminal='" & Replace(CStr(terminal), "'", "''") & "' ")
         ' If no row exists for the terminal, no option is checked and every panel keeps
         ' ColorNieto.
         If dtr.Read = True Then

@@ -32,7 +32,7 @@ Partial Public Class GenerarListado
     Public esOrdenTrabajo As Boolean
     Public esRecogida As Boolean
     Dim textoProteccionDatos As String = ""
-    Dim Marca, Modelo, Color, Kilometros, TipoCombustible, NroChasis, ColorVehiculo, matricula As String
+    Dim Marca, Modelo, Kilometros, TipoCombustible, NroChasis, ColorVehiculo, matricula As String
     Dim fotoVehiculo, FotoImpresion As String
     Public TicketbaiActivado As Boolean = False
     Public esTipoBoleta As Boolean

@@ -117,8 +117,8 @@ Partial Public Class impresionTicket
     Private Shared Function QuitarAcento(stIn As String) As String
 
         'Pasamos el string a formD
-        Dim TempS As String = stIn.Normalize(Text.NormalizationForm.FormD)
-        Dim sb As New Text.StringBuilder()
+        Dim TempS As String = stIn.Normalize(System.Text.NormalizationForm.FormD)
+        Dim sb As New System.Text.StringBuilder()
         For i = 0 To TempS.Length - 1
             Dim uc As Globalization.UnicodeCategory = _
                     Globalization.CharUnicodeInfo.GetUnicodeCategory(TempS(i))
@@ -127,7 +127,7 @@ Partial Public Class impresionTicket
                 sb.Append(TempS(i))
             End If
         Next
-        Return sb.ToString().Normalize(Text.NormalizationForm.FormC)
+        Return sb.ToString().Normalize(System.Text.NormalizationForm.FormC)
     End Function
 
     Public Function EnviarComando(ByVal szPrinterName As String, ByVal szString As String) As Boolean
@@ -165,7 +165,7 @@ Partial Public Class impresionTicket
         Dim anchoAutorizadorCol As Single = p.Width / 32
         p.CurrentX = anchoAutorizadorCol * (NumColum)
     End Sub
-    Public Sub IrTabs(nTab As Integer)
+    Public Sub IrTabs(Optional nTab As Integer = 1)
         Dim anchoAutorizadorTabs As Single = p.Width / 4
         ' Tabs are 1-based quarters of the width: tab 1 is at 0, tab 2 at a quarter, tab 3 at
         ' half.

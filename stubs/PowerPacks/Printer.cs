@@ -8,6 +8,7 @@ namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 {
     public class Printer
     {
+        public string PrinterName { get; set; } = "";
         public string FontName { get; set; } = "Arial";
         public float FontSize { get; set; } = 9.5f;
         public bool FontBold { get; set; }

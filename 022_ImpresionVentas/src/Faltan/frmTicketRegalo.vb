@@ -1,0 +1,28 @@
+Partial Public Class frmTicketRegalo
+
+    ''' <summary>
+    ''' Prints the gift ticket with the lines moved to grid_TicketRegalo (units and product, no
+    ''' prices) on this machine's default printer, at the 42 characters a line the design screen
+    ''' falls back to. With no printer the printer notice is shown instead.
+    ''' </summary>
+    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs) Handles cmdImprimir.Click
+        listaProductos = New List(Of String)
+        For Each fila As DataGridViewRow In grid_TicketRegalo.Rows
+            If Not fila.IsNewRow Then listaProductos.Add(fila.Cells("unidades_item").Value & " x " & fila.Cells("NomProducto").Value)
+        Next
+        Dim impresora As String = New PrinterSettings().PrinterName
+        If impresora.Length > 0 Then
+            Dim imp As New Imprimir(Database, numDecimales)
+            imp.ImprimirTicketRegalo(impresora, 42, numVenta, listaProductos, "", "", Not yaCerrada)
+        Else
+            Dim aviso As New frmAvisoImpresora(Database, Utilities)
+            aviso.Show()
+        End If
+    End Sub
+
+End Class
+
+''' <summary>What the local update functions report when rows were updated.</summary>
+Friend Enum EnumConsultaBD
+    Updated = 1
+End Enum
