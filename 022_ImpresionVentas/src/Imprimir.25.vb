@@ -197,7 +197,7 @@ Partial Public Class Imprimir
             textoCortado &= CorteTexto(numcaracteres, texto)
         End If
         If textoCortado.Length > 0 Then
-            textoCortado = textoCortado.Substring(1, textoCortado.Length - 1)
+            textoCortado = textoCortado.Substring(0, textoCortado.Length - 1)
         End If
 
         Return textoCortado

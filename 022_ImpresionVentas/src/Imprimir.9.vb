@@ -64,10 +64,10 @@ Partial Public Class Imprimir
 
         ' The sequence is comma-separated decimal character codes, read with Val. At most five
         ' characters are sent, and any position left unfilled goes out as Chr(0).
-        If UBound(Split(secuencia, ",")) > 0 Then c1 = Split(secuencia, ",").GetValue(0)
-        If UBound(Split(secuencia, ",")) > 1 Then c2 = Split(secuencia, ",").GetValue(1)
-        If UBound(Split(secuencia, ",")) > 2 Then c3 = Split(secuencia, ",").GetValue(2)
-        If UBound(Split(secuencia, ",")) > 3 Then c4 = Split(secuencia, ",").GetValue(3)
+        If UBound(Split(secuencia, ",")) >= 0 Then c1 = Split(secuencia, ",").GetValue(0)
+        If UBound(Split(secuencia, ",")) >= 1 Then c2 = Split(secuencia, ",").GetValue(1)
+        If UBound(Split(secuencia, ",")) >= 2 Then c3 = Split(secuencia, ",").GetValue(2)
+        If UBound(Split(secuencia, ",")) >= 3 Then c4 = Split(secuencia, ",").GetValue(3)
         If UBound(Split(secuencia, ",")) >= 4 Then c5 = Split(secuencia, ",").GetValue(4)
 
         'ejemplo secuencia para Epson TM-T88II y Star SP500

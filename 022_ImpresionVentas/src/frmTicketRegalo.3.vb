@@ -121,7 +121,7 @@ Partial Public Class frmTicketRegalo
     End Sub
 
     Private Sub frmTicketRegalo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.grid_Detalles.Columns("Tienda").Visible = False
+        Me.grid_Detalles.Columns("tienda").Visible = False
         Me.grid_TicketRegalo.Columns("tienda").Visible = False
         Me.grid_TicketRegalo.DefaultCellStyle.ForeColor = Color.DarkRed
 

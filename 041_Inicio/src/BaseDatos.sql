@@ -58,3 +58,138 @@ CREATE TABLE TEXTOS_TRADUCIDOS (
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
 );
+
+-- 022_ImpresionVentas
+CREATE TABLE terminales (
+    id_terminal TEXT,
+    nombreTerminal TEXT,
+    datos_extra TEXT,
+    impresora TEXT,
+    NombreEmpresa TEXT,
+    numeroCliente INTEGER,
+    Telefono TEXT,
+    dniCliente TEXT
+);
+CREATE TABLE configtrabajo (
+    terminal TEXT,
+    trtipo TEXT,
+    trpuerto TEXT,
+    trsecuencia TEXT
+);
+CREATE TABLE diseno_ticket (
+    tipo TEXT,
+    linea TEXT,
+    texto TEXT
+);
+CREATE TABLE SeleccionarPUnitarioEnTicket_tb (
+    visualizar TEXT
+);
+CREATE TABLE FEMP_PAR_MODULO_TICKETS (
+    CABECERA_NOMBRE_EMPRESA TEXT,
+    NOMBRE_EMPRESA TEXT,
+    DIRECCION_EMPRESA TEXT,
+    TELEFONO_EMPRESA TEXT,
+    NIF_EMPRESA TEXT,
+    FACTURA_MOSTRAR_NOMBRE_FANTASIA TEXT,
+    MODO_IMPRESION INTEGER
+);
+CREATE TABLE configuracion (
+    Codigo TEXT,
+    Clave TEXT,
+    indicador BIT,
+    ImprimirCodBarrasEnFactura TEXT,
+    valeDescuento TEXT,
+    mostrarDesglose TEXT,
+    mostrarObsPago TEXT
+);
+CREATE TABLE sistema (
+    sis_nombreparametro TEXT,
+    sis_textoparametroadicional TEXT
+);
+CREATE TABLE formasPago (
+    tipoDocumento INTEGER,
+    numDocumento INTEGER,
+    total_efectivo DOUBLE,
+    total_cheques DOUBLE,
+    total_tarjeta DOUBLE,
+    total_otros DOUBLE,
+    total_vale DOUBLE
+);
+CREATE TABLE desgloseLDVenta (
+    numVenta INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE desgloseLDDevolucion (
+    numDevolucion INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE TempTicketRegalo (
+    tmpregalo TEXT,
+    motivodev TEXT
+);
+CREATE TABLE ComentarioTicketRegalo (
+    Comentario TEXT,
+    Comentario2 TEXT
+);
+CREATE TABLE configura (
+    nTienda INTEGER,
+    ndecimtotal INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Factura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Boleta (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE infFactura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE boletaElectronica (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);

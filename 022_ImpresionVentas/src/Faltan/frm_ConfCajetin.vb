@@ -141,20 +141,16 @@ Partial Public Class frm_ConfCajetin
 
     ''' <summary>
     ''' Sends a sequence of character codes (decimal numbers; empty parts are left out) to the
-    ''' drawer: through the port given (COM1, LPT1, ...) or, with no port or USB, through the
-    ''' terminal's ticket printer.
+    ''' drawer through the port given, or the port chosen on the screen when none is given. The
+    ''' drawer behind the port is a device: the printer stand-in (stubs/ImpresoraTickets) takes
+    ''' what would reach it.
     ''' </summary>
     Private Sub AperturaPuerto(ByVal puertoEnvio As String, ByVal ParamArray codigos() As String)
         Dim secuencia As String = ""
         For Each codigo As String In codigos
             If Trim(codigo).Length > 0 Then secuencia &= Chr(CInt(Val(codigo)))
         Next
-        If secuencia.Length = 0 Then Exit Sub
-        If puertoEnvio.Length = 0 Or puertoEnvio = "USB" Then
-            RawPrinterHelper.SendStringToPrinter(impresora, secuencia)
-        Else
-            ImpresoraTickets.Dispositivo.Escribir(puertoEnvio, secuencia)
-        End If
+        If secuencia.Length > 0 Then ImpresoraTickets.Dispositivo.Escribir(If(puertoEnvio.Length > 0, puertoEnvio, puerto), secuencia)
     End Sub
 
     ''' <summary>
