@@ -4,6 +4,16 @@ Public Class Permisos
     Property formulario As String
     Property boton As String
 
+    'El mismo dato que extension con el nombre que usa 046 (el módulo, dll, del formulario).
+    Property dll As String
+        Get
+            Return extension
+        End Get
+        Set(value As String)
+            extension = value
+        End Set
+    End Property
+
     Public Sub New(_extension As String, _formulario As String, _boton As String)
         Me.extension = _extension
         Me.formulario = _formulario
