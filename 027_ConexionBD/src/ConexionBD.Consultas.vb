@@ -1,4 +1,46 @@
+'Las tablas de origen de una venta táctil (mesa, vehículo, cliente o empleado) que da Select_NombreTabla.
+Public Enum OrigenTablas
+    Mesas
+    Vehiculos
+    Clientes
+    Empleados
+End Enum
+
+'Nombres de tablas que los llamadores toman de aquí.
+Public Class TABLA
+    Public Const stocks As String = "stocks"
+End Class
+
 Partial Public Class ConexionBD
+
+    Public Const MOVIMIENTOS_PROVEEDORES As String = "MOVIMIENTOS_PROVEEDORES"
+    Public Const MOVIMIENTOS_PROVEEDORES_IVA As String = "MOVIMIENTOS_PROVEEDORES_IVA"
+    Public Const STOCK_TIENDAS As String = "STOCK_TIENDAS"
+    Public Const PEDIDOS_PROVEEDORES As String = "PEDIDOS_PROVEEDORES"
+    'La letra de los informes cuando no se elige otra (la de la impresora).
+    Public Const tipoLetraIMPRESOR As String = "Arial"
+
+    'El usuario con el que se trabaja sobre esta conexión.
+    Public Property login As String = ""
+
+    'Las comillas que delimitan un texto en la SQL.
+    Public ReadOnly Property ComillasTexto As String
+        Get
+            Return "'"
+        End Get
+    End Property
+
+    Public Function Select_NombreTabla(ByVal origen As OrigenTablas) As String
+        Return origen.ToString
+    End Function
+
+    'El primer campo de la primera fila de la consulta (convertido a tipo si se da), o porDefecto si no hay.
+    Public Function ConsultaBD_Rapida(ByVal consulta As String, Optional ByVal porDefecto As Object = Nothing, Optional ByVal tipo As Type = Nothing) As Object
+        Dim tabla As DataTable = ConsultaBD_DataTable(consulta)
+        If tabla Is Nothing OrElse tabla.Rows.Count = 0 OrElse tabla.Columns.Count = 0 OrElse IsDBNull(tabla.Rows(0)(0)) Then Return porDefecto
+        If tipo Is Nothing Then Return tabla.Rows(0)(0)
+        Return Convert.ChangeType(tabla.Rows(0)(0), tipo)
+    End Function
 
     'Como ConsultaBD_DataTable, pero devuelve un lector de la tabla leída.
     Public Function ConsultaBD_DataTableReader(ByVal consulta As String) As DataTableReader
