@@ -8,7 +8,7 @@ Partial Public Class ConexionBD
     Public Property tienda As Integer = 0
     Dim cultureString As String
 
-    Public Sub New(ByVal _Conexion As System.Data.OleDb.OleDbConnection, ByVal _idCliente As Long, ByVal _tienda As Integer)
+    Public Sub New(ByVal _Conexion As System.Data.OleDb.OleDbConnection, Optional ByVal _idCliente As Long = 0, Optional ByVal _tienda As Integer = 0)
         idCliente = _idCliente
         tienda = _tienda
 
