@@ -199,9 +199,9 @@ Partial Public Class Imprimir
         End While
         textoImprimir = textoImprimir & linea & vbNewLine
 
-        Dim sqldesc As String = "Select FRV_" & _database.Nombrefichas & ".Vta_idventa, vta_pedido " &
-                                        "FROM FRV_" & _database.Nombrefichas & "," & " VENTAS" &
-                                        " WHERE FRV_" & _database.Nombrefichas & ".vta_idventa = " & numVenta
+        Dim sqldesc As String = "Select FRV_" & _database.obtenerNombreBD() & ".Vta_idventa, vta_pedido " &
+                                        "FROM FRV_" & _database.obtenerNombreBD() & "," & " VENTAS" &
+                                        " WHERE FRV_" & _database.obtenerNombreBD() & ".vta_idventa = " & numVenta
         Dim dt_descof As DataTableReader = _database.ConsultaBD_DataTableReader(sqldesc)
         If dt_descof.Read Then
             linea = IIf(IsDBNull(dt_descof("Vta_pedido")), "", dt_descof("Vta_pedido"))

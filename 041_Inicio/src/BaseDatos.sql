@@ -192,6 +192,8 @@ CREATE TABLE boletaElectronica (
     pagada BIT,
     idCliente INTEGER,
     tienda INTEGER
+);
+
 -- 018_PermisosEmpleado
 CREATE TABLE PERMISOS_EMPLEADOS (
     CODIGO_EMPLEADO INTEGER,
