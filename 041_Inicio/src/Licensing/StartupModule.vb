@@ -522,7 +522,9 @@ Module StartupModule
         ' The process list includes this process, so the array is never empty. For example, with
         ' one other copy running there are 2 entries and UBound gives 1. Matching is by process
         ' name only, so any program whose executable has the same name is counted too.
-        If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName), NumericConstants.GetInteger(36684)) > NumericConstants.GetInteger(36688) Then
+        ' The array has one dimension, so UBound takes its default rank; a hidden rank argument read as
+        ' empty here (0) and made UBound throw before any window opened.
+        If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > NumericConstants.GetInteger(36688) Then
             Return NumericConstants.GetInteger(36692) <> 0
         Else
             Return NumericConstants.GetInteger(36696) <> 0
