@@ -225,7 +225,7 @@ Public Class frmPrincipal
 
 #Region " ACEPTAR / CANCELAR BOTONES "
     Private Function ObtenerPrimerCodigoDisponible() As Long
-        ' Returns -1 when the query gives no row. Otherwise it returns the first row's codigo_secc
+        ' Returns -1 when the query gives no row. Otherwise it returns the highest codigo_secc
         ' plus one, where a null code counts as 0, giving 1.
         Dim _cod As Long = -1 'La función devuelve un -1 si no está disponible
 
@@ -234,6 +234,7 @@ Public Class frmPrincipal
         If (_BaseDatos.idCliente > -1) Then
             consulta &= " WHERE idcliente=" & _BaseDatos.idCliente
         End If
+        consulta &= " ORDER BY codigo_secc DESC"
 
         Dim dr As DataTableReader = _BaseDatos.ConsultaBD_DataTableReader(consulta)
 
@@ -252,15 +253,15 @@ Public Class frmPrincipal
 
             Dim insert As String = ""
 
-            insert &= "('" & txtNombre.Text.Replace("'", "''") & "'"
+            insert &= "nombre='" & txtNombre.Text.Replace("'", "''") & "'"
 
             If codigo = -1 Then
                 codigo = ObtenerPrimerCodigoDisponible()
-                insert &= "codigo_secc=" & codigo & "'"
-                _BaseDatos.Insert_BD_Local("Marcas", insert, "")
+                insert &= ",codigo_secc=" & codigo
+                _BaseDatos.Insert_BD_Local("FYA_SECCIONES", insert, "")
             Else
 
-                Dim actualizados As Integer = _BaseDatos.Update_BD_Local("Marcas", insert,
+                Dim actualizados As Integer = _BaseDatos.Update_BD_Local("FYA_SECCIONES", insert,
                                                "codigo_secc=" & codigo)
 
             End If
