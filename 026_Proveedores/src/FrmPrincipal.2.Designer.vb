@@ -21,30 +21,30 @@ Partial Class frmPrincipal
     Friend WithEvents Label28 As System.Windows.Forms.Label
     Friend WithEvents Label27 As System.Windows.Forms.Label
     Friend WithEvents picColorTPV As System.Windows.Forms.Button
-    Friend WithEvents cif As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents color As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents imagen As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents email2 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents facebook As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents twitter As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents youtube As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents whatsapp As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents line As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents observaciones As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents nombre As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents codigo_prov As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents telefono As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents direccion As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents poblacion As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents provincia As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents cp As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents pais As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents web As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents nomcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents emailcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents movilcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents nombanco As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents iban As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents cuenta1 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents swift As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colCif As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colColor As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colImagen As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colEmail2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colFacebook As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colTwitter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colYoutube As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colWhatsapp As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colLine As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colObservaciones As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colNombre As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colCodigoProv As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colTelefono As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colDireccion As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colPoblacion As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colProvincia As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colCp As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colPais As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colWeb As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colNomcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colEmailcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colMovilcontacto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colNombanco As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colIban As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colCuenta1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colSwift As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class

@@ -31,6 +31,58 @@ Partial Public Class frmPrincipal
 
     End Sub
 
+    ' GUARDAR PROVEEDOR
+    Private Sub SaveClicked(sender As Object, e As EventArgs) Handles cmdGuardar.Click
+
+        If Not ValidateForm() Then Exit Sub
+
+        Dim campos As String() = {NOMBRE_COMERCIAL, CIF, TELEFONO, WEB, DIRECCION, POBLACION, PROVINCIA, CP, PAIS, OBSERVACIONES,
+                                  NOMBRE_CONTACTO, MOVIL, EMAIL, BANCO, IBAN, CUENTA_BANCO, SWIFT,
+                                  EMAIL2, FACEBOOK, TWITTER, WHATSAPP, LINE, YOUTUBE, IMAGENTPV, IMAGEN}
+        Dim ruta As String = If(picImagenTPV.Tag, "").ToString()
+        Dim valores As Object() = {txtNombre.Text, txtCIF.Text, txtTelefono.Text, txtWeb.Text, txtDireccion.Text, txtPoblacion.Text, txtProvincia.Text, txtCP.Text, txtPais.Text, txtObservaciones.Text,
+                                   txtContacto.Text, txtMovil.Text, txtEmail.Text, txtNomBanco.Text, txtIBAN.Text, txtCuenta.Text, txtSwift.Text,
+                                   txtEmail2.Text, txtFacebook.Text, txtTwitter.Text, txtWhatsapp.Text, txtLine.Text, txtYoutube.Text, If(picColorTPV.Tag, "").ToString(), Path.GetFileName(ruta)}
+
+        ' The chosen picture is kept in the Imagenes folder, where LoadSelectedProvider looks for it.
+        If ruta.Length > 0 AndAlso File.Exists(ruta) Then
+            Try
+                Directory.CreateDirectory(Application.StartupPath & "\Imagenes")
+                File.Copy(ruta, Application.StartupPath & "\Imagenes\" & Path.GetFileName(ruta), True)
+            Catch ex As IOException
+            End Try
+        End If
+
+        Dim cmd As New OleDbCommand("", _database.conexion)
+        If codigo <= 0 Then
+            ' A new supplier takes the next code; the three key columns other screens read hold it.
+            Dim siguiente As Object = New OleDbCommand("SELECT MAX(codigo_prov) FROM " & nombre_tabla, _database.conexion).ExecuteScalar()
+            codigo = If(IsDBNull(siguiente) OrElse siguiente Is Nothing, 0, CLng(siguiente)) + 1
+            cmd.CommandText = "INSERT INTO " & nombre_tabla & " (" & String.Join(", ", campos) & ", idcliente, tienda, codigo_prov, id_proveedor, idproveedor) VALUES (" &
+                              String.Join(", ", Enumerable.Repeat("?", campos.Length + 5)) & ")"
+            For i As Integer = 0 To campos.Length - 1
+                cmd.Parameters.AddWithValue("@" & campos(i), valores(i))
+            Next
+            cmd.Parameters.AddWithValue("@idcliente", _database.idCliente)
+            cmd.Parameters.AddWithValue("@tienda", _database.tienda)
+            For i As Integer = 1 To 3
+                cmd.Parameters.AddWithValue("@codigo" & i, codigo)
+            Next
+        Else
+            cmd.CommandText = "UPDATE " & nombre_tabla & " SET " & String.Join(" = ?, ", campos) & " = ? WHERE codigo_prov = ?"
+            For i As Integer = 0 To campos.Length - 1
+                cmd.Parameters.AddWithValue("@" & campos(i), valores(i))
+            Next
+            cmd.Parameters.AddWithValue("@codigo", codigo)
+        End If
+        cmd.ExecuteNonQuery()
+
+        LoadProviders()
+        LoadSelectedProvider()
+        SetEditingState(False)
+
+    End Sub
+
     Private Sub ShowDeletePanel(sender As Object, e As EventArgs) Handles cmdEliminar.Click
 
         ' A temporary licence blocks deletion before the payment check runs.

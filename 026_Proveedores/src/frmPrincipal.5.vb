@@ -103,7 +103,7 @@ Partial Public Class frmPrincipal
         Return pago
     End Function
 
-    Private Sub OnMessageTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnMessageTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMensajeCorreo.TextChanged
         ' Characters left out of 500, e.g. 120 typed shows 380; it goes negative past 500.
         lblCaracteres.Text = 500 - txtMensajeCorreo.Text.Length
     End Sub

@@ -29,3 +29,46 @@ CREATE TABLE FYA_SECCIONES (
 CREATE TABLE FYA_PROGRAMACION (
     CODGRUP_UB INTEGER
 );
+
+-- 026_Proveedores
+CREATE TABLE proveedores (
+    codigo_prov INTEGER,
+    id_proveedor INTEGER,
+    idproveedor INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    fax TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones TEXT,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT,
+    forpago TEXT
+);
+CREATE TABLE tiendas (
+    prov_codigo INTEGER,
+    imagen INTEGER
+);
+CREATE TABLE Gestion (
+    id INTEGER
+);
