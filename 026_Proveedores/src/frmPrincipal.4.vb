@@ -132,7 +132,7 @@ Partial Public Class frmPrincipal
     Private Function GetNextCode() As Long
 
         GetNextCode = 0
-        Dim c_anyadir As OleDbDataReader = _database.ConsultaBD("SELECT MIN(DISTINCT(num_incidencia)) as num_incidencia FROM incidencias WHERE num_disco=" & _utilities.disco_num & _utilities.proc & "]'")
+        Dim c_anyadir As OleDbDataReader = _database.ConsultaBD("SELECT MIN(DISTINCT(num_incidencia)) as num_incidencia FROM incidencias WHERE num_disco='" & _utilities.disco_num & _utilities.proc & "'")
         If c_anyadir.Read Then
             ' When no incident row matches, MIN returns NULL and the number falls back to 1.
             GetNextCode = CLng(IIf(IsDBNull(c_anyadir("num_incidencia")), 1, c_anyadir("num_incidencia")))
