@@ -74,3 +74,17 @@ CREATE TABLE tiendas (
 CREATE TABLE Gestion (
     id INTEGER
 );
+
+-- 023_CambioPrecios
+CREATE TABLE stocks (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    codcli TEXT,
+    nomart TEXT,
+    codprod INTEGER,
+    codprov INTEGER,
+    nomprov TEXT,
+    codsec INTEGER,
+    nomsec TEXT,
+    coste DOUBLE,
+    precio DOUBLE
+);
