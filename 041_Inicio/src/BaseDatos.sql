@@ -88,3 +88,21 @@ CREATE TABLE stocks (
     coste DOUBLE,
     precio DOUBLE
 );
+
+-- SubSecciones
+CREATE TABLE Tienda_subsecciones (
+    idSubSeccion INTEGER,
+    SubSeccion TEXT,
+    idSeccion INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- ProductosRecargoEquiv
+CREATE TABLE ProductosRecargoEquiv (
+    codigo INTEGER,
+    nombre TEXT,
+    porcentaje DOUBLE,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
