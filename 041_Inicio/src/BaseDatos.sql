@@ -106,3 +106,106 @@ CREATE TABLE ProductosRecargoEquiv (
     idcliente INTEGER DEFAULT 0,
     tienda INTEGER DEFAULT 0
 );
+
+-- 044_Productos
+CREATE TABLE Producto (
+    Codigo_Cliente INTEGER,
+    Codigo TEXT,
+    Nombre TEXT,
+    Id_Proveedor INTEGER,
+    Id_Seccion INTEGER,
+    Id_SubSeccion INTEGER,
+    Precio_Coste DOUBLE,
+    Precio_Venta DOUBLE,
+    Porcentaje_IVA DOUBLE,
+    Observaciones TEXT,
+    Stock_Minimo DOUBLE,
+    Stock DOUBLE,
+    Color TEXT,
+    Activo BIT,
+    Por_Unidades INTEGER,
+    Pasillo TEXT,
+    Columna TEXT,
+    Fila TEXT,
+    Serie TEXT,
+    Bien_Servicio BIT,
+    Imagen_TPV TEXT,
+    Fecha_Alta DATETIME,
+    Id_Cliente INTEGER DEFAULT 0,
+    Codigo_Tienda INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+-- The product list and its filters read the products under these names.
+CREATE VIEW productos_familias AS
+    SELECT p.Codigo_Cliente AS idFamilia, p.Codigo AS codigo, p.Nombre AS nombre, p.Nombre AS descripcion,
+           p.Id_Proveedor AS idproveedor, p.Id_Proveedor AS codigoProvPrincipal, pr.nombre AS proveedor,
+           p.Id_Seccion AS codigoSeccion, p.Id_Seccion AS IdSeccion, s.nombre AS seccion,
+           p.Id_SubSeccion AS IdSubSeccion, ss.SubSeccion AS subseccion,
+           p.Precio_Venta AS precio, p.Precio_Coste AS coste, p.Porcentaje_IVA AS impuesto, p.Observaciones AS observaciones,
+           p.Stock AS stock, p.Stock_Minimo AS stockminimo, p.Stock_Minimo AS existenciasminimas,
+           p.Pasillo AS pasillo, p.Fila AS fila, p.Columna AS columna, p.Serie AS serie,
+           p.Color AS color, p.Imagen_TPV AS imagen, p.Activo AS Activo, p.Por_Unidades AS modoVenta,
+           p.Bien_Servicio AS elaborado, p.Bien_Servicio AS Producto_Elaborado, p.Id_Cliente AS idcliente,
+           NULL AS codbarras, NULL AS codigobarras, NULL AS aplicardescuento, NULL AS margen, NULL AS boton,
+           NULL AS padre, NULL AS consumicion, NULL AS email
+    FROM Producto AS p
+    LEFT JOIN proveedores AS pr ON pr.idproveedor = p.Id_Proveedor
+    LEFT JOIN FYA_SECCIONES AS s ON s.codigo_secc = p.Id_Seccion
+    LEFT JOIN Tienda_subsecciones AS ss ON ss.idSubSeccion = p.Id_SubSeccion;
+-- Codes in use, for the copy of a product.
+CREATE VIEW TProductos AS
+    SELECT Codigo_Cliente AS Codigo, Codigo AS CodigoPrincipal, Id_Cliente AS idCliente, Codigo_Tienda AS Tienda FROM Producto;
+CREATE VIEW TProveedores AS
+    SELECT idproveedor AS IdProveedor, nombre AS Nombre FROM proveedores;
+CREATE TABLE TCostesProveedor (
+    Codigo INTEGER,
+    IdProveedor INTEGER,
+    Coste DOUBLE,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE TCodigosProducto (
+    Codigo INTEGER,
+    CodigoBarras TEXT,
+    FechaCreacion DATETIME,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE Movimientos_Stock (
+    Cod_Producto INTEGER,
+    Producto TEXT,
+    Tipo INTEGER,
+    Cantidad DOUBLE,
+    PrecioCoste TEXT,
+    Fecha DATETIME,
+    Virtual INTEGER,
+    fCreacion DATETIME,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE precios_productos_eventos (
+    codigo INTEGER,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE ProductosCanarias (
+    Codigo_Cliente INTEGER,
+    Tipo_Producto TEXT,
+    Cod_Impuest TEXT,
+    CodCabys TEXT,
+    CodTipoTarifa TEXT
+);
+CREATE TABLE ProductosComponentes (
+    Codigo_Cliente INTEGER,
+    Codigo_Componente INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE IMPRESORAS (
+    IMPESP32 BIT DEFAULT 0
+);
+CREATE TABLE conf_cajas_tpvconsentimientovf (
+    tienda INTEGER,
+    ActivadoXTienda INTEGER,
+    UsuarioOrden INTEGER,
+    FechaHoraOrden DATETIME
+);

@@ -184,7 +184,7 @@ Partial Public Class frmPrincipal
         txtColumna.Text = ""
         txtSerie.Text = ""
         ' FromArgb(0) has alpha 0, so the colour is fully transparent black.
-        picColorTPV.BackColor = Color.FromArgb(0)
+        picColorTPV.BackColor = System.Drawing.Color.FromArgb(0)
         picImagenTPV.Image = Nothing
         picImagenTPV.Tag = ""
         optUnidades.Checked = True
@@ -263,7 +263,7 @@ Partial Public Class frmPrincipal
 
                 Select Case dtRowProductos.Cells("idFamilia").Value
                     Case 0
-                        dtRowProductos.DefaultCellStyle.BackColor = Color.LightYellow
+                        dtRowProductos.DefaultCellStyle.BackColor = System.Drawing.Color.LightYellow
                 End Select
             End If
         Next
@@ -292,7 +292,7 @@ Partial Public Class frmPrincipal
                 Select Case dtRowProductos.Cells("idFamilia").Value
                     Case 0
 
-                        dtRowProductos.DefaultCellStyle.BackColor = Color.LightYellow
+                        dtRowProductos.DefaultCellStyle.BackColor = System.Drawing.Color.LightYellow
                 End Select
             End If
         Next

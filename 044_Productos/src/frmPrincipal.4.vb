@@ -243,9 +243,9 @@ Partial Public Class frmPrincipal
         Dim ok As Integer
         ' Deletion uses the codigo field, which must hold the selected product's code before
         ' confirming.
-        ok = _dbConnection.Delete_BD_Local("articulos", "articulos.codigo = " & codigo)
+        ok = _dbConnection.Delete_BD_Local(TABLA_PROD_LOCAL, "Codigo_Cliente = " & codigo)
         Dim ok3 As Integer
-        ok3 = _dbConnection.Delete_BD_Local("precios_productos_eventos", "articulos.codigo = " & codigo)
+        ok3 = _dbConnection.Delete_BD_Local("precios_productos_eventos", "codigo = " & codigo)
         ' The description is logged before ClearFields empties the text box. Moving ClearFields
         ' above this line would log an empty name.
         _dbConnection.GenerarIncidencia("articulos", "", "", "", BD.BD.INCREMENTAR_PRODUCTO, _employeePermissions.codigo, "borrado el producto: " & txtDescripcion.Text)

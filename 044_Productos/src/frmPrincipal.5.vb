@@ -12,10 +12,10 @@ Partial Public Class frmPrincipal
                 resp = MsgBox("Ya existe un coste definido para el proveedor " + cbProveedorAux.Text + " como proveedor principal del producto.", MsgBoxStyle.Information, "Información")
             Else
                 If txtCosteAux.Text.Length > 0 Then
-                    Dim def As String = "IF NOT EXISTS (SELECT * FROM TCostesProveedor WHERE Codigo=" & codigo & "," & vbCrLf
+                    Dim def As String = "Codigo=" & codigo & "," & vbCrLf
                     def = def & "         IdProveedor=" & cbProveedorAux.SelectedValue & "," & vbCrLf
                     def = def & "         Coste=" + txtCosteAux.Text + "," & vbCrLf
-                    _dbConnection.Delete_BD_Local("TCostesProveedor", "Where Codigo=" & codigo & " And IdProveedor=" & cbProveedorAux.SelectedValue)
+                    _dbConnection.Delete_BD_Local("TCostesProveedor", "Codigo=" & codigo & " And IdProveedor=" & cbProveedorAux.SelectedValue)
                     _dbConnection.Insert_BD_Local("TCostesProveedor", def, "")
                     Me.RefreshSupplierGrid()
                     cbProveedorAux.SelectedIndex = -1
@@ -42,7 +42,7 @@ Partial Public Class frmPrincipal
 
     Private Sub DeleteSupplierFromGrid(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles gridProveedores.CellClick
         If e.RowIndex > -1 Then
-            _dbConnection.Delete_BD_Local("TCostesProveedor", "Where Codigo=" & codigo & " And IdProveedor=" & gridProveedores.CurrentRow.Cells("IdProveedor").Value)
+            _dbConnection.Delete_BD_Local("TCostesProveedor", "Codigo=" & codigo & " And IdProveedor=" & gridProveedores.CurrentRow.Cells("IdProveedor").Value)
             Me.RefreshSupplierGrid()
         End If
     End Sub
@@ -309,7 +309,7 @@ Partial Public Class frmPrincipal
 
     Public Sub EliminarCodigoBarras(nuevocodigo As String, codigo As Long, ByRef grid As DataGridView)
         If nuevocodigo <> "" Then
-            Dim linA As Integer = _dbConnection.Delete_BD_Local("TCodigosProducto", "Where Codigo=" + CStr(codigo) & " And CodigoBarras='" & nuevocodigo.Replace("'", "''") & "'")
+            Dim linA As Integer = _dbConnection.Delete_BD_Local("TCodigosProducto", "Codigo=" + CStr(codigo) & " And CodigoBarras='" & nuevocodigo.Replace("'", "''") & "'")
             CargarCodigosBarras(grid, codigo)
         End If
     End Sub
@@ -341,7 +341,7 @@ Partial Public Class frmPrincipal
 
     Private Sub ClearTpvColor(ByVal sender As Object, ByVal e As EventArgs) Handles cmdQuitarColor.Click
         If _isLoaded Then
-            Me.picColorTPV.BackColor = Color.FromArgb(0)
+            Me.picColorTPV.BackColor = System.Drawing.Color.FromArgb(0)
             Me.picColorTPV.Tag = ""
             SetEditMode(True)
         End If
