@@ -209,3 +209,20 @@ CREATE TABLE conf_cajas_tpvconsentimientovf (
     UsuarioOrden INTEGER,
     FechaHoraOrden DATETIME
 );
+
+-- 048_Servicios
+CREATE TABLE Tienda_serv (
+    Codigo INTEGER,
+    idTPV TEXT,
+    Descripcion TEXT,
+    Precio DOUBLE,
+    Coste DOUBLE,
+    Tipo_IVA DOUBLE,
+    Observaciones TEXT,
+    idSeccion INTEGER,
+    idSubSeccion INTEGER,
+    Color TEXT,
+    ImagenTPV TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);

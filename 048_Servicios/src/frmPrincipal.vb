@@ -48,17 +48,18 @@ Partial Public Class frmPrincipal
     End Sub
 
     ''' <summary>
-    ''' Order matters: ClearFields runs before loading. Sections load before subsections because the
-    ''' subsection query uses cbSeccion.SelectedValue. ShowSelectedRow runs last because it needs
-    ''' both the grid rows and the section lists.
+    ''' Order matters: sections load first, because ClearFields selects the first entry of the
+    ''' section search list, and before subsections because the subsection query uses
+    ''' cbSeccion.SelectedValue. ShowSelectedRow runs last because it needs both the grid rows and
+    ''' the section lists.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = _colorScheme.ObtenerColor_Barras
         colorcarPaneles()
+        LoadSections()
         ClearFields()
         LoadDecimalPlaces()
         LoadServices()
-        LoadSections()
         ' With no section selected, CInt(Nothing) is 0, so subsections are queried for idSeccion =
         ' 0.
         LoadSubSections(CInt(cbSeccion.SelectedValue))
@@ -121,7 +122,7 @@ Partial Public Class frmPrincipal
         ' 0 means no service is shown.
         codigo = 0
         ' FromArgb(0) has alpha 0, so it is a fully transparent black.
-        picColorTPV.BackColor = Color.FromArgb(0)
+        picColorTPV.BackColor = System.Drawing.Color.FromArgb(0)
         picImagenTPV.Image = Nothing
         picImagenTPV.Tag = ""
     End Sub
@@ -148,7 +149,7 @@ Partial Public Class frmPrincipal
         Dim dt As DataTable
         Dim consulta = "Select * from Tienda_serv"
         If _database.idCliente > 0 Then
-            consulta = consulta & " AND idCliente = " & _database.idCliente
+            consulta = consulta & " where idCliente = " & _database.idCliente
             If _database.tienda > 0 Then
                 consulta = consulta & " AND tienda = " & _database.tienda
             End If
@@ -188,13 +189,13 @@ Partial Public Class frmPrincipal
             txtBuscaNombre.Text = ""
             cbSeccionBusca.SelectedIndex = 0
             picColorTPV.Tag = ""
-            picColorTPV.BackColor = Color.FromArgb(0)
+            picColorTPV.BackColor = System.Drawing.Color.FromArgb(0)
             ' Color holds an ARGB integer. Tag keeps the raw stored value, and null or empty
             ' leaves the transparent default.
             If IsDBNull(row.Cells("Color").Value) = False Then
                 If row.Cells("Color").Value.ToString.Length > 0 Then
                     picColorTPV.Tag = row.Cells("Color").Value
-                    picColorTPV.BackColor = Color.FromArgb(row.Cells("Color").Value)
+                    picColorTPV.BackColor = System.Drawing.Color.FromArgb(row.Cells("Color").Value)
                 End If
             End If
 
@@ -232,7 +233,7 @@ Partial Public Class frmPrincipal
 
     Private Sub PaintYellow(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtObservaciones.GotFocus, txtCodigo.GotFocus, txtDescripcion.GotFocus, txtImpuesto.GotFocus, txtPrecio.GotFocus, txtBuscaCodigo.GotFocus, txtBuscaNombre.GotFocus, cbSeccion.GotFocus, txtCoste.GotFocus
         ' sender is late-bound here. Every control in the list is expected to expose BackColor.
-        sender.BackColor = Color.Yellow
+        sender.BackColor = System.Drawing.Color.Yellow
     End Sub
 
     Private Sub OnNumericKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtImpuesto.KeyPress, txtPrecio.KeyPress, txtCoste.KeyPress
@@ -243,7 +244,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub PaintWhite(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtObservaciones.LostFocus, txtCodigo.LostFocus, txtDescripcion.LostFocus, txtImpuesto.LostFocus, txtPrecio.LostFocus, txtBuscaCodigo.LostFocus, txtBuscaNombre.LostFocus, cbSeccion.LostFocus, txtCoste.LostFocus
-        sender.BackColor = Color.White
+        sender.BackColor = System.Drawing.Color.White
     End Sub
 
     Private Sub OnGridCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridServicios.CellClick
