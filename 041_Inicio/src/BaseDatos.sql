@@ -226,3 +226,11 @@ CREATE TABLE Tienda_serv (
     idCliente INTEGER DEFAULT 0,
     tienda INTEGER DEFAULT 0
 );
+
+-- 005_Tarifas
+CREATE TABLE tarifa (
+    id INTEGER,
+    nombre TEXT,
+    desde DATETIME,
+    hasta DATETIME
+);

@@ -4,6 +4,12 @@ Imports System.Data.OleDb
 Namespace Reports
 Module GridLoader
     Friend _database As ConexionBD.ConexionBD
+    ''' <summary>The connection the price-list screens query through.</summary>
+    Friend ReadOnly Property Database As ConexionBD.ConexionBD
+        Get
+            Return _database
+        End Get
+    End Property
     Friend _utilities As Utilidades.Utilidades1
 
     Friend FirstLabel As String
