@@ -253,11 +253,11 @@ Public Class frmPrincipal
 
             Dim insert As String = ""
 
-            insert &= "nombre='" & txtNombre.Text.Replace("'", "''") & "'"
+            insert &= "nombre@" & txtNombre.Text.Replace("'", "''") & ";"
 
             If codigo = -1 Then
                 codigo = ObtenerPrimerCodigoDisponible()
-                insert &= ",codigo_secc=" & codigo
+                insert &= "codigo_secc@" & codigo & ";"
                 _BaseDatos.Insert_BD_Local("FYA_SECCIONES", insert, "")
             Else
 

@@ -86,7 +86,7 @@ Partial Public Class frmCambioPrecios
                 If txtCoste.Text.Length > 0 Then coste = txtCoste.Text Else coste = "NULL"
                 ' Both values have passed IsNumeric above and go into the update as typed; the row
                 ' is matched by the id taken when the grid row was clicked.
-                _dbConnection.Update_BD_Local(ConexionBD.TABLA.stocks, "precio=" & precio & ", coste=" & coste & " ", "id=" & Me._selectedId)
+                _dbConnection.Update_BD_Local(ConexionBD.TABLA.stocks, "precio@" & precio & ";coste@" & coste & ";", "id=" & Me._selectedId)
 
                 ' Writes the saved values back into the grid so the list matches the database
                 ' without searching again.

@@ -27,27 +27,27 @@ Partial Public Class frmPrincipal
             'Construcción de la sentencia
             Dim sentencia As String = ""
 
-            sentencia = sentencia & "Codigo = '" & txtCodigo.Text.Replace("'", "") & "',"
-            sentencia = sentencia & "Nombre = '" & txtDescripcion.Text.Replace("'", "") & "',"
-            sentencia = sentencia & "Id_Proveedor = " & cbProveedor.SelectedValue & ","
-            sentencia = sentencia & "Id_Seccion = " & cbSeccion.SelectedValue & ","
+            sentencia = sentencia & "Codigo@" & txtCodigo.Text.Replace("'", "") & ";"
+            sentencia = sentencia & "Nombre@" & txtDescripcion.Text.Replace("'", "") & ";"
+            sentencia = sentencia & "Id_Proveedor@" & cbProveedor.SelectedValue & ";"
+            sentencia = sentencia & "Id_Seccion@" & cbSeccion.SelectedValue & ";"
             ' No subsection selected is stored as -1.
-            sentencia = sentencia & "Id_SubSeccion = " & IIf(IsNothing(cbSubSeccion.SelectedValue), -1, cbSubSeccion.SelectedValue) & ","
-            sentencia = sentencia & "Precio_Coste = " & precioCoste & ","
-            sentencia = sentencia & "Precio_Venta = " & precioVenta & ","
-            sentencia = sentencia & "Porcentaje_IVA = " & porcImpuesto & ","
-            sentencia = sentencia & "Observaciones = '" & txtObservaciones.Text.Replace("'", "") & "',"
+            sentencia = sentencia & "Id_SubSeccion@" & IIf(IsNothing(cbSubSeccion.SelectedValue), -1, cbSubSeccion.SelectedValue) & ";"
+            sentencia = sentencia & "Precio_Coste@" & precioCoste & ";"
+            sentencia = sentencia & "Precio_Venta@" & precioVenta & ";"
+            sentencia = sentencia & "Porcentaje_IVA@" & porcImpuesto & ";"
+            sentencia = sentencia & "Observaciones@" & txtObservaciones.Text.Replace("'", "") & ";"
             ' An empty minimum stock is stored as NULL, not 0.
-            sentencia = sentencia & "Stock_Minimo = " & If(txtStockMinimo.Text.Length = 0, "NULL", NumeroSQL(txtStockMinimo.Text)) & ","
-            sentencia = sentencia & "Color = " & picColorTPV.Tag & ","
-            sentencia = sentencia & "Activo = " & chkActivo.Checked & ","
+            sentencia = sentencia & "Stock_Minimo@" & If(txtStockMinimo.Text.Length = 0, "NULL", NumeroSQL(txtStockMinimo.Text)) & ";"
+            sentencia = sentencia & "Color@" & picColorTPV.Tag & ";"
+            sentencia = sentencia & "Activo@" & chkActivo.Checked & ";"
             ' A checked option stores 0, otherwise 1.
-            sentencia = sentencia & "Por_Unidades = " & IIf(optUnidades.Checked = True, 0, 1) & ","
-            sentencia = sentencia & "Pasillo = '" & txtPasillo.Text.Replace("'", "") & "',"
-            sentencia = sentencia & "Columna = '" & txtColumna.Text.Replace("'", "") & "',"
-            sentencia = sentencia & "Fila = '" & txtFila.Text.Replace("'", "") & "',"
-            sentencia = sentencia & "Serie = '" & txtSerie.Text.Replace("'", "") & "',"
-            sentencia = sentencia & "Bien_Servicio = " & _componentsEnabled & ","
+            sentencia = sentencia & "Por_Unidades@" & IIf(optUnidades.Checked = True, 0, 1) & ";"
+            sentencia = sentencia & "Pasillo@" & txtPasillo.Text.Replace("'", "") & ";"
+            sentencia = sentencia & "Columna@" & txtColumna.Text.Replace("'", "") & ";"
+            sentencia = sentencia & "Fila@" & txtFila.Text.Replace("'", "") & ";"
+            sentencia = sentencia & "Serie@" & txtSerie.Text.Replace("'", "") & ";"
+            sentencia = sentencia & "Bien_Servicio@" & _componentsEnabled & ";"
 
             If picImagenTPV.Tag <> "" Then
                 'Si se va a grabar alguna imagen, la copiamos a la carpeta de la aplicación
@@ -58,7 +58,7 @@ Partial Public Class frmPrincipal
                 On Error GoTo 0
             End If
             ' With no image, nombre stays empty, so Imagen_TPV is stored as an empty string.
-            sentencia = sentencia & "Imagen_TPV ='" & nombre & "',"
+            sentencia = sentencia & "Imagen_TPV@" & nombre & ";"
 
             ' A codigo of -1 marks a new product. It is replaced here by the new key, so the tax
             ' data and the reload below use that key, and a second save updates instead of
@@ -66,10 +66,10 @@ Partial Public Class frmPrincipal
             If codigo = -1 Then
                 'Obtengo el nuevo código para el producto
                 codigo = obtenerCodArticulo()
-                sentencia = sentencia & "Codigo_Cliente = " & codigo & ","
+                sentencia = sentencia & "Codigo_Cliente@" & codigo & ";"
                 ' Stock is written only on insert. An update never changes the stock.
-                sentencia = sentencia & "Stock = " & If(txtStock.Text.Length = 0, "NULL", NumeroSQL(txtStock.Text)) & ","
-                sentencia = sentencia & "Fecha_Alta = '" & Date.Now.ToShortDateString() & "'"
+                sentencia = sentencia & "Stock@" & If(txtStock.Text.Length = 0, "NULL", NumeroSQL(txtStock.Text)) & ";"
+                sentencia = sentencia & "Fecha_Alta@" & Date.Now.ToShortDateString() & ";"
                 _dbConnection.Insert_BD_Local(TABLA_PROD_LOCAL, sentencia, "")
                 ' A stock movement is recorded only when the opening stock is above zero. A blank
                 ' or zero stock leaves no movement.
@@ -130,19 +130,19 @@ Partial Public Class frmPrincipal
     Public Sub GuardarMovimientoStock(codigo As Integer)
         'Registramos el movimiento de entrada del stock inicial
         Dim sentencia As String = ""
-        sentencia = sentencia & "Cod_Producto = " & codigo & ","
-        sentencia = sentencia & "Producto = '" & txtDescripcion.Text.Replace("'", "") & "',"
-        sentencia = sentencia & "Tipo = " & 1 & ","
-        sentencia = sentencia & "Cantidad = " & CDbl(txtStock.Text) & ","
-        sentencia = sentencia & "PrecioCoste = '" & txtCoste.Text.Replace("'", "") & "',"
-        sentencia = sentencia & "Fecha = '" & Date.Now.ToShortDateString() & "',"
-        sentencia = sentencia & "Virtual = " & _employeePermissions.codigo & ","
-        sentencia = sentencia & "fCreacion = '" & Date.Now.ToShortDateString & "'"
+        sentencia = sentencia & "Cod_Producto@" & codigo & ";"
+        sentencia = sentencia & "Producto@" & txtDescripcion.Text.Replace("'", "") & ";"
+        sentencia = sentencia & "Tipo@" & 1 & ";"
+        sentencia = sentencia & "Cantidad@" & CDbl(txtStock.Text) & ";"
+        sentencia = sentencia & "PrecioCoste@" & txtCoste.Text.Replace("'", "") & ";"
+        sentencia = sentencia & "Fecha@" & Date.Now.ToShortDateString() & ";"
+        sentencia = sentencia & "Virtual@" & _employeePermissions.codigo & ";"
+        sentencia = sentencia & "fCreacion@" & Date.Now.ToShortDateString & ";"
         Dim ult_id_movimiento As Integer = _dbConnection.Insert_BD_Local("Movimientos_Stock", sentencia, "")
 
         'Modificamos el Stock del producto
         Dim sentenciaStock As String = ""
-        sentenciaStock = sentenciaStock & "Stock = " & CDbl(txtStock.Text) & ","
+        sentenciaStock = sentenciaStock & "Stock@" & CDbl(txtStock.Text) & ";"
         Dim result = _dbConnection.Update_BD_Local("Producto", sentenciaStock, "Codigo_Cliente = " & codigo)
     End Sub
 

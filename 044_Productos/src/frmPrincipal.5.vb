@@ -12,9 +12,9 @@ Partial Public Class frmPrincipal
                 resp = MsgBox("Ya existe un coste definido para el proveedor " + cbProveedorAux.Text + " como proveedor principal del producto.", MsgBoxStyle.Information, "Información")
             Else
                 If txtCosteAux.Text.Length > 0 Then
-                    Dim def As String = "Codigo=" & codigo & "," & vbCrLf
-                    def = def & "         IdProveedor=" & cbProveedorAux.SelectedValue & "," & vbCrLf
-                    def = def & "         Coste=" + txtCosteAux.Text + "," & vbCrLf
+                    Dim def As String = "Codigo@" & codigo & ";"
+                    def = def & "IdProveedor@" & cbProveedorAux.SelectedValue & ";"
+                    def = def & "Coste@" + txtCosteAux.Text + ";"
                     _dbConnection.Delete_BD_Local("TCostesProveedor", "Codigo=" & codigo & " And IdProveedor=" & cbProveedorAux.SelectedValue)
                     _dbConnection.Insert_BD_Local("TCostesProveedor", def, "")
                     Me.RefreshSupplierGrid()
@@ -279,9 +279,9 @@ Partial Public Class frmPrincipal
         If nuevocodigo <> "" Then
             Dim defBytes As String = ""
 
-            defBytes = defBytes & "         CodigoBarras=" + nuevocodigo + "," & vbCrLf
-            defBytes = defBytes & "         FechaCreacion=" + CStr(Date.Now) + "," & vbCrLf
-            defBytes = defBytes & "         Codigo=" + CStr(codigo) + "," & vbCrLf
+            defBytes = defBytes & "CodigoBarras@" + nuevocodigo + ";"
+            defBytes = defBytes & "FechaCreacion@" + CStr(Date.Now) + ";"
+            defBytes = defBytes & "Codigo@" + CStr(codigo) + ";"
             Dim linA As Integer = _dbConnection.Insert_BD_Local("TCodigosProducto", defBytes, "")
             CargarCodigosBarras(grid, codigo)
         End If
