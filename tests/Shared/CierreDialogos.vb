@@ -1,0 +1,39 @@
+''' <summary>
+''' While it lives, closes every modal window the code under test opens (message boxes, input boxes,
+''' forms shown with ShowDialog) with the given answer, and keeps what each one showed: its type,
+''' caption and message.
+''' </summary>
+Public NotInheritable Class CierreDialogos
+    Implements IDisposable
+
+    Private ReadOnly _reloj As New Timer With {.Interval = 20}
+    Public ReadOnly Property Vistos As New List(Of String)
+    Public Property Respuesta As DialogResult = DialogResult.Cancel
+
+    Public Sub New()
+        AddHandler _reloj.Tick, AddressOf Cerrar
+        _reloj.Start()
+    End Sub
+
+    Private Sub Cerrar(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.Modal Then
+                Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Vistos.Add(f.GetType().Name & "|" & f.Text & "|" & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
+                f.DialogResult = Respuesta
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Clicks a grid's cell as the user does (raises CellClick).</summary>
+    Public Shared Sub PulsarCelda(grid As DataGridView, fila As Integer, Optional columna As Integer = 0)
+        Dim metodo = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        metodo.Invoke(grid, {New DataGridViewCellEventArgs(columna, fila)})
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _reloj.Stop()
+        _reloj.Dispose()
+    End Sub
+End Class
