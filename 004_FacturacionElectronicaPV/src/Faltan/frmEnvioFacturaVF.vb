@@ -1,0 +1,47 @@
+Partial Class frmEnvioFacturaVF
+
+    ' Fields the files read and set here but that no file declares.
+    Private bdDoble As Object
+    Private CODIGO_CLIENTE As Object
+    Private CodigoCliente As Object
+    Private dtsFacturas As Object
+    Private MSG_CAMBIO_ADMIN As Object
+    Private MSG_FACT As Object
+    Private MSG_NO_RESPUESTA As Object
+    Private NumeroFactura As Object
+    Private NumeroOriginal As Object
+    Private SELECT_CODCLI_VFS As Object
+    Private TipoFacturaFormato As Object
+
+    Private Function buscarColumnasConDecimales(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargarTickets_Terminar(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cargarTicketsPuro(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cmdMostrarReporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirCliente(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirCorreccion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function definirPeriodo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function FormatearCabeceraGrid(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function ValorDefecto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
