@@ -225,9 +225,8 @@ Public Class frmPrincipal
 
 #Region " ACEPTAR / CANCELAR BOTONES "
     Private Function ObtenerPrimerCodigoDisponible() As Long
-        ' Returns -1 when the query gives no row. Otherwise it returns the highest codigo_secc
-        ' plus one, where a null code counts as 0, giving 1.
-        Dim _cod As Long = -1 'La función devuelve un -1 si no está disponible
+        ' Returns the highest codigo_secc plus one; with no row, or a null code, that gives 1.
+        Dim _cod As Long = 0
 
         Dim consulta As String = "SELECT * FROM FYA_SECCIONES"
 
@@ -240,8 +239,8 @@ Public Class frmPrincipal
 
         If dr.Read Then
             _cod = IIf(IsDBNull(dr("codigo_secc")), 0, dr("codigo_secc"))
-            _cod += 1
         End If
+        _cod += 1
 
 
         Return _cod

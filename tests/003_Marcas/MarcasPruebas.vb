@@ -17,26 +17,26 @@ Public Class MarcasPruebas
             Dim f = Abrir(bd)
             Try
                 For Each nombre In {"Acme", "Bosch", "Braun"}
-                    f.cmdNuevo.PerformClick()
-                    Assert.True(f.frOkCancel.Visible)
-                    f.txtNombre.Text = nombre
-                    f.cmdGuardar.PerformClick()
+                    Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                    Assert.True(Ctl(Of Panel)(f, "frOkCancel").Visible)
+                    Ctl(Of TextBox)(f, "txtNombre").Text = nombre
+                    Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Next
                 ' Each new brand takes the next code.
                 Assert.Equal(3L, CLng(bd.Valor("SELECT MAX(codigo_secc) FROM FYA_SECCIONES")))
                 Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM FYA_SECCIONES WHERE codigo_secc = 3 AND nombre = 'Braun'")))
-                Assert.Equal(3, f.gridSecciones.Rows.Count)
+                Assert.Equal(3, Ctl(Of DataGridView)(f, "gridSecciones").Rows.Count)
 
-                f.txtBuscaNombre.Text = "Br"
-                Assert.Equal(2, f.gridSecciones.Rows.Count)
-                f.txtBuscaNombre.Text = ""
+                Ctl(Of TextBox)(f, "txtBuscaNombre").Text = "b"
+                Assert.Equal(2, Ctl(Of DataGridView)(f, "gridSecciones").Rows.Count)
+                Ctl(Of TextBox)(f, "txtBuscaNombre").Text = ""
 
-                CierreDialogos.PulsarCelda(f.gridSecciones, 1, 1)
-                Assert.Equal("Bosch", f.txtNombre.Text)
-                Assert.False(f.frOkCancel.Visible)
-                f.txtNombre.Text = "Bosch Hogar"
-                Assert.True(f.frOkCancel.Visible)
-                f.cmdGuardar.PerformClick()
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridSecciones"), 1, 1)
+                Assert.Equal("Bosch", Ctl(Of TextBox)(f, "txtNombre").Text)
+                Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Bosch Hogar"
+                Assert.True(Ctl(Of Panel)(f, "frOkCancel").Visible)
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("Bosch Hogar", bd.Valor("SELECT nombre FROM FYA_SECCIONES WHERE codigo_secc = 2"))
                 Assert.Equal(3L, CLng(bd.Valor("SELECT COUNT(*) FROM FYA_SECCIONES")))
                 Assert.Empty(dialogos.Vistos)
@@ -53,13 +53,13 @@ Public Class MarcasPruebas
             bd.Ejecutar("INSERT INTO FYA_SECCIONES (codigo_secc, nombre) VALUES (1, 'Acme'), (2, 'Bosch')")
             Dim f = Abrir(bd)
             Try
-                CierreDialogos.PulsarCelda(f.gridSecciones, 1, 1)
-                f.cmdEliminar.PerformClick()
-                Assert.True(f.frEliminar.Visible)
-                Assert.Equal("Bosch", f.lblDescripcion.Text)
-                f.cmdEliminarProveedor.PerformClick()
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridSecciones"), 1, 1)
+                Ctl(Of Button)(f, "cmdEliminar").PerformClick()
+                Assert.True(Ctl(Of Panel)(f, "frEliminar").Visible)
+                Assert.Equal("Bosch", Ctl(Of Label)(f, "lblDescripcion").Text)
+                Ctl(Of Button)(f, "cmdEliminarProveedor").PerformClick()
                 Assert.Equal("Acme", bd.Valor("SELECT nombre FROM FYA_SECCIONES"))
-                Assert.Equal(1, f.gridSecciones.Rows.Count)
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridSecciones").Rows.Count)
             Finally
                 f.Close()
             End Try
@@ -73,30 +73,30 @@ Public Class MarcasPruebas
             Dim f = Abrir(bd)
             Try
                 ' Without a name nothing is saved.
-                f.cmdNuevo.PerformClick()
-                f.cmdGuardar.PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Contains("Falta el nombre", dialogos.Vistos.Last())
                 Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM FYA_SECCIONES")))
-                f.cmdCancelar.PerformClick()
+                Ctl(Of Button)(f, "cmdCancelar").PerformClick()
 
                 ' Without a licence the brand is not deleted.
-                f.cmdEliminar.PerformClick()
+                Ctl(Of Button)(f, "cmdEliminar").PerformClick()
                 Assert.StartsWith("frmModCaducado", dialogos.Vistos.Last())
-                Assert.False(f.frEliminar.Visible)
+                Assert.False(Ctl(Of Panel)(f, "frEliminar").Visible)
 
                 ' A brand still used by the programming is not deleted.
                 ConLicencia(bd)
                 bd.Ejecutar("INSERT INTO FYA_PROGRAMACION (CODGRUP_UB) VALUES (1)")
-                f.cmdEliminar.PerformClick()
+                Ctl(Of Button)(f, "cmdEliminar").PerformClick()
                 Assert.Contains("No se puede eliminar", dialogos.Vistos.Last())
-                Assert.False(f.frEliminar.Visible)
+                Assert.False(Ctl(Of Panel)(f, "frEliminar").Visible)
 
                 ' Past the licence's limit of items, no new brand is started.
                 bd.Ejecutar("INSERT INTO LIMITE_ELEMENTOS (TABLA, MAXIMO) VALUES ('FYA_SECCIONES', 1)")
                 bd.Ejecutar("UPDATE LICENCIAS SET TIPO_LICENCIA = 4")
-                f.cmdNuevo.PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
                 Assert.StartsWith("frmAvisoLimite", dialogos.Vistos.Last())
-                Assert.False(f.frOkCancel.Visible)
+                Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
             Finally
                 f.Close()
             End Try

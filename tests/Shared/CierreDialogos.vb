@@ -37,3 +37,10 @@ Public NotInheritable Class CierreDialogos
         _reloj.Dispose()
     End Sub
 End Class
+
+''' <summary>A form's control found by its name, as the tests reach the screens they drive.</summary>
+Public Module Pantalla
+    Public Function Ctl(Of T As Control)(f As Form, nombre As String) As T
+        Return DirectCast(f.Controls.Find(nombre, True).Single(), T)
+    End Function
+End Module
