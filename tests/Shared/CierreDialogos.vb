@@ -32,6 +32,11 @@ Public NotInheritable Class CierreDialogos
         metodo.Invoke(grid, {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
+    ''' <summary>Clicks a control that has no PerformClick (a picture, a panel) as the user does.</summary>
+    Public Shared Sub Pulsar(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Stop()
         _reloj.Dispose()
