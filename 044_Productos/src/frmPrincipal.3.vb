@@ -157,7 +157,8 @@ Partial Public Class frmPrincipal
 
     ''' <summary>
     ''' Returns True and shows a message when the code is already used. The first query skips the
-    ''' product's own row. For a new product (codigo = -1), every match counts.
+    ''' product's own row. For a new product (codigo = -1), every match counts. A barcode, when given,
+    ''' must not be any product's code.
     ''' </summary>
     Private Function CodeExists2(Optional c_barras As String = "") As Boolean
         'Comprobamos que el código no exista en nuestra BD
@@ -181,10 +182,8 @@ Partial Public Class frmPrincipal
         End If
 
         'Si es el código de barra: comprobamos que no exista en nuestra BD
-        If retorno = False Then
-            ' With c_barras left at its default, the second condition compares Codigo against an
-            ' empty string.
-            sentencia = "SELECT Codigo_Cliente FROM " & TABLA_PROD_LOCAL & " WHERE (Codigo = '" & cod & "' OR Codigo = '" & Replace(c_barras, "'", "") & "')"
+        If retorno = False And c_barras <> "" Then
+            sentencia = "SELECT Codigo_Cliente FROM " & TABLA_PROD_LOCAL & " WHERE (Codigo = '" & Replace(c_barras, "'", "") & "')"
 
             'Añadimos la condicion de multitienda
             If _dbConnection.idCliente > -1 Then

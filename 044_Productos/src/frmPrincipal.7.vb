@@ -18,10 +18,10 @@ Partial Public Class frmPrincipal
         _isLoaded = False
         ClearFields()
         If gridProductos.Rows.Count > 0 Then
-            Dim fila As DataGridViewRow = If(gridProductos.CurrentRow, gridProductos.Rows(0))
+            Dim fila As DataRow = CType(If(gridProductos.CurrentRow, gridProductos.Rows(0)).DataBoundItem, DataRowView).Row
             Dim valor = Function(columna As String) As Object
-                            If Not gridProductos.Columns.Contains(columna) OrElse IsDBNull(fila.Cells(columna).Value) Then Return Nothing
-                            Return fila.Cells(columna).Value
+                            If Not fila.Table.Columns.Contains(columna) OrElse IsDBNull(fila(columna)) Then Return Nothing
+                            Return fila(columna)
                         End Function
             codigo = CLng(valor("idFamilia"))
             txtCodigo.Text = CStr(valor("codigo"))
