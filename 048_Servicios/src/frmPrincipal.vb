@@ -250,10 +250,9 @@ Partial Public Class frmPrincipal
     Private Sub OnGridCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridServicios.CellClick
         Dim fila As Long
         fila = e.RowIndex
-        ' A header click gives RowIndex -1. That and out-of-range indexes fall back to 0, and row
-        ' 0 then takes no action.
+        ' A header click gives RowIndex -1. That and out-of-range indexes fall back to row 0.
         If fila < 0 Or fila < gridServicios.Rows.Count = False Then fila = 0
-        If fila > 0 Then
+        If fila > -1 Then
             gridServicios.ClearSelection()
             gridServicios.CurrentCell = gridServicios.Rows(fila).Cells("Descripcion")
             gridServicios.Refresh()
