@@ -24,10 +24,3 @@ End Enum
 Friend NotInheritable Class EXTENSIONES
     Public Const Acrobat As String = ".pdf"
 End Class
-
-Namespace Global.ConexionBD
-    ''' <summary>Tables the price-change screen writes to.</summary>
-    Friend NotInheritable Class TABLA
-        Public Const stocks As String = "stocks"
-    End Class
-End Namespace

@@ -1,0 +1,26 @@
+''' <summary>The price-list screen, driven as the user drives it on the schema's database.</summary>
+Public Class TarifasPruebas
+
+    <Fact>
+    Public Sub TarifaSeGuardaConFechasEnOrden()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim f = Tarifas.frmPrincipal.Instance(Conexion(bd), Util(bd), Nothing)
+            f.Show()
+            Try
+                Nuevo(f, "Verano")
+                Ctl(Of DateTimePicker)(f, "dtpDesde").Value = New Date(2024, 7, 1)
+                Ctl(Of DateTimePicker)(f, "dtpHasta").Value = New Date(2024, 6, 30)
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Contains("anterior a la inicial", dialogos.Vistos.Last())
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM tarifa")))
+
+                Ctl(Of DateTimePicker)(f, "dtpHasta").Value = New Date(2024, 8, 31)
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal(New Date(2024, 8, 31), CDate(bd.Valor("SELECT hasta FROM tarifa WHERE nombre = 'Verano'")))
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridTarifas").Rows.Count)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+End Class
