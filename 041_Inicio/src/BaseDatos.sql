@@ -16,7 +16,223 @@ CREATE TABLE INCIDENCIAS (
     CAMPO_CAMBIADO2 TEXT,
     VALOR_CAMPO_INICIAL2 TEXT,
     textolibre TEXT,
-    CODIGO_EMPLEADO_AUTOR INTEGER
+    CODIGO_EMPLEADO_AUTOR INTEGER,
+    num_incidencia INTEGER,
+    num_disco TEXT
+);
+
+-- 003_Marcas
+CREATE TABLE FYA_SECCIONES (
+    codigo_secc INTEGER,
+    nombre TEXT,
+    idcliente INTEGER DEFAULT 0,
+    IDTIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE FYA_PROGRAMACION (
+    CODGRUP_UB INTEGER
+);
+
+-- 026_Proveedores
+CREATE TABLE proveedores (
+    codigo_prov INTEGER,
+    id_proveedor INTEGER,
+    idproveedor INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    fax TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones TEXT,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT,
+    forpago TEXT
+);
+CREATE TABLE tiendas (
+    prov_codigo INTEGER,
+    imagen INTEGER
+);
+CREATE TABLE Gestion (
+    id INTEGER
+);
+
+-- 023_CambioPrecios
+CREATE TABLE stocks (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    codcli TEXT,
+    nomart TEXT,
+    codprod INTEGER,
+    codprov INTEGER,
+    nomprov TEXT,
+    codsec INTEGER,
+    nomsec TEXT,
+    coste DOUBLE,
+    precio DOUBLE
+);
+
+-- SubSecciones
+CREATE TABLE Tienda_subsecciones (
+    idSubSeccion INTEGER,
+    SubSeccion TEXT,
+    idSeccion INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- ProductosRecargoEquiv
+CREATE TABLE ProductosRecargoEquiv (
+    codigo INTEGER,
+    nombre TEXT,
+    porcentaje DOUBLE,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 044_Productos
+CREATE TABLE Producto (
+    Codigo_Cliente INTEGER,
+    Codigo TEXT,
+    Nombre TEXT,
+    Id_Proveedor INTEGER,
+    Id_Seccion INTEGER,
+    Id_SubSeccion INTEGER,
+    Precio_Coste DOUBLE,
+    Precio_Venta DOUBLE,
+    Porcentaje_IVA DOUBLE,
+    Observaciones TEXT,
+    Stock_Minimo DOUBLE,
+    Stock DOUBLE,
+    Color TEXT,
+    Activo BIT,
+    Por_Unidades INTEGER,
+    Pasillo TEXT,
+    Columna TEXT,
+    Fila TEXT,
+    Serie TEXT,
+    Bien_Servicio BIT,
+    Imagen_TPV TEXT,
+    Fecha_Alta DATETIME,
+    Id_Cliente INTEGER DEFAULT 0,
+    Codigo_Tienda INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+-- The product list and its filters read the products under these names.
+CREATE VIEW productos_familias AS
+    SELECT p.Codigo_Cliente AS idFamilia, p.Codigo AS codigo, p.Nombre AS nombre, p.Nombre AS descripcion,
+           p.Id_Proveedor AS idproveedor, p.Id_Proveedor AS codigoProvPrincipal, pr.nombre AS proveedor,
+           p.Id_Seccion AS codigoSeccion, p.Id_Seccion AS IdSeccion, s.nombre AS seccion,
+           p.Id_SubSeccion AS IdSubSeccion, ss.SubSeccion AS subseccion,
+           p.Precio_Venta AS precio, p.Precio_Coste AS coste, p.Porcentaje_IVA AS impuesto, p.Observaciones AS observaciones,
+           p.Stock AS stock, p.Stock_Minimo AS stockminimo, p.Stock_Minimo AS existenciasminimas,
+           p.Pasillo AS pasillo, p.Fila AS fila, p.Columna AS columna, p.Serie AS serie,
+           p.Color AS color, p.Imagen_TPV AS imagen, p.Activo AS Activo, p.Por_Unidades AS modoVenta,
+           p.Bien_Servicio AS elaborado, p.Bien_Servicio AS Producto_Elaborado, p.Id_Cliente AS idcliente,
+           NULL AS codbarras, NULL AS codigobarras, NULL AS aplicardescuento, NULL AS margen, NULL AS boton,
+           NULL AS padre, NULL AS consumicion, NULL AS email
+    FROM Producto AS p
+    LEFT JOIN proveedores AS pr ON pr.idproveedor = p.Id_Proveedor
+    LEFT JOIN FYA_SECCIONES AS s ON s.codigo_secc = p.Id_Seccion
+    LEFT JOIN Tienda_subsecciones AS ss ON ss.idSubSeccion = p.Id_SubSeccion;
+-- Codes in use, for the copy of a product.
+CREATE VIEW TProductos AS
+    SELECT Codigo_Cliente AS Codigo, Codigo AS CodigoPrincipal, Id_Cliente AS idCliente, Codigo_Tienda AS Tienda FROM Producto;
+CREATE VIEW TProveedores AS
+    SELECT idproveedor AS IdProveedor, nombre AS Nombre FROM proveedores;
+CREATE TABLE TCostesProveedor (
+    Codigo INTEGER,
+    IdProveedor INTEGER,
+    Coste DOUBLE,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE TCodigosProducto (
+    Codigo INTEGER,
+    CodigoBarras TEXT,
+    FechaCreacion DATETIME,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE Movimientos_Stock (
+    Cod_Producto INTEGER,
+    Producto TEXT,
+    Tipo INTEGER,
+    Cantidad DOUBLE,
+    PrecioCoste TEXT,
+    Fecha DATETIME,
+    Virtual INTEGER,
+    fCreacion DATETIME,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE precios_productos_eventos (
+    codigo INTEGER,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE ProductosCanarias (
+    Codigo_Cliente INTEGER,
+    Tipo_Producto TEXT,
+    Cod_Impuest TEXT,
+    CodCabys TEXT,
+    CodTipoTarifa TEXT
+);
+CREATE TABLE ProductosComponentes (
+    Codigo_Cliente INTEGER,
+    Codigo_Componente INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE IMPRESORAS (
+    IMPESP32 BIT DEFAULT 0
+);
+CREATE TABLE conf_cajas_tpvconsentimientovf (
+    tienda INTEGER,
+    ActivadoXTienda INTEGER,
+    UsuarioOrden INTEGER,
+    FechaHoraOrden DATETIME
+);
+
+-- 048_Servicios
+CREATE TABLE Tienda_serv (
+    Codigo INTEGER,
+    idTPV TEXT,
+    Descripcion TEXT,
+    Precio DOUBLE,
+    Coste DOUBLE,
+    Tipo_IVA DOUBLE,
+    Observaciones TEXT,
+    idSeccion INTEGER,
+    idSubSeccion INTEGER,
+    Color TEXT,
+    ImagenTPV TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 005_Tarifas
+CREATE TABLE tarifa (
+    id INTEGER,
+    nombre TEXT,
+    desde DATETIME,
+    hasta DATETIME
 );
 
 -- Utilidades
