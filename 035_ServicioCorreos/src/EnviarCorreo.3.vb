@@ -172,6 +172,12 @@ Partial Public Class EnviarCorreo
 
         Return devolver
     End Function
+    'Cuerpo del aviso al administrador de una nueva incidencia o aviso
+    Private Function generarMensajeEnvioNuevaIncidenciaAdministrador(pregunta As String, fechaIncidencia As Date, horaIncidencia As Date, empleadoIncidencia As String, idIncidencia As String, esIncidencia As Boolean, nomCliente As String, emailCliente1 As String, emailCliente2 As String) As String
+        Dim tipo As String = IIf(esIncidencia, "Incidencia", "Aviso")
+        Return tipo & " " & idIncidencia & "<br/>" & fechaIncidencia.ToShortDateString & " " & horaIncidencia.ToShortTimeString & " - " & empleadoIncidencia _
+            & "<br/>" & nomCliente & " " & emailCliente1 & " " & emailCliente2 & "<br/><br/>" & pregunta.Replace(Chr(10), "<br/>")
+    End Function
     'Establece el objeto y el hilo de envio de correo asignando todas las propiedades y dirección de los correos
     Private Sub StartSending(asunto As String, direccion As String)
         ' The sender is always CompanyName here, unlike the Enviar methods that take a remitente

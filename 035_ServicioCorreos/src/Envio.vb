@@ -78,7 +78,7 @@ Public Class Envio
 
         Return ruta
     End Function
-    Friend Function SendHtmlMail() As Boolean
+    Friend Function EnviarCorreo() As Boolean
         Dim enviado As Boolean = True
         Dim msg As MailMessage = New MailMessage()
         Dim smtp As SmtpClient = New SmtpClient()

@@ -97,7 +97,7 @@ Public Class FrmEnvioCorreo
             ' invalid one shows its own message before the general one.
             If Validaciones(Destinatario) And Validaciones(Remitente) And editor.BodyHtml.Length > 0 Then
                 Me.lblEnviado.Visible = False
-                Dim m_envio As New EnvioEmail.Envio(Remitente, "", "", "", Asunto, editor.BodyHtml, Destinatario, Nothing, Me.bd, Remitente)
+                Dim m_envio As New Envio(Remitente, "", "", "", Asunto, editor.BodyHtml, Destinatario, Nothing, Me.bd, Remitente)
                 Dim e_env As Boolean = m_envio.Enviar
                 ' Shown once Enviar returns. An exception from the send skips this line and leaves
                 ' the label hidden.

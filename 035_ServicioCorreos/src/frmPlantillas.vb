@@ -635,4 +635,15 @@ Public Class frmPlantillas
     Private Sub frmPlantillas_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         _instance = Nothing
     End Sub
+
+    ''' <summary>
+    ''' Copies the chosen image into the images folder, where the template record points to it.
+    ''' </summary>
+    Private Sub CopiarImagen(ByVal ruta As String)
+        Dim destino As String = Application.StartupPath & "\images\" & Path.GetFileName(ruta)
+        If String.Compare(Path.GetFullPath(ruta), Path.GetFullPath(destino), True) <> 0 Then
+            Directory.CreateDirectory(Application.StartupPath & "\images")
+            File.Copy(ruta, destino, True)
+        End If
+    End Sub
 End Class
