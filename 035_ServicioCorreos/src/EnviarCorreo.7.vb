@@ -135,7 +135,7 @@ Partial Public Class EnviarCorreo
                 CargarDatos()
 
                 Dim binding As New ServiceModel.BasicHttpBinding()
-                Dim endPoint As New ServiceModel.EndpointAddress("http://correos-proxy.example/WebServices/service.asmx")
+                Dim endPoint As New ServiceModel.EndpointAddress(My.Settings.UrlServicioCorreosWCF)
                 Dim service As ServiceModel.ChannelFactory(Of IService1) = New ServiceModel.ChannelFactory(Of IService1)(binding, endPoint)
                 Dim wsProxy As IService1 = service.CreateChannel()
 

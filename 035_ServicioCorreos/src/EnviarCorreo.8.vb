@@ -32,7 +32,7 @@ Partial Public Class EnviarCorreo
 
                 Dim binding As New BasicHttpBinding()
 
-                Dim endpoint As New EndpointAddress("http://correos.example/ServicioCorreosWCF/Service1.svc")
+                Dim endpoint As New EndpointAddress(My.Settings.UrlServicioCorreosWCF)
 
                 Dim channelFactory As New System.ServiceModel.ChannelFactory(Of ServicioCorreosWCF.IService1)(binding, endpoint)
 
@@ -186,7 +186,7 @@ Partial Public Class EnviarCorreo
 
                 Dim binding As New BasicHttpBinding()
 
-                Dim endpoint As New EndpointAddress("http://correos.example/ServicioCorreosWCF/Service1.svc")
+                Dim endpoint As New EndpointAddress(My.Settings.UrlServicioCorreosWCF)
 
                 Dim channelFactory As New System.ServiceModel.ChannelFactory(Of ServicioCorreosWCF.IService1)(binding, endpoint)
 

@@ -334,7 +334,7 @@ Public Class EnviarRecordatorios
         ' The send runs on its own thread, started one second later. The loop below keeps pumping
         ' Windows messages with DoEvents until the thread ends, so the form stays responsive and
         ' the next send only starts after this one finishes.
-        mThreadCarga = New Thread(Function() _mailSender.EnviarRecordatorio())
+        mThreadCarga = New Thread(Sub() _mailSender.EnviarRecordatorio())
         Thread.Sleep(1000)
         mThreadCarga.Start()
         resp = True
@@ -363,7 +363,7 @@ Public Class EnviarRecordatorios
                 CargarDatos()
 
                 Dim servicio As New System.ServiceModel.BasicHttpBinding()
-                Dim cert As System.ServiceModel.EndpointAddress = New System.ServiceModel.EndpointAddress("http://correos.example/Service1.svc")
+                Dim cert As System.ServiceModel.EndpointAddress = New System.ServiceModel.EndpointAddress(My.Settings.UrlServicioCorreosWCF)
                 Dim cliente As New System.ServiceModel.ChannelFactory(Of ServicioCorreos.ServicioCorreosWCF.IService1)(servicio, cert)
                 Dim canal As ServicioCorreos.ServicioCorreosWCF.IService1 = cliente.CreateChannel
 
@@ -482,7 +482,7 @@ Public Class EnviarRecordatorios
                 CargarDatos()
 
                 Dim servicio As New System.ServiceModel.BasicHttpBinding()
-                Dim cert As System.ServiceModel.EndpointAddress = New System.ServiceModel.EndpointAddress("http://correos.example/Service1.svc")
+                Dim cert As System.ServiceModel.EndpointAddress = New System.ServiceModel.EndpointAddress(My.Settings.UrlServicioCorreosWCF)
                 Dim cliente As New System.ServiceModel.ChannelFactory(Of ServicioCorreos.ServicioCorreosWCF.IService1)(servicio, cert)
                 Dim canal As ServicioCorreos.ServicioCorreosWCF.IService1 = cliente.CreateChannel
 

@@ -239,7 +239,7 @@ Partial Public Class frmFiltro
             ' The form hides while the list is shown modally and reappears when the list closes.
             Me.Hide()
 
-            Dim oSec = New frmListadoClientes(Connection, Utilities, wheresql, condConsumo, condVisitas, conddescripcion, TemplateName)
+            Dim oSec = New frmListadoClientesGestion(Connection, Utilities, wheresql, condConsumo, condVisitas, conddescripcion, TemplateName, "")
             oSec.ShowDialog()
             Me.Show()
         End If

@@ -253,7 +253,7 @@ Public Class frmPrincipal
 
         ' Only the first row is read. blnCliente becomes True only when a row exists and is never
         ' set back to False here.
-        Dim Consulta As String = "select id_usuario from usuarios"
+        Dim Consulta As String = "select id_usuario, correos_disponibles, enviados from usuarios"
         Dim SqlReader As DataTableReader = BD.ConsultaBD_DataTableReader(Consulta)
         If SqlReader.Read Then
 
@@ -312,7 +312,7 @@ Public Class frmPrincipal
 		estadisticas.Show()
 	End Sub
     Private Sub btnPlantillas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlantillas.Click, lblPlantilas.Click
-        Dim PlantIHor As New FrmAltaPlantilla(BD, txt)
+        Dim PlantIHor As New frmPlantillas(BD, txt)
         PlantIHor.Show()
     End Sub
 

@@ -138,7 +138,7 @@ Public Class frmServiciosEmailGestion
 
         Dim objForm As System.Windows.Forms.Form
 
-        objForm = New FrmAltaPlantilla(bd, ut)
+        objForm = New frmPlantillas(bd, ut)
         objForm.Show()
 
     End Sub

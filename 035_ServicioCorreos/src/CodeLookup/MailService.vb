@@ -7,7 +7,7 @@ Namespace Global.CodeLookup
 Module MailService
     Public Function SendMail(ByVal fromAddress As String, ByVal fromName As String, ByVal toAddress As String, ByVal subject As String, ByVal body As String, ByVal attachments As List(Of String), Optional ByVal logoPath As String = "", Optional ByVal license As String = "-") As Boolean
         Try
-            Dim serviceUrl As String = "https://correo.example/tpv/extra/correosMasivos/ControladorCorreo.asmx/SendMail"
+            Dim serviceUrl As String = ServicioCorreos.My.Settings.UrlServicioCorreo
             Dim clientToken As String = "YOUR_CLIENT_TOKEN"
             Dim attachmentPath As String = ""
             Dim pdfBase64 As String = ""
