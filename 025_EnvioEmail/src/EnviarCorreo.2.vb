@@ -2,11 +2,9 @@ Imports Utilidades.Utilidades
 Imports App.Mailing
 
 Partial Public Class EnviarCorreo
-    Inherits Object
+    Inherits ServicioCorreos.EnviarCorreo
 
 #Region "Atributos"
-    Public nomContacto As String
-    Public nomProveedor As String
     Private SenderEmail As String
     Private RecipientName As String
     Private RecipientEmail As String

@@ -24,14 +24,12 @@ Partial Public Class EnviarCorreo
     End Function
 
     Private Sub ToggleWaitForm(ByVal pBnd As Boolean)
-        If pBnd Then
-            ' Each call with True makes a new window and keeps only the latest in _ventanaEspera,
-            ' so pair every True with one False.
+        If Not pBnd Then
+            ' The senders call False once the send has started and True when it has ended. Each
+            ' call with False makes a new window and keeps only the latest in _ventanaEspera.
             _ventanaEspera = New Utilidades.frmEspera("Enviando el correo.")
             _ventanaEspera.Show()
         Else
-            ' _ventanaEspera is Nothing until a call with True has run, so calling with False
-            ' first throws.
             _ventanaEspera.Cerrar()
         End If
     End Sub

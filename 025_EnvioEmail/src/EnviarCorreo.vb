@@ -6,12 +6,8 @@ Imports App.Mailing
 Partial Public Class EnviarCorreo
     Dim _ventanaEspera As Utilidades.frmEspera
     Dim _conexionBD As ConexionBD.ConexionBD
-    ''' <summary>
-    ''' Callers set nomArchivo and destinatario before calling the attachment senders. The file at
-    ''' nomArchivo is removed once the send thread ends.
-    ''' </summary>
-    Public nomArchivo As String
-    Public destinatario As String
+    ' Callers set nomArchivo and destinatario (inherited) before calling the attachment senders.
+    ' The file at nomArchivo is removed once the send thread ends.
     Dim _servidorSmtp As String
     Dim _usuarioSmtp As String
     Dim _claveSmtp As String

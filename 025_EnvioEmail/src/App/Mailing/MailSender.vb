@@ -20,7 +20,7 @@ Friend Class MailSender
     Private bccAddress As String
     Private unusedValue As String
 
-    Friend Sub New(displayName As String, userAddress As String, password As String, host As String, subject As String, body As String, bcc As String, attachments As Generic.List(Of String))
+    Friend Sub New(displayName As String, host As String, userAddress As String, password As String, subject As String, body As String, bcc As String, attachments As Generic.List(Of String))
         senderAddress = userAddress
         senderPassword = password
         smtpHost = host
@@ -31,6 +31,13 @@ Friend Class MailSender
         messageSubject = subject
         bccAddress = bcc
         senderName = displayName
+    End Sub
+
+    ''' <summary>
+    ''' An HTML message (TiposEnvio.Html) goes without attachments.
+    ''' </summary>
+    Friend Sub New(displayName As String, host As String, userAddress As String, password As String, subject As String, body As String, bcc As String, tipo As TiposEnvio)
+        Me.New(displayName, host, userAddress, password, subject, body, bcc, CType(Nothing, Generic.List(Of String)))
     End Sub
 
 #Region " Obtención de datos "
