@@ -16,15 +16,15 @@ Partial Class frmOpciones
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lblTitulo = New System.Windows.Forms.Label() With {.Text = "Correo electrónico saliente", .Location = New System.Drawing.Point(20, 15), .Size = New System.Drawing.Size(450, 25), .Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)}
-        Me.lblAviso = New System.Windows.Forms.Label() With {.Text = "Configure la cuenta de correo para poder enviar.", .Location = New System.Drawing.Point(20, 45), .Size = New System.Drawing.Size(450, 20), .Visible = False}
-        Me.lblServidor = New System.Windows.Forms.Label() With {.Text = "Servidor SMTP", .Location = New System.Drawing.Point(20, 83), .Size = New System.Drawing.Size(150, 20)}
+        Me.lblTitulo = New System.Windows.Forms.Label() With {.Name = "lblTitulo", .Text = "Correo electrónico saliente", .Location = New System.Drawing.Point(20, 15), .Size = New System.Drawing.Size(450, 25), .Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)}
+        Me.lblAviso = New System.Windows.Forms.Label() With {.Name = "lblAviso", .Text = "Configure la cuenta de correo para poder enviar.", .Location = New System.Drawing.Point(20, 45), .Size = New System.Drawing.Size(450, 20), .Visible = False}
+        Me.lblServidor = New System.Windows.Forms.Label() With {.Name = "lblServidor", .Text = "Servidor SMTP", .Location = New System.Drawing.Point(20, 83), .Size = New System.Drawing.Size(150, 20)}
         Me.txtServidor = New System.Windows.Forms.TextBox() With {.Name = "txtServidor", .Location = New System.Drawing.Point(180, 80), .Size = New System.Drawing.Size(290, 20), .TabIndex = 0}
-        Me.lblUsuario = New System.Windows.Forms.Label() With {.Text = "Usuario (correo)", .Location = New System.Drawing.Point(20, 115), .Size = New System.Drawing.Size(150, 20)}
+        Me.lblUsuario = New System.Windows.Forms.Label() With {.Name = "lblUsuario", .Text = "Usuario (correo)", .Location = New System.Drawing.Point(20, 115), .Size = New System.Drawing.Size(150, 20)}
         Me.txtUsuario = New System.Windows.Forms.TextBox() With {.Name = "txtUsuario", .Location = New System.Drawing.Point(180, 112), .Size = New System.Drawing.Size(290, 20), .TabIndex = 1}
-        Me.lblClave = New System.Windows.Forms.Label() With {.Text = "Contraseña", .Location = New System.Drawing.Point(20, 147), .Size = New System.Drawing.Size(150, 20)}
+        Me.lblClave = New System.Windows.Forms.Label() With {.Name = "lblClave", .Text = "Contraseña", .Location = New System.Drawing.Point(20, 147), .Size = New System.Drawing.Size(150, 20)}
         Me.txtClave = New System.Windows.Forms.TextBox() With {.Name = "txtClave", .Location = New System.Drawing.Point(180, 144), .Size = New System.Drawing.Size(290, 20), .TabIndex = 2, .UseSystemPasswordChar = True}
-        Me.lblRemitente = New System.Windows.Forms.Label() With {.Text = "Nombre del remitente", .Location = New System.Drawing.Point(20, 179), .Size = New System.Drawing.Size(150, 20)}
+        Me.lblRemitente = New System.Windows.Forms.Label() With {.Name = "lblRemitente", .Text = "Nombre del remitente", .Location = New System.Drawing.Point(20, 179), .Size = New System.Drawing.Size(150, 20)}
         Me.txtRemitente = New System.Windows.Forms.TextBox() With {.Name = "txtRemitente", .Location = New System.Drawing.Point(180, 176), .Size = New System.Drawing.Size(290, 20), .TabIndex = 3}
         Me.cmdGuardar = New System.Windows.Forms.Button() With {.Name = "cmdGuardar", .Text = "GUARDAR", .Location = New System.Drawing.Point(180, 223), .Size = New System.Drawing.Size(140, 40)}
         Me.cmdCancelar = New System.Windows.Forms.Button() With {.Name = "cmdCancelar", .Text = "CANCELAR", .Location = New System.Drawing.Point(330, 223), .Size = New System.Drawing.Size(140, 40)}

@@ -16,9 +16,7 @@ Partial Class FrmGrafico
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.grafico = New System.Windows.Forms.DataVisualization.Charting.Chart() With {.Name = "grafico", .Location = New System.Drawing.Point(12, 12), .Size = New System.Drawing.Size(760, 430)}
-        Me.grafico.ChartAreas.Add(New System.Windows.Forms.DataVisualization.Charting.ChartArea("Meses"))
-        Me.grafico.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series("Correos enviados"))
+        Me.grafico = New System.Windows.Forms.Panel() With {.Name = "grafico", .Location = New System.Drawing.Point(12, 12), .Size = New System.Drawing.Size(760, 430), .BackColor = System.Drawing.Color.White}
         Me.bt_salir = New System.Windows.Forms.Button() With {.Name = "bt_salir", .Text = "SALIR", .Location = New System.Drawing.Point(652, 455), .Size = New System.Drawing.Size(120, 35)}
         Me.SuspendLayout()
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.grafico, Me.bt_salir})
@@ -29,6 +27,6 @@ Partial Class FrmGrafico
         Me.ResumeLayout(False)
     End Sub
 
-    Friend WithEvents grafico As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents grafico As System.Windows.Forms.Panel
     Friend WithEvents bt_salir As System.Windows.Forms.Button
 End Class

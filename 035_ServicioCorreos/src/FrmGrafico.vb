@@ -1,11 +1,11 @@
-Imports System.Windows.Forms.DataVisualization.Charting
-
 ''' <summary>
-''' Gráfico de los correos enviados por mes, del registro Correos_Enviados.
+''' Gráfico de barras de los correos enviados por mes, del registro Correos_Enviados. (Mono's chart
+''' control has no working series, so the bars are drawn on a panel.)
 ''' </summary>
 Public Class FrmGrafico
     Private bd As ConexionBD.ConexionBD
     Private ut As Utilidades.Utilidades1
+    Private meses As New SortedDictionary(Of Date, Integer)
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1)
         bd = _bd
@@ -15,11 +15,16 @@ Public Class FrmGrafico
         re.ColorearFormulario(Me)
     End Sub
 
+    ''' <summary>Correos enviados de cada mes (primer día del mes), en orden.</summary>
+    Public ReadOnly Property CorreosPorMes As SortedDictionary(Of Date, Integer)
+        Get
+            Return meses
+        End Get
+    End Property
+
     Private Sub FrmGrafico_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim serie As Series = grafico.Series(0)
-        serie.Points.Clear()
+        meses.Clear()
         Dim tabla As DataTable = bd.ConsultaBD_DataTable("SELECT Fecha FROM Correos_Enviados")
-        Dim meses As New SortedDictionary(Of Date, Integer)
         If tabla IsNot Nothing Then
             For Each fila As DataRow In tabla.Rows
                 If IsDate(fila("Fecha")) Then
@@ -28,8 +33,21 @@ Public Class FrmGrafico
                 End If
             Next
         End If
+        grafico.Invalidate()
+    End Sub
+
+    Private Sub grafico_Paint(sender As Object, e As PaintEventArgs) Handles grafico.Paint
+        If meses.Count = 0 Then Exit Sub
+        Dim maximo As Integer = meses.Values.Max()
+        Dim ancho As Integer = grafico.Width \ meses.Count
+        Dim alto As Integer = grafico.Height - 40
+        Dim i As Integer = 0
         For Each par In meses
-            serie.Points.AddXY(par.Key.ToString("MM/yyyy"), par.Value)
+            Dim barra As Integer = CInt(alto * par.Value / maximo)
+            e.Graphics.FillRectangle(Brushes.SteelBlue, i * ancho + 5, 20 + alto - barra, ancho - 10, barra)
+            e.Graphics.DrawString(par.Value.ToString, Font, Brushes.Black, i * ancho + 5, 5 + alto - barra)
+            e.Graphics.DrawString(par.Key.ToString("MM/yyyy"), Font, Brushes.Black, i * ancho + 5, grafico.Height - 18)
+            i += 1
         Next
     End Sub
 

@@ -39,7 +39,7 @@ namespace ServicioCorreosWCF
         {
             host = new ServiceHost(this, new Uri(direccion));
             host.AddServiceEndpoint(typeof(IService1), new BasicHttpBinding(), "");
-            host.Open();
+            EnOtroHilo(host.Open);
         }
 
         /// <summary>Gives a licence mail credits, as a purchase would. Only tests call it.</summary>
@@ -79,7 +79,16 @@ namespace ServicioCorreosWCF
 
         public void Dispose()
         {
-            host.Close();
+            EnOtroHilo(host.Close);
+        }
+
+        // Mono's ServiceHost leaves an ambient transaction on the thread that opens or closes it, which
+        // would stop later database connections on that thread; so it runs on a thread of its own.
+        private static void EnOtroHilo(Action accion)
+        {
+            var hilo = new Thread(() => accion());
+            hilo.Start();
+            hilo.Join();
         }
 
         /// <summary>Runs the service on its own: ServicioCorreosWCF.exe [address].</summary>

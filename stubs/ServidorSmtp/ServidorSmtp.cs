@@ -22,7 +22,7 @@ namespace ServidorSmtp
         /// <summary>The value of a header, with its encoded words (=?utf-8?B?..?=) decoded.</summary>
         public string Cabecera(string nombre)
         {
-            var m = Regex.Match(Datos, "^" + Regex.Escape(nombre) + @":[ \t]*(.*(?:\r\n[ \t].*)*)", RegexOptions.Multiline | RegexOptions.IgnoreCase);
+            var m = Regex.Match(Datos, "^" + Regex.Escape(nombre) + @":[ \t]*([^\r\n]*(?:\r\n[ \t][^\r\n]*)*)", RegexOptions.Multiline | RegexOptions.IgnoreCase);
             if (!m.Success) return null;
             string valor = Regex.Replace(m.Groups[1].Value, @"\r\n[ \t]", " ");
             valor = Regex.Replace(valor, @"\?=\s+=\?", "?==?");
