@@ -19,52 +19,6 @@ CREATE TABLE INCIDENCIAS (
     CODIGO_EMPLEADO_AUTOR INTEGER
 );
 
--- 025_EnvioEmail
-CREATE TABLE configuracion_correo (
-    servidor_smtp TEXT,
-    usuario_smtp TEXT,
-    clave_smtp TEXT,
-    nombre_remitente TEXT
-);
-CREATE TABLE Clientes (
-    Codigo INTEGER PRIMARY KEY,
-    Nombre TEXT,
-    Email TEXT
-);
-
--- 035_ServicioCorreos
-CREATE TABLE configuracion (
-    imagen1 TEXT,
-    id_usuario INTEGER,
-    id_tienda INTEGER
-);
-CREATE TABLE usuarios (
-    id_usuario TEXT,
-    nombre TEXT,
-    correos_disponibles INTEGER,
-    enviados INTEGER
-);
-CREATE TABLE SELRILIA_MAIL (
-    ID_EMAIL INTEGER,
-    CORREO TEXT,
-    CORREO_ENVIO TEXT
-);
-CREATE TABLE Correos_Enviados (
-    Id INTEGER,
-    Remitente TEXT,
-    Destinatario TEXT,
-    Asunto TEXT,
-    Mensaje TEXT,
-    Fecha TEXT,
-    Hora TEXT,
-    estado INTEGER,
-    Cliente INTEGER,
-    Tipo TEXT,
-    Gestor INTEGER
-);
-CREATE TABLE Creditos_Correo (
-    Credito INTEGER,
-    Identificador TEXT
 -- Utilidades
 CREATE TABLE LICENCIAS (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -131,4 +85,52 @@ CREATE TABLE COLORES (
     ZOOM2 INTEGER,
     ZOOM3 INTEGER,
     ZOOM4 INTEGER
+);
+
+-- 025_EnvioEmail
+CREATE TABLE configuracion_correo (
+    servidor_smtp TEXT,
+    usuario_smtp TEXT,
+    clave_smtp TEXT,
+    nombre_remitente TEXT
+);
+CREATE TABLE Clientes (
+    Codigo INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    Email TEXT
+);
+
+-- 035_ServicioCorreos
+CREATE TABLE configuracion (
+    imagen1 TEXT,
+    id_usuario INTEGER,
+    id_tienda INTEGER
+);
+CREATE TABLE usuarios (
+    id_usuario TEXT,
+    nombre TEXT,
+    correos_disponibles INTEGER,
+    enviados INTEGER
+);
+CREATE TABLE SELRILIA_MAIL (
+    ID_EMAIL INTEGER,
+    CORREO TEXT,
+    CORREO_ENVIO TEXT
+);
+CREATE TABLE Correos_Enviados (
+    Id INTEGER,
+    Remitente TEXT,
+    Destinatario TEXT,
+    Asunto TEXT,
+    Mensaje TEXT,
+    Fecha TEXT,
+    Hora TEXT,
+    estado INTEGER,
+    Cliente INTEGER,
+    Tipo TEXT,
+    Gestor INTEGER
+);
+CREATE TABLE Creditos_Correo (
+    Credito INTEGER,
+    Identificador TEXT
 );
