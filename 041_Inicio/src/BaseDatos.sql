@@ -309,15 +309,6 @@ CREATE TABLE FEMP_PAR_MODULO_TICKETS (
     FACTURA_MOSTRAR_NOMBRE_FANTASIA TEXT,
     MODO_IMPRESION INTEGER
 );
-CREATE TABLE configuracion (
-    Codigo TEXT,
-    Clave TEXT,
-    indicador BIT,
-    ImprimirCodBarrasEnFactura TEXT,
-    valeDescuento TEXT,
-    mostrarDesglose TEXT,
-    mostrarObsPago TEXT
-);
 CREATE TABLE sistema (
     sis_nombreparametro TEXT,
     sis_textoparametroadicional TEXT
@@ -455,7 +446,14 @@ CREATE TABLE Clientes (
 CREATE TABLE configuracion (
     imagen1 TEXT,
     id_usuario INTEGER,
-    id_tienda INTEGER
+    id_tienda INTEGER,
+    Codigo TEXT,
+    Clave TEXT,
+    indicador BIT,
+    ImprimirCodBarrasEnFactura TEXT,
+    valeDescuento TEXT,
+    mostrarDesglose TEXT,
+    mostrarObsPago TEXT
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,
