@@ -168,6 +168,14 @@ Public Class Utilidades1
         Return Date.MinValue
     End Function
 
+    ''' <summary>
+    ''' Las cifras de licencia que corresponden a un número de registro (028 frm_Registro.ValidarLic). Su cálculo
+    ''' no está en el programa y no se escribe (no se hace clave): devuelve el valor vacío y no concede nada.
+    ''' </summary>
+    Public Function Cifras(ByVal numero As String, ByVal completo As Boolean) As String
+        Return ""
+    End Function
+
     ''' <summary>Cifra el texto desplazando cada carácter por el de la clave que le corresponde.</summary>
     Public Function Crypt(ByVal texto As String, ByVal clave As String) As String
         If String.IsNullOrEmpty(clave) OrElse String.IsNullOrEmpty(texto) Then Return texto
