@@ -36,7 +36,7 @@ Public Class frmAvisoError
         Dim fechaCaducidad As Date = UtilidaesObjeto.ObtenerFechaCaducidad
 
         ' This constructor always shows the urgent notice.
-        tipoAviso = _TIPO_AVISO_URGENTE
+        tipoAviso = aviso_urgente
         ColocarAviso(tipoAviso)
     End Sub
 
@@ -81,9 +81,9 @@ Public Class frmAvisoError
         Me.frMasInfo.Size = Me.frAviso.Size
 
         Select Case tipoAviso
-            Case _TIPO_AVISO_NORMAL
+            Case aviso_normal
                 Me.frAviso.Visible = True
-            Case _TIPO_AVISO_URGENTE
+            Case aviso_urgente
                 Me.frUrgente.Visible = True
         End Select
     End Sub
