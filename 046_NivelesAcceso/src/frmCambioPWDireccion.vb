@@ -268,6 +268,17 @@ Public Class frmCambioPWDireccion
         Return resul
     End Function
 
+    Private Function cargar_pwAnt() As String
+        Dim resul As String = ""
+
+        Dim rs As OleDbDataReader = bd.ConsultaBD("select pwd from empleados where id_empleado=1")
+        If rs.Read Then
+            If Not IsDBNull(rs.Item("pwd")) Then resul = rs.Item("pwd")
+        End If
+
+        Return resul
+    End Function
+
     Private Sub btnErrorSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         panelError.Visible = False
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class frmPermisos
 
     Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Me.BackColor = ThemeColors.ObtenerColor_Barras
+        Me.BackColor = _colorizer.ObtenerColor_Barras
         PantallaInicial()
         ' Stacks the picker 2 pixels under the header and the buttons under both, e.g. header 60
         ' and picker 300 give tops 62 and 362.
@@ -31,21 +31,21 @@ Partial Public Class frmPermisos
         Dim PermisoPermitido As Boolean = 0
         ' Apostrophes in the user name are doubled so the name stays inside the SQL string
         ' literal.
-        Dim strSql As String = "Select Permiso_Modificar from Usuarios where Usuario='" + Replace(DatosUsuario.Usuario, "'", "''") + "'"
+        Dim strSql As String = "Select Permiso_Modificar from Usuarios where Usuario='" + Replace(_userName, "'", "''") + "'"
         ' The client filter is added only when idCliente is above zero, and the store filter only
         ' inside it when tienda is also above zero.
-        If DataAccess.idCliente > 0 Then
-            strSql += " AND Cliente='" & DataAccess.idCliente
-            If DataAccess.tienda > 0 Then
-                strSql += "' and Tienda='" & DataAccess.tienda
+        If _database.idCliente > 0 Then
+            strSql += " AND Cliente='" & _database.idCliente
+            If _database.tienda > 0 Then
+                strSql += "' and Tienda='" & _database.tienda
             End If
         End If
-        Dim datos As OleDbDataReader = DataAccess.ConsultaBD(strSql)
+        Dim datos As OleDbDataReader = _database.ConsultaBD(strSql)
         If datos.Read Then
             If Not IsDBNull(datos("Permiso_Modificar")) Then
                 ' Only the values "Administrador" and "Modificador" grant editing rights; any
                 ' other value leaves the result False.
-                If (CompareObject(datos("Permiso_Modificar"), "Administrador") Or CompareObject(datos("Permiso_Modificar"), "Modificador")) Then
+                If (datos("Permiso_Modificar") = "Administrador" Or datos("Permiso_Modificar") = "Modificador") Then
                     PermisoPermitido = 1
                 End If
             End If
@@ -77,7 +77,7 @@ Partial Public Class frmPermisos
 
     Sub PantallaInicial()
         ApplyLayout()
-        Dim listaEmpleados = ListadoEmpleados(_database)
+        Dim listaEmpleados = EmbeddedResources.PanelLoader.LoadPanelObjects(_database)
         For Each objeto As PanelTactil.ObjetoPanel In listaEmpleados
             ' Every panel item gets the click handler before the list is shown.
             AddHandler objeto.ClickBoton, AddressOf OnEmployeeSelected

@@ -59,7 +59,7 @@ Partial Public Class frmPermisos
     Dim _isDirty As Boolean
     Dim _userName As String
     Private _hasPermission As Boolean
-    Dim _employee As PermisosEmpleado.Empleado = Nothing
+    Dim _employee As Empleado = Nothing
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades1)
         Me._database = _bd
