@@ -104,6 +104,16 @@ Public Class frmPrincipal
         If NombreBD = "GRATICAFRES" Then cmd_Ayuda.Visible = True : cmd_Ayuda.Visible = False
     End Sub
 
+    ''' <summary>
+    ''' Shows the type of this machine's licence and its install and expiry dates.
+    ''' </summary>
+    Private Sub PantallaInicial()
+        Dim Ut As New Utilidades1(cn, _Disco, Procesador, "", Application.StartupPath)
+        lblTipoReg.Text = TipoInstalación(Ut.ObtenerTipoLic())
+        lblFechaInst.Text = Ut.obtenerF_Instalacion().ToShortDateString()
+        lblFechaCad.Text = Ut.ObtenerFechaCaducidad().ToShortDateString()
+    End Sub
+
     Private Sub cmdCondiciones_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCondiciones.Click
         Dim frm As New CondicionesUso.frmPrincipalTPV(cn)
         frm.Show()

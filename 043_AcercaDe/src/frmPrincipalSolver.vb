@@ -140,6 +140,16 @@ Public Class frmPrincipalSolver
             cmdYoutube.Visible = True
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the type of this machine's licence and its install and expiry dates.
+    ''' </summary>
+    Private Sub PantallaInicial()
+        Dim Ut As New Utilidades.Utilidades1(conBD, BaseDiscoDatos, BasedeDatos, latipo, Application.StartupPath)
+        lblTipoReg.Text = TipoRegistro(Ut.ObtenerTipoLic())
+        lblFechaInst.Text = Ut.obtenerF_Instalacion().ToShortDateString()
+        lblFechaCad.Text = Ut.ObtenerFechaCaducidad().ToShortDateString()
+    End Sub
+
     Private Sub cmdCondiciones_Click(sender As System.Object, e As System.EventArgs) Handles cmdCondiciones.Click
         Dim c = New CondicionesUso.frmPrincipalSolver(conBD)
         c.Show()
