@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Public and inheritable, unlike frm_RegistroAZ, which is sealed.
 ''' </summary>
-Public Class frmCambioEquipo
+Partial Public Class frmCambioEquipo
 
 End Class

@@ -7,7 +7,7 @@ Imports System.Net
 ''' Form that sends the terminal-change request and then marks the application for restart. The
 ''' Salir button only closes the form.
 ''' </summary>
-Public Class frmCambioEquipo
+Partial Public Class frmCambioEquipo
     Dim _lid As String
     Dim _utilidades As Utilidades.Utilidades1
 

@@ -1,4 +1,4 @@
 Imports System.Data.SqlClient
-Public Class frmRecuperar
+Partial Public Class frmRecuperar
 
 End Class

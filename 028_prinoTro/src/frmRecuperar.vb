@@ -3,7 +3,7 @@ Imports Redimensionar.Redimensionar
 Imports System.Web
 Imports Embedded
 
-Public Class frmRecuperar
+Partial Public Class frmRecuperar
     Dim util As Utilidades.Utilidades1
     Public Sub New()
 
@@ -89,7 +89,7 @@ Public Class frmRecuperar
             Dim nmCaducidad As String = ""
             Dim motivo As String = ""
 
-            Dim paises As String = Globalization.RegionInfo.CurrentRegion.EnglishName
+            Dim paises As String = System.Globalization.RegionInfo.CurrentRegion.EnglishName
 
             Dim tipoLic = "No valido"
             Dim feCaducidadLic As Date

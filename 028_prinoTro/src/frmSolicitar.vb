@@ -167,7 +167,7 @@ Public Class frmSolicitar
         ' When no user is found, CompruebaAz is constructed and the lookup is run once more.
         If Trim(vusu).Length = 0 Then
 
-            Dim cBD As New ConexionBD.ConexionBD(NumberGenerator.Connection)
+            Dim cBD As New ConexionBD.ConexionBD(NumberGenerator.Connection, 0, 0)
 
             util.procAzure = NumberGenerator.ReferenceText
 

@@ -1,6 +1,6 @@
 Imports Embedded
 
-Public Class frm_Principal
+Partial Public Class frm_Principal
 
     Dim ventanaPrincipal As frm_Principal
     Dim snif As Threading.Thread

@@ -313,6 +313,21 @@ Public Class frm_Registro
     End Sub
 
     ''' <summary>
+    ''' Records the registration in the licence service (GrabarLicencia): the key typed, the licence type (the
+    ''' serial's first part) and the expiry date.
+    ''' </summary>
+    Private Sub ActualizarTabla(ByVal clave As String, ByVal tipo As String, ByVal fechaCaducidad As String)
+        Try
+            Dim fabrica As New System.ServiceModel.ChannelFactory(Of ServicioAz.IService1)(New System.ServiceModel.BasicHttpBinding, New System.ServiceModel.EndpointAddress(My.Settings.ServicioAz))
+            Dim servicio As ServicioAz.IService1 = fabrica.CreateChannel
+            Dim datoTPV As String = ""
+            servicio.GrabarLicencia(clave, CDate(fechaCaducidad), 0, CInt(Val(tipo)), "", "", "", "", "", datoTPV, NumberGenerator.ProcessCode, NumberGenerator.UnitCode, "", 0, 0)
+            CType(servicio, System.ServiceModel.IClientChannel).Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The loop takes 6-character chunks while ini is at most Len-7, so an 18-character input gives
     ''' its first 12 characters, and anything shorter than 7 gives an empty string.
     ''' </summary>

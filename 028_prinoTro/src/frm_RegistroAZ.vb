@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports System.ServiceModel
 Imports System.IO
 Imports Embedded
-Public Class frm_RegistroAZ
+Partial Public Class frm_RegistroAZ
     Inherits System.Windows.Forms.Form
 
     Dim IntroducirNumero As Boolean = False ' PARA SABER SI PIDE EL NUMERO
@@ -198,7 +198,7 @@ Public Class frm_RegistroAZ
                     'CONECTAR A SERVICIO Y OBTENER XML
                     Try
                         Dim lBasichttp As New BasicHttpBinding
-                        Dim lurl As New EndpointAddress("http://registro.example/ServicioAz/service1.asmx")
+                        Dim lurl As New EndpointAddress(My.Settings.ServicioAz)
                         Dim lICF As New ChannelFactory(Of ServicioAz.IService1)(lBasichttp, lurl)
                         Dim lIS As ServicioAz.IService1 = lICF.CreateChannel
                         If lIS.EstaActivo = True Then

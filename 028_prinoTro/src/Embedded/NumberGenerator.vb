@@ -194,6 +194,28 @@ Module NumberGenerator
 
         Return result
     End Function
+    ''' <summary>
+    ''' True when the machine has a network connection.
+    ''' </summary>
+    Friend Function IsInternetAvailable() As Boolean
+        Return System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
+    End Function
+
+    ''' <summary>
+    ''' True when this installation is known to the licence service, which keys it by ProcessCode and the
+    ''' reference handed in as procAzure (ReferenceText): without the latter there is nothing to ask it.
+    ''' </summary>
+    Friend Function Verificar_SiEstaRegistrado() As Boolean
+        Return Not String.IsNullOrEmpty(ReferenceText)
+    End Function
+
+    ''' <summary>
+    ''' True when the installation has its licence-service (Azure) registration, so the remote copies are written.
+    ''' </summary>
+    Friend Function existeFicheroAzure() As Boolean
+        Return Verificar_SiEstaRegistrado()
+    End Function
+
     Friend Sub OpenConnection(ByRef dbConnection As OleDb.OleDbConnection)
         Dim database As ConexionBD.ConexionBD = ConexionBD.ConexionBD.AbrirConexion()
 

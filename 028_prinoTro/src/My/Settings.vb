@@ -1,0 +1,35 @@
+Namespace My
+    ''' <summary>
+    ''' prinoTro's settings: the address of the licence service (ServicioAz). It points at this machine, where
+    ''' stubs/ServicioLicencias stands in for the vendor's service.
+    ''' </summary>
+    <Global.System.Configuration.SettingsProvider(GetType(Global.System.Configuration.LocalFileSettingsProvider))> _
+    Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+        Public Shared ReadOnly Property [Default]() As MySettings
+            Get
+                Return defaultInstance
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8733/ServicioAz/service1.asmx")> _
+        Public ReadOnly Property ServicioAz() As String
+            Get
+                Return CType(Me("ServicioAz"), String)
+            End Get
+        End Property
+    End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As Global.prinoTro.My.MySettings
+            Get
+                Return Global.prinoTro.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
