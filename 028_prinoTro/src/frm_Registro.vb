@@ -318,8 +318,7 @@ Public Class frm_Registro
     ''' </summary>
     Private Sub ActualizarTabla(ByVal clave As String, ByVal tipo As String, ByVal fechaCaducidad As String)
         Try
-            Dim fabrica As New System.ServiceModel.ChannelFactory(Of ServicioAz.IService1)(New System.ServiceModel.BasicHttpBinding, New System.ServiceModel.EndpointAddress(My.Settings.ServicioAz))
-            Dim servicio As ServicioAz.IService1 = fabrica.CreateChannel
+            Dim servicio As ServicioAz.IService1 = ServicioAz.Servicio.Abrir()
             Dim datoTPV As String = ""
             servicio.GrabarLicencia(clave, CDate(fechaCaducidad), 0, CInt(Val(tipo)), "", "", "", "", "", datoTPV, NumberGenerator.ProcessCode, NumberGenerator.UnitCode, "", 0, 0)
             CType(servicio, System.ServiceModel.IClientChannel).Close()

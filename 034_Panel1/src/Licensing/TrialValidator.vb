@@ -98,6 +98,20 @@ Module TrialValidator
 
     End Function
 
+    ''' <summary>
+    ''' True when the machine has a network connection (the cloud steps of the registration need one).
+    ''' </summary>
+    Friend Function IsOnline() As Boolean
+        Return System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
+    End Function
+
+    ''' <summary>
+    ''' True when the user is connected to the network, so the repair report can be sent.
+    ''' </summary>
+    Friend Function Usuario_conectado() As Boolean
+        Return IsOnline()
+    End Function
+
     Friend Sub OpenConnection(ByRef conexion As OleDbConnection)
 
         Dim AC As ConexionBD.ConexionBD = ConexionBD.ConexionBD.AbrirConexion() ' llamado a la funcion por medio de un metodo de clase, 

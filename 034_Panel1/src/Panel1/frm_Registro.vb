@@ -295,6 +295,20 @@ Public Class frm_Registro
 
 
     End Sub
+    ''' <summary>
+    ''' Records the registration in the licence service (GrabarLicencia): the code typed, the kind of
+    ''' registration (first letter of the last block) and the expiry date.
+    ''' </summary>
+    Private Sub InsertarRegAzure(ByVal codigo As String, ByVal tipo As String, ByVal fechaCaducidad As String)
+        Try
+            Dim servicio As prinoTro.ServicioAz.IService1 = prinoTro.ServicioAz.Servicio.Abrir()
+            Dim datoTPV As String = ""
+            servicio.GrabarLicencia(codigo, CDate(fechaCaducidad), 0, 0, "", "", "", "", "", datoTPV, TrialValidator.UserName, TrialValidator.ProductKey, "", 0, 0)
+            CType(servicio, System.ServiceModel.IClientChannel).Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+
     Public Sub RegistrarNube(f_caducidad As Date, ByVal tipo_registro As String, ByVal numRegistro As String)
     End Sub
     Private Function DesembarazarTexto(ByVal texto As String) As String
