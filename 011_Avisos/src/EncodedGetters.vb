@@ -17,3 +17,12 @@ Namespace Global.Alerts
         End Function
     End Class
 End Namespace
+
+' The development machine's keys that frmAvisoError's parameterless constructor opens the licence with; the
+' source does not hold them, so they are empty.
+Friend Module ClavesDesarrollo
+    Friend Const _DISCO As String = ""
+    Friend Const _CADENA_CONEX_PROG As String = ""
+    Friend Const _CADENA_CONEX_GEN As String = ""
+    Friend Const _TIPO_PROGRAMA As String = ""
+End Module

@@ -16,7 +16,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8733/ServicioAz/service1.asmx")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8740/Service1.svc")> _
         Public ReadOnly Property ServicioAz() As String
             Get
                 Return CType(Me("ServicioAz"), String)
