@@ -134,7 +134,7 @@ Partial Class frmAviso
         '
         'frAvisoRenovacion
         '
-        Me.frAvisoRenovacion.Controls.Add(Me.frAvisoCaducidadMantenimiento)
+        Me.frCabecera.Controls.Add(Me.frAvisoCaducidadMantenimiento)
         Me.frAvisoRenovacion.Controls.Add(Me.Label3)
         Me.frAvisoRenovacion.Controls.Add(Me.lblInfoCad)
         Me.frAvisoRenovacion.Controls.Add(Me.lblRenovacion)

@@ -18,6 +18,12 @@ namespace ServicioLicencias
 
         [OperationContract]
         bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje);
+
+        [OperationContract]
+        bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV);
+
+        [OperationContract]
+        bool GrabarLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, ref string DatoTPV, string Disco, string proc, string version, long nroAccesos, long nroVentas);
     }
 
     public class Servicio : IService1
@@ -35,6 +41,18 @@ namespace ServicioLicencias
 
         public bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje)
         {
+            return false;
+        }
+
+        public bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV)
+        {
+            DatoTPV = "";
+            return false;
+        }
+
+        public bool GrabarLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, ref string DatoTPV, string Disco, string proc, string version, long nroAccesos, long nroVentas)
+        {
+            DatoTPV = "";
             return false;
         }
 

@@ -1,0 +1,47 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program's forms as a user would, from outside their assembly: controls by name, the private
+''' handlers a timer or a click runs, and message boxes answered with their default button.
+''' </summary>
+Friend Module Formularios
+    Friend Function Ctl(Of T As Control)(formulario As Form, nombre As String) As T
+        Return DirectCast(formulario.Controls.Find(nombre, True).Single(), T)
+    End Function
+
+    ''' <summary>A field of the object; a WithEvents field is a property over a field named with "_".</summary>
+    Friend Function Campo(objeto As Object, nombre As String) As Object
+        Const Todo As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim propiedad As PropertyInfo = objeto.GetType().GetProperty(nombre, Todo)
+        If propiedad IsNot Nothing Then Return propiedad.GetValue(objeto)
+        Return objeto.GetType().GetField(nombre, Todo).GetValue(objeto)
+    End Function
+
+    Friend Function Invocar(objeto As Object, metodo As String, ParamArray args() As Object) As Object
+        Try
+            Return objeto.GetType().GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(objeto, args)
+        Catch ex As TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>Runs the action and closes each message box it opens; returns how many it closed.</summary>
+    Friend Function CerrandoMensajes(accion As Action) As Integer
+        Dim cerrados As Integer = 0
+        Dim abiertas As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Using reloj As New Timer With {.Interval = 50}
+            AddHandler reloj.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If Not abiertas.Contains(f) AndAlso f.Modal Then
+                                               f.Close()
+                                               cerrados += 1
+                                           End If
+                                       Next
+                                   End Sub
+            reloj.Start()
+            accion()
+        End Using
+        Return cerrados
+    End Function
+End Module
