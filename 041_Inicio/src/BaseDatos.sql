@@ -51,3 +51,77 @@ CREATE TABLE Aviso_Actual (
     disco TEXT,
     proc TEXT
 );
+
+-- 046_NivelesAcceso
+CREATE TABLE Empresa (
+    Descripcion TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+CREATE TABLE Empleado (
+    idEmpleado INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nombre TEXT,
+    Apellido1 TEXT,
+    codigo TEXT,
+    Login TEXT,
+    Contraseña TEXT,
+    Color INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE Empleados (
+    Codigo INTEGER,
+    Contraseña TEXT,
+    id_empleado INTEGER,
+    nombre TEXT,
+    desabilitado BIT,
+    registro BIT,
+    horas_mes INTEGER,
+    empresa TEXT,
+    cif TEXT,
+    direccion TEXT,
+    cp TEXT,
+    localidad TEXT,
+    pwd TEXT,
+    iva DOUBLE,
+    cota DOUBLE,
+    permisos INTEGER,
+    Provincia TEXT,
+    fecha_cambio_pwd DATETIME,
+    apellido_madre_cambio_pwd TEXT,
+    id_cliente INTEGER
+);
+
+CREATE TABLE Usuarios (
+    Usuario TEXT,
+    Permiso_Modificar TEXT,
+    Cliente TEXT,
+    Tienda TEXT
+);
+
+-- 024_Actualizaciones
+CREATE TABLE Actualizacion (
+    idEquipo TEXT,
+    Numero_Version TEXT
+);
+
+CREATE TABLE FechaInstalacionActualizacion (
+    idEquipo TEXT,
+    Dias INTEGER
+);
+
+CREATE TABLE equipos (
+    actualizacion TEXT
+);
+
+CREATE TABLE Actualizaciones (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    Actualizacion TEXT,
+    Numero_VersionSolver TEXT,
+    Descargada BIT,
+    Instalada BIT,
+    fecha_instalada DATETIME,
+    Proceso TEXT
+);

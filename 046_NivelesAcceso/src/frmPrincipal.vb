@@ -175,12 +175,7 @@ Public Class frmPrincipal
             Exit Sub
         End If
 
-        'Justo antes de comprobar el password, veo si estoy consultando la BD del servidor director, y si la BD es vieja, la actualizo.
         If txtPW.Tag = txtPW.Text Then
-
-            Dim valorCampoBD As String = "Empleado" & Long.Parse(Me.lblNomEmpleado.Tag)
-            Dim consultaSQL As String = "SELECT * FROM Empleados WHERE Codigo='" & _bd & _proc & "'"
-            mibd.Update_BD_Local("Empleados", valorCampoBD, consultaSQL)
 
             permisoEmp = New PermisosEmpleado.PermisosEmpleado(Long.Parse(Me.lblNomEmpleado.Tag), Me.lblNomEmpleado.Text)
 

@@ -1,0 +1,127 @@
+''' <summary>046: employee login (password, director) and the per-employee permission tree.</summary>
+Public Class NivelesAccesoPruebas
+
+    Private Shared Sub Empleados(bd As BaseDatosPrueba)
+        bd.Ejecutar("INSERT INTO Empresa (Descripcion) VALUES ('Bar Central')")
+        bd.Ejecutar("INSERT INTO Empleado (Nombre, Apellido1, codigo, Login, Contraseña) VALUES ('Ana', 'Gil', '7', 'ana', '1234')")
+        bd.Ejecutar("INSERT INTO Empleado (Nombre, Apellido1, codigo, Login, Contraseña) VALUES ('Luis', 'Paz', '8', 'luis', '')")
+    End Sub
+
+    Private Shared Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
+        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
+    End Function
+
+    Private Shared Function Util(bd As BaseDatosPrueba) As Utilidades.Utilidades1
+        Return New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+    End Function
+
+    ''' <summary>Clicks the employee's button on the touch panel.</summary>
+    Private Shared Sub Pulsar(f As Form, nombre As String)
+        Dim boton = Descendientes(f).OfType(Of PanelTactil.ObjetoPanel)().Single(Function(p) p.Valor IsNot Nothing AndAlso p.Valor.GetType() Is GetType(NivelesAcceso.Empleado) AndAlso DirectCast(p.Valor, NivelesAcceso.Empleado).nombre = nombre)
+        DirectCast(boton.Controls.Find("cmdBoton", True).Single(), Button).PerformClick()
+    End Sub
+
+    Private Shared Iterator Function Descendientes(c As Control) As IEnumerable(Of Control)
+        For Each hijo As Control In c.Controls
+            Yield hijo
+            For Each nieto In Descendientes(hijo)
+                Yield nieto
+            Next
+        Next
+    End Function
+
+    <Fact>
+    Public Sub EmpleadoConSuClaveEntraConSusPermisos()
+        Using bd As New BaseDatosPrueba()
+            Empleados(bd)
+            Dim f As NivelesAcceso.frmPrincipal = NivelesAcceso.frmPrincipal.Instance(Conexion(bd), Util(bd))
+            f.Show()
+            Assert.Equal("Bar Central", Ctl(Of Label)(f, "lblTitulo").Text)
+            Pulsar(f, "Ana")
+            Assert.Equal("Ana Gil", Ctl(Of Label)(f, "lblNomEmpleado").Text)
+            Assert.True(Ctl(Of Panel)(f, "frPideClave").Visible)
+            Ctl(Of TextBox)(f, "txtPW").Text = "1234"
+            Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal(7L, CLng(f.permisoEmp.codigo))
+            f.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmpleadoSinClaveEntraSinPedirla()
+        Using bd As New BaseDatosPrueba()
+            Empleados(bd)
+            Using f As New NivelesAcceso.frmPrincipal(Conexion(bd), Util(bd))
+                f.Show()
+                Pulsar(f, "Luis")
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+                Assert.Equal(8L, CLng(f.permisoEmp.codigo))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TresClavesErroneasCierranElAcceso()
+        Using bd As New BaseDatosPrueba()
+            Empleados(bd)
+            Using f As New NivelesAcceso.frmPrincipal(Conexion(bd), Util(bd))
+                f.Show()
+                Pulsar(f, "Ana")
+                Ctl(Of TextBox)(f, "txtPW").Text = "0000"
+                ' The first two failures only warn; the third aborts the login.
+                Assert.Equal(2, CerrandoMensajes(Sub()
+                                                     Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
+                                                     Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
+                                                 End Sub))
+                Assert.Equal(DialogResult.None, f.DialogResult)
+                Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
+                Assert.Equal(DialogResult.Abort, f.DialogResult)
+                Assert.Null(f.permisoEmp)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DirectorEntraConLaClaveDeLaBaseLocal()
+        Using bd As New BaseDatosPrueba()
+            Empleados(bd)
+            bd.Ejecutar("INSERT INTO Empleados (Codigo, Contraseña) VALUES (1, 'jefe')")
+            Using f As New NivelesAcceso.frmPrincipal(Conexion(bd), Util(bd))
+                f.Show()
+                Ctl(Of Button)(f, "btnDirector").PerformClick()
+                Assert.Equal("Director", Ctl(Of Label)(f, "lblNomEmpleado").Text)
+                Assert.Equal(DialogResult.None, f.DialogResult)
+                Ctl(Of TextBox)(f, "txtPW").Text = "jefe"
+                Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+                Assert.Equal(1L, CLng(f.permisoEmp.codigo))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArbolDePermisosMarcaLasRamasYSoloElAdministradorVeSuGrupo()
+        Using bd As New BaseDatosPrueba()
+            Empleados(bd)
+            Dim sinAdmin As Integer
+            Using f As NivelesAcceso.frmPermisos = NivelesAcceso.frmPermisos.Instance(Conexion(bd), Util(bd))
+                f.Show()
+                Dim arbol As TreeView = Ctl(Of TreeView)(f, "trvPermisos")
+                sinAdmin = arbol.Nodes.Count
+                Dim rama As TreeNode = arbol.Nodes(0)
+                rama.Checked = True
+                Assert.True(rama.Nodes.Cast(Of TreeNode)().All(Function(n) n.Checked))
+                Assert.True(Ctl(Of Button)(f, "cmdAplicarCambios").Visible)
+                f.Close()
+            End Using
+            ' The current user's row (none logged in here) grants editing.
+            bd.Ejecutar("INSERT INTO Usuarios (Usuario, Permiso_Modificar) VALUES ('', 'Administrador')")
+            Using f As NivelesAcceso.frmPermisos = NivelesAcceso.frmPermisos.Instance(Conexion(bd), Util(bd))
+                f.Show()
+                Assert.Equal(sinAdmin + 1, Ctl(Of TreeView)(f, "trvPermisos").Nodes.Count)
+                f.Close()
+            End Using
+        End Using
+    End Sub
+End Class
