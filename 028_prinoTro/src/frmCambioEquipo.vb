@@ -111,7 +111,7 @@ Partial Public Class frmCambioEquipo
         _fields(10) = "fecha"
         _values(10) = DateTime.Now.ToShortDateString
         'enviamos el mail y en caso de error retorna false.
-        Dim blnEnvio As Boolean = EnviarMail("http://www.servicio.example/suscripciones/modificacion.php?", _fields, _values, _html)
+        Dim blnEnvio As Boolean = EnviarMail(My.Settings.ServicioRegistro & "suscripciones/modificacion.php?", _fields, _values, _html)
     End Sub
 
     Private Function EnviarMail(ByVal _webmail As String, ByVal _fields() As String, ByVal _values() As String, ByRef _retornoDatos As String) As Boolean

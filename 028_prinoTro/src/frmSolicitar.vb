@@ -209,7 +209,7 @@ Public Class frmSolicitar
         ' The short date follows the current culture, so its format changes from machine to
         ' machine.
         datos_valores(11) = Date.Now.ToShortDateString
-        Dim ok As Boolean = Envio("solicitudLic.php", datos_mensaje, datos_valores, mensaje)
+        Dim ok As Boolean = Envio(My.Settings.ServicioRegistro & "solicitudLic.php?", datos_mensaje, datos_valores, mensaje)
 
         ' If Envio throws, this record is never written.
         add_Solicitudes()

@@ -125,3 +125,8 @@ CREATE TABLE Actualizaciones (
     fecha_instalada DATETIME,
     Proceso TEXT
 );
+
+-- 034_Panel1
+CREATE TABLE Tit_Costos (
+    desc_informacion TEXT
+);

@@ -26,16 +26,20 @@ Friend Module Formularios
         End Try
     End Function
 
-    ''' <summary>Runs the action and closes each message box it opens; returns how many it closed.</summary>
-    Friend Function CerrandoMensajes(accion As Action) As Integer
-        Dim cerrados As Integer = 0
+    ''' <summary>
+    ''' Runs the action; each modal window it opens (a dialog, a message box) is handed to revisar, if given,
+    ''' and closed, as a user would answer it. Returns those windows.
+    ''' </summary>
+    Friend Function AlAbrirse(accion As Action, Optional revisar As Action(Of Form) = Nothing) As List(Of Form)
+        Dim cerrados As New List(Of Form)
         Dim abiertas As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Using reloj As New Timer With {.Interval = 50}
             AddHandler reloj.Tick, Sub()
                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                           If Not abiertas.Contains(f) AndAlso f.Modal Then
+                                           If Not abiertas.Contains(f) AndAlso f.Modal AndAlso Not cerrados.Contains(f) Then
+                                               cerrados.Add(f)
+                                               If revisar IsNot Nothing Then revisar(f)
                                                f.Close()
-                                               cerrados += 1
                                            End If
                                        Next
                                    End Sub

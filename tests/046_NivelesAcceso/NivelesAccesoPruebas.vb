@@ -70,10 +70,10 @@ Public Class NivelesAccesoPruebas
                 Pulsar(f, "Ana")
                 Ctl(Of TextBox)(f, "txtPW").Text = "0000"
                 ' The first two failures only warn; the third aborts the login.
-                Assert.Equal(2, CerrandoMensajes(Sub()
+                Assert.Equal(2, AlAbrirse(Sub()
                                                      Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
                                                      Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
-                                                 End Sub))
+                                                 End Sub).Count)
                 Assert.Equal(DialogResult.None, f.DialogResult)
                 Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
                 Assert.Equal(DialogResult.Abort, f.DialogResult)

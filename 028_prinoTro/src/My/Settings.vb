@@ -1,7 +1,8 @@
 Namespace My
     ''' <summary>
-    ''' prinoTro's settings: the address of the licence service (ServicioAz). It points at this machine, where
-    ''' stubs/ServicioLicencias stands in for the vendor's service.
+    ''' prinoTro's settings: the addresses of the licence service (ServicioAz) and of the registration pages
+    ''' (ServicioRegistro). They point at this machine, where stubs/ServicioLicencias and stubs/ServicioRegistro
+    ''' stand in for the vendor's.
     ''' </summary>
     <Global.System.Configuration.SettingsProvider(GetType(Global.System.Configuration.LocalFileSettingsProvider))> _
     Friend NotInheritable Class MySettings
@@ -20,6 +21,14 @@ Namespace My
         Public ReadOnly Property ServicioAz() As String
             Get
                 Return CType(Me("ServicioAz"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8744/")> _
+        Public ReadOnly Property ServicioRegistro() As String
+            Get
+                Return CType(Me("ServicioRegistro"), String)
             End Get
         End Property
     End Class

@@ -145,7 +145,7 @@ Public Class frmSolicitar
         MyDataValue(10) = Date.Now.ToShortDateString
 
         'Genera una respuesta sobre el envio de datos
-        Dim stt As Boolean = EnvarServer("http://registro.example/solicitud.aspx?", MyData, MyDataValue, datReturn)
+        Dim stt As Boolean = EnvarServer(My.Settings.ServicioRegistro & "solicitud.aspx?", MyData, MyDataValue, datReturn)
 
     End Sub
 
