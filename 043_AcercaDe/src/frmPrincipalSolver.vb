@@ -161,7 +161,7 @@ Public Class frmPrincipalSolver
         r.ShowDialog()
     End Sub
 
-    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs) Handles Label1.Click
         ' The file name is the label text with one substring removed, in lower case.
         If File.Exists(Application.StartupPath & ObtenerValorCampoString(661) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(681)) Then
             System.Diagnostics.Process.Start(Application.StartupPath & ObtenerValorCampoString(661) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(681))
