@@ -67,7 +67,7 @@ Partial Public Module FuncionesComunes
         End If
 
         ' UTF8Encoding(False) writes the file without a byte order mark.
-        Dim settings As New Xml.XmlWriterSettings() With {
+        Dim settings As New System.Xml.XmlWriterSettings() With {
         .Encoding = New Text.UTF8Encoding(False),
         .Indent = True
     }
@@ -79,7 +79,7 @@ Partial Public Module FuncionesComunes
                 ' FileMode.Create truncates an existing file, and FileShare.None keeps readers out
                 ' until the write completes.
                 Using fs As New IO.FileStream(ruta, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-                    Using writer = Xml.XmlWriter.Create(fs, settings)
+                    Using writer = System.Xml.XmlWriter.Create(fs, settings)
                         doc.Save(writer)
                     End Using
                 End Using
@@ -95,7 +95,7 @@ Partial Public Module FuncionesComunes
         ' Reached only when retries is less than 1, because every earlier attempt either returns
         ' or throws.
         Using fs As New IO.FileStream(ruta, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Using writer = Xml.XmlWriter.Create(fs, settings)
+            Using writer = System.Xml.XmlWriter.Create(fs, settings)
                 doc.Save(writer)
             End Using
         End Using
@@ -103,11 +103,11 @@ Partial Public Module FuncionesComunes
 
     Public Function LoadXmlWithRetry(path As String,
                                      Optional retries As Integer = 5,
-                                     Optional delayMs As Integer = 200) As Xml.XmlDocument
+                                     Optional delayMs As Integer = 200) As System.Xml.XmlDocument
 
         For i = 1 To retries
             Try
-                Dim doc As New Xml.XmlDocument()
+                Dim doc As New System.Xml.XmlDocument()
                 Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                     doc.Load(fs)
                 End Using
@@ -120,7 +120,7 @@ Partial Public Module FuncionesComunes
         Next
 
         ' As with saving, this runs only when retries is less than 1.
-        Dim lastDoc As New Xml.XmlDocument()
+        Dim lastDoc As New System.Xml.XmlDocument()
         Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             lastDoc.Load(fs)
         End Using
@@ -189,7 +189,7 @@ Partial Public Module FuncionesComunes
         Return TryGetSoapFault(xml, faultMessage, numericCode)
     End Function
 
-    Public Function TryGetSoapFault(doc As Xml.XmlDocument,
+    Public Function TryGetSoapFault(doc As System.Xml.XmlDocument,
                                     ByRef faultMessage As String,
                                     ByRef numericCode As Integer?) As Boolean
         faultMessage = Nothing
@@ -197,13 +197,13 @@ Partial Public Module FuncionesComunes
 
         If doc Is Nothing OrElse doc.DocumentElement Is Nothing Then Return False
 
-        Dim ns As New Xml.XmlNamespaceManager(doc.NameTable)
+        Dim ns As New System.Xml.XmlNamespaceManager(doc.NameTable)
         ns.AddNamespace("soapenv", "http://schemas.xmlsoap.org/soap/envelope/")
         ns.AddNamespace("soap", "http://www.w3.org/2003/05/soap-envelope")
 
         ' "//" searches the whole document. The SOAP 1.1 envelope namespace is tried before SOAP
         ' 1.2.
-        Dim fault As Xml.XmlNode = doc.SelectSingleNode("//soapenv:Fault", ns)
+        Dim fault As System.Xml.XmlNode = doc.SelectSingleNode("//soapenv:Fault", ns)
         If fault Is Nothing Then fault = doc.SelectSingleNode("//soap:Fault", ns)
         If fault Is Nothing Then Return False
 
@@ -211,7 +211,7 @@ Partial Public Module FuncionesComunes
         ' faultstring.
         Dim msg As String = fault.SelectSingleNode("faultstring")?.InnerText
         If String.IsNullOrWhiteSpace(msg) Then
-            Dim detailText As Xml.XmlNode = fault.SelectSingleNode("detail/errorVerifactu", ns)
+            Dim detailText As System.Xml.XmlNode = fault.SelectSingleNode("detail/errorVerifactu", ns)
             If detailText IsNot Nothing Then msg = detailText.InnerText
         End If
         If msg Is Nothing Then msg = ""
