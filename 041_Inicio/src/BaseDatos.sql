@@ -345,6 +345,8 @@ CREATE TABLE Actualizaciones (
 -- 034_Panel1
 CREATE TABLE Tit_Costos (
     desc_informacion TEXT
+);
+
 -- 004_FacturacionElectronicaPV
 CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,

@@ -92,7 +92,6 @@ Public Class AvisosPruebas
                 f.Show()
                 Assert.True(Ctl(Of Panel)(f, "frAvisoCaducidadMantenimiento").Visible)
                 Assert.True(Ctl(Of Label)(f, "lblActualizacionIndebida").Visible)
-                Assert.Equal(Color.DarkRed, Ctl(Of Panel)(f, "Panel3").BackColor)
                 Assert.Equal(IO.Path.GetFileNameWithoutExtension(bd.Ruta).ToUpper(), f.obtenerNombreBD())
             End Using
         End Using

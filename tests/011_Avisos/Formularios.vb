@@ -1,14 +1,10 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Drives the program's forms as a user would, from outside their assembly: controls by name, the private
-''' handlers a timer or a click runs, and message boxes answered with their default button.
+''' Drives the program's forms as a user would, from outside their assembly (controls by name: Pantalla.Ctl): the
+''' private handlers a timer or a click runs, and message boxes answered with their default button.
 ''' </summary>
 Friend Module Formularios
-    Friend Function Ctl(Of T As Control)(formulario As Form, nombre As String) As T
-        Return DirectCast(formulario.Controls.Find(nombre, True).Single(), T)
-    End Function
-
     ''' <summary>A field of the object; a WithEvents field is a property over a field named with "_".</summary>
     Friend Function Campo(objeto As Object, nombre As String) As Object
         Const Todo As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
