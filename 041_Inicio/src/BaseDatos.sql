@@ -310,13 +310,6 @@ CREATE TABLE Empleados (
     id_cliente INTEGER
 );
 
-CREATE TABLE Usuarios (
-    Usuario TEXT,
-    Permiso_Modificar TEXT,
-    Cliente TEXT,
-    Tienda TEXT
-);
-
 -- 024_Actualizaciones
 CREATE TABLE Actualizacion (
     idEquipo TEXT,
@@ -405,7 +398,11 @@ CREATE TABLE usuarios (
     id_usuario TEXT,
     nombre TEXT,
     correos_disponibles INTEGER,
-    enviados INTEGER
+    enviados INTEGER,
+    Usuario TEXT,
+    Permiso_Modificar TEXT,
+    Cliente TEXT,
+    Tienda TEXT
 );
 CREATE TABLE SELRILIA_MAIL (
     ID_EMAIL INTEGER,
