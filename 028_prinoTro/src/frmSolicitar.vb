@@ -167,7 +167,7 @@ Public Class frmSolicitar
         ' When no user is found, CompruebaAz is constructed and the lookup is run once more.
         If Trim(vusu).Length = 0 Then
 
-            Dim cBD As New ConexionBD.ConexionBD(NumberGenerator.Connection)
+            Dim cBD As New ConexionBD.ConexionBD(NumberGenerator.Connection, 0, 0)
 
             util.procAzure = NumberGenerator.ReferenceText
 
@@ -209,7 +209,7 @@ Public Class frmSolicitar
         ' The short date follows the current culture, so its format changes from machine to
         ' machine.
         datos_valores(11) = Date.Now.ToShortDateString
-        Dim ok As Boolean = Envio("solicitudLic.php", datos_mensaje, datos_valores, mensaje)
+        Dim ok As Boolean = Envio(My.Settings.ServicioRegistro & "solicitudLic.php?", datos_mensaje, datos_valores, mensaje)
 
         ' If Envio throws, this record is never written.
         add_Solicitudes()

@@ -268,6 +268,78 @@ CREATE TABLE Aviso_Actual (
     proc TEXT
 );
 
+-- 046_NivelesAcceso
+CREATE TABLE Empresa (
+    Descripcion TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+CREATE TABLE Empleado (
+    idEmpleado INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nombre TEXT,
+    Apellido1 TEXT,
+    codigo TEXT,
+    Login TEXT,
+    Contraseña TEXT,
+    Color INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE Empleados (
+    Codigo INTEGER,
+    Contraseña TEXT,
+    id_empleado INTEGER,
+    nombre TEXT,
+    desabilitado BIT,
+    registro BIT,
+    horas_mes INTEGER,
+    empresa TEXT,
+    cif TEXT,
+    direccion TEXT,
+    cp TEXT,
+    localidad TEXT,
+    pwd TEXT,
+    iva DOUBLE,
+    cota DOUBLE,
+    permisos INTEGER,
+    Provincia TEXT,
+    fecha_cambio_pwd DATETIME,
+    apellido_madre_cambio_pwd TEXT,
+    id_cliente INTEGER
+);
+
+-- 024_Actualizaciones
+CREATE TABLE Actualizacion (
+    idEquipo TEXT,
+    Numero_Version TEXT
+);
+
+CREATE TABLE FechaInstalacionActualizacion (
+    idEquipo TEXT,
+    Dias INTEGER
+);
+
+CREATE TABLE equipos (
+    actualizacion TEXT
+);
+
+CREATE TABLE Actualizaciones (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    Actualizacion TEXT,
+    Numero_VersionSolver TEXT,
+    Descargada BIT,
+    Instalada BIT,
+    fecha_instalada DATETIME,
+    Proceso TEXT
+);
+
+-- 034_Panel1
+CREATE TABLE Tit_Costos (
+    desc_informacion TEXT
+);
+
 -- 004_FacturacionElectronicaPV
 CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,
@@ -459,7 +531,11 @@ CREATE TABLE usuarios (
     id_usuario TEXT,
     nombre TEXT,
     correos_disponibles INTEGER,
-    enviados INTEGER
+    enviados INTEGER,
+    Usuario TEXT,
+    Permiso_Modificar TEXT,
+    Cliente TEXT,
+    Tienda TEXT
 );
 CREATE TABLE SELRILIA_MAIL (
     ID_EMAIL INTEGER,
