@@ -133,9 +133,9 @@ Public Class frmPrincipal
     Private Sub prueba()
 
 
-        Dim sql As String = "select p.codigo, p.nombre From nombre_tabla p"
+        Dim sql As String = "select p.codigo, p.nombre From nombre_tabla p where p.borrado=0"
         If conexionBaseDatos.idCliente > -1 Then
-            sql = sql & " where cliente=" & conexionBaseDatos.idCliente
+            sql = sql & " and cliente=" & conexionBaseDatos.idCliente
             If conexionBaseDatos.tienda > -1 Then
                 sql = sql & " and p.tienda=" & conexionBaseDatos.tienda
             End If
@@ -224,11 +224,12 @@ Public Class frmPrincipal
         If validaDatos() Then
             Dim valores As String = ""
 
-            valores = valores & ", nombre='" & txtNombre.Text.Replace("'", "''") & "'"
+            ' Insert_BD_Local and Update_BD_Local take "campo@valor;" pairs.
+            valores = valores & "nombre@" & txtNombre.Text.Replace("'", "''") & ";"
 
             If codigo = -1 Then
                 codigo = obtenerCodigo()
-                valores = valores & "codigo=" & codigo & "'"
+                valores = valores & "codigo@" & codigo & ";"
                 Dim retorno As Integer = conexionBaseDatos.Insert_BD_Local("nombre_tabla", valores, "")
             Else
                 conexionBaseDatos.Update_BD_Local("nombre_tabla", valores, "codigo=" & codigo)
@@ -294,7 +295,7 @@ Public Class frmPrincipal
         frEliminar.Visible = False
 
         ' The row is only marked as deleted. frmRecuperar can bring it back.
-        conexionBaseDatos.Update_BD_Local("nombre_tabla", "borrado=1", "codigo=" & codigo)
+        conexionBaseDatos.Update_BD_Local("nombre_tabla", "borrado@1;", "codigo=" & codigo)
         limpiarRegistro()
         prueba()
         actualizaListado()

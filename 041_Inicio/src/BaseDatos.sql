@@ -51,3 +51,13 @@ CREATE TABLE Aviso_Actual (
     disco TEXT,
     proc TEXT
 );
+
+-- 013_TipoRevision (the form's SQL names its table nombre_tabla)
+CREATE TABLE nombre_tabla (
+    codigo INTEGER,
+    nombre TEXT,
+    cliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    borrado BIT DEFAULT 0,
+    ID_CLIENTE INTEGER
+);

@@ -1,0 +1,32 @@
+''' <summary>Helpers for the tests of the workshop and customer screens: controls by name, events, a licence, the helper objects.</summary>
+Friend Module AyudasFormularios
+    Friend Function Ctl(Of T As Control)(f As Control, nombre As String) As T
+        Dim hallados() As Control = f.Controls.Find(nombre, True)
+        If hallados.Length = 0 Then Throw New ArgumentException("No control " & nombre)
+        Return CType(hallados(0), T)
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On(Event) method, as the user's action does.</summary>
+    Friend Sub Lanzar(c As Control, evento As String, args As EventArgs)
+        Dim m = c.GetType().GetMethod("On" & evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {args.GetType()}, Nothing)
+        m.Invoke(c, {args})
+    End Sub
+
+    Friend Sub ClicFila(grid As DataGridView, fila As Integer, columna As Integer)
+        Lanzar(grid, "CellClick", New DataGridViewCellEventArgs(columna, fila))
+    End Sub
+
+    Friend Function Util(bd As BaseDatosPrueba) As Utilidades.Utilidades1
+        Return New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+    End Function
+
+    ''' <summary>A registered licence for the test machine, so that the screens' licence checks let the job through.</summary>
+    Friend Sub ConLicencia(bd As BaseDatosPrueba)
+        bd.Ejecutar("INSERT INTO LICENCIAS (DISCO, PROCESADOR, CLAVE, TIPO_LICENCIA, REGISTRADO, FECHA_CADUCIDAD, NUMERO) VALUES ('D1', 'P1', 'estadoLic', 3, -1, '" &
+                    Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "', 0)")
+    End Sub
+
+    Friend Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
+        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
+    End Function
+End Module
