@@ -213,7 +213,7 @@ Partial Public Class frmPrincipal
         ' -1 means no insurer chosen. Cancel sets it again, so a caller reading codigo after
         ' Cancel always gets -1.
         codigo = -1
-        picColorTPV.BackColor = Color.FromArgb(0)
+        picColorTPV.BackColor = Drawing.Color.FromArgb(0)
         picImagenTPV.Image = Nothing
 
         picImagenTPV.Tag = ""

@@ -61,3 +61,36 @@ CREATE TABLE nombre_tabla (
     borrado BIT DEFAULT 0,
     ID_CLIENTE INTEGER
 );
+
+-- 007_Aseguradoras
+CREATE TABLE Aseguradoras (
+    codAseguradora INTEGER,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    web TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    youtube TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    color TEXT,
+    imagen TEXT,
+    borrado BIT DEFAULT 0,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
