@@ -87,7 +87,6 @@ Partial Public Class frmPrincipal
     Private Function GetNextVehicleCode() As Long
         Dim codigo As Long = -1
         Dim s As String = "SELECT max(" & colVehCodigo.HeaderText & ") from " & viVehiculos
-        If _database.idCliente > -1 Then s = s & " WHERE " & colVehIdCliente.HeaderText & "=" & _database.idCliente
         Dim xx = _database.ConsultaBD_DataTableReader(s)
         If xx.Read Then
             codigo = IIf(IsDBNull(xx.Item(0)), 0, xx.Item(0))
@@ -101,29 +100,31 @@ Partial Public Class frmPrincipal
     Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdGuardar.Click
         If ValidateRequiredFields() Then
             Dim sqlSe As String = ""
-            sqlSe = sqlSe & "'" & txtMatricula.Text & "'" & "|"
-            sqlSe = sqlSe & cbMarca.SelectedValue & "|"
-            sqlSe = sqlSe & cbModelos.SelectedValue & "|"
-            sqlSe = sqlSe & cbTipoVehiculo.SelectedValue & "|"
-            sqlSe = sqlSe & cbTipoCombustible.SelectedValue & "|"
-            sqlSe = sqlSe & cbTipoCambio.SelectedValue & "|"
-            sqlSe = sqlSe & "'" & txtNroChasis.Text & "'" & "|"
-            sqlSe = sqlSe & "'" & txtVersion.Text & "'" & "|"
-            sqlSe = sqlSe & "'" & txtCodRadio.Text & "'" & "|"
-            sqlSe = sqlSe & "'" & txtCodColor.Text & "'" & "|"
-            sqlSe = sqlSe & "'" & txtCodLlave.Text & "'" & "|"
-            sqlSe = sqlSe & "'" & txtMotor.Text & "'" & "|"
-            sqlSe = sqlSe & IIf(txtNroPuertas.Text.Length > 0, txtNroPuertas.Text, 0) & "|"
-            sqlSe = sqlSe & "'" & txtColor.Text & "'" & "|"
-            sqlSe = sqlSe & "'" & txtNota.Text & "'" & "|"
-            sqlSe = sqlSe & _clientCode & "|"
-            sqlSe = sqlSe & IIf(IsNothing(cbAseguradora.SelectedValue), -1, cbAseguradora.SelectedValue) & "|"
+            ' Insert_BD_Local and Update_BD_Local take "campo@valor;" pairs; each column's HeaderText is its field.
+            sqlSe = sqlSe & colVehMatricula.HeaderText & "@" & txtMatricula.Text & ";"
+            sqlSe = sqlSe & colVehIdMarca.HeaderText & "@" & cbMarca.SelectedValue & ";"
+            sqlSe = sqlSe & colVehIdModelo.HeaderText & "@" & cbModelos.SelectedValue & ";"
+            sqlSe = sqlSe & colVehIdTipoVehiculo.HeaderText & "@" & cbTipoVehiculo.SelectedValue & ";"
+            sqlSe = sqlSe & colVehIdTipoCombustible.HeaderText & "@" & cbTipoCombustible.SelectedValue & ";"
+            sqlSe = sqlSe & colVehIdTipoCambio.HeaderText & "@" & cbTipoCambio.SelectedValue & ";"
+            sqlSe = sqlSe & colVehNumeroChasis.HeaderText & "@" & txtNroChasis.Text & ";"
+            sqlSe = sqlSe & colVehVersion.HeaderText & "@" & txtVersion.Text & ";"
+            sqlSe = sqlSe & colVehCoRadio.HeaderText & "@" & txtCodRadio.Text & ";"
+            sqlSe = sqlSe & colVehCodigoColor.HeaderText & "@" & txtCodColor.Text & ";"
+            sqlSe = sqlSe & colVehLlave.HeaderText & "@" & txtCodLlave.Text & ";"
+            sqlSe = sqlSe & colVehMotor.HeaderText & "@" & txtMotor.Text & ";"
+            sqlSe = sqlSe & colVehNroPuertas.HeaderText & "@" & IIf(txtNroPuertas.Text.Length > 0, txtNroPuertas.Text, 0) & ";"
+            sqlSe = sqlSe & colVehKilometros.HeaderText & "@" & IIf(txtKilometros.Text.Length > 0, txtKilometros.Text, 0) & ";"
+            sqlSe = sqlSe & colVehColor.HeaderText & "@" & txtColor.Text & ";"
+            sqlSe = sqlSe & colVehNota.HeaderText & "@" & txtNota.Text & ";"
+            sqlSe = sqlSe & colVehIdCliente.HeaderText & "@" & _clientCode & ";"
+            sqlSe = sqlSe & colVehIdAseguradora.HeaderText & "@" & IIf(IsNothing(cbAseguradora.SelectedValue), -1, cbAseguradora.SelectedValue) & ";"
             If Not IsNothing(lblTipoSeguro.Tag) Then
-                sqlSe = sqlSe & lblTipoSeguro.Tag & "|"
+                sqlSe = sqlSe & colVehTipoSeguro.HeaderText & "@" & lblTipoSeguro.Tag & ";"
             End If
             If codigo = -1 Then ' nuevo
                 codigo = GetNextVehicleCode()
-                sqlSe = sqlSe & colVehCodigo.HeaderText & "=" & codigo & "|"
+                sqlSe = sqlSe & colVehCodigo.HeaderText & "@" & codigo & ";"
                 _database.Insert_BD_Local(viVehiculos, sqlSe, "")
             Else ' modificar
                 _database.Update_BD_Local(viVehiculos, sqlSe, colVehCodigo.HeaderText & "=" & codigo)

@@ -21,7 +21,7 @@ Partial Public Class frmPrincipal
     Private _isNew As Boolean
     ''' <summary>
     ''' Shared, so this holds one value for every frmPrincipal in the application, not one per form.
-    ''' It stays set after a form that assigned it is closed, until something overwrites it.
+    ''' It is cleared when that form closes.
     ''' </summary>
     Private Shared _instance As frmPrincipal
     Private _components As System.ComponentModel.IContainer

@@ -94,3 +94,55 @@ CREATE TABLE Aseguradoras (
     idCliente INTEGER DEFAULT 0,
     tienda INTEGER DEFAULT 0
 );
+
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; marcas as 021 reads it)
+CREATE TABLE vehiculos (
+    codigo INTEGER,
+    matricula TEXT,
+    marca INTEGER,
+    modelo INTEGER,
+    tipovehiculo INTEGER,
+    tipocombustible INTEGER,
+    tipocambio INTEGER,
+    chasis TEXT,
+    version TEXT,
+    codigoradio TEXT,
+    codigocolor TEXT,
+    codigollave TEXT,
+    motor TEXT,
+    puertas INTEGER,
+    kilometros INTEGER,
+    color TEXT,
+    notas MEMO,
+    cliente INTEGER,
+    aseguradora INTEGER,
+    tiposeguro INTEGER,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+
+CREATE TABLE marcas (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE modelos (
+    codigo INTEGER,
+    nombre TEXT,
+    codigoMarca INTEGER
+);
+
+CREATE TABLE TiposVehiculo (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCambio (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCombustible (
+    codigo INTEGER,
+    nombre TEXT
+);

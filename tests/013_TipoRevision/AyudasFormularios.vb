@@ -2,8 +2,11 @@
 Friend Module AyudasFormularios
     Friend Function Ctl(Of T As Control)(f As Control, nombre As String) As T
         Dim hallados() As Control = f.Controls.Find(nombre, True)
-        If hallados.Length = 0 Then Throw New ArgumentException("No control " & nombre)
-        Return CType(hallados(0), T)
+        If hallados.Length > 0 Then Return CType(hallados(0), T)
+        ' Controls whose Name is kept encoded are reached through the form's field.
+        Dim p = f.GetType().GetProperty(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
+        If p Is Nothing Then Throw New ArgumentException("No control " & nombre)
+        Return CType(p.GetValue(f), T)
     End Function
 
     ''' <summary>Raises a control's event through its protected On(Event) method, as the user's action does.</summary>
