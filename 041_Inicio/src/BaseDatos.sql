@@ -145,4 +145,9 @@ CREATE TABLE TiposCambio (
 CREATE TABLE TiposCombustible (
     codigo INTEGER,
     nombre TEXT
+-- 004_FacturacionElectronicaPV
+CREATE TABLE TEXTOS_TRADUCIDOS (
+    ID INTEGER,
+    ESPAÑOL TEXT,
+    TRADUCCION1 TEXT
 );

@@ -1,0 +1,31 @@
+Partial Class ImprimirFactura_R
+
+    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
+    ' the rest give back the empty value until their work is written.
+    Private Function ObtenerConceptoPropina(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImagenEAN(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ActualizarImpFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function c9df504acf99e15c21c151e64ead1c3e2(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function GrabacionBD(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirReporte(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ImprimirReporte90(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function llenarReportSubReport(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+End Class
