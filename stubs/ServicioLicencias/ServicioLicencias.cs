@@ -1,5 +1,6 @@
 // Stand-in for the vendor's licence web service (WCF, contract IService1 of http://tempuri.org/). It
-// refuses every licence: ComprobarLicencia and LicenciaActiva answer False and grant nothing back
+// refuses every licence: ComprobarLicencia, LicenciaActiva and GenerarNuevaLicencia answer False,
+// GenerarLicencia makes no number, and nothing is granted back
 // (EstaActivo answers True: the service is up). The clients reach it
 // through their endpoint setting, pointed at this machine. Only the operations the program calls.
 using System;
@@ -18,6 +19,16 @@ namespace ServicioLicencias
 
         [OperationContract]
         bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje);
+
+        // The vendor's back-office (021 RegistroAzure, frmClientesDistribucion through 050's client).
+        [OperationContract]
+        string GenerarLicencia(int nroDias, DateTime fechaCaducidad, int programa, int Tipolicencia);
+
+        [OperationContract]
+        bool GenerarNuevaLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, string numLicenciaTemp);
+
+        [OperationContract]
+        int CambiarEstadoLicenciasCaducadas();
     }
 
     public class Servicio : IService1
@@ -36,6 +47,22 @@ namespace ServicioLicencias
         public bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje)
         {
             return false;
+        }
+
+        // No licence is made: no number, nothing stored, no licence changed.
+        public string GenerarLicencia(int nroDias, DateTime fechaCaducidad, int programa, int Tipolicencia)
+        {
+            return "";
+        }
+
+        public bool GenerarNuevaLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, string numLicenciaTemp)
+        {
+            return false;
+        }
+
+        public int CambiarEstadoLicenciasCaducadas()
+        {
+            return 0;
         }
 
         /// <summary>Starts the service at the given address (http://localhost:…).</summary>

@@ -13,11 +13,10 @@ Namespace ServiceReference2
         Implements Clientes.ServiceReference2.IService1
 
         ''' <summary>
-        ''' Uses the single client endpoint configured for this contract; construction fails if none
-        ''' or more than one is configured.
+        ''' Uses the licence service at the address of the program's RutaServiciosAzure setting.
         ''' </summary>
         Public Sub New()
-            MyBase.New
+            MyBase.New(New System.ServiceModel.BasicHttpBinding(), New System.ServiceModel.EndpointAddress(RutaServiciosAzure))
         End Sub
 
         ''' <summary>
