@@ -145,9 +145,51 @@ CREATE TABLE TiposCambio (
 CREATE TABLE TiposCombustible (
     codigo INTEGER,
     nombre TEXT
+);
+
 -- 004_FacturacionElectronicaPV
 CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
+);
+
+-- 021_JalnoLix (the customer card and the customer search)
+CREATE TABLE clientes (
+    codigo_cli INTEGER,
+    nombre TEXT,
+    nombre_fiscal TEXT,
+    nombre_comercial TEXT,
+    cif TEXT,
+    telefono TEXT,
+    telefono_2 TEXT,
+    telefono_3 TEXT,
+    movil TEXT,
+    email TEXT,
+    email2 TEXT,
+    web TEXT,
+    contacto_cli TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    direccion2 TEXT,
+    poblacion2 TEXT,
+    provincia2 TEXT,
+    cp2 TEXT,
+    pais2 TEXT,
+    descuento DOUBLE,
+    vip BIT DEFAULT 0,
+    cliente_muerto BIT DEFAULT 0,
+    no_atender BIT DEFAULT 0,
+    trabajo INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+CREATE TABLE factores (
+    codigo_factor INTEGER,
+    defecto_factor INTEGER,
+    tienda_factor INTEGER
 );
