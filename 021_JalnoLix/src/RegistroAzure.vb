@@ -2,7 +2,7 @@ Imports ConexionBD
 Imports Utilidades
 Imports EnvioEmail
 Imports PermisosEmpleado
-Imports JalnoLix.ServiceReference1
+Imports Clientes.ServiceReference1
 Imports System.ServiceModel
 Imports PanelTactil
 
@@ -13,6 +13,8 @@ Public Class RegistroAzure
     Friend cifCliente As String = ""
     Friend telefonoCliente As String = ""
     Friend direccionCliente As String = ""
+    Friend poblacionCliente As String = ""
+    Friend paisCliente As String = ""
     Friend conexion As ConexionBD.ConexionBD
     Friend utils As Utilidades.Utilidades1
     Friend permisos As PermisosEmpleado.PermisosEmpleado
@@ -123,7 +125,7 @@ Public Class RegistroAzure
     Private Sub generarLicencia()
         Try
             Dim binding As New BasicHttpBinding()
-            Dim endpoint As New EndpointAddress("https://servicios.example/ContactosWS/Service1.svc")
+            Dim endpoint As New EndpointAddress(RutaServicioLicencias)
             Dim channelFactory As New ChannelFactory(Of IService1)(binding, endpoint)
             Dim wcfClient As IService1 = channelFactory.CreateChannel()
             If wcfClient.EstaActivo() Then
@@ -166,7 +168,7 @@ Public Class RegistroAzure
             Try
                 'llamamos al servicio
                 Dim binding As New BasicHttpBinding()
-                Dim endpoint As New EndpointAddress("https://servicios.example/ContactosWS/Service1.svc")
+                Dim endpoint As New EndpointAddress(RutaServicioLicencias)
                 Dim channelFactory As New ChannelFactory(Of IService1)(binding, endpoint)
                 Dim wcfClient As IService1 = channelFactory.CreateChannel()
                 If wcfClient.EstaActivo() Then

@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmBuscarClientes
     Inherits System.Windows.Forms.Form
@@ -749,3 +750,4 @@ Partial Class frmBuscarClientes
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents txtLicencia As System.Windows.Forms.TextBox
 End Class
+End Namespace

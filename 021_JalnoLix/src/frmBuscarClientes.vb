@@ -1,5 +1,6 @@
 Imports System.Data.OleDb
 Imports Utilidades.Utilidades1
+Namespace Global.Clientes
 Public Class frmBuscarClientes
     Inherits System.Windows.Forms.Form
     Private Shared instancia As frmBuscarClientes
@@ -374,3 +375,4 @@ Public Class frmBuscarClientes
     End Sub
 
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmBuscarClientesTalleres
     Inherits System.Windows.Forms.Form
@@ -784,3 +785,4 @@ Partial Class frmBuscarClientesTalleres
     Friend WithEvents Label15 As Label
     Friend WithEvents txtMatricula As TextBox
 End Class
+End Namespace

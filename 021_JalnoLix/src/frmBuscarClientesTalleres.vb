@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 Public Class frmBuscarClientesTalleres
 
 #Region "Variables"
@@ -397,3 +398,4 @@ Public Class frmBuscarClientesTalleres
         Me.txtMatricula.Focus()
     End Sub
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 Partial Public Class frmClientes
 
 #Region "Declaraciones"
@@ -214,3 +215,4 @@ Partial Public Class frmClientes
 
 
 End Class
+End Namespace

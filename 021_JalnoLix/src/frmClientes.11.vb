@@ -13,6 +13,7 @@ Imports PanelTactil.PanelTactil
 Imports Microsoft.Reporting.WinForms
 Imports VisorRegistros.VisorRegistros
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits Form
 
@@ -336,3 +337,4 @@ Partial Public Class frmClientes
 #End Region
 
 End Class
+End Namespace

@@ -4,6 +4,7 @@ Imports System.Data.OleDb
 Imports System.Math
 Imports Utilidades
 Imports JalnoLix.Utiles
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -222,3 +223,4 @@ Partial Public Class frmClientes
 
 
 End Class
+End Namespace

@@ -6,6 +6,7 @@ Imports PanelTactil
 Imports PermisosEmpleado
 Imports Utilidades
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -152,3 +153,4 @@ Partial Public Class frmClientes
     End Sub
 
 End Class
+End Namespace

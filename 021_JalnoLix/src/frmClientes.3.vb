@@ -2,6 +2,7 @@ Imports System.Data.OleDb
 Imports ConexionBD
 Imports Utilidades
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits Form
 
@@ -122,3 +123,4 @@ Partial Public Class frmClientes
     End Function
 
 End Class
+End Namespace

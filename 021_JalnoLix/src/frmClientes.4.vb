@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -175,3 +176,4 @@ Partial Public Class frmClientes
     End Function
 
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -86,7 +87,7 @@ Partial Public Class frmClientes
         Return ret
     End Function
 
-    Private Sub tmrResaltoMensaje_Tick(sender As Object, e As EventArgs)
+    Private Sub tmrResaltoMensaje_Tick(sender As Object, e As EventArgs) Handles tmrResaltoMensaje.Tick
         If cmdMensaje.BackColor = Color.White Then
             cmdMensaje.BackColor = Color.Yellow
         Else
@@ -94,7 +95,7 @@ Partial Public Class frmClientes
         End If
     End Sub
 
-    Private Sub cmdNuevoMensaje_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNuevoMensaje_Click(sender As Object, e As EventArgs) Handles cmdNuevoMensaje.Click
         txtMensaje.Text = ""
         cmdGuardarMensaje.Location = cmdNuevoMensaje.Location
         lblIngMensaje.Size = lblMensaje.Size
@@ -104,7 +105,7 @@ Partial Public Class frmClientes
         txtMensaje.Focus()
     End Sub
 
-    Private Sub cmdGuardarMensaje_Click(sender As Object, e As EventArgs)
+    Private Sub cmdGuardarMensaje_Click(sender As Object, e As EventArgs) Handles cmdGuardarMensaje.Click
         Dim Mensaje As String = traduccion.getTraduccion(47955) & txtMensaje.Text & traduccion.getTraduccion(8220)
 
         Dim n As Integer = conBD.Update_BD_Local(traduccion.getTraduccion(10974), Mensaje, traduccion.getTraduccion(47972) & codigo)
@@ -119,16 +120,16 @@ Partial Public Class frmClientes
         End If
     End Sub
 
-    Private Sub txtMensaje_Enter(sender As Object, e As EventArgs)
+    Private Sub txtMensaje_Enter(sender As Object, e As EventArgs) Handles txtMensaje.Enter
         CallByName(sender, traduccion.getTraduccion(13168), CallType.Let, Color.Yellow)
         CallByName(sender, traduccion.getTraduccion(47987), CallType.Method)
     End Sub
 
-    Private Sub txtMensaje_Leave(sender As Object, e As EventArgs)
+    Private Sub txtMensaje_Leave(sender As Object, e As EventArgs) Handles txtMensaje.Leave
         CallByName(sender, traduccion.getTraduccion(13168), CallType.Let, Color.White)
     End Sub
 
-    Private Sub cmdEliminarMensaje_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEliminarMensaje_Click(sender As Object, e As EventArgs) Handles cmdEliminarMensaje.Click
         txtMensaje.Text = ""
 
         Dim Mensaje As String = traduccion.getTraduccion(48006)
@@ -139,7 +140,7 @@ Partial Public Class frmClientes
     End Sub
 
 
-    Private Sub cmdMensaje_Click(sender As Object, e As EventArgs)
+    Private Sub cmdMensaje_Click(sender As Object, e As EventArgs) Handles cmdMensaje.Click
         ColorPasado()
 
         CallByName(sender, traduccion.getTraduccion(5660), CallType.Let, Panel8.BackColor)
@@ -180,7 +181,7 @@ Partial Public Class frmClientes
         Me.Button10.BackColor = Color.White
         Me.cmdHistEnvios.BackColor = Color.White
     End Sub
-    Private Sub cmdComunicacion_Click(sender As Object, e As EventArgs)
+    Private Sub cmdComunicacion_Click(sender As Object, e As EventArgs) Handles cmdComunicacion.Click
         ColorPasado()
 
         Me.cmdComunicacion.BackColor = Me.frLlamadas.BackColor
@@ -233,3 +234,4 @@ Partial Public Class frmClientes
     End Sub
 
 End Class
+End Namespace

@@ -1,6 +1,7 @@
 Imports System.Data.OleDb
 Imports Avisos
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits Form
 
@@ -89,7 +90,7 @@ Partial Public Class frmClientes
         End If
     End Sub
 
-    Private Sub cmdEliminar_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEliminar_Click(sender As Object, e As EventArgs) Handles cmdEliminar.Click
 
         ' With this license pair the expired-module notice is shown instead of the delete prompt.
         If tipoLic = "TABACALERA" And BD_Remota.ObtenerTipoLic = 8 Then
@@ -106,11 +107,11 @@ Partial Public Class frmClientes
 
     End Sub
 
-    Private Sub cmdNo_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNo_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Me.frEliminar.Visible = False
     End Sub
 
-    Private Sub cmdSi_Click(sender As Object, e As EventArgs)
+    Private Sub cmdSi_Click(sender As Object, e As EventArgs) Handles cmdEliminarProducto.Click
         frEliminar.Visible = False
         ' The customer row and its phone rows are both keyed on codigo; the log text takes the
         ' name still shown in txtNombre.
@@ -130,7 +131,7 @@ Partial Public Class frmClientes
         optNingunRecargo.Left = optREquiv.Left + optREquiv.Width + 2
     End Sub
 
-    Private Sub optIRPF_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub optIRPF_CheckedChanged(sender As Object, e As EventArgs) Handles optIRPF.CheckedChanged
         OrganizarSitioRecargo()
 
         ' Fires on both check and uncheck, so the label and box follow the option's state.
@@ -156,7 +157,7 @@ Partial Public Class frmClientes
         If enModoCambios Then ModoCambios()
     End Sub
 
-    Private Sub optREquiv_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub optREquiv_CheckedChanged(sender As Object, e As EventArgs) Handles optREquiv.CheckedChanged
         OrganizarSitioRecargo()
 
         lblRecargo.Visible = sender.checked
@@ -175,7 +176,7 @@ Partial Public Class frmClientes
         If enModoCambios Then ModoCambios()
     End Sub
 
-    Private Sub optNingunRecargo_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub optNingunRecargo_CheckedChanged(sender As Object, e As EventArgs) Handles optNingunRecargo.CheckedChanged
         OrganizarSitioRecargo()
 
         lblRecargo.Visible = Not optNingunRecargo.Checked
@@ -188,7 +189,7 @@ Partial Public Class frmClientes
     ''' Each tick swaps between Gainsboro and the panel colour; cmdNuevoPresupuesto blinks in step.
     ''' The timer stops once no button is set.
     ''' </summary>
-    Private Sub tmrResaltoBoton_Tick(sender As Object, e As EventArgs)
+    Private Sub tmrResaltoBoton_Tick(sender As Object, e As EventArgs) Handles tmrResaltoBoton.Tick
         If botonAResaltar Is Nothing Then
             Me.tmrResaltoBoton.Enabled = False
         Else
@@ -217,7 +218,7 @@ Partial Public Class frmClientes
         If cmdNuevo.BackColor = cmdSalir.BackColor Then cmdNuevo.BackColor = Color.Yellow Else cmdNuevo.BackColor = cmdSalir.BackColor
     End Sub
 
-    Private Sub CmdHistEnvios_Click(sender As Object, e As EventArgs)
+    Private Sub CmdHistEnvios_Click(sender As Object, e As EventArgs) Handles cmdHistEnvios.Click
         CerrarVentanasEmergentes()
 
         cmdHistEnvios.BackColor = frLlamadas.BackColor
@@ -258,7 +259,7 @@ Partial Public Class frmClientes
 
     End Sub
 
-    Private Sub gridObservaciones_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub gridObservaciones_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridObservaciones.CellClick
         If e.RowIndex > -1 Then
             If e.ColumnIndex = gridObservaciones.Columns("Borrar").Index Then
                 Dim Result = MsgBox("¿Seguro que desea borrar la observación del listado?", vbOKCancel, "Borrar observación")
@@ -271,7 +272,7 @@ Partial Public Class frmClientes
 
     End Sub
 
-    Private Sub gridHistEnvios_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub gridHistEnvios_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridHistEnvios.CellClick
         If e.RowIndex > -1 Then
             If e.ColumnIndex = gridHistEnvios.Columns("Borrar").Index Then
                 ' Unlike notes, sent documents are removed without a confirmation.
@@ -306,7 +307,7 @@ Partial Public Class frmClientes
 
     End Sub
 
-    Private Sub cmdEnviarEmail_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEnviarEmail_Click(sender As Object, e As EventArgs) Handles cmdEnviarEmail.Click
         ' -1 means no employee is selected.
         If cbEmpleados.SelectedValue <> -1 Then
 
@@ -332,3 +333,4 @@ Partial Public Class frmClientes
 
     End Sub
 End Class
+End Namespace

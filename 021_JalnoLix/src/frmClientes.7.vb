@@ -4,6 +4,7 @@ Imports VisorRegistros
 Imports Utilidades
 
 Imports ConexionBD
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -113,3 +114,4 @@ Partial Public Class frmClientes
     End Sub
 
 End Class
+End Namespace

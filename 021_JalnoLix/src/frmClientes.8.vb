@@ -2,6 +2,7 @@ Imports ConexionBD.ConexionBD
 Imports PanelTactil
 Imports System.Data.OleDb
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
     Dim miPermiso As PermisosEmpleado.PermisosEmpleado
@@ -27,7 +28,7 @@ Partial Public Class frmClientes
         End If
     End Sub
 
-    Private Sub Form_Resize()
+    Private Sub Form_Resize() Handles Me.Resize
         ' The button bar is shown again on resize only when a program is loaded. It is never
         ' hidden here.
         If Me.hayPrograma = True Then Me.frBotonera.Visible = True
@@ -38,7 +39,7 @@ Partial Public Class frmClientes
     Private Sub dgvVisAzure_DataSourceChanged()
 
     End Sub
-    Private Sub formulario_KeyUp(sender As Object, e As EventArgs)
+    Private Sub formulario_KeyUp(sender As Object, e As EventArgs) Handles Me.KeyUp
 
         ' Only key releases while controlarCambios is set switch the form into change mode.
         If controlarCambios = True Then
@@ -89,11 +90,11 @@ Partial Public Class frmClientes
             .BackColor = frDirFact.BackColor
             .Width = Me.Width
             .Location = New Point(0, 0)
-            .Conn = Me.conn
-            .util = Me.util
+            .ConexionBD = Me.conn
+            .Utilidades = Me.util
             ' The parent code comes from the employee's permission codigo, not from the client on
             ' screen.
-            .CodigoClientePadre = miPermiso.codigo
+            .UsuarioPermisos = miPermiso.codigo
             .Visible = True
             ' The button bar stays hidden while the grouping panel is open.
             ' cmdCerrarAgrupaciones_Click shows it again.
@@ -101,12 +102,12 @@ Partial Public Class frmClientes
         End With
     End Sub
 
-    Private Sub cmdCerrarAgrupaciones_Click()
+    Private Sub cmdCerrarAgrupaciones_Click() Handles bote.CierraBote
         Me.frBotonera.Visible = True
     End Sub
 
 
-    Private Sub cmdSelAgrupacion_Click()
+    Private Sub cmdSelAgrupacion_Click() Handles bote.ClickCliente
         ' -1 means nothing is selected. Otherwise the chosen client is loaded and then its
         ' newer-format records are refreshed.
         If bote.CodClienteSeleccionado > -1 Then
@@ -189,21 +190,21 @@ Partial Public Class frmClientes
     End Function
 
 
-    Private Sub cmdRegistroNew_Click(sender As Object, e As EventArgs)
+    Private Sub cmdRegistroNew_Click(sender As Object, e As EventArgs) Handles cmdRegistroNew.Click
         With Me.regAz
             .BackColor = Color.Yellow
             .Location = cmdDirFact.Location
             .lblPrograma.Text = cbTipoCliente.Text
             .lblPrograma.Tag = cbTipoCliente.SelectedValue
-            .CodigoCliente = Me.codigo
-            .Nombre = txtNombre.Text
-            .Email = txtEmail.Text
-            .Poblacion = txtPobFact.Text
-            .Pais = cbPais_Fact.Text
-            .Telefono = txtTelefono.Text
+            .idCliente = Me.codigo
+            .nombreCliente = txtNombre.Text
+            .emailCliente = txtEmail.Text
+            .poblacionCliente = txtPobFact.Text
+            .paisCliente = cbPais_Fact.Text
+            .telefonoCliente = txtTelefono.Text
             .Permisos = Me.miPermiso
-            .conn = Me.conn
-            .util = Me.util
+            .conexion = Me.conn
+            .utils = Me.util
             .Visible = True
         End With
         ' cmdRegistroNew is hidden as well, so a second registration panel can't be opened over
@@ -247,7 +248,7 @@ Partial Public Class frmClientes
     ''' A click on the Estado cell opens the edit dialog for that row. On OK the row is updated in
     ''' place and the grid is not reloaded.
     ''' </summary>
-    Private Sub gridAzure_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub gridAzure_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridAzure.CellClick
         Dim ligea As DataGridViewRow
         Dim nReg As Boolean
 
@@ -326,3 +327,4 @@ Partial Public Class frmClientes
     End Sub
 
 End Class
+End Namespace

@@ -3,6 +3,7 @@ Imports Utilidades
 Imports ConexionBD
 
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -18,17 +19,17 @@ Partial Public Class frmClientes
     Dim nTipoPromocional As Integer
     Dim NumPromoc As Integer
 
-    Private Sub frmBuscar_Click(sender As Object, e As EventArgs)
+    Private Sub frmBuscar_Click(sender As Object, e As EventArgs) Handles cmdBuscarDemosLicencias.Click
         Dim frm As New frmBuscarDemos_Licencias(BD, PermisosFrm)
 
         ' Only an OK result with a chosen row changes the form; cancelling leaves it untouched.
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            If Not IsNothing(frm.datosCliente) Then
+            If Not IsNothing(frm.drEncontrado) Then
                 ' Runs the new-customer handler first, so the fields below are written over
                 ' whatever that handler sets.
                 cmdNuevo_Click(cmdNuevo, Nothing)
                 Dim vFila As DataRow
-                vFila = frm.datosCliente
+                vFila = frm.drEncontrado
 
                 ' A DBNull column value cannot be converted to text and will throw here.
                 Me.txtNombre.Text = vFila("NombreCliente")
@@ -42,7 +43,7 @@ Partial Public Class frmClientes
 
                 ' The search form's text is converted implicitly, so non-numeric text throws
                 ' before the customer is marked as selected.
-                Me.Descuento = frm.txtDescuento.Text
+                Me.txtDescuento.Text = frm.txtDescuento.Text
                 Me.nTipoPromocional = frm.lblTipoPromocion.Text
                 Me.NumPromoc = frm.txtNumPromocion.Text
 
@@ -111,7 +112,7 @@ Partial Public Class frmClientes
 
     End Sub
 
-    Private Sub gridPagos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub gridPagos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridPagos.CellContentClick
         Dim numAlbaran As Long
 
         ' A row index of -1 is the header, so header clicks are ignored.
@@ -197,3 +198,4 @@ Partial Public Class frmClientes
     End Sub
 
 End Class
+End Namespace

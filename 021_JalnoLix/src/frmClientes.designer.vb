@@ -1,3 +1,4 @@
+Namespace Global.Clientes
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmClientes
     Inherits System.Windows.Forms.Form
@@ -508,3 +509,4 @@ Partial Class frmClientes
     Private posicionBotonera As Integer
     Private bBotoneraVisible As Boolean
 End Class
+End Namespace

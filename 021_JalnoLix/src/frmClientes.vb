@@ -6,6 +6,7 @@ Imports Utilidades
 Imports ConexionBD
 Imports PermisosEmpleado
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -40,6 +41,7 @@ Partial Public Class frmClientes
         empleadoAcceso = _empleadoAcceso
         vieneCaja = _vieneCaja
         tipo_Venta = _tipo_Venta
+        InitializeComponent()
         Call AbroConexionInformes()
 
         'cargo el formulario
@@ -50,7 +52,7 @@ Partial Public Class frmClientes
 
         ' This constructor opens its own connection and uses fixed employee permissions instead of
         ' taking them from the caller.
-        bd = ConexionBD.ConexionBD.AbrirConexion()
+        bd = Global.ConexionBD.ConexionBD.AbrirConexion()
         ut = New Utilidades1(bd.conexion, "", "", "", Application.StartupPath)
         empleadoAcceso = New PermisosEmpleado.PermisosEmpleado("3", "usuario")
         vieneCaja = False
@@ -61,6 +63,7 @@ Partial Public Class frmClientes
         Else
             codigo = 1
         End If
+        InitializeComponent()
         Call AbroConexionInformes()
         Call cargoFormulario()
     End Sub
@@ -196,3 +199,4 @@ Partial Public Class frmClientes
     End Sub
 
 End Class
+End Namespace

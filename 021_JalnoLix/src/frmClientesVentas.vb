@@ -2,6 +2,7 @@ Imports ConexionBD
 Imports ConexionODBC
 Imports Utilidades
 
+Namespace Global.Clientes
 Partial Public Class frmClientes
     Inherits System.Windows.Forms.Form
 
@@ -219,3 +220,4 @@ Partial Public Class frmClientes
 #End Region
 
 End Class
+End Namespace

@@ -1,12 +1,12 @@
 ''' <summary>Helpers for the tests of the workshop and customer screens: controls by name, events, a licence, the helper objects.</summary>
 Friend Module AyudasFormularios
     Friend Function Ctl(Of T As Control)(f As Control, nombre As String) As T
-        Dim hallados() As Control = f.Controls.Find(nombre, True)
-        If hallados.Length > 0 Then Return CType(hallados(0), T)
-        ' Controls whose Name is kept encoded are reached through the form's field.
+        ' The form's own field first (a user control inside may hold a control of the same name; some Names are kept encoded).
         Dim p = f.GetType().GetProperty(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
-        If p Is Nothing Then Throw New ArgumentException("No control " & nombre)
-        Return CType(p.GetValue(f), T)
+        If p IsNot Nothing AndAlso GetType(T).IsAssignableFrom(p.PropertyType) Then Return CType(p.GetValue(f), T)
+        Dim hallados() As Control = f.Controls.Find(nombre, True)
+        If hallados.Length = 0 Then Throw New ArgumentException("No control " & nombre)
+        Return CType(hallados(0), T)
     End Function
 
     ''' <summary>Raises a control's event through its protected On(Event) method, as the user's action does.</summary>
