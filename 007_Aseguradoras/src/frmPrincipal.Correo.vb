@@ -1,4 +1,4 @@
-' Envío de correo a la aseguradora y mensaje, como en la ficha de proveedores: con servicio de correo
+' Envío de correo a la aseguradora, como en la ficha de proveedores: con servicio de correo
 ' contratado (tabla Gestion) por ServicioCorreos, si no por EnvioEmail; el envío queda en el histórico.
 Partial Public Class frmPrincipal
     Inherits System.Windows.Forms.Form
@@ -32,10 +32,5 @@ Partial Public Class frmPrincipal
             ec.GuardarHistoricoEnvios(codigo, "Aseguradoras", txtDirEnvio.Text, "Aseguradoras: " & txtAsunto.Text, CLng(_employeePermissions.codigo))
         End If
         frEnviarEmail.Visible = False
-    End Sub
-
-    Private Sub PictureBox3_Click(sender As Object, e As EventArgs) Handles PictureBox3.Click
-        Dim ventanaMensaje As New EnvioMensajes.frmMensaje(_database, _utilities, 1, "")
-        ventanaMensaje.ShowDialog()
     End Sub
 End Class

@@ -370,44 +370,13 @@ CREATE TABLE TEXTOS_TRADUCIDOS (
     TRADUCCION1 TEXT
 );
 
--- 021_JalnoLix (the customer card and the customer search)
-CREATE TABLE clientes (
-    codigo_cli INTEGER,
-    nombre TEXT,
-    nombre_fiscal TEXT,
-    nombre_comercial TEXT,
-    cif TEXT,
-    telefono TEXT,
-    telefono_2 TEXT,
-    telefono_3 TEXT,
-    movil TEXT,
-    email TEXT,
-    email2 TEXT,
-    web TEXT,
-    contacto_cli TEXT,
-    direccion TEXT,
-    poblacion TEXT,
-    provincia TEXT,
-    cp TEXT,
-    pais TEXT,
-    direccion2 TEXT,
-    poblacion2 TEXT,
-    provincia2 TEXT,
-    cp2 TEXT,
-    pais2 TEXT,
-    descuento DOUBLE,
-    vip BIT DEFAULT 0,
-    cliente_muerto BIT DEFAULT 0,
-    no_atender BIT DEFAULT 0,
-    trabajo INTEGER,
-    idCliente INTEGER DEFAULT 0,
-    tienda INTEGER DEFAULT 0
-);
-
+-- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
 CREATE TABLE factores (
     codigo_factor INTEGER,
     defecto_factor INTEGER,
     tienda_factor INTEGER
+);
+
 -- 022_ImpresionVentas
 CREATE TABLE terminales (
     id_terminal TEXT,
@@ -572,7 +541,35 @@ CREATE TABLE configuracion_correo (
 CREATE TABLE Clientes (
     Codigo INTEGER PRIMARY KEY,
     Nombre TEXT,
-    Email TEXT
+    Email TEXT,
+    codigo_cli INTEGER,
+    nombre_fiscal TEXT,
+    nombre_comercial TEXT,
+    cif TEXT,
+    telefono TEXT,
+    telefono_2 TEXT,
+    telefono_3 TEXT,
+    movil TEXT,
+    email2 TEXT,
+    web TEXT,
+    contacto_cli TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    direccion2 TEXT,
+    poblacion2 TEXT,
+    provincia2 TEXT,
+    cp2 TEXT,
+    pais2 TEXT,
+    descuento DOUBLE,
+    vip BIT DEFAULT 0,
+    cliente_muerto BIT DEFAULT 0,
+    no_atender BIT DEFAULT 0,
+    trabajo INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
 );
 
 -- 035_ServicioCorreos

@@ -1,6 +1,6 @@
-''' <summary>Helpers for the tests of the workshop and customer screens: controls by name, events, a licence, the helper objects.</summary>
+''' <summary>Helpers for the tests of the workshop and customer screens: controls by field or name, events as the user raises them.</summary>
 Friend Module AyudasFormularios
-    Friend Function Ctl(Of T As Control)(f As Control, nombre As String) As T
+    Friend Function Ctrl(Of T As Control)(f As Control, nombre As String) As T
         ' The form's own field first (a user control inside may hold a control of the same name; some Names are kept encoded).
         Dim p = f.GetType().GetProperty(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
         If p IsNot Nothing AndAlso GetType(T).IsAssignableFrom(p.PropertyType) Then Return CType(p.GetValue(f), T)
@@ -19,17 +19,4 @@ Friend Module AyudasFormularios
         Lanzar(grid, "CellClick", New DataGridViewCellEventArgs(columna, fila))
     End Sub
 
-    Friend Function Util(bd As BaseDatosPrueba) As Utilidades.Utilidades1
-        Return New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
-    End Function
-
-    ''' <summary>A registered licence for the test machine, so that the screens' licence checks let the job through.</summary>
-    Friend Sub ConLicencia(bd As BaseDatosPrueba)
-        bd.Ejecutar("INSERT INTO LICENCIAS (DISCO, PROCESADOR, CLAVE, TIPO_LICENCIA, REGISTRADO, FECHA_CADUCIDAD, NUMERO) VALUES ('D1', 'P1', 'estadoLic', 3, -1, '" &
-                    Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "', 0)")
-    End Sub
-
-    Friend Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
-        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
-    End Function
 End Module

@@ -31,8 +31,8 @@ Public Class AbreClientesPruebas
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO clientes (codigo_cli, nombre) VALUES (4, 'Ana')")
             Conducir(Paso(Of Clientes.frmClientes)(Sub(f)
-                                                     Ctl(Of TextBox)(f, "txtNombre").Text = "Taller Sur"
-                                                     Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                                                     Ctrl(Of TextBox)(f, "txtNombre").Text = "Taller Sur"
+                                                     Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
                                                  End Sub))
             Dim codigo As Long = New AbreClientes().CrearCliente(Conexion(bd), Util(bd), Nothing)
             Assert.Equal(5L, codigo)
@@ -45,15 +45,15 @@ Public Class AbreClientesPruebas
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO clientes (codigo_cli, nombre, telefono) VALUES (7, 'Bar Central', '976000000')")
             Conducir(Paso(Of Clientes.frmBuscarClientes)(Sub(f)
-                                                           Ctl(Of TextBox)(f, "txtTelefono").Text = "976"
-                                                           Ctl(Of Button)(f, "cmdBuscar").PerformClick()
-                                                           ClicFila(Ctl(Of DataGridView)(f, "gridClientes"), 0, 0)
+                                                           Ctrl(Of TextBox)(f, "txtTelefono").Text = "976"
+                                                           Ctrl(Of Button)(f, "cmdBuscar").PerformClick()
+                                                           ClicFila(Ctrl(Of DataGridView)(f, "gridClientes"), 0, 0)
                                                        End Sub))
             Dim nuevo As Boolean = True
             Assert.Equal(7L, New AbreClientes().BuscarCliente(Conexion(bd), Util(bd), nuevo))
             Assert.False(nuevo)
 
-            Conducir(Paso(Of Clientes.frmBuscarClientes)(Sub(f) Ctl(Of Button)(f, "Button3").PerformClick()))
+            Conducir(Paso(Of Clientes.frmBuscarClientes)(Sub(f) Ctrl(Of Button)(f, "Button3").PerformClick()))
             Assert.Equal(0L, New AbreClientes().BuscarCliente(Conexion(bd), Util(bd), nuevo))
             Assert.True(nuevo)
         End Using
@@ -67,14 +67,14 @@ Public Class AbreClientesPruebas
             Dim nombre As String = Nothing
             Dim matriculas As Integer = -1
             Conducir(Paso(Of Clientes.frmClientesTalleres)(Sub(f)
-                                                             nombre = Ctl(Of TextBox)(f, "txtNombre").Text
-                                                             Ctl(Of Button)(f, "cmdVehiculos").PerformClick()
+                                                             nombre = Ctrl(Of TextBox)(f, "txtNombre").Text
+                                                             Ctrl(Of Button)(f, "cmdVehiculos").PerformClick()
                                                          End Sub),
                      Paso(Of Vehiculos.frmPrincipal)(Sub(v)
-                                                       matriculas = Ctl(Of DataGridView)(v, "gridVehiculos").Rows.Count
+                                                       matriculas = Ctrl(Of DataGridView)(v, "gridVehiculos").Rows.Count
                                                        v.Close()
                                                    End Sub),
-                     Paso(Of Clientes.frmClientesTalleres)(Sub(f) Ctl(Of Button)(f, "cmdSalir").PerformClick()))
+                     Paso(Of Clientes.frmClientesTalleres)(Sub(f) Ctrl(Of Button)(f, "cmdSalir").PerformClick()))
             Dim codigo As Long = New AbreClientes().MostrarClienteTalleres(Conexion(bd), Util(bd), Nothing, 6, "")
             Assert.Equal("Transportes Ebro", nombre)
             Assert.Equal(1, matriculas)
