@@ -61,9 +61,10 @@ Public Class frmPrincipal
         Return cmd
     End Function
 
+    ''' <summary>The brands, where the brand screen (Marcas.frmPrincipal) keeps them.</summary>
     Private Sub CargarMarcas()
         Dim dt As New DataTable
-        Using da As New OleDbDataAdapter(Comando("SELECT codigo, nombre FROM marcas ORDER BY nombre"))
+        Using da As New OleDbDataAdapter(Comando("SELECT codigo_secc AS codigo, nombre FROM FYA_SECCIONES ORDER BY nombre"))
             da.Fill(dt)
         End Using
         cbMarca.DataSource = dt

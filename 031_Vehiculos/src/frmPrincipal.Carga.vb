@@ -135,8 +135,9 @@ Partial Public Class frmPrincipal
         _bindingSource.DataSource = dt
     End Sub
 
+    ''' <summary>The brands, where the brand screen (Marcas.frmPrincipal) keeps them.</summary>
     Private Sub LoadMarcas()
-        Lista(cbMarca, Consulta("SELECT codigo, nombre FROM marcas ORDER BY nombre"))
+        Lista(cbMarca, Consulta("SELECT codigo_secc AS codigo, nombre FROM FYA_SECCIONES ORDER BY nombre"))
     End Sub
 
     ''' <summary>Los modelos de la marca elegida.</summary>

@@ -311,7 +311,7 @@ CREATE TABLE Aseguradoras (
     tienda INTEGER DEFAULT 0
 );
 
--- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; marcas as 021 reads it)
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; brands are 003's FYA_SECCIONES, marcas is what 021's vehicle picker joins)
 CREATE TABLE vehiculos (
     codigo INTEGER,
     matricula TEXT,

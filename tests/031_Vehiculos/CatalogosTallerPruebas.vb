@@ -56,8 +56,8 @@ Public Class CatalogosTallerPruebas
     <Fact>
     Public Sub ModelosSeGuardanYListanPorMarca()
         Using bd As New BaseDatosPrueba()
-            bd.Ejecutar("INSERT INTO marcas (codigo, nombre) VALUES (1, 'Seat')")
-            bd.Ejecutar("INSERT INTO marcas (codigo, nombre) VALUES (2, 'Audi')")
+            bd.Ejecutar("INSERT INTO FYA_SECCIONES (codigo_secc, nombre) VALUES (1, 'Seat')")
+            bd.Ejecutar("INSERT INTO FYA_SECCIONES (codigo_secc, nombre) VALUES (2, 'Audi')")
             bd.Ejecutar("INSERT INTO modelos (codigo, nombre, codigoMarca) VALUES (1, 'Ibiza', 1)")
             Dim f = Modelos.frmPrincipal.Instance(Conexion(bd), Util(bd))
             f.Show()

@@ -2,7 +2,7 @@
 Public Class VehiculosPruebas
 
     Private Shared Sub Catalogos(bd As BaseDatosPrueba)
-        bd.Ejecutar("INSERT INTO marcas (codigo, nombre) VALUES (1, 'Seat')")
+        bd.Ejecutar("INSERT INTO FYA_SECCIONES (codigo_secc, nombre) VALUES (1, 'Seat')")
         bd.Ejecutar("INSERT INTO modelos (codigo, nombre, codigoMarca) VALUES (7, 'Ibiza', 1)")
         bd.Ejecutar("INSERT INTO TiposVehiculo (codigo, nombre) VALUES (1, 'Turismo')")
         bd.Ejecutar("INSERT INTO TiposCombustible (codigo, nombre) VALUES (1, 'Diésel')")
