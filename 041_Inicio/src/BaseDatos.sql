@@ -58,3 +58,63 @@ CREATE TABLE TEXTOS_TRADUCIDOS (
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
 );
+
+-- 014_Gastos
+CREATE TABLE GastosCab (
+    numGasto INTEGER PRIMARY KEY,
+    num_factura TEXT,
+    fecha DATETIME,
+    codProveedor INTEGER,
+    Concepto TEXT,
+    codFPago INTEGER,
+    tipo TEXT,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    RecargoEquiv DOUBLE,
+    importe DOUBLE,
+    deuda_actual DOUBLE,
+    devuelto DOUBLE,
+    estado TEXT,
+    fecha_estimada_pago DATETIME,
+    prevision BIT,
+    GastoLaboral BIT,
+    nomArchivo TEXT,
+    ObsGasto MEMO
+);
+
+CREATE TABLE GastosDet (
+    numGasto INTEGER,
+    indice INTEGER,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    importe_de_impuesto DOUBLE,
+    TipoRecargoEquiv DOUBLE,
+    RecargoEquiv DOUBLE,
+    TotalImpuestos DOUBLE
+);
+
+CREATE TABLE GastosPagos (
+    num_pago INTEGER PRIMARY KEY,
+    numGasto INTEGER,
+    FechaEmision DATETIME,
+    codFPago INTEGER,
+    Pagado DOUBLE,
+    tipo TEXT,
+    codEmpleado INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE proveedores (
+    codigo_prov INTEGER PRIMARY KEY,
+    nombre TEXT,
+    cif TEXT
+);
+
+CREATE TABLE FormasPago (
+    IdFormaPago INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    Activo BIT,
+    IdFormaPagoPadre INTEGER,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
