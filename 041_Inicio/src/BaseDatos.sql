@@ -118,3 +118,17 @@ CREATE TABLE FormasPago (
     idCliente INTEGER,
     idTienda INTEGER
 );
+
+-- 049_Estadisticas
+CREATE TABLE ventas (
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    codCliente INTEGER,
+    nomCliente TEXT,
+    total DOUBLE,
+    Observacion TEXT,
+    estado TEXT,
+    nomEmpleado TEXT
+);
