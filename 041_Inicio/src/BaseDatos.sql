@@ -320,12 +320,6 @@ CREATE TABLE GastosPagos (
     nombre TEXT
 );
 
-CREATE TABLE proveedores (
-    codigo_prov INTEGER PRIMARY KEY,
-    nombre TEXT,
-    cif TEXT
-);
-
 CREATE TABLE FormasPago (
     IdFormaPago INTEGER PRIMARY KEY,
     Nombre TEXT,
@@ -347,6 +341,8 @@ CREATE TABLE ventas (
     Observacion TEXT,
     estado TEXT,
     nomEmpleado TEXT
+);
+
 -- 018_PermisosEmpleado
 CREATE TABLE PERMISOS_EMPLEADOS (
     CODIGO_EMPLEADO INTEGER,

@@ -3,44 +3,45 @@ Imports Gastos
 ''' <summary>Gastos: alta, histórico (pago, modo pagar) y devolución, por sus formularios, sobre la base de prueba.</summary>
 Public Class GastosPruebas
 
-    Private Shared Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
+    Private Shared Function ConProveedor(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
         bd.Ejecutar("INSERT INTO proveedores (codigo_prov, nombre) VALUES (7, 'Papelería Sur')")
         bd.Ejecutar("INSERT INTO FormasPago (IdFormaPago, Nombre) VALUES (1, 'Efectivo')")
-        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
+        Return Conexion(bd)
     End Function
 
-    Private Shared Function Util(bd As BaseDatosPrueba) As Utilidades.Utilidades1
-        Return New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+    ''' <summary>Pulsa el botón con ese texto que el panel táctil ha creado.</summary>
+    Private Shared Function PulsarBotonPanel(panel As Control, texto As String) As Boolean
+        For Each c As Control In panel.Controls
+            If TypeOf c Is Button AndAlso c.Text = texto Then CierreDialogos.Pulsar(c) : Return True
+            If PulsarBotonPanel(c, texto) Then Return True
+        Next
+        Return False
     End Function
-
-    Private Shared Sub PulsarBotonPanel(panel As Control, texto As String)
-        ControlesPrueba.Pulsar(ControlesPrueba.Buscar(Of Button)(panel, Function(b) b.Text = texto))
-    End Sub
 
     ''' <summary>Un gasto de 100 € al 21 % de IVA, con los pasos del asistente.</summary>
     Private Shared Sub RellenarGasto(f As frmAltaGastos, documento As String)
-        ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdGastoFiscal"))
-        PulsarBotonPanel(ControlesPrueba.Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur")
-        ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdSiguiente"))
-        ControlesPrueba.Ctl(Of TextBox)(f, "txtNumDoc").Text = documento
-        ControlesPrueba.Ctl(Of ComboBox)(f, "cbConceptos").Text = "Material de oficina"
-        ControlesPrueba.Ctl(Of TextBox)(f, "txtNeto").Text = "100"
-        ControlesPrueba.Ctl(Of TextBox)(f, "txtTipoImpuesto").Text = "21"
-        Assert.Equal(121.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "txtImporte").Text))
-        ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "btnGuardarDetalle"))
-        ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdSiguiente"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGastoFiscal"))
+        Assert.True(PulsarBotonPanel(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
+        Ctl(Of TextBox)(f, "txtNumDoc").Text = documento
+        Ctl(Of ComboBox)(f, "cbConceptos").Text = "Material de oficina"
+        Ctl(Of TextBox)(f, "txtNeto").Text = "100"
+        Ctl(Of TextBox)(f, "txtTipoImpuesto").Text = "21"
+        Assert.Equal(121.0, CDbl(Ctl(Of TextBox)(f, "txtImporte").Text))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "btnGuardarDetalle"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
     End Sub
 
     <Fact>
     Public Sub AltaDeGastoPagadoGrabaCabeceraImpuestosYPago()
         Using bd As New BaseDatosPrueba()
-            Dim f As frmAltaGastos = frmAltaGastos.Instance(Conexion(bd), Util(bd))
+            Dim f As frmAltaGastos = frmAltaGastos.Instance(ConProveedor(bd), Util(bd))
             Try
                 f.Show()
                 RellenarGasto(f, "F-1")
-                Assert.True(ControlesPrueba.Ctl(Of Button)(f, "cmdGuardar").Visible)
-                PulsarBotonPanel(ControlesPrueba.Ctl(Of Control)(f, "PanelFPago"), "Efectivo")
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdNuevoGasto"))
+                Assert.True(Ctl(Of Button)(f, "cmdGuardar").Visible)
+                Assert.True(PulsarBotonPanel(Ctl(Of Control)(f, "PanelFPago"), "Efectivo"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevoGasto"))
 
                 Assert.Equal(121.0, CDbl(bd.Valor("SELECT importe FROM GastosCab WHERE num_factura = 'F-1'")))
                 Assert.Equal(0.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab")))
@@ -49,8 +50,8 @@ Public Class GastosPruebas
                 Assert.Equal(21.0, CDbl(bd.Valor("SELECT importe_de_impuesto FROM GastosDet")))
                 Assert.Equal(121.0, CDbl(bd.Valor("SELECT Pagado FROM GastosPagos WHERE tipo = 'P'")))
                 ' Guardar y nuevo deja el asistente en el primer paso.
-                Assert.True(ControlesPrueba.Ctl(Of Panel)(f, "frTipoGasto").Visible)
-                Assert.Equal("", ControlesPrueba.Ctl(Of TextBox)(f, "txtNumDoc").Text)
+                Assert.True(Ctl(Of Panel)(f, "frTipoGasto").Visible)
+                Assert.Equal("", Ctl(Of TextBox)(f, "txtNumDoc").Text)
             Finally
                 f.Close()
             End Try
@@ -60,14 +61,14 @@ Public Class GastosPruebas
     <Fact>
     Public Sub GastoPendienteQuedaConTodaLaDeudaYSinPagos()
         Using bd As New BaseDatosPrueba()
-            Dim f As frmAltaGastos = frmAltaGastos.Instance(Conexion(bd), Util(bd))
+            Dim f As frmAltaGastos = frmAltaGastos.Instance(ConProveedor(bd), Util(bd))
             Try
                 f.Show()
                 RellenarGasto(f, "F-2")
-                ControlesPrueba.Ctl(Of RadioButton)(f, "optPendiente").Checked = True
-                Assert.True(ControlesPrueba.Ctl(Of DateTimePicker)(f, "dtpFechaPago").Visible)
-                ControlesPrueba.Ctl(Of DateTimePicker)(f, "dtpFechaPago").Value = New Date(2030, 1, 31)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdGuardar"))
+                Ctl(Of RadioButton)(f, "optPendiente").Checked = True
+                Assert.True(Ctl(Of DateTimePicker)(f, "dtpFechaPago").Visible)
+                Ctl(Of DateTimePicker)(f, "dtpFechaPago").Value = New Date(2030, 1, 31)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
 
                 Assert.Equal(121.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab")))
                 Assert.Equal("Pendiente", bd.Valor("SELECT estado FROM GastosCab"))
@@ -98,30 +99,30 @@ Public Class GastosPruebas
     <Fact>
     Public Sub HistoricoPagaEnDosVecesHastaDejarElGastoPagadoYFiltraPorEstado()
         Using bd As New BaseDatosPrueba()
-            Dim con As ConexionBD.ConexionBD = Conexion(bd)
+            Dim con As ConexionBD.ConexionBD = ConProveedor(bd)
             GastoGrabado(bd, 1, 80, 0)
             GastoGrabado(bd, 2, 100, 100)
             Dim f As New frmHistoricoGastos(con, Util(bd))
             Try
                 f.Show()
-                Assert.Equal(2, ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
-                Assert.Equal(100.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "txtTotalPendiente").Text))
-                ControlesPrueba.Ctl(Of CheckBox)(f, "chkPagados").Checked = False
-                Assert.Equal(1, ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
+                Assert.Equal(2, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
+                Assert.Equal(100.0, CDbl(Ctl(Of TextBox)(f, "txtTotalPendiente").Text))
+                Ctl(Of CheckBox)(f, "chkPagados").Checked = False
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
 
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, Fila(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 2))
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdPagarGasto"))
-                Assert.Equal(100.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "txtPago").Text))
-                ControlesPrueba.Ctl(Of TextBox)(f, "txtPago").Text = "60"
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdGuardarPago"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPagarGasto"))
+                Assert.Equal(100.0, CDbl(Ctl(Of TextBox)(f, "txtPago").Text))
+                Ctl(Of TextBox)(f, "txtPago").Text = "60"
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
                 Assert.Equal(40.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab WHERE numGasto = 2")))
                 Assert.Equal("Pendiente", bd.Valor("SELECT estado FROM GastosCab WHERE numGasto = 2"))
 
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, Fila(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 2))
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdPagarGasto"))
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdGuardarPago"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPagarGasto"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
                 Assert.Equal("Pagado", bd.Valor("SELECT estado FROM GastosCab WHERE numGasto = 2"))
-                Assert.Equal(0, ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
+                Assert.Equal(0, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
             Finally
                 f.Close()
             End Try
@@ -131,18 +132,18 @@ Public Class GastosPruebas
     <Fact>
     Public Sub ModoPagarListaSoloGastosConDeuda()
         Using bd As New BaseDatosPrueba()
-            Dim con As ConexionBD.ConexionBD = Conexion(bd)
+            Dim con As ConexionBD.ConexionBD = ConProveedor(bd)
             GastoGrabado(bd, 1, 80, 0)
             GastoGrabado(bd, 2, 100, 30)
             Dim f As New frmHistoricoGastos(con, Util(bd), True)
             Try
                 f.Show()
-                Assert.Equal(1, ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
-                Assert.Equal(0, Fila(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 2))
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, 0)
-                Assert.True(ControlesPrueba.Ctl(Of Button)(f, "cmdPagoGasto").Visible)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdPagoGasto"))
-                Assert.Equal(30.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "txtPago").Text))
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
+                Assert.Equal(0, Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
+                Assert.True(Ctl(Of Button)(f, "cmdPagoGasto").Visible)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPagoGasto"))
+                Assert.Equal(30.0, CDbl(Ctl(Of TextBox)(f, "txtPago").Text))
             Finally
                 f.Close()
             End Try
@@ -152,24 +153,24 @@ Public Class GastosPruebas
     <Fact>
     Public Sub EliminarUnPagoDevuelveLaDeudaYEliminarElGastoBorraSusLineas()
         Using bd As New BaseDatosPrueba()
-            Dim con As ConexionBD.ConexionBD = Conexion(bd)
+            Dim con As ConexionBD.ConexionBD = ConProveedor(bd)
             GastoGrabado(bd, 1, 80, 0)
             bd.Ejecutar("INSERT INTO GastosDet (numGasto, indice, Neto) VALUES (1, 1, 80)")
             Dim f As New frmHistoricoGastos(con, Util(bd))
             Try
                 f.Show()
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, 0)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdVerMovimientos"))
-                Assert.Equal(1, ControlesPrueba.Ctl(Of DataGridView)(f, "gridPagos").Rows.Count)
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridPagos"), ControlesPrueba.Ctl(Of DataGridView)(f, "gridPagos").Columns("borrar").Index, 0)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "Button4"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdVerMovimientos"))
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridPagos").Rows.Count)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridPagos"), 0, Ctl(Of DataGridView)(f, "gridPagos").Columns("borrar").Index)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "Button4"))
                 Assert.Equal(80.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab")))
                 Assert.Equal("Pendiente", bd.Valor("SELECT estado FROM GastosCab"))
 
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, 0)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdEliminarGasto"))
-                Assert.Equal("G1", ControlesPrueba.Ctl(Of TextBox)(f, "txtNumero").Text)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdEliminar"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminarGasto"))
+                Assert.Equal("G1", Ctl(Of TextBox)(f, "txtNumero").Text)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminar"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM GastosCab")))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM GastosDet")))
             Finally
@@ -181,27 +182,27 @@ Public Class GastosPruebas
     <Fact>
     Public Sub DevolucionNoPasaDeLoPagadoYQuedaComoMovimiento()
         Using bd As New BaseDatosPrueba()
-            Dim con As ConexionBD.ConexionBD = Conexion(bd)
+            Dim con As ConexionBD.ConexionBD = ConProveedor(bd)
             GastoGrabado(bd, 1, 100, 0)
             GastoGrabado(bd, 2, 50, 50)
             Dim f As New frmDevolucionGastos(con, Util(bd))
             Try
                 f.Show()
                 ' Sin nada pagado no hay nada que devolver.
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, Fila(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 2))
-                Assert.False(ControlesPrueba.Ctl(Of Button)(f, "cmdDevolverGasto").Enabled)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
+                Assert.False(Ctl(Of Button)(f, "cmdDevolverGasto").Enabled)
 
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, Fila(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1))
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdDevolverGasto"))
-                Assert.Equal(100.0, CDbl(ControlesPrueba.Ctl(Of Label)(f, "lblPendientePago").Text))
-                ControlesPrueba.Ctl(Of TextBox)(f, "txtPago").Text = "40"
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdGuardarPago"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 1), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdDevolverGasto"))
+                Assert.Equal(100.0, CDbl(Ctl(Of Label)(f, "lblPendientePago").Text))
+                Ctl(Of TextBox)(f, "txtPago").Text = "40"
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
                 Assert.Equal(40.0, CDbl(bd.Valor("SELECT devuelto FROM GastosCab WHERE numGasto = 1")))
                 Assert.Equal(0.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab WHERE numGasto = 1")))
 
-                ControlesPrueba.PulsarCelda(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1, Fila(ControlesPrueba.Ctl(Of DataGridView)(f, "gridGastos"), 1))
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdDevolverGasto"))
-                Assert.Equal(60.0, CDbl(ControlesPrueba.Ctl(Of Label)(f, "lblPendientePago").Text))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 1), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdDevolverGasto"))
+                Assert.Equal(60.0, CDbl(Ctl(Of Label)(f, "lblPendientePago").Text))
             Finally
                 f.Close()
             End Try
@@ -211,15 +212,15 @@ Public Class GastosPruebas
     <Fact>
     Public Sub MenuDeGastosAbreElHistoricoEnModoPagar()
         Using bd As New BaseDatosPrueba()
-            Dim con As ConexionBD.ConexionBD = Conexion(bd)
+            Dim con As ConexionBD.ConexionBD = ConProveedor(bd)
             GastoGrabado(bd, 1, 100, 100)
             Dim menu As Gastos.frmPrincipal = Gastos.frmPrincipal.Instance(con, Util(bd), Nothing)
             Try
                 menu.Show()
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(menu, "cmdPagarGastos"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(menu, "cmdPagarGastos"))
                 Dim h As frmHistoricoGastos = Application.OpenForms.OfType(Of frmHistoricoGastos)().Single()
-                Assert.Equal("Seleccion de Gastos a pagar", ControlesPrueba.Ctl(Of Label)(h, "lblTitulo").Text)
-                Assert.Equal(1, ControlesPrueba.Ctl(Of DataGridView)(h, "gridGastos").Rows.Count)
+                Assert.Equal("Seleccion de Gastos a pagar", Ctl(Of Label)(h, "lblTitulo").Text)
+                Assert.Equal(1, Ctl(Of DataGridView)(h, "gridGastos").Rows.Count)
                 h.Close()
             Finally
                 menu.Close()

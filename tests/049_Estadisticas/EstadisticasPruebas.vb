@@ -11,10 +11,6 @@ Public Class EstadisticasPruebas
                     "', " & cliente & ", 'Cliente " & cliente & "', " & total.ToString(Globalization.CultureInfo.InvariantCulture) & ")")
     End Sub
 
-    Private Shared Function Util(bd As BaseDatosPrueba) As Utilidades.Utilidades1
-        Return New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
-    End Function
-
     <Fact>
     Public Sub GraficasSumanPorMesYAlElegirMesPorDia()
         Using bd As New BaseDatosPrueba()
@@ -24,25 +20,25 @@ Public Class EstadisticasPruebas
             Venta(bd, 4, "ALBARAN", New Date(Anyo, 3, 10), 999)
             Venta(bd, 5, "FACTURA", New Date(Anyo - 1, 3, 10), 999)
             bd.Ejecutar("INSERT INTO GastosCab (numGasto, fecha, importe) VALUES (1, '" & Anyo & "-03-05', 30)")
-            Dim f As frmPrincipal = frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), "D1", "P1")
+            Dim f As frmPrincipal = frmPrincipal.Instance(Conexion(bd), "D1", "P1")
             Try
                 f.Show()
-                Dim facturas As Chart = ControlesPrueba.Ctl(Of Chart)(f, "chartFacturas")
+                Dim facturas As Chart = Ctl(Of Chart)(f, "chartFacturas")
                 Assert.Equal(12, facturas.Series(0).Points.Count)
                 Assert.Equal(120.0, facturas.Series(0).Points(2).YValues(0))
                 Assert.Equal(50.0, facturas.Series(0).Points(3).YValues(0))
-                Assert.StartsWith("170", ControlesPrueba.Ctl(Of Label)(f, "lblTotalFact").Text)
-                Dim comparativa As Chart = ControlesPrueba.Ctl(Of Chart)(f, "chartComparativa")
+                Assert.StartsWith("170", Ctl(Of Label)(f, "lblTotalFact").Text)
+                Dim comparativa As Chart = Ctl(Of Chart)(f, "chartComparativa")
                 Assert.Equal(30.0, comparativa.Series(0).Points(2).YValues(0))
                 Assert.Equal(120.0, comparativa.Series(1).Points(2).YValues(0))
 
-                ControlesPrueba.Ctl(Of ComboBox)(f, "cbMesFactura").SelectedIndex = 2
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdCambiaFacturas"))
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdMensualFacturas"))
+                Ctl(Of ComboBox)(f, "cbMesFactura").SelectedIndex = 2
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdCambiaFacturas"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdMensualFacturas"))
                 Assert.Equal(31, facturas.Series(0).Points.Count)
                 Assert.Equal(100.0, facturas.Series(0).Points(9).YValues(0))
                 Assert.Equal(20.0, facturas.Series(0).Points(19).YValues(0))
-                Assert.True(ControlesPrueba.Ctl(Of Button)(f, "cmdCambiaFacturas").Visible)
+                Assert.True(Ctl(Of Button)(f, "cmdCambiaFacturas").Visible)
             Finally
                 f.Close()
             End Try
@@ -55,22 +51,22 @@ Public Class EstadisticasPruebas
             Venta(bd, 1, "FACTURA", Date.Today, 20)
             Venta(bd, 2, "ALBARAN", Date.Today, 35)
             Venta(bd, 3, "FACTURA", Date.Today.AddDays(-1), 500)
-            Dim f As New frmVentasDia(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd), Nothing)
+            Dim f As New frmVentasDia(Conexion(bd), Util(bd), Nothing)
             Try
                 f.Show()
-                Dim grid As DataGridView = ControlesPrueba.Ctl(Of DataGridView)(f, "gridVentas")
+                Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridVentas")
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal(20.0, CDbl(grid.Rows(0).Cells("total").Value))
-                Assert.Equal(35.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "txtAlbaranes").Text))
-                Assert.Equal(55.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "lblTotal").Text))
+                Assert.Equal(35.0, CDbl(Ctl(Of TextBox)(f, "txtAlbaranes").Text))
+                Assert.Equal(55.0, CDbl(Ctl(Of TextBox)(f, "lblTotal").Text))
 
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdAlbaranes"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAlbaranes"))
                 Assert.Equal(2L, CLng(grid.Rows(0).Cells("numVenta").Value))
 
-                ControlesPrueba.Ctl(Of DateTimePicker)(f, "dtpDesde").Value = Date.Today.AddDays(-1)
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdFactura"))
+                Ctl(Of DateTimePicker)(f, "dtpDesde").Value = Date.Today.AddDays(-1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdFactura"))
                 Assert.Equal(2, grid.Rows.Count)
-                Assert.Equal(520.0, CDbl(ControlesPrueba.Ctl(Of TextBox)(f, "txtFacturas").Text))
+                Assert.Equal(520.0, CDbl(Ctl(Of TextBox)(f, "txtFacturas").Text))
             Finally
                 f.Close()
             End Try
@@ -81,10 +77,10 @@ Public Class EstadisticasPruebas
     Public Sub DesdeClientesLaVentaElegidaDevuelveSuCliente()
         Using bd As New BaseDatosPrueba()
             Venta(bd, 1, "FACTURA", Date.Today, 20, 42)
-            Dim f As New frmVentasDia(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd), Nothing, True)
+            Dim f As New frmVentasDia(Conexion(bd), Util(bd), Nothing, True)
             Try
                 f.Show()
-                ControlesPrueba.Invocar(ControlesPrueba.Ctl(Of DataGridView)(f, "gridVentas"), "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 0))
+                GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of DataGridView)(f, "gridVentas"), {New DataGridViewCellEventArgs(1, 0)})
                 Assert.Equal(42L, f.codClienteSeleccionado)
                 Assert.Equal(DialogResult.OK, f.DialogResult)
             Finally
@@ -99,17 +95,17 @@ Public Class EstadisticasPruebas
             Venta(bd, 1, "PRESUPUESTO", New Date(Anyo, 1, 15), 10)
             Venta(bd, 2, "PRESUPUESTO", New Date(Anyo, 12, 15), 5)
             Venta(bd, 3, "PRESUPUESTO", New Date(Anyo - 2, 12, 1), 7)
-            Dim f As New fmVentasAnuales(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd), Nothing)
+            Dim f As New fmVentasAnuales(Conexion(bd), Util(bd), Nothing)
             Try
                 f.Show()
-                Dim anual As DataGridView = ControlesPrueba.Ctl(Of DataGridView)(f, "gridPresupuestos")
+                Dim anual As DataGridView = Ctl(Of DataGridView)(f, "gridPresupuestos")
                 Assert.Equal(10.0, CDbl(anual.Rows(0).Cells(0).Value))
                 Assert.Equal(5.0, CDbl(anual.Rows(0).Cells(11).Value))
                 Assert.Equal(15.0, CDbl(anual.Rows(0).Cells(12).Value))
 
-                ControlesPrueba.Ctl(Of ComboBox)(f, "cbMeses").SelectedIndex = 11
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(f, "cmdActualizarMensual"))
-                Dim mensual As DataGridView = ControlesPrueba.Ctl(Of DataGridView)(f, "gridPresupuestosMes")
+                Ctl(Of ComboBox)(f, "cbMeses").SelectedIndex = 11
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdActualizarMensual"))
+                Dim mensual As DataGridView = Ctl(Of DataGridView)(f, "gridPresupuestosMes")
                 Assert.Equal(CStr(Anyo - 2), mensual.Columns(9).HeaderText)
                 Assert.Equal(7.0, CDbl(mensual.Rows(0).Cells(9).Value))
                 Assert.Equal(12.0, CDbl(mensual.Rows(0).Cells(12).Value))
@@ -122,10 +118,10 @@ Public Class EstadisticasPruebas
     <Fact>
     Public Sub MenuDeEstadisticasAbreLasVentasDelDia()
         Using bd As New BaseDatosPrueba()
-            Dim menu As frmMenu = frmMenu.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd), Nothing)
+            Dim menu As frmMenu = frmMenu.Instance(Conexion(bd), Util(bd), Nothing)
             Try
                 menu.Show()
-                ControlesPrueba.Pulsar(ControlesPrueba.Ctl(Of Button)(menu, "cmdVentasDia"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(menu, "cmdVentasDia"))
                 Dim v As frmVentasDia = Application.OpenForms.OfType(Of frmVentasDia)().Single()
                 v.Close()
             Finally
