@@ -24,7 +24,7 @@ Partial Public Class frmPrincipal
     ''' Shared, so one reference is common to every frmPrincipal object and can be read without an
     ''' instance; it holds at most one form at a time.
     ''' </summary>
-    Private Shared Instance As frmPrincipal
+    Private Shared _instance As frmPrincipal
 
     'Requerido por el Diseñador de Windows Forms
     Private Components As System.ComponentModel.IContainer

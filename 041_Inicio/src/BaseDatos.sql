@@ -418,3 +418,42 @@ CREATE TABLE Creditos_Correo (
     Credito INTEGER,
     Identificador TEXT
 );
+
+-- 037_AgenciaTransportes
+CREATE TABLE AgenciasTransportes (
+    codigo_prov INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT
+);
+CREATE TABLE DocumentosAgencias (
+    codigo_prov INTEGER,
+    NomDocumento TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    ruta TEXT
+);
