@@ -37,8 +37,9 @@ Public Class MostrarReport
     Public Sub ImprimirRemesa(ByVal bd As ConexionBD.ConexionBD, ByVal numRemesa As Long, ByVal fecha As Date)
         Dim f As New frmGrafico
         f.ReportViewer1.LocalReport.ReportEmbeddedResource = "Pedidos.Remesa.rdlc"
-        Dim cmd As New OleDb.OleDbCommand("SELECT " & ConstantesModuloCompras.CAMPO_IDPROVEEDOR & ", " & ConstantesModuloCompras.CAMPO_IMPORTE & " FROM " &
-                                          ConstantesModuloCompras.TABLA_LOCAL_RELPEDIDOREMESA & " WHERE " & ConstantesModuloCompras.CAMPO_IDREMESA & " = ?", bd.conexion)
+        Dim cmd As New OleDb.OleDbCommand("SELECT r." & ConstantesModuloCompras.CAMPO_IDPROVEEDOR & ", m." & ConstantesModuloCompras.CAMPO_IMPORTE & " FROM " &
+                                          ConstantesModuloCompras.TABLA_LOCAL_RELPEDIDOREMESA & " r INNER JOIN Remesas m ON r.IdRemesa = m.IdRemesa WHERE r." &
+                                          ConstantesModuloCompras.CAMPO_IDREMESA & " = ?", bd.conexion)
         cmd.Parameters.AddWithValue("?", numRemesa)
         Using dr As OleDb.OleDbDataReader = cmd.ExecuteReader()
             While dr.Read()

@@ -3,8 +3,10 @@ Imports OrderDispatch
 Partial Public Class frmEntradaPedido
     Inherits System.Windows.Forms.Form
 
-    'Elimina una línea del pedido y actualiza el pedido aumentando el stock y variando los importes
+    'Elimina una línea de la entrada y actualiza la entrada quitando del stock lo que la línea había sumado y variando los importes
     Private Sub ReplaceOrderLine(ByVal cod_detalle As Long, ByVal cod_prod As Double)
+        Dim unidadesLinea As Object = Comando(_connection, "SELECT unidades FROM LineasPedido WHERE Cod_Pedido = ? AND Cod_Detalle = ?", _entryId, cod_detalle).ExecuteScalar()
+
         'Elimina la línea del pedido:
         _connection.Delete_BD_Local("LineasPedido", "Cod_Pedido=" & _entryId & " AND Cod_Detalle=" & cod_detalle & " AND cod_producto=" & cod_prod)
 
@@ -26,10 +28,10 @@ Partial Public Class frmEntradaPedido
         End If
 
         'Actualiza el pedido con una línea eliminada:
-        _connection.Update_BD_Local("Pedidos", "total=" & unidades & ",importe=" & importe, "cod_pedido=" & _documentId)
+        _connection.Update_BD_Local("Pedidos", "total@" & unidades & ";importe@" & importe & ";", "cod_pedido=" & _documentId)
 
         'Actualiza el stock:
-        _connection.Update_BD_Local("Productos", "stock=stock+" & unidades, "cod_producto=" & _documentId)
+        _connection.Update_BD_Local("Producto", "Stock@Stock-" & CDbl(If(IsDBNull(unidadesLinea) OrElse unidadesLinea Is Nothing, 0, unidadesLinea)) & ";", "Codigo_Cliente=" & cod_prod)
     End Sub
 
     Private Sub RemoveEntryRow(ByVal iFila As Integer)
@@ -52,7 +54,7 @@ Partial Public Class frmEntradaPedido
             End If
         End If
 
-        _connection.Update_BD_Local("Pedidos", "importe=" & importe, "cod_pedido=" & _entryId)
+        _connection.Update_BD_Local("Pedidos", "importe@" & importe & ";", "cod_pedido=" & _entryId)
     End Sub
 
     'Retorna el código del siguiente pedido que se creará
@@ -69,10 +71,11 @@ Partial Public Class frmEntradaPedido
         ' current number and the next call gets the following one.
         If datoPedidos.Read Then
             cod = datoPedidos.Item("cod_pedido")
-            _connection.Update_BD_Local("Configuracion", "cod_pedido=" & (cod + 1), "")
+            _connection.Update_BD_Local("Configuracion", "cod_pedido@" & (cod + 1) & ";", "")
         Else
-            ' With no configuration row this call returns 0.
-            _connection.Insert_BD_Local("Configuracion", "cod_pedido", "")
+            ' With no configuration row the counter starts: this call returns 1 and the next one 2.
+            cod = 1
+            _connection.Insert_BD_Local("Configuracion", "cod_pedido@2;", "")
         End If
 
         Return cod
@@ -100,7 +103,7 @@ Partial Public Class frmEntradaPedido
 
     'Respuesta frente al botón que crea un nuevo pedido:
     Private Sub OnSupplierChanged(sender As Object, e As EventArgs) Handles cmdSinPedido.Click
-        If _selectedSupplier Is ProveedorSlot.Proveedor Or _selectedSupplier.codigo = -1 Then
+        If _selectedSupplier Is ProveedorSlot.Proveedor OrElse _selectedSupplier.codigo = -1 Then
             'El proveedor no puede ser 'SIN PROVEEDOR'
             MsgBox("Debe seleccionar primero el proveedor al que se va a realizar el pedido (no puede estar definido 'SIN PROVEEDOR')", MsgBoxStyle.OkOnly, "Es Obligatorio Seleccionar Primero El Proveedor")
 

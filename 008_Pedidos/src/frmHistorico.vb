@@ -84,6 +84,7 @@ Partial Public Class frmHistorico
         ' runs while the controls are being built can already use them.
         _database = _bd
         _utilities = _ut
+        _initialSupplier = _provSeleccionado
         ' This is module-wide state, so whichever screen was constructed last sets the permissions
         ' seen by all OrderDispatch code.
         OrderDispatch.OrderDispatchModule.EmployeePermissions = _empAcceso

@@ -137,7 +137,7 @@ Partial Public Class frmPagosPendientes
         ' Vcto is always stored as 1/1/1990 and Pagado as 0 for a new payment.
         c &= Me.cbBancos.SelectedValue & ", #1/1/1990#, 0, "
         c &= Me._codeValue & ") "
-        Me._conexionBD.Insert_BD_Local("Pan_PAGOS", c, "")
+        Me._conexionBD.GrabacionBD(c)
 
         'actualizamos el grid de prepedidos,
         Me.LoadHistory()

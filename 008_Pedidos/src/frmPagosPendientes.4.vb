@@ -33,11 +33,11 @@ Partial Public Class frmPagosPendientes
     Private Function LoadRemesaNumber() As Long
         Dim id As Long = 1
 
-        Dim lista As OleDb.OleDbDataReader = _conexionBD.ConsultaBD(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA)
+        Dim lista As OleDb.OleDbDataReader = _conexionBD.ConsultaBD("SELECT * FROM " & ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA)
         If lista.Read() Then
             id = lista.Item(ConstantesModuloCompras.CAMPO_IDNUMEROREMESA)
         Else
-            Dim a As Integer = _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, CAMPO_IDNUMEROREMESA + " = 1", "")
+            Dim a As Integer = _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, CAMPO_IDNUMEROREMESA & "@1;", "")
         End If
 
         Return id
@@ -98,17 +98,17 @@ Partial Public Class frmPagosPendientes
     Private Function IncrementRemesaNumber() As Long
         Dim id As Long = 0
 
-        Dim lista As OleDb.OleDbDataReader = _conexionBD.ConsultaBD(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA)
+        Dim lista As OleDb.OleDbDataReader = _conexionBD.ConsultaBD("SELECT * FROM " & ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA)
 
         If lista.Read() Then
             id = lista.Item(ConstantesModuloCompras.CAMPO_IDNUMEROREMESA) + 1
 
             ' The condition matches every row with a positive counter rather than selecting one
             ' row by key.
-            Dim a As Integer = _conexionBD.Update_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & " = " & id & " ", ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & " > 0 ")
+            Dim a As Integer = _conexionBD.Update_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & "@" & id & ";", ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & " > 0 ")
         Else
             ' When no counter row exists, it is created with 1.
-            _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & " = 1", "")
+            _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & "@1;", "")
         End If
         Return id
     End Function
