@@ -572,6 +572,72 @@ CREATE TABLE boletaElectronica (
     pagada BIT,
     idCliente INTEGER,
     tienda INTEGER
+-- 014_Gastos
+CREATE TABLE GastosCab (
+    numGasto INTEGER PRIMARY KEY,
+    num_factura TEXT,
+    fecha DATETIME,
+    codProveedor INTEGER,
+    Concepto TEXT,
+    codFPago INTEGER,
+    tipo TEXT,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    RecargoEquiv DOUBLE,
+    importe DOUBLE,
+    deuda_actual DOUBLE,
+    devuelto DOUBLE,
+    estado TEXT,
+    fecha_estimada_pago DATETIME,
+    prevision BIT,
+    GastoLaboral BIT,
+    nomArchivo TEXT,
+    ObsGasto MEMO
+);
+
+CREATE TABLE GastosDet (
+    numGasto INTEGER,
+    indice INTEGER,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    importe_de_impuesto DOUBLE,
+    TipoRecargoEquiv DOUBLE,
+    RecargoEquiv DOUBLE,
+    TotalImpuestos DOUBLE
+);
+
+CREATE TABLE GastosPagos (
+    num_pago INTEGER PRIMARY KEY,
+    numGasto INTEGER,
+    FechaEmision DATETIME,
+    codFPago INTEGER,
+    Pagado DOUBLE,
+    tipo TEXT,
+    codEmpleado INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE FormasPago (
+    IdFormaPago INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    Activo BIT,
+    IdFormaPagoPadre INTEGER,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+-- 049_Estadisticas
+CREATE TABLE ventas (
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    codCliente INTEGER,
+    nomCliente TEXT,
+    total DOUBLE,
+    Observacion TEXT,
+    estado TEXT,
+    nomEmpleado TEXT
 );
 
 -- 018_PermisosEmpleado
@@ -687,4 +753,43 @@ CREATE TABLE Correos_Enviados (
 CREATE TABLE Creditos_Correo (
     Credito INTEGER,
     Identificador TEXT
+);
+
+-- 037_AgenciaTransportes
+CREATE TABLE AgenciasTransportes (
+    codigo_prov INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT
+);
+CREATE TABLE DocumentosAgencias (
+    codigo_prov INTEGER,
+    NomDocumento TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    ruta TEXT
 );
