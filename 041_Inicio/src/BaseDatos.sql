@@ -486,15 +486,6 @@ CREATE TABLE sistema (
     sis_nombreparametro TEXT,
     sis_textoparametroadicional TEXT
 );
-CREATE TABLE formasPago (
-    tipoDocumento INTEGER,
-    numDocumento INTEGER,
-    total_efectivo DOUBLE,
-    total_cheques DOUBLE,
-    total_tarjeta DOUBLE,
-    total_otros DOUBLE,
-    total_vale DOUBLE
-);
 CREATE TABLE desgloseLDVenta (
     numVenta INTEGER,
     iva DOUBLE,
@@ -572,6 +563,8 @@ CREATE TABLE boletaElectronica (
     pagada BIT,
     idCliente INTEGER,
     tienda INTEGER
+);
+
 -- 014_Gastos
 CREATE TABLE GastosCab (
     numGasto INTEGER PRIMARY KEY,
@@ -617,13 +610,21 @@ CREATE TABLE GastosPagos (
     nombre TEXT
 );
 
+-- (one table, as Access names are case-blind: 014's catalogue of payment methods and 022's payment breakdown per document)
 CREATE TABLE FormasPago (
     IdFormaPago INTEGER PRIMARY KEY,
     Nombre TEXT,
     Activo BIT,
     IdFormaPagoPadre INTEGER,
     idCliente INTEGER,
-    idTienda INTEGER
+    idTienda INTEGER,
+    tipoDocumento INTEGER,
+    numDocumento INTEGER,
+    total_efectivo DOUBLE,
+    total_cheques DOUBLE,
+    total_tarjeta DOUBLE,
+    total_otros DOUBLE,
+    total_vale DOUBLE
 );
 
 -- 049_Estadisticas
