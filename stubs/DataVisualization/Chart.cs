@@ -39,6 +39,10 @@ namespace System.Windows.Forms.DataVisualization.Charting
         public void BeginInit() { }
         public void EndInit() { }
 
+        /// <summary>The data a series may take its points from; the program's series name no members to bind, so DataBind adds no points.</summary>
+        public object DataSource { get; set; }
+        public void DataBind() { Invalidate(); }
+
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
