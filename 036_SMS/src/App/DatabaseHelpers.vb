@@ -28,10 +28,10 @@ Module DatabaseHelpers
 
     ''' <summary>
     ''' Any exception from the request, including DNS failure, timeout or an HTTP error status,
-    ''' makes the result False. Reachability means only that this one fixed host answered.
+    ''' makes the result False. Reachability means only that the server of the setting answered.
     ''' </summary>
     Friend Function IsServerReachable() As Boolean
-        Dim direccion = New Uri("https://www.google.es")
+        Dim direccion = New Uri(SMS.My.Settings.ServidorComprobacion)
         Dim peticion As WebRequest = WebRequest.Create(direccion)
         Dim respuesta As WebResponse
 

@@ -128,9 +128,9 @@ Module WebServiceClient
                 If index < keys.Length - 1 Then query = _
                     query & ResourceStrings.ReadString(30332)
             Next
-            ' The query is appended straight to the path, so the path must already end with
-            ' whatever comes before the query.
-            Dim url As String = path & query
+            ' The path follows the gateway's address, and the query is appended straight to the path,
+            ' so the two must already end with whatever comes before the query.
+            Dim url As String = SMS.My.Settings.PasarelaSms & path & query
             Dim request As WebRequest = WebRequest.Create(url)
             Dim response As WebResponse = request.GetResponse()
             Dim reader As New StreamReader(response.GetResponseStream())
