@@ -269,7 +269,7 @@ Public Class frmPrincipal
         ' Statistics open only when the date range is confirmed with OK. They open modeless, so
         ' several ranges can be open at once.
         If fechasEstadisticas.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim estadistica As New frmEstadisticas(BD, util, fechasEstadisticas.fecDESDE, fechasEstadisticas.fecHASTA)
+            Dim estadistica As New frmEstadisticas(BD, util, fechasEstadisticas.fechaDesde, fechasEstadisticas.fechaHasta)
             estadistica.Show()
         End If
     End Sub
@@ -281,7 +281,7 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub btnPlantillas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlantillas.Click, lblPlantilas.Click
-        Dim plantilla As frmPlantillas = frmPlantillas.Instance(BD, util, False)
+        Dim plantilla As SMS.frmPlantillas = SMS.frmPlantillas.Instance(BD, util, False)
         plantilla.Show()
     End Sub
 

@@ -95,9 +95,12 @@ CREATE TABLE configuracion_correo (
     nombre_remitente TEXT
 );
 CREATE TABLE Clientes (
-    Codigo INTEGER PRIMARY KEY,
+    Codigo INTEGER,
     Nombre TEXT,
-    Email TEXT
+    Email TEXT,
+    codCliente INTEGER,
+    Telefono TEXT,
+    Empresa TEXT
 );
 
 -- 035_ServicioCorreos
@@ -133,4 +136,33 @@ CREATE TABLE Correos_Enviados (
 CREATE TABLE Creditos_Correo (
     Credito INTEGER,
     Identificador TEXT
+);
+
+-- 036_SMS
+CREATE TABLE EmpresaUsuaria (
+    Empresa TEXT,
+    SaldoCaracteres INTEGER
+);
+CREATE TABLE CARACTERISTICAS (
+    NOMBRE TEXT,
+    DESCRIPCION TEXT,
+    COLOR_LETRA TEXT
+);
+CREATE TABLE CONTADOR (
+    IDENT TEXT,
+    VALOR INTEGER
+);
+CREATE TABLE plantillas (
+    numero INTEGER,
+    texto TEXT,
+    idioma TEXT,
+    nombre TEXT,
+    Tipo INTEGER,
+    fechaalta TEXT,
+    Descripcion TEXT,
+    imagen TEXT
+);
+CREATE TABLE COMUNIDADES (
+    IDCOMUNI INTEGER,
+    NOMBRE TEXT
 );
