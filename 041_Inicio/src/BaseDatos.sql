@@ -166,3 +166,15 @@ CREATE TABLE COMUNIDADES (
     IDCOMUNI INTEGER,
     NOMBRE TEXT
 );
+
+-- 038_LocucionVoz
+CREATE TABLE AUDIOS_AYUDA (
+    IdAudio TEXT,
+    Texto TEXT,
+    Mensaje TEXT,
+    TipoProg TEXT,
+    Total INTEGER,
+    Boton TEXT,
+    NomPrograma TEXT,
+    FechaAlta DATETIME
+);
