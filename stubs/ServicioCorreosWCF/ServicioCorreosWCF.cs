@@ -86,9 +86,11 @@ namespace ServicioCorreosWCF
         // would stop later database connections on that thread; so it runs on a thread of its own.
         private static void EnOtroHilo(Action accion)
         {
-            var hilo = new Thread(() => accion());
+            Exception fallo = null;
+            var hilo = new Thread(() => { try { accion(); } catch (Exception ex) { fallo = ex; } });
             hilo.Start();
             hilo.Join();
+            if (fallo != null) throw fallo;
         }
 
         /// <summary>Runs the service on its own: ServicioCorreosWCF.exe [address].</summary>

@@ -24,6 +24,17 @@ Public Class ServicioCorreosPruebas
     End Sub
 
     <Fact>
+    Public Sub SinCreditosDelServicioLaPromocionNoSeEnviaYSeAvisa()
+        Using bd As New BaseDatosPrueba(), smtp As New ServidorSmtp.ServidorSmtp(), wcf As New ServicioCorreosWCF.ServicioCorreos()
+            Dim correo As New EnviarCorreo(Conexion(bd), "tienda@correo.example", "Ofertas", "<p>Hola</p>", "cliente@correo.example", Nothing)
+            Dim avisos As New List(Of String)
+            Dialogos.Responder(Of Form)(Sub() correo.EnviarSendGridPromo(), Sub(f) avisos.Add(f.Text))
+            Assert.Contains("Error", avisos)
+            Assert.False(smtp.Esperar(1, 500))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SinCuentaDelServicioElEnvioAbreElMenuYNoEnvia()
         Using bd As New BaseDatosPrueba(), smtp As New ServidorSmtp.ServidorSmtp(), api As New ApiCorreo.ApiCorreo()
             Dim correo As New EnviarCorreo(Conexion(bd), Utiles(bd))
