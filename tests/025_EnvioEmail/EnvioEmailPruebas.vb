@@ -8,12 +8,12 @@ Public Class EnvioEmailPruebas
             Dim correo As New EnviarCorreo(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd))
             Dim opciones = Dialogos.Responder(Of frmOpciones)(Sub() correo.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana"),
                 Sub(f)
-                    Assert.True(Control(Of Label)(f, "lblAviso").Visible)
-                    Control(Of TextBox)(f, "txtServidor").Text = "localhost"
-                    Control(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
-                    Control(Of TextBox)(f, "txtClave").Text = "clave"
-                    Control(Of TextBox)(f, "txtRemitente").Text = "Tienda"
-                    Control(Of Button)(f, "cmdGuardar").PerformClick()
+                    Assert.True(ControlDe(Of Label)(f, "lblAviso").Visible)
+                    ControlDe(Of TextBox)(f, "txtServidor").Text = "localhost"
+                    ControlDe(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
+                    ControlDe(Of TextBox)(f, "txtClave").Text = "clave"
+                    ControlDe(Of TextBox)(f, "txtRemitente").Text = "Tienda"
+                    ControlDe(Of Button)(f, "cmdGuardar").PerformClick()
                 End Sub)
             Assert.Single(opciones)
             Assert.Equal("tienda@correo.example", bd.Valor("SELECT usuario_smtp FROM configuracion_correo"))
@@ -28,9 +28,9 @@ Public Class EnvioEmailPruebas
         Using bd As New BaseDatosPrueba()
             Using f As New frmOpciones(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd), False)
                 f.Show()
-                Assert.False(Control(Of Label)(f, "lblAviso").Visible)
-                Control(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
-                Dialogos.Responder(Of Form)(Sub() Control(Of Button)(f, "cmdGuardar").PerformClick())
+                Assert.False(ControlDe(Of Label)(f, "lblAviso").Visible)
+                ControlDe(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
+                Dialogos.Responder(Of Form)(Sub() ControlDe(Of Button)(f, "cmdGuardar").PerformClick())
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM configuracion_correo")))
             End Using
         End Using
@@ -42,8 +42,8 @@ Public Class EnvioEmailPruebas
             bd.Ejecutar("INSERT INTO Clientes (Codigo, Nombre, Email) VALUES (7, 'Ana', 'ana@correo.example')")
             Using f As New frmEnvioEnlaces(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd), New PermisosEmpleado.PermisosEmpleado(1, 1), 7)
                 f.Show()
-                Assert.Equal("ana@correo.example", Control(Of TextBox)(f, "txtEmail").Text)
-                Assert.Equal("Ana", Control(Of Label)(f, "lblCliente").Text)
+                Assert.Equal("ana@correo.example", ControlDe(Of TextBox)(f, "txtEmail").Text)
+                Assert.Equal("Ana", ControlDe(Of Label)(f, "lblCliente").Text)
             End Using
         End Using
     End Sub

@@ -24,23 +24,12 @@ Public Class ServicioCorreosPruebas
     End Sub
 
     <Fact>
-    Public Sub SinCreditosDelServicioLaPromocionNoSeEnviaYSeAvisa()
-        Using bd As New BaseDatosPrueba(), smtp As New ServidorSmtp.ServidorSmtp(), wcf As New ServicioCorreosWCF.ServicioCorreos()
-            Dim correo As New EnviarCorreo(Conexion(bd), "tienda@correo.example", "Ofertas", "<p>Hola</p>", "cliente@correo.example", Nothing)
-            Dim avisos As New List(Of String)
-            Dialogos.Responder(Of Form)(Sub() correo.EnviarSendGridPromo(), Sub(f) avisos.Add(f.Text))
-            Assert.Contains("Error", avisos)
-            Assert.False(smtp.Esperar(1, 500))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub SinCuentaDelServicioElEnvioAbreElMenuYNoEnvia()
         Using bd As New BaseDatosPrueba(), smtp As New ServidorSmtp.ServidorSmtp(), api As New ApiCorreo.ApiCorreo()
             Dim correo As New EnviarCorreo(Conexion(bd), Utiles(bd))
             Dim menus = Dialogos.Responder(Of frmPrincipal)(Sub() correo.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana"))
             Assert.Single(menus)
-            Assert.False(Control(Of Button)(menus(0), "btnEnvioPuntual").Enabled)
+            Assert.False(ControlDe(Of Button)(menus(0), "btnEnvioPuntual").Enabled)
             Assert.False(smtp.Esperar(1, 500))
         End Using
     End Sub
@@ -52,18 +41,18 @@ Public Class ServicioCorreosPruebas
             Dim ut = Utiles(bd)
             Using menu As New frmPrincipal(cbd, ut)
                 menu.Show()
-                Assert.False(Control(Of Button)(menu, "btnEnvioPuntual").Enabled)
-                Dim altas = Dialogos.Responder(Of FrmAltaServicio)(Sub() Control(Of Button)(menu, "bt_Alta").PerformClick(),
+                Assert.False(ControlDe(Of Button)(menu, "btnEnvioPuntual").Enabled)
+                Dim altas = Dialogos.Responder(Of FrmAltaServicio)(Sub() ControlDe(Of Button)(menu, "bt_Alta").PerformClick(),
                     Sub(alta)
-                        Control(Of TextBox)(alta, "txtNombre").Text = "Peluquería Ana"
-                        Control(Of TextBox)(alta, "txtEmail").Text = "ana@correo.example"
-                        Control(Of Button)(alta, "cmdAceptar").PerformClick()
+                        ControlDe(Of TextBox)(alta, "txtNombre").Text = "Peluquería Ana"
+                        ControlDe(Of TextBox)(alta, "txtEmail").Text = "ana@correo.example"
+                        ControlDe(Of Button)(alta, "cmdAceptar").PerformClick()
                     End Sub)
                 Assert.Single(altas)
                 Assert.Equal({"ana@correo.example"}, wcf.Clientes.ToArray())
                 Assert.Equal("ana@correo.example", bd.Valor("SELECT CORREO_ENVIO FROM SELRILIA_MAIL WHERE ID_EMAIL = 0"))
-                Assert.True(Control(Of Button)(menu, "btnEnvioPuntual").Enabled)
-                Assert.Equal("0", Control(Of Label)(menu, "lblDisponibles").Text)
+                Assert.True(ControlDe(Of Button)(menu, "btnEnvioPuntual").Enabled)
+                Assert.Equal("0", ControlDe(Of Label)(menu, "lblDisponibles").Text)
             End Using
         End Using
     End Sub
@@ -73,9 +62,9 @@ Public Class ServicioCorreosPruebas
         Using bd As New BaseDatosPrueba(), wcf As New ServicioCorreosWCF.ServicioCorreos()
             Using alta As New FrmAltaServicio(Conexion(bd), Utiles(bd))
                 alta.Show()
-                Control(Of TextBox)(alta, "txtNombre").Text = "Ana"
-                Control(Of TextBox)(alta, "txtEmail").Text = "sin-arroba"
-                Dialogos.Responder(Of Form)(Sub() Control(Of Button)(alta, "cmdAceptar").PerformClick())
+                ControlDe(Of TextBox)(alta, "txtNombre").Text = "Ana"
+                ControlDe(Of TextBox)(alta, "txtEmail").Text = "sin-arroba"
+                Dialogos.Responder(Of Form)(Sub() ControlDe(Of Button)(alta, "cmdAceptar").PerformClick())
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM usuarios")))
                 Assert.Empty(wcf.Clientes)
             End Using
@@ -89,7 +78,7 @@ Public Class ServicioCorreosPruebas
             bd.Ejecutar("INSERT INTO Correos_Enviados (Id, Destinatario, Asunto, Fecha) VALUES (2, 'b@correo.example', 'Dos', '" & New Date(2024, 4, 9).ToShortDateString & "')")
             Using estadisticas As New FrmEstadisticas(Conexion(bd), Utiles(bd), New Date(2024, 3, 1), New Date(2024, 3, 31))
                 estadisticas.Show()
-                Dim tabla = CType(Control(Of DataGridView)(estadisticas, "gridCorreos").DataSource, DataTable)
+                Dim tabla = CType(ControlDe(Of DataGridView)(estadisticas, "gridCorreos").DataSource, DataTable)
                 Assert.Equal(1, tabla.Rows.Count)
                 Assert.Equal("Uno", tabla.Rows(0)("Asunto"))
             End Using

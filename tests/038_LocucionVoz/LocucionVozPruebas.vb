@@ -16,7 +16,7 @@ Public Class LocucionVozPruebas
             texto.TextoAudio = "Pulse cobrar para terminar la venta"
             f.Controls.Add(texto)
             f.Show()
-            Control(Of Button)(texto, "boton").PerformClick()
+            ControlDe(Of Button)(texto, "boton").PerformClick()
             Assert.Equal("Pulse cobrar para terminar la venta", SpeechSynthesizer.Dichos.Last())
         End Using
     End Sub
@@ -33,10 +33,10 @@ Public Class LocucionVozPruebas
                 ayuda.AudiosNomPrograma = ""
                 f.Controls.Add(ayuda)
                 f.Show()
-                Control(Of Button)(ayuda, "boton").PerformClick()
+                ControlDe(Of Button)(ayuda, "boton").PerformClick()
                 Dim consultas = Application.OpenForms.OfType(Of LocucionVoz.frmConsultas)().Single()
                 Try
-                    Dim grid = Control(Of DataGridView)(consultas, "gridConsultas")
+                    Dim grid = ControlDe(Of DataGridView)(consultas, "gridConsultas")
                     Dim filas = CType(grid.DataSource, DataTable).Rows
                     Assert.Equal(1, filas.Count)
                     Assert.Equal("7", filas(0)("IdAudio"))
