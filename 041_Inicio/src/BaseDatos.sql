@@ -677,7 +677,7 @@ CREATE TABLE configuracion_correo (
     nombre_remitente TEXT
 );
 CREATE TABLE Clientes (
-    Codigo INTEGER PRIMARY KEY,
+    Codigo INTEGER,
     Nombre TEXT,
     Email TEXT,
     codigo_cli INTEGER,
@@ -707,7 +707,9 @@ CREATE TABLE Clientes (
     no_atender BIT DEFAULT 0,
     trabajo INTEGER,
     idCliente INTEGER DEFAULT 0,
-    tienda INTEGER DEFAULT 0
+    tienda INTEGER DEFAULT 0,
+    codCliente INTEGER,
+    Empresa TEXT
 );
 
 -- 035_ServicioCorreos
@@ -793,4 +795,45 @@ CREATE TABLE DocumentosAgencias (
     fecha DATETIME,
     hora TEXT,
     ruta TEXT
+);
+
+-- 036_SMS
+CREATE TABLE EmpresaUsuaria (
+    Empresa TEXT,
+    SaldoCaracteres INTEGER
+);
+CREATE TABLE CARACTERISTICAS (
+    NOMBRE TEXT,
+    DESCRIPCION TEXT,
+    COLOR_LETRA TEXT
+);
+CREATE TABLE CONTADOR (
+    IDENT TEXT,
+    VALOR INTEGER
+);
+CREATE TABLE plantillas (
+    numero INTEGER,
+    texto TEXT,
+    idioma TEXT,
+    nombre TEXT,
+    Tipo INTEGER,
+    fechaalta TEXT,
+    Descripcion TEXT,
+    imagen TEXT
+);
+CREATE TABLE COMUNIDADES (
+    IDCOMUNI INTEGER,
+    NOMBRE TEXT
+);
+
+-- 038_LocucionVoz
+CREATE TABLE AUDIOS_AYUDA (
+    IdAudio TEXT,
+    Texto TEXT,
+    Mensaje TEXT,
+    TipoProg TEXT,
+    Total INTEGER,
+    Boton TEXT,
+    NomPrograma TEXT,
+    FechaAlta DATETIME
 );
