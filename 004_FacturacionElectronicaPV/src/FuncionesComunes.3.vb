@@ -161,7 +161,7 @@ Partial Public Module FuncionesComunes
             Return ""
         End If
         For i As Integer = 0 To numero.Length - 1
-            If "".IndexOf(numero(i)) > -1 Then
+            If "0123456789".IndexOf(numero(i)) > -1 Then
                 soloDigitos.Append(numero(i))
             End If
         Next
@@ -179,7 +179,7 @@ Partial Public Module FuncionesComunes
         ' The sum modulo 23 selects the letter position; a sum of 4 gives position 5.
         cociente = CInt(Int(suma / 23))
         resto = suma - 23 * cociente
-        Return numero & Mid("", resto + 1, 1)
+        Return numero & Mid("TRWAGMYFPDXBNJZSQVHLCKE", resto + 1, 1)
     End Function
 
     ''' <summary>

@@ -32,14 +32,13 @@ Public Class GenerarHuella
 
         ' The fingerprint is taken over this exact text, so field order, names, '&' separators and
         ' value formatting must not change. huellaAnterior chains it to the previous record. The
-        ' amount replacements assume a decimal-comma culture: 1234.5 gives "1234,50", then
-        ' "1234.50".
+        ' amounts are written with a decimal point whatever the culture: 1234.5 gives "1234.50".
         Dim cadenaBase As String = String.Format("IDEmisorFactura={0}&", idEmisorFactura) & _
                                String.Format("NumSerieFactura={0}&", numSerieFactura) & _
                                String.Format("FechaExpedicionFactura={0}&", fechaExpedicionFactura) & _
                                String.Format("TipoFactura={0}&", tipoFactura) & _
-                               String.Format("CuotaTotal={0}&", cuotaTotal.ToString().Replace(".", "").Replace(",", ".")) & _
-                               String.Format("ImporteTotal={0}&", importeTotal.ToString().Replace(".", "").Replace(",", ".")) & _
+                               String.Format("CuotaTotal={0}&", cuotaTotal.ToString(Globalization.CultureInfo.InvariantCulture)) & _
+                               String.Format("ImporteTotal={0}&", importeTotal.ToString(Globalization.CultureInfo.InvariantCulture)) & _
                                String.Format("Huella={0}&", huellaAnterior) & _
                                String.Format("FechaHoraHusoGenRegistro={0}", fechaHoraGenRegistro)
 

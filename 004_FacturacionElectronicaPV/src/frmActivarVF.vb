@@ -590,7 +590,7 @@ Public Class frmActivarVF
         MsgBox("Se ha modificado el tipo impositivo")
     End Sub
 
-    Private Sub Label9_Click(sender As Object, e As EventArgs)
+    Private Sub Label9_Click(sender As Object, e As EventArgs) Handles Label9.Click
 
     End Sub
 

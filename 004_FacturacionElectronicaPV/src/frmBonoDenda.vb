@@ -68,7 +68,7 @@ Public Class frmBonoDenda
     Public Property importeBonoDenda As Double = 0
 
     Private Sub txtImporte_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtImporte.KeyPress
-        Dim o_Comprobaciones As Comprobaciones = New Comprobaciones
+        Dim o_Comprobaciones As Comprobaciones.Comprobaciones = New Comprobaciones.Comprobaciones
         e.KeyChar = o_Comprobaciones.textoNumerico(e.KeyChar, sender, 2)
 
     End Sub

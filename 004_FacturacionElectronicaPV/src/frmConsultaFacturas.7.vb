@@ -268,7 +268,7 @@ Partial Public Class frmConsultaFacturas
     Private Sub TextBox1_GotFocus(sender As Object, e As EventArgs) Handles TextBox1.GotFocus
         TextBox1.SelectAll()
     End Sub
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
     End Sub
     Dim tipoFactura As String
     Dim existeFichero As Boolean

@@ -256,22 +256,22 @@ Partial Public Class frmDatosPV
         End If
     End Function
 
-    Private Sub cmd_Salir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Salir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Salir.Click
 
         Close()
 
     End Sub
 
-    Private Sub txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNombre.GotFocus, txtNumeroId.GotFocus, txtProvincia.GotFocus, txtCiudadOrigen.GotFocus, cmbSerie.GotFocus, txtTelefono.GotFocus, txtUsuarioHacienda.GotFocus, txtPassHacienda.GotFocus, txtEpigrafe.GotFocus, txtNomCertificado.GotFocus, txtClaveCert.GotFocus
         ' sender is used late-bound, so every control wired to this handler must have a
         ' BackColor property.
         sender.BackColor = col.ObtenerColor_Foco()
     End Sub
-    Private Sub txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNombre.LostFocus, txtNumeroId.LostFocus, txtProvincia.LostFocus, txtCiudadOrigen.LostFocus, cmbSerie.LostFocus, txtTelefono.LostFocus, txtUsuarioHacienda.LostFocus, txtPassHacienda.LostFocus, txtEpigrafe.LostFocus, txtNomCertificado.LostFocus, txtClaveCert.LostFocus
         sender.BackColor = col.ObtenercolorTextBox()
     End Sub
 
-    Private Sub frmDatosTienda_Cancelar(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDatosTienda_Cancelar(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
         ' Cancelling discards the edits by reloading from the database. The buttons are hidden
         ' afterwards because reloading sets inicio_carga back to True.
         Cargar_Empresa()
@@ -287,14 +287,14 @@ Partial Public Class frmDatosPV
     End Sub
 
 
-    Private Sub Datos_Modificados(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Datos_Modificados(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged, txtNumeroId.TextChanged, txtProvincia.TextChanged, txtCiudadOrigen.TextChanged, cmbSerie.TextChanged, txtTelefono.TextChanged, txtUsuarioHacienda.TextChanged, txtPassHacienda.TextChanged, txtEpigrafe.TextChanged, txtNomCertificado.TextChanged, txtClaveCert.TextChanged, rbAutonomo.CheckedChanged
         ' Ignores changes made while Carga_Datos fills the form.
         If inicio_carga Then Ver_Botones(True)
 
     End Sub
 
 
-    Private Sub btn_OK_Click(sender As Object, e As EventArgs)
+    Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles cmdGuardar.Click
         If Chequear_campos_correctos() Then
             Me.HacerComprobacion(False)
             ' Reloading after saving refreshes the snapshots, so the next save compares

@@ -29,7 +29,7 @@ Partial Public Class frmDatosPV
         Process.Start("https://ayuda.renrinex.com/554414-Subir-logotipo-a-sus-tickets-")
     End Sub
 
-    Private Sub BtnFirmaLogo_Click(sender As Object, e As EventArgs)
+    Private Sub BtnFirmaLogo_Click(sender As Object, e As EventArgs) Handles btnSelCertificado.Click
 
         Dim openfile As New System.Windows.Forms.OpenFileDialog
         openfile.Title = "Seleccione el archivo del certificado digital. Normalmente tiene extensión .P12 ó .PFX"
@@ -60,7 +60,7 @@ Partial Public Class frmDatosPV
         ayuda.ShowDialog()
     End Sub
 
-    Private Sub txtClaveCert_Leave(sender As Object, e As EventArgs)
+    Private Sub txtClaveCert_Leave(sender As Object, e As EventArgs) Handles txtClaveCert.Leave
         If primeraVez Then
 
             ' Leaving the key box triggers full validation, but only once primeraVez is set.
@@ -69,7 +69,7 @@ Partial Public Class frmDatosPV
         End If
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim ruta As String
 
         ruta = InputBox("Indique la ruta de la base de datos SQL(ejemplo: server\instancia ). Si no tienes instalado el SQL indique el aliasName introducido en la configuración del SQL-Alias. Puede encontrar más información en " + COMUNICACION_SERVIDOR + ".", "", "", -1, -1)
@@ -88,7 +88,7 @@ Partial Public Class frmDatosPV
 
     End Sub
 
-    Private Sub txtProvincia_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub txtProvincia_SelectedIndexChanged(sender As Object, e As EventArgs) Handles txtProvincia.SelectedIndexChanged
 
         If primeraVez Then
 
@@ -116,7 +116,7 @@ Partial Public Class frmDatosPV
 
     End Sub
 
-    Private Sub rbAutonomo_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbAutonomo_CheckedChanged(sender As Object, e As EventArgs) Handles rbAutonomo.CheckedChanged
         If primeraVez Then
             If rbAutonomo.Checked Then
                 frEpigrafe.Visible = True
@@ -137,7 +137,7 @@ Partial Public Class frmDatosPV
 
     End Sub
 
-    Private Sub txtUsuarioHacienda_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtUsuarioHacienda_TextChanged(sender As Object, e As EventArgs) Handles txtUsuarioHacienda.TextChanged
 
         If primeraVez Then
             If txtUsuarioHacienda.Text.Length > 0 Then

@@ -98,7 +98,7 @@ Partial Public Class frmEnvioFactura
         grid_Facturas.Columns("FORMAS_PAGO").DisplayIndex = 8
         grid_Facturas.Columns("TOTALBRUTO").DisplayIndex = 9
     End Sub
-    Private Sub grid_Facturas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub grid_Facturas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles grid_Facturas.CellContentClick
         Dim NClients As Integer = IIf(txtEmailsSeleccionados.Text.Length = 0, 0, txtEmailsSeleccionados.Text)
         ' Header clicks arrive with RowIndex -1 and are ignored.
         If e.RowIndex > -1 Then

@@ -106,13 +106,13 @@ Public Class frmFechas
         Me.lblHasta.Text = fechaHasta.ToShortDateString
     End Sub
 
-    Private Sub frmFechas_Activated(sender As Object, e As EventArgs)
+    Private Sub frmFechas_Activated(sender As Object, e As EventArgs) Handles Me.Activated
     End Sub
 
-    Private Sub frmFechas_FormClosing(sender As Object, e As EventArgs)
+    Private Sub frmFechas_FormClosing(sender As Object, e As EventArgs) Handles Me.FormClosing
     End Sub
 
-    Private Sub frmFechas_FormClosed(sender As Object, e As EventArgs)
+    Private Sub frmFechas_FormClosed(sender As Object, e As EventArgs) Handles Me.FormClosed
     End Sub
 
     ''' <summary>
