@@ -950,10 +950,6 @@ Friend Class SentenciasBD
     End Class
 End Class
 
-Friend Class SignaturePackaging
-    Public Shared ReadOnly ENVELOPING As String = ""
-End Class
-
 Friend Class SIP
     Public Class DatosSistema
         Public Class Mensajes

@@ -73,7 +73,7 @@ Public Class ComunicacionLROE
 
             jsonRespuesta = ContentoRespuesta.ToString()
 
-            xmlRespuesta = StringToXML(ContentoRespuesta.ToString())
+            xmlRespuesta = FuncionesPV.StringToXML(ContentoRespuesta.ToString())
 
         Catch ex As Exception
             Throw
@@ -147,6 +147,8 @@ Public Class ComunicacionLROE
                     End Select
                 End If
             End If
+
+            UrlPeticion = Configuracion.DireccionServicio(UrlPeticion)
 
             ' certificado is the certificate file path and clave its password.
             Dim cert As X509Certificate2 = New X509Certificate2(certificado, clave)
@@ -287,7 +289,7 @@ Public Class ComunicacionLROE
             ' An empty reply leaves xmlRespuesta unchanged.
             If contentoRespuesta.Length > 0 Then
 
-                xmlRespuesta = StringToXML(contentoRespuesta.ToString())
+                xmlRespuesta = FuncionesPV.StringToXML(contentoRespuesta.ToString())
 
             End If
 
@@ -368,7 +370,7 @@ Public Class ComunicacionLROE
 
             jsonRespuesta = result.ToString()
 
-            xmlRespuesta = StringToXML(result.ToString())
+            xmlRespuesta = FuncionesPV.StringToXML(result.ToString())
 
         Catch ex As Exception
             errorServ = True
@@ -404,7 +406,7 @@ Public Class ComunicacionLROE
             ' unchanged.
             If objResp.respuesta_xml <> "" Then
 
-                xmlRespuesta = DecodeBase64ToXML(objResp.respuesta_xml)
+                xmlRespuesta = FuncionesPV.DecodeBase64ToXML(objResp.respuesta_xml)
 
 
             End If

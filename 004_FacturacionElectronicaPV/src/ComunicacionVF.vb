@@ -41,6 +41,8 @@ Public Class ComunicacionVF
                 End If
             End If
 
+            URLServ = Configuracion.DireccionServicio(URLServ)
+
             Dim cert As New X509Certificate2(certificado, clave)
             Dim datos As Byte() = Encoding.UTF8.GetBytes(objRecepcion.comprobanteXml.ToString())
             ' This setting is process-wide and must be made before the request is created. It also

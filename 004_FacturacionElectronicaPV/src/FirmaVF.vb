@@ -12,8 +12,8 @@ Imports System.Security.Cryptography.X509Certificates
 Public Class FirmaVF
 
     ''' <summary>
-    ''' pathXML is a folder prefix: the file read and overwritten is pathXML &amp;
-    ''' "comprobante_firmado.xml", so the prefix needs its trailing separator.
+    ''' pathXML is the file's path without extension: pathXML &amp; ".xml" is signed into pathXML &amp;
+    ''' "_firmado.xml", the file the senders read back.
     ''' </summary>
     Public Sub FirmaXML_Verifactu(ByVal pathXML As String, ByVal certificado As String, ByVal esThumbprint As Boolean, ByVal clave As String)
         Try
@@ -51,9 +51,9 @@ Public Class FirmaVF
             parámetros.Signer = New FirmaXadesNet.Crypto.Signer(cert)
 
             'Firmar el XML y guardar en la ruta
-            Using document As FileStream = New FileStream($"{pathXML}comprobante_firmado.xml", FileMode.Open, FileAccess.Read)
+            Using document As FileStream = New FileStream($"{pathXML}.xml", FileMode.Open, FileAccess.Read)
                 Dim doc As Signature.SignatureDocument = xades.Sign(document, parámetros)
-                Using fs = New FileStream($"{pathXML}comprobante_firmado.xml", FileMode.Create, FileAccess.Write)
+                Using fs = New FileStream($"{pathXML}_firmado.xml", FileMode.Create, FileAccess.Write)
                     doc.Save(fs)
                 End Using
 

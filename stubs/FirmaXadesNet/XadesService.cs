@@ -84,7 +84,9 @@ namespace FirmaXadesNet
             string id = "Signature-" + Guid.NewGuid().ToString("N");
 
             XmlDocument destino;
-            var firma = new FirmaConPropiedades(origen);
+            // An enveloping signature is the root of its document, so its SignedInfo is signed with
+            // no namespaces of the data around it, as a verifier reads it.
+            var firma = parameters.SignaturePackaging == SignaturePackaging.ENVELOPING ? new FirmaConPropiedades() : new FirmaConPropiedades(origen);
             firma.SigningKey = cert.GetRSAPrivateKey();
             firma.SignedInfo.CanonicalizationMethod = SignedXml.XmlDsigC14NTransformUrl;
             firma.SignedInfo.SignatureMethod = parameters.DigestMethod == DigestMethod.SHA1 ? SignedXml.XmlDsigRSASHA1Url
@@ -110,7 +112,7 @@ namespace FirmaXadesNet
             var propiedades = PropiedadesFirmadas(origen, id, cert, parameters);
             firma.Propiedades = propiedades;
             var objetoXades = new DataObject();
-            objetoXades.LoadXml(propiedades.OwnerDocument.DocumentElement);
+            objetoXades.LoadXml((XmlElement)propiedades.ParentNode.ParentNode);
             firma.AddObject(objetoXades);
             firma.AddReference(new Reference("#" + id + "-SignedProperties") { Type = "http://uri.etsi.org/01903#SignedProperties", DigestMethod = parameters.DigestMethod.URI });
 
@@ -135,7 +137,7 @@ namespace FirmaXadesNet
 
         static XmlElement Envolver(XmlDocument contenido, string id)
         {
-            var objeto = contenido.CreateElement("ds", "Object", SignedXml.XmlDsigNamespaceUrl);
+            var objeto = contenido.CreateElement("Object", SignedXml.XmlDsigNamespaceUrl);
             objeto.SetAttribute("Id", id);
             objeto.AppendChild(contenido.DocumentElement);
             contenido.AppendChild(objeto);
@@ -144,10 +146,19 @@ namespace FirmaXadesNet
 
         static XmlElement PropiedadesFirmadas(XmlDocument origen, string id, X509Certificate2 cert, SignatureParameters p)
         {
+            // The properties sit in a ds:Object of the Signature (inside the signed document's root
+            // when the signature is enveloped) as they will in the output, so they are digested in
+            // the same namespace context in which a verifier finds them.
             var doc = new XmlDocument { PreserveWhitespace = true };
+            XmlNode padre = doc;
+            if (p.SignaturePackaging != SignaturePackaging.ENVELOPING)
+                padre = padre.AppendChild(doc.ImportNode(origen.DocumentElement.CloneNode(false), false));
+            padre = padre.AppendChild(doc.CreateElement("Signature", SignedXml.XmlDsigNamespaceUrl));
+            var objeto = doc.CreateElement("Object", SignedXml.XmlDsigNamespaceUrl);
+            padre.AppendChild(objeto);
             var qp = doc.CreateElement("xades", "QualifyingProperties", Xades);
             qp.SetAttribute("Target", "#" + id);
-            doc.AppendChild(qp);
+            objeto.AppendChild(qp);
             var sp = Hijo(qp, "SignedProperties");
             sp.SetAttribute("Id", id + "-SignedProperties");
             var ssp = Hijo(sp, "SignedSignatureProperties");
@@ -205,6 +216,7 @@ namespace FirmaXadesNet
         // and the enveloped object live in the signature's own ds:Object elements.
         class FirmaConPropiedades : SignedXml
         {
+            public FirmaConPropiedades() { }
             public FirmaConPropiedades(XmlDocument doc) : base(doc) { }
             public XmlElement Propiedades;
             public override XmlElement GetIdElement(XmlDocument document, string idValue)
