@@ -7,7 +7,7 @@ Imports System.Net
 ''' Form that sends the terminal-change request and then marks the application for restart. The
 ''' Salir button only closes the form.
 ''' </summary>
-Public Class frmCambioEquipo
+Partial Public Class frmCambioEquipo
     Dim _lid As String
     Dim _utilidades As Utilidades.Utilidades1
 
@@ -111,7 +111,7 @@ Public Class frmCambioEquipo
         _fields(10) = "fecha"
         _values(10) = DateTime.Now.ToShortDateString
         'enviamos el mail y en caso de error retorna false.
-        Dim blnEnvio As Boolean = EnviarMail("http://www.servicio.example/suscripciones/modificacion.php?", _fields, _values, _html)
+        Dim blnEnvio As Boolean = EnviarMail(My.Settings.ServicioRegistro & "suscripciones/modificacion.php?", _fields, _values, _html)
     End Sub
 
     Private Function EnviarMail(ByVal _webmail As String, ByVal _fields() As String, ByVal _values() As String, ByRef _retornoDatos As String) As Boolean

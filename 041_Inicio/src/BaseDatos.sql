@@ -268,11 +268,377 @@ CREATE TABLE Aviso_Actual (
     proc TEXT
 );
 
+-- 046_NivelesAcceso
+CREATE TABLE Empresa (
+    Descripcion TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+CREATE TABLE Empleado (
+    idEmpleado INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nombre TEXT,
+    Apellido1 TEXT,
+    codigo TEXT,
+    Login TEXT,
+    Contraseña TEXT,
+    Color INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE Empleados (
+    Codigo INTEGER,
+    Contraseña TEXT,
+    id_empleado INTEGER,
+    nombre TEXT,
+    desabilitado BIT,
+    registro BIT,
+    horas_mes INTEGER,
+    empresa TEXT,
+    cif TEXT,
+    direccion TEXT,
+    cp TEXT,
+    localidad TEXT,
+    pwd TEXT,
+    iva DOUBLE,
+    cota DOUBLE,
+    permisos INTEGER,
+    Provincia TEXT,
+    fecha_cambio_pwd DATETIME,
+    apellido_madre_cambio_pwd TEXT,
+    id_cliente INTEGER
+);
+
+-- 024_Actualizaciones
+CREATE TABLE Actualizacion (
+    idEquipo TEXT,
+    Numero_Version TEXT
+);
+
+CREATE TABLE FechaInstalacionActualizacion (
+    idEquipo TEXT,
+    Dias INTEGER
+);
+
+CREATE TABLE equipos (
+    actualizacion TEXT
+);
+
+CREATE TABLE Actualizaciones (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    Actualizacion TEXT,
+    Numero_VersionSolver TEXT,
+    Descargada BIT,
+    Instalada BIT,
+    fecha_instalada DATETIME,
+    Proceso TEXT
+);
+
+-- 034_Panel1
+CREATE TABLE Tit_Costos (
+    desc_informacion TEXT
+);
+-- 013_TipoRevision (the form's SQL names its table nombre_tabla)
+CREATE TABLE nombre_tabla (
+    codigo INTEGER,
+    nombre TEXT,
+    cliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    borrado BIT DEFAULT 0,
+    ID_CLIENTE INTEGER
+);
+
+-- 007_Aseguradoras
+CREATE TABLE Aseguradoras (
+    codAseguradora INTEGER,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    web TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    youtube TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    color TEXT,
+    imagen TEXT,
+    borrado BIT DEFAULT 0,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; brands are 003's FYA_SECCIONES, marcas is what 021's vehicle picker joins)
+CREATE TABLE vehiculos (
+    codigo INTEGER,
+    matricula TEXT,
+    marca INTEGER,
+    modelo INTEGER,
+    tipovehiculo INTEGER,
+    tipocombustible INTEGER,
+    tipocambio INTEGER,
+    chasis TEXT,
+    version TEXT,
+    codigoradio TEXT,
+    codigocolor TEXT,
+    codigollave TEXT,
+    motor TEXT,
+    puertas INTEGER,
+    kilometros INTEGER,
+    color TEXT,
+    notas MEMO,
+    cliente INTEGER,
+    aseguradora INTEGER,
+    tiposeguro INTEGER,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+
+CREATE TABLE marcas (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE modelos (
+    codigo INTEGER,
+    nombre TEXT,
+    codigoMarca INTEGER
+);
+
+CREATE TABLE TiposVehiculo (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCambio (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCombustible (
+    codigo INTEGER,
+    nombre TEXT
+);
+
 -- 004_FacturacionElectronicaPV
 CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
+);
+
+-- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
+CREATE TABLE factores (
+    codigo_factor INTEGER,
+    defecto_factor INTEGER,
+    tienda_factor INTEGER
+);
+
+-- 022_ImpresionVentas
+CREATE TABLE terminales (
+    id_terminal TEXT,
+    nombreTerminal TEXT,
+    datos_extra TEXT,
+    impresora TEXT,
+    NombreEmpresa TEXT,
+    numeroCliente INTEGER,
+    Telefono TEXT,
+    dniCliente TEXT
+);
+CREATE TABLE configtrabajo (
+    terminal TEXT,
+    trtipo TEXT,
+    trpuerto TEXT,
+    trsecuencia TEXT
+);
+CREATE TABLE diseno_ticket (
+    tipo TEXT,
+    linea TEXT,
+    texto TEXT
+);
+CREATE TABLE SeleccionarPUnitarioEnTicket_tb (
+    visualizar TEXT
+);
+CREATE TABLE FEMP_PAR_MODULO_TICKETS (
+    CABECERA_NOMBRE_EMPRESA TEXT,
+    NOMBRE_EMPRESA TEXT,
+    DIRECCION_EMPRESA TEXT,
+    TELEFONO_EMPRESA TEXT,
+    NIF_EMPRESA TEXT,
+    FACTURA_MOSTRAR_NOMBRE_FANTASIA TEXT,
+    MODO_IMPRESION INTEGER
+);
+CREATE TABLE sistema (
+    sis_nombreparametro TEXT,
+    sis_textoparametroadicional TEXT
+);
+CREATE TABLE desgloseLDVenta (
+    numVenta INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE desgloseLDDevolucion (
+    numDevolucion INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE TempTicketRegalo (
+    tmpregalo TEXT,
+    motivodev TEXT
+);
+CREATE TABLE ComentarioTicketRegalo (
+    Comentario TEXT,
+    Comentario2 TEXT
+);
+CREATE TABLE configura (
+    nTienda INTEGER,
+    ndecimtotal INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Factura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Boleta (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE infFactura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE boletaElectronica (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+-- 014_Gastos
+CREATE TABLE GastosCab (
+    numGasto INTEGER PRIMARY KEY,
+    num_factura TEXT,
+    fecha DATETIME,
+    codProveedor INTEGER,
+    Concepto TEXT,
+    codFPago INTEGER,
+    tipo TEXT,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    RecargoEquiv DOUBLE,
+    importe DOUBLE,
+    deuda_actual DOUBLE,
+    devuelto DOUBLE,
+    estado TEXT,
+    fecha_estimada_pago DATETIME,
+    prevision BIT,
+    GastoLaboral BIT,
+    nomArchivo TEXT,
+    ObsGasto MEMO
+);
+
+CREATE TABLE GastosDet (
+    numGasto INTEGER,
+    indice INTEGER,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    importe_de_impuesto DOUBLE,
+    TipoRecargoEquiv DOUBLE,
+    RecargoEquiv DOUBLE,
+    TotalImpuestos DOUBLE
+);
+
+CREATE TABLE GastosPagos (
+    num_pago INTEGER PRIMARY KEY,
+    numGasto INTEGER,
+    FechaEmision DATETIME,
+    codFPago INTEGER,
+    Pagado DOUBLE,
+    tipo TEXT,
+    codEmpleado INTEGER,
+    nombre TEXT
+);
+
+-- (one table, as Access names are case-blind: 014's catalogue of payment methods and 022's payment breakdown per document)
+CREATE TABLE FormasPago (
+    IdFormaPago INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    Activo BIT,
+    IdFormaPagoPadre INTEGER,
+    idCliente INTEGER,
+    idTienda INTEGER,
+    tipoDocumento INTEGER,
+    numDocumento INTEGER,
+    total_efectivo DOUBLE,
+    total_cheques DOUBLE,
+    total_tarjeta DOUBLE,
+    total_otros DOUBLE,
+    total_vale DOUBLE
+);
+
+-- 049_Estadisticas
+CREATE TABLE ventas (
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    codCliente INTEGER,
+    nomCliente TEXT,
+    total DOUBLE,
+    Observacion TEXT,
+    estado TEXT,
+    nomEmpleado TEXT
 );
 
 -- 018_PermisosEmpleado
@@ -311,22 +677,63 @@ CREATE TABLE configuracion_correo (
     nombre_remitente TEXT
 );
 CREATE TABLE Clientes (
-    Codigo INTEGER PRIMARY KEY,
+    Codigo INTEGER,
     Nombre TEXT,
-    Email TEXT
+    Email TEXT,
+    codigo_cli INTEGER,
+    nombre_fiscal TEXT,
+    nombre_comercial TEXT,
+    cif TEXT,
+    telefono TEXT,
+    telefono_2 TEXT,
+    telefono_3 TEXT,
+    movil TEXT,
+    email2 TEXT,
+    web TEXT,
+    contacto_cli TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    direccion2 TEXT,
+    poblacion2 TEXT,
+    provincia2 TEXT,
+    cp2 TEXT,
+    pais2 TEXT,
+    descuento DOUBLE,
+    vip BIT DEFAULT 0,
+    cliente_muerto BIT DEFAULT 0,
+    no_atender BIT DEFAULT 0,
+    trabajo INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    codCliente INTEGER,
+    Empresa TEXT
 );
 
 -- 035_ServicioCorreos
 CREATE TABLE configuracion (
     imagen1 TEXT,
     id_usuario INTEGER,
-    id_tienda INTEGER
+    id_tienda INTEGER,
+    Codigo TEXT,
+    Clave TEXT,
+    indicador BIT,
+    ImprimirCodBarrasEnFactura TEXT,
+    valeDescuento TEXT,
+    mostrarDesglose TEXT,
+    mostrarObsPago TEXT
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,
     nombre TEXT,
     correos_disponibles INTEGER,
-    enviados INTEGER
+    enviados INTEGER,
+    Usuario TEXT,
+    Permiso_Modificar TEXT,
+    Cliente TEXT,
+    Tienda TEXT
 );
 CREATE TABLE SELRILIA_MAIL (
     ID_EMAIL INTEGER,
@@ -349,4 +756,84 @@ CREATE TABLE Correos_Enviados (
 CREATE TABLE Creditos_Correo (
     Credito INTEGER,
     Identificador TEXT
+);
+
+-- 037_AgenciaTransportes
+CREATE TABLE AgenciasTransportes (
+    codigo_prov INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT
+);
+CREATE TABLE DocumentosAgencias (
+    codigo_prov INTEGER,
+    NomDocumento TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    ruta TEXT
+);
+
+-- 036_SMS
+CREATE TABLE EmpresaUsuaria (
+    Empresa TEXT,
+    SaldoCaracteres INTEGER
+);
+CREATE TABLE CARACTERISTICAS (
+    NOMBRE TEXT,
+    DESCRIPCION TEXT,
+    COLOR_LETRA TEXT
+);
+CREATE TABLE CONTADOR (
+    IDENT TEXT,
+    VALOR INTEGER
+);
+CREATE TABLE plantillas (
+    numero INTEGER,
+    texto TEXT,
+    idioma TEXT,
+    nombre TEXT,
+    Tipo INTEGER,
+    fechaalta TEXT,
+    Descripcion TEXT,
+    imagen TEXT
+);
+CREATE TABLE COMUNIDADES (
+    IDCOMUNI INTEGER,
+    NOMBRE TEXT
+);
+
+-- 038_LocucionVoz
+CREATE TABLE AUDIOS_AYUDA (
+    IdAudio TEXT,
+    Texto TEXT,
+    Mensaje TEXT,
+    TipoProg TEXT,
+    Total INTEGER,
+    Boton TEXT,
+    NomPrograma TEXT,
+    FechaAlta DATETIME
 );
