@@ -628,7 +628,7 @@ Public Class ConexionNet
                 End Select
             End If
         Next
-        strSelect = Mid(strSelect, 1, Len(strSelect) - 2)
+        strSelect = Mid(strSelect, 1, Len(strSelect) - 1)
         strSelect = "(" + strSelect + ")"
         Montar_Select_Valores = strSelect
     End Function

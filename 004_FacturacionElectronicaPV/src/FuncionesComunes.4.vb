@@ -295,7 +295,7 @@ Partial Module FuncionesComunes
         ' This removes every VeriFactu row, including the ID_ELEMENTO = '' row that
         ' TieneActivadoVeriFactu reads for ACTIVADO.
         bd.GrabacionBD("DELETE FROM SFACTELE_CONFIG WHERE ID_GRUPO = 'VeriFactu'")
-        bd.Insert_BD_Local("SFACTELE_CONFIG", "ID_GRUPO,ID_ELEMENTO,ESTADO,ORDEN", "", False, "")
+        bd.Insert_BD_Local("SFACTELE_CONFIG", "ID_GRUPO:VeriFactu°ID_ELEMENTO:PENDIENTE°", "", False, "")
     End Sub
     Public Function TieneActivadoVeriFactu(ByVal bd As ConexionNet) As Boolean
         'Obtenemos el VeriFactuActivado

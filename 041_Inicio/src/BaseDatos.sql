@@ -440,6 +440,139 @@ CREATE TABLE TEXTOS_TRADUCIDOS (
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
 );
+-- The VERI*FACTU sender of a sale or ticket (EnviarFacturaVF_F), its licence and settings.
+CREATE TABLE SFACTELE_CONFIG (
+    ID TEXT,
+    ID_GRUPO TEXT,
+    ID_ELEMENTO TEXT,
+    ACTIVADO TEXT,
+    ESTADO TEXT,
+    VFACTU_ESTADO TEXT,
+    ORDEN INTEGER,
+    APL_REPARTO TEXT,
+    APL_PORTE TEXT,
+    APL_VENDEJERO TEXT,
+    CONCEPTO_ENCARGO TEXT,
+    CONCEPTO_AMAZON TEXT
+);
+CREATE TABLE A_Conexiones (
+    Valor_Conexion TEXT,
+    Servidor BIT DEFAULT 0
+);
+CREATE TABLE tsistemas (
+    modo_ejecucion_online TEXT,
+    ultimonumeroinstalacion TEXT
+);
+CREATE TABLE timagenparametros (
+    ultimonumeroinstalacion TEXT
+);
+CREATE TABLE personal (
+    PersonalID TEXT,
+    TicketBai TEXT,
+    version_FactuaPV TEXT
+);
+CREATE TABLE PROSEG_Clientes (
+    PR_IdCliente INTEGER,
+    Version_FactuaPV TEXT,
+    Nombre_Comercial TEXT
+);
+CREATE TABLE EMPRESAS (
+    nombre TEXT,
+    EMP_NOMCOMERCIAL TEXT,
+    EMP_CIF TEXT,
+    identificacion_extranjero TEXT,
+    identificacion_n_c TEXT,
+    EMP_DIRECCION TEXT,
+    clave_ofuscacion TEXT,
+    EMP_POBLACION TEXT,
+    tipo_nif_id TEXT,
+    EMP_PROVINCIA TEXT,
+    usuarioAPI TEXT,
+    claveAPI TEXT,
+    FE_nombre_pfx TEXT,
+    id_integrador_veri TEXT,
+    num_envios_verifactu INTEGER DEFAULT 1
+);
+CREATE TABLE VENTA_LINEA (
+    ID INTEGER,
+    FECHA DATETIME,
+    id_clienteweb_fac INTEGER,
+    IMPUESTOS_INCLUIDOS INTEGER DEFAULT 0,
+    importe_total DOUBLE,
+    DESCUENTO_CABECERA DOUBLE DEFAULT 0,
+    id_proveedor_factura_electronica TEXT,
+    importe_adicional DOUBLE DEFAULT 0,
+    fecha_hora_original DATETIME
+);
+CREATE TABLE TICKET (
+    ID INTEGER,
+    FECHA DATETIME,
+    id_clienteweb_fac INTEGER,
+    IMPUESTOS_INCLUIDOS INTEGER DEFAULT 0,
+    importe_total DOUBLE,
+    DESCUENTO_CABECERA DOUBLE DEFAULT 0,
+    id_proveedor_factura_electronica TEXT,
+    importe_adicional DOUBLE DEFAULT 0,
+    fecha_hora_original DATETIME
+);
+CREATE TABLE venta_linea_nutricion (
+    linea_id INTEGER,
+    CUENTA TEXT,
+    descripcion TEXT,
+    unidades DOUBLE,
+    precio_unidad DOUBLE,
+    importe_inicial DOUBLE,
+    importe_descuento DOUBLE DEFAULT 0,
+    importe_importe DOUBLE,
+    importe_impuestos DOUBLE,
+    cod_impuesto DOUBLE,
+    id_impuestos_incluye INTEGER,
+    sujeto TEXT
+);
+CREATE TABLE ticket_nutricion (
+    linea_id INTEGER,
+    CUENTA TEXT,
+    descripcion TEXT,
+    unidades DOUBLE,
+    precio_unidad DOUBLE,
+    importe_inicial DOUBLE,
+    importe_descuento DOUBLE DEFAULT 0,
+    importe_importe DOUBLE,
+    importe_impuestos DOUBLE,
+    cod_impuesto DOUBLE,
+    id_impuestos_incluye INTEGER,
+    sujeto TEXT
+);
+CREATE TABLE IMPUESTOS (
+    id INTEGER,
+    porc_iva DOUBLE
+);
+CREATE TABLE CL_PV_CLIENTES (
+    ID INTEGER,
+    nombre TEXT
+);
+CREATE TABLE CL_PV_SUCURSALES (
+    id INTEGER,
+    cliente_padre_id INTEGER,
+    numero_nif TEXT,
+    tipo_nif_id TEXT,
+    direccion TEXT,
+    codigo_postal TEXT,
+    email TEXT,
+    PROVINCIA TEXT,
+    POBLACION TEXT,
+    otro_nacional_inscrito BIT DEFAULT 0,
+    cliente_generico INTEGER DEFAULT 0
+);
+CREATE TABLE facturas_electronicas_pvarios (
+    id_venta INTEGER,
+    id_tipo INTEGER,
+    secuencia INTEGER,
+    secuencial_pvarios TEXT,
+    cod_impuesto_facturae TEXT,
+    clave_integrador TEXT,
+    url_qr TEXT
+);
 
 -- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
 CREATE TABLE factores (
@@ -709,7 +842,12 @@ CREATE TABLE Clientes (
     idCliente INTEGER DEFAULT 0,
     tienda INTEGER DEFAULT 0,
     codCliente INTEGER,
-    Empresa TEXT
+    Empresa TEXT,
+    NIF TEXT,
+    Apellidos TEXT,
+    DNI TEXT,
+    extranjero BIT DEFAULT 0,
+    codPais TEXT
 );
 
 -- 035_ServicioCorreos

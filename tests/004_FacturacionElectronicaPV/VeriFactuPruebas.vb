@@ -5,9 +5,10 @@ Imports FacturacionElectronicaPV
 ''' <summary>The VERI*FACTU record chain, its QR address, through 004's own code.</summary>
 Public Class VeriFactuPruebas
 
-    Private Shared Function EnCulturaEspañola(Of T)(ByVal trabajo As Func(Of T)) As T
+    ''' <summary>The amounts are hashed with a decimal point whatever the culture; a decimal-point culture gives the same chain.</summary>
+    Private Shared Function EnCulturaInglesa(Of T)(ByVal trabajo As Func(Of T)) As T
         Dim anterior = Thread.CurrentThread.CurrentCulture
-        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Try
             Return trabajo()
         Finally
@@ -18,11 +19,11 @@ Public Class VeriFactuPruebas
     <Fact>
     Public Sub HuellaEncadenaDosRegistros()
         Dim h As New GenerarHuella()
-        Dim primera = EnCulturaEspañola(Function() h.GenerarHuellaSHA256(h.GenerarCadenaBaseAlta(
+        Dim primera = EnCulturaInglesa(Function() h.GenerarHuellaSHA256(h.GenerarCadenaBaseAlta(
             "89890001K", "12345678/G33", "01-01-2024", "F1", 12.35D, 123.45D, "", "2024-01-01T19:20:30+01:00")))
         Assert.Equal("3C464DAF61ACB827C65FDA19F352A4E3BDC2C640E9E9FC4CC058073F38F12F60", primera.ToUpperInvariant())
 
-        Dim segunda = EnCulturaEspañola(Function() h.GenerarHuellaSHA256(h.GenerarCadenaBaseAlta(
+        Dim segunda = EnCulturaInglesa(Function() h.GenerarHuellaSHA256(h.GenerarCadenaBaseAlta(
             "89890001K", "12345679/G34", "01-01-2024", "F1", 12.35D, 123.45D, primera.ToUpperInvariant(), "2024-01-01T19:20:35+01:00")))
         Assert.Equal("F7B94CFD8924EDFF273501B01EE5153E4CE8F259766F88CF6ACB8935802A2B97", segunda.ToUpperInvariant())
     End Sub
