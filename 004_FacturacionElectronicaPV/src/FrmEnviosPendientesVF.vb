@@ -82,7 +82,7 @@ Public Class FrmEnviosPendientesVF
             contador += 1
         End While
         res.Close()
-        sql = "SELECT  fecha  From resumenes_cierres  where futuro ='NO' AND TBai ='NO' AND ANULADA='NO' AND (errorBBDD <>'OK' OR (errorTbai <>'OK' AND errorTbai <>'') AND tipo_registro='TB'"
+        sql = "SELECT  fecha  From resumenes_cierres  where futuro ='NO' AND TBai ='NO' AND ANULADA='NO' AND (errorBBDD <>'OK' OR (errorTbai <>'OK' AND errorTbai <>'')) AND tipo_registro='TB'"
         res = conBDsegundoPlano.ConsultaBD_DataTableReader(sql)
         While res.Read
             contador += 1

@@ -20,7 +20,7 @@ Partial Public Module FuncionesComunes
     Function ObtenerFVeriFactu(bd As ConexionNet, disco As String, proc As String) As DateTime
         Dim resultado As DateTime = System.DateTime.Now
 
-        Dim sql As String = "SELECT v ffrom VeriFactu" & disco & proc & " ORDER BY Id_VeriFactu DESC"
+        Dim sql As String = "SELECT v from VeriFactu" & disco & proc & " ORDER BY Id_VeriFactu DESC"
         Dim dr = bd.ConsultaBD_DataTableReader(sql)
         ' Only the first row is read, which the ORDER BY DESC makes the highest Id_VeriFactu.
         If dr.Read Then
@@ -75,7 +75,7 @@ Partial Public Module FuncionesComunes
         Dim nombrebd As String = obtenerNombreBD(bd._conexion)
         nombrebd = nombrebd.ToLower
         Dim nombre As String = ""
-        Dim dr = bd.ConsultaBD_DataTableReader("select * ffrom Clientes where codigo=" & codigo)
+        Dim dr = bd.ConsultaBD_DataTableReader("select * from Clientes where codigo=" & codigo)
         If dr.Read Then
             ' Column names differ per database, so the branch is picked by a substring of the
             ' lowercased database name. This branch leaves esExtranjero and codPais as the caller
@@ -124,7 +124,7 @@ Partial Public Module FuncionesComunes
         Dim esExtranjero As Boolean = False
         Dim codpais As String = ""
         Dim nombre As String = ""
-        Dim dr = bd.ConsultaBD_DataTableReader("select * ffrom Clientes where codigo=" & codigo)
+        Dim dr = bd.ConsultaBD_DataTableReader("select * from Clientes where codigo=" & codigo)
         If dr.Read Then
             If nombrebd.Contains("renvirel") Or nombrebd.Contains("sysalor") Or nombrebd.Contains("galviza") Then
                 nombre = IIf(IsDBNull(dr("Raz_cli")), "", dr("Raz_cli"))

@@ -564,6 +564,39 @@ CREATE TABLE CL_PV_SUCURSALES (
     otro_nacional_inscrito BIT DEFAULT 0,
     cliente_generico INTEGER DEFAULT 0
 );
+-- Documents waiting to be sent (FrmEnviosPendientesVF) and the VERI*FACTU licence date of the terminal.
+CREATE TABLE fac_registro (
+    serieF TEXT,
+    numfactura INTEGER,
+    anyoF INTEGER,
+    puesto TEXT,
+    Fecha DATETIME,
+    enviado TEXT,
+    respuesta TEXT,
+    tipo TEXT,
+    facturado INTEGER,
+    anulada BIT DEFAULT 0
+);
+CREATE TABLE resumenes_cierres (
+    fecha DATETIME,
+    futuro TEXT,
+    TBai TEXT,
+    ANULADA TEXT,
+    errorBBDD TEXT,
+    errorTbai TEXT,
+    tipo_registro TEXT
+);
+CREATE TABLE VERIFACFACTURAS (
+    NumSerie TEXT
+);
+CREATE TABLE VERIFACTICKETS (
+    NumSerie TEXT
+);
+CREATE TABLE VeriFactu (
+    Id_VeriFactu INTEGER,
+    v TEXT,
+    Alta TEXT
+);
 CREATE TABLE facturas_electronicas_pvarios (
     id_venta INTEGER,
     id_tipo INTEGER,
