@@ -208,10 +208,10 @@ Partial Public Class AbonoFacturaVF_F
         Dim dataSet = Principal.bd.ConsultaBD_DataTableReader(sql)
 
         If dataSet.Read Then
-            emisor = New EmisorPV(IIf(IsDBNull(dataSet("identificacion_numero")), "", dataSet("identificacion_numero")),
+            emisor = New EmisorPV(IIf(IsDBNull(dataSet("razon_social")), "", dataSet("razon_social")),
                                       IIf(IsDBNull(dataSet("identificacion_tipo_id")), "", dataSet("identificacion_tipo_id")),
+                                      IIf(IsDBNull(dataSet("identificacion_numero")), "", dataSet("identificacion_numero")),
                                       IIf(IsDBNull(dataSet("nombre_comercial")), "", dataSet("nombre_comercial")),
-                                      IIf(IsDBNull(dataSet("razon_social")), "", dataSet("razon_social")),
                                       IIf(IsDBNull(dataSet("ubicacion_provincia")), "", dataSet("ubicacion_provincia")),
                                       IIf(IsDBNull(dataSet("codigo_seguridad")), "", dataSet("codigo_seguridad")),
                                       IIf(IsDBNull(dataSet("ubicacion_canton")), "", dataSet("ubicacion_canton")),

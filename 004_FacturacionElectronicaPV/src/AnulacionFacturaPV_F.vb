@@ -456,9 +456,9 @@ Public Class AnulacionFacturaPV_F
         'Obtener Datos Empresa
         Dim dr As System.Data.DataTableReader = Principal.bd.ConsultaBD_DataTableReader(consulta)
         If dr.Read = True Then
-            emisor = New EmisorPV(IIf(IsDBNull(dr("NIF")), "", dr("NIF")) _
-                                  , IIf(IsDBNull(dr("Razon_social")), "", dr("Razon_social")) _
+            emisor = New EmisorPV(IIf(IsDBNull(dr("Razon_social")), "", dr("Razon_social")) _
                                   , IIf(IsDBNull(dr("CODPOSTAL")), "", dr("CODPOSTAL")) _
+                                  , IIf(IsDBNull(dr("NIF")), "", dr("NIF")) _
                                   , IIf(IsDBNull(dr("CALLE")), "", dr("CALLE")) _
                                   , IIf(IsDBNull(dr("LOCALIDAD")), "", dr("LOCALIDAD")) _
                                   , IIf(IsDBNull(dr("COD_LICENCIA_FACTELEC")), "", dr("COD_LICENCIA_FACTELEC")) _

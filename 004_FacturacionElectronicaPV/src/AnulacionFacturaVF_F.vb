@@ -537,8 +537,8 @@ Public Class AnulacionFacturaVF_F
         If dr.Read Then
             emisor = New EmisorPV(IIf(IsDBNull(dr("NombreComercial")), "", dr("NombreComercial")),
                                   IIf(IsDBNull(dr("RazonSocial1")), "", dr("RazonSocial1")),
-                                  IIf(IsDBNull(dr("TipoIdentificacion")), "", dr("TipoIdentificacion")),
                                   IIf(IsDBNull(dr("NIF")), "", dr("NIF")),
+                                  IIf(IsDBNull(dr("TipoIdentificacion")), "", dr("TipoIdentificacion")),
                                   IIf(IsDBNull(dr("nombreATV")), "", dr("nombreATV")),
                                   IIf(IsDBNull(dr("idTicketBai")), "", dr("idTicketBai")),
                                   IIf(IsDBNull(dr("Pais")), "", dr("Pais")),

@@ -588,9 +588,9 @@ Public Class ModificacionFacturaPV_F
 
         Dim dr = Principal.bd.ConsultaBD_DataTableReader(Consulta)
         If dr.Read Then
-            Emp = New EmisorPV(IIf(IsDBNull(dr("nifempresa")), "", dr("nifempresa")),
-                               IIf(IsDBNull(dr("nombreempresa")), "", dr("nombreempresa")),
+            Emp = New EmisorPV(IIf(IsDBNull(dr("nombreempresa")), "", dr("nombreempresa")),
                                IIf(IsDBNull(dr("direccionempresa")), "", dr("direccionempresa")),
+                               IIf(IsDBNull(dr("nifempresa")), "", dr("nifempresa")),
                                IIf(IsDBNull(dr("codigopostalempresa")), "", dr("codigopostalempresa")),
                                IIf(IsDBNull(dr("poblacionempresa")), "", dr("poblacionempresa")),
                                IIf(IsDBNull(dr("versisttbaimod")), "", dr("versisttbaimod")),

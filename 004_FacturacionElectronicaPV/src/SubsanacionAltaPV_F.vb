@@ -470,8 +470,8 @@ Public Class SubsanacionAltaPV_F
         Dim sql As String = "Select * From EMPRESA e Inner Join EMPRESABUSS eB On eB.DATAAREAID=e.DATAAREAID"
         Dim lector As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(sql)
         If lector.Read Then
-            elEmisor = New EmisorPV(IIf(IsDBNull(lector("NIF20")), "", lector("NIF20")), IIf(IsDBNull(lector("RAZON_SOCIAL")), "", lector("RAZON_SOCIAL")),
-                                    IIf(IsDBNull(lector("SERIE")), "", lector("SERIE")), IIf(IsDBNull(lector("XFB_CODEMPRESA")), "", lector("XFB_CODEMPRESA")),
+            elEmisor = New EmisorPV(IIf(IsDBNull(lector("RAZON_SOCIAL")), "", lector("RAZON_SOCIAL")), IIf(IsDBNull(lector("SERIE")), "", lector("SERIE")),
+                                    IIf(IsDBNull(lector("NIF20")), "", lector("NIF20")), IIf(IsDBNull(lector("XFB_CODEMPRESA")), "", lector("XFB_CODEMPRESA")),
                                     IIf(IsDBNull(lector("XFB_IDFACTURACION")), "", lector("XFB_IDFACTURACION")), IIf(IsDBNull(lector("XFB_LICENCIA")), "", lector("XFB_LICENCIA")),
                                     IIf(IsDBNull(lector("XFB_OBSERVACIONES")), "", lector("XFB_OBSERVACIONES")), IIf(IsDBNull(lector("TELEFONO")), "", lector("TELEFONO")),
                                     IIf(IsDBNull(lector("NOMBRE_COMPLE")), "", lector("NOMBRE_COMPLE")), IIf(IsDBNull(lector("XFB_IDDISPOSITIVO")), "", lector("XFB_IDDISPOSITIVO")))

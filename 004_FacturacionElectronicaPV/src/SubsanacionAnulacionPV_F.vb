@@ -383,8 +383,8 @@ Public Class SubsanacionAnulacionPV_F
         Dim str_datos_emisor = "select * from empresa"
         Dim dr As DataTableReader = bd.ConsultaBD_DataTableReader(str_datos_emisor)
         If (dr.Read) Then
-            _emisor = New EmisorPV(IIf(IsDBNull(dr("Nombre_Fiscal")), "", dr("Nombre_Fiscal")), IIf(IsDBNull(dr("LicenciaTBAI")), "", dr("LicenciaTBAI")), IIf(IsDBNull(dr("CodigoComercio")), "", dr("CodigoComercio")), IIf(IsDBNull(dr("Nombre_Empresa")), "", dr("Nombre_Empresa")),
-                                   IIf(IsDBNull(dr("Nif")), "", dr("Nif")), IIf(IsDBNull(dr("numlicencias_tpv")), "", dr("numlicencias_tpv")),
+            _emisor = New EmisorPV(IIf(IsDBNull(dr("Nombre_Fiscal")), "", dr("Nombre_Fiscal")), IIf(IsDBNull(dr("LicenciaTBAI")), "", dr("LicenciaTBAI")), IIf(IsDBNull(dr("Nif")), "", dr("Nif")), IIf(IsDBNull(dr("Nombre_Empresa")), "", dr("Nombre_Empresa")),
+                                   IIf(IsDBNull(dr("CodigoComercio")), "", dr("CodigoComercio")), IIf(IsDBNull(dr("numlicencias_tpv")), "", dr("numlicencias_tpv")),
                                    IIf(IsDBNull(dr("CodyserieTbai")), "", dr("CodyserieTbai")), IIf(IsDBNull(dr("cp")), "", dr("cp")), IIf(IsDBNull(dr("poblacion")), "", dr("poblacion")), IIf(IsDBNull(dr("domicilio")), "", dr("domicilio")))
             Me.Nombre_Fiscal_Emisor = IIf(IsDBNull(dr("Nombre_Empresa")), "", dr("Nombre_Empresa"))
             Me.CodigoComercio = IIf(IsDBNull(dr("CodigoComercio")), "", dr("CodigoComercio"))

@@ -463,13 +463,13 @@ Public Class SubsanacionAnulacionVF_F
             empresa_VF = New EmisorPV(
                 IIf(IsDBNull(dt.Item("CE_Razon_Social")), "", dt.Item("CE_Razon_Social")),
                 IIf(IsDBNull(dt.Item("CE_Nombre_Comercial")), "", dt.Item("CE_Nombre_Comercial")),
-                IIf(IsDBNull(dt.Item("CE_Telefono")), "", dt.Item("CE_Telefono")),
+                IIf(IsDBNull(dt.Item("CE_NIF")), "", dt.Item("CE_NIF")),
                 IIf(IsDBNull(dt.Item("CE_Email")), "", dt.Item("CE_Email")),
                 IIf(IsDBNull(dt.Item("CE_Web")), "", dt.Item("CE_Web")),
                 IIf(IsDBNull(dt.Item("CE_Direccion")), "", dt.Item("CE_Direccion")),
                 IIf(IsDBNull(dt.Item("CE_Poblacion")), "", dt.Item("CE_Poblacion")),
                 IIf(IsDBNull(dt.Item("CE_Provincia")), "", dt.Item("CE_Provincia")),
-                IIf(IsDBNull(dt.Item("CE_NIF")), "", dt.Item("CE_NIF")),
+                IIf(IsDBNull(dt.Item("CE_Telefono")), "", dt.Item("CE_Telefono")),
                 IIf(IsDBNull(dt.Item("CE_Codigo_Postal")), "", dt.Item("CE_Codigo_Postal"))
                 )
             emp_Email = IIf(IsDBNull(dt.Item("CE_Email")), "", dt.Item("CE_Email"))
