@@ -29,6 +29,15 @@ Public Class frmTicketPantalla
         cmdCerrar.BackColor = colorBanda
     End Sub
 
+    ''' <summary>
+    ''' A till closing on screen (030): its kind of closing in the title and the ticket's font, when named.
+    ''' </summary>
+    Public Sub New(ByVal texto As String, ByVal titulo As String, ByVal fuente As String)
+        Me.New(texto)
+        If Trim(titulo).Length > 0 Then Text = Text & " " & titulo
+        If Trim(fuente).Length > 0 Then txtTicket.Font = New Font(fuente, 9.0!)
+    End Sub
+
     Private Sub cmdCerrar_Click(sender As Object, e As EventArgs) Handles cmdCerrar.Click
         Close()
     End Sub

@@ -294,7 +294,7 @@ Public Class Listado
             ' Returns are printed negated, so 30 returned shows as -30.00.
             If numDevRecogidas > 0 Then salida = salida & LineaCantidadValor(CStr(numDevRecogidas), "", CDbl(FormatNumber(-totalDevRecogidas, decimalesTactilCuadre)), columnasTactilCuadre) & vbCrLf
         End If
-        consulta = "select sum(total) as total, count(*) as num from recogidas_pendientes where num_cierre = " & Me.cierreCaja & " and recogidas_pendientes.numcierre = " & Me.numCierre & " and recogidas.tipo = 'R'"
+        consulta = "select sum(total) as total, count(*) as num from recogidas_pendientes where num_cierre = " & Me.cierreCaja & " and recogidas_pendientes.numcierre = " & Me.numCierre & " and recogidas_pendientes.tipo = 'R'"
         rs = bdTemporal.ConsultaBD(consulta)
         If rs.Read Then
             Dim totalPendiente As Double = CDbl(IIf(IsDBNull(rs("total")), 0, rs("total")))
@@ -310,7 +310,7 @@ Public Class Listado
         rs = bdTemporal.ConsultaBD(consulta)
         If rs.Read Then
             importe = CDbl(IIf(IsDBNull(rs("importe")), 0, rs("importe")))
-            numExtraVenta = CInt(rs("numero"))
+            numExtraVenta = CInt(rs("num"))
             totalExtraVenta = importe
             totalMovimientos += importe
         End If
@@ -320,7 +320,7 @@ Public Class Listado
         rs = bdTemporal.ConsultaBD(consulta)
         If rs.Read Then
             importe = CDbl(IIf(IsDBNull(rs("importe")), 0, rs("importe")))
-            numDevExtraVenta = CInt(rs("numero"))
+            numDevExtraVenta = CInt(rs("num"))
             totalDevExtraVenta = importe
             totalMovimientos -= importe
         End If
@@ -330,7 +330,7 @@ Public Class Listado
             salida &= "--- DEVOLUCIONES EXTRA-VENTA ---" & vbCrLf
             If numDevExtraVenta > 0 Then salida = salida & LineaCantidadValor(CStr(numDevExtraVenta), "", CDbl(FormatNumber(-totalDevExtraVenta, decimalesTactilCuadre)), columnasTactilCuadre) & vbCrLf
         End If
-        consulta = "select sum(total) as total, count(*) as num from recogidas_pendientes where num_cierre = " & Me.cierreCaja & " and recogidas_pendientes.numcierre = " & Me.numCierre & " and recogidas.tipo = 'E'"
+        consulta = "select sum(total) as total, count(*) as num from recogidas_pendientes where num_cierre = " & Me.cierreCaja & " and recogidas_pendientes.numcierre = " & Me.numCierre & " and recogidas_pendientes.tipo = 'E'"
         rs = bdTemporal.ConsultaBD(consulta)
         If rs.Read Then
             Dim totalPendiente As Double = CDbl(IIf(IsDBNull(rs("total")), 0, rs("total")))

@@ -85,7 +85,7 @@ Public Class frmCajaInicial
     ''' <summary>
     ''' Set only on Accept, so callers should read it only when DialogResult is OK.
     ''' </summary>
-    Friend campoSalida As Double
+    Public campoSalida As Double
 
     Private Sub cmd_Salir_Click(sender As Object, e As EventArgs) Handles cmd_Salir.Click
 
