@@ -25,7 +25,7 @@ namespace ServicioCorreosWCF
         bool EstaActivo();
     }
 
-    [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single, ConcurrencyMode = ConcurrencyMode.Multiple)]
+    [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single, ConcurrencyMode = ConcurrencyMode.Multiple, UseSynchronizationContext = false)]
     public sealed class ServicioCorreos : IService1, IDisposable
     {
         public const string DireccionPorDefecto = "http://localhost:8093/ServicioCorreosWCF/Service1.svc";

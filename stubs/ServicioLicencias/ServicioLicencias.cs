@@ -37,6 +37,8 @@ namespace ServicioLicencias
         int CambiarEstadoLicenciasCaducadas();
     }
 
+    // Requests are served on the host's own threads, not posted to the window thread that opened it.
+    [ServiceBehavior(UseSynchronizationContext = false)]
     public class Servicio : IService1
     {
         public bool ComprobarLicencia(string registro, string disco, string procesador, string programa, long nroAccesos, string direccion, string ciudad, string pais, string email, string version, long nroFacturas, string Nombre, string telefono, ref string DatoTPV)

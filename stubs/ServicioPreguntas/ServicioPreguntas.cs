@@ -17,6 +17,8 @@ namespace ServicioPreguntas
         bool GuardarPreguntas(string serie, string pregunta, string programa, string email, string nombre);
     }
 
+    // Requests are served on the host's own threads, not posted to the window thread that opened it.
+    [ServiceBehavior(UseSynchronizationContext = false)]
     public class Servicio : IService1
     {
         /// <summary>The file that holds the questions received, one a line (serie, programa, email, nombre, pregunta, tab-separated).</summary>

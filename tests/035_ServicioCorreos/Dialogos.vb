@@ -18,8 +18,12 @@ Friend Module Dialogos
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                     If f.Visible AndAlso Not antes.Contains(f) AndAlso Not vistos.Contains(f) AndAlso (TypeOf f Is T OrElse f.Modal) Then
                         vistos.Add(f)
-                        If TypeOf f Is T AndAlso respuesta IsNot Nothing Then respuesta(CType(f, T))
-                        If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                        ' Answered after this tick returns, so that a window the answer opens is closed by a later tick.
+                        Dim abierto As Form = f
+                        abierto.BeginInvoke(Sub()
+                                                If TypeOf abierto Is T AndAlso respuesta IsNot Nothing Then respuesta(CType(abierto, T))
+                                                If Not abierto.IsDisposed AndAlso abierto.Visible Then abierto.Close()
+                                            End Sub)
                     End If
                 Next
             End Sub

@@ -10,6 +10,13 @@ Public NotInheritable Class BaseDatosPrueba
     Implements IDisposable
 
     Public ReadOnly Property Ruta As String
+
+    Shared Sub New()
+        ' Mono's WCF client posts its reply to the synchronization context it is called on; under a test the
+        ' window thread is the one waiting for the reply, so the call would hang until its timeout.
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+    End Sub
     Public ReadOnly Property Conexion As OleDbConnection
 
     Public Sub New()
