@@ -48,7 +48,7 @@ Public Class frmMostrarDescripcion
         Dim descripcion As String
         If permisosUsuario.view Then
 
-            Dim frm As New frmCambiarEstado(FilaActual.Cells("Id").Value, FilaActual.Cells("Cliente").Value, FilaActual.Cells("Descripcion").Value)
+            Dim frm As New frmCambiaEstadoIncidencia(FilaActual.Cells("Id").Value, FilaActual.Cells("Cliente").Value, FilaActual.Cells("Descripcion").Value)
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
                 descripcion = "El cliente " & 1 & vbCrLf

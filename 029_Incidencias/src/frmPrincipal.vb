@@ -28,7 +28,7 @@ Partial Public Class frmPrincipal
 
         gb = _bd
         ut = _ut
-        sugerencia = _sugerencia
+        Globales.sugerencia = _sugerencia
         empleadoAcceso = _empleadoAcceso
         intCodCliente = _codCliente
         Call incializar()
@@ -41,7 +41,7 @@ Partial Public Class frmPrincipal
 
         empleadoAcceso = New PermisosEmpleado.PermisosEmpleado(0, "frm_menu_principal")
         Me.intCodCliente = 0
-        sugerencia = False
+        Globales.sugerencia = False
         ' The connection must be open before the helper set is built, because Utilidades1 takes
         ' gb.conexion.
         gb = ConexionBD.ConexionBD.AbrirConexion()

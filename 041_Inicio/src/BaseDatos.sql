@@ -16,7 +16,24 @@ CREATE TABLE INCIDENCIAS (
     CAMPO_CAMBIADO2 TEXT,
     VALOR_CAMPO_INICIAL2 TEXT,
     textolibre TEXT,
-    CODIGO_EMPLEADO_AUTOR INTEGER
+    CODIGO_EMPLEADO_AUTOR INTEGER,
+    ID INTEGER,
+    COD_CLIENTE INTEGER,
+    INCIDENCIA MEMO,
+    FECHA DATETIME,
+    HORA TEXT,
+    EMPLEADO TEXT,
+    PRIORIDAD INTEGER,
+    ESTADO TEXT,
+    TIPO TEXT,
+    SUGERENCIA BIT,
+    OPERARIO_EMAIL TEXT,
+    idOrdenTrabajo INTEGER,
+    idUsuario INTEGER,
+    tareaEmpresarial BIT,
+    fechaCierre DATETIME,
+    idCliente INTEGER,
+    tienda INTEGER
 );
 
 -- Utilidades
@@ -57,4 +74,42 @@ CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
+);
+
+-- 029_Incidencias
+CREATE TABLE constantes (
+    nextIncidencia INTEGER,
+    idCliente INTEGER
+);
+
+CREATE TABLE incidenciasNoPrioritarias (
+    idIncidencia INTEGER
+);
+
+CREATE TABLE ordenesTrabajo (
+    idOrdenTrabajo INTEGER,
+    observacionesAnteriores MEMO,
+    entregadoCliente BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE t_Incidencia (
+    ID INTEGER PRIMARY KEY,
+    nombre_cliente TEXT,
+    empresa TEXT,
+    telefono_cliente TEXT,
+    direccion TEXT,
+    observaciones MEMO,
+    idEstadoIncidencia INTEGER,
+    Fecha_creacion TEXT,
+    Hora_creacion TEXT,
+    Fecha_modificado_estado TEXT,
+    Hora_modificado_estado TEXT,
+    Fecha_modificado_estado_cerrada TEXT,
+    Hora_modificado_estado_cerrada TEXT,
+    idEmpleado_modificado_estado TEXT,
+    idEmpleado_modificado_estado_cerrada TEXT,
+    idCliente INTEGER,
+    tienda INTEGER
 );
