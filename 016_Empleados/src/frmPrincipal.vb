@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 ''' photo of their tile, agenda, bank data), new, save, cancel and delete (the employee is given
 ''' leave: ACTIVO goes False), and in the dealership edition the customers each one looks after.
 ''' </summary>
-Partial Class frmPrincipal
+Partial Public Class frmPrincipal
 
     Private concesionario As Boolean
 
@@ -70,8 +70,11 @@ Partial Class frmPrincipal
         bsEmpleados.Filter = String.Join(" AND ", filtro)
     End Sub
 
+    ''' <summary>Searching shows the first employee found.</summary>
     Private Sub txtBusca_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtBuscaNombre.TextChanged, txtBuscaCIF.TextChanged
         Filtrar()
+        bEditando = False
+        MostrarEmpleado()
     End Sub
 
     Private Sub gridEmpleados_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles gridEmpleados.CellClick
@@ -101,7 +104,7 @@ Partial Class frmPrincipal
             txtObservaciones.Text = Texto(fila("OBSERVACIONES"))
             txtClave.Text = Texto(fila("CONTRASEÑA"))
             chkAgenda.Checked = Not IsDBNull(fila("MOSTRAR_AGENDA")) AndAlso CBool(fila("MOSTRAR_AGENDA"))
-            txtFechaAlta.Text = IIf(IsDBNull(fila("FECHA_ALTA")), "", Format(fila("FECHA_ALTA"), "dd/MM/yyyy"))
+            txtFechaAlta.Text = If(IsDBNull(fila("FECHA_ALTA")), "", Format(CDate(fila("FECHA_ALTA")), "dd/MM/yyyy"))
             txtNomBanco.Text = Texto(fila("NOMBANCO"))
             txtIBAN.Text = Texto(fila("IBAN"))
             txtSwift.Text = Texto(fila("SWIFT"))
