@@ -140,3 +140,16 @@ CREATE TABLE EMPLEADOS (
     POSICION INTEGER,
     ACTIVO BIT
 );
+
+-- 010_GestionConocimiento
+CREATE TABLE ConocimientoRespuestas (
+    codRespuesta INTEGER PRIMARY KEY,
+    Descripcion MEMO,
+    Firma TEXT
+);
+
+CREATE TABLE ConocimientoPreguntas (
+    codPregunta INTEGER PRIMARY KEY,
+    Pregunta MEMO,
+    codRespuesta INTEGER
+);
