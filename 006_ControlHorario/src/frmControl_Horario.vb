@@ -258,12 +258,12 @@ Public Class frmControl_Horario
             ' picked before anything is stored.
             If PulsadoEnLista = True Then
                 If iTipoMovimiento = 1 Then
-                    ' Fields are sent as NAME=value pairs, each ending with ';'. Dates are turned
+                    ' Fields are sent as NAME@value pairs, each ending with ';'. Dates are turned
                     ' into text by the language's default Date conversion.
-                    Dim textoInsertMovimiento As String = "CODIGOEMPLEADO=" & codigoEmpleado & ";"
-                    textoInsertMovimiento = textoInsertMovimiento & "FECHAINICIO=" & auxFecha & ";"
-                    textoInsertMovimiento = textoInsertMovimiento & "HORAINICIO=" & FechaEntrada & ";"
-                    textoInsertMovimiento = textoInsertMovimiento & "TIPOMOVIMIENTO=" & iTipoMovimiento & ";"
+                    Dim textoInsertMovimiento As String = "CODIGOEMPLEADO@" & codigoEmpleado & ";"
+                    textoInsertMovimiento = textoInsertMovimiento & "FECHAINICIO@" & auxFecha & ";"
+                    textoInsertMovimiento = textoInsertMovimiento & "HORAINICIO@" & FechaEntrada & ";"
+                    textoInsertMovimiento = textoInsertMovimiento & "TIPOMOVIMIENTO@" & iTipoMovimiento & ";"
                     Dim iresult As Integer = BD.Insert_BD_Local("movimiento", textoInsertMovimiento, "")
 
 
@@ -274,13 +274,13 @@ Public Class frmControl_Horario
                     ' with FECHAINICIO today and FECHAFIN now. Otherwise that entry row is closed
                     ' by setting its FECHAFIN.
                     If iFechaSalidaAnterior = -1 Then
-                        Dim textoInsertMovimiento As String = "CODIGOEMPLEADO=" & codigoEmpleado & ";"
-                        textoInsertMovimiento = textoInsertMovimiento & "FECHAINICIO=" & auxFecha & ";"
-                        textoInsertMovimiento = textoInsertMovimiento & "TIPOMOVIMIENTO=" & iTipoMovimiento & ";"
-                        textoInsertMovimiento = textoInsertMovimiento & "FECHAFIN=" & FechaEntrada & ";"
+                        Dim textoInsertMovimiento As String = "CODIGOEMPLEADO@" & codigoEmpleado & ";"
+                        textoInsertMovimiento = textoInsertMovimiento & "FECHAINICIO@" & auxFecha & ";"
+                        textoInsertMovimiento = textoInsertMovimiento & "TIPOMOVIMIENTO@" & iTipoMovimiento & ";"
+                        textoInsertMovimiento = textoInsertMovimiento & "FECHAFIN@" & FechaEntrada & ";"
                         Dim iresult As Integer = BD.Insert_BD_Local("movimiento", textoInsertMovimiento, "")
                     Else
-                        Dim textoUpdateMovimiento As String = "FECHAFIN=" & FechaEntrada & ";"
+                        Dim textoUpdateMovimiento As String = "FECHAFIN@" & FechaEntrada & ";"
                         Dim iresult As Integer = BD.Update_BD_Local("movimiento", textoUpdateMovimiento, "ID=" & iFechaSalidaAnterior)
                     End If
                 End If
@@ -337,7 +337,7 @@ Public Class frmControl_Horario
     ''' </summary>
     Function TieneFechaSalida(ByVal fecha As Date) As Long
         Dim idRet As Long = -1
-        Dim Instruccion As String = "SELECT ID, FECHASALIDA FROM MOVIMIENTO WHERE (FECHAINICIO=#" & Format(fecha, Formato) & "#) AND CODIGOEMPLEADO=" & Val(Label2.Text)
+        Dim Instruccion As String = "SELECT ID, FECHAFIN FROM MOVIMIENTO WHERE (FECHAINICIO=#" & Format(fecha, Formato) & "#) AND CODIGOEMPLEADO=" & Val(Label2.Text)
         Instruccion += " AND TIPOMOVIMIENTO=1"
 
         If EsAccess Then
@@ -443,20 +443,20 @@ Public Class frmControl_Horario
         m_Instance = Nothing
         Me.Close()
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         panelEmpleados.Visible = True
     End Sub
 
-    Private Sub EntrarControl(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EntrarControl(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClaveEmpleado.Enter
         sender.Backcolor = Color.Yellow
         sender.SelectAll()
     End Sub
 
-    Private Sub SalirControl(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalirControl(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClaveEmpleado.Leave
         sender.Backcolor = Color.White
     End Sub
 
-    Private Sub Ayuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Ayuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTitulo.Click
         ' The help file name is the title lower-cased without spaces, so "Control de Asistencias"
         ' looks for controldeasistencias.chm in the Ayuda folder.
         If System.IO.File.Exists(Application.StartupPath & "\Ayuda\" & LCase(Replace(lblTitulo.Text, " ", "")) & ".chm") Then
@@ -466,7 +466,7 @@ Public Class frmControl_Horario
         End If
     End Sub
 
-    Private Sub PicboxUsrPass_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub PicboxUsrPass_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel_contras.Paint
         Dim i As Integer = 0
 
         Dim Y As Integer = 0
@@ -480,17 +480,17 @@ Public Class frmControl_Horario
     End Sub
 
 
-    Private Sub pctBx_Cabecera_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub pctBx_Cabecera_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles fr_cabecera.Paint
         sender.BackColor = Color.Transparent
     End Sub
 
 
-    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         Dim sitio As String = "http://www.empresa-soft.example/index.php"
         Process.Start(sitio)
     End Sub
 
-    Private Sub pctBx_Logo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pctBx_Logo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fr_cabecera.Click
         m_Instance = Nothing
         Me.Close()
     End Sub
