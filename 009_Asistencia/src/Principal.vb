@@ -5,9 +5,9 @@ Imports System.Management
 Partial Public Class frmPrincipal
     Inherits System.Windows.Forms.Form
 
-    Private Async Sub txtEmail_Validating(sender As Object, e As System.EventArgs)
+    Private Async Sub txtEmail_Validating(sender As Object, e As System.EventArgs) Handles txtEmail.Validating
         If IsValidEmail(txtEmail.Text) = True Then
-            Await LoadAzureQueriesAsync()
+            Await ReloadAzureQueriesAsync(False)
         Else
             lblEmailNoValido.Visible = True
         End If

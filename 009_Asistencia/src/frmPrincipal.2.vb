@@ -20,15 +20,15 @@ Partial Public Class frmPrincipal
         End If
     End Function
 
-    Private Sub OnRefreshAzureClick(sender As Object, e As EventArgs)
-        ReloadAzureQueries(False)
+    Private Sub OnRefreshAzureClick(sender As Object, e As EventArgs) Handles btnActualizarAzure.Click
+        RefrescarConsultasAzure(False)
     End Sub
 
     ''' <summary>
     ''' Timer ticks force a reload, while the manual refresh passes False.
     ''' </summary>
     Private Sub OnForceRefreshClick(sender As Object, e As EventArgs) Handles tmrActualizarAzure.Tick
-        ReloadAzureQueries(True)
+        RefrescarConsultasAzure(True)
     End Sub
 
     ''' <summary>
@@ -70,7 +70,7 @@ Partial Public Class frmPrincipal
         Return w_limpio.Trim().Replace("", "")
     End Function
 
-    Private Sub ShowSelectedQueryDetail(sender As Object, e As EventArgs)
+    Private Sub ShowSelectedQueryDetail(sender As Object, e As EventArgs) Handles dgvConsultasAzure.SelectionChanged
         Dim w_registro As AttendanceRecord
         Dim w_consulta As String
         Dim w_respuesta As String
@@ -97,7 +97,7 @@ Partial Public Class frmPrincipal
         txtRespuestaAzure.SelectionLength = 0
     End Sub
 
-    Private Sub PaintHighlightedCell(sender As Object, e As DataGridViewCellPaintingEventArgs)
+    Private Sub PaintHighlightedCell(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles dgvConsultasAzure.CellPainting
 
         ' Header cells have negative indices and keep their default painting.
         If e.RowIndex < 0 Then Exit Sub
@@ -249,7 +249,7 @@ Partial Public Class frmPrincipal
         Return w_ex.Message
     End Function
 
-    Private Sub OnExitClick(sender As Object, e As EventArgs)
+    Private Sub OnExitClick(sender As Object, e As EventArgs) Handles cmd_Salir.Click
 
         Me.Close()
 
@@ -298,21 +298,21 @@ Partial Public Class frmPrincipal
         lblWA.Left = Label10.Left + Label10.Width
 
         LoadAzureView()
-        ReloadAzureQueries(False)
+        RefrescarConsultasAzure(False)
 
     End Sub
 
-    Private Sub OnKhakiColorClick(sender As Object, e As EventArgs)
+    Private Sub OnKhakiColorClick(sender As Object, e As EventArgs) Handles txtEmail.GotFocus, txtTelefono.GotFocus, txtConsulta.GotFocus
         ' sender is late bound, so BackColor is resolved at run time and fails for a sender
         ' without that property.
         sender.BackColor = Color.Khaki
     End Sub
 
-    Private Sub OnWhiteColorClick(sender As Object, e As EventArgs)
+    Private Sub OnWhiteColorClick(sender As Object, e As EventArgs) Handles txtEmail.LostFocus, txtTelefono.LostFocus, txtConsulta.LostFocus
         sender.BackColor = Color.White
     End Sub
 
-    Private Sub UpdatePanel2Visibility(sender As Object, e As EventArgs)
+    Private Sub UpdatePanel2Visibility(sender As Object, e As EventArgs) Handles optConsulta.CheckedChanged, optAveria.CheckedChanged
         ' This handler only ever shows Panel2 and never hides it.
         If optConsulta.Checked = True Or optAveria.Checked = True Then
             Panel2.Visible = True
@@ -339,7 +339,7 @@ Partial Public Class frmPrincipal
     End Function
 
 
-    Private Sub OnConsultaTextChanged(sender As Object, e As EventArgs)
+    Private Sub OnConsultaTextChanged(sender As Object, e As EventArgs) Handles txtConsulta.TextChanged
         ' Empty text keeps Panel3 as it is and returns focus to the box.
         If txtConsulta.Text.Length > 0 Then
             Panel3.Visible = True

@@ -56,7 +56,7 @@ Partial Public Class frmPrincipal
                 nvc("NombreFicha") = "MarcajesXML" 'Nombre del fichero almacenado en "BBDD" en Azure StorageAccount
                 nvc("cConsulta") = cConsulta 'Comentario del empleado
 
-                Dim bResponse As Byte() = Await c.UploadValuesTaskAsync(New Uri("https://consultas.example/api/HttpTrigger1"), "POST", nvc)
+                Dim bResponse As Byte() = Await c.UploadValuesTaskAsync(New Uri(UrlConsultasAsistencia), "POST", nvc)
                 Dim Resultado As String = Encoding.UTF8.GetString(bResponse)
                 ' A reply that is not XML throws here and ends in the general handler below.
                 Dim resDoc As XDocument = XDocument.Parse(Resultado)

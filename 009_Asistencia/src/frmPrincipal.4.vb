@@ -148,7 +148,7 @@ Partial Public Class frmPrincipal
         End Try
     End Function
 
-    Private Async Sub dgvConsultasAzure_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Async Sub dgvConsultasAzure_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvConsultasAzure.CellClick
         ' Header clicks have negative indices.
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
         If dgvConsultasAzure.Columns(e.ColumnIndex).Name <> StringTable.DecodeString(973) Then Return

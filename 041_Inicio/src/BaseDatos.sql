@@ -168,3 +168,26 @@ CREATE TABLE MOVIMIENTO (
 CREATE TABLE config (
     ContadorContraseñasErroneas INTEGER
 );
+
+-- 039_Configuracion (company data; 009 and 029 read the company name)
+CREATE TABLE configuracion (
+    NombreBD TEXT,
+    Direccion TEXT,
+    Poblacion TEXT,
+    Provincia TEXT,
+    Pais TEXT,
+    CP TEXT,
+    CIF TEXT,
+    Telefono TEXT,
+    Movil TEXT,
+    Email TEXT,
+    Web TEXT,
+    NumDecimales TEXT,
+    Moneda TEXT,
+    NIF_CIF TEXT,
+    NomImpuesto TEXT,
+    IncluirIVA BIT,
+    Logo TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
