@@ -191,3 +191,36 @@ CREATE TABLE configuracion (
     idCliente INTEGER,
     idTienda INTEGER
 );
+
+-- FormasPago, Bancos, TipoCliente, Zonas, Paises (the catalogues of the maintenance menu)
+CREATE TABLE FormasPago (
+    IdFormaPago INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    Activo BIT,
+    IdFormaPagoPadre INTEGER,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+CREATE TABLE Bancos (
+    codBanco INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    IBAN TEXT,
+    SWIFT TEXT
+);
+
+CREATE TABLE TipoClientes (
+    codTipoCliente INTEGER PRIMARY KEY,
+    desTipoCliente TEXT
+);
+
+CREATE TABLE Zonas (
+    idZona INTEGER PRIMARY KEY,
+    Nombre TEXT
+);
+
+CREATE TABLE PAIS (
+    IDPAIS INTEGER PRIMARY KEY,
+    NOMBRE TEXT,
+    Activado BIT
+);
