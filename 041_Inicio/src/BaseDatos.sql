@@ -268,6 +268,101 @@ CREATE TABLE Aviso_Actual (
     proc TEXT
 );
 
+-- 013_TipoRevision (the form's SQL names its table nombre_tabla)
+CREATE TABLE nombre_tabla (
+    codigo INTEGER,
+    nombre TEXT,
+    cliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    borrado BIT DEFAULT 0,
+    ID_CLIENTE INTEGER
+);
+
+-- 007_Aseguradoras
+CREATE TABLE Aseguradoras (
+    codAseguradora INTEGER,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    web TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    youtube TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    color TEXT,
+    imagen TEXT,
+    borrado BIT DEFAULT 0,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; marcas as 021 reads it)
+CREATE TABLE vehiculos (
+    codigo INTEGER,
+    matricula TEXT,
+    marca INTEGER,
+    modelo INTEGER,
+    tipovehiculo INTEGER,
+    tipocombustible INTEGER,
+    tipocambio INTEGER,
+    chasis TEXT,
+    version TEXT,
+    codigoradio TEXT,
+    codigocolor TEXT,
+    codigollave TEXT,
+    motor TEXT,
+    puertas INTEGER,
+    kilometros INTEGER,
+    color TEXT,
+    notas MEMO,
+    cliente INTEGER,
+    aseguradora INTEGER,
+    tiposeguro INTEGER,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+
+CREATE TABLE marcas (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE modelos (
+    codigo INTEGER,
+    nombre TEXT,
+    codigoMarca INTEGER
+);
+
+CREATE TABLE TiposVehiculo (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCambio (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCombustible (
+    codigo INTEGER,
+    nombre TEXT
+);
+
 -- 004_FacturacionElectronicaPV
 CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,
@@ -301,4 +396,42 @@ CREATE TABLE COLORES (
     ZOOM2 INTEGER,
     ZOOM3 INTEGER,
     ZOOM4 INTEGER
+-- 021_JalnoLix (the customer card and the customer search)
+CREATE TABLE clientes (
+    codigo_cli INTEGER,
+    nombre TEXT,
+    nombre_fiscal TEXT,
+    nombre_comercial TEXT,
+    cif TEXT,
+    telefono TEXT,
+    telefono_2 TEXT,
+    telefono_3 TEXT,
+    movil TEXT,
+    email TEXT,
+    email2 TEXT,
+    web TEXT,
+    contacto_cli TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    direccion2 TEXT,
+    poblacion2 TEXT,
+    provincia2 TEXT,
+    cp2 TEXT,
+    pais2 TEXT,
+    descuento DOUBLE,
+    vip BIT DEFAULT 0,
+    cliente_muerto BIT DEFAULT 0,
+    no_atender BIT DEFAULT 0,
+    trabajo INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+CREATE TABLE factores (
+    codigo_factor INTEGER,
+    defecto_factor INTEGER,
+    tienda_factor INTEGER
 );
