@@ -34,6 +34,222 @@ CREATE TABLE INCIDENCIAS (
     fechaCierre DATETIME,
     idCliente INTEGER,
     tienda INTEGER
+    num_incidencia INTEGER,
+    num_disco TEXT
+);
+
+-- 003_Marcas
+CREATE TABLE FYA_SECCIONES (
+    codigo_secc INTEGER,
+    nombre TEXT,
+    idcliente INTEGER DEFAULT 0,
+    IDTIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE FYA_PROGRAMACION (
+    CODGRUP_UB INTEGER
+);
+
+-- 026_Proveedores
+CREATE TABLE proveedores (
+    codigo_prov INTEGER,
+    id_proveedor INTEGER,
+    idproveedor INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    fax TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones TEXT,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT,
+    forpago TEXT
+);
+CREATE TABLE tiendas (
+    prov_codigo INTEGER,
+    imagen INTEGER
+);
+CREATE TABLE Gestion (
+    id INTEGER
+);
+
+-- 023_CambioPrecios
+CREATE TABLE stocks (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    codcli TEXT,
+    nomart TEXT,
+    codprod INTEGER,
+    codprov INTEGER,
+    nomprov TEXT,
+    codsec INTEGER,
+    nomsec TEXT,
+    coste DOUBLE,
+    precio DOUBLE
+);
+
+-- SubSecciones
+CREATE TABLE Tienda_subsecciones (
+    idSubSeccion INTEGER,
+    SubSeccion TEXT,
+    idSeccion INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- ProductosRecargoEquiv
+CREATE TABLE ProductosRecargoEquiv (
+    codigo INTEGER,
+    nombre TEXT,
+    porcentaje DOUBLE,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 044_Productos
+CREATE TABLE Producto (
+    Codigo_Cliente INTEGER,
+    Codigo TEXT,
+    Nombre TEXT,
+    Id_Proveedor INTEGER,
+    Id_Seccion INTEGER,
+    Id_SubSeccion INTEGER,
+    Precio_Coste DOUBLE,
+    Precio_Venta DOUBLE,
+    Porcentaje_IVA DOUBLE,
+    Observaciones TEXT,
+    Stock_Minimo DOUBLE,
+    Stock DOUBLE,
+    Color TEXT,
+    Activo BIT,
+    Por_Unidades INTEGER,
+    Pasillo TEXT,
+    Columna TEXT,
+    Fila TEXT,
+    Serie TEXT,
+    Bien_Servicio BIT,
+    Imagen_TPV TEXT,
+    Fecha_Alta DATETIME,
+    Id_Cliente INTEGER DEFAULT 0,
+    Codigo_Tienda INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+-- The product list and its filters read the products under these names.
+CREATE VIEW productos_familias AS
+    SELECT p.Codigo_Cliente AS idFamilia, p.Codigo AS codigo, p.Nombre AS nombre, p.Nombre AS descripcion,
+           p.Id_Proveedor AS idproveedor, p.Id_Proveedor AS codigoProvPrincipal, pr.nombre AS proveedor,
+           p.Id_Seccion AS codigoSeccion, p.Id_Seccion AS IdSeccion, s.nombre AS seccion,
+           p.Id_SubSeccion AS IdSubSeccion, ss.SubSeccion AS subseccion,
+           p.Precio_Venta AS precio, p.Precio_Coste AS coste, p.Porcentaje_IVA AS impuesto, p.Observaciones AS observaciones,
+           p.Stock AS stock, p.Stock_Minimo AS stockminimo, p.Stock_Minimo AS existenciasminimas,
+           p.Pasillo AS pasillo, p.Fila AS fila, p.Columna AS columna, p.Serie AS serie,
+           p.Color AS color, p.Imagen_TPV AS imagen, p.Activo AS Activo, p.Por_Unidades AS modoVenta,
+           p.Bien_Servicio AS elaborado, p.Bien_Servicio AS Producto_Elaborado, p.Id_Cliente AS idcliente,
+           NULL AS codbarras, NULL AS codigobarras, NULL AS aplicardescuento, NULL AS margen, NULL AS boton,
+           NULL AS padre, NULL AS consumicion, NULL AS email
+    FROM Producto AS p
+    LEFT JOIN proveedores AS pr ON pr.idproveedor = p.Id_Proveedor
+    LEFT JOIN FYA_SECCIONES AS s ON s.codigo_secc = p.Id_Seccion
+    LEFT JOIN Tienda_subsecciones AS ss ON ss.idSubSeccion = p.Id_SubSeccion;
+-- Codes in use, for the copy of a product.
+CREATE VIEW TProductos AS
+    SELECT Codigo_Cliente AS Codigo, Codigo AS CodigoPrincipal, Id_Cliente AS idCliente, Codigo_Tienda AS Tienda FROM Producto;
+CREATE VIEW TProveedores AS
+    SELECT idproveedor AS IdProveedor, nombre AS Nombre FROM proveedores;
+CREATE TABLE TCostesProveedor (
+    Codigo INTEGER,
+    IdProveedor INTEGER,
+    Coste DOUBLE,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE TCodigosProducto (
+    Codigo INTEGER,
+    CodigoBarras TEXT,
+    FechaCreacion DATETIME,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE Movimientos_Stock (
+    Cod_Producto INTEGER,
+    Producto TEXT,
+    Tipo INTEGER,
+    Cantidad DOUBLE,
+    PrecioCoste TEXT,
+    Fecha DATETIME,
+    Virtual INTEGER,
+    fCreacion DATETIME,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE precios_productos_eventos (
+    codigo INTEGER,
+    ID_CLIENTE INTEGER DEFAULT 0,
+    TIENDA INTEGER DEFAULT 0
+);
+CREATE TABLE ProductosCanarias (
+    Codigo_Cliente INTEGER,
+    Tipo_Producto TEXT,
+    Cod_Impuest TEXT,
+    CodCabys TEXT,
+    CodTipoTarifa TEXT
+);
+CREATE TABLE ProductosComponentes (
+    Codigo_Cliente INTEGER,
+    Codigo_Componente INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE IMPRESORAS (
+    IMPESP32 BIT DEFAULT 0
+);
+CREATE TABLE conf_cajas_tpvconsentimientovf (
+    tienda INTEGER,
+    ActivadoXTienda INTEGER,
+    UsuarioOrden INTEGER,
+    FechaHoraOrden DATETIME
+);
+
+-- 048_Servicios
+CREATE TABLE Tienda_serv (
+    Codigo INTEGER,
+    idTPV TEXT,
+    Descripcion TEXT,
+    Precio DOUBLE,
+    Coste DOUBLE,
+    Tipo_IVA DOUBLE,
+    Observaciones TEXT,
+    idSeccion INTEGER,
+    idSubSeccion INTEGER,
+    Color TEXT,
+    ImagenTPV TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 005_Tarifas
+CREATE TABLE tarifa (
+    id INTEGER,
+    nombre TEXT,
+    desde DATETIME,
+    hasta DATETIME
 );
 
 -- Utilidades
@@ -67,6 +283,101 @@ CREATE TABLE Aviso_Actual (
     fecha DATETIME,
     disco TEXT,
     proc TEXT
+);
+
+-- 013_TipoRevision (the form's SQL names its table nombre_tabla)
+CREATE TABLE nombre_tabla (
+    codigo INTEGER,
+    nombre TEXT,
+    cliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    borrado BIT DEFAULT 0,
+    ID_CLIENTE INTEGER
+);
+
+-- 007_Aseguradoras
+CREATE TABLE Aseguradoras (
+    codAseguradora INTEGER,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    web TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    youtube TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    color TEXT,
+    imagen TEXT,
+    borrado BIT DEFAULT 0,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; marcas as 021 reads it)
+CREATE TABLE vehiculos (
+    codigo INTEGER,
+    matricula TEXT,
+    marca INTEGER,
+    modelo INTEGER,
+    tipovehiculo INTEGER,
+    tipocombustible INTEGER,
+    tipocambio INTEGER,
+    chasis TEXT,
+    version TEXT,
+    codigoradio TEXT,
+    codigocolor TEXT,
+    codigollave TEXT,
+    motor TEXT,
+    puertas INTEGER,
+    kilometros INTEGER,
+    color TEXT,
+    notas MEMO,
+    cliente INTEGER,
+    aseguradora INTEGER,
+    tiposeguro INTEGER,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+
+CREATE TABLE marcas (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE modelos (
+    codigo INTEGER,
+    nombre TEXT,
+    codigoMarca INTEGER
+);
+
+CREATE TABLE TiposVehiculo (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCambio (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCombustible (
+    codigo INTEGER,
+    nombre TEXT
 );
 
 -- 004_FacturacionElectronicaPV
@@ -223,4 +534,68 @@ CREATE TABLE PAIS (
     IDPAIS INTEGER PRIMARY KEY,
     NOMBRE TEXT,
     Activado BIT
+-- 018_PermisosEmpleado
+CREATE TABLE PERMISOS_EMPLEADOS (
+    CODIGO_EMPLEADO INTEGER,
+    DLL TEXT,
+    FORMULARIO TEXT,
+    BOTON TEXT
+);
+
+-- Redimensionar
+CREATE TABLE COLORES (
+    DISCO TEXT,
+    PADRE INTEGER,
+    HIJO INTEGER,
+    NIETO INTEGER,
+    BISNIETO INTEGER,
+    BARRAS INTEGER,
+    FOCO INTEGER,
+    RESALTO INTEGER,
+    FONDOBOTON INTEGER,
+    MARCOBOTON INTEGER,
+    TEXTBOX INTEGER,
+    LETRA INTEGER,
+    ZOOM1 INTEGER,
+    ZOOM2 INTEGER,
+    ZOOM3 INTEGER,
+    ZOOM4 INTEGER
+-- 021_JalnoLix (the customer card and the customer search)
+CREATE TABLE clientes (
+    codigo_cli INTEGER,
+    nombre TEXT,
+    nombre_fiscal TEXT,
+    nombre_comercial TEXT,
+    cif TEXT,
+    telefono TEXT,
+    telefono_2 TEXT,
+    telefono_3 TEXT,
+    movil TEXT,
+    email TEXT,
+    email2 TEXT,
+    web TEXT,
+    contacto_cli TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    direccion2 TEXT,
+    poblacion2 TEXT,
+    provincia2 TEXT,
+    cp2 TEXT,
+    pais2 TEXT,
+    descuento DOUBLE,
+    vip BIT DEFAULT 0,
+    cliente_muerto BIT DEFAULT 0,
+    no_atender BIT DEFAULT 0,
+    trabajo INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+CREATE TABLE factores (
+    codigo_factor INTEGER,
+    defecto_factor INTEGER,
+    tienda_factor INTEGER
 );
