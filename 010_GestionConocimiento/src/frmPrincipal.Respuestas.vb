@@ -22,8 +22,8 @@ Partial Public Class frmPrincipal
     Private Sub CargarCliente()
         lblNomCliente.Text = ""
         If _customerCode <= 0 Then Exit Sub
-        Using cmd As New OleDbCommand("SELECT nombre, email FROM Clientes WHERE codigo = ?", _database.conexion)
-            cmd.Parameters.AddWithValue("codigo", _customerCode)
+        Using cmd As New OleDbCommand("SELECT nombre, email FROM clientes WHERE codigo_cli = ?", _database.conexion)
+            cmd.Parameters.AddWithValue("codigo_cli", _customerCode)
             Using dr As OleDbDataReader = cmd.ExecuteReader()
                 If dr.Read() Then
                     lblNomCliente.Text = dr("nombre").ToString

@@ -269,7 +269,7 @@ Partial Class frmPrincipal
         '
         Me.codigo_cli.Name = "codigo_cli"
         Me.codigo_cli.HeaderText = "Código"
-        Me.codigo_cli.DataPropertyName = "codigo"
+        Me.codigo_cli.DataPropertyName = "codigo_cli"
         Me.codigo_cli.Visible = False
         '
         'DataGridViewTextBoxColumn1

@@ -317,7 +317,7 @@ Partial Public Class frmPrincipal
         If codigo <= 0 Then Exit Sub
         lblnomEmp.Text = txtNombre.Text & " " & txtApellidos.Text
         Dim dt As New DataTable
-        Using cmd As New OleDbCommand("SELECT codigo, nombre FROM Clientes WHERE codEmpleado = ? ORDER BY nombre", conex.conexion)
+        Using cmd As New OleDbCommand("SELECT codigo_cli, nombre FROM clientes WHERE codEmpleado = ? ORDER BY nombre", conex.conexion)
             cmd.Parameters.AddWithValue("codEmpleado", codigo)
             Using da As New OleDbDataAdapter(cmd)
                 da.Fill(dt)

@@ -534,6 +534,8 @@ CREATE TABLE PAIS (
     IDPAIS INTEGER PRIMARY KEY,
     NOMBRE TEXT,
     Activado BIT
+);
+
 -- 018_PermisosEmpleado
 CREATE TABLE PERMISOS_EMPLEADOS (
     CODIGO_EMPLEADO INTEGER,
@@ -560,6 +562,8 @@ CREATE TABLE COLORES (
     ZOOM2 INTEGER,
     ZOOM3 INTEGER,
     ZOOM4 INTEGER
+);
+
 -- 021_JalnoLix (the customer card and the customer search)
 CREATE TABLE clientes (
     codigo_cli INTEGER,
@@ -591,7 +595,9 @@ CREATE TABLE clientes (
     no_atender BIT DEFAULT 0,
     trabajo INTEGER,
     idCliente INTEGER DEFAULT 0,
-    tienda INTEGER DEFAULT 0
+    tienda INTEGER DEFAULT 0,
+    codTipoCliente INTEGER,
+    codEmpleado INTEGER
 );
 
 CREATE TABLE factores (
