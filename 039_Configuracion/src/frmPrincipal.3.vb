@@ -229,8 +229,8 @@ Partial Public Class frmPrincipal
             ' leaves box 3 empty, and an empty string gives one empty element.
             textos_num_multiple = Split(dr("numeracionino"), ";", , 0)
             txtEspecial1.Text = textos_num_multiple(0)
-            txtEspecial2.Text = IIf(textos_num_multiple.Length > 1, textos_num_multiple(1), "")
-            txtEspecial3.Text = IIf(textos_num_multiple.Length > 2, textos_num_multiple(2), "")
+            txtEspecial2.Text = If(textos_num_multiple.Length > 1, textos_num_multiple(1), "")
+            txtEspecial3.Text = If(textos_num_multiple.Length > 2, textos_num_multiple(2), "")
         End If
 
         optModFac1.Checked = True

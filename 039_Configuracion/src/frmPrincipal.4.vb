@@ -225,7 +225,7 @@ Partial Public Class frmPrincipal
         cmdGuardar.Visible = True
     End Sub
 
-    Private Sub ShowSaveIfEnabled(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowSaveIfEnabled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEspecial1.TextChanged, txtEspecial2.TextChanged, txtEspecial3.TextChanged
         If _canSave Then
             cmdGuardar.Visible = True
         End If
@@ -256,7 +256,7 @@ Partial Public Class frmPrincipal
             Dim Mensajecaducado As New Avisos.frmModCaducado
             Mensajecaducado.ShowDialog()
         Else
-            Dim frmprecios As Precios.frm_Precios = Precios.frm_Precios.Instance(_conexionBd, _utilities, _employeePermissions)
+            Dim frmprecios As CambioPrecios.frmCambioPrecios = CambioPrecios.frmCambioPrecios.Instance(_conexionBd, _utilities)
             frmprecios.Show()
         End If
     End Sub

@@ -435,7 +435,7 @@ Partial Public Class frmPrincipal
     Private Sub ShowIncidenciasForm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdIncidencias.Click
         ' This form is obtained through Instance and opened with Show, so the settings screen
         ' stays usable while it is open.
-        Dim f As Incidencias_Clientes.frm_Incidencias = Incidencias_Clientes.frm_Incidencias.Instance(_conexionBd, _utilities)
+        Dim f As Incidencias.frmPrincipal = Incidencias.frmPrincipal.Instance(_conexionBd, _utilities)
         f.Show()
     End Sub
     Private Sub ShowSaveButtonOnEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkMostrarDesglose.CheckedChanged

@@ -243,10 +243,10 @@ Public Class frmProteccionDatos
 #End Region
 #Region "METODOS DE ENTRADA"
 
-    Private Sub txtContrato_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txtContrato_GotFocus(sender As Object, e As EventArgs) Handles txtContrato.GotFocus
     End Sub
 
-    Private Sub txtContrato_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txtContrato_LostFocus(sender As Object, e As EventArgs) Handles txtContrato.LostFocus
     End Sub
 
 

@@ -211,10 +211,11 @@ Partial Public Class frm_ContratoConfi
     End Sub
 
     Private Sub cmdAceptar_Click(sender As System.Object, e As System.EventArgs) Handles cmdAceptar.Click
-        ' Single quotes are doubled so the text stays inside the SQL string literal.
-        diBD.Update_BD_Local("CLIENTE_CONTRATO ", " MCONTRATO = '" & txtContrato.Text.Replace("'", "''") & "'", "")
-        ' The Boolean is written as the text "True" or "False".
-        diBD.Update_BD_Local("CLIENTE_CONTRATO ", " IMPRIMIR_CONTRATO = '" & chImprimir.Checked & "'", "")
+        Using cmd As New OleDbCommand("UPDATE CLIENTE_CONTRATO SET MCONTRATO = ?, IMPRIMIR_CONTRATO = ?", diBD.conexion)
+            cmd.Parameters.AddWithValue("MCONTRATO", txtContrato.Text)
+            cmd.Parameters.AddWithValue("IMPRIMIR_CONTRATO", chImprimir.Checked)
+            cmd.ExecuteNonQuery()
+        End Using
         ' Reloads from the database so the form shows what was just stored.
         ModoNavegacion()
     End Sub

@@ -500,7 +500,60 @@ CREATE TABLE configuracion (
     IncluirIVA BIT,
     Logo TEXT,
     idCliente INTEGER,
-    idTienda INTEGER
+    idTienda INTEGER,
+    LogoEmail TEXT
+);
+
+-- The invoice settings (039's frmPrincipal reads them by name, as saved queries).
+CREATE TABLE detalleconfig (
+    nombre_cuenta TEXT,
+    nombre_pie TEXT,
+    MostrarDesglose BIT,
+    MostrarObsPago BIT,
+    PidePWCliente BIT,
+    a4 TEXT,
+    num_anyo BIT,
+    duracion_presupuesto INTEGER,
+    numeracionino TEXT,
+    idcliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE numeracionconfig (
+    num_factura TEXT,
+    idcliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE datosempresa (
+    idcliente INTEGER
+);
+
+CREATE TABLE configuraciontpv (
+    dobleNumeracion BIT
+);
+
+CREATE TABLE LIQUIDACIONES (
+    concepto TEXT,
+    cantidad DOUBLE,
+    fecha DATETIME
+);
+
+CREATE TABLE Bandera (
+    Nombre TEXT,
+    Imagen TEXT
+);
+
+CREATE TABLE BD_Clientes_IdFiscal (
+    Abreviado TEXT,
+    Nombre TEXT
+);
+
+CREATE TABLE CLIENTE_CONTRATO (
+    mcontrato MEMO,
+    IMPRIMIR_CONTRATO BIT,
+    NOMBRE TEXT,
+    SI TEXT
 );
 
 -- FormasPago, Bancos, TipoCliente, Zonas, Paises (the catalogues of the maintenance menu)

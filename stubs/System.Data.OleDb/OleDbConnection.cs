@@ -1,6 +1,7 @@
 // Stand-in for the Access engine behind System.Data.OleDb, which Mono lacks. An OleDbConnection
 // opens the SQLite file that its connection string's Data Source names (an .accdb/.mdb path) and
 // hands every command on to Mono.Data.Sqlite, after AccessSql has turned the Access SQL into SQLite's.
+// A connection to a spreadsheet (Extended Properties=Excel …) reads the workbook instead (Excel.cs).
 using System.Collections.Generic;
 using System.Data.Common;
 using System.IO;
@@ -72,6 +73,13 @@ namespace System.Data.OleDb
             string file = LocalPath(DataSource);
             if (file.Length == 0 || !File.Exists(file))
                 throw new OleDbException("Could not find file '" + DataSource + "'.", -2147467259);
+            AccessSql.RegisterFunctions();
+            if (Excel.IsExcel(this))
+            {
+                inner = Excel.Open(file, !string.Equals(Setting("HDR"), "NO", StringComparison.OrdinalIgnoreCase));
+                ReadDateColumns();
+                return;
+            }
             var builder = new SqliteConnectionStringBuilder();
             builder.DataSource = file;
             builder.FailIfMissing = true;

@@ -19,13 +19,21 @@ Friend Module Pantallas
             Invoke(grid, New Object() {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
-    ''' <summary>While the clock runs, each modal dialog that opens gets its answer (it closes with it).</summary>
+    ''' <summary>
+    ''' While the clock runs, each modal dialog that opens is handed once to respuesta, which may work it
+    ''' (opening further dialogs, answered the same way); it closes when respuesta returns True.
+    ''' </summary>
     Friend Function Responder(respuesta As Func(Of Form, Boolean)) As Timer
         Dim reloj As New Timer With {.Interval = 100}
+        Dim vistos As New HashSet(Of Form)
         AddHandler reloj.Tick,
             Sub()
-                For Each dialogo As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                    If respuesta(dialogo) Then dialogo.Close()
+                For Each dialogo As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not vistos.Contains(f)).ToList()
+                    vistos.Add(dialogo)
+                    ' Worked after the tick returns, so the dialogs it opens get their own ticks.
+                    dialogo.BeginInvoke(New Action(Sub()
+                                                       If respuesta(dialogo) Then dialogo.Close()
+                                                   End Sub))
                 Next
             End Sub
         reloj.Start()
