@@ -285,6 +285,93 @@ CREATE TABLE Aviso_Actual (
     proc TEXT
 );
 
+-- 046_NivelesAcceso
+CREATE TABLE Empresa (
+    Descripcion TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+CREATE TABLE Empleado (
+    idEmpleado INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nombre TEXT,
+    Apellido1 TEXT,
+    codigo TEXT,
+    Login TEXT,
+    Contraseña TEXT,
+    Color INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE Empleados (
+    Codigo INTEGER,
+    Contraseña TEXT,
+    id_empleado INTEGER,
+    nombre TEXT,
+    desabilitado BIT,
+    registro BIT,
+    horas_mes INTEGER,
+    empresa TEXT,
+    cif TEXT,
+    direccion TEXT,
+    cp TEXT,
+    localidad TEXT,
+    pwd TEXT,
+    iva DOUBLE,
+    cota DOUBLE,
+    permisos INTEGER,
+    Provincia TEXT,
+    fecha_cambio_pwd DATETIME,
+    apellido_madre_cambio_pwd TEXT,
+    id_cliente INTEGER,
+    APELLIDOS TEXT,
+    DNI TEXT,
+    TELEFONO TEXT,
+    MOVIL TEXT,
+    EMAIL TEXT,
+    OBSERVACIONES MEMO,
+    MOSTRAR_AGENDA BIT,
+    FECHA_ALTA DATETIME,
+    NOMBANCO TEXT,
+    IBAN TEXT,
+    SWIFT TEXT,
+    CUENTABANCARIA TEXT,
+    COLOR INTEGER,
+    IMAGEN TEXT,
+    POSICION INTEGER,
+    ACTIVO BIT
+);
+
+-- 024_Actualizaciones
+CREATE TABLE Actualizacion (
+    idEquipo TEXT,
+    Numero_Version TEXT
+);
+
+CREATE TABLE FechaInstalacionActualizacion (
+    idEquipo TEXT,
+    Dias INTEGER
+);
+
+CREATE TABLE equipos (
+    actualizacion TEXT
+);
+
+CREATE TABLE Actualizaciones (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    Actualizacion TEXT,
+    Numero_VersionSolver TEXT,
+    Descargada BIT,
+    Instalada BIT,
+    fecha_instalada DATETIME,
+    Proceso TEXT
+);
+
+-- 034_Panel1
+CREATE TABLE Tit_Costos (
+    desc_informacion TEXT
+);
 -- 013_TipoRevision (the form's SQL names its table nombre_tabla)
 CREATE TABLE nombre_tabla (
     codigo INTEGER,
@@ -328,7 +415,7 @@ CREATE TABLE Aseguradoras (
     tienda INTEGER DEFAULT 0
 );
 
--- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; marcas as 021 reads it)
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; brands are 003's FYA_SECCIONES, marcas is what 021's vehicle picker joins)
 CREATE TABLE vehiculos (
     codigo INTEGER,
     matricula TEXT,
@@ -425,33 +512,6 @@ CREATE TABLE t_Incidencia (
     tienda INTEGER
 );
 
--- 016_Empleados (also read by 006's time clock and 029's notices)
-CREATE TABLE EMPLEADOS (
-    CODIGO INTEGER,
-    NOMBRE TEXT,
-    APELLIDOS TEXT,
-    DNI TEXT,
-    TELEFONO TEXT,
-    MOVIL TEXT,
-    EMAIL TEXT,
-    DIRECCION TEXT,
-    LOCALIDAD TEXT,
-    PROVINCIA TEXT,
-    CP TEXT,
-    OBSERVACIONES MEMO,
-    CONTRASEÑA TEXT,
-    MOSTRAR_AGENDA BIT,
-    FECHA_ALTA DATETIME,
-    NOMBANCO TEXT,
-    IBAN TEXT,
-    SWIFT TEXT,
-    CUENTABANCARIA TEXT,
-    COLOR INTEGER,
-    IMAGEN TEXT,
-    POSICION INTEGER,
-    ACTIVO BIT
-);
-
 -- 010_GestionConocimiento
 CREATE TABLE ConocimientoRespuestas (
     codRespuesta INTEGER PRIMARY KEY,
@@ -480,30 +540,7 @@ CREATE TABLE config (
     ContadorContraseñasErroneas INTEGER
 );
 
--- 039_Configuracion (company data; 009 and 029 read the company name)
-CREATE TABLE configuracion (
-    NombreBD TEXT,
-    Direccion TEXT,
-    Poblacion TEXT,
-    Provincia TEXT,
-    Pais TEXT,
-    CP TEXT,
-    CIF TEXT,
-    Telefono TEXT,
-    Movil TEXT,
-    Email TEXT,
-    Web TEXT,
-    NumDecimales TEXT,
-    Moneda TEXT,
-    NIF_CIF TEXT,
-    NomImpuesto TEXT,
-    IncluirIVA BIT,
-    Logo TEXT,
-    idCliente INTEGER,
-    idTienda INTEGER,
-    LogoEmail TEXT
-);
-
+-- 039_Configuracion: its invoice settings (the company data are columns of configuracion).
 -- The invoice settings (039's frmPrincipal reads them by name, as saved queries).
 CREATE TABLE detalleconfig (
     nombre_cuenta TEXT,
@@ -556,16 +593,7 @@ CREATE TABLE CLIENTE_CONTRATO (
     SI TEXT
 );
 
--- FormasPago, Bancos, TipoCliente, Zonas, Paises (the catalogues of the maintenance menu)
-CREATE TABLE FormasPago (
-    IdFormaPago INTEGER PRIMARY KEY,
-    Nombre TEXT,
-    Activo BIT,
-    IdFormaPagoPadre INTEGER,
-    idCliente INTEGER,
-    idTienda INTEGER
-);
-
+-- Bancos, TipoCliente, Zonas, Paises (catalogues of the maintenance menu; FormasPago is 014's table)
 CREATE TABLE Bancos (
     codBanco INTEGER PRIMARY KEY,
     Nombre TEXT,
@@ -587,6 +615,206 @@ CREATE TABLE PAIS (
     IDPAIS INTEGER PRIMARY KEY,
     NOMBRE TEXT,
     Activado BIT
+);
+
+-- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
+CREATE TABLE factores (
+    codigo_factor INTEGER,
+    defecto_factor INTEGER,
+    tienda_factor INTEGER
+);
+
+-- 022_ImpresionVentas
+CREATE TABLE terminales (
+    id_terminal TEXT,
+    nombreTerminal TEXT,
+    datos_extra TEXT,
+    impresora TEXT,
+    NombreEmpresa TEXT,
+    numeroCliente INTEGER,
+    Telefono TEXT,
+    dniCliente TEXT
+);
+CREATE TABLE configtrabajo (
+    terminal TEXT,
+    trtipo TEXT,
+    trpuerto TEXT,
+    trsecuencia TEXT
+);
+CREATE TABLE diseno_ticket (
+    tipo TEXT,
+    linea TEXT,
+    texto TEXT
+);
+CREATE TABLE SeleccionarPUnitarioEnTicket_tb (
+    visualizar TEXT
+);
+CREATE TABLE FEMP_PAR_MODULO_TICKETS (
+    CABECERA_NOMBRE_EMPRESA TEXT,
+    NOMBRE_EMPRESA TEXT,
+    DIRECCION_EMPRESA TEXT,
+    TELEFONO_EMPRESA TEXT,
+    NIF_EMPRESA TEXT,
+    FACTURA_MOSTRAR_NOMBRE_FANTASIA TEXT,
+    MODO_IMPRESION INTEGER
+);
+CREATE TABLE sistema (
+    sis_nombreparametro TEXT,
+    sis_textoparametroadicional TEXT
+);
+CREATE TABLE desgloseLDVenta (
+    numVenta INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE desgloseLDDevolucion (
+    numDevolucion INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE TempTicketRegalo (
+    tmpregalo TEXT,
+    motivodev TEXT
+);
+CREATE TABLE ComentarioTicketRegalo (
+    Comentario TEXT,
+    Comentario2 TEXT
+);
+CREATE TABLE configura (
+    nTienda INTEGER,
+    ndecimtotal INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Factura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Boleta (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE infFactura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE boletaElectronica (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+-- 014_Gastos
+CREATE TABLE GastosCab (
+    numGasto INTEGER PRIMARY KEY,
+    num_factura TEXT,
+    fecha DATETIME,
+    codProveedor INTEGER,
+    Concepto TEXT,
+    codFPago INTEGER,
+    tipo TEXT,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    RecargoEquiv DOUBLE,
+    importe DOUBLE,
+    deuda_actual DOUBLE,
+    devuelto DOUBLE,
+    estado TEXT,
+    fecha_estimada_pago DATETIME,
+    prevision BIT,
+    GastoLaboral BIT,
+    nomArchivo TEXT,
+    ObsGasto MEMO
+);
+
+CREATE TABLE GastosDet (
+    numGasto INTEGER,
+    indice INTEGER,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    importe_de_impuesto DOUBLE,
+    TipoRecargoEquiv DOUBLE,
+    RecargoEquiv DOUBLE,
+    TotalImpuestos DOUBLE
+);
+
+CREATE TABLE GastosPagos (
+    num_pago INTEGER PRIMARY KEY,
+    numGasto INTEGER,
+    FechaEmision DATETIME,
+    codFPago INTEGER,
+    Pagado DOUBLE,
+    tipo TEXT,
+    codEmpleado INTEGER,
+    nombre TEXT
+);
+
+-- (one table, as Access names are case-blind: 014's catalogue of payment methods and 022's payment breakdown per document)
+CREATE TABLE FormasPago (
+    IdFormaPago INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    Activo BIT,
+    IdFormaPagoPadre INTEGER,
+    idCliente INTEGER,
+    idTienda INTEGER,
+    tipoDocumento INTEGER,
+    numDocumento INTEGER,
+    total_efectivo DOUBLE,
+    total_cheques DOUBLE,
+    total_tarjeta DOUBLE,
+    total_otros DOUBLE,
+    total_vale DOUBLE
+);
+
+-- 049_Estadisticas
+CREATE TABLE ventas (
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    codCliente INTEGER,
+    nomCliente TEXT,
+    total DOUBLE,
+    Observacion TEXT,
+    estado TEXT,
+    nomEmpleado TEXT
 );
 
 -- 018_PermisosEmpleado
@@ -617,10 +845,18 @@ CREATE TABLE COLORES (
     ZOOM4 INTEGER
 );
 
--- 021_JalnoLix (the customer card and the customer search)
-CREATE TABLE clientes (
+-- 025_EnvioEmail
+CREATE TABLE configuracion_correo (
+    servidor_smtp TEXT,
+    usuario_smtp TEXT,
+    clave_smtp TEXT,
+    nombre_remitente TEXT
+);
+CREATE TABLE Clientes (
+    Codigo INTEGER,
+    Nombre TEXT,
+    Email TEXT,
     codigo_cli INTEGER,
-    nombre TEXT,
     nombre_fiscal TEXT,
     nombre_comercial TEXT,
     cif TEXT,
@@ -628,7 +864,6 @@ CREATE TABLE clientes (
     telefono_2 TEXT,
     telefono_3 TEXT,
     movil TEXT,
-    email TEXT,
     email2 TEXT,
     web TEXT,
     contacto_cli TEXT,
@@ -649,12 +884,154 @@ CREATE TABLE clientes (
     trabajo INTEGER,
     idCliente INTEGER DEFAULT 0,
     tienda INTEGER DEFAULT 0,
+    codCliente INTEGER,
+    Empresa TEXT,
     codTipoCliente INTEGER,
     codEmpleado INTEGER
 );
 
-CREATE TABLE factores (
-    codigo_factor INTEGER,
-    defecto_factor INTEGER,
-    tienda_factor INTEGER
+-- 035_ServicioCorreos
+CREATE TABLE configuracion (
+    imagen1 TEXT,
+    id_usuario INTEGER,
+    id_tienda INTEGER,
+    Codigo TEXT,
+    Clave TEXT,
+    indicador BIT,
+    ImprimirCodBarrasEnFactura TEXT,
+    valeDescuento TEXT,
+    mostrarDesglose TEXT,
+    mostrarObsPago TEXT,
+    NombreBD TEXT,
+    Direccion TEXT,
+    Poblacion TEXT,
+    Provincia TEXT,
+    Pais TEXT,
+    CP TEXT,
+    CIF TEXT,
+    Telefono TEXT,
+    Movil TEXT,
+    Email TEXT,
+    Web TEXT,
+    NumDecimales TEXT,
+    Moneda TEXT,
+    NIF_CIF TEXT,
+    NomImpuesto TEXT,
+    IncluirIVA BIT,
+    Logo TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER,
+    LogoEmail TEXT
+);
+CREATE TABLE usuarios (
+    id_usuario TEXT,
+    nombre TEXT,
+    correos_disponibles INTEGER,
+    enviados INTEGER,
+    Usuario TEXT,
+    Permiso_Modificar TEXT,
+    Cliente TEXT,
+    Tienda TEXT
+);
+CREATE TABLE SELRILIA_MAIL (
+    ID_EMAIL INTEGER,
+    CORREO TEXT,
+    CORREO_ENVIO TEXT
+);
+CREATE TABLE Correos_Enviados (
+    Id INTEGER,
+    Remitente TEXT,
+    Destinatario TEXT,
+    Asunto TEXT,
+    Mensaje TEXT,
+    Fecha TEXT,
+    Hora TEXT,
+    estado INTEGER,
+    Cliente INTEGER,
+    Tipo TEXT,
+    Gestor INTEGER
+);
+CREATE TABLE Creditos_Correo (
+    Credito INTEGER,
+    Identificador TEXT
+);
+
+-- 037_AgenciaTransportes
+CREATE TABLE AgenciasTransportes (
+    codigo_prov INTEGER,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    web TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta1 TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    youtube TEXT,
+    color TEXT,
+    imagen TEXT
+);
+CREATE TABLE DocumentosAgencias (
+    codigo_prov INTEGER,
+    NomDocumento TEXT,
+    fecha DATETIME,
+    hora TEXT,
+    ruta TEXT
+);
+
+-- 036_SMS
+CREATE TABLE EmpresaUsuaria (
+    Empresa TEXT,
+    SaldoCaracteres INTEGER
+);
+CREATE TABLE CARACTERISTICAS (
+    NOMBRE TEXT,
+    DESCRIPCION TEXT,
+    COLOR_LETRA TEXT
+);
+CREATE TABLE CONTADOR (
+    IDENT TEXT,
+    VALOR INTEGER
+);
+CREATE TABLE plantillas (
+    numero INTEGER,
+    texto TEXT,
+    idioma TEXT,
+    nombre TEXT,
+    Tipo INTEGER,
+    fechaalta TEXT,
+    Descripcion TEXT,
+    imagen TEXT
+);
+CREATE TABLE COMUNIDADES (
+    IDCOMUNI INTEGER,
+    NOMBRE TEXT
+);
+
+-- 038_LocucionVoz
+CREATE TABLE AUDIOS_AYUDA (
+    IdAudio TEXT,
+    Texto TEXT,
+    Mensaje TEXT,
+    TipoProg TEXT,
+    Total INTEGER,
+    Boton TEXT,
+    NomPrograma TEXT,
+    FechaAlta DATETIME
 );

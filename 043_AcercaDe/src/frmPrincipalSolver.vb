@@ -140,6 +140,16 @@ Public Class frmPrincipalSolver
             cmdYoutube.Visible = True
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the type of this machine's licence and its install and expiry dates.
+    ''' </summary>
+    Private Sub PantallaInicial()
+        Dim Ut As New Utilidades.Utilidades1(conBD, BaseDiscoDatos, BasedeDatos, latipo, Application.StartupPath)
+        lblTipoReg.Text = TipoRegistro(Ut.ObtenerTipoLic())
+        lblFechaInst.Text = Ut.obtenerF_Instalacion().ToShortDateString()
+        lblFechaCad.Text = Ut.ObtenerFechaCaducidad().ToShortDateString()
+    End Sub
+
     Private Sub cmdCondiciones_Click(sender As System.Object, e As System.EventArgs) Handles cmdCondiciones.Click
         Dim c = New CondicionesUso.frmPrincipalSolver(conBD)
         c.Show()
@@ -151,7 +161,7 @@ Public Class frmPrincipalSolver
         r.ShowDialog()
     End Sub
 
-    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs) Handles Label1.Click
         ' The file name is the label text with one substring removed, in lower case.
         If File.Exists(Application.StartupPath & ObtenerValorCampoString(661) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(681)) Then
             System.Diagnostics.Process.Start(Application.StartupPath & ObtenerValorCampoString(661) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(681))
