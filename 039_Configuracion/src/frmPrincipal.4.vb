@@ -293,7 +293,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub OpenTicketSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDisenoTicket.Click
-        Dim frmDisTic As ImpresionVentas.frmSelDisTicket = ImpresionVentas.frmSelDisTicket.Instance(_conexionBd, _utilities)
+        Dim frmDisTic As ImpresionVentas.frm_DiseñoTicket = ImpresionVentas.frm_DiseñoTicket.Instance(_conexionBd, _utilities)
         frmDisTic.Show()
     End Sub
 

@@ -66,7 +66,7 @@ namespace System.Data.OleDb
             string text = CommandType == CommandType.TableDirect ? "SELECT * FROM [" + commandText + "]" : commandText;
             int parameterIndex = 0;
             var commands = new List<SqliteCommand>();
-            foreach (string statement in AccessSql.Translate(text, connection.DateColumns))
+            foreach (string statement in AccessSql.Translate(connection.SpellNames(text), connection.DateColumns))
             {
                 int count;
                 string sql = AccessSql.NumberPlaceholders(statement, parameterIndex, out count);

@@ -5,6 +5,7 @@
 using System.Collections.Generic;
 using System.Data.Common;
 using System.IO;
+using System.Linq;
 using Mono.Data.Sqlite;
 
 namespace System.Data.OleDb
@@ -135,6 +136,38 @@ namespace System.Data.OleDb
                 using (var cmd = new SqliteCommand(triggers.ToString(), inner))
                     cmd.ExecuteNonQuery();
             DateColumns = dates;
+            ReadAccentedNames(tables);
+        }
+
+        /// <summary>The spelling in the database of each table and column name with letters beyond ASCII,
+        /// by its upper case: Access matches names whatever their case (CONTRASEÑA is Contraseña), SQLite
+        /// only for ASCII letters.</summary>
+        private Dictionary<string, string> accented = new Dictionary<string, string>();
+
+        private void ReadAccentedNames(List<string> tables)
+        {
+            var names = new Dictionary<string, string>();
+            foreach (string table in tables)
+            {
+                names[table.ToUpperInvariant()] = table;
+                using (var cmd = new SqliteCommand("PRAGMA table_info(" + Quote(table) + ")", inner))
+                using (var reader = cmd.ExecuteReader())
+                    while (reader.Read()) names[reader.GetString(1).ToUpperInvariant()] = reader.GetString(1);
+            }
+            accented = new Dictionary<string, string>();
+            foreach (var name in names)
+                if (name.Value.Any(c => c > 127)) accented[name.Key] = name.Value;
+        }
+
+        /// <summary>The command text with each name that has letters beyond ASCII spelt as the database spells it.</summary>
+        internal string SpellNames(string text)
+        {
+            if (accented.Count == 0 || !text.Any(c => c > 127)) return text;
+            return System.Text.RegularExpressions.Regex.Replace(text, @"'[^']*'|[\w]+", m =>
+            {
+                string spelt;
+                return m.Value[0] != '\'' && accented.TryGetValue(m.Value.ToUpperInvariant(), out spelt) ? spelt : m.Value;
+            });
         }
 
         private static string Quote(string name)

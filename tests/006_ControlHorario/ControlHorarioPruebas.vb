@@ -50,7 +50,7 @@ Public Class ControlHorarioPruebas
     Public Sub TresClavesErroneasCierranSinFichar()
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)
-            Using Responder(Function(d) True)
+            Using Contestar(Function(d) True)
                 Fichar(form, "bt_entrada", "S")
                 Assert.False(form.IsDisposed)
                 Fichar(form, "bt_entrada", "S")

@@ -51,7 +51,7 @@ Public Class AsistenciaPruebas
             Try
                 Escribir(form, "txtEmail", "ana@tienda.example")
                 Escribir(form, "txtConsulta", "No imprime el ticket")
-                Using Responder(Function(d) True)
+                Using Contestar(Function(d) True)
                     Pulsar(form, "cmdEnviar")
                 End Using
                 Assert.Equal("No imprime el ticket", Control(Of TextBox)(form, "txtConsulta").Text)

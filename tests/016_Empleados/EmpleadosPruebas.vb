@@ -64,7 +64,7 @@ Public Class EmpleadosPruebas
             Try
                 Pulsar(form, "cmdNuevo")
                 Escribir(form, "txtApellidos", "Ruiz")
-                Using Responder(Function(d) True)
+                Using Contestar(Function(d) True)
                     Pulsar(form, "cmdGuardar")
                 End Using
                 Assert.Equal(0, CInt(bd.Valor("SELECT COUNT(*) FROM EMPLEADOS")))

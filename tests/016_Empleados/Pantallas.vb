@@ -23,7 +23,7 @@ Friend Module Pantallas
     ''' While the clock runs, each modal dialog that opens is handed once to respuesta, which may work it
     ''' (opening further dialogs, answered the same way); it closes when respuesta returns True.
     ''' </summary>
-    Friend Function Responder(respuesta As Func(Of Form, Boolean)) As Timer
+    Friend Function Contestar(respuesta As Func(Of Form, Boolean)) As Timer
         Dim reloj As New Timer With {.Interval = 100}
         Dim vistos As New HashSet(Of Form)
         AddHandler reloj.Tick,

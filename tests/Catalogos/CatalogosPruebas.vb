@@ -74,7 +74,7 @@ Public Class CatalogosPruebas
                 Assert.Equal("Sur", Control(Of TextBox)(form, "txtNombre").Text)
 
                 Pulsar(form, "cmdNuevo")
-                Using Responder(Function(d) True)
+                Using Contestar(Function(d) True)
                     Pulsar(form, "cmdGuardar")
                 End Using
                 Assert.Equal(2, CInt(bd.Valor("SELECT COUNT(*) FROM Zonas")))
