@@ -60,7 +60,7 @@ Public Class frmPrincipalTalleres
 
     Public Function obtenerNombreBD() As String
         Dim nom = ""
-        nom = Split(System.IO.Path.GetFileName(conn.conexion.DataSource), "\")(3)
+        nom = Split(System.IO.Path.GetFileName(conn.conexion.DataSource), ".")(0)
         ' For connection strings containing "demo" or "prueba" (case-insensitive), the database
         ' name replaces the value taken from DataSource.
         If LCase(conn.conexion.ConnectionString).Contains("demo") Or LCase(conn.conexion.ConnectionString).Contains("prueba") Then

@@ -28,7 +28,7 @@ namespace Mantenimiento
 				                                                  ut.disco_num, ut.proc);
 			Redimensionar.Colorear colorear = nuevoColorear;
 			System.Windows.Forms.Form formulario = this;
-			colorear.ColorearFormulario(ref formulario);
+			colorear.ColorearFormulario(formulario);
 			cb959dd6bd0e67fa56f82bdbfc820339b();
 		}
 
@@ -55,7 +55,7 @@ namespace Mantenimiento
 				                                                  ut.disco_num, ut.proc);
 			Redimensionar.Colorear colorear = nuevoColorear;
 			System.Windows.Forms.Form formulario = this;
-			colorear.ColorearFormulario(ref formulario);
+			colorear.ColorearFormulario(formulario);
 			cb959dd6bd0e67fa56f82bdbfc820339b();
 		}
 

@@ -151,7 +151,7 @@ namespace Mantenimiento
 				{
 					// Both client variants receive the same arguments, including -1L and an empty
 					// string. Only the form type differs.
-					JalnoLix.frmClientes frmDR = JalnoLix.frmClientes.get_Instance(bd,
+					JalnoLix.frmClientesDistribucion frmDR = JalnoLix.frmClientesDistribucion.get_Instance(bd,
 					                                                                   ut,
 					                                                                   empAcceso, false, -1L, "");
 					frmDR.Show();
