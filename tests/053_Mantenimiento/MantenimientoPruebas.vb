@@ -1,5 +1,3 @@
-#If MANTENIMIENTO Then
-' Compiled once tests/refs/053_Mantenimiento.props references 053 and defines MANTENIMIENTO (053 waits for 044 and 026 to build).
 ''' <summary>The maintenance menu (053) as the main menu opens it: each button opens its catalogue.</summary>
 Public Class MantenimientoPruebas
 
@@ -75,4 +73,3 @@ Public Class MantenimientoPruebas
         End Using
     End Sub
 End Class
-#End If
