@@ -33,7 +33,7 @@ CREATE TABLE INCIDENCIAS (
     tareaEmpresarial BIT,
     fechaCierre DATETIME,
     idCliente INTEGER,
-    tienda INTEGER
+    tienda INTEGER,
     num_incidencia INTEGER,
     num_disco TEXT
 );
