@@ -17,6 +17,23 @@ CREATE TABLE INCIDENCIAS (
     VALOR_CAMPO_INICIAL2 TEXT,
     textolibre TEXT,
     CODIGO_EMPLEADO_AUTOR INTEGER,
+    ID INTEGER,
+    COD_CLIENTE INTEGER,
+    INCIDENCIA MEMO,
+    FECHA DATETIME,
+    HORA TEXT,
+    EMPLEADO TEXT,
+    PRIORIDAD INTEGER,
+    ESTADO TEXT,
+    TIPO TEXT,
+    SUGERENCIA BIT,
+    OPERARIO_EMAIL TEXT,
+    idOrdenTrabajo INTEGER,
+    idUsuario INTEGER,
+    tareaEmpresarial BIT,
+    fechaCierre DATETIME,
+    idCliente INTEGER,
+    tienda INTEGER,
     num_incidencia INTEGER,
     num_disco TEXT
 );
@@ -307,7 +324,23 @@ CREATE TABLE Empleados (
     Provincia TEXT,
     fecha_cambio_pwd DATETIME,
     apellido_madre_cambio_pwd TEXT,
-    id_cliente INTEGER
+    id_cliente INTEGER,
+    APELLIDOS TEXT,
+    DNI TEXT,
+    TELEFONO TEXT,
+    MOVIL TEXT,
+    EMAIL TEXT,
+    OBSERVACIONES MEMO,
+    MOSTRAR_AGENDA BIT,
+    FECHA_ALTA DATETIME,
+    NOMBANCO TEXT,
+    IBAN TEXT,
+    SWIFT TEXT,
+    CUENTABANCARIA TEXT,
+    COLOR INTEGER,
+    IMAGEN TEXT,
+    POSICION INTEGER,
+    ACTIVO BIT
 );
 
 -- 024_Actualizaciones
@@ -607,6 +640,149 @@ CREATE TABLE facturas_electronicas_pvarios (
     url_qr TEXT
 );
 
+-- 029_Incidencias
+CREATE TABLE constantes (
+    nextIncidencia INTEGER,
+    idCliente INTEGER
+);
+
+CREATE TABLE incidenciasNoPrioritarias (
+    idIncidencia INTEGER
+);
+
+CREATE TABLE ordenesTrabajo (
+    idOrdenTrabajo INTEGER,
+    observacionesAnteriores MEMO,
+    entregadoCliente BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE t_Incidencia (
+    ID INTEGER PRIMARY KEY,
+    nombre_cliente TEXT,
+    empresa TEXT,
+    telefono_cliente TEXT,
+    direccion TEXT,
+    observaciones MEMO,
+    idEstadoIncidencia INTEGER,
+    Fecha_creacion TEXT,
+    Hora_creacion TEXT,
+    Fecha_modificado_estado TEXT,
+    Hora_modificado_estado TEXT,
+    Fecha_modificado_estado_cerrada TEXT,
+    Hora_modificado_estado_cerrada TEXT,
+    idEmpleado_modificado_estado TEXT,
+    idEmpleado_modificado_estado_cerrada TEXT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+-- 010_GestionConocimiento
+CREATE TABLE ConocimientoRespuestas (
+    codRespuesta INTEGER PRIMARY KEY,
+    Descripcion MEMO,
+    Firma TEXT
+);
+
+CREATE TABLE ConocimientoPreguntas (
+    codPregunta INTEGER PRIMARY KEY,
+    Pregunta MEMO,
+    codRespuesta INTEGER
+);
+
+-- 006_ControlHorario
+CREATE TABLE MOVIMIENTO (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    CODIGO INTEGER,
+    CODIGOEMPLEADO INTEGER,
+    FECHAINICIO DATETIME,
+    HORAINICIO DATETIME,
+    TIPOMOVIMIENTO INTEGER,
+    FECHAFIN DATETIME
+);
+
+CREATE TABLE config (
+    ContadorContraseñasErroneas INTEGER
+);
+
+-- 039_Configuracion: its invoice settings (the company data are columns of configuracion).
+-- The invoice settings (039's frmPrincipal reads them by name, as saved queries).
+CREATE TABLE detalleconfig (
+    nombre_cuenta TEXT,
+    nombre_pie TEXT,
+    MostrarDesglose BIT,
+    MostrarObsPago BIT,
+    PidePWCliente BIT,
+    a4 TEXT,
+    num_anyo BIT,
+    duracion_presupuesto INTEGER,
+    numeracionino TEXT,
+    idcliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE numeracionconfig (
+    num_factura TEXT,
+    idcliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE datosempresa (
+    idcliente INTEGER
+);
+
+CREATE TABLE configuraciontpv (
+    dobleNumeracion BIT
+);
+
+CREATE TABLE LIQUIDACIONES (
+    concepto TEXT,
+    cantidad DOUBLE,
+    fecha DATETIME
+);
+
+CREATE TABLE Bandera (
+    Nombre TEXT,
+    Imagen TEXT
+);
+
+CREATE TABLE BD_Clientes_IdFiscal (
+    Abreviado TEXT,
+    Nombre TEXT
+);
+
+CREATE TABLE CLIENTE_CONTRATO (
+    mcontrato MEMO,
+    IMPRIMIR_CONTRATO BIT,
+    NOMBRE TEXT,
+    SI TEXT
+);
+
+-- Bancos, TipoCliente, Zonas, Paises (catalogues of the maintenance menu; FormasPago is 014's table)
+CREATE TABLE Bancos (
+    codBanco INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    IBAN TEXT,
+    SWIFT TEXT
+);
+
+CREATE TABLE TipoClientes (
+    codTipoCliente INTEGER PRIMARY KEY,
+    desTipoCliente TEXT
+);
+
+CREATE TABLE Zonas (
+    idZona INTEGER PRIMARY KEY,
+    Nombre TEXT
+);
+
+CREATE TABLE PAIS (
+    IDPAIS INTEGER PRIMARY KEY,
+    NOMBRE TEXT,
+    Activado BIT
+);
+
 -- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
 CREATE TABLE factores (
     codigo_factor INTEGER,
@@ -876,6 +1052,8 @@ CREATE TABLE Clientes (
     tienda INTEGER DEFAULT 0,
     codCliente INTEGER,
     Empresa TEXT,
+    codTipoCliente INTEGER,
+    codEmpleado INTEGER,
     NIF TEXT,
     Apellidos TEXT,
     DNI TEXT,
@@ -894,7 +1072,27 @@ CREATE TABLE configuracion (
     ImprimirCodBarrasEnFactura TEXT,
     valeDescuento TEXT,
     mostrarDesglose TEXT,
-    mostrarObsPago TEXT
+    mostrarObsPago TEXT,
+    NombreBD TEXT,
+    Direccion TEXT,
+    Poblacion TEXT,
+    Provincia TEXT,
+    Pais TEXT,
+    CP TEXT,
+    CIF TEXT,
+    Telefono TEXT,
+    Movil TEXT,
+    Email TEXT,
+    Web TEXT,
+    NumDecimales TEXT,
+    Moneda TEXT,
+    NIF_CIF TEXT,
+    NomImpuesto TEXT,
+    IncluirIVA BIT,
+    Logo TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER,
+    LogoEmail TEXT
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,
