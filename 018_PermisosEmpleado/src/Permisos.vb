@@ -32,4 +32,8 @@ Public Class Permisos
             Return False
         End If
     End Function
+    ''' <summary>The kinds of sale the report menus (042) hand to the listings as tipoVenta.</summary>
+    Public Class TipoVentaListados
+        Public Const TipoVentas As String = "V"
+    End Class
 End Class

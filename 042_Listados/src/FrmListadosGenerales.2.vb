@@ -32,7 +32,7 @@ Partial Public Class frmListadosGenerales
     Friend WithEvents Button4 As Button
     Friend WithEvents Label2 As Label
 
-    Private Sub Kla_Click(sender As Object, e As EventArgs)
+    Private Sub Kla_Click(sender As Object, e As EventArgs) Handles cmdVentas.Click
         Dim tipoVenta As String = "Ventas"
         ' Nothing opens unless ObtenerCodigoTabla accepts the control's Tag.
         If ObtenerCodigoTabla(sender.Tag) Then
@@ -72,7 +72,7 @@ Partial Public Class frmListadosGenerales
         End If
     End Sub
 
-    Private Sub Repor1_Click(sender As Object, e As EventArgs)
+    Private Sub Repor1_Click(sender As Object, e As EventArgs) Handles cmdventaseliminadas.Click
         Dim tipoVenta As String = "Ventas"
         If ObtenerCodigoTabla(sender.Tag) Then
             Dim fechas As New frmFechas(_ConexionBD, _Utilidades, sender.text.Replace(" - ", ""), False, _AcsesoTotal, False, False)
@@ -126,7 +126,7 @@ Partial Public Class frmListadosGenerales
         Return completo
     End Function
 
-    Private Sub btControl_Horario_Click(sender As Object, e As EventArgs)
+    Private Sub btControl_Horario_Click(sender As Object, e As EventArgs) Handles cmdControlHorario.Click
         If ObtenerCodigoTabla(sender.Tag) Then
             Dim filtroEmp As New frmFiltroEmpleados(_ConexionBD, _Utilidades, False)
             If filtroEmp.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -164,7 +164,7 @@ Partial Public Class frmListadosGenerales
         End If
     End Sub
 
-    Private Sub mnControl_Horario_Click_1(sender As Object, e As EventArgs)
+    Private Sub mnControl_Horario_Click_1(sender As Object, e As EventArgs) Handles cmdCronologia.Click
         If ObtenerCodigoTabla(sender.Tag) Then
             ' Passes True to frmFiltroEmpleados, where the attendance handlers pass False.
             Dim filtroEmp As New frmFiltroEmpleados(_ConexionBD, _Utilidades, True)
@@ -237,7 +237,7 @@ Partial Public Class frmListadosGenerales
         End If
     End Sub
 
-    Private Sub ConfigurarFormGeneral(sender As Object, e As EventArgs)
+    Private Sub ConfigurarFormGeneral(sender As Object, e As EventArgs) Handles Me.Load
         Me.Label9.ForeColor = Color.White
         Me.Label9.BackColor = _Colores.ObtenerColor_Barras
         Me.Label2.ForeColor = Color.White

@@ -10,7 +10,7 @@ Public Class frmOrdenListados
     Private clsColores As Redimensionar.Colorear                                'VARIABLE PARA COLOREAR
     Private sNombreBD As String                                                 'NOMBRE DE LA BASE DE DATOS
     Private imagenNegocio As String = "\logoTrans.jpg"
-    Private Shared instancia As frmOpciones
+    Private Shared instancia As frmOrdenListados
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado)
         clsBD = _bd
         clsUtilidades = _ut
@@ -34,10 +34,10 @@ Public Class frmOrdenListados
         End If
     End Sub
 
-    Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado) As frmOpciones
+    Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado) As frmOrdenListados
         Get
             If (instancia Is Nothing) Then
-                instancia = New frmOpciones(_bd, _ut, _empAcceso)
+                instancia = New frmOrdenListados(_bd, _ut, _empAcceso)
             Else
                 instancia.Activate()
             End If

@@ -23,7 +23,7 @@ Partial Public Class frmPrincipal
     Private objUtilidades As Utilidades.Utilidades1
 
 #Region "CAJAS"
-    Private Sub CajaResumen_Click(sender As Object, e As EventArgs)
+    Private Sub CajaResumen_Click(sender As Object, e As EventArgs) Handles cmdTarjetasRegalo.Click
         ' Because sender is typed Object, Tag is resolved at run time. Its value is both the
         ' authorization key and the title passed to the date dialog.
         If comprobarAutorizacion(sender.tag) Then
@@ -64,7 +64,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "TARIFAS"
-    Private Sub btnTarifa_Click(sender As Object, e As EventArgs)
+    Private Sub btnTarifa_Click(sender As Object, e As EventArgs) Handles cmdTarifas.Click
         If comprobarAutorizacion(sender.tag) Then
             Dim ftarifa As New frmSelTarifa(objConexion, objUtilidades, imprimirllevados)
 
@@ -108,7 +108,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "FACTURAS"
-    Private Sub cmd_historicofacturas_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicofacturas_Click(sender As Object, e As EventArgs) Handles cmd_historicofacturas.Click
         Dim tipoventa As String = "FACTURA"
 
         If comprobarAutorizacion(sender.tag) Then
@@ -147,7 +147,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmd_historicoFacturasGrab_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicoFacturasGrab_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Dim tipoventa As String = "FACTURA"
         If comprobarAutorizacion(sender.tag) Then
             ' The tag's line break becomes a space so the date dialog title stays on one line.
@@ -186,7 +186,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "AVISOS"
-    Private Sub cmd_avisos_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_avisos_Click(sender As Object, e As EventArgs) Handles Button5.Click
         If comprobarAutorizacion(sender.tag) Then
             Dim ff As New frmFechas(objConexion, objUtilidades, sender.tag, False, imprimirllevados, False, False)
             If ff.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -224,7 +224,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "VENTAS PENDIENTES"
-    Private Sub cmd_pendientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_pendientes_Click(sender As Object, e As EventArgs) Handles cmdEstadoAlbaranes.Click
         If comprobarAutorizacion(sender.tag) Then
             Dim ff As New frmFechas(objConexion, objUtilidades, sender.tag, False, imprimirllevados, False, False)
             If ff.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -277,7 +277,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "CAJA DIARIA GENERAL"
-    Private Sub cmd_cajadiariageneral_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_cajadiariageneral_Click(sender As Object, e As EventArgs) Handles cmdCajaDiariaGeneral.Click
         If comprobarAutorizacion(sender.tag) Then
             Dim ff As New frmFechas(objConexion, objUtilidades, sender.tag, False, imprimirllevados, False, False)
             If ff.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -321,7 +321,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "CAJA DIARIA GENERAL ALBARANES"
-    Private Sub cmd_cajadiariaGeneralAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_cajadiariaGeneralAlbaranes_Click(sender As Object, e As EventArgs) Handles cmdCajaGeneralXEmpleados.Click
         Dim tipoventa As String = "FACTURA"
         If comprobarAutorizacion(sender.tag) Then
             Dim ff As New frmFechas(objConexion, objUtilidades, sender.tag, False, imprimirllevados, False, False)
@@ -353,7 +353,7 @@ Partial Public Class frmPrincipal
 #End Region
 
 #Region "hisorial facturas por empleado"
-    Private Sub cmd_historicofacturas_empleado_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicofacturas_empleado_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXEmpleado.Click
         If comprobarAutorizacion(sender.tag) Then
             Dim ff As New frmFechas(objConexion, objUtilidades, sender.tag, False, imprimirllevados, False, False)
             If ff.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -384,7 +384,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmd_historicoalbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicoalbaranes_Click(sender As Object, e As EventArgs) Handles cmd_historicoalbaranes.Click
         If comprobarAutorizacion(sender.tag) Then
             Dim ff As New frmFechas(objConexion, objUtilidades, sender.tag, False, imprimirllevados, False, False)
             If ff.ShowDialog() = Windows.Forms.DialogResult.OK Then

@@ -46,7 +46,7 @@ Partial Public Class frmListadosContables
     End Property
 
     Private Sub InicializarFormulario()
-        c98ace8eb0e838e49a68d3f51af55b426()
+        InitializeComponent()
         c43eaf6be8e833062c6cc0ac74d442551 = obtenerNombreBD()
 
         Dim redimensionador As New Redimensionar.Redimensionar

@@ -9,7 +9,7 @@ Partial Public Class frmListadosContables
     Dim __listado As GenerarListado
     Dim tareaEnSegundoPlano As Threading.Thread
 
-    Private Sub cmdAlbaranesConvertidos_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAlbaranesConvertidos_Click(sender As Object, e As EventArgs) Handles cmdAlbaranesConvertidos.Click
         If ComprobarPermisos(sender.Tag) Then
             Dim f As New frmFechas(con, padre, sender.Text, False, opcionConfirmada, False, False)
             If f.ShowDialog() = DialogResult.OK Then
@@ -39,7 +39,7 @@ Partial Public Class frmListadosContables
         End If
     End Sub
 
-    Private Sub cmdModAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdModAlbaranes_Click(sender As Object, e As EventArgs) Handles cmdModAlbaranes.Click
         If ComprobarPermisos(sender.Tag) Then
             Dim f As New frmFechas(con, padre, sender.Text, False, opcionConfirmada, False, False)
             If f.ShowDialog() = DialogResult.OK Then
@@ -75,7 +75,7 @@ Partial Public Class frmListadosContables
         End If
     End Sub
 
-    Private Sub cmdModFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdModFacturas_Click(sender As Object, e As EventArgs) Handles cmdModFacturas.Click
         Dim tipoVenta As String = "VENTA"
         If ComprobarPermisos(sender.Tag) Then
             Dim f As New frmFechas(con, padre, sender.Text, False, opcionConfirmada, False, False)
@@ -109,7 +109,7 @@ Partial Public Class frmListadosContables
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim tipoVenta As String = "VENTA"
         If ComprobarPermisos(sender.Tag) Then
             ' "Fras." is removed from the button text so that both the date dialog and the report
@@ -147,7 +147,7 @@ Partial Public Class frmListadosContables
     ''' <summary>
     ''' Muestra listado de ventas en formato Verifactu
     ''' </summary>
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Dim con As System.Data.OleDb.OleDbConnection
         ' This local OleDb connection points to Datos.mdb in the startup folder. It is separate
         ' from the form's own connection, which is reached as Me.con.

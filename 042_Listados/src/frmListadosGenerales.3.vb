@@ -16,7 +16,7 @@ Partial Public Class frmListadosGenerales
     ''' </summary>
     Dim lstdo As GenerarListado
 
-    Private Sub ListadoStock1_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoStock1_Click(sender As Object, e As EventArgs) Handles cmdInventarios.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
             Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             ' Any result other than OK starts no work and leaves the form as it was.
@@ -48,7 +48,7 @@ Partial Public Class frmListadosGenerales
         End If
     End Sub
 
-    Private Sub ListadoStock2_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoStock2_Click(sender As Object, e As EventArgs) Handles cmdRegularizaciones.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
             Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             If frm.ShowDialog() = DialogResult.OK Then
@@ -72,7 +72,7 @@ Partial Public Class frmListadosGenerales
         End If
     End Sub
 
-    Private Sub ListadoStock3_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoStock3_Click(sender As Object, e As EventArgs) Handles cmdEntrada.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
             Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             If frm.ShowDialog() = DialogResult.OK Then
@@ -96,7 +96,7 @@ Partial Public Class frmListadosGenerales
         End If
     End Sub
 
-    Private Sub ListadoAperturaCierre_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoAperturaCierre_Click(sender As Object, e As EventArgs) Handles cmdCierreApertura.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
             Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             If frm.ShowDialog() = DialogResult.OK Then

@@ -928,4 +928,57 @@ Partial Class frmListadosGenerales
 
     End Sub
 
+    Friend WithEvents Panel13 As System.Windows.Forms.Panel
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents cmdProveedores As System.Windows.Forms.Button
+    Friend WithEvents cmdProductos As System.Windows.Forms.Button
+    Friend WithEvents cmdTarifas As System.Windows.Forms.Button
+    Friend WithEvents cmdClientes As System.Windows.Forms.Button
+    Friend WithEvents cmdServicios As System.Windows.Forms.Button
+    Friend WithEvents bt_sto As System.Windows.Forms.Button
+    Friend WithEvents PanelGrati As System.Windows.Forms.Panel
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cmdControlHorario As System.Windows.Forms.Button
+    Friend WithEvents cmdCronologia As System.Windows.Forms.Button
+    Friend WithEvents cmdventaseliminadas As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+    Friend WithEvents cmdCierreApertura As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents cmdInventarios As System.Windows.Forms.Button
+    Friend WithEvents cmdRegularizaciones As System.Windows.Forms.Button
+    Friend WithEvents cmdVentas As System.Windows.Forms.Button
+    Friend WithEvents cmdDevProv As System.Windows.Forms.Button
+    Friend WithEvents cmdDevVentas As System.Windows.Forms.Button
+    Friend WithEvents cmdEntrada As System.Windows.Forms.Button
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+
 End Class

@@ -24,7 +24,7 @@ Partial Public Class frmListadosVarios
     Dim Genera As GenerarListado
     Dim hilo As Thread
 
-    Private Sub bt_sto_Click(sender As Object, e As EventArgs)
+    Private Sub bt_sto_Click(sender As Object, e As EventArgs) Handles bt_sto.Click
         ' The handler does anything only when EsCuentasPro accepts the button's Tag, and that same
         ' Tag is passed on to frmFechas.
         If EsCuentasPro(sender.tag) Then
@@ -64,7 +64,7 @@ Partial Public Class frmListadosVarios
 
     End Sub
 
-    Private Sub btVentasXUnProducto_Click(sender As Object, e As EventArgs)
+    Private Sub btVentasXUnProducto_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXCliente.Click
         If EsCuentasPro(sender.tag) Then
 
             Dim frm As New frmFechas(cbd, Utilidades, sender.tag, False, mFiltroCuentas, False, True)
@@ -103,7 +103,7 @@ Partial Public Class frmListadosVarios
             End If
         End If
     End Sub
-    Private Sub bt_ems_Click(sender As Object, e As EventArgs)
+    Private Sub bt_ems_Click(sender As Object, e As EventArgs) Handles cmdValesDescuento.Click
         If EsCuentasPro(sender.tag) Then
 
             Dim frm As New frmFechas(cbd, Utilidades, sender.tag, False, mFiltroCuentas, False, False)
@@ -127,7 +127,7 @@ Partial Public Class frmListadosVarios
             End If
         End If
     End Sub
-    Private Sub btTarjetasRegalo_Click(sender As Object, e As EventArgs)
+    Private Sub btTarjetasRegalo_Click(sender As Object, e As EventArgs) Handles cmdTarjetasRegalo.Click
 
         If EsCuentasPro(sender.tag) Then
 
@@ -153,11 +153,11 @@ Partial Public Class frmListadosVarios
             End If
         End If
     End Sub
-    Private Sub btTarjetasDesgloseTipo_Click(sender As Object, e As EventArgs)
+    Private Sub btTarjetasDesgloseTipo_Click(sender As Object, e As EventArgs) Handles btTarjetasDesgloseTipo.Click
 
     End Sub
 
-    Private Sub btVentasXZonas_Click(sender As Object, e As EventArgs)
+    Private Sub btVentasXZonas_Click(sender As Object, e As EventArgs) Handles btVentasXZonas.Click
         If EsCuentasPro(sender.tag) Then
 
             Dim frm As New frmFechas(cbd, Utilidades, sender.tag, False, mFiltroCuentas, False, False)
@@ -195,7 +195,7 @@ Partial Public Class frmListadosVarios
     ''' <summary>
     ''' mens holds the ListadoNoDisponible text.
     ''' </summary>
-    Private Sub btCajaDiariaEmp_Click(sender As Object, e As EventArgs)
+    Private Sub btCajaDiariaEmp_Click(sender As Object, e As EventArgs) Handles btCajaDiariaEmp.Click
 
         Dim mens As String = RecursosAvisos.ListadoNoDisponible
         If EsCuentasPro(sender.tag) Then
@@ -253,7 +253,7 @@ Partial Public Class frmListadosVarios
         Return exito
     End Function
 
-    Private Sub btVentasPorSecciones_Click(sender As Object, e As EventArgs)
+    Private Sub btVentasPorSecciones_Click(sender As Object, e As EventArgs) Handles cmdVentasXSecciones.Click
 
         If EsCuentasPro(sender.tag) Then
 
@@ -279,7 +279,7 @@ Partial Public Class frmListadosVarios
         End If
     End Sub
 
-    Private Sub btVentasXZonas_Click_1(sender As Object, e As EventArgs)
+    Private Sub btVentasXZonas_Click_1(sender As Object, e As EventArgs) Handles cmdVentasXZonas.Click
         If EsCuentasPro(sender.tag) Then
 
             Dim frm As New frmFechas(cbd, Utilidades, sender.tag, False, mFiltroCuentas, False, False)
@@ -314,7 +314,7 @@ Partial Public Class frmListadosVarios
             End If
         End If
     End Sub
-    Private Sub btVentasUnProducto_Click(sender As Object, e As EventArgs)
+    Private Sub btVentasUnProducto_Click(sender As Object, e As EventArgs) Handles cmdUnProducto.Click
         If EsCuentasPro(sender.tag) Then
 
             ' The product is chosen before the dates; cancelling here skips the date dialog and

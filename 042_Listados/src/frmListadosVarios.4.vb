@@ -27,7 +27,7 @@ Partial Public Class frmListadosVarios
 #End Region
 
 #Region "Funciones"
-    Private Sub lista_productos_servicios_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs)
+    Private Sub lista_productos_servicios_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs) Handles cmdUnServicio.Click
         ' Runs only when validarString accepts the sender's filter option. The sender is
         ' late-bound, so any menu item wired here must expose the properties named by
         ' prop_opcionFiltro and prop_opcionFecha, or CallByName throws at run time.
@@ -68,7 +68,7 @@ Partial Public Class frmListadosVarios
         End If
     End Sub
 
-    Private Sub codigosBarrasForm_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs)
+    Private Sub codigosBarrasForm_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs) Handles cmdEtiquetas.Click
         Dim objRedimensionar As New CodigoBarras.Redimensionar(conect.conexion, objUtilidades.disco_num, objUtilidades.proc)
         Dim objCod As New CodigoBarras.frm_principal(conect.conexion, objUtilidades.disco_num, objUtilidades.proc, objRedimensionar, AppStrings.code_BarrasDesdeMenuListados)
 
@@ -76,7 +76,7 @@ Partial Public Class frmListadosVarios
     End Sub
 
 
-    Private Sub list_ventas_serv_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs)
+    Private Sub list_ventas_serv_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs) Handles list_ventas_serv.Click
 
         If validarString(CStr(CallByName(p_sender, AppStrings.prop_opcionFiltro, CallType.Get))) = True Then
             ' Unlike the other reports, the last argument is True here; chkFacturacionSuperior is
@@ -115,7 +115,7 @@ Partial Public Class frmListadosVarios
         End If
     End Sub
 
-    Private Sub lista_productos_creacion_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs)
+    Private Sub lista_productos_creacion_Click(ByVal p_sender As Object, ByVal p_e As System.EventArgs) Handles cmdProductosCreacion.Click
         If validarString(CStr(CallByName(p_sender, AppStrings.prop_opcionFiltro, CallType.Get))) = True Then
             Dim f As New frmFechas(conect, objUtilidades, CStr(CallByName(p_sender, AppStrings.prop_opcionFecha, CallType.Get)), False, ble_webEmpresa, False, False)
             If f.ShowDialog() = Windows.Forms.DialogResult.OK Then

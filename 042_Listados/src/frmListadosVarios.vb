@@ -106,8 +106,12 @@ Partial Public Class frmListadosVarios
         c_conexion = _bd
         Me._ut = _ut
         Me._empAcceso = _empAcceso
+        cbd = _bd : conex = _bd : conect = _bd
+        Utilidades = _ut : objUtilidades = _ut
+        InitializeComponent()
 
         com()
+        ObjColores = c
     End Sub
 
     ''' <summary>

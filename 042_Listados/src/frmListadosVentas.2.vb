@@ -20,7 +20,7 @@ Partial Public Class frmListadosVentas
     ''' </summary>
     Private hilo As System.Threading.Thread
 
-    Private Sub CmdEstadoAlbaranesClick(sender As Object, e As EventArgs)
+    Private Sub CmdEstadoAlbaranesClick(sender As Object, e As EventArgs) Handles cmdEstadoFacturas.Click, cmdEstadoAlbaranes.Click
         Dim tipoVenta As String = ""
         ' sender is declared as Object, so .Name is late-bound and needs Option Strict Off. A
         ' sender without a Name member fails at run time with MissingMemberException.
@@ -76,7 +76,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub ListadoAbonos_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoAbonos_Click(sender As Object, e As EventArgs) Handles cmdAbonos.Click
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
             If frnew.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -101,7 +101,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub ListadoMovimientosDia_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoMovimientosDia_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
             If frnew.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -125,7 +125,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub Reimprimir4_Click(sender As Object, e As EventArgs)
+    Private Sub Reimprimir4_Click(sender As Object, e As EventArgs) Handles cmdReimpresionAbonos.Click
         If validarFechas(sender.Name) Then
             ' This matches Reimprimir3_Click except for the 4. The window is opened with Show, so
             ' this handler returns at once without waiting for it.
@@ -134,7 +134,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub Reimprimir3_Click(sender As Object, e As EventArgs)
+    Private Sub Reimprimir3_Click(sender As Object, e As EventArgs) Handles cmdReimpresionFacturas.Click
         If validarFechas(sender.Name) Then
             Dim frReimpresion As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(Me.oConexion, Me.oUtilidades, 3, Me.oUtilidades.disco_num & Me.oUtilidades.proc)
             frReimpresion.Show()
@@ -148,7 +148,7 @@ Partial Public Class frmListadosVentas
         sender.BackColor = System.Drawing.Color.Transparent
     End Sub
 
-    Private Sub CmdHistVentasXEmpleadoClick(sender As Object, e As EventArgs)
+    Private Sub CmdHistVentasXEmpleadoClick(sender As Object, e As EventArgs) Handles cmdHistVentasXEmpleado.Click
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
             If frnew.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -173,11 +173,11 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub CerrarReimprimir_Click(sender As Object, e As EventArgs)
+    Private Sub CerrarReimprimir_Click(sender As Object, e As EventArgs) Handles lblCerrar.Click
         frReimprimir.Visible = False
     End Sub
 
-    Private Sub CuadreXFormasPago_Click(sender As Object, e As EventArgs)
+    Private Sub CuadreXFormasPago_Click(sender As Object, e As EventArgs) Handles cmdFacturasXFormasPago.Click
         If validarFechas(sender.Name) Then
             ' Only this listing passes True as the sixth frmFechas argument, and only it copies
             ' frnew.TerminalSeleccionado into Terminal.
@@ -204,7 +204,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub GraficoVentasNube_Click(sender As Object, e As EventArgs)
+    Private Sub GraficoVentasNube_Click(sender As Object, e As EventArgs) Handles cmdCajaDiariaGeneral.Click
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
             If frnew.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -242,7 +242,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub AlbaranesXEmpleados_Click(sender As Object, e As EventArgs)
+    Private Sub AlbaranesXEmpleados_Click(sender As Object, e As EventArgs) Handles cmdCajaGeneralXEmpleados.Click
         Dim tipoventa As String = EnumTiposCobro.Albaran
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
@@ -267,7 +267,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub HistoricoFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub HistoricoFacturas_Click(sender As Object, e As EventArgs) Handles cmd_historicofacturas.Click
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
             If frnew.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -292,7 +292,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub cmd_historicoalbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicoalbaranes_Click(sender As Object, e As EventArgs) Handles cmd_historicoalbaranes.Click
         If validarFechas(sender.Name) Then
             Dim frnew As frmFechas = New frmFechas(Me.oConexion, Me.oUtilidades, sender.name, False, esPrimeraCarga, False, False)
             If frnew.ShowDialog() = System.Windows.Forms.DialogResult.OK Then

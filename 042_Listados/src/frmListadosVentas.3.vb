@@ -21,7 +21,7 @@ Partial Public Class frmListadosVentas
 
 #Region "Comprobar Acceso ReportBuilder"
 
-    Private Sub cmd_historicopresupuestos_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicopresupuestos_Click(sender As Object, e As EventArgs) Handles cmd_historicopresupuestos.Click
         If Accesible__Y__Panel_abierto(sender.name) Then
             Dim f As New frmFechas(conexionBaseDatos, formUtilidades, sender.Text, False, esListados, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -51,7 +51,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub FrmListadosRapidos_Load(sender As Object, e As EventArgs)
+    Private Sub FrmListadosRapidos_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         'colorear pantalla, labels. 
         Label19.ForeColor = Color.White
@@ -136,7 +136,7 @@ Partial Public Class frmListadosVentas
 
 #Region "Click"
 
-    Private Sub cmdFacturasPorSubSecciones_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPorSubSecciones_Click(sender As Object, e As EventArgs) Handles cmdFacturasXSubSecciones.Click
         'mostramos el formulario de fachas. 
         If Accesible__Y__Panel_abierto(sender.name) Then
             Dim f As New frmFechas(conexionBaseDatos, formUtilidades, sender.Text, False, esListados, False, False)
@@ -163,7 +163,7 @@ Partial Public Class frmListadosVentas
     End Sub
 
 
-    Private Sub cmdVentasPorFecha_Click(sender As Object, e As EventArgs)
+    Private Sub cmdVentasPorFecha_Click(sender As Object, e As EventArgs) Handles cmdVentasAnuales.Click
         If Accesible__Y__Panel_abierto(sender.name.ToString) Then
             Dim f As New Estadisticas.fmVentasAnuales(conexionBaseDatos, formUtilidades, permisoEmpleado)
             f.Show()
@@ -171,14 +171,14 @@ Partial Public Class frmListadosVentas
 
     End Sub
 
-    Private Sub cmdNot_mejores_clientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNot_mejores_clientes_Click(sender As Object, e As EventArgs) Handles cmdEstadisticaXProducto.Click
         If Accesible__Y__Panel_abierto(sender.name.ToString) Then
             Dim f As New Estadisticas.frmEstadXProducto(conexionBaseDatos, formUtilidades, permisoEmpleado)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdOcupacionPorHoras_Click(sender As Object, e As EventArgs)
+    Private Sub cmdOcupacionPorHoras_Click(sender As Object, e As EventArgs) Handles cmdOcupacionXHoras.Click
         If Accesible__Y__Panel_abierto(sender.name) Then
             Dim f As New frmFechas(conexionBaseDatos, formUtilidades, sender.Text, False, esListados, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -201,7 +201,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub cmdVentasRD_Click(sender As Object, e As EventArgs)
+    Private Sub cmdVentasRD_Click(sender As Object, e As EventArgs) Handles cmdVentasRD.Click
         Dim tipoVenta As String
         tipoVenta = "Ventas VFNB"
 
@@ -250,7 +250,7 @@ Partial Public Class frmListadosVentas
         End If
     End Sub
 
-    Private Sub cmdClientesPerdidos_Click(sender As Object, e As EventArgs)
+    Private Sub cmdClientesPerdidos_Click(sender As Object, e As EventArgs) Handles cmdClientesPerdidos.Click
 
         If Accesible__Y__Panel_abierto(sender.name) Then
             ' Lost customers needs only a start date, so hasta is never set for this report.
@@ -275,7 +275,7 @@ Partial Public Class frmListadosVentas
 
     End Sub
 
-    Private Sub cmdRankingClientePorFacturacion_Click(sender As Object, e As EventArgs)
+    Private Sub cmdRankingClientePorFacturacion_Click(sender As Object, e As EventArgs) Handles cmdRankingVisitas.Click
         If Accesible__Y__Panel_abierto(sender.name) Then
             Dim f As New frmFechas(conexionBaseDatos, formUtilidades, sender.Text, False, esListados, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then

@@ -10,7 +10,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Imprimir listado de proveedores
 	'''</summary>
-	Private Sub cmdProveedores_Click(sender As Object, e As EventArgs)
+	Private Sub cmdProveedores_Click(sender As Object, e As EventArgs) Handles cmdProveedores.Click
 		' The button name is passed to the permission check, so renaming a button changes which
 		' rule is applied to it.
 		If ComprobarUsuarioAdministrador(sender.Name) Then
@@ -46,7 +46,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Mostrar la pantalla de facturas ara la reimpresión
 	'''</summary>
-	Private Sub cmdReimprimirFactura_Click(sender As Object, e As EventArgs)
+	Private Sub cmdReimprimirFactura_Click(sender As Object, e As EventArgs) Handles cmdReimpresion.Click
         frReimprimir.Top = cmdBeneficiosXProductos.Top
         ' The panel is centred horizontally in Panel6. The division gives a Double that is rounded
         ' on assignment: with Panel6.Width 801 and a panel width of 300, 400.5 - 150 = 250.5,
@@ -58,7 +58,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Carga el formulario de reimpresión para talleres
 	'''</summary>
-	Private Sub cmdReimprimirTickets_Click(sender As Object, e As EventArgs)
+	Private Sub cmdReimprimirTickets_Click(sender As Object, e As EventArgs) Handles cmdReimprimirTickets.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			' The third argument is 0 here, 1 in cmdReimprimirA4_Click and 2 in
 			' cmdReimprimirFacturaElectronica_Click; it is the only difference between the three
@@ -71,7 +71,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Carga el formulario de reimpresión para talleres
 	'''</summary>
-	Private Sub cmdReimprimirA4_Click(sender As Object, e As EventArgs)
+	Private Sub cmdReimprimirA4_Click(sender As Object, e As EventArgs) Handles cmdReimprimirA4.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim F As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(_con, u1, 1, u1.disco_num & u1.proc)
 			F.Show()
@@ -81,7 +81,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Carga el formulario de reimpresión para talleres
 	'''</summary>
-	Private Sub cmdReimprimirFacturaElectronica_Click(sender As Object, e As EventArgs)
+	Private Sub cmdReimprimirFacturaElectronica_Click(sender As Object, e As EventArgs) Handles cmdReimprimirFacturaElectronica.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim F As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(_con, u1, 2, u1.disco_num & u1.proc)
 			F.Show()
@@ -91,7 +91,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Muestra el listado de clientes en el periodo seleccionado
 	'''</summary>
-	Private Sub cmdTopClientes_Click(sender As Object, e As EventArgs)
+	Private Sub cmdTopClientes_Click(sender As Object, e As EventArgs) Handles cmdTopVentasClientes.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim frmFechas As New frmFechas(_con, u1, sender.Name, False, VieneDeVenta, False, False)
 			' If the date dialog is not accepted, no report is built and nothing is opened.
@@ -124,7 +124,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Muestra el listado de items más vendidos en el periodo seleccionado
 	'''</summary>
-	Private Sub cmdTopProductos_Click(sender As Object, e As EventArgs)
+	Private Sub cmdTopProductos_Click(sender As Object, e As EventArgs) Handles cmdTopVentasProductos.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim frmFechas As New frmFechas(_con, u1, sender.Name, False, VieneDeVenta, False, False)
 			If frmFechas.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -155,7 +155,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Muestra el listado de items más vendidos en el periodo seleccionado
 	'''</summary>
-	Private Sub cmdTopServicios_Click(sender As Object, e As EventArgs)
+	Private Sub cmdTopServicios_Click(sender As Object, e As EventArgs) Handles cmdTopVentasServicios.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim frmFechas As New frmFechas(_con, u1, sender.Name, False, VieneDeVenta, False, False)
 			If frmFechas.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -186,7 +186,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Muestra el listado de descuadres y facturación
 	'''</summary>
-	Private Sub cmdCobrosyFacurasEmitidas_Click(sender As Object, e As EventArgs)
+	Private Sub cmdCobrosyFacurasEmitidas_Click(sender As Object, e As EventArgs) Handles cmdCobrosyFacurasEmitidas.Click
 		Dim sTotalEmitido As String = My.Resources.strTotalF_nombre
 		Dim sCriterio = sender.Name
 		' The button name selects the total: "False" keeps the invoice total, "True" or "2" use
@@ -234,7 +234,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Lista los gastos en el intervalo de fechas indicado
 	'''</summary>
-	Private Sub cmdGastos_Click(sender As Object, e As EventArgs)
+	Private Sub cmdGastos_Click(sender As Object, e As EventArgs) Handles cmdGastos.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim frmFechas As New frmFechas(_con, u1, sender.Name, False, VieneDeVenta, False, False)
 			If frmFechas.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -265,7 +265,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Permite cargar el listado de beneficios
 	'''</summary>
-	Private Sub cmdBeneficios_Click(sender As Object, e As EventArgs)
+	Private Sub cmdBeneficios_Click(sender As Object, e As EventArgs) Handles cmdBeneficios.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Dim frmFechas As New frmFechas(_con, u1, sender.Name, False, VieneDeVenta, False, False)
 			If frmFechas.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -296,7 +296,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Carga y genera los informes de facturación (iva consumido/repercutido) y gastos
 	'''</summary>
-	Private Sub cmdInformeXTipoImpuesto_Click(sender As Object, e As EventArgs)
+	Private Sub cmdInformeXTipoImpuesto_Click(sender As Object, e As EventArgs) Handles cmdResumenImpuestos.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			' Only this report passes True as the fourth argument, and only this report reads
 			' TipoGastoSeleccionado afterwards.
@@ -336,7 +336,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Muestra el listado de empleados
 	'''</summary>
-	Private Sub cmdEmpleados_Click(sender As Object, e As EventArgs)
+	Private Sub cmdEmpleados_Click(sender As Object, e As EventArgs) Handles cmdEmpleados.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			Listado = New GenerarListado(_con)
 			t = New System.Threading.Thread(AddressOf Listado.CrearListadoEmpleados)
@@ -361,7 +361,7 @@ Partial Public Class frmtalleres
 	'''<summary>
 	''' Genera una lista de facturas emitidas el periodo indicado
 	'''</summary>
-	Private Sub cmdFiltroSecciones_Click(sender As Object, e As EventArgs)
+	Private Sub cmdFiltroSecciones_Click(sender As Object, e As EventArgs) Handles cmdFacturasXSecciones.Click
 		If ComprobarUsuarioAdministrador(sender.Name) Then
 			' The section filter is asked for first; cancelling it or the date dialog builds
 			' nothing.

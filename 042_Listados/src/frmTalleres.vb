@@ -32,7 +32,7 @@ Partial Public Class frmtalleres
     ''' one per form. It is Nothing until some code assigns it, and it keeps referring to the same
     ''' form object until reassigned, even after that form has closed.
     ''' </summary>
-    Private Shared instance As frmtalleres
+    Private Shared _instance As frmtalleres
 
     'Requerido por el Diseñador de Windows Forms
     Private components As System.ComponentModel.IContainer

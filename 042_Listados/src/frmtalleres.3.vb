@@ -43,7 +43,7 @@ Partial Public Class frmtalleres
   ''' any other tag keeps the default "V". The same Tag is also passed on as the button name for
   ''' the permission check.
   ''' </summary>
-  Private Sub cmdCuadreXFormas_Click(sender As Object, e As EventArgs)
+  Private Sub cmdCuadreXFormas_Click(sender As Object, e As EventArgs) Handles cmdEstadoFacturas.Click
     Dim tipoVenta As String = "V"
     Select Case sender.Tag
       Case "V"
@@ -90,7 +90,7 @@ Partial Public Class frmtalleres
   End Sub
 
 
-  Private Sub cmdAbonosTalleres_Click(sender As Object, e As EventArgs)
+  Private Sub cmdAbonosTalleres_Click(sender As Object, e As EventArgs) Handles cmdAbonos.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
@@ -122,7 +122,7 @@ Partial Public Class frmtalleres
   End Sub
 
 
-  Private Sub cmdBeneficiosAgrupados_Click(sender As Object, e As EventArgs)
+  Private Sub cmdBeneficiosAgrupados_Click(sender As Object, e As EventArgs) Handles cmdBeneficiosXProductos.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
@@ -161,7 +161,7 @@ Partial Public Class frmtalleres
   End Sub
 
 
-  Private Sub cmdProductosNoVendidos_Click(sender As Object, e As EventArgs)
+  Private Sub cmdProductosNoVendidos_Click(sender As Object, e As EventArgs) Handles cmdProductosNoVendidos.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
@@ -198,7 +198,7 @@ Partial Public Class frmtalleres
   End Sub
 
 
-  Private Sub cmdHistoricoClientes_Click(sender As Object, e As EventArgs)
+  Private Sub cmdHistoricoClientes_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXCliente.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim Msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
       If Msg.ShowDialog = DialogResult.OK Then
@@ -242,7 +242,7 @@ Partial Public Class frmtalleres
     End If
   End Sub
 
-  Private Sub cmdDiarioMovimientos_Click(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub cmdDiarioMovimientos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCajaDiariaGeneral.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim Msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
       If Msg.ShowDialog = DialogResult.OK Then
@@ -275,7 +275,7 @@ Partial Public Class frmtalleres
     End If
   End Sub
 
-  Private Sub cmdReimpresionAbonos_Click(sender As Object, e As EventArgs)
+  Private Sub cmdReimpresionAbonos_Click(sender As Object, e As EventArgs) Handles cmdReimpresionAbonos.Click
     If pComprobarPermisos(sender.Tag) Then
 
       ' Only the numeric argument differs from the invoice reprint below, which passes 3 instead
@@ -286,7 +286,7 @@ Partial Public Class frmtalleres
     End If
   End Sub
 
-  Private Sub cmdReimpresionFacturas_Click(sender As Object, e As EventArgs)
+  Private Sub cmdReimpresionFacturas_Click(sender As Object, e As EventArgs) Handles cmdReimpresionFacturas.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, bd, 3, bd.disco_num & bd.proc)
       msg.Show()
@@ -299,7 +299,7 @@ Partial Public Class frmtalleres
     sender.BorderColor = Color.Transparent
   End Sub
 
-  Private Sub cmdVentasXFamilia_Click(sender As Object, e As EventArgs)
+  Private Sub cmdVentasXFamilia_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXEmpleado.Click
     If pComprobarPermisos(sender.Tag) Then
       Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
@@ -333,11 +333,11 @@ Partial Public Class frmtalleres
     End If
   End Sub
 
-  Private Sub frReimprimir_Leave(sender As Object, e As EventArgs)
+  Private Sub frReimprimir_Leave(sender As Object, e As EventArgs) Handles frReimprimir.Leave
     Me.frReimprimir.Visible = False
   End Sub
 
-  Private Sub cmdCuadreXFormas_Netbox_Click(sender As Object, e As EventArgs)
+  Private Sub cmdCuadreXFormas_Netbox_Click(sender As Object, e As EventArgs) Handles cmdFacturasXFormasPago.Click
     If pComprobarPermisos(sender.Tag) Then
       ' The sixth argument is True here, unlike the other reports. The terminal chosen in the
       ' dialog is then passed to the report as Terminal.

@@ -14,7 +14,7 @@ Partial Public Class frmtalleres
     Dim gListados As GenerarListado
     Dim tr As Thread
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         ' HacerControles decides from the button's Tag whether the listing may run; on False
         ' nothing opens. sender is typed as Object, so .tag and .text are resolved late bound.
         If HacerControles(sender.tag) Then
@@ -61,7 +61,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.text, False, ListadoPersonalizado, False, True)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -98,7 +98,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.text, False, ListadoPersonalizado, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -125,7 +125,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.text, False, ListadoPersonalizado, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -152,7 +152,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
         If HacerControles(sender.tag) Then
             ' This listing is driven by a chosen price list instead of a date range. Only
             ' codTarifa is set on the generator.
@@ -185,11 +185,11 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
 
     End Sub
 
-    Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
         ' TipoVenta is fixed before the access check and passed to the generator as tipoVenta.
         Dim TipoVenta As String = SCL1.c2116125bdef47f9f4bdc5304693b00c1(13977)
         If HacerControles(sender.tag) Then
@@ -221,7 +221,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.Text, False, ListadoPersonalizado, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -259,7 +259,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.text, False, ListadoPersonalizado, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -294,7 +294,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.text, False, ListadoPersonalizado, False, False)
             If f.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -328,7 +328,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         Dim TipoVenta As String = SCL1.c2116125bdef47f9f4bdc5304693b00c1(13879)
         If HacerControles(sender.tag) Then
             Dim f As New frmFechas(conBD, usuario, sender.text, False, ListadoPersonalizado, False, False)

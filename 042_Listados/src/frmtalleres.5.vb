@@ -36,7 +36,7 @@ Partial Public Class frmtalleres
         cmdVerAlbaranes.BackColor = gRedimensionar.ObtenercolorFondoBoton
     End Sub
 
-    Private Sub cmd_historicofacturas_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicofacturas_Click(sender As Object, e As EventArgs) Handles cmd_historicofacturas.Click
         ' The button's Tag is what is checked. When it fails, the handler does nothing at all.
         If Control_Sesion_Activa(sender.Tag) Then
 
@@ -76,7 +76,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmd_historicoalbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicoalbaranes_Click(sender As Object, e As EventArgs) Handles cmd_historicoalbaranes.Click
         If Control_Sesion_Activa(sender.Tag) Then
 
             Dim f As New frmFechas(Conexion_BD, G_Utilidades, sender.Text, False, VerEmpleados, False, False)
@@ -106,7 +106,7 @@ Partial Public Class frmtalleres
             End If
         End If
     End Sub
-    Private Sub cmd_historicopresupuestos_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_historicopresupuestos_Click(sender As Object, e As EventArgs) Handles cmd_historicopresupuestos.Click
         If Control_Sesion_Activa(sender.Tag) Then
 
             Dim f As New frmFechas(Conexion_BD, G_Utilidades, sender.Text, False, VerEmpleados, False, False)
@@ -137,7 +137,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdResumenFacturasResumido_Click(sender As Object, e As EventArgs)
+    Private Sub cmdResumenFacturasResumido_Click(sender As Object, e As EventArgs) Handles cmdResumenFacturasResumido.Click
         Dim Tipo As String = "C"
         If Control_Sesion_Activa(sender.Tag) Then
             Dim f As New frmFechas(Conexion_BD, G_Utilidades, sender.Text.Replace("Servicio", "Servicio"), False, VerEmpleados, False, False)
@@ -178,7 +178,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdAuditoriaVF_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAuditoriaVF_Click(sender As Object, e As EventArgs) Handles cmdAuditoriaVF.Click
         Dim Tipo As String = "C"
         If Control_Sesion_Activa(sender.Tag) Then
             Dim f As New frmFechas(Conexion_BD, G_Utilidades, sender.Text.Replace("Servicio", "Servicio"), False, VerEmpleados, False, False)
@@ -220,7 +220,7 @@ Partial Public Class frmtalleres
             End If
         End If
     End Sub
-    Private Sub frmVerListados_Load(sender As Object, e As EventArgs)
+    Private Sub frmVerListados_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Panel5.Top = bt_sto.Top
         Panel5.Left = bt_sto.Left
@@ -294,7 +294,7 @@ Partial Public Class frmtalleres
     ''' Two dialogs in sequence, employee filter first and then dates. Cancelling either returns
     ''' without building anything.
     ''' </summary>
-    Private Sub cmdControlHorarioTotalizado_Click(sender As Object, e As EventArgs)
+    Private Sub cmdControlHorarioTotalizado_Click(sender As Object, e As EventArgs) Handles cmdControlHorarioTotalizado.Click
         If Control_Sesion_Activa(sender.Tag) Then
 
             Dim f As New frmFiltroEmpleados(Conexion_BD, G_Utilidades, False)
@@ -335,7 +335,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdFacturasXSubSecciones_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasXSubSecciones_Click(sender As Object, e As EventArgs) Handles cmdFacturasXSubSecciones.Click
         If Control_Sesion_Activa(sender.Tag) Then
 
             ' Subsection filter first, then the date range. Cancelling either ends the handler.

@@ -20,8 +20,8 @@ Partial Public Class frmtalleres
     Dim _Listado As GenerarListado
     Dim _Hilo As Threading.Thread
 
-    Private Sub cmdResumenFacturasDiarias_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim tipo As String = Permisos.Permisos.TipoVentaListados.TipoVentas
+    Private Sub cmdResumenFacturasDiarias_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdResumenFacturasDiarias.Click
+        Dim tipo As String = Global.PermisosEmpleado.Permisos.TipoVentaListados.TipoVentas
 
         ' The report runs only when MostrarMensajePregunta returns True. It receives the clicked
         ' button's Tag.
@@ -84,7 +84,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub BeneficiosServicios_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BeneficiosServicios_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBeneficiosXServicios.Click
         If MostrarMensajePregunta(sender.Tag) Then
             Dim frm As New frmFechas(_Conexion, _Utilidades, sender.Text, False, _Eventos, False, False)
 
@@ -125,7 +125,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub ResumenFacturasDiarias_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResumenFacturasDiarias_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumenFacturasDiarias.Click
         ' This variant passes an empty sale type and an empty title. It calls
         ' CrearListadoResumenFacturasDiarias rather than the Talleres method used by
         ' cmdResumenFacturasDiarias_Click.
@@ -170,7 +170,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Cronologia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Cronologia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCronologia.Click
         If MostrarMensajePregunta(sender.Tag) Then
             ' This report asks for the employee filter before the date range. Cancelling either
             ' dialog ends the click without running anything.
@@ -223,7 +223,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub ProductosVendidos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ProductosVendidos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProductosVendidos.Click
         If MostrarMensajePregunta(sender.Tag) Then
             ' The product is chosen before the date range. Cancelling either dialog ends the click
             ' without running anything.
@@ -265,10 +265,10 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub SinAccion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SinAccion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPresupuestosTotalizados.Click, lblPresupuestosDetallados.Click, lblHistoricoPresupuestos.Click, lblReimpresionPresupuesto.Click, lblFacturasDetallados.Click, lblEtiquetas.Click, lblAlbaranesXFormasPago.Click, lblEstadoAlbaranes.Click, lblAlbaranesDetallados.Click, lblOTXEmpleados.Click, lblAuditoriaVF.Click, lblAlbaranesConvertidos.Click, lblAseguradoras.Click, lblAseguradorasTotal.Click
     End Sub
 
-    Private Sub ControlHorarioTotalizado_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ControlHorarioTotalizado_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdControlHorario.Click
         If MostrarMensajePregunta(sender.Tag) Then
             ' This call passes False as the third argument, where Cronologia_Click passes True.
             ' Otherwise the employee filter flow is the same.
@@ -312,7 +312,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdModFacturas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdModFacturas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdModFacturas.Click
         If MostrarMensajePregunta(sender.Tag) Then
             Dim frm As New frmFechas(_Conexion, _Utilidades, sender.Text, False, _Eventos, False, False)
 
@@ -326,7 +326,7 @@ Partial Public Class frmtalleres
                 _Listado.TituloListado = cmdModFacturas.Text
                 ' The sale type is fixed to TipoVentas. The date range is the only user choice for
                 ' this report.
-                _Listado.tipoVenta = Permisos.Permisos.TipoVentaListados.TipoVentas
+                _Listado.tipoVenta = Global.PermisosEmpleado.Permisos.TipoVentaListados.TipoVentas
 
                 _Hilo = New Thread(AddressOf _Listado.CrearListadoModificaciones)
 
@@ -360,10 +360,10 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' The sale type is fixed to TipoVentas before the question is shown, the same as
         ' cmdResumenFacturasDiarias_Click.
-        Dim tipo As String = Permisos.Permisos.TipoVentaListados.TipoVentas
+        Dim tipo As String = Global.PermisosEmpleado.Permisos.TipoVentaListados.TipoVentas
         If MostrarMensajePregunta(sender.Tag) Then
 
             Dim frm As New frmFechas(_Conexion, _Utilidades, sender.Text.Replace("&", ""), False, _Eventos, False, False)
@@ -414,7 +414,7 @@ Partial Public Class frmtalleres
     End Sub
 
 #Region "TECLADO_VENTAS"
-    Private Sub CodigoBarras_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CodigoBarras_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEtiquetas.Click
         ' Both barcode forms are built from the raw connection and the disk and process values in
         ' _Utilidades, not from the ConexionBD wrapper.
         Dim frmr As New CodigoBarras.Redimensionar(_Conexion.conexion, _Utilidades.disco_num, _Utilidades.proc)
@@ -427,7 +427,7 @@ Partial Public Class frmtalleres
     ''' Each view button makes only its own panel visible and gives only its own button the focus
     ''' colour.
     ''' </summary>
-    Private Sub cmdVerVentas_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdVerVentas_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdVerVentas.Click
         ' ColocarPaneles runs first. The chosen panel and the focus colour of its button are set
         ' after it.
         ColocarPaneles()
@@ -435,25 +435,25 @@ Partial Public Class frmtalleres
         cmdVerVentas.BackColor = _Colorear.ObtenerColor_Foco
     End Sub
 
-    Private Sub cmdVerPresu_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdVerPresu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdVerPresu.Click
         ColocarPaneles()
         frPresupuestos.Visible = True
         cmdVerPresu.BackColor = _Colorear.ObtenerColor_Foco
     End Sub
 
-    Private Sub cmdVerFactura_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdVerFactura_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdVerFactura.Click
         ColocarPaneles()
         frFacturas.Visible = True
         cmdVerFactura.BackColor = _Colorear.ObtenerColor_Foco
     End Sub
 
-    Private Sub cmdVerOtros_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdVerOtros_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdVerOtros.Click
         ColocarPaneles()
         frOtros.Visible = True
         cmdVerOtros.BackColor = _Colorear.ObtenerColor_Foco
     End Sub
 
-    Private Sub cmdVerAlbaranes_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdVerAlbaranes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdVerAlbaranes.Click
         ColocarPaneles()
         frAlbaranes.Visible = True
         cmdVerAlbaranes.BackColor = _Colorear.ObtenerColor_Foco

@@ -16,7 +16,7 @@ Partial Public Class frmtalleres
     Dim conexion As ConexionBD.ConexionBD
     Private hTareaListado As Thread
 
-    Private Sub cmdTiemposMedios_Click(sender As Object, e As EventArgs)
+    Private Sub cmdTiemposMedios_Click(sender As Object, e As EventArgs) Handles cmdOTXEmpleados.Click
         Dim tipoVenta As String = Cadenas.Obtener(13977)
         ' Nothing runs unless PasarFecha accepts the sender's value. A False result leaves the
         ' click with no effect.
@@ -60,7 +60,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdFacturacionTiempo_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturacionTiempo_Click(sender As Object, e As EventArgs) Handles cmdFacturacionTiempo.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             ' This is the only frmFechas call here whose last argument is True. It is also the
             ' only report that reads chkSuperiorA.
@@ -96,7 +96,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdTiempoEmpleado_Click(sender As Object, e As EventArgs)
+    Private Sub cmdTiempoEmpleado_Click(sender As Object, e As EventArgs) Handles cmdProductosCreacion.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             Dim frm As New frmFechas(conexion, disco, CStr(CallByName(sender, Cadenas.Obtener(13465), CallType.Get)), False, usarListado, False, False)
             Dim dlgrslt As DialogResult = frm.ShowDialog()
@@ -131,7 +131,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdAperturaCierrePrograma_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAperturaCierrePrograma_Click(sender As Object, e As EventArgs) Handles cmdCierreApertura.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             Dim frm As New frmFechas(conexion, disco, CStr(CallByName(sender, Cadenas.Obtener(13465), CallType.Get)), False, usarListado, False, False)
             Dim dlgrslt As DialogResult = frm.ShowDialog()
@@ -170,7 +170,7 @@ Partial Public Class frmtalleres
     ''' No date range is asked for, so desde and hasta keep whatever values a new GenerarListado
     ''' starts with.
     ''' </summary>
-    Private Sub cmdVisitasClientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdVisitasClientes_Click(sender As Object, e As EventArgs) Handles cmdClientesVehiculosVistas.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             listado = New GenerarListado(conexion)
             hTareaListado = New Thread(AddressOf listado.CrearListadoClientesVisitasTalleres)
@@ -185,7 +185,7 @@ Partial Public Class frmtalleres
             Call MostrarMensaje(Cadenas.Obtener(36098), "")
         End If
     End Sub
-    Private Sub cmdOcupacionXHoras_Click(sender As Object, e As EventArgs)
+    Private Sub cmdOcupacionXHoras_Click(sender As Object, e As EventArgs) Handles cmdOcupacionXHoras.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             Dim frm As New frmFechas(conexion, disco, CStr(CallByName(sender, Cadenas.Obtener(13465), CallType.Get)), False, usarListado, False, False)
             Dim dlgrslt As DialogResult = frm.ShowDialog()
@@ -208,7 +208,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdClientesSinVisitas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdClientesSinVisitas_Click(sender As Object, e As EventArgs) Handles cmdClientesPerdidos.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             ' frmFechaDesde supplies only a start date, and hasta is never set on this instance.
             Dim frm As New frmFechaDesde(conexion, disco, CStr(CallByName(sender, Cadenas.Obtener(13465), CallType.Get)), False, usarListado, False, False)
@@ -230,7 +230,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdRankingTalleres_Click(sender As Object, e As EventArgs)
+    Private Sub cmdRankingTalleres_Click(sender As Object, e As EventArgs) Handles cmdRankingVisitas.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             Dim frm As New frmFechas(conexion, disco, CStr(CallByName(sender, Cadenas.Obtener(13465), CallType.Get)), False, usarListado, False, False)
             Dim dlgrslt As DialogResult = frm.ShowDialog()
@@ -252,7 +252,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdModAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdModAlbaranes_Click(sender As Object, e As EventArgs) Handles cmdModAlbaranes.Click
         If PasarFecha(CStr(CallByName(sender, Cadenas.Obtener(13456), CallType.Get))) Then
             Dim frm As New frmFechas(conexion, disco, CStr(CallByName(sender, Cadenas.Obtener(13465), CallType.Get)), False, usarListado, False, False)
             Dim dlgrslt As DialogResult = frm.ShowDialog()
@@ -286,7 +286,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdVentasVerifactu_Click(sender As Object, e As EventArgs)
+    Private Sub cmdVentasVerifactu_Click(sender As Object, e As EventArgs) Handles cmdVentasVerifactu.Click
         ' The OLE DB connection string is built around the application's startup folder. It is
         ' opened before the dialog, so a cancelled dialog still opens and closes it.
         Dim rutaBD As String = Cadenas.Obtener(12929) & Application.StartupPath & Cadenas.Obtener(14696)

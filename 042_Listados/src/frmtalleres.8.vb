@@ -16,7 +16,7 @@ Partial Public Class frmtalleres
     ''' <summary>
     ''' The button's Tag selects the report both for validation and for the date dialog.
     ''' </summary>
-    Private Sub cmdAlbaranesConvertidos_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAlbaranesConvertidos_Click(sender As Object, e As EventArgs) Handles cmdAlbaranesConvertidos.Click
         If ValidarCampos(sender.Tag) Then
             Dim frm As New frmFechas(sqlBD, Utilidades, sender.Tag, False, sincabecera, False, False)
             If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -45,7 +45,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdFacturasAseguradora_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasAseguradora_Click(sender As Object, e As EventArgs) Handles cmdAseguradoras.Click
         If ValidarCampos(sender.Tag) Then
             Dim frm As New frmFechas(sqlBD, Utilidades, sender.Tag, False, sincabecera, False, False)
             If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -68,7 +68,7 @@ Partial Public Class frmtalleres
         End If
     End Sub
 
-    Private Sub cmdFactuTotalizado_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFactuTotalizado_Click(sender As Object, e As EventArgs) Handles cmdAseguradorasTotal.Click
         If ValidarCampos(sender.Tag) Then
             Dim frm As New frmFechas(sqlBD, Utilidades, sender.Tag, False, sincabecera, False, False)
             If frm.ShowDialog = Windows.Forms.DialogResult.OK Then

@@ -1,0 +1,60 @@
+''' <summary>
+''' What the accounting report menu uses and no file holds: the helpers its report buttons call and
+''' the handlers of its Load and FormClosing.
+''' </summary>
+Partial Public Class frmListadosContables
+
+    ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
+    Private Function ComprobarPermisos(ByVal nombreBoton As String) As Boolean
+        If EmpAcceso IsNot Nothing AndAlso EmpAcceso.ListaRestricciones IsNot Nothing Then
+            If EmpAcceso.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
+                Dim aviso As New Avisos.frmPermisoDenegado(c39aec42158f39b126630c6d3594ed343)
+                aviso.ShowDialog()
+                Return False
+            End If
+        End If
+        Return True
+    End Function
+
+    Private Sub MostrarPanelProcesando(ByVal mostrar As Boolean)
+        If mostrar Then
+            frmEsp = New Global.Utilidades.frmEspera()
+            frmEsp.Show()
+        ElseIf frmEsp IsNot Nothing Then
+            frmEsp.Cerrar()
+            frmEsp = Nothing
+        End If
+    End Sub
+
+    ''' <summary>The report window with the listing's rows, or the no-data notice when it found nothing.</summary>
+    Private Sub MostrarListado(ByVal nombreListado As String, ByVal impresora As String)
+        hayDatos = __listado IsNot Nothing AndAlso __listado.listaResultado.Count > 0
+        If hayDatos Then
+            Dim frm As New frmGrafico_Nube
+            frm.tabla = __listado.listaResultado
+            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
+            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
+            frm.Show()
+        Else
+            frNoHayDatos.Visible = True
+            tmrNoHayDatos.Enabled = True
+        End If
+    End Sub
+
+    ''' <summary>Section titles in the bar colour and the certificate panel where the stock button is, as in the other report menus.</summary>
+    Private Sub frmListadosContables_Load(sender As Object, e As EventArgs) Handles Me.Load
+        For Each titulo As Label In {Label1, Label15, Label16, Label24}
+            titulo.ForeColor = Color.White
+            titulo.BackColor = cd2965f9587991264464a2c52eaa7cb7d.ObtenerColor_Barras
+        Next
+        Panel5.Top = bt_sto.Top
+        Panel5.Left = bt_sto.Left
+    End Sub
+
+    ''' <summary>A closed menu is not handed out again: the next Instance builds a new one.</summary>
+    Private Sub frmListadosContables_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        c4c920c32a0a4236fcca610ec869a74c3 = Nothing
+        frmInstancia = Nothing
+    End Sub
+
+End Class

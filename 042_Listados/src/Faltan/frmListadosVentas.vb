@@ -1,0 +1,81 @@
+''' <summary>
+''' What the sales report menu uses and no file holds: its constructor and the helpers its report
+''' buttons call. Its pieces name the connection, utilities and permissions differently; the
+''' constructor hands the same objects to every name.
+''' </summary>
+Partial Public Class frmListadosVentas
+
+    ''' <summary>The captions of the finished listings, hidden texts of the program.</summary>
+    Private ReadOnly MSGLitAbonos As String = ""
+    Private ReadOnly MSGLitMvmtosDia As String = ""
+    Private ReadOnly MSGLitCrDia As String = ""
+    Private ReadOnly MSGLitFa As String = ""
+
+    ''' <summary>The kinds of charge a listing can be limited to (tipoVenta).</summary>
+    Private Class EnumTiposCobro
+        Public Const Albaran As String = "ALBARAN"
+    End Class
+
+    Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado)
+        oConexionBD = _bd : oConexion = _bd : conexionBaseDatos = _bd
+        oUtilidades = _ut : formUtilidades = _ut
+        oPermisos = _empAcceso : permisoEmpleado = _empAcceso
+        CadenaBD = _bd.conexion.ConnectionString
+        InitializeComponent()
+        Dim redimensionar As New Redimensionar.Redimensionar()
+        redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        oRedimensionar = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
+        colores = oRedimensionar
+        oRedimensionar.ColorearFormulario(Me)
+        vgRutaListados = Application.StartupPath
+    End Sub
+
+    ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
+    Private Function validarFechas(ByVal nombreBoton As String) As Boolean
+        If oPermisos IsNot Nothing AndAlso oPermisos.ListaRestricciones IsNot Nothing Then
+            If oPermisos.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
+                Dim aviso As New Avisos.frmPermisoDenegado(esListados)
+                aviso.ShowDialog()
+                Return False
+            End If
+        End If
+        Return True
+    End Function
+    Private Function Accesible__Y__Panel_abierto(ByVal nombreBoton As String) As Boolean
+        Return validarFechas(nombreBoton)
+    End Function
+
+    Private Sub ProcesoSeleccionado(ByVal mostrar As Boolean)
+        If mostrar Then
+            oespera = New Global.Utilidades.frmEspera()
+            oespera.Show()
+        ElseIf oespera IsNot Nothing Then
+            oespera.Cerrar()
+            oespera = Nothing
+        End If
+    End Sub
+    Private Sub fdesactivar(ByVal mostrar As Boolean)
+        ProcesoSeleccionado(mostrar)
+    End Sub
+
+    ''' <summary>The report window with the listing's rows, or the no-data notice when it found nothing.</summary>
+    Private Sub MostrarListado(ByVal lista As GenerarListado, ByVal nombreListado As String, ByVal impresora As String)
+        If lista IsNot Nothing AndAlso lista.listaResultado.Count > 0 Then
+            Dim frm As New frmGrafico_Nube
+            frm.tabla = lista.listaResultado
+            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
+            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
+            frm.Show()
+        Else
+            frNoHayDatos.Visible = True
+            tmrNoHayDatos.Enabled = True
+        End If
+    End Sub
+    Private Sub Escribir(ByVal nombreListado As String, ByVal impresora As String)
+        MostrarListado(oListado, nombreListado, impresora)
+    End Sub
+    Private Sub seleccionado(ByVal nombreListado As String, ByVal impresora As String)
+        MostrarListado(GenerarListado, nombreListado, impresora)
+    End Sub
+
+End Class

@@ -1,0 +1,51 @@
+' Stand-in for the project's resources, whose .resx is not in the repository: every text the files
+' read (SQL pieces, formats, captions) is hidden, so each returns the empty string.
+
+Namespace My.Resources
+
+    Friend Module Resources
+        Friend ReadOnly Property And_ As String = ""
+        Friend ReadOnly Property Horas_y As String = ""
+        Friend ReadOnly Property Loquedeae_sin_reg_entrad As String = ""
+        Friend ReadOnly Property Loquedeae_sin_reg_entrad_y_s As String = ""
+        Friend ReadOnly Property Loquedeae_sin_reg_salid As String = ""
+        Friend ReadOnly Property Minutos As String = ""
+        Friend ReadOnly Property No_hay_dias_que_reclamar As String = ""
+        Friend ReadOnly Property daBIEN_d As String = ""
+        Friend ReadOnly Property daD_m As String = ""
+        Friend ReadOnly Property daMAL_d As String = ""
+        Friend ReadOnly Property daMEDIA_d As String = ""
+        Friend ReadOnly Property daTOTAL_h_t As String = ""
+        Friend ReadOnly Property dd_MM_yyyy As String = ""
+        Friend ReadOnly Property del_datostrabajadosxdias As String = ""
+        Friend ReadOnly Property del_horasimputparadatostrab As String = ""
+        Friend ReadOnly Property f_ As String = ""
+        Friend ReadOnly Property horasCONFIG_parahuecos1 As String = ""
+        Friend ReadOnly Property horasCONFIG_parahuecos2 As String = ""
+        Friend ReadOnly Property number_N2 As String = ""
+        Friend ReadOnly Property pMMM As String = ""
+        Friend ReadOnly Property pN As String = ""
+        Friend ReadOnly Property qTMPBorraListados As String = ""
+        Friend ReadOnly Property qTMPInsertaMovimientosCabecera As String = ""
+        Friend ReadOnly Property qrListadoVentasXSubSecciones As String = ""
+        Friend ReadOnly Property qselListadoFacturasAbonos As String = ""
+        Friend ReadOnly Property qselListadoFacturasCobros As String = ""
+        Friend ReadOnly Property qselListadoFacturasRectificativasCobrosXSubSecciones As String = ""
+        Friend ReadOnly Property qselListadoFacturasRectificativasXSubSeccion As String = ""
+        Friend ReadOnly Property qselListadoFacturasXSubSecciones As String = ""
+        Friend ReadOnly Property sel_datostrabajadosxdias As String = ""
+        Friend ReadOnly Property sel_fichasjornada As String = ""
+        Friend ReadOnly Property sel_fichasjornada_1 As String = ""
+        Friend ReadOnly Property sel_fichasjornada_2 As String = ""
+        Friend ReadOnly Property sel_fichasjornada_3 As String = ""
+        Friend ReadOnly Property sel_fichasjornada_4 As String = ""
+        Friend ReadOnly Property strCrDialogAbriendoListado As String = ""
+        Friend ReadOnly Property strCrDialogAbriendoListadoRE As String = ""
+        Friend ReadOnly Property strCrDialogAbriendoListadoSINRE As String = ""
+        Friend ReadOnly Property strProductos As String = ""
+        Friend ReadOnly Property strServicios As String = ""
+        Friend ReadOnly Property strTotalCobrado_nombre As String = ""
+        Friend ReadOnly Property strTotalF_nombre As String = ""
+    End Module
+
+End Namespace
