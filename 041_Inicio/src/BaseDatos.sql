@@ -638,7 +638,17 @@ CREATE TABLE ventas (
     total DOUBLE,
     Observacion TEXT,
     estado TEXT,
-    nomEmpleado TEXT
+    nomEmpleado TEXT,
+    codEmpleado INTEGER,
+    formaPago TEXT,
+    pagada BIT DEFAULT 0,
+    eliminada BIT DEFAULT 0,
+    fechaEliminacion DATETIME,
+    numFacturaDestino INTEGER,
+    codAseguradora INTEGER,
+    codVehiculo INTEGER,
+    irpf DOUBLE DEFAULT 0,
+    terminal INTEGER
 );
 
 -- 018_PermisosEmpleado
@@ -836,4 +846,115 @@ CREATE TABLE AUDIOS_AYUDA (
     Boton TEXT,
     NomPrograma TEXT,
     FechaAlta DATETIME
+);
+
+-- 042_Listados
+CREATE TABLE linventas (
+    numVenta INTEGER,
+    codProducto INTEGER,
+    descripcion TEXT,
+    tipoItem TEXT,
+    unidades DOUBLE,
+    precio DOUBLE,
+    coste DOUBLE,
+    importe DOUBLE,
+    idSeccion INTEGER,
+    idProveedor INTEGER
+);
+CREATE TABLE MOVIMIENTO (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    CODIGOEMPLEADO INTEGER,
+    FECHAINICIO DATETIME,
+    FECHASALIDA DATETIME,
+    TIPOMOVIMIENTO INTEGER
+);
+CREATE TABLE TarjetaRegalo (
+    numtarjeta INTEGER,
+    importe DOUBLE,
+    ImporteConsumo DOUBLE,
+    fechaEmision DATETIME,
+    fechaCaducidad DATETIME
+);
+CREATE TABLE Vales (
+    Codigo INTEGER,
+    IdCliente INTEGER,
+    Desde DATETIME,
+    Hasta DATETIME,
+    Vales INTEGER,
+    Importe DOUBLE,
+    Solicitud TEXT
+);
+CREATE TABLE AperturasPrograma (
+    fecha DATETIME,
+    tipo TEXT,
+    terminal TEXT,
+    empleado TEXT
+);
+CREATE TABLE empresa_v (
+    nombre_emp TEXT,
+    direccion_emp TEXT,
+    cif_emp TEXT,
+    poblacion_emp TEXT,
+    provincia_emp TEXT,
+    cp_emp TEXT
+);
+CREATE TABLE ImageComercio (
+    idCliente INTEGER,
+    idTienda INTEGER,
+    strImagen TEXT
+);
+CREATE TABLE datosEmpresa (
+    idCliente INTEGER,
+    Tienda INTEGER,
+    Logotipo TEXT
+);
+CREATE TABLE CabeceraFacturas (
+    Numero INTEGER,
+    Fecha DATETIME,
+    CIF TEXT,
+    Nombre TEXT,
+    TipoIVA TEXT,
+    Contabilizado BIT DEFAULT 0,
+    VariosConta DOUBLE DEFAULT 0,
+    VariosConta2 TEXT,
+    VariosConta3 DOUBLE DEFAULT 0,
+    Serie TEXT,
+    FechaSII TEXT,
+    Proveedor TEXT,
+    Niva DOUBLE,
+    qty DOUBLE,
+    idempresa INTEGER
+);
+CREATE TABLE LineasFacturas (
+    NumeroFactura INTEGER,
+    BaseImponible DOUBLE,
+    ImporteIVA DOUBLE,
+    Importe DOUBLE,
+    CuotaIVA DOUBLE,
+    Aux7 DOUBLE
+);
+CREATE TABLE CabeceraServicios (
+    Numero INTEGER,
+    Fecha DATETIME,
+    CIF TEXT,
+    Nombre TEXT,
+    TipoIVA TEXT,
+    Contabilizado BIT DEFAULT 0,
+    VariosConta DOUBLE DEFAULT 0,
+    VariosConta2 TEXT,
+    VariosConta3 DOUBLE DEFAULT 0,
+    Serie TEXT,
+    FechaSII TEXT,
+    Proveedor TEXT,
+    Niva DOUBLE,
+    qty DOUBLE,
+    idempresa INTEGER
+);
+CREATE TABLE LineasServicios (
+    NumeroFactura INTEGER,
+    BaseImponible DOUBLE,
+    ImporteIVA DOUBLE,
+    Importe DOUBLE,
+    CuotaIVA DOUBLE,
+    Aux7 DOUBLE
 );

@@ -320,6 +320,11 @@ Partial Public Class GenerarListado
         Publicar(LeerFilas(sql, desde.Date, finRango, codFiltroProductos, codFiltroProductos))
     End Sub
 
+    ''' <summary>The products with their stock and prices (the stock menu's products listing).</summary>
+    Friend Sub CrearListadoProductos()
+        Publicar(LeerFilas("SELECT Codigo_Cliente AS Numerico1, Codigo AS Texto2, Nombre AS Texto3, Stock AS Numerico2, Stock_Minimo AS Numerico3, Precio_Coste AS Numerico5, Precio_Venta AS Numerico4 FROM Producto ORDER BY Nombre"))
+    End Sub
+
     ''' <summary>The prices of the products, under the chosen price list's name.</summary>
     Public Sub CrearListadoTarifas()
         Dim lista = LeerFilas("SELECT Codigo_Cliente AS Numerico1, Codigo AS Texto2, Nombre AS Texto3, Precio_Venta AS Numerico4, Porcentaje_IVA AS Numerico5 FROM Producto ORDER BY Nombre")
