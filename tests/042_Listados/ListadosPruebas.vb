@@ -69,7 +69,6 @@ Public Class ListadosPruebas
     <Fact>
     Public Sub MenuTalleresResumeLasFacturasContablesDelRango()
         Using bd As New BaseDatosPrueba()
-            bd.Ejecutar("CREATE TABLE IF NOT EXISTS SFACTELE_CONFIG (ACTIVADO TEXT, ID_GRUPO TEXT, ID_ELEMENTO TEXT, ESTADO TEXT, APL_REPARTO TEXT, APL_PORTE TEXT, APL_VENDEJERO TEXT, CONCEPTO_ENCARGO TEXT, CONCEPTO_AMAZON TEXT)")
             bd.Ejecutar("INSERT INTO CabeceraFacturas (Numero, Fecha, CIF, Nombre, TipoIVA, Contabilizado) VALUES (1, '" & Hoy.ToString("yyyy-MM-dd") & "', 'B1', 'Talleres Uno', 'General', False)")
             bd.Ejecutar("INSERT INTO LineasFacturas (NumeroFactura, BaseImponible, ImporteIVA, Importe, CuotaIVA, Aux7) VALUES (1, 100, 21, 100, 21, 21)")
             bd.Ejecutar("INSERT INTO CabeceraFacturas (Numero, Fecha, CIF, Nombre, TipoIVA, Contabilizado) VALUES (2, '" & Hoy.AddDays(-1).ToString("yyyy-MM-dd") & "', 'B2', 'Ayer', 'General', False)")
