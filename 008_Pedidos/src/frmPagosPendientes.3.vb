@@ -66,11 +66,11 @@ Partial Public Class frmPagosPendientes
         ' The panel starts beyond the right edge so the timer can slide it in.
         Me.frPago.Left = Me.Width
 
-        Me.frPago.Visible = False
-        Me.Panel2.Visible = False
+        Me.frPago.Visible = True
+        Me.Panel2.Visible = True
 
 
-        Me.tmrPago.Enabled = False
+        Me.tmrPago.Enabled = True
 
     End Sub
 

@@ -69,7 +69,9 @@ CREATE TABLE proveedores (
 );
 CREATE TABLE tiendas (
     prov_codigo INTEGER,
-    imagen INTEGER
+    imagen INTEGER,
+    idTIENDA INTEGER,
+    encargado INTEGER
 );
 CREATE TABLE Gestion (
     id INTEGER
@@ -232,7 +234,11 @@ CREATE TABLE tarifa (
     id INTEGER,
     nombre TEXT,
     desde DATETIME,
-    hasta DATETIME
+    hasta DATETIME,
+    IdTarifa INTEGER,
+    Tarifa TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
 );
 
 -- Utilidades
@@ -388,7 +394,8 @@ CREATE TABLE Clientes (
 CREATE TABLE configuracion (
     imagen1 TEXT,
     id_usuario INTEGER,
-    id_tienda INTEGER
+    id_tienda INTEGER,
+    cod_pedido INTEGER
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,
@@ -456,4 +463,124 @@ CREATE TABLE DocumentosAgencias (
     fecha DATETIME,
     hora TEXT,
     ruta TEXT
+);
+
+-- 008_Pedidos
+-- Pedidos a proveedor (tipo PEDIDO) y entradas de mercancía (tipo ENTRADA, con el pedido de origen).
+CREATE TABLE Pedidos (
+    cod_pedido INTEGER,
+    cod_proveedor INTEGER,
+    fecha DATETIME,
+    total DOUBLE,
+    importe DOUBLE,
+    estado TEXT,
+    tipo TEXT,
+    pedido_origen INTEGER,
+    num_entrega TEXT,
+    observaciones MEMO,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+CREATE TABLE LineasPedido (
+    Cod_Pedido INTEGER,
+    Cod_Detalle INTEGER,
+    cod_producto INTEGER,
+    nomprod_pedido TEXT,
+    descripcion TEXT,
+    ubicación TEXT,
+    unidades DOUBLE,
+    coste DOUBLE,
+    precio DOUBLE,
+    importe DOUBLE,
+    impuesto DOUBLE
+);
+CREATE TABLE cuentasbancarias (
+    IdCuentaBanco INTEGER,
+    Nombre TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+CREATE TABLE tes_CobrosCab (
+    IdCobro INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    Pedido INTEGER,
+    Fecha DATETIME,
+    codProveedor INTEGER,
+    proveedor TEXT,
+    Entrega TEXT,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    Importe DOUBLE,
+    FechaPago INTEGER,
+    TotalPagado DOUBLE,
+    Pagado BIT,
+    parcial DOUBLE,
+    remesado BIT,
+    visaEntrega BIT,
+    Pan_Con_idPREPEDIDO INTEGER,
+    Pan_Con_Fecha DATETIME,
+    Pan_Con_CantidadAPagar DOUBLE,
+    Pan_Con_CantidadPagada DOUBLE
+);
+CREATE TABLE Pan_PAGOS (
+    Idpago INTEGER PRIMARY KEY AUTOINCREMENT,
+    idPREPEDIDO INTEGER,
+    idUSER INTEGER,
+    Fecha DATETIME,
+    CentroProduccion INTEGER,
+    FPago INTEGER,
+    Cantidad DOUBLE,
+    Banco INTEGER,
+    Vcto DATETIME,
+    Pagado BIT,
+    Repartidor INTEGER
+);
+CREATE TABLE Pan_PREPEDIDO (
+    idPREPEDIDO INTEGER,
+    idTIENDA INTEGER
+);
+CREATE TABLE Pan_Empleado (
+    Codigo INTEGER,
+    idUSER INTEGER,
+    id_MASTER INTEGER
+);
+CREATE TABLE NumeroRemesa (
+    IdNumeroRemesa INTEGER
+);
+CREATE TABLE Remesas (
+    IdRemesa INTEGER,
+    FechaRemesa DATETIME,
+    Importe DOUBLE,
+    idCliente INTEGER DEFAULT 0,
+    IdTienda INTEGER DEFAULT 0
+);
+CREATE TABLE RelPedidosRemesa (
+    IdRemesa INTEGER,
+    IdProveedor INTEGER,
+    IdTienda INTEGER DEFAULT 0,
+    idTipoPago INTEGER,
+    idCliente INTEGER DEFAULT 0
+);
+CREATE TABLE Entidades (
+    idProveedor INTEGER,
+    idTienda INTEGER DEFAULT 0,
+    Nombre TEXT,
+    idCliente INTEGER DEFAULT 0
+);
+CREATE TABLE cabeceraPedido (
+    totalPedido DOUBLE,
+    pedidoAlbaran INTEGER,
+    cajaAlbaran INTEGER,
+    terminalAlbaran INTEGER,
+    TipoAlbaran TEXT,
+    estado INTEGER
+);
+CREATE TABLE remesa (
+    num_remesa INTEGER,
+    fecha DATETIME,
+    Num_Pedido INTEGER,
+    Num_Caja INTEGER,
+    Num_Terminal INTEGER,
+    Tipo_Pedido TEXT
 );

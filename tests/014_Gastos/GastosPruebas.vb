@@ -9,19 +9,10 @@ Public Class GastosPruebas
         Return Conexion(bd)
     End Function
 
-    ''' <summary>Pulsa el botón con ese texto que el panel táctil ha creado.</summary>
-    Private Shared Function PulsarBotonPanel(panel As Control, texto As String) As Boolean
-        For Each c As Control In panel.Controls
-            If TypeOf c Is Button AndAlso c.Text = texto Then CierreDialogos.Pulsar(c) : Return True
-            If PulsarBotonPanel(c, texto) Then Return True
-        Next
-        Return False
-    End Function
-
     ''' <summary>Un gasto de 100 € al 21 % de IVA, con los pasos del asistente.</summary>
     Private Shared Sub RellenarGasto(f As frmAltaGastos, documento As String)
         CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGastoFiscal"))
-        Assert.True(PulsarBotonPanel(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
+        Assert.True(PulsarBoton(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
         CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
         Ctl(Of TextBox)(f, "txtNumDoc").Text = documento
         Ctl(Of ComboBox)(f, "cbConceptos").Text = "Material de oficina"
@@ -40,7 +31,7 @@ Public Class GastosPruebas
                 f.Show()
                 RellenarGasto(f, "F-1")
                 Assert.True(Ctl(Of Button)(f, "cmdGuardar").Visible)
-                Assert.True(PulsarBotonPanel(Ctl(Of Control)(f, "PanelFPago"), "Efectivo"))
+                Assert.True(PulsarBoton(Ctl(Of Control)(f, "PanelFPago"), "Efectivo"))
                 CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevoGasto"))
 
                 Assert.Equal(121.0, CDbl(bd.Valor("SELECT importe FROM GastosCab WHERE num_factura = 'F-1'")))

@@ -48,4 +48,13 @@ Public Module Pantalla
     Public Function Ctl(Of T As Control)(f As Form, nombre As String) As T
         Return DirectCast(f.Controls.Find(nombre, True).Single(), T)
     End Function
+
+    ''' <summary>Clicks the button with that text inside a container (a touch panel's buttons have no name).</summary>
+    Public Function PulsarBoton(contenedor As Control, texto As String) As Boolean
+        For Each c As Control In contenedor.Controls
+            If TypeOf c Is Button AndAlso c.Text = texto Then CierreDialogos.Pulsar(c) : Return True
+            If PulsarBoton(c, texto) Then Return True
+        Next
+        Return False
+    End Function
 End Module
