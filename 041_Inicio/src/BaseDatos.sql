@@ -274,11 +274,467 @@ CREATE TABLE Aviso_Actual (
     proc TEXT
 );
 
+-- 046_NivelesAcceso
+CREATE TABLE Empresa (
+    Descripcion TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER
+);
+
+CREATE TABLE Empleado (
+    idEmpleado INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nombre TEXT,
+    Apellido1 TEXT,
+    codigo TEXT,
+    Login TEXT,
+    Contraseña TEXT,
+    Color INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE Empleados (
+    Codigo INTEGER,
+    Contraseña TEXT,
+    id_empleado INTEGER,
+    nombre TEXT,
+    desabilitado BIT,
+    registro BIT,
+    horas_mes INTEGER,
+    empresa TEXT,
+    cif TEXT,
+    direccion TEXT,
+    cp TEXT,
+    localidad TEXT,
+    pwd TEXT,
+    iva DOUBLE,
+    cota DOUBLE,
+    permisos INTEGER,
+    Provincia TEXT,
+    fecha_cambio_pwd DATETIME,
+    apellido_madre_cambio_pwd TEXT,
+    id_cliente INTEGER
+);
+
+-- 024_Actualizaciones
+CREATE TABLE Actualizacion (
+    idEquipo TEXT,
+    Numero_Version TEXT
+);
+
+CREATE TABLE FechaInstalacionActualizacion (
+    idEquipo TEXT,
+    Dias INTEGER
+);
+
+CREATE TABLE equipos (
+    actualizacion TEXT
+);
+
+CREATE TABLE Actualizaciones (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    Actualizacion TEXT,
+    Numero_VersionSolver TEXT,
+    Descargada BIT,
+    Instalada BIT,
+    fecha_instalada DATETIME,
+    Proceso TEXT
+);
+
+-- 034_Panel1
+CREATE TABLE Tit_Costos (
+    desc_informacion TEXT
+);
+-- 013_TipoRevision (the form's SQL names its table nombre_tabla)
+CREATE TABLE nombre_tabla (
+    codigo INTEGER,
+    nombre TEXT,
+    cliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    borrado BIT DEFAULT 0,
+    ID_CLIENTE INTEGER
+);
+
+-- 007_Aseguradoras
+CREATE TABLE Aseguradoras (
+    codAseguradora INTEGER,
+    nombre TEXT,
+    cif TEXT,
+    telefono TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    web TEXT,
+    observaciones MEMO,
+    nomcontacto TEXT,
+    movilcontacto TEXT,
+    emailcontacto TEXT,
+    nombanco TEXT,
+    iban TEXT,
+    cuenta TEXT,
+    swift TEXT,
+    email2 TEXT,
+    facebook TEXT,
+    twitter TEXT,
+    youtube TEXT,
+    whatsapp TEXT,
+    line TEXT,
+    color TEXT,
+    imagen TEXT,
+    borrado BIT DEFAULT 0,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+
+-- 031_Vehiculos and the catalogues it opens (Modelos, TipoVehiculo, TipoCambio, TipoCombustible; brands are 003's FYA_SECCIONES, marcas is what 021's vehicle picker joins)
+CREATE TABLE vehiculos (
+    codigo INTEGER,
+    matricula TEXT,
+    marca INTEGER,
+    modelo INTEGER,
+    tipovehiculo INTEGER,
+    tipocombustible INTEGER,
+    tipocambio INTEGER,
+    chasis TEXT,
+    version TEXT,
+    codigoradio TEXT,
+    codigocolor TEXT,
+    codigollave TEXT,
+    motor TEXT,
+    puertas INTEGER,
+    kilometros INTEGER,
+    color TEXT,
+    notas MEMO,
+    cliente INTEGER,
+    aseguradora INTEGER,
+    tiposeguro INTEGER,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+
+CREATE TABLE marcas (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE modelos (
+    codigo INTEGER,
+    nombre TEXT,
+    codigoMarca INTEGER
+);
+
+CREATE TABLE TiposVehiculo (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCambio (
+    codigo INTEGER,
+    nombre TEXT
+);
+
+CREATE TABLE TiposCombustible (
+    codigo INTEGER,
+    nombre TEXT
+);
+
 -- 004_FacturacionElectronicaPV
 CREATE TABLE TEXTOS_TRADUCIDOS (
     ID INTEGER,
     ESPAÑOL TEXT,
     TRADUCCION1 TEXT
+);
+-- The VERI*FACTU sender of a sale or ticket (EnviarFacturaVF_F), its licence and settings.
+CREATE TABLE SFACTELE_CONFIG (
+    ID TEXT,
+    ID_GRUPO TEXT,
+    ID_ELEMENTO TEXT,
+    ACTIVADO TEXT,
+    ESTADO TEXT,
+    VFACTU_ESTADO TEXT,
+    ORDEN INTEGER,
+    APL_REPARTO TEXT,
+    APL_PORTE TEXT,
+    APL_VENDEJERO TEXT,
+    CONCEPTO_ENCARGO TEXT,
+    CONCEPTO_AMAZON TEXT
+);
+CREATE TABLE A_Conexiones (
+    Valor_Conexion TEXT,
+    Servidor BIT DEFAULT 0
+);
+CREATE TABLE tsistemas (
+    modo_ejecucion_online TEXT,
+    ultimonumeroinstalacion TEXT
+);
+CREATE TABLE timagenparametros (
+    ultimonumeroinstalacion TEXT
+);
+CREATE TABLE personal (
+    PersonalID TEXT,
+    TicketBai TEXT,
+    version_FactuaPV TEXT
+);
+CREATE TABLE PROSEG_Clientes (
+    PR_IdCliente INTEGER,
+    Version_FactuaPV TEXT,
+    Nombre_Comercial TEXT
+);
+CREATE TABLE EMPRESAS (
+    nombre TEXT,
+    EMP_NOMCOMERCIAL TEXT,
+    EMP_CIF TEXT,
+    identificacion_extranjero TEXT,
+    identificacion_n_c TEXT,
+    EMP_DIRECCION TEXT,
+    clave_ofuscacion TEXT,
+    EMP_POBLACION TEXT,
+    tipo_nif_id TEXT,
+    EMP_PROVINCIA TEXT,
+    usuarioAPI TEXT,
+    claveAPI TEXT,
+    FE_nombre_pfx TEXT,
+    id_integrador_veri TEXT,
+    num_envios_verifactu INTEGER DEFAULT 1
+);
+CREATE TABLE VENTA_LINEA (
+    ID INTEGER,
+    FECHA DATETIME,
+    id_clienteweb_fac INTEGER,
+    IMPUESTOS_INCLUIDOS INTEGER DEFAULT 0,
+    importe_total DOUBLE,
+    DESCUENTO_CABECERA DOUBLE DEFAULT 0,
+    id_proveedor_factura_electronica TEXT,
+    importe_adicional DOUBLE DEFAULT 0,
+    fecha_hora_original DATETIME
+);
+CREATE TABLE TICKET (
+    ID INTEGER,
+    FECHA DATETIME,
+    id_clienteweb_fac INTEGER,
+    IMPUESTOS_INCLUIDOS INTEGER DEFAULT 0,
+    importe_total DOUBLE,
+    DESCUENTO_CABECERA DOUBLE DEFAULT 0,
+    id_proveedor_factura_electronica TEXT,
+    importe_adicional DOUBLE DEFAULT 0,
+    fecha_hora_original DATETIME
+);
+CREATE TABLE venta_linea_nutricion (
+    linea_id INTEGER,
+    CUENTA TEXT,
+    descripcion TEXT,
+    unidades DOUBLE,
+    precio_unidad DOUBLE,
+    importe_inicial DOUBLE,
+    importe_descuento DOUBLE DEFAULT 0,
+    importe_importe DOUBLE,
+    importe_impuestos DOUBLE,
+    cod_impuesto DOUBLE,
+    id_impuestos_incluye INTEGER,
+    sujeto TEXT
+);
+CREATE TABLE ticket_nutricion (
+    linea_id INTEGER,
+    CUENTA TEXT,
+    descripcion TEXT,
+    unidades DOUBLE,
+    precio_unidad DOUBLE,
+    importe_inicial DOUBLE,
+    importe_descuento DOUBLE DEFAULT 0,
+    importe_importe DOUBLE,
+    importe_impuestos DOUBLE,
+    cod_impuesto DOUBLE,
+    id_impuestos_incluye INTEGER,
+    sujeto TEXT
+);
+CREATE TABLE IMPUESTOS (
+    id INTEGER,
+    porc_iva DOUBLE
+);
+CREATE TABLE CL_PV_CLIENTES (
+    ID INTEGER,
+    nombre TEXT
+);
+CREATE TABLE CL_PV_SUCURSALES (
+    id INTEGER,
+    cliente_padre_id INTEGER,
+    numero_nif TEXT,
+    tipo_nif_id TEXT,
+    direccion TEXT,
+    codigo_postal TEXT,
+    email TEXT,
+    PROVINCIA TEXT,
+    POBLACION TEXT,
+    otro_nacional_inscrito BIT DEFAULT 0,
+    cliente_generico INTEGER DEFAULT 0
+);
+-- Documents waiting to be sent (FrmEnviosPendientesVF) and the VERI*FACTU licence date of the terminal.
+CREATE TABLE fac_registro (
+    serieF TEXT,
+    numfactura INTEGER,
+    anyoF INTEGER,
+    puesto TEXT,
+    Fecha DATETIME,
+    enviado TEXT,
+    respuesta TEXT,
+    tipo TEXT,
+    facturado INTEGER,
+    anulada BIT DEFAULT 0
+);
+CREATE TABLE resumenes_cierres (
+    fecha DATETIME,
+    futuro TEXT,
+    TBai TEXT,
+    ANULADA TEXT,
+    errorBBDD TEXT,
+    errorTbai TEXT,
+    tipo_registro TEXT
+);
+CREATE TABLE VERIFACFACTURAS (
+    NumSerie TEXT
+);
+CREATE TABLE VERIFACTICKETS (
+    NumSerie TEXT
+);
+CREATE TABLE VeriFactu (
+    Id_VeriFactu INTEGER,
+    v TEXT,
+    Alta TEXT
+);
+CREATE TABLE facturas_electronicas_pvarios (
+    id_venta INTEGER,
+    id_tipo INTEGER,
+    secuencia INTEGER,
+    secuencial_pvarios TEXT,
+    cod_impuesto_facturae TEXT,
+    clave_integrador TEXT,
+    url_qr TEXT
+);
+
+-- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
+CREATE TABLE factores (
+    codigo_factor INTEGER,
+    defecto_factor INTEGER,
+    tienda_factor INTEGER
+);
+
+-- 022_ImpresionVentas
+CREATE TABLE terminales (
+    id_terminal TEXT,
+    nombreTerminal TEXT,
+    datos_extra TEXT,
+    impresora TEXT,
+    NombreEmpresa TEXT,
+    numeroCliente INTEGER,
+    Telefono TEXT,
+    dniCliente TEXT
+);
+CREATE TABLE configtrabajo (
+    terminal TEXT,
+    trtipo TEXT,
+    trpuerto TEXT,
+    trsecuencia TEXT
+);
+CREATE TABLE diseno_ticket (
+    tipo TEXT,
+    linea TEXT,
+    texto TEXT
+);
+CREATE TABLE SeleccionarPUnitarioEnTicket_tb (
+    visualizar TEXT
+);
+CREATE TABLE FEMP_PAR_MODULO_TICKETS (
+    CABECERA_NOMBRE_EMPRESA TEXT,
+    NOMBRE_EMPRESA TEXT,
+    DIRECCION_EMPRESA TEXT,
+    TELEFONO_EMPRESA TEXT,
+    NIF_EMPRESA TEXT,
+    FACTURA_MOSTRAR_NOMBRE_FANTASIA TEXT,
+    MODO_IMPRESION INTEGER
+);
+CREATE TABLE sistema (
+    sis_nombreparametro TEXT,
+    sis_textoparametroadicional TEXT
+);
+CREATE TABLE desgloseLDVenta (
+    numVenta INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE desgloseLDDevolucion (
+    numDevolucion INTEGER,
+    iva DOUBLE,
+    base DOUBLE,
+    cuota DOUBLE,
+    criterio_caja INTEGER,
+    equivalencia BIT
+);
+CREATE TABLE TempTicketRegalo (
+    tmpregalo TEXT,
+    motivodev TEXT
+);
+CREATE TABLE ComentarioTicketRegalo (
+    Comentario TEXT,
+    Comentario2 TEXT
+);
+CREATE TABLE configura (
+    nTienda INTEGER,
+    ndecimtotal INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Factura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE Boleta (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE infFactura (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+CREATE TABLE boletaElectronica (
+    numero INTEGER,
+    fecha DATETIME,
+    datoscliente TEXT,
+    cliente TEXT,
+    total CURRENCY,
+    estado TEXT,
+    camarero TEXT,
+    pagada BIT,
+    idCliente INTEGER,
+    tienda INTEGER
 );
 
 -- 014_Gastos
@@ -326,13 +782,21 @@ CREATE TABLE GastosPagos (
     nombre TEXT
 );
 
+-- (one table, as Access names are case-blind: 014's catalogue of payment methods and 022's payment breakdown per document)
 CREATE TABLE FormasPago (
     IdFormaPago INTEGER PRIMARY KEY,
     Nombre TEXT,
     Activo BIT,
     IdFormaPagoPadre INTEGER,
     idCliente INTEGER,
-    idTienda INTEGER
+    idTienda INTEGER,
+    tipoDocumento INTEGER,
+    numDocumento INTEGER,
+    total_efectivo DOUBLE,
+    total_cheques DOUBLE,
+    total_tarjeta DOUBLE,
+    total_otros DOUBLE,
+    total_vale DOUBLE
 );
 
 -- 049_Estadisticas
@@ -385,9 +849,44 @@ CREATE TABLE configuracion_correo (
     nombre_remitente TEXT
 );
 CREATE TABLE Clientes (
-    Codigo INTEGER PRIMARY KEY,
+    Codigo INTEGER,
     Nombre TEXT,
-    Email TEXT
+    Email TEXT,
+    codigo_cli INTEGER,
+    nombre_fiscal TEXT,
+    nombre_comercial TEXT,
+    cif TEXT,
+    telefono TEXT,
+    telefono_2 TEXT,
+    telefono_3 TEXT,
+    movil TEXT,
+    email2 TEXT,
+    web TEXT,
+    contacto_cli TEXT,
+    direccion TEXT,
+    poblacion TEXT,
+    provincia TEXT,
+    cp TEXT,
+    pais TEXT,
+    direccion2 TEXT,
+    poblacion2 TEXT,
+    provincia2 TEXT,
+    cp2 TEXT,
+    pais2 TEXT,
+    descuento DOUBLE,
+    vip BIT DEFAULT 0,
+    cliente_muerto BIT DEFAULT 0,
+    no_atender BIT DEFAULT 0,
+    trabajo INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    codCliente INTEGER,
+    Empresa TEXT,
+    NIF TEXT,
+    Apellidos TEXT,
+    DNI TEXT,
+    extranjero BIT DEFAULT 0,
+    codPais TEXT
 );
 
 -- 035_ServicioCorreos
@@ -395,13 +894,24 @@ CREATE TABLE configuracion (
     imagen1 TEXT,
     id_usuario INTEGER,
     id_tienda INTEGER,
-    cod_pedido INTEGER
+    cod_pedido INTEGER,
+    Codigo TEXT,
+    Clave TEXT,
+    indicador BIT,
+    ImprimirCodBarrasEnFactura TEXT,
+    valeDescuento TEXT,
+    mostrarDesglose TEXT,
+    mostrarObsPago TEXT
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,
     nombre TEXT,
     correos_disponibles INTEGER,
-    enviados INTEGER
+    enviados INTEGER,
+    Usuario TEXT,
+    Permiso_Modificar TEXT,
+    Cliente TEXT,
+    Tienda TEXT
 );
 CREATE TABLE SELRILIA_MAIL (
     ID_EMAIL INTEGER,
@@ -463,6 +973,47 @@ CREATE TABLE DocumentosAgencias (
     fecha DATETIME,
     hora TEXT,
     ruta TEXT
+);
+
+-- 036_SMS
+CREATE TABLE EmpresaUsuaria (
+    Empresa TEXT,
+    SaldoCaracteres INTEGER
+);
+CREATE TABLE CARACTERISTICAS (
+    NOMBRE TEXT,
+    DESCRIPCION TEXT,
+    COLOR_LETRA TEXT
+);
+CREATE TABLE CONTADOR (
+    IDENT TEXT,
+    VALOR INTEGER
+);
+CREATE TABLE plantillas (
+    numero INTEGER,
+    texto TEXT,
+    idioma TEXT,
+    nombre TEXT,
+    Tipo INTEGER,
+    fechaalta TEXT,
+    Descripcion TEXT,
+    imagen TEXT
+);
+CREATE TABLE COMUNIDADES (
+    IDCOMUNI INTEGER,
+    NOMBRE TEXT
+);
+
+-- 038_LocucionVoz
+CREATE TABLE AUDIOS_AYUDA (
+    IdAudio TEXT,
+    Texto TEXT,
+    Mensaje TEXT,
+    TipoProg TEXT,
+    Total INTEGER,
+    Boton TEXT,
+    NomPrograma TEXT,
+    FechaAlta DATETIME
 );
 
 -- 008_Pedidos
