@@ -62,6 +62,21 @@ Friend Module Comunes
         panel.MostrarLista(lista)
     End Sub
 
+    'la búsqueda de proveedores (026); Nothing si no se elige ninguno
+    Friend Function BuscarProveedor(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1) As Proveedor
+        Using buscar As New Proveedores.frmBuscar(bd, ut)
+            If buscar.ShowDialog() <> DialogResult.OK Then Return Nothing
+            Return New Proveedor With {.codigo = CStr(buscar.provSeleccionado), .nombre = buscar.nomProvSeleccionado}
+        End Using
+    End Function
+
+    'la ficha de proveedores (026) para dar uno de alta; al volver, el panel muestra también los nuevos
+    Friend Sub NuevoProveedor(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1, ByVal panel As PanelTactil.PanelTactil,
+                              ByVal alPulsar As PanelTactil.ObjetoPanel.ClickBotonEventHandler)
+        Proveedores.frmPrincipal.Instance(bd, ut, OrderDispatch.OrderDispatchModule.EmployeePermissions).ShowDialog()
+        LlenarProveedores(bd, panel, "", alPulsar)
+    End Sub
+
     'colores al entrar y salir de una caja de texto
     Friend Sub Resaltar(ByVal sender As Object, ByVal e As EventArgs)
         sender.BackColor = Color.Yellow

@@ -41,14 +41,23 @@ Partial Public Class frmEntradaPedido
 
     Private Sub ElegirProveedor(ByVal sender As Object, ByVal contenedor As PanelTactil.ObjetoPanel)
         objpanel_Prov = contenedor
-        _selectedSupplier = CType(contenedor.Valor, Proveedor)
+        Elegir(CType(contenedor.Valor, Proveedor))
+    End Sub
+
+    Private Sub Elegir(ByVal proveedor As Proveedor)
+        _selectedSupplier = proveedor
         lblNomProveedor.Text = _selectedSupplier.nombre
         CargarPedidos()
         CargarNumPedidos()
     End Sub
 
     Private Sub BuscarProveedor(sender As Object, e As EventArgs) Handles picBuscaProveedor.Click
-        LlenarProveedores(_connection, panelProveedor, InputBox("Nombre del proveedor:", "Buscar proveedor"), AddressOf ElegirProveedor)
+        Dim proveedor As Proveedor = Comunes.BuscarProveedor(_connection, _utilities)
+        If proveedor IsNot Nothing Then Elegir(proveedor)
+    End Sub
+
+    Private Sub AltaProveedor(sender As Object, e As EventArgs) Handles picNuevoProveedor.Click
+        NuevoProveedor(_connection, _utilities, panelProveedor, AddressOf ElegirProveedor)
     End Sub
 
     'pedidos sin cerrar (del proveedor elegido, si lo hay), con la entrada que ya tengan abierta

@@ -19,13 +19,22 @@ Partial Public Class frmHistorico
 
     Private Sub ElegirProveedor(ByVal sender As Object, ByVal contenedor As PanelTactil.ObjetoPanel)
         objpanel_Prov = contenedor
-        _selectedSupplier = CType(contenedor.Valor, Proveedor)
+        Elegir(CType(contenedor.Valor, Proveedor))
+    End Sub
+
+    Private Sub Elegir(ByVal proveedor As Proveedor)
+        _selectedSupplier = proveedor
         lblNomProveedor.Text = _selectedSupplier.nombre
         CargarHistorico()
     End Sub
 
     Private Sub BuscarProveedor(sender As Object, e As EventArgs) Handles picBuscaProveedor.Click
-        LlenarProveedores(_database, panelProveedor, InputBox("Nombre del proveedor:", "Buscar proveedor"), AddressOf ElegirProveedor)
+        Dim proveedor As Proveedor = Comunes.BuscarProveedor(_database, _utilities)
+        If proveedor IsNot Nothing Then Elegir(proveedor)
+    End Sub
+
+    Private Sub AltaProveedor(sender As Object, e As EventArgs) Handles picNuevoProveedor.Click
+        NuevoProveedor(_database, _utilities, panelProveedor, AddressOf ElegirProveedor)
     End Sub
 
     Private Sub Buscar(sender As Object, e As EventArgs) Handles Button1.Click

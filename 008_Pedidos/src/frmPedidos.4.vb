@@ -51,16 +51,24 @@ Partial Public Class frmPedidos
     End Sub
 
     Private Sub ElegirProveedor(ByVal sender As Object, ByVal contenedor As PanelTactil.ObjetoPanel)
-        ' El pedido es de un solo proveedor: cambiarlo empieza un pedido nuevo.
-        If _selectedSupplier IsNot Nothing AndAlso _selectedSupplier.codigo <> CType(contenedor.Valor, Proveedor).codigo Then LimpiarPedido()
         objpanel_Prov = contenedor
-        _selectedSupplier = CType(contenedor.Valor, Proveedor)
+        Elegir(CType(contenedor.Valor, Proveedor))
+    End Sub
+
+    Private Sub Elegir(ByVal proveedor As Proveedor)
+        ' El pedido es de un solo proveedor: cambiarlo empieza un pedido nuevo.
+        If _selectedSupplier IsNot Nothing AndAlso _selectedSupplier.codigo <> proveedor.codigo Then LimpiarPedido()
+        _selectedSupplier = proveedor
         MostrarProveedor()
     End Sub
 
     Private Sub BuscarProveedor(sender As Object, e As EventArgs) Handles picBuscaProveedor.Click
-        _supplierFilterText = InputBox("Nombre del proveedor:", "Buscar proveedor", _supplierFilterText)
-        LlenarProveedores(_databaseConnection, panelProveedor, _supplierFilterText, AddressOf ElegirProveedor)
+        Dim proveedor As Proveedor = Comunes.BuscarProveedor(_databaseConnection, _utilities)
+        If proveedor IsNot Nothing Then Elegir(proveedor)
+    End Sub
+
+    Private Sub AltaProveedor(sender As Object, e As EventArgs) Handles picNuevoProveedor.Click
+        NuevoProveedor(_databaseConnection, _utilities, panelProveedor, AddressOf ElegirProveedor)
     End Sub
 
     'productos del proveedor y el pedido en curso
