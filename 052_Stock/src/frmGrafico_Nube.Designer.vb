@@ -31,7 +31,7 @@ Partial Class frmGrafico_Nube
         '
         'DatosListadosBindingSource
         '
-        Me.DatosListadosBindingSource.DataSource = GetType(Stock.DatosListados)
+        Me.DatosListadosBindingSource.DataSource = GetType(DatosListados)
         '
         'frmGrafico_Nube
         '

@@ -91,7 +91,7 @@ Partial Public Class frmStockBase
     Sub CargarDatosIniciales()
 
         Dim rwDatos As OleDbDataReader
-        rwDatos = ConsultaBD("Select * from DatosEmpresa")
+        rwDatos = Database.ConsultaBD("Select * from DatosEmpresa")
 
         If rwDatos.Read Then
             ' IIf evaluates both branches. A null country becomes gIDAndorra. Only the first row
@@ -157,7 +157,7 @@ Partial Public Class frmStockBase
 
         Sql &= gsqlGroupBy
 
-        myConsulta = ConsultaBD_DataTable(Sql)
+        myConsulta = Database.ConsultaBD_DataTable(Sql)
         grid_Stock.DataSource = myConsulta
         ' Binding can leave a cell selected, so this shows the results with nothing highlighted.
         grid_Stock.ClearSelection()
