@@ -24,10 +24,11 @@ Public Class MostrarReport
         cmd.Parameters.AddWithValue("?", numPedido)
         Using dr As OleDb.OleDbDataReader = cmd.ExecuteReader()
             While dr.Read()
-                f.tabla.Add(New DatosListados With {.Numero = numPedido, .Titulo = titulo, .Proveedor = nomProveedor, .Fecha = fecha,
-                                                   .Codigo = CStr(dr("cod_producto")), .Descripcion = CStr(If(IsDBNull(dr("nomprod_pedido")), "", dr("nomprod_pedido"))),
-                                                   .Cantidad = CDbl(dr("unidades")), .Precio = If(CBool(mostrarPrecios), CDbl(dr("precio")), 0),
-                                                   .Importe = If(CBool(mostrarPrecios), CDbl(dr("importe")), 0)})
+                'numero, titulo, proveedor y fecha del pedido; codigo, descripcion, unidades, precio e importe de la linea
+                f.tabla.Add(New DatosListados With {.Numerico1 = numPedido, .Texto4 = titulo, .Texto3 = nomProveedor, .Fecha1 = fecha,
+                                                   .Texto1 = CStr(dr("cod_producto")), .Texto2 = CStr(If(IsDBNull(dr("nomprod_pedido")), "", dr("nomprod_pedido"))),
+                                                   .Numerico2 = CDbl(dr("unidades")), .Numerico3 = If(CBool(mostrarPrecios), CDbl(If(IsDBNull(dr("precio")), 0, dr("precio"))), 0),
+                                                   .Numerico4 = If(CBool(mostrarPrecios), CDbl(If(IsDBNull(dr("importe")), 0, dr("importe"))), 0)})
             End While
         End Using
         Mostrar(f, nomArchivo)
@@ -43,7 +44,7 @@ Public Class MostrarReport
         cmd.Parameters.AddWithValue("?", numRemesa)
         Using dr As OleDb.OleDbDataReader = cmd.ExecuteReader()
             While dr.Read()
-                f.tabla.Add(New DatosListados With {.Numero = numRemesa, .Fecha = fecha, .Codigo = CStr(dr(0)), .Importe = CDbl(dr(1))})
+                f.tabla.Add(New DatosListados With {.Numerico1 = numRemesa, .Fecha1 = fecha, .Texto1 = CStr(dr(0)), .Numerico4 = CDbl(dr(1))})
             End While
         End Using
         Mostrar(f, "")

@@ -1020,6 +1020,8 @@ CREATE TABLE AUDIOS_AYUDA (
 -- Pedidos a proveedor (tipo PEDIDO) y entradas de mercancía (tipo ENTRADA, con el pedido de origen).
 CREATE TABLE Pedidos (
     cod_pedido INTEGER,
+    IdPedido INTEGER,
+    Completado BIT DEFAULT 0,
     cod_proveedor INTEGER,
     fecha DATETIME,
     total DOUBLE,
@@ -1034,6 +1036,11 @@ CREATE TABLE Pedidos (
 );
 CREATE TABLE LineasPedido (
     Cod_Pedido INTEGER,
+    IdPedido INTEGER,
+    IdArticulo INTEGER,
+    Cantidad DOUBLE,
+    Pedir TEXT,
+    Recibido BIT DEFAULT 0,
     Cod_Detalle INTEGER,
     cod_producto INTEGER,
     nomprod_pedido TEXT,
@@ -1134,4 +1141,34 @@ CREATE TABLE remesa (
     Num_Caja INTEGER,
     Num_Terminal INTEGER,
     Tipo_Pedido TEXT
+);
+
+-- 052_Stock
+CREATE TABLE PROVEEDOR (
+    IDCOMPROBANTE INTEGER,
+    Nombre TEXT
+);
+CREATE TABLE DatosEmpresa (
+    pais INTEGER
+);
+CREATE TABLE Inventarios (
+    Fecha DATETIME
+);
+CREATE TABLE LineasInventario (
+    IdArticulo INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE TarjetasVenta (
+    IdtarjetaVenta INTEGER,
+    IdArticulo INTEGER
+);
+CREATE TABLE LineasVenta (
+    IdtarjetaVenta INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE articulosLin (
+    idle INTEGER,
+    cliente INTEGER,
+    tienda INTEGER,
+    preciout DOUBLE
 );

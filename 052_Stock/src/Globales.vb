@@ -1,6 +1,7 @@
 ' Stand-in for the settings the host program shares with the stock screens (company ids, help paths and
 ' buttons, keyboard options, panel offsets, the stock query and its filters, movement kinds and names).
-' The host program is not part of these sources: each value is its type's empty value.
+' The host program is not part of these sources: each value is its type's empty value, but for the
+' panel states, whose use shows them (an open panel is visible, a closed one is not).
 Friend Module Globales
     Public gConfigKeyPress As String = ""
     Public gConfigSupressKeyPress As Boolean
@@ -53,9 +54,9 @@ Friend Module Globales
     Public stockENTRADA As Integer
     Public stockSALIDA As Integer
 
-    Public PanelAbierto As Boolean
-    Public PanelCerrado As Boolean
-    Public ObjetoVisible As Boolean
+    Public Const PanelAbierto As Boolean = True
+    Public Const PanelCerrado As Boolean = False
+    Public Const ObjetoVisible As Boolean = True
     Public N_ARTICULO_GENERICO As String = ""
     Public N_ARTICULO_SELECCIONAR As String = ""
     Public ART_CONSUMOS As String = ""

@@ -58,7 +58,7 @@ Public Class PedidosPruebas
                 CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdImprimir"))
                 Dim informe As frmGrafico = Application.OpenForms.OfType(Of frmGrafico)().Single()
                 Assert.Equal(2, informe.tabla.Count)
-                Assert.Equal("Papelería Sur", informe.tabla(0).Proveedor)
+                Assert.Equal("Papelería Sur", informe.tabla(0).Texto3)
                 informe.Close()
             Finally
                 f.Close()
