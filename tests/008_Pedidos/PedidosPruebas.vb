@@ -214,4 +214,28 @@ Public Class PedidosPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub HistoricoDeRemesasListaElPeriodoEImprimeLaElegida()
+        Using bd As New BaseDatosPrueba()
+            Dim con As ConexionBD.ConexionBD = Conexion(bd)
+            bd.Ejecutar("INSERT INTO cabeceraPedido (totalPedido, pedidoAlbaran, cajaAlbaran, terminalAlbaran, TipoAlbaran, estado) VALUES (80, 5, 1, 1, 'P', 4)")
+            bd.Ejecutar("INSERT INTO remesa (num_remesa, fecha, Num_Pedido, Num_Caja, Num_Terminal, Tipo_Pedido) VALUES (9, '" & Date.Today.AddDays(-3).ToString("yyyy-MM-dd") & "', 5, 1, 1, 'P')")
+            bd.Ejecutar("INSERT INTO Remesas (IdRemesa, FechaRemesa, Importe) VALUES (9, '" & Date.Today.ToString("yyyy-MM-dd") & "', 80)")
+            bd.Ejecutar("INSERT INTO RelPedidosRemesa (IdRemesa, IdProveedor, idTipoPago) VALUES (9, 7, 1)")
+            Dim f As frmHistoricoRemesas = frmHistoricoRemesas.Instance(con)
+            Try
+                f.Show()
+                Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridHistorico")
+                Assert.Equal(1, grid.Rows.Count)
+                Assert.Equal(80.0, CDbl(grid.Rows(0).Cells("ImporteRemesa").Value))
+                CierreDialogos.PulsarCelda(grid, 0)
+                Dim informe As frmGrafico = Application.OpenForms.OfType(Of frmGrafico)().Single()
+                Assert.Equal(80.0, informe.tabla.Single().Numerico4)
+                informe.Close()
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class
