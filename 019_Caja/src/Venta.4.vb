@@ -12,7 +12,7 @@ Partial Public Class Venta
                                       ByVal numFacReal As Long, ByVal NumVentaTemporal As Long, _
                                       ByVal FormaPago As String, ByVal pagaTarjeta As Double, _
                                       ByVal ventayaCerrada As Boolean, ByVal AbonoVenta As Boolean, _
-                                      ByVal fechaCaja As Date, ByVal observaciones As String, ByVal ImportePagado As Double, ByVal EsBoleta As Boolean)
+                                      ByVal fechaCaja As Date, ByVal observaciones As String, ByVal ImportePagado As Double, ByVal EsBoleta As Boolean, Optional ByVal obsVentaDet As Object = Nothing)
         Dim sql As String
 
         Dim fechaFactura As Date = fechaCaja

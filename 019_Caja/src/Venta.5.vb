@@ -58,11 +58,11 @@ Partial Public Class Venta
                 For cont_i = 0 To cont_j - 1
                     ' Each piece is trimmed, so spaces at a 255-character boundary are lost.
                     Dim texto_insert As String = Trim(Mid(texto, (max_char * cont_i) + 1, max_char))
-                    Dim consulta As String = "'*','" + CStr(idvc) + "'"
-                    consulta += ",'" + tipo + "'"
+                    Dim consulta As String = "id_observacion@" + CStr(idvc) + ";"
+                    consulta += "tipo_observacion@" + tipo + ";"
                     ' Line numbers start at 1.
-                    consulta += ",'" + CStr(cont_i + 1) + "'"
-                    consulta += ",'" + texto_insert.Replace("'", "''") + "'"
+                    consulta += "linea@" + CStr(cont_i + 1) + ";"
+                    consulta += "texto@" + texto_insert.Replace("'", "''") + ";"
                     Dim lecturas As Integer = LocalDatabase.Insert_BD_Local(ConexionBD.clsTipo_BD.BD_observaciones, consulta, "")
                 Next
             End If

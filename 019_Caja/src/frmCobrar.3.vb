@@ -132,7 +132,7 @@ Partial Public Class frmCobrar
             End If
 
         Else
-            txtCambio.Text = FormatNumber(0, NumberFormat)
+            txtCambio.Text = FormatNumber(Entrega - Total, NumberFormat)
             If _saleNumber > 0 Then
                 cmdDeuda.Visible = True
             End If
@@ -227,7 +227,7 @@ Partial Public Class frmCobrar
             tmrParpadeoTerminarVenta.Enabled = False
         End If
     End Sub
-    Private Sub CambiarTipoComprobante(sender As System.Object, e As System.EventArgs) Handles optBoleta.CheckedChanged
+    Private Sub CambiarTipoComprobante(sender As System.Object, e As System.EventArgs) Handles optBoleta.CheckedChanged, optFactura.CheckedChanged
         If Not _isSaleLocked Then
             If optBoleta.Checked Then
                 ' The "Bol" and "Fac" codes set here are what CompletarCobroClick tests.

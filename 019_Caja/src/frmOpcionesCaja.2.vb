@@ -3,14 +3,6 @@ Imports System.Data.SqlClient
 Partial Public Class frmOpcionesCaja
     Inherits System.Windows.Forms.Form
 
-#Region "Declaraciones"
-
-    Public Property esBoleta As Boolean
-
-#End Region
-
-    Public Property CambiaModoPantallaCaja As Boolean
-
     Public Property Accion As String
     Public Property VentaModificar As Long
 

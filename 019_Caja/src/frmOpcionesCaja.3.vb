@@ -82,7 +82,7 @@ Partial Public Class frmOpcionesCaja
             Dim Resp As System.Windows.Forms.DialogResult = frmVentasCerradas.ShowDialog()
 
             If Resp = System.Windows.Forms.DialogResult.OK Then
-                Dim ModificaVenta As New Ventas.frmModificar(AppState.Database, AppState.GestorLic, AppState.DefaultSaleType, frmVentasCerradas.Valor, frmVentasCerradas.FechaVenta, frmVentasCerradas.ClienteVenta, AppState.EmpleadoSesion)
+                Dim ModificaVenta As Object = FormularioVentas("frmModificar", AppState.Database, AppState.GestorLic, AppState.DefaultSaleType, frmVentasCerradas.Valor, frmVentasCerradas.FechaVenta, frmVentasCerradas.ClienteVenta, AppState.EmpleadoSesion)
                 ModificaVenta.ShowDialog()
 
                 'Devolvemos el OK para que refresque la pantalla de marcos

@@ -11,9 +11,9 @@ Partial Public Class frmOpcionesCaja
 
             AppState.DecimalMode = chkBalanza.Checked
 
-            ' Delete first so only one Balanza row remains.
-            AppState.Database.Delete_BD_Local("Configuracion", "Balanza")
-            Dim IDInsert = AppState.Database.Insert_BD_Local("Configuracion", "'Balanza'" & "," & IIf(AppState.DecimalMode, "'S'", "'N'") & ",''")
+            ' Delete first so only one Balanza row remains among the till's options.
+            AppState.Database.Delete_BD_Local("C_ConfiguracionCampos", "sTabla = 'Balanza'")
+            Dim IDInsert = AppState.Database.Insert_BD_Local("C_ConfiguracionCampos", "sTabla@Balanza;sNombreCampo@Balanza;sValorCampo@" & IIf(AppState.DecimalMode, "S", "N") & ";")
         End If
 
     End Sub

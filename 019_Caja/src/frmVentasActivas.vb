@@ -77,9 +77,9 @@ Public Class frmVentasActivas
             ' Button text is codCliente-comentarios-nombre.
             comentario = leer.Item(0) & "-" & leer.Item(2) & "-" & nombre
             Dim l As Long = 0
-            If AppState.ItemLookup.VentaYaCerrada(AppState.Database, leer.Item(0), l) Then comentario = "/(CERRADA)" & comentario
-            ' The first argument is the client code from column 0, not codVenta.
-            objPanel_Venta = New PanelTactil.ObjetoPanel(leer.Item(0), comentario, "", AppState.color_texto_fondo_panel_1, AppState.color_texto_fondo_panel_2, colorVenta, AppState.color_texto_fondo_panel_3, "", True)
+            If AppState.ItemLookup.VentaYaCerrada(AppState.Database, leer.Item(3), l) Then comentario = "/(CERRADA)" & comentario
+            ' The button's value is the sale, codVenta from column 3.
+            objPanel_Venta = New PanelTactil.ObjetoPanel(leer.Item(3), comentario, "", AppState.color_texto_fondo_panel_1, AppState.color_texto_fondo_panel_2, colorVenta, AppState.color_texto_fondo_panel_3, "", True)
             AddHandler objPanel_Venta.ClickBoton, AddressOf clicVenta
             lista.Add(objPanel_Venta)
             i += 1
@@ -119,9 +119,9 @@ Public Class frmVentasActivas
 
                 ' Deletes every open sale of the shop not reported closed, not just one, while the
                 ' reader is still open.
-                If AppState.ItemLookup.VentaYaCerrada(AppState.Database, leer.Item(0), codigoTemp) = False Then
+                If AppState.ItemLookup.VentaYaCerrada(AppState.Database, leer.Item(3), codigoTemp) = False Then
 
-                    AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, leer.Item(0), AppState.codTienda, True, emp.codigo)
+                    AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, leer.Item(3), AppState.codTienda, True, emp.codigo)
 
                     actualizado = True
 

@@ -117,7 +117,7 @@ Partial Public Class frm_Caja
                 Dim idv As Long = formOpciones.VentaModificar
                 Dim tipo As String = "Venta"
                 If formOpciones.esBoleta = True Then tipo = "Boleta"
-                Dim formAbono As New frmAbono(AppState.Database, AppState.ID_CAJA, idv, AppState.ItemLookup.obtenerCodClienteVentaCerrada(AppState.Database, idv, formOpciones.esBoleta), tipo, AppState.LatinCodPais)
+                Dim formAbono As Object = FormularioVentas("frmAbono", AppState.Database, AppState.ID_CAJA, idv, AppState.ItemLookup.obtenerCodClienteVentaCerrada(AppState.Database, idv, formOpciones.esBoleta), tipo, AppState.LatinCodPais)
                 Dim resul As DialogResult = formAbono.ShowDialog()
                 ' The screen is cleared whatever the part-payment dialog returns.
                 LimpiarPantalla()

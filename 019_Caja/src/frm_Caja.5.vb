@@ -165,7 +165,7 @@ Partial Public Class frm_Caja
 
     End Sub
 
-    Private Sub OnPanelPaintEmpty(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles fr_cabecera.Paint
+    Private Sub OnPanelPaintEmpty(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles fr_cabecera.Paint, Panel1.Paint, frIrCobroFacturas.Paint, panelSecciones.Paint
 
     End Sub
 

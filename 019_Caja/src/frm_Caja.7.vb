@@ -85,7 +85,7 @@ Partial Public Class frm_Caja
         End If
     End Sub
 
-    Private Sub CaptureTextBox(ByVal sender As Object, ByVal e As EventArgs) Handles txtCod.GotFocus, txtPrecio.GotFocus, txtPeso.GotFocus
+    Private Sub CaptureTextBox(ByVal sender As Object, ByVal e As EventArgs) Handles txtCod.GotFocus, txtPrecio.GotFocus, txtPeso.GotFocus, txtCantidadProdLibre.GotFocus, txtDescripcionProdLibre.GotFocus, txtImpuestoProdLibre.GotFocus, txtPrecioUnitarioProdLibre.GotFocus
         ' Only the code field is kept in _inputBox. _activeTextBox follows every focused field so
         ' the on-screen keys write into it.
         If sender.Name = "txtCod" Then _inputBox = sender
@@ -94,7 +94,7 @@ Partial Public Class frm_Caja
         sender.SelectAll()
     End Sub
 
-    Private Sub SetWhiteBackground(ByVal sender As Object, ByVal e As EventArgs) Handles txtCod.LostFocus, txtPrecio.LostFocus, txtPeso.LostFocus
+    Private Sub SetWhiteBackground(ByVal sender As Object, ByVal e As EventArgs) Handles txtCod.LostFocus, txtPrecio.LostFocus, txtPeso.LostFocus, txtCantidadProdLibre.LostFocus, txtDescripcionProdLibre.LostFocus, txtImpuestoProdLibre.LostFocus, txtPrecioUnitarioProdLibre.LostFocus
         sender.BackColor = Color.White
     End Sub
 
