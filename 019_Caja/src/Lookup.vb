@@ -267,7 +267,8 @@ Namespace Lookup
         ''' <summary>The item lists follow the supplier filter (True) or the section filter (False).</summary>
         Public Shared Sub cmdFiltro_Click(ByVal porProveedor As Boolean)
             ModoProveedores = porProveedor
-            CargarItemsTactil(CurrentMode)
+            Dim frm As Caja.frm_Caja = Caja.frm_Caja.InstanciaAbierta
+            If frm IsNot Nothing Then frm.FiltroCambiado()
         End Sub
 #End Region
 

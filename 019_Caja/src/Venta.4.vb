@@ -49,7 +49,7 @@ Partial Public Class Venta
             sql = sql & Me.visa & "," & AbonoVenta & ","
             sql = sql & ImportePagado & ",'" & Replace(reader("codigobarras").ToString, "'", "''") & "','" & Replace(reader("obs_factura").ToString, "'", "''") & "','" & Replace(reader("deudor").ToString, "'", "''") & "')"
 
-            bd.Insert_BD_Local("FacturasABono", sql)
+            bd.GrabacionBD(sql)
 
 
             GuardarDatosFacturaCliente(bd, numFacReal, identificador, reader("clientes"), CDate(fechaFactura).Date)

@@ -61,7 +61,6 @@ Partial Public Class frm_Caja
         CargarEmpleados()
         ArrangeButtonsLayout()
         ApplyColorTheme()
-        LoadSuppliers()
         _inputBox = txtCod
         _activeTypeLabel = lblBoleta
         dtpFechaVenta.Value = Date.Today
@@ -69,14 +68,13 @@ Partial Public Class frm_Caja
         tmrHora.Enabled = True
         If _tipoDocumentoInicial >= slTipoVenta.Minimum And _tipoDocumentoInicial <= slTipoVenta.Maximum Then slTipoVenta.Value = _tipoDocumentoInicial
         OnSaleTypeChanged(slTipoVenta, EventArgs.Empty)
-        Select Case AppState.CurrentMode
-            Case cla_CodBarras
-                OnTactilModeClick(cmdCBarras, EventArgs.Empty)
-            Case cla_Clasica
-                OnListModeClick(cmdLista, EventArgs.Empty)
-            Case Else
-                OnBarcodeModeClick(cmdTactil, EventArgs.Empty)
-        End Select
+        RefreshVisibility(cmdProductos, EventArgs.Empty)
+        ' The saved screen mode: touch panel, code box or list.
+        fr_ItemsTactil.Visible = AppState.CurrentMode = cla_Tactil
+        gridInfoTactil.Visible = AppState.CurrentMode = cla_Tactil
+        frCodBarras.Visible = AppState.CurrentMode = cla_CodBarras
+        fr_ItemsClasica.Visible = AppState.CurrentMode = cla_Clasica
+        AppState.CargarItemsTactil(AppState.CurrentMode)
         NuevaVenta()
         _isLoaded = True
     End Sub
@@ -260,6 +258,12 @@ Partial Public Class frm_Caja
         Dim seleccion As AppState.SaleLine = If(AppState.ModoProveedores, _customerRecords, _saleRecords)
         If seleccion IsNot Nothing Then sql &= If(AppState.ModoProveedores, " AND Id_Proveedor = ?", " AND Id_Seccion = ?")
         MostrarItems(sql & " ORDER BY Nombre", seleccion)
+    End Sub
+
+    ''' <summary>The section or supplier buttons, as the filter chosen, and their items.</summary>
+    Friend Sub FiltroCambiado()
+        If AppState.ModoProveedores Then LoadSuppliers() Else LoadSections()
+        CargarItems()
     End Sub
 
     Private Sub CargarPanelTactilXSubSeccion(ByVal idSubSeccion As Integer)

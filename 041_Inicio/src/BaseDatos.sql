@@ -65,7 +65,11 @@ CREATE TABLE proveedores (
     youtube TEXT,
     color TEXT,
     imagen TEXT,
-    forpago TEXT
+    forpago TEXT,
+    custom TEXT,
+    empresa TEXT,
+    tabla TEXT,
+    nombrecolor TEXT
 );
 CREATE TABLE tiendas (
     prov_codigo INTEGER,
@@ -284,7 +288,9 @@ CREATE TABLE Empleado (
     Contraseña TEXT,
     Color INTEGER,
     idCliente INTEGER,
-    tienda INTEGER
+    tienda INTEGER,
+    Clave TEXT,
+    Cargo TEXT
 );
 
 CREATE TABLE Empleados (
@@ -616,6 +622,8 @@ CREATE TABLE FormasPago (
     Nombre TEXT,
     Activo BIT,
     IdFormaPagoPadre INTEGER,
+    FormaPago TEXT,
+    AccionEspecial BIT DEFAULT 0,
     idCliente INTEGER,
     idTienda INTEGER,
     tipoDocumento INTEGER,
@@ -638,7 +646,19 @@ CREATE TABLE ventas (
     total DOUBLE,
     Observacion TEXT,
     estado TEXT,
-    nomEmpleado TEXT
+    nomEmpleado TEXT,
+    codVenta INTEGER,
+    comentarios TEXT,
+    codTienda INTEGER,
+    cerrada BIT DEFAULT 0,
+    num_cierre INTEGER,
+    Codigo INTEGER,
+    ptePago DOUBLE,
+    recargo DOUBLE,
+    valRecargo DOUBLE,
+    RecargoDev DOUBLE,
+    transferencia DOUBLE,
+    TransferenciaDev DOUBLE
 );
 
 -- 018_PermisosEmpleado
@@ -836,4 +856,188 @@ CREATE TABLE AUDIOS_AYUDA (
     Boton TEXT,
     NomPrograma TEXT,
     FechaAlta DATETIME
+);
+
+-- 019_Caja
+CREATE TABLE C_ConfiguracionCampos (
+    sTabla TEXT,
+    sNombreCampo TEXT,
+    sValorCampo TEXT
+);
+CREATE TABLE SeccionesTactil (
+    codsecc INTEGER,
+    nombre_secc TEXT,
+    custom TEXT,
+    imagen TEXT,
+    tabla TEXT
+);
+CREATE TABLE devolucion (
+    tiva TEXT,
+    id_tipoventa TEXT
+);
+CREATE TABLE Usuario (
+    ImprimirTicket TEXT,
+    cajetin TEXT
+);
+CREATE TABLE VentasCabecera (
+    NumPedido INTEGER,
+    clientes TEXT,
+    total DOUBLE,
+    empleado INTEGER,
+    fecha DATETIME,
+    obs_factura TEXT,
+    codigobarras TEXT,
+    deudor TEXT
+);
+CREATE TABLE FacturasTemp_Det (
+    NumFactura INTEGER,
+    Linea INTEGER,
+    Codigo TEXT,
+    Denominaacion TEXT,
+    Cantidad DOUBLE,
+    Precio DOUBLE,
+    Impuesto DOUBLE,
+    Importe DOUBLE
+);
+CREATE TABLE FacturasABono (
+    IdFactura INTEGER,
+    TipoIdentificador TEXT,
+    Identificador TEXT,
+    FechaFactura DATETIME,
+    Cliente TEXT,
+    FechaOperacion DATETIME,
+    Fecha DATETIME,
+    NumFormaPago INTEGER,
+    Trabajador TEXT,
+    CantidadEntregada DOUBLE,
+    Tarjeta DOUBLE,
+    FormaPago TEXT,
+    Forma_Pago TEXT,
+    visa BIT,
+    AbonoVenta BIT,
+    ImportePagado DOUBLE,
+    codigobarras TEXT,
+    obs_factura TEXT,
+    deudor TEXT
+);
+CREATE TABLE FacturasABono_Det (
+    IdFactura INTEGER,
+    Linea INTEGER,
+    Codigo TEXT,
+    Denominacion TEXT,
+    Cantidad DOUBLE,
+    Precio DOUBLE,
+    Impuesto DOUBLE,
+    Importe DOUBLE,
+    Empleado INTEGER
+);
+CREATE TABLE Facturas_Clientes (
+    IdFactura INTEGER,
+    Identificador TEXT,
+    Cliente TEXT,
+    Nombre TEXT,
+    NIF TEXT,
+    Fecha DATETIME
+);
+CREATE TABLE hco_operaciones_facturas (
+    Identificador TEXT,
+    IdFactura INTEGER,
+    FechaFactura DATETIME,
+    Total DOUBLE,
+    Fecha DATETIME,
+    Cliente TEXT,
+    Anulada BIT,
+    Cobrada BIT,
+    Pendiente BIT,
+    Boleta BIT,
+    ImportePagado DOUBLE
+);
+CREATE TABLE observaciones (
+    id_observacion TEXT,
+    tipo_observacion TEXT,
+    linea INTEGER,
+    texto TEXT
+);
+CREATE TABLE tarifalocalarticulo (
+    id INTEGER,
+    id_tarifa INTEGER,
+    id_articulo INTEGER,
+    precio_especacional DOUBLE
+);
+
+-- 030_ConteoCierreCaja (each till's closing number stands in its own table numcierre_<disk><processor>)
+CREATE TABLE indicescierrecaja (
+    D TEXT,
+    C TEXT
+);
+CREATE TABLE tipocierre (
+    numcierre INTEGER,
+    tipocierre TEXT,
+    numfac INTEGER,
+    fuente TEXT,
+    impresora TEXT
+);
+CREATE TABLE diferimiento (
+    numcierre INTEGER,
+    tipocierre TEXT
+);
+CREATE TABLE cierrecaja (
+    num_cierre INTEGER,
+    tiempocuadre TEXT,
+    diferencia DOUBLE,
+    encargado TEXT,
+    retirado DOUBLE
+);
+CREATE TABLE saldocaja (
+    fecha DATETIME,
+    numcierre INTEGER,
+    num_cierre INTEGER,
+    saldo DOUBLE
+);
+CREATE TABLE aportes (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    importe DOUBLE,
+    anulado BIT DEFAULT 0
+);
+CREATE TABLE aportes_pendientes (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    total DOUBLE,
+    anulado BIT DEFAULT 0
+);
+CREATE TABLE retiradas (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    importe DOUBLE,
+    tipo TEXT
+);
+CREATE TABLE recogidas (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    importe DOUBLE,
+    tipo TEXT,
+    D TEXT
+);
+CREATE TABLE recogidas_pendientes (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    total DOUBLE,
+    tipo TEXT
+);
+CREATE TABLE cobros (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    D TEXT,
+    importe DOUBLE
+);
+CREATE TABLE pagos (
+    fecha DATETIME,
+    numcierre INTEGER,
+    importe DOUBLE
+);
+CREATE TABLE obscierre (
+    num_cierre INTEGER,
+    linea INTEGER,
+    obs TEXT
 );

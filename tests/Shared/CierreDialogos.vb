@@ -9,6 +9,12 @@ Public NotInheritable Class CierreDialogos
     Private ReadOnly _reloj As New Timer With {.Interval = 20}
     Public ReadOnly Property Vistos As New List(Of String)
     Public Property Respuesta As DialogResult = DialogResult.Cancel
+    Private ReadOnly _acciones As New Dictionary(Of Type, Action(Of Form))
+
+    ''' <summary>The next window of type T that opens is driven by the action instead of being closed.</summary>
+    Public Sub Al(Of T As Form)(accion As Action(Of T))
+        _acciones(GetType(T)) = Sub(f) accion(DirectCast(f, T))
+    End Sub
 
     Public Sub New()
         AddHandler _reloj.Tick, AddressOf Cerrar
@@ -17,6 +23,12 @@ Public NotInheritable Class CierreDialogos
 
     Private Sub Cerrar(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Dim accion As Action(Of Form) = Nothing
+            If f.Modal AndAlso f.Visible AndAlso _acciones.TryGetValue(f.GetType(), accion) Then
+                _acciones.Remove(f.GetType())
+                accion(f)
+                Continue For
+            End If
             If f.Modal Then
                 Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Vistos.Add(f.GetType().Name & "|" & f.Text & "|" & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
