@@ -28,10 +28,11 @@ Partial Public Class frmCobrar
         _isSaleLocked = False
         lblNomCliente.Text = _customerName
         lblNomCliente.Visible = _customerName <> ""
+        lblNomFPago.Tag = 0
         txtTotal.Text = FormatNumber(total, AppState.NumberFormat)
         txtEntrega.Text = ""
         txtCambio.Text = FormatNumber(0, AppState.NumberFormat)
-        lblNomFPago.Tag = 0
+        cmdDeuda.Visible = False
         _paymentAmountTextBox = txtEntrega
         LoadPaymentMethods()
     End Sub

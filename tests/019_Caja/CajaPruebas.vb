@@ -247,4 +247,170 @@ Public Class CajaPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CobroInsuficienteQuedaADeberConLoEntregado()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                Dim venta As Long = Lookup.AppState.CurrentUserCode
+                Lineas(bd, venta, "84123456789012", "Camisa", 3, 20)
+                dialogos.Al(Of Clientes.frmBuscarClientes)(Sub(b)
+                                                              b.codigoSeleccionado = 5
+                                                              b.DialogResult = DialogResult.OK
+                                                          End Sub)
+                Ctl(Of Button)(f, "cmdBuscar").PerformClick()
+                Dim cliente As New Lookup.AppState.CustomerRecord With {.Codigo = 5, .Nombre = "Ana Ruiz"}
+                Dim cobro As New frmCobrar(Point.Empty, f.Size, venta, 60, cliente, New Lookup.AppState.CajaInfo With {.nombre = "Luis"}, Date.Today)
+                cobro.Show()
+                ' Sin forma de pago, lo entregado no deja terminar.
+                Ctl(Of TextBox)(cobro, "txtEntrega").Text = "20"
+                Assert.False(Ctl(Of Button)(cobro, "cmdTerminarVenta").Visible)
+                CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(cobro, "panelFormasPago"), "Efectivo"))
+                Assert.Equal(-40.0, CDbl(Ctl(Of TextBox)(cobro, "txtCambio").Text))
+                Assert.True(Ctl(Of Button)(cobro, "cmdDeuda").Visible)
+                dialogos.Al(Of frmInfoDeuda)(Sub(d) Ctl(Of Button)(d, "cmdAceptar").PerformClick())
+                Ctl(Of Button)(cobro, "cmdDeuda").PerformClick()
+                Assert.Equal(DialogResult.OK, cobro.DialogResult)
+                Assert.Equal(-1L, CLng(bd.Valor("SELECT AbonoVenta FROM FacturasABono")))
+                Assert.Equal(20.0, CDbl(bd.Valor("SELECT ImportePagado FROM FacturasABono")))
+                Assert.Equal(20.0, CDbl(bd.Valor("SELECT ImportePagado FROM hco_operaciones_facturas")))
+                Assert.Equal(60.0, CDbl(bd.Valor("SELECT Total FROM hco_operaciones_facturas WHERE Cliente = '5'")))
+                Assert.Equal("Ana Ruiz", bd.Valor("SELECT Nombre FROM Facturas_Clientes"))
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CambioDeEmpleadoPideLaClaveDelElegido()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            bd.Ejecutar("INSERT INTO Empleado (Nombre, Apellido1, Contraseña) VALUES ('Marta', 'Gil', '1234')")
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                Dim elegir = Sub(c As frmPedirClave, clave As String)
+                                 CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(c, "panelEmpleados"), "Marta"))
+                                 Ctl(Of TextBox)(c, "txtClaveEmpleado").Text = clave
+                                 Ctl(Of Button)(c, "Button1").PerformClick()
+                             End Sub
+                dialogos.Al(Of frmPedirClave)(Sub(c) elegir(c, "1234"))
+                Ctl(Of Button)(f, "cmd_CambioEmpleado").PerformClick()
+                Assert.Equal("Marta Gil", Ctl(Of Label)(f, "lbl_Empleado").Text)
+
+                ' Tres claves mal y la pantalla se cierra sin dar el empleado.
+                Dim pantalla As New frmPedirClave(Point.Empty, f.Size, False)
+                pantalla.Show()
+                For i As Integer = 1 To 3
+                    elegir(pantalla, "0000")
+                Next
+                Assert.Equal(2, dialogos.Vistos.Count)
+                Assert.Equal(DialogResult.No, pantalla.DialogResult)
+                Assert.Same(Lookup.AppState.UsuarioPredeterminado, pantalla.Valor)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpcionesDeLaCajaGuardanLaCajaInicialYLasOpciones()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            bd.Ejecutar("CREATE TABLE numcierre_D1P1 (numcierre INTEGER)")
+            bd.Ejecutar("INSERT INTO numcierre_D1P1 (numcierre) VALUES (3)")
+            bd.Ejecutar("INSERT INTO cierrecaja (num_cierre) VALUES (7)")
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                Dim opciones As New frmOpcionesCaja(Point.Empty, f.Size, Ctl(Of Label)(f, "lbl_Empleado").Tag)
+                opciones.Show()
+                Assert.True(Ctl(Of CheckBox)(opciones, "chkPideCantidad").Checked)
+                dialogos.Al(Of ConteoCierreCaja.frmCajaInicial)(Sub(c)
+                                                                    Dim caja As TextBox = Ctl(Of TextBox)(c, "txtCajaInicial")
+                                                                    caja.Text = "150"
+                                                                    Teclear(caja, Chr(13))
+                                                                End Sub)
+                Ctl(Of Button)(opciones, "cmdCajaInicial").PerformClick()
+                Assert.Equal(150.0, CDbl(bd.Valor("SELECT saldo FROM saldocaja WHERE numcierre = 3 AND num_cierre = 7")))
+
+                Ctl(Of CheckBox)(opciones, "chkPideCantidad").Checked = False
+                Assert.False(Lookup.AppState.PideCantidad)
+                Assert.Equal("N", bd.Valor("SELECT sValorCampo FROM C_ConfiguracionCampos WHERE sTabla = 'PideCantidad'"))
+                Ctl(Of CheckBox)(opciones, "chkBalanza").Checked = True
+                Assert.Equal("S", bd.Valor("SELECT sValorCampo FROM C_ConfiguracionCampos WHERE sTabla = 'Balanza'"))
+                opciones.Close()
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TipoDeDocumentoSegunElDeslizador()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            bd.Ejecutar("INSERT INTO devolucion (tiva, id_tipoventa) VALUES ('21', '2')")
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                Dim deslizador As TrackBar = Ctl(Of TrackBar)(f, "slTipoVenta")
+                Dim mover = Sub(valor As Integer)
+                                deslizador.Value = valor
+                                GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(deslizador, {EventArgs.Empty})
+                            End Sub
+                mover(0)
+                Assert.Equal(Lookup.AppState.cod_presupuesto, Lookup.AppState.DefaultSaleType)
+                Assert.Equal("0", bd.Valor("SELECT id_tipoventa FROM devolucion"))
+                Assert.Equal(DBNull.Value, bd.Valor("SELECT tiva FROM devolucion"))
+                Assert.False(Ctl(Of Button)(f, "cmdTarjetaRegalo").Visible)
+                mover(3)
+                Assert.Equal(Lookup.AppState.cod_boleta, Lookup.AppState.DefaultSaleType)
+                Assert.True(Ctl(Of Button)(f, "cmdTarjetaRegalo").Visible)
+
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LasObservacionesLargasDelClienteSeGuardanEnLineasDe255()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                dialogos.Al(Of Clientes.frmBuscarClientes)(Sub(b)
+                                                              b.codigoSeleccionado = 5
+                                                              b.DialogResult = DialogResult.OK
+                                                          End Sub)
+                Ctl(Of Button)(f, "cmdBuscar").PerformClick()
+                Ctl(Of Button)(f, "cmd_Observaciones").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevaObservacion").PerformClick()
+                Ctl(Of TextBox)(f, "txtobs").Text = New String("a"c, 300) & New String("b"c, 300)
+                Ctl(Of Button)(f, "cmdAceptarMod").PerformClick()
+                Assert.Equal({255L, 255L, 90L}, Enumerable.Range(1, 3).Select(Function(n) CLng(bd.Valor("SELECT LENGTH(texto) FROM observaciones WHERE id_observacion = '5' AND linea = " & n))).ToArray())
+                Assert.Equal(3, Ctl(Of DataGridView)(f, "lb_Observaciones").Rows.Count)
+                Assert.False(Ctl(Of Panel)(f, "frModObs").Visible)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BorrarLineasDeLaVentaAbierta()
+        Using bd As New BaseDatosPrueba()
+            Dim conexion As ConexionBD.ConexionBD = PruebasCatalogo.Conexion(bd)
+            Lineas(bd, 4, "1", "Uno", 1, 5, "2", "Dos", 1, 6)
+            Lineas(bd, 9, "1", "Otra venta", 1, 7)
+            Dim venta As New Venta
+            venta.BorrarDetalle_Factura_Temp(conexion, 4, 2, 2)
+            Assert.Equal("Uno", bd.Valor("SELECT Denominaacion FROM FacturasTemp_Det WHERE NumFactura = 4"))
+            ' Como lo llaman las ventas (045): código 0 y línea vacía borran toda la venta.
+            venta.BorrarDetalle_Factura_Temp(conexion, 4, 0, "", 0)
+            Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM FacturasTemp_Det WHERE NumFactura = 4")))
+            Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM FacturasTemp_Det WHERE NumFactura = 9")))
+        End Using
+    End Sub
+
 End Class
