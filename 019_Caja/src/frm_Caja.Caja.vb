@@ -407,7 +407,6 @@ Partial Public Class frm_Caja
     End Sub
 
     Private Sub OnFinishSaleClick(sender As Object, e As EventArgs) Handles cmdTerminarVenta.Click
-        If frModificandoCerrada.Visible Then Return
         If LineasVenta() = 0 Then
             MsgBox("La venta no tiene ningún artículo.", MsgBoxStyle.Information, "Terminar venta")
             Return
