@@ -85,6 +85,7 @@ Partial Public Class frmConsultaFacturas
         ' built there is handed Principal.con.
         Principal.con = bd._conexion
 
+        InitializeComponent()
         lanzarPrincipal()
 
     End Sub

@@ -77,6 +77,7 @@ Partial Public Class frmDatosVF
 
     Public Sub lanzarPrincipal()
 
+        InitializeComponent()
         CrearDirectorio()
 
         ' The key joins the assembly name and the full type name of this form, so colour settings

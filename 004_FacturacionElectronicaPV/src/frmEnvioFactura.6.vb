@@ -8,7 +8,7 @@ Partial Public Class frmEnvioFactura
     Inherits System.Windows.Forms.Form
 
 #Region "Declaraciones"
-    Dim mListado As List(Of String)
+    Dim mListado As New List(Of String)
     Dim inicio As Integer
     Dim cantidadSelect As Integer
     Dim mEnviar As EnviarFacturaPV_R

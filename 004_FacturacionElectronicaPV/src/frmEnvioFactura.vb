@@ -105,6 +105,7 @@ Partial Public Class frmEnvioFactura
     ''' Applies colours first and resizes last, so sizing works on the fully styled form.
     ''' </summary>
     Public Sub lanzarPrincipal()
+        InitializeComponent()
         ColorearControles()
         col.ColorearFormulario(Me)
 

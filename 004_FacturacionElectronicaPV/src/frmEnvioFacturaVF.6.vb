@@ -3,7 +3,7 @@ Partial Public Class frmEnvioFacturaVF
     Inherits System.Windows.Forms.Form
 
     Dim modo As String
-    Dim listadoRetenciones As List(Of String)
+    Dim listadoRetenciones As New List(Of String)
     ''' <summary>
     ''' Offset of the next entry in listadoRetenciones to send. numRetImpresion is the batch size.
     ''' </summary>

@@ -564,6 +564,30 @@ CREATE TABLE CL_PV_SUCURSALES (
     otro_nacional_inscrito BIT DEFAULT 0,
     cliente_generico INTEGER DEFAULT 0
 );
+-- The TicketBAI menu (frmOpciones): whether TicketBAI is on, and the shop's country.
+CREATE TABLE CONTAB_Datos_Contables (
+    TicketBai TEXT
+);
+CREATE TABLE DatosTienda (
+    pais TEXT,
+    loc TEXT
+);
+-- Manual sending (frmEnvioFactura): the presentation of the invoices and whether it numbers twice.
+CREATE TABLE cyd (
+    presentacionbarra INTEGER
+);
+CREATE TABLE dtt (
+    Denominacion TEXT,
+    DoblePase TEXT
+);
+-- Service sign-up (frmAltaServicioTB/VF): the service's price and the customer's consent.
+CREATE TABLE tprecios (
+    idprecio TEXT,
+    preciohora DOUBLE
+);
+CREATE TABLE tfactu_consentimiento (
+    fecha DATETIME
+);
 -- Documents waiting to be sent (FrmEnviosPendientesVF) and the VERI*FACTU licence date of the terminal.
 CREATE TABLE fac_registro (
     serieF TEXT,

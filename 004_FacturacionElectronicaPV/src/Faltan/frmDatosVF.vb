@@ -12,9 +12,10 @@ Partial Class frmDatosVF
     Private Function ConfigurarRecursosIdiomaControles(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CrearDirectorio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The folder the issuer's certificates are imported into and read from.</summary>
+    Private Sub CrearDirectorio()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "certificados"))
+    End Sub
     Private Function grabarCambios(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
