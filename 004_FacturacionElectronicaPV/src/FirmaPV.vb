@@ -4,8 +4,10 @@ Imports FirmaXadesNet
 Imports FirmaXadesNet.Signature.Parameters
 
 ''' <summary>
-''' Signs a TicketBAI XML file in place with an enveloped XAdES signature, using a certificate from
-''' the Windows store (esThumbprint) or from a PFX file opened with clave.
+''' Signs a TicketBAI XML file with an enveloped XAdES signature, using a certificate from the
+''' Windows store (esThumbprint) or from a PFX file opened with clave: pathXML is the file's path
+''' without extension, pathXML &amp; ".xml" is signed into pathXML &amp; "_firmado.xml", which the
+''' senders read back.
 ''' </summary>
 Public Class FirmaPV
 
@@ -22,10 +24,10 @@ Public Class FirmaPV
             .Signer = New FirmaXadesNet.Crypto.Signer(cert)
         }
         Dim doc As FirmaXadesNet.Signature.SignatureDocument
-        Using entrada As New FileStream(pathXML, FileMode.Open, FileAccess.Read)
+        Using entrada As New FileStream(pathXML & ".xml", FileMode.Open, FileAccess.Read)
             doc = New XadesService().Sign(entrada, parametros)
         End Using
-        Using salida As New FileStream(pathXML, FileMode.Create, FileAccess.Write)
+        Using salida As New FileStream(pathXML & "_firmado.xml", FileMode.Create, FileAccess.Write)
             doc.Save(salida)
         End Using
     End Sub

@@ -53,7 +53,7 @@ Public Class EnvioVeriFactuPruebas
 
     <Fact>
     Public Sub SinLicenciaNoSeEnviaNada()
-        Using bd As New BaseDatosPrueba()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             EnCarpetaDelPrograma(
                 Sub(carpeta)
                     Dim pfx = Path.Combine(carpeta, "tmp", "emisor.pfx")
