@@ -436,7 +436,7 @@ left join impresoras imp on imp.impresora=en.nombre_impresora")
                 _NumPedidoLeyenda = FormatearNumVentaLeyendaArreglo(numeroVenta.ToString())
 
                 Dim pr As New PrintDocument()
-                AddHandler pr.PrintPage, AddressOf PrintPageCodigoBarras
+                AddHandler pr.PrintPage, AddressOf PrintPage
                 pr.PrinterSettings.PrinterName = impresora
 
                 ' StandardPrintController prints without the progress dialog.

@@ -344,7 +344,7 @@ Partial Public Class ImprimirVF_T
                 pdImprimirp.DefaultPageSettings.PaperSource = tray
 
                 'adding the print event handler
-                AddHandler pdImprimirp.PrintPage, AddressOf Me.printDocument_PrintPageValeDescuento
+                AddHandler pdImprimirp.PrintPage, AddressOf Me.printDocument_PrintPageVales
 
                 'printing the doc 
                 pdImprimirp.Print()

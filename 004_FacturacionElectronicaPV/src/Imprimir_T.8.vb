@@ -420,7 +420,7 @@ Partial Public Class Imprimir_T
                 ps.RawKind = 276
                 pd.DefaultPageSettings.PaperSource = ps
 
-                AddHandler pd.PrintPage, AddressOf PrintPageTarjetaRegalo
+                AddHandler pd.PrintPage, AddressOf PrintTicketTarjetaRegalo
                 pd.Print()
             End If
 

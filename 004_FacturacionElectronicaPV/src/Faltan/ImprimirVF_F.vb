@@ -487,8 +487,6 @@ Partial Class ImprimirVF_F
     End Sub
     Private Sub PrintHandler()
     End Sub
-    Private Sub PrintPageCodigoBarras()
-    End Sub
     Private Sub PrintPageImagen()
     End Sub
     Friend Sub CuerpoTextoVeriFactuPDNEW()

@@ -544,8 +544,6 @@ Partial Class ImprimirVF_T
     End Function
     Friend Sub PrintDocument1_PrintPage()
     End Sub
-    Friend Sub printDocument_PrintPageValeDescuento()
-    End Sub
 
     Private Function EsPeruChile() As Boolean
         Return Principal.EsPeruChile(Principal.bd)

@@ -508,8 +508,6 @@ Partial Class Imprimir_T
     ' handlers the files hand to AddressOf print nothing until their work is written.
     Private Sub ImprimirFacturaRegalo()
     End Sub
-    Private Sub PrintPageTarjetaRegalo()
-    End Sub
     Private Sub PrintPageVale()
     End Sub
     Private Sub printDoc_PrintTicketBaiPD()
