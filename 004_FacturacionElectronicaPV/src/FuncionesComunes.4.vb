@@ -124,7 +124,7 @@ Partial Module FuncionesComunes
         If primero <> "P" AndAlso primero <> "ES" AndAlso primero <> "S" AndAlso primero <> "K" AndAlso primero <> "E" Then
             If primero = "X" Then
                 'digito de control final es alfanumerico:
-                LetraControl = Mid$(CalcularCadenaControl(siguientes), 8, 1)
+                LetraControl = Mid$(CalcularLetraNIF(siguientes), 8, 1)
             Else 'digito de control final es numerico:
                 LetraControl = CStr(suma)
             End If

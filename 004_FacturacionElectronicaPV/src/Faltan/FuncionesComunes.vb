@@ -1,14 +1,12 @@
 Partial Module FuncionesComunes
 
-    ' Fields the files read and set here but that no file declares.
-    Private NombreTablaParaCreacion As Object
-    Private TABLE_NAME As Object
+    ' The table type the schema lookup of crearTablaVeriFactu asks for, and the schema column that
+    ' holds the table names (the values the other table checks of this part pass).
+    Private Const NombreTablaParaCreacion As String = "TABLE"
+    Private Const TABLE_NAME As String = "TABLE_NAME"
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
-    Private Function CalcularCadenaControl(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function sqlCreacionTablaVeriFactu(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
