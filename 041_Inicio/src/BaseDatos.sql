@@ -735,7 +735,8 @@ CREATE TABLE MOVIMIENTO (
     FECHAINICIO DATETIME,
     HORAINICIO DATETIME,
     TIPOMOVIMIENTO INTEGER,
-    FECHAFIN DATETIME
+    FECHAFIN DATETIME,
+    FECHASALIDA DATETIME
 );
 
 CREATE TABLE config (
@@ -765,7 +766,10 @@ CREATE TABLE numeracionconfig (
 );
 
 CREATE TABLE datosempresa (
-    idcliente INTEGER
+    idcliente INTEGER,
+    Tienda INTEGER,
+    Logotipo TEXT,
+    pais INTEGER
 );
 
 CREATE TABLE configuraciontpv (
@@ -1281,13 +1285,6 @@ CREATE TABLE linventas (
     idSeccion INTEGER,
     idProveedor INTEGER
 );
-CREATE TABLE MOVIMIENTO (
-    ID INTEGER PRIMARY KEY AUTOINCREMENT,
-    CODIGOEMPLEADO INTEGER,
-    FECHAINICIO DATETIME,
-    FECHASALIDA DATETIME,
-    TIPOMOVIMIENTO INTEGER
-);
 CREATE TABLE TarjetaRegalo (
     numtarjeta INTEGER,
     importe DOUBLE,
@@ -1322,11 +1319,6 @@ CREATE TABLE ImageComercio (
     idCliente INTEGER,
     idTienda INTEGER,
     strImagen TEXT
-);
-CREATE TABLE datosEmpresa (
-    idCliente INTEGER,
-    Tienda INTEGER,
-    Logotipo TEXT
 );
 CREATE TABLE CabeceraFacturas (
     Numero INTEGER,
@@ -1510,9 +1502,6 @@ CREATE TABLE remesa (
 CREATE TABLE PROVEEDOR (
     IDCOMPROBANTE INTEGER,
     Nombre TEXT
-);
-CREATE TABLE DatosEmpresa (
-    pais INTEGER
 );
 CREATE TABLE Inventarios (
     Fecha DATETIME
