@@ -70,6 +70,7 @@ End Class
 
 Namespace Global.Configuracion
     ' The settings module of the configuration screens as the printing screens read it: hidden values.
+    ' It stands here, not in 039_Configuracion, because 039 references this part (its screens open 022's).
     Friend Module modConfiguracion
         Friend Const FACTURA_DIRECTA As String = ""
         Friend Const mostrar_ayuda As Boolean = False
