@@ -520,64 +520,6 @@ Public Class frmControl_Horario
         End Get
     End Property
 
-    ''' <summary>
-    ''' Read-only holder for one EMPLEADOS row as text, including the password that Clickempleado
-    ''' copies to the password box's Tag.
-    ''' </summary>
-    Public Class Empleado
-        Private m_codigo As String
-        Private m_nombre As String
-        Private m_apellidos As String
-        Private m_imagen As String
-        Private m_color As String
-        Private m_contraseña As String
-
-        Public Sub New(ByVal cod As String, ByVal nombre As String, ByVal apellidos As String, ByVal imagen As String, ByVal color As String, ByVal contraseña As String)
-            m_codigo = cod
-            m_nombre = nombre
-            m_apellidos = apellidos
-            m_imagen = imagen
-            m_color = color
-            m_contraseña = contraseña
-        End Sub
-
-        Public ReadOnly Property codigo() As String
-            Get
-                Return m_codigo
-            End Get
-        End Property
-
-        Public ReadOnly Property nombre() As String
-            Get
-                Return m_nombre
-            End Get
-        End Property
-
-        Public ReadOnly Property apellidos() As String
-            Get
-                Return m_apellidos
-            End Get
-        End Property
-
-        Public ReadOnly Property imagen() As String
-            Get
-                Return m_imagen
-            End Get
-        End Property
-
-        Public ReadOnly Property color() As String
-            Get
-                Return m_color
-            End Get
-        End Property
-
-        Public ReadOnly Property contraseña() As String
-            Get
-                Return m_contraseña
-            End Get
-        End Property
-    End Class
-
     Private Class ElementoPanel
         Private m_codigo As String
         Private m_nombre As String
@@ -600,4 +542,62 @@ Public Class frmControl_Horario
         End Property
     End Class
 
+End Class
+
+''' <summary>
+''' Read-only holder for one EMPLEADOS row as text, including the password that Clickempleado
+''' copies to the password box's Tag.
+''' </summary>
+Public Class Empleado
+    Private m_codigo As String
+    Private m_nombre As String
+    Private m_apellidos As String
+    Private m_imagen As String
+    Private m_color As String
+    Private m_contraseña As String
+
+    Public Sub New(ByVal cod As String, ByVal nombre As String, ByVal apellidos As String, ByVal imagen As String, ByVal color As String, ByVal contraseña As String)
+        m_codigo = cod
+        m_nombre = nombre
+        m_apellidos = apellidos
+        m_imagen = imagen
+        m_color = color
+        m_contraseña = contraseña
+    End Sub
+
+    Public ReadOnly Property codigo() As String
+        Get
+            Return m_codigo
+        End Get
+    End Property
+
+    Public ReadOnly Property nombre() As String
+        Get
+            Return m_nombre
+        End Get
+    End Property
+
+    Public ReadOnly Property apellidos() As String
+        Get
+            Return m_apellidos
+        End Get
+    End Property
+
+    Public ReadOnly Property imagen() As String
+        Get
+            Return m_imagen
+        End Get
+    End Property
+
+    Public ReadOnly Property color() As String
+        Get
+            Return m_color
+        End Get
+    End Property
+
+    Public ReadOnly Property contraseña() As String
+        Get
+            Return m_contraseña
+        End Get
+    End Property
 End Class

@@ -207,6 +207,30 @@ Public Class ListadosPruebas
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ControlHorarioTotalizaLasHorasDelEmpleadoElegidoEnSuSelector()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO EMPLEADOS (CODIGO, NOMBRE, APELLIDOS, ACTIVO) VALUES (1, 'Ana', 'Ruiz', TRUE)")
+            bd.Ejecutar("INSERT INTO EMPLEADOS (CODIGO, NOMBRE, APELLIDOS, ACTIVO) VALUES (2, 'Luis', 'Gil', TRUE)")
+            Dim d = Hoy.ToString("yyyy-MM-dd ")
+            bd.Ejecutar("INSERT INTO MOVIMIENTO (CODIGOEMPLEADO, FECHAINICIO, FECHASALIDA) VALUES (1, '" & d & "08:00:00', '" & d & "12:00:00')")
+            bd.Ejecutar("INSERT INTO MOVIMIENTO (CODIGOEMPLEADO, FECHAINICIO, FECHASALIDA) VALUES (2, '" & d & "09:00:00', '" & d & "10:30:00')")
+            Dim f = frmListadosControlHorario.Instance(Conexion(bd), Util(bd))
+            Try
+                f.Show()
+                Using dialogos As New CierreDialogos With {.Respuesta = DialogResult.OK}
+                    dialogos.Al(Of Control_Horario.frmEmpleados)(
+                        Sub(e) CierreDialogos.Pulsar(e.Controls.Find("cmdBoton", True).First(Function(b) CType(b.Parent, PanelTactil.ObjetoPanel).Valor.nombre = "Luis")))
+                    CierreDialogos.Pulsar(Ctl(Of Control)(f, "btnListadoFichar"))
+                End Using
+                Dim fila = Assert.Single(Filas(Informe()))
+                Assert.Equal({"Luis", 1.5}, {fila.Texto2, fila.Numerico4})
+            Finally
+                CerrarVentanas()
+            End Try
+        End Using
+    End Sub
 #End Region
 
 #Region "Reglas"
