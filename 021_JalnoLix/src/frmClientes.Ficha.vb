@@ -174,6 +174,12 @@ Partial Public Class frmClientes
         Close()
     End Sub
 
+    ''' <summary>The knowledge base's questions and answers (010), opened for the customer on the card.</summary>
+    Private Sub btnRespuestas_Click(sender As Object, e As EventArgs) Handles btnRespuestas.Click
+        Dim respuestas As New GestionConocimiento.frmPrincipal(bd, ut, empleadoAcceso, codigo)
+        respuestas.Show()
+    End Sub
+
     Private Sub cmdBuscar_Click(sender As Object, e As EventArgs) Handles cmdBuscar.Click
         Dim buscar As New frmBuscarClientes(bd, ut)
         If buscar.ShowDialog = DialogResult.OK Then

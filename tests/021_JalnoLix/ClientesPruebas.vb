@@ -84,4 +84,20 @@ Public Class ClientesPruebas
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub RespuestasAbreLaBaseDeConocimiento()
+        Using bd As New BaseDatosPrueba()
+            DosClientes(bd)
+            Dim f = Ficha(bd, 3)
+            Try
+                Ctrl(Of Button)(f, "btnRespuestas").PerformClick()
+                Dim conocimiento = Application.OpenForms.OfType(Of GestionConocimiento.frmPrincipal)().Single()
+                Assert.True(conocimiento.Visible)
+                conocimiento.Close()
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
 End Class
