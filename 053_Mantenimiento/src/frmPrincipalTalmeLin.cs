@@ -150,8 +150,8 @@ namespace Mantenimiento
 				if (Strings.UCase(bd.conexion.ConnectionString).Contains(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(78)))
 				{
 					// Both client variants receive the same arguments, including -1L and an empty
-					// string. Only the form type differs.
-					JalnoLix.frmClientesDistribucion frmDR = JalnoLix.frmClientesDistribucion.get_Instance(bd,
+					// string. JalnoLix's customer card stands as Clientes.frmClientes.
+					Clientes.frmClientes frmDR = Clientes.frmClientes.get_Instance(bd,
 					                                                                   ut,
 					                                                                   empAcceso, false, -1L, "");
 					frmDR.Show();
