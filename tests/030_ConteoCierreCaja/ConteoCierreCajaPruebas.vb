@@ -6,7 +6,7 @@ Imports Mono.Data.Sqlite
 ''' <summary>030: el ticket del corte de caja detallado, la caja inicial y el disco y procesador del archivo maestro.</summary>
 Public Class ConteoCierreCajaPruebas
 
-    <Fact(Skip:="Sus consultas llevan las formas de Visual FoxPro (anulado = .F., fechas {^aaaa/mm/dd}), que el sustituto de OleDb aún no traduce; la consulta fallida deja el hilo del listado sin lector.")>
+    <Fact>
     Public Sub TicketDelCorteDeCajaSumaMovimientosSaldoPagosYRetirado()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             bd.Ejecutar("CREATE TABLE numcierre_D1P1 (numcierre INTEGER)")
