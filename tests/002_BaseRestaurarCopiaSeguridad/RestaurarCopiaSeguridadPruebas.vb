@@ -28,8 +28,15 @@ Public Class RestaurarCopiaSeguridadPruebas
 
             Dim form As New frm_Principal()
             form.Show()
-            Using reloj As Timer = ResponderDialogos(zip)
-                CType(form.Controls.Find("cmdAceptar", True)(0), Button).PerformClick()
+            ' The file dialog gets the .zip, each message its OK.
+            Using New CierreDialogos(Function(dialogo)
+                                         Dim nombre As ComboBox = Descendientes(dialogo).OfType(Of ComboBox)().FirstOrDefault(
+                                             Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                                         If nombre IsNot Nothing Then nombre.Text = zip
+                                         dialogo.AcceptButton.PerformClick()
+                                         Return False
+                                     End Function)
+                Pulsar(form, "cmdAceptar")
             End Using
 
             Assert.True(form.IsDisposed) ' the success path closes the form
@@ -40,29 +47,4 @@ Public Class RestaurarCopiaSeguridadPruebas
             Directory.Delete(carpeta, True)
         End Try
     End Sub
-
-    ''' <summary>Answers the dialogs the tool opens while it works: the file dialog gets the .zip, each message its OK.</summary>
-    Private Shared Function ResponderDialogos(zip As String) As Timer
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick,
-            Sub()
-                For Each dialogo As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                    Dim nombre As ComboBox = Controles(dialogo).OfType(Of ComboBox)().FirstOrDefault(
-                        Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                    If nombre IsNot Nothing Then nombre.Text = zip
-                    dialogo.AcceptButton.PerformClick()
-                Next
-            End Sub
-        reloj.Start()
-        Return reloj
-    End Function
-
-    Private Shared Iterator Function Controles(padre As Control) As IEnumerable(Of Control)
-        For Each hijo As Control In padre.Controls
-            Yield hijo
-            For Each nieto As Control In Controles(hijo)
-                Yield nieto
-            Next
-        Next
-    End Function
 End Class

@@ -12,9 +12,9 @@ Public Class ControlHorarioPruebas
 
     Private Shared Sub Fichar(form As frmControl_Horario, movimiento As String, ParamArray teclas As String())
         Pulsar(form, movimiento)
-        Control(Of PanelTactil.PanelTactil)(form, "panelEmpleados").Controls.Find("cmdBoton", True)(0).Select()
-        CType(Control(Of PanelTactil.PanelTactil)(form, "panelEmpleados").Controls.Find("cmdBoton", True)(0), Button).PerformClick()
-        Dim teclado = Control(Of Panel)(form, "Panel_teclado")
+        Ctl(Of PanelTactil.PanelTactil)(form, "panelEmpleados").Controls.Find("cmdBoton", True)(0).Select()
+        CType(Ctl(Of PanelTactil.PanelTactil)(form, "panelEmpleados").Controls.Find("cmdBoton", True)(0), Button).PerformClick()
+        Dim teclado = Ctl(Of Panel)(form, "Panel_teclado")
         For Each tecla In teclas
             teclado.Controls.OfType(Of Button)().First(Function(b) CStr(b.Tag) = tecla).PerformClick()
         Next
@@ -50,7 +50,7 @@ Public Class ControlHorarioPruebas
     Public Sub TresClavesErroneasCierranSinFichar()
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)
-            Using Contestar(Function(d) True)
+            Using New CierreDialogos(Function(d) True)
                 Fichar(form, "bt_entrada", "S")
                 Assert.False(form.IsDisposed)
                 Fichar(form, "bt_entrada", "S")

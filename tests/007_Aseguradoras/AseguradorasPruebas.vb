@@ -17,21 +17,21 @@ Public Class AseguradorasPruebas
         Using bd As New BaseDatosPrueba()
             Dim f = Abrir(bd)
             Try
-                Ctrl(Of Button)(f, "cmdNuevo").PerformClick()
-                Assert.True(Ctrl(Of Panel)(f, "frOkCancel").Visible)
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "Línea Directa"
-                Ctrl(Of TextBox)(f, "txtCIF").Text = "C3"
-                Ctrl(Of TextBox)(f, "txtEmail2").Text = "a@b.es"
-                Ctrl(Of TextBox)(f, "txtObservaciones").Text = "O'Neil; 24h"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Assert.True(Ctl(Of Panel)(f, "frOkCancel").Visible)
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Línea Directa"
+                Ctl(Of TextBox)(f, "txtCIF").Text = "C3"
+                Ctl(Of TextBox)(f, "txtEmail2").Text = "a@b.es"
+                Ctl(Of TextBox)(f, "txtObservaciones").Text = "O'Neil; 24h"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
 
                 Assert.Equal("Línea Directa", bd.Valor("SELECT nombre FROM Aseguradoras WHERE codAseguradora = 1"))
                 Assert.Equal("a@b.es", bd.Valor("SELECT email2 FROM Aseguradoras WHERE codAseguradora = 1"))
                 Assert.Equal("O'Neil; 24h", bd.Valor("SELECT observaciones FROM Aseguradoras WHERE codAseguradora = 1"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT borrado FROM Aseguradoras WHERE codAseguradora = 1")))
-                Assert.Equal(1, Ctrl(Of DataGridView)(f, "gridProveedores").Rows.Count)
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridProveedores").Rows.Count)
                 Assert.Equal(1L, f.codigo)
-                Assert.False(Ctrl(Of Panel)(f, "frOkCancel").Visible)
+                Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
             Finally
                 f.Close()
             End Try
@@ -44,21 +44,21 @@ Public Class AseguradorasPruebas
             DosAseguradoras(bd)
             Dim f = Abrir(bd)
             Try
-                Dim grid = Ctrl(Of DataGridView)(f, "gridProveedores")
+                Dim grid = Ctl(Of DataGridView)(f, "gridProveedores")
                 Assert.Equal(2, grid.Rows.Count)
-                ClicFila(grid, 1, 1)
+                PulsarCelda(grid, 1, 1)
                 Assert.Equal(2L, f.codigo)
-                Assert.Equal("Allianz", Ctrl(Of TextBox)(f, "txtNombre").Text)
-                Assert.False(Ctrl(Of Panel)(f, "frOkCancel").Visible)
+                Assert.Equal("Allianz", Ctl(Of TextBox)(f, "txtNombre").Text)
+                Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
 
                 ' Cancelling an edit puts back what is stored.
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "Otro"
-                Assert.True(Ctrl(Of Panel)(f, "frOkCancel").Visible)
-                Ctrl(Of Button)(f, "cmdCancelar").PerformClick()
-                Assert.Equal("Allianz", Ctrl(Of TextBox)(f, "txtNombre").Text)
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Otro"
+                Assert.True(Ctl(Of Panel)(f, "frOkCancel").Visible)
+                Ctl(Of Button)(f, "cmdCancelar").PerformClick()
+                Assert.Equal("Allianz", Ctl(Of TextBox)(f, "txtNombre").Text)
 
-                Ctrl(Of TextBox)(f, "txtTelefono").Text = "933"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of TextBox)(f, "txtTelefono").Text = "933"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("933", bd.Valor("SELECT telefono FROM Aseguradoras WHERE codAseguradora = 2"))
                 Assert.Equal("911", bd.Valor("SELECT telefono FROM Aseguradoras WHERE codAseguradora = 1"))
                 Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM Aseguradoras")))
@@ -74,12 +74,12 @@ Public Class AseguradorasPruebas
             DosAseguradoras(bd)
             Dim f = Abrir(bd)
             Try
-                Dim grid = Ctrl(Of DataGridView)(f, "gridProveedores")
-                Ctrl(Of TextBox)(f, "txtBuscaNombre").Text = "map"
+                Dim grid = Ctl(Of DataGridView)(f, "gridProveedores")
+                Ctl(Of TextBox)(f, "txtBuscaNombre").Text = "map"
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal("Mapfre", grid.Rows(0).Cells("nombre").Value)
-                Ctrl(Of TextBox)(f, "txtBuscaNombre").Text = ""
-                Ctrl(Of TextBox)(f, "txtBuscaCIF").Text = "B2"
+                Ctl(Of TextBox)(f, "txtBuscaNombre").Text = ""
+                Ctl(Of TextBox)(f, "txtBuscaCIF").Text = "B2"
                 Assert.Equal("Allianz", grid.Rows(0).Cells("nombre").Value)
                 Assert.Equal(1, grid.Rows.Count)
             Finally
@@ -95,12 +95,12 @@ Public Class AseguradorasPruebas
             DosAseguradoras(bd)
             Dim f = Abrir(bd)
             Try
-                ClicFila(Ctrl(Of DataGridView)(f, "gridProveedores"), 0, 1)
-                Ctrl(Of Button)(f, "cmdEliminar").PerformClick()
-                Assert.True(Ctrl(Of Panel)(f, "frEliminar").Visible)
-                Ctrl(Of Button)(f, "cmdEliminarProveedor").PerformClick()
+                PulsarCelda(Ctl(Of DataGridView)(f, "gridProveedores"), 0, 1)
+                Ctl(Of Button)(f, "cmdEliminar").PerformClick()
+                Assert.True(Ctl(Of Panel)(f, "frEliminar").Visible)
+                Ctl(Of Button)(f, "cmdEliminarProveedor").PerformClick()
                 Assert.NotEqual(0L, CLng(bd.Valor("SELECT borrado FROM Aseguradoras WHERE codAseguradora = 1")))
-                Assert.Equal(1, Ctrl(Of DataGridView)(f, "gridProveedores").Rows.Count)
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridProveedores").Rows.Count)
             Finally
                 f.Close()
             End Try

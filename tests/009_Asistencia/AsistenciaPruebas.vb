@@ -28,10 +28,10 @@ Public Class AsistenciaPruebas
                     Escribir(form, "txtTelefono", "600111222")
                     Escribir(form, "txtConsulta", "No imprime el ticket")
                     Pulsar(form, "cmdEnviar")
-                    Dim estado = Control(Of Label)(form, "lblEstadoAzure")
+                    Dim estado = Ctl(Of Label)(form, "lblEstadoAzure")
                     Esperar(Function() estado.Text.StartsWith("Consulta remitida"))
                     Assert.StartsWith("Consulta remitida", estado.Text)
-                    Assert.Equal("", Control(Of TextBox)(form, "txtConsulta").Text)
+                    Assert.Equal("", Ctl(Of TextBox)(form, "txtConsulta").Text)
                 Finally
                     form.Close()
                 End Try
@@ -51,11 +51,11 @@ Public Class AsistenciaPruebas
             Try
                 Escribir(form, "txtEmail", "ana@tienda.example")
                 Escribir(form, "txtConsulta", "No imprime el ticket")
-                Using Contestar(Function(d) True)
+                Using New CierreDialogos(Function(d) True)
                     Pulsar(form, "cmdEnviar")
                 End Using
-                Assert.Equal("No imprime el ticket", Control(Of TextBox)(form, "txtConsulta").Text)
-                Assert.Equal("", Control(Of Label)(form, "lblEstadoAzure").Text)
+                Assert.Equal("No imprime el ticket", Ctl(Of TextBox)(form, "txtConsulta").Text)
+                Assert.Equal("", Ctl(Of Label)(form, "lblEstadoAzure").Text)
             Finally
                 form.Close()
             End Try

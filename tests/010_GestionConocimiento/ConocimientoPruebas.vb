@@ -18,18 +18,18 @@ Public Class ConocimientoPruebas
             Dim form = Abrir(bd)
             Try
                 Escribir(form, "txtPreguntaCliente", "La impresora no saca tickets")
-                PulsarCelda(Control(Of DataGridView)(form, "gridRespuestas"), 3, 0)
-                Assert.Equal("Reinicie la impresora", Control(Of TextBox)(form, "txtRespuestaCliente").Text)
+                PulsarCelda(Ctl(Of DataGridView)(form, "gridRespuestas"), 0, 3)
+                Assert.Equal("Reinicie la impresora", Ctl(Of TextBox)(form, "txtRespuestaCliente").Text)
                 Escribir(form, "txtEmail", "cliente@tienda.example")
                 ' The mail account the mailer (025) sends through is set, so it opens no settings dialog.
                 bd.Ejecutar("INSERT INTO configuracion_correo (servidor_smtp, usuario_smtp, clave_smtp, nombre_remitente) VALUES ('localhost', 'tienda@tienda.example', 'clave', 'Tienda')")
-                Using Contestar(Function(d) True)
+                Using New CierreDialogos(Function(d) True)
                     Pulsar(form, "cmdEnviar")
                 End Using
 
-                Assert.True(Control(Of Label)(form, "lblMensajeEnviado").Visible)
+                Assert.True(Ctl(Of Label)(form, "lblMensajeEnviado").Visible)
                 Assert.Equal(1, CInt(bd.Valor("SELECT codRespuesta FROM ConocimientoPreguntas WHERE Pregunta = 'La impresora no saca tickets'")))
-                Assert.Equal(2, Control(Of DataGridView)(form, "gridPreguntas").Rows.Count)
+                Assert.Equal(2, Ctl(Of DataGridView)(form, "gridPreguntas").Rows.Count)
             Finally
                 form.Close()
             End Try
@@ -47,7 +47,7 @@ Public Class ConocimientoPruebas
                 Pulsar(form, "cmdGuardar")
                 bd.Ejecutar("INSERT INTO ConocimientoPreguntas (codPregunta, Pregunta, codRespuesta) VALUES (9, 'Cajón cerrado', 1)")
 
-                Dim grid = Control(Of DataGridView)(form, "gridRespuestas")
+                Dim grid = Ctl(Of DataGridView)(form, "gridRespuestas")
                 PulsarCelda(grid, 0, 0)
                 Pulsar(form, "cmdEliminarProveedor")
                 Assert.Equal(1, CInt(bd.Valor("SELECT COUNT(*) FROM ConocimientoRespuestas")))

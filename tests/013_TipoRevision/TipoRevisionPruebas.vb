@@ -14,23 +14,23 @@ Public Class TipoRevisionPruebas
         Using bd As New BaseDatosPrueba()
             Dim f As frmPrincipal = Abrir(bd)
             Try
-                Ctrl(Of Button)(f, "cmdNuevo").PerformClick()
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "ITV"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Ctl(Of TextBox)(f, "txtNombre").Text = "ITV"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("ITV", bd.Valor("SELECT nombre FROM nombre_tabla WHERE codigo = 1"))
-                Assert.Equal(1, Ctrl(Of DataGridView)(f, "gridSecciones").Rows.Count)
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridSecciones").Rows.Count)
 
-                Ctrl(Of Button)(f, "cmdNuevo").PerformClick()
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "Aceite"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Aceite"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("Aceite", bd.Valor("SELECT nombre FROM nombre_tabla WHERE codigo = 2"))
 
                 ' The list is sorted by name: Aceite (2) comes first; renaming it updates that row only.
-                Dim grid As DataGridView = Ctrl(Of DataGridView)(f, "gridSecciones")
-                ClicFila(grid, 0, 1)
+                Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridSecciones")
+                PulsarCelda(grid, 0, 1)
                 Assert.Equal(2L, f.codigo)
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "Cambio de aceite"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Cambio de aceite"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("Cambio de aceite", bd.Valor("SELECT nombre FROM nombre_tabla WHERE codigo = 2"))
                 Assert.Equal("ITV", bd.Valor("SELECT nombre FROM nombre_tabla WHERE codigo = 1"))
                 Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM nombre_tabla")))
@@ -48,22 +48,22 @@ Public Class TipoRevisionPruebas
             bd.Ejecutar("INSERT INTO nombre_tabla (codigo, nombre) VALUES (2, 'Frenos')")
             Dim f As frmPrincipal = Abrir(bd)
             Try
-                Dim grid As DataGridView = Ctrl(Of DataGridView)(f, "gridSecciones")
+                Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridSecciones")
                 Assert.Equal(2, grid.Rows.Count)
                 Assert.Equal(2L, f.codigo) ' Frenos, first by name
-                Ctrl(Of Button)(f, "cmdEliminar").PerformClick()
-                Assert.True(Ctrl(Of Panel)(f, "frEliminar").Visible)
-                Ctrl(Of Button)(f, "cmdEliminarProveedor").PerformClick()
+                Ctl(Of Button)(f, "cmdEliminar").PerformClick()
+                Assert.True(Ctl(Of Panel)(f, "frEliminar").Visible)
+                Ctl(Of Button)(f, "cmdEliminarProveedor").PerformClick()
                 Assert.NotEqual(0L, CLng(bd.Valor("SELECT borrado FROM nombre_tabla WHERE codigo = 2")))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT borrado FROM nombre_tabla WHERE codigo = 1")))
                 Assert.Equal(1, grid.Rows.Count)
 
                 Using r As New frmRecuperar(Conexion(bd), Util(bd))
                     r.Show()
-                    Dim borrados As DataGridView = Ctrl(Of DataGridView)(r, "gridBorrados")
+                    Dim borrados As DataGridView = Ctl(Of DataGridView)(r, "gridBorrados")
                     Assert.Equal(1, borrados.Rows.Count)
                     Assert.Equal("Frenos", borrados.Rows(0).Cells("nombre").Value)
-                    Ctrl(Of Button)(r, "cmdRecuperar").PerformClick()
+                    Ctl(Of Button)(r, "cmdRecuperar").PerformClick()
                     Assert.Equal(DialogResult.OK, r.DialogResult)
                 End Using
                 Assert.Equal(0L, CLng(bd.Valor("SELECT borrado FROM nombre_tabla WHERE codigo = 2")))

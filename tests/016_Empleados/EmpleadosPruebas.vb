@@ -22,8 +22,8 @@ Public Class EmpleadosPruebas
                 Pulsar(form, "cmdGuardar")
 
                 Assert.Equal("1234", bd.Valor("SELECT CONTRASEÑA FROM EMPLEADOS WHERE CODIGO = 1 AND ACTIVO = TRUE"))
-                Assert.Equal(1, Control(Of DataGridView)(form, "gridEmpleados").Rows.Count)
-                Assert.False(Control(Of Panel)(form, "frOkCancel").Visible)
+                Assert.Equal(1, Ctl(Of DataGridView)(form, "gridEmpleados").Rows.Count)
+                Assert.False(Ctl(Of Panel)(form, "frOkCancel").Visible)
             Finally
                 form.Close()
             End Try
@@ -37,7 +37,7 @@ Public Class EmpleadosPruebas
             bd.Ejecutar("INSERT INTO EMPLEADOS (CODIGO, NOMBRE, APELLIDOS, ACTIVO) VALUES (2, 'Luis', 'Gil', TRUE)")
             Dim form = Abrir(bd)
             Try
-                Dim grid = Control(Of DataGridView)(form, "gridEmpleados")
+                Dim grid = Ctl(Of DataGridView)(form, "gridEmpleados")
                 Escribir(form, "txtBuscaNombre", "Gil")
                 Assert.Equal(1, grid.Rows.Count)
 
@@ -64,7 +64,7 @@ Public Class EmpleadosPruebas
             Try
                 Pulsar(form, "cmdNuevo")
                 Escribir(form, "txtApellidos", "Ruiz")
-                Using Contestar(Function(d) True)
+                Using New CierreDialogos(Function(d) True)
                     Pulsar(form, "cmdGuardar")
                 End Using
                 Assert.Equal(0, CInt(bd.Valor("SELECT COUNT(*) FROM EMPLEADOS")))

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Text
 Imports Caja
 
 ''' <summary>
@@ -7,26 +5,7 @@ Imports Caja
 ''' impresora (el sustituto lo deja en un archivo), las ventas aparcadas y las opciones de la caja.
 ''' </summary>
 Public Class CajaPruebas
-    Implements IDisposable
-
-    Private ReadOnly carpeta As String = Path.Combine(Path.GetTempPath(), "impresoras_" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        Environment.SetEnvironmentVariable("IMPRESORAS_TICKETS", carpeta)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("IMPRESORAS_TICKETS", Nothing)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
-        If Directory.Exists(carpeta) Then Directory.Delete(carpeta, True)
-    End Sub
-
-    Private Function Impreso(dispositivo As String) As String
-        Dim archivo As String = Path.Combine(carpeta, dispositivo & ".prn")
-        Return If(File.Exists(archivo), Encoding.GetEncoding(1252).GetString(File.ReadAllBytes(archivo)), "")
-    End Function
+    Inherits PruebasConImpresora
 
     ''' <summary>Una camisa que se vende por unidades, un queso a peso, efectivo, la impresora de la caja y una clienta.</summary>
     Private Shared Sub Preparar(bd As BaseDatosPrueba, Optional modo As String = "Cod:")
@@ -59,20 +38,11 @@ Public Class CajaPruebas
         Next
     End Sub
 
-    Private Shared Sub Teclear(caja As TextBox, tecla As Char)
-        GetType(TextBox).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(caja, {New KeyPressEventArgs(tecla)})
-    End Sub
-
-    ''' <summary>Pulsa el botón del panel táctil que lleva ese texto.</summary>
-    Private Shared Function BotonPanel(panel As Control, texto As String) As Button
-        Return CType(panel.Controls.Find("cmdBoton", True).Single(Function(c) c.Text = texto), Button)
-    End Function
-
     ''' <summary>Cobra la venta abierta: efectivo, lo entregado, y terminar; devuelve el cambio que mostró.</summary>
     Private Shared Function Cobrar(dialogos As CierreDialogos, f As frm_Caja, entrega As String) As Double
         Dim cambio As Double = Double.NaN
         dialogos.Al(Of frmCobrar)(Sub(c)
-                                      CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(c, "panelFormasPago"), "Efectivo"))
+                                      Pulsar(BotonDe(Ctl(Of Control)(c, "panelFormasPago"), "Efectivo"))
                                       Ctl(Of TextBox)(c, "txtEntrega").Text = entrega
                                       cambio = CDbl(Ctl(Of TextBox)(c, "txtCambio").Text)
                                       Ctl(Of Button)(c, "cmdTerminarVenta").PerformClick()
@@ -90,7 +60,7 @@ Public Class CajaPruebas
             ' El código leído (más de 13 cifras) busca el artículo y, con cantidad pedida, espera la cantidad.
             Dim cod As TextBox = Ctl(Of TextBox)(f, "txtCod")
             cod.Text = "84123456789012"
-            Teclear(cod, Chr(13))
+            Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
             Assert.Equal("Camisa", Ctl(Of Label)(f, "lblNomProd").Text)
             Assert.Equal("84123456789012", CType(Ctl(Of TextBox)(f, "txtCantidad").Tag, Lookup.AppState.SaleLine).codigo)
 
@@ -153,7 +123,7 @@ Public Class CajaPruebas
             Preparar(bd, "Tactil")
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
-                CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(f, "PanelItems"), "Queso"))
+                Pulsar(BotonDe(Ctl(Of Control)(f, "PanelItems"), "Queso"))
                 Assert.True(Ctl(Of Panel)(f, "frVentaPeso").Visible)
                 Assert.Equal("2000001", Ctl(Of TextBox)(f, "txtCod").Text)
                 Assert.Equal(12.0, CDbl(Ctl(Of TextBox)(f, "txtPrecio").Text))
@@ -173,10 +143,10 @@ Public Class CajaPruebas
                 Dim cod As TextBox = Ctl(Of TextBox)(f, "txtCod")
                 ' Con 13 letras o menos Intro no busca nada.
                 cod.Text = "Camisa lino"
-                Teclear(cod, Chr(13))
+                Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
                 Assert.False(Ctl(Of Panel)(f, "frProductoLibre").Visible)
                 cod.Text = "Camisa de lino"
-                Teclear(cod, Chr(13))
+                Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
                 Assert.True(Ctl(Of Panel)(f, "frProductoLibre").Visible)
                 Assert.Equal("Camisa de lino", Ctl(Of TextBox)(f, "txtDescripcionProdLibre").Text)
                 ' El total del producto libre: cantidad por precio, con el impuesto incluido en el precio.
@@ -202,7 +172,7 @@ Public Class CajaPruebas
             Try
                 Dim cod As TextBox = Ctl(Of TextBox)(f, "txtCod")
                 cod.Text = "Camiseta verde"
-                Teclear(cod, Chr(13))
+                Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
                 Assert.True(Ctl(Of Label)(f, "lblCodNoExistente").Visible)
                 Assert.False(Ctl(Of Panel)(f, "frProductoLibre").Visible)
                 Assert.Empty(dialogos.Vistos)
@@ -232,7 +202,7 @@ Public Class CajaPruebas
                 Assert.NotEqual(venta, Lookup.AppState.CurrentUserCode)
                 Assert.Equal("", Ctl(Of TextBox)(f, "txtnomCliente").Text)
 
-                dialogos.Al(Of frmVentasActivas)(Sub(v) CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(v, "panelVentasActivas"), "5--Ana Ruiz")))
+                dialogos.Al(Of frmVentasActivas)(Sub(v) Pulsar(BotonDe(Ctl(Of Control)(v, "panelVentasActivas"), "5--Ana Ruiz")))
                 Ctl(Of Button)(f, "cmd_VentasActivas").PerformClick()
                 Assert.Equal(venta, Lookup.AppState.CurrentUserCode)
                 Assert.Equal("Ana Ruiz", Ctl(Of TextBox)(f, "txtnomCliente").Text)
@@ -266,7 +236,7 @@ Public Class CajaPruebas
                 ' Sin forma de pago, lo entregado no deja terminar.
                 Ctl(Of TextBox)(cobro, "txtEntrega").Text = "20"
                 Assert.False(Ctl(Of Button)(cobro, "cmdTerminarVenta").Visible)
-                CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(cobro, "panelFormasPago"), "Efectivo"))
+                Pulsar(BotonDe(Ctl(Of Control)(cobro, "panelFormasPago"), "Efectivo"))
                 Assert.Equal(-40.0, CDbl(Ctl(Of TextBox)(cobro, "txtCambio").Text))
                 Assert.True(Ctl(Of Button)(cobro, "cmdDeuda").Visible)
                 dialogos.Al(Of frmInfoDeuda)(Sub(d) Ctl(Of Button)(d, "cmdAceptar").PerformClick())
@@ -291,7 +261,7 @@ Public Class CajaPruebas
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
                 Dim elegir = Sub(c As frmPedirClave, clave As String)
-                                 CierreDialogos.Pulsar(BotonPanel(Ctl(Of Control)(c, "panelEmpleados"), "Marta"))
+                                 Pulsar(BotonDe(Ctl(Of Control)(c, "panelEmpleados"), "Marta"))
                                  Ctl(Of TextBox)(c, "txtClaveEmpleado").Text = clave
                                  Ctl(Of Button)(c, "Button1").PerformClick()
                              End Sub
@@ -329,7 +299,7 @@ Public Class CajaPruebas
                 dialogos.Al(Of ConteoCierreCaja.frmCajaInicial)(Sub(c)
                                                                     Dim caja As TextBox = Ctl(Of TextBox)(c, "txtCajaInicial")
                                                                     caja.Text = "150"
-                                                                    Teclear(caja, Chr(13))
+                                                                    Lanzar(caja, "KeyPress", New KeyPressEventArgs(Chr(13)))
                                                                 End Sub)
                 Ctl(Of Button)(opciones, "cmdCajaInicial").PerformClick()
                 Assert.Equal(150.0, CDbl(bd.Valor("SELECT saldo FROM saldocaja WHERE numcierre = 3 AND num_cierre = 7")))
@@ -356,7 +326,7 @@ Public Class CajaPruebas
                 Dim deslizador As TrackBar = Ctl(Of TrackBar)(f, "slTipoVenta")
                 Dim mover = Sub(valor As Integer)
                                 deslizador.Value = valor
-                                GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(deslizador, {EventArgs.Empty})
+                                Lanzar(deslizador, "Scroll", EventArgs.Empty)
                             End Sub
                 mover(0)
                 Assert.Equal(Lookup.AppState.cod_presupuesto, Lookup.AppState.DefaultSaleType)

@@ -18,11 +18,11 @@ Public Class ClientesPruebas
             DosClientes(bd)
             Using f As New Clientes.frmBuscarClientes(Conexion(bd), Util(bd))
                 f.Show()
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "gómez"
-                Ctrl(Of Button)(f, "cmdBuscar").PerformClick()
-                Dim grid = Ctrl(Of DataGridView)(f, "gridClientes")
+                Ctl(Of TextBox)(f, "txtNombre").Text = "gómez"
+                Ctl(Of Button)(f, "cmdBuscar").PerformClick()
+                Dim grid = Ctl(Of DataGridView)(f, "gridClientes")
                 Assert.Equal(1, grid.Rows.Count)
-                ClicFila(grid, 0, 0)
+                PulsarCelda(grid, 0, 0)
                 Assert.Equal(8L, f.codigoSeleccionado)
                 Assert.Equal(DialogResult.OK, f.DialogResult)
             End Using
@@ -35,12 +35,12 @@ Public Class ClientesPruebas
             DosClientes(bd)
             Dim f = Ficha(bd, 0)
             Try
-                Assert.Equal("", Ctrl(Of TextBox)(f, "txtNombre").Text)
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "Marta Ruiz"
-                Ctrl(Of TextBox)(f, "txtEmail").Text = "marta@correo.es"
-                Ctrl(Of TextBox)(f, "txtDescuento").Text = "5"
-                Ctrl(Of CheckBox)(f, "chkVip").Checked = True
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal("", Ctl(Of TextBox)(f, "txtNombre").Text)
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Marta Ruiz"
+                Ctl(Of TextBox)(f, "txtEmail").Text = "marta@correo.es"
+                Ctl(Of TextBox)(f, "txtDescuento").Text = "5"
+                Ctl(Of CheckBox)(f, "chkVip").Checked = True
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal(9L, f.codigo)
                 Assert.Equal(DialogResult.OK, f.DialogResult)
             Finally
@@ -59,26 +59,26 @@ Public Class ClientesPruebas
             DosClientes(bd)
             Dim f = Ficha(bd, 3)
             Try
-                Assert.Equal("Ana Pérez", Ctrl(Of TextBox)(f, "txtNombre").Text)
-                Assert.Equal("Soria", Ctrl(Of TextBox)(f, "txtPobFact").Text)
-                Ctrl(Of TextBox)(f, "txtTelefono").Text = "699000000"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal("Ana Pérez", Ctl(Of TextBox)(f, "txtNombre").Text)
+                Assert.Equal("Soria", Ctl(Of TextBox)(f, "txtPobFact").Text)
+                Ctl(Of TextBox)(f, "txtTelefono").Text = "699000000"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("699000000", bd.Valor("SELECT telefono FROM clientes WHERE codigo_cli = 3"))
                 Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM clientes")))
 
-                Ctrl(Of Button)(f, "Button1").PerformClick() ' next
-                Ctrl(Of Button)(f, "Button1").PerformClick() ' next
+                Ctl(Of Button)(f, "Button1").PerformClick() ' next
+                Ctl(Of Button)(f, "Button1").PerformClick() ' next
                 Assert.Equal(8L, f.codigo)
-                Assert.Equal("Luis Gómez", Ctrl(Of TextBox)(f, "txtNombre").Text)
-                Ctrl(Of Button)(f, "Button1").PerformClick() ' no further customer: stays
+                Assert.Equal("Luis Gómez", Ctl(Of TextBox)(f, "txtNombre").Text)
+                Ctl(Of Button)(f, "Button1").PerformClick() ' no further customer: stays
                 Assert.Equal(8L, f.codigo)
-                Ctrl(Of Button)(f, "Button2").PerformClick() ' previous
+                Ctl(Of Button)(f, "Button2").PerformClick() ' previous
                 Assert.Equal(3L, f.codigo)
 
                 ' An edit that is cancelled puts back what is stored.
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "Otra"
-                Ctrl(Of Button)(f, "cmdCancelar").PerformClick()
-                Assert.Equal("Ana Pérez", Ctrl(Of TextBox)(f, "txtNombre").Text)
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Otra"
+                Ctl(Of Button)(f, "cmdCancelar").PerformClick()
+                Assert.Equal("Ana Pérez", Ctl(Of TextBox)(f, "txtNombre").Text)
             Finally
                 f.Close()
             End Try
@@ -91,7 +91,7 @@ Public Class ClientesPruebas
             DosClientes(bd)
             Dim f = Ficha(bd, 3)
             Try
-                Ctrl(Of Button)(f, "btnRespuestas").PerformClick()
+                Ctl(Of Button)(f, "btnRespuestas").PerformClick()
                 Dim conocimiento = Application.OpenForms.OfType(Of GestionConocimiento.frmPrincipal)().Single()
                 Assert.True(conocimiento.Visible)
                 conocimiento.Close()

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Text
 Imports FacturacionElectronicaPV
 Imports ImpresionVentas
 
@@ -9,26 +7,7 @@ Imports ImpresionVentas
 ''' cajón y el ticket regalo.
 ''' </summary>
 Public Class ImpresionVentasPruebas
-    Implements IDisposable
-
-    Private ReadOnly carpeta As String = Path.Combine(Path.GetTempPath(), "impresoras_" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        Environment.SetEnvironmentVariable("IMPRESORAS_TICKETS", carpeta)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("IMPRESORAS_TICKETS", Nothing)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
-        If Directory.Exists(carpeta) Then Directory.Delete(carpeta, True)
-    End Sub
-
-    Private Function Impreso(dispositivo As String) As String
-        Dim archivo As String = Path.Combine(carpeta, dispositivo & ".prn")
-        Return If(File.Exists(archivo), Encoding.GetEncoding(1252).GetString(File.ReadAllBytes(archivo)), "")
-    End Function
+    Inherits PruebasConImpresora
 
     ''' <summary>Con el diseño de ticket ya guardado, Imprimir no rehace el predefinido.</summary>
     Private Function NuevaImpresion(bd As BaseDatosPrueba) As Imprimir
@@ -83,17 +62,13 @@ Public Class ImpresionVentasPruebas
             grid.Rows(fila).Cells("unidades_item").Value = 2
             ' Este equipo no tiene impresora predeterminada: el ticket se muestra en pantalla.
             Dim enPantalla As String = Nothing
-            Dim cierre As New Timer With {.Interval = 50}
-            AddHandler cierre.Tick, Sub()
-                                        Dim ventana As frmTicketPantalla = Application.OpenForms.OfType(Of frmTicketPantalla).FirstOrDefault()
-                                        If ventana IsNot Nothing Then
-                                            cierre.Stop()
-                                            enPantalla = ventana.Controls.OfType(Of TextBox).First().Text
-                                            ventana.Close()
-                                        End If
-                                    End Sub
-            cierre.Start()
-            frm.Controls.Find("cmdImprimir", True).Cast(Of Button).First().PerformClick()
+            Using dialogos As New CierreDialogos()
+                dialogos.Al(Of frmTicketPantalla)(Sub(ventana)
+                                                      enPantalla = ventana.Controls.OfType(Of TextBox).First().Text
+                                                      ventana.Close()
+                                                  End Sub)
+                Pulsar(frm, "cmdImprimir")
+            End Using
             Assert.Equal({"2 x Camisa"}, frm.listaProductos.ToArray())
             Assert.Contains("2 x Camisa" & vbCrLf & New String("_"c, 42), enPantalla)
         End Using

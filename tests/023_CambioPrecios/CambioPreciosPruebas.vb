@@ -22,7 +22,7 @@ Public Class CambioPreciosPruebas
                 Ctl(Of Button)(f, "cmdBuscarCodigo").PerformClick()
                 Assert.Equal(2, grid.Rows.Count)
 
-                CierreDialogos.PulsarCelda(grid, 1)
+                PulsarCelda(grid, 1)
                 Assert.Equal("Aceite", Ctl(Of TextBox)(f, "txtNomProd").Text)
                 Assert.Equal("Sur", Ctl(Of TextBox)(f, "txtProveedor").Text)
                 Assert.True(Ctl(Of Panel)(f, "frDatos").Visible)
@@ -46,7 +46,7 @@ Public Class CambioPreciosPruebas
             Dim f = Abrir(bd)
             Try
                 Ctl(Of Button)(f, "cmdBuscarNombre").PerformClick()
-                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "grid_Stock"), 0)
+                PulsarCelda(Ctl(Of DataGridView)(f, "grid_Stock"), 0)
                 Ctl(Of TextBox)(f, "txtPrecio").Text = ""
                 Ctl(Of Button)(f, "cmdAceptar").PerformClick()
                 Assert.Contains("Precio", dialogos.Vistos.Last())
@@ -72,11 +72,11 @@ Public Class CambioPreciosPruebas
                 Ctl(Of Button)(f, "cmdBuscarXSeccion").PerformClick()
                 Dim secciones = Ctl(Of PanelTactil.PanelTactil)(f, "panelSecciones")
                 Assert.True(secciones.Visible)
-                Dim boton = EncontrarBoton(secciones, "Bebidas")
-                CierreDialogos.Pulsar(boton)
+                Dim boton = BotonDe(secciones, "Bebidas")
+                Pulsar(boton)
                 Assert.Equal(2, grid.Rows.Count)
                 Ctl(Of Button)(f, "cmdBuscarXProveedor").PerformClick()
-                CierreDialogos.Pulsar(EncontrarBoton(Ctl(Of PanelTactil.PanelTactil)(f, "panelProveedor"), "Sur"))
+                Pulsar(BotonDe(Ctl(Of PanelTactil.PanelTactil)(f, "panelProveedor"), "Sur"))
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal("Aceite", grid.Rows(0).Cells("Nombre").Value)
             Finally
@@ -84,13 +84,4 @@ Public Class CambioPreciosPruebas
             End Try
         End Using
     End Sub
-
-    Private Shared Function EncontrarBoton(panel As Control, texto As String) As Control
-        For Each c As Control In panel.Controls
-            If TypeOf c Is Button AndAlso c.Text = texto AndAlso c.Visible Then Return c
-            Dim dentro = EncontrarBoton(c, texto)
-            If dentro IsNot Nothing Then Return dentro
-        Next
-        Return Nothing
-    End Function
 End Class

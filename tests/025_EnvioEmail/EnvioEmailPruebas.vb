@@ -5,32 +5,34 @@ Public Class EnvioEmailPruebas
     <Fact>
     Public Sub SinCuentaDeCorreoElEnvioAbreLasOpcionesYGuardaLaCuenta()
         Using bd As New BaseDatosPrueba()
-            Dim correo As New EnviarCorreo(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd))
-            Dim opciones = Dialogos.Responder(Of frmOpciones)(Sub() correo.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana"),
-                Sub(f)
-                    Assert.True(ControlDe(Of Label)(f, "lblAviso").Visible)
-                    ControlDe(Of TextBox)(f, "txtServidor").Text = "localhost"
-                    ControlDe(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
-                    ControlDe(Of TextBox)(f, "txtClave").Text = "clave"
-                    ControlDe(Of TextBox)(f, "txtRemitente").Text = "Tienda"
-                    ControlDe(Of Button)(f, "cmdGuardar").PerformClick()
-                End Sub)
+            Dim correo As New EnviarCorreo(Conexion(bd), Util(bd))
+            Dim opciones = CierreDialogos.Durante(Sub() correo.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana"),
+                Function(f)
+                    If TypeOf f IsNot frmOpciones Then Return True
+                    Assert.True(Ctl(Of Label)(f, "lblAviso").Visible)
+                    Ctl(Of TextBox)(f, "txtServidor").Text = "localhost"
+                    Ctl(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
+                    Ctl(Of TextBox)(f, "txtClave").Text = "clave"
+                    Ctl(Of TextBox)(f, "txtRemitente").Text = "Tienda"
+                    Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                    Return True
+                End Function).OfType(Of frmOpciones)()
             Assert.Single(opciones)
             Assert.Equal("tienda@correo.example", bd.Valor("SELECT usuario_smtp FROM configuracion_correo"))
             ' With the account saved, the next mailer reads it and opens no dialog.
-            Dim otro As New EnviarCorreo(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd))
-            Assert.Empty(Dialogos.Responder(Of frmOpciones)(Sub() otro.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana")))
+            Dim otro As New EnviarCorreo(Conexion(bd), Util(bd))
+            Assert.Empty(CierreDialogos.Durante(Sub() otro.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana")).OfType(Of frmOpciones)())
         End Using
     End Sub
 
     <Fact>
     Public Sub LasOpcionesSinServidorNoSeGuardan()
         Using bd As New BaseDatosPrueba()
-            Using f As New frmOpciones(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd), False)
+            Using f As New frmOpciones(Conexion(bd), Util(bd), False)
                 f.Show()
-                Assert.False(ControlDe(Of Label)(f, "lblAviso").Visible)
-                ControlDe(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
-                Dialogos.Responder(Of Form)(Sub() ControlDe(Of Button)(f, "cmdGuardar").PerformClick())
+                Assert.False(Ctl(Of Label)(f, "lblAviso").Visible)
+                Ctl(Of TextBox)(f, "txtUsuario").Text = "tienda@correo.example"
+                CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdGuardar").PerformClick())
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM configuracion_correo")))
             End Using
         End Using
@@ -40,10 +42,10 @@ Public Class EnvioEmailPruebas
     Public Sub ElEnvioDeEnlacesTomaElCorreoDelClienteYLoAnota()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO Clientes (Codigo, Nombre, Email) VALUES (7, 'Ana', 'ana@correo.example')")
-            Using f As New frmEnvioEnlaces(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd), New PermisosEmpleado.PermisosEmpleado(1, 1), 7)
+            Using f As New frmEnvioEnlaces(Conexion(bd), Util(bd), New PermisosEmpleado.PermisosEmpleado(1, 1), 7)
                 f.Show()
-                Assert.Equal("ana@correo.example", ControlDe(Of TextBox)(f, "txtEmail").Text)
-                Assert.Equal("Ana", ControlDe(Of Label)(f, "lblCliente").Text)
+                Assert.Equal("ana@correo.example", Ctl(Of TextBox)(f, "txtEmail").Text)
+                Assert.Equal("Ana", Ctl(Of Label)(f, "lblCliente").Text)
             End Using
         End Using
     End Sub

@@ -5,10 +5,6 @@
 ''' </summary>
 Public Class ConexionBDSqlAccessPruebas
 
-    Private Shared Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
-        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
-    End Function
-
     ' Fechas. GenerarIncidencia writes today as DateTime.Now.ToShortDateString; 041 frmPrincipal.6 filters
     ' with "Inicio<=#" & Date.Now.ToString("yyyy/MM/dd") & "#".
     <Fact>

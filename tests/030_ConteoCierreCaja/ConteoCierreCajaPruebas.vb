@@ -45,7 +45,7 @@ Public Class ConteoCierreCajaPruebas
                 Assert.Single(dialogos.Vistos)
                 Assert.True(f.Visible)
                 Dim tecla As New KeyPressEventArgs("x"c)
-                GetType(TextBox).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(caja, {tecla})
+                Lanzar(caja, "KeyPress", tecla)
                 Assert.NotEqual("x"c, tecla.KeyChar)
                 caja.Text = "75"
                 Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()

@@ -6,22 +6,22 @@ Public Class CatalogosTallerPruebas
         f.Show()
         Try
             For Each nombre In {"Uno", "Dos"}
-                Ctrl(Of Button)(f, "cmdNuevo").PerformClick()
-                Ctrl(Of TextBox)(f, "txtNombre").Text = nombre
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Ctl(Of TextBox)(f, "txtNombre").Text = nombre
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
             Next
             Assert.Equal("Dos", bd.Valor("SELECT nombre FROM " & tabla & " WHERE codigo = 2"))
-            Dim grid = Ctrl(Of DataGridView)(f, "gridSecciones")
+            Dim grid = Ctl(Of DataGridView)(f, "gridSecciones")
             Assert.Equal(2, grid.Rows.Count)
 
-            ClicFila(grid, 1, 1) ' sorted by name: Uno
-            Ctrl(Of TextBox)(f, "txtNombre").Text = "Primero"
-            Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+            PulsarCelda(grid, 1, 1) ' sorted by name: Uno
+            Ctl(Of TextBox)(f, "txtNombre").Text = "Primero"
+            Ctl(Of Button)(f, "cmdGuardar").PerformClick()
             Assert.Equal("Primero", bd.Valor("SELECT nombre FROM " & tabla & " WHERE codigo = 1"))
 
-            ClicFila(grid, 0, 1) ' Dos
-            Ctrl(Of Button)(f, "cmdEliminar").PerformClick()
-            Ctrl(Of Button)(f, "cmdEliminarSi").PerformClick()
+            PulsarCelda(grid, 0, 1) ' Dos
+            Ctl(Of Button)(f, "cmdEliminar").PerformClick()
+            Ctl(Of Button)(f, "cmdEliminarSi").PerformClick()
             Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM " & tabla)))
             Assert.Equal(1, grid.Rows.Count)
         Finally
@@ -62,13 +62,13 @@ Public Class CatalogosTallerPruebas
             Dim f = Modelos.frmPrincipal.Instance(Conexion(bd), Util(bd))
             f.Show()
             Try
-                Dim marca = Ctrl(Of ComboBox)(f, "cbMarca")
-                Dim grid = Ctrl(Of DataGridView)(f, "gridSecciones")
+                Dim marca = Ctl(Of ComboBox)(f, "cbMarca")
+                Dim grid = Ctl(Of DataGridView)(f, "gridSecciones")
                 Assert.Equal(2L, CLng(marca.SelectedValue)) ' Audi, first by name: no models yet
                 Assert.Equal(0, grid.Rows.Count)
-                Ctrl(Of Button)(f, "cmdNuevo").PerformClick()
-                Ctrl(Of TextBox)(f, "txtNombre").Text = "A3"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Ctl(Of TextBox)(f, "txtNombre").Text = "A3"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal(2L, CLng(bd.Valor("SELECT codigoMarca FROM modelos WHERE nombre = 'A3'")))
                 Assert.Equal(2L, CLng(bd.Valor("SELECT codigo FROM modelos WHERE nombre = 'A3'")))
 

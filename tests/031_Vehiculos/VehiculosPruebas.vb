@@ -16,13 +16,13 @@ Public Class VehiculosPruebas
     End Function
 
     Private Shared Sub Rellenar(f As Form, matricula As String)
-        Ctrl(Of TextBox)(f, "txtMatricula").Text = matricula
-        Ctrl(Of ComboBox)(f, "cbMarca").SelectedValue = 1
-        Ctrl(Of ComboBox)(f, "cbModelos").SelectedValue = 7
-        Ctrl(Of ComboBox)(f, "cbTipoVehiculo").SelectedValue = 1
-        Ctrl(Of ComboBox)(f, "cbTipoCombustible").SelectedValue = 1
-        Ctrl(Of ComboBox)(f, "cbTipoCambio").SelectedValue = 1
-        Ctrl(Of TextBox)(f, "txtKilometros").Text = "120000"
+        Ctl(Of TextBox)(f, "txtMatricula").Text = matricula
+        Ctl(Of ComboBox)(f, "cbMarca").SelectedValue = 1
+        Ctl(Of ComboBox)(f, "cbModelos").SelectedValue = 7
+        Ctl(Of ComboBox)(f, "cbTipoVehiculo").SelectedValue = 1
+        Ctl(Of ComboBox)(f, "cbTipoCombustible").SelectedValue = 1
+        Ctl(Of ComboBox)(f, "cbTipoCambio").SelectedValue = 1
+        Ctl(Of TextBox)(f, "txtKilometros").Text = "120000"
     End Sub
 
     <Fact>
@@ -32,9 +32,9 @@ Public Class VehiculosPruebas
             bd.Ejecutar("INSERT INTO vehiculos (codigo, matricula, marca, modelo, cliente) VALUES (1, '0000AAA', 1, 7, 3)")
             Dim f = Abrir(bd, 5, True)
             Try
-                Assert.Equal(0, Ctrl(Of DataGridView)(f, "gridVehiculos").Rows.Count)
+                Assert.Equal(0, Ctl(Of DataGridView)(f, "gridVehiculos").Rows.Count)
                 Rellenar(f, "1234BCD")
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
             Finally
                 f.Close()
             End Try
@@ -55,16 +55,16 @@ Public Class VehiculosPruebas
             bd.Ejecutar("INSERT INTO vehiculos (codigo, matricula, cliente) VALUES (3, '3333CCC', 6)")
             Dim f = Abrir(bd, 5, False)
             Try
-                Dim grid = Ctrl(Of DataGridView)(f, "gridVehiculos")
+                Dim grid = Ctl(Of DataGridView)(f, "gridVehiculos")
                 Assert.Equal(2, grid.Rows.Count)
-                Assert.Equal("1111AAA", Ctrl(Of TextBox)(f, "txtMatricula").Text)
-                Assert.Equal("1.9 TDI", Ctrl(Of TextBox)(f, "txtMotor").Text)
-                Assert.Equal("Ibiza", Ctrl(Of ComboBox)(f, "cbModelos").Text)
+                Assert.Equal("1111AAA", Ctl(Of TextBox)(f, "txtMatricula").Text)
+                Assert.Equal("1.9 TDI", Ctl(Of TextBox)(f, "txtMotor").Text)
+                Assert.Equal("Ibiza", Ctl(Of ComboBox)(f, "cbModelos").Text)
 
-                ClicFila(grid, 1, grid.Columns("colVeh_matricula").Index)
+                PulsarCelda(grid, 1, grid.Columns("colVeh_matricula").Index)
                 Assert.Equal(2L, f.codigo)
-                Ctrl(Of TextBox)(f, "txtMotor").Text = "2.0"
-                Ctrl(Of Button)(f, "cmdGuardar").PerformClick()
+                Ctl(Of TextBox)(f, "txtMotor").Text = "2.0"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
             Finally
                 f.Close()
             End Try

@@ -12,7 +12,7 @@ Public Class Panel1Pruebas
                     Ctl(Of TextBox)(f, "txtNombre").Text = "Bar Central"
                     Ctl(Of TextBox)(f, "txtEmail").Text = "bar@correo.example"
                     ' Without an authorisation nothing is sent and nothing is said.
-                    Assert.Empty(AlAbrirse(Sub() Ctl(Of Button)(f, "cmdEnvio").PerformClick()))
+                    Assert.Empty(CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdEnvio").PerformClick()))
                     Assert.False(Ctl(Of Panel)(f, "frEspera").Visible)
 
                     Ctl(Of TextBox)(f, "txtAutorizacion").Text = "Gerente"

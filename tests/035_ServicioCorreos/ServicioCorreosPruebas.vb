@@ -2,14 +2,6 @@ Imports ServicioCorreos
 
 Public Class ServicioCorreosPruebas
 
-    Friend Shared Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
-        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
-    End Function
-
-    Friend Shared Function Utiles(bd As BaseDatosPrueba) As Utilidades.Utilidades1
-        Return New Utilidades.Utilidades1(bd.Conexion, "", "", "", Application.StartupPath)
-    End Function
-
     <Fact>
     Public Sub ElEnvioMasivoLlevaElCorreoHastaElServidorSmtp()
         Using bd As New BaseDatosPrueba(), smtp As New ServidorSmtp.ServidorSmtp(), api As New ApiCorreo.ApiCorreo()
@@ -26,10 +18,10 @@ Public Class ServicioCorreosPruebas
     <Fact>
     Public Sub SinCuentaDelServicioElEnvioAbreElMenuYNoEnvia()
         Using bd As New BaseDatosPrueba(), smtp As New ServidorSmtp.ServidorSmtp(), api As New ApiCorreo.ApiCorreo()
-            Dim correo As New EnviarCorreo(Conexion(bd), Utiles(bd))
-            Dim menus = Dialogos.Responder(Of frmPrincipal)(Sub() correo.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana"))
+            Dim correo As New EnviarCorreo(Conexion(bd), Util(bd))
+            Dim menus = CierreDialogos.Durante(Sub() correo.EnviarMensajeSimple("cliente@correo.example", "Aviso", "Hola", "Ana")).OfType(Of frmPrincipal)().ToList()
             Assert.Single(menus)
-            Assert.False(ControlDe(Of Button)(menus(0), "btnEnvioPuntual").Enabled)
+            Assert.False(Ctl(Of Button)(menus(0), "btnEnvioPuntual").Enabled)
             Assert.False(smtp.Esperar(1, 500))
         End Using
     End Sub
@@ -38,21 +30,23 @@ Public Class ServicioCorreosPruebas
     Public Sub ElAltaRegistraLaCuentaYAbreLosBotonesDelMenu()
         Using bd As New BaseDatosPrueba(), wcf As New ServicioCorreosWCF.ServicioCorreos()
             Dim cbd = Conexion(bd)
-            Dim ut = Utiles(bd)
+            Dim ut = Util(bd)
             Using menu As New frmPrincipal(cbd, ut)
                 menu.Show()
-                Assert.False(ControlDe(Of Button)(menu, "btnEnvioPuntual").Enabled)
-                Dim altas = Dialogos.Responder(Of FrmAltaServicio)(Sub() ControlDe(Of Button)(menu, "bt_Alta").PerformClick(),
-                    Sub(alta)
-                        ControlDe(Of TextBox)(alta, "txtNombre").Text = "Peluquería Ana"
-                        ControlDe(Of TextBox)(alta, "txtEmail").Text = "ana@correo.example"
-                        ControlDe(Of Button)(alta, "cmdAceptar").PerformClick()
-                    End Sub)
+                Assert.False(Ctl(Of Button)(menu, "btnEnvioPuntual").Enabled)
+                Dim altas = CierreDialogos.Durante(Sub() Ctl(Of Button)(menu, "bt_Alta").PerformClick(),
+                    Function(alta)
+                        If TypeOf alta IsNot FrmAltaServicio Then Return True
+                        Ctl(Of TextBox)(alta, "txtNombre").Text = "Peluquería Ana"
+                        Ctl(Of TextBox)(alta, "txtEmail").Text = "ana@correo.example"
+                        Ctl(Of Button)(alta, "cmdAceptar").PerformClick()
+                        Return True
+                    End Function).OfType(Of FrmAltaServicio)()
                 Assert.Single(altas)
                 Assert.Equal({"ana@correo.example"}, wcf.Clientes.ToArray())
                 Assert.Equal("ana@correo.example", bd.Valor("SELECT CORREO_ENVIO FROM SELRILIA_MAIL WHERE ID_EMAIL = 0"))
-                Assert.True(ControlDe(Of Button)(menu, "btnEnvioPuntual").Enabled)
-                Assert.Equal("0", ControlDe(Of Label)(menu, "lblDisponibles").Text)
+                Assert.True(Ctl(Of Button)(menu, "btnEnvioPuntual").Enabled)
+                Assert.Equal("0", Ctl(Of Label)(menu, "lblDisponibles").Text)
             End Using
         End Using
     End Sub
@@ -60,11 +54,11 @@ Public Class ServicioCorreosPruebas
     <Fact>
     Public Sub ElAltaRechazadaNoGuardaLaCuenta()
         Using bd As New BaseDatosPrueba(), wcf As New ServicioCorreosWCF.ServicioCorreos()
-            Using alta As New FrmAltaServicio(Conexion(bd), Utiles(bd))
+            Using alta As New FrmAltaServicio(Conexion(bd), Util(bd))
                 alta.Show()
-                ControlDe(Of TextBox)(alta, "txtNombre").Text = "Ana"
-                ControlDe(Of TextBox)(alta, "txtEmail").Text = "sin-arroba"
-                Dialogos.Responder(Of Form)(Sub() ControlDe(Of Button)(alta, "cmdAceptar").PerformClick())
+                Ctl(Of TextBox)(alta, "txtNombre").Text = "Ana"
+                Ctl(Of TextBox)(alta, "txtEmail").Text = "sin-arroba"
+                CierreDialogos.Durante(Sub() Ctl(Of Button)(alta, "cmdAceptar").PerformClick())
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM usuarios")))
                 Assert.Empty(wcf.Clientes)
             End Using
@@ -76,9 +70,9 @@ Public Class ServicioCorreosPruebas
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO Correos_Enviados (Id, Destinatario, Asunto, Fecha) VALUES (1, 'a@correo.example', 'Uno', '" & New Date(2024, 3, 5).ToShortDateString & "')")
             bd.Ejecutar("INSERT INTO Correos_Enviados (Id, Destinatario, Asunto, Fecha) VALUES (2, 'b@correo.example', 'Dos', '" & New Date(2024, 4, 9).ToShortDateString & "')")
-            Using estadisticas As New FrmEstadisticas(Conexion(bd), Utiles(bd), New Date(2024, 3, 1), New Date(2024, 3, 31))
+            Using estadisticas As New FrmEstadisticas(Conexion(bd), Util(bd), New Date(2024, 3, 1), New Date(2024, 3, 31))
                 estadisticas.Show()
-                Dim tabla = CType(ControlDe(Of DataGridView)(estadisticas, "gridCorreos").DataSource, DataTable)
+                Dim tabla = CType(Ctl(Of DataGridView)(estadisticas, "gridCorreos").DataSource, DataTable)
                 Assert.Equal(1, tabla.Rows.Count)
                 Assert.Equal("Uno", tabla.Rows(0)("Asunto"))
             End Using
@@ -91,7 +85,7 @@ Public Class ServicioCorreosPruebas
             For Each fecha In {New Date(2024, 3, 5), New Date(2024, 3, 20), New Date(2024, 4, 9)}
                 bd.Ejecutar("INSERT INTO Correos_Enviados (Id, Fecha) VALUES (1, '" & fecha.ToShortDateString & "')")
             Next
-            Using grafico As New FrmGrafico(Conexion(bd), Utiles(bd))
+            Using grafico As New FrmGrafico(Conexion(bd), Util(bd))
                 grafico.Show()
                 Assert.Equal({2, 1}, grafico.CorreosPorMes.Values.ToArray())
                 Assert.Equal(New Date(2024, 3, 1), grafico.CorreosPorMes.Keys.First())

@@ -1,11 +1,11 @@
 Public Class SmsPruebas
 
     Private Shared Function EnvioIndividual(bd As BaseDatosPrueba) As SMS.frmEnvioIndividual
-        Dim cbd = ServicioCorreosPruebas.Conexion(bd)
-        Dim f = SMS.frmEnvioIndividual.Instance(cbd, ServicioCorreosPruebas.Utiles(bd), New Point(0, 0), New Size(900, 700), -1, "")
+        Dim cbd = Conexion(bd)
+        Dim f = SMS.frmEnvioIndividual.Instance(cbd, Util(bd), New Point(0, 0), New Size(900, 700), -1, "")
         f.Show()
-        ControlDe(Of TextBox)(f, "txtTelefono").Text = "600111222"
-        ControlDe(Of TextBox)(f, "txtMensaje").Text = "Su pedido está listo"
+        Ctl(Of TextBox)(f, "txtTelefono").Text = "600111222"
+        Ctl(Of TextBox)(f, "txtMensaje").Text = "Su pedido está listo"
         Return f
     End Function
 
@@ -16,14 +16,14 @@ Public Class SmsPruebas
             bd.Ejecutar("INSERT INTO CONTADOR (IDENT, VALOR) VALUES ('IDMAIL', 1)")
             Dim f = EnvioIndividual(bd)
             Try
-                Assert.Equal("Tienda", ControlDe(Of TextBox)(f, "txtRemitente").Text)
+                Assert.Equal("Tienda", Ctl(Of TextBox)(f, "txtRemitente").Text)
                 ' After the send, the history record names its table with a hidden text and fails.
-                Dim fallo = Record.Exception(Sub() Dialogos.Responder(Of Form)(Sub() ControlDe(Of Button)(f, "cmdAceptar").PerformClick()))
+                Dim fallo = Record.Exception(Sub() CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdAceptar").PerformClick()))
                 Assert.IsType(Of System.Data.OleDb.OleDbException)(fallo)
                 Assert.Contains(pasarela.Envios, Function(envio) envio.Contains("Su pedido está listo") And envio.Contains("600111222"))
-                Assert.Equal("Sms enviado", ControlDe(Of Label)(f, "lblMensajeEnvio").Text)
+                Assert.Equal("Sms enviado", Ctl(Of Label)(f, "lblMensajeEnvio").Text)
             Finally
-                ControlDe(Of Button)(f, "cmd_Salir").PerformClick()
+                Ctl(Of Button)(f, "cmd_Salir").PerformClick()
             End Try
         End Using
     End Sub
@@ -34,11 +34,11 @@ Public Class SmsPruebas
             bd.Ejecutar("INSERT INTO EmpresaUsuaria (Empresa, SaldoCaracteres) VALUES ('Tienda', 0)")
             Dim f = EnvioIndividual(bd)
             Try
-                Dialogos.Responder(Of Form)(Sub() ControlDe(Of Button)(f, "cmdAceptar").PerformClick())
-                Assert.True(ControlDe(Of Panel)(f, "frError").Visible)
+                CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdAceptar").PerformClick())
+                Assert.True(Ctl(Of Panel)(f, "frError").Visible)
                 Assert.DoesNotContain(pasarela.Envios, Function(envio) envio.Contains("Su pedido está listo"))
             Finally
-                ControlDe(Of Button)(f, "cmd_Salir").PerformClick()
+                Ctl(Of Button)(f, "cmd_Salir").PerformClick()
             End Try
         End Using
     End Sub
@@ -47,12 +47,12 @@ Public Class SmsPruebas
     Public Sub LaPlantillaNuevaSeGuardaConElSiguienteNumero()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO plantillas (numero, texto, idioma, nombre) VALUES (1, 'Hola', 'ES', 'Saludo')")
-            Using f = SMS.frmPlantillas.Instance(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd), False)
+            Using f = SMS.frmPlantillas.Instance(Conexion(bd), Util(bd), False)
                 f.Show()
-                ControlDe(Of Button)(f, "cmdNuevo").PerformClick()
-                ControlDe(Of TextBox)(f, "txtNombre").Text = "Cita"
-                ControlDe(Of TextBox)(f, "txtTexto").Text = "Le esperamos mañana"
-                ControlDe(Of Button)(f, "cmdAceptar").PerformClick()
+                Ctl(Of Button)(f, "cmdNuevo").PerformClick()
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Cita"
+                Ctl(Of TextBox)(f, "txtTexto").Text = "Le esperamos mañana"
+                Ctl(Of Button)(f, "cmdAceptar").PerformClick()
                 Assert.Equal("Le esperamos mañana", bd.Valor("SELECT texto FROM plantillas WHERE numero = 2"))
                 Assert.Equal("ES", bd.Valor("SELECT idioma FROM plantillas WHERE numero = 2"))
             End Using
@@ -62,10 +62,10 @@ Public Class SmsPruebas
     <Fact>
     Public Sub ElAñoDelGraficoEsElElegido()
         Using bd As New BaseDatosPrueba()
-            Using f As New SMS.frmSelAño(ServicioCorreosPruebas.Conexion(bd), ServicioCorreosPruebas.Utiles(bd), New Point(0, 0), New Size(800, 600))
+            Using f As New SMS.frmSelAño(Conexion(bd), Util(bd), New Point(0, 0), New Size(800, 600))
                 f.Show()
-                ControlDe(Of ComboBox)(f, "cbAño").SelectedItem = Date.Now.Year - 2
-                ControlDe(Of Button)(f, "cmdAceptar").PerformClick()
+                Ctl(Of ComboBox)(f, "cbAño").SelectedItem = Date.Now.Year - 2
+                Ctl(Of Button)(f, "cmdAceptar").PerformClick()
                 Assert.Equal(DialogResult.OK, f.DialogResult)
                 Assert.Equal(Date.Now.Year - 2, f.anyo)
             End Using

@@ -16,7 +16,7 @@ Public Class LocucionVozPruebas
             texto.TextoAudio = "Pulse cobrar para terminar la venta"
             f.Controls.Add(texto)
             f.Show()
-            ControlDe(Of Button)(texto, "boton").PerformClick()
+            Ctl(Of Button)(texto, "boton").PerformClick()
             Assert.Equal("Pulse cobrar para terminar la venta", SpeechSynthesizer.Dichos.Last())
         End Using
     End Sub
@@ -33,15 +33,15 @@ Public Class LocucionVozPruebas
                 ayuda.AudiosNomPrograma = ""
                 f.Controls.Add(ayuda)
                 f.Show()
-                ControlDe(Of Button)(ayuda, "boton").PerformClick()
+                Ctl(Of Button)(ayuda, "boton").PerformClick()
                 Dim consultas = Application.OpenForms.OfType(Of LocucionVoz.frmConsultas)().Single()
                 Try
-                    Dim grid = ControlDe(Of DataGridView)(consultas, "gridConsultas")
+                    Dim grid = Ctl(Of DataGridView)(consultas, "gridConsultas")
                     Dim filas = CType(grid.DataSource, DataTable).Rows
                     Assert.Equal(1, filas.Count)
                     Assert.Equal("7", filas(0)("IdAudio"))
                     ' Choosing a row removes that audio from the list table and speaks its text.
-                    grid.GetType().GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)})
+                    PulsarCelda(grid, 0)
                     Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM AUDIOS_AYUDA WHERE IdAudio = '7'")))
                     Assert.Equal("Elija el cliente", SpeechSynthesizer.Dichos.Last())
                 Finally

@@ -13,7 +13,7 @@ Public Class ConfiguracionPruebas
 
     ''' <summary>Closes the screen (on the 16th it first offers the update search, answered here).</summary>
     Private Shared Sub Cerrar(form As Form)
-        Using Contestar(Function(d) True)
+        Using New CierreDialogos(Function(d) True)
             form.Close()
         End Using
     End Sub
@@ -25,16 +25,16 @@ Public Class ConfiguracionPruebas
             Pulsar(form, "cmdPidePW")
             Escribir(form, "txtNumFactura", "FA0001")
             Escribir(form, "txt_piefactura", "Gracias por su compra")
-            Control(Of RadioButton)(form, "optNum_Anyo").Checked = True
+            Ctl(Of RadioButton)(form, "optNum_Anyo").Checked = True
             Pulsar(form, "cmdGuardar")
             Cerrar(form)
             Assert.Equal("Gracias por su compra", bd.Valor("SELECT nombre_pie FROM detalleconfig"))
 
             form = Abrir(bd)
             Try
-                Assert.Equal("FA0001", Control(Of TextBox)(form, "txtNumFactura").Text)
-                Assert.True(Control(Of RadioButton)(form, "optNum_Anyo").Checked)
-                Assert.True(Control(Of Button)(form, "cmdPidePWActivo").Visible)
+                Assert.Equal("FA0001", Ctl(Of TextBox)(form, "txtNumFactura").Text)
+                Assert.True(Ctl(Of RadioButton)(form, "optNum_Anyo").Checked)
+                Assert.True(Ctl(Of Button)(form, "cmdPidePWActivo").Visible)
             Finally
                 Cerrar(form)
             End Try
@@ -49,12 +49,12 @@ Public Class ConfiguracionPruebas
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)
             Try
-                Using Contestar(Function(d)
+                Using New CierreDialogos(Function(d)
                                     If TypeOf d Is Configuracion.frmCopiaSeguridad Then
                                         Pulsar(d, "Button1")
                                         Return False
                                     End If
-                                    Dim nombre = Controles(d).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                                    Dim nombre = Descendientes(d).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                                     If nombre IsNot Nothing Then
                                         nombre.Text = zip
                                         d.AcceptButton.PerformClick()
@@ -83,17 +83,17 @@ Public Class ConfiguracionPruebas
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)
             Try
-                Using Contestar(Function(d)
+                Using New CierreDialogos(Function(d)
                                     If TypeOf d Is Configuracion.frmImporta_Datos Then
                                         Escribir(d, "txtFichero", hoja)
                                         Pulsar(d, "cmdImportar")
                                         Return True
                                     End If
-                                    Dim origen = Control(Of ListBox)(d, "lbOrigen")
+                                    Dim origen = Ctl(Of ListBox)(d, "lbOrigen")
                                     columnas.AddRange(origen.Items.Cast(Of String)())
-                                    Control(Of Button)(d, "cmdProd_Nombre").Focus()
+                                    Ctl(Of Button)(d, "cmdProd_Nombre").Focus()
                                     origen.SelectedIndex = 0
-                                    asignada = CStr(Control(Of Button)(d, "cmdProd_Nombre").Tag)
+                                    asignada = CStr(Ctl(Of Button)(d, "cmdProd_Nombre").Tag)
                                     Return True
                                 End Function)
                     Pulsar(form, "cmdImportaDatos")
@@ -112,7 +112,7 @@ Public Class ConfiguracionPruebas
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)
             Try
-                Using Contestar(Function(d)
+                Using New CierreDialogos(Function(d)
                                     Escribir(d, "txtNombre", "Tienda Sol")
                                     Escribir(d, "txtCIF", "B12345678")
                                     Pulsar(d, "cmdGuardar")
@@ -144,13 +144,4 @@ Public Class ConfiguracionPruebas
             Next
         End Using
     End Sub
-
-    Private Shared Iterator Function Controles(padre As Control) As IEnumerable(Of Control)
-        For Each hijo As Control In padre.Controls
-            Yield hijo
-            For Each nieto As Control In Controles(hijo)
-                Yield nieto
-            Next
-        Next
-    End Function
 End Class

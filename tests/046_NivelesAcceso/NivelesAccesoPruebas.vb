@@ -7,28 +7,11 @@ Public Class NivelesAccesoPruebas
         bd.Ejecutar("INSERT INTO Empleado (Nombre, Apellido1, codigo, Login, Contraseña) VALUES ('Luis', 'Paz', '8', 'luis', '')")
     End Sub
 
-    Private Shared Function Conexion(bd As BaseDatosPrueba) As ConexionBD.ConexionBD
-        Return New ConexionBD.ConexionBD(bd.Conexion, 0, 0)
-    End Function
-
-    Private Shared Function Util(bd As BaseDatosPrueba) As Utilidades.Utilidades1
-        Return New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
-    End Function
-
     ''' <summary>Clicks the employee's button on the touch panel.</summary>
-    Private Shared Sub Pulsar(f As Form, nombre As String)
+    Private Shared Sub PulsarEmpleado(f As Form, nombre As String)
         Dim boton = Descendientes(f).OfType(Of PanelTactil.ObjetoPanel)().Single(Function(p) p.Valor IsNot Nothing AndAlso p.Valor.GetType() Is GetType(NivelesAcceso.Empleado) AndAlso DirectCast(p.Valor, NivelesAcceso.Empleado).nombre = nombre)
         DirectCast(boton.Controls.Find("cmdBoton", True).Single(), Button).PerformClick()
     End Sub
-
-    Private Shared Iterator Function Descendientes(c As Control) As IEnumerable(Of Control)
-        For Each hijo As Control In c.Controls
-            Yield hijo
-            For Each nieto In Descendientes(hijo)
-                Yield nieto
-            Next
-        Next
-    End Function
 
     <Fact>
     Public Sub EmpleadoConSuClaveEntraConSusPermisos()
@@ -37,7 +20,7 @@ Public Class NivelesAccesoPruebas
             Dim f As NivelesAcceso.frmPrincipal = NivelesAcceso.frmPrincipal.Instance(Conexion(bd), Util(bd))
             f.Show()
             Assert.Equal("Bar Central", Ctl(Of Label)(f, "lblTitulo").Text)
-            Pulsar(f, "Ana")
+            PulsarEmpleado(f, "Ana")
             Assert.Equal("Ana Gil", Ctl(Of Label)(f, "lblNomEmpleado").Text)
             Assert.True(Ctl(Of Panel)(f, "frPideClave").Visible)
             Ctl(Of TextBox)(f, "txtPW").Text = "1234"
@@ -54,7 +37,7 @@ Public Class NivelesAccesoPruebas
             Empleados(bd)
             Using f As New NivelesAcceso.frmPrincipal(Conexion(bd), Util(bd))
                 f.Show()
-                Pulsar(f, "Luis")
+                PulsarEmpleado(f, "Luis")
                 Assert.Equal(DialogResult.OK, f.DialogResult)
                 Assert.Equal(8L, CLng(f.permisoEmp.codigo))
             End Using
@@ -67,10 +50,10 @@ Public Class NivelesAccesoPruebas
             Empleados(bd)
             Using f As New NivelesAcceso.frmPrincipal(Conexion(bd), Util(bd))
                 f.Show()
-                Pulsar(f, "Ana")
+                PulsarEmpleado(f, "Ana")
                 Ctl(Of TextBox)(f, "txtPW").Text = "0000"
                 ' The first two failures only warn; the third aborts the login.
-                Assert.Equal(2, AlAbrirse(Sub()
+                Assert.Equal(2, CierreDialogos.Durante(Sub()
                                                      Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
                                                      Ctl(Of Button)(f, "cmd_Aceptar").PerformClick()
                                                  End Sub).Count)

@@ -13,14 +13,6 @@ Public Class MantenimientoPruebas
         Return Application.OpenForms.Cast(Of Form)().ToList()
     End Function
 
-    Private Shared Sub CerrarTodo()
-        Using Contestar(Function(d) True)
-            For Each f In Abiertos()
-                f.Close()
-            Next
-        End Using
-    End Sub
-
     <Fact>
     Public Sub LosBotonesAbrenSusCatalogos()
         Using bd As New BaseDatosPrueba()
@@ -33,7 +25,7 @@ Public Class MantenimientoPruebas
                 Assert.Contains(Abiertos(), Function(f) TypeOf f Is Bancos.frmPrincipal)
                 Assert.Contains(Abiertos(), Function(f) TypeOf f Is Zonas.frmPrincipal)
             Finally
-                CerrarTodo()
+                CerrarVentanas()
             End Try
         End Using
     End Sub
@@ -45,7 +37,7 @@ Public Class MantenimientoPruebas
             Dim form = Abrir(bd, New PermisosEmpleado.PermisosEmpleado(1, "Ana"))
             Try
                 Dim avisos As New List(Of String)
-                Using Contestar(Function(d)
+                Using New CierreDialogos(Function(d)
                                     avisos.Add(d.GetType().Name)
                                     Return True
                                 End Function)
@@ -54,7 +46,7 @@ Public Class MantenimientoPruebas
                 Assert.Equal({"frmPermisoDenegado"}, avisos)
                 Assert.DoesNotContain(Abiertos(), Function(f) TypeOf f Is Bancos.frmPrincipal)
             Finally
-                CerrarTodo()
+                CerrarVentanas()
             End Try
         End Using
     End Sub
@@ -68,7 +60,7 @@ Public Class MantenimientoPruebas
                 Assert.Contains(Abiertos(), Function(f) TypeOf f Is Avisos.frmModCaducado)
                 Assert.DoesNotContain(Abiertos(), Function(f) TypeOf f Is CambioPrecios.frmCambioPrecios)
             Finally
-                CerrarTodo()
+                CerrarVentanas()
             End Try
         End Using
     End Sub

@@ -1,14 +1,10 @@
 ''' <summary>The catalogues the maintenance menu opens (FormasPago, Bancos, TipoCliente, Zonas, Paises): one screen each, one way.</summary>
 Public Class CatalogosPruebas
 
-    Private Shared Function Utilidades(bd As BaseDatosPrueba) As Utilidades.Utilidades1
-        Return New Utilidades.Utilidades1(bd.Conexion, "DISCO", "PROC", "TPV", IO.Path.GetTempPath())
-    End Function
-
     <Fact>
     Public Sub NuevaFormaDePagoSeOfreceAlCobrar()
         Using bd As New BaseDatosPrueba()
-            Dim form = FormasPago.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Utilidades(bd))
+            Dim form = FormasPago.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd))
             form.Show()
             Try
                 Pulsar(form, "cmdNuevo")
@@ -27,10 +23,10 @@ Public Class CatalogosPruebas
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO Bancos (codBanco, Nombre, IBAN) VALUES (4, 'Banco Uno', 'ES00')")
             ' As the remittances screen (045) opens it.
-            Dim form As New Bancos.frmPrincipal(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Utilidades(bd))
+            Dim form As New Bancos.frmPrincipal(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd))
             form.Show()
             Try
-                Assert.Equal("ES00", Control(Of TextBox)(form, "txtIBAN").Text)
+                Assert.Equal("ES00", Ctl(Of TextBox)(form, "txtIBAN").Text)
                 Escribir(form, "txtIBAN", "ES91 2100")
                 Pulsar(form, "cmdGuardar")
                 Assert.Equal("ES91 2100", bd.Valor("SELECT IBAN FROM Bancos WHERE codBanco = 4"))
@@ -48,7 +44,7 @@ Public Class CatalogosPruebas
     Public Sub ElCodigoNuevoSigueAlMayor()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO TipoClientes (codTipoCliente, desTipoCliente) VALUES (7, 'Mayorista')")
-            Dim form = TipoCliente.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Utilidades(bd))
+            Dim form = TipoCliente.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd))
             form.Show()
             Try
                 Pulsar(form, "cmdNuevo")
@@ -66,15 +62,15 @@ Public Class CatalogosPruebas
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO Zonas (idZona, Nombre) VALUES (1, 'Norte')")
             bd.Ejecutar("INSERT INTO Zonas (idZona, Nombre) VALUES (2, 'Sur')")
-            Dim form = Zonas.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Utilidades(bd))
+            Dim form = Zonas.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd))
             form.Show()
             Try
                 Escribir(form, "txtBuscaNombre", "Su")
-                Assert.Equal(1, Control(Of DataGridView)(form, "gridZonas").Rows.Count)
-                Assert.Equal("Sur", Control(Of TextBox)(form, "txtNombre").Text)
+                Assert.Equal(1, Ctl(Of DataGridView)(form, "gridZonas").Rows.Count)
+                Assert.Equal("Sur", Ctl(Of TextBox)(form, "txtNombre").Text)
 
                 Pulsar(form, "cmdNuevo")
-                Using Contestar(Function(d) True)
+                Using New CierreDialogos(Function(d) True)
                     Pulsar(form, "cmdGuardar")
                 End Using
                 Assert.Equal(2, CInt(bd.Valor("SELECT COUNT(*) FROM Zonas")))
@@ -87,12 +83,12 @@ Public Class CatalogosPruebas
     <Fact>
     Public Sub PaisDesactivadoQuedaGuardado()
         Using bd As New BaseDatosPrueba()
-            Dim form = Paises.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Utilidades(bd))
+            Dim form = Paises.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), Util(bd))
             form.Show()
             Try
                 Pulsar(form, "cmdNuevo")
                 Escribir(form, "txtNombre", "Portugal")
-                Control(Of CheckBox)(form, "chkActivado").Checked = False
+                Ctl(Of CheckBox)(form, "chkActivado").Checked = False
                 Pulsar(form, "cmdGuardar")
                 Assert.Equal(0, CInt(bd.Valor("SELECT Activado FROM PAIS WHERE NOMBRE = 'Portugal'")))
             Finally

@@ -8,10 +8,6 @@ Public Class UtilidadesPruebas
                     tipo & ", " & If(registrada, "-1", "0") & ", '" & caducidad.ToString("yyyy-MM-dd") & "', 0)")
     End Sub
 
-    Private Shared Function Util(bd As BaseDatosPrueba) As Utilidades1
-        Return New Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
-    End Function
-
     <Fact>
     Public Sub TipoDeLicenciaSeLeeDeLaLicenciaRegistradaYSinElla_SeRechaza()
         Using bd As New BaseDatosPrueba()
