@@ -92,13 +92,6 @@ Partial Public Module Principal
         End Try
         Return result
     End Function
-    Private Function literalSQL(ByVal valor As Object) As String
-        ' Nothing and DBNull become an empty string, so null columns are written as '' rather than
-        ' NULL.
-        If valor Is Nothing OrElse IsDBNull(valor) Then Return ""
-        ' Doubling single quotes keeps the value inside its SQL literal.
-        Return CStr(valor).Replace("'", "''")
-    End Function
     Public Function convertirAlbaran_FacturaTaller(ByVal bd As ConexionBD.ConexionBD, ByVal numPresupuesto As Long, ByVal numFactura As Long, ByVal tipoVenta As String, Optional ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado = Nothing, Optional ByVal fechaFactura As Date = #1/1/1900#) As Boolean
         '---------------------------------------------------------------------------------------------------
         'Convierte el albarán en factura

@@ -10,15 +10,6 @@ Partial Public Class frmHistorico
     Dim ca965fa9adcb63d40c301051862afaeb2 As Boolean
 
     ''' <summary>
-    ''' Doubles single quotes only in String values so they can sit inside quoted SQL literals;
-    ''' numbers, dates and DBNull come back unchanged.
-    ''' </summary>
-    Private Function TextoSQL(ByVal valor As Object) As Object
-        If TypeOf valor Is String Then Return DirectCast(valor, String).Replace("'", "''")
-        Return valor
-    End Function
-
-    ''' <summary>
     ''' Returns False only when an exception is thrown; if the lookup finds no row, nothing is
     ''' written and it still returns True.
     ''' </summary>

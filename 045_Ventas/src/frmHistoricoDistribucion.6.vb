@@ -5,8 +5,8 @@ Imports Impresion = ImpresionVentas
 Partial Public Class frmHistoricoDistribucion
     Inherits System.Windows.Forms.Form
 
-    Dim cBDVentas As ConexionBD
-    Dim oUtilidades As Utilidades1
+    Dim cBDVentas As ConexionBD.ConexionBD
+    Dim oUtilidades As Utilidades.Utilidades1
 
     Dim accion As String
 

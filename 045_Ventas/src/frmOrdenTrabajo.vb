@@ -37,12 +37,6 @@ Partial Public Class frmOrdenTrabajo
 	Dim colorearObj As Colorear
 
 
-	''' <summary>
-	''' Shared, so one reference serves the whole application domain instead of one per form.
-	''' Whatever it holds stays reachable after that form closes, until it is overwritten or set to
-	''' Nothing.
-	''' </summary>
-	Private Shared instance As frmOrdenTrabajo
 
     Friend WithEvents estado As DataGridViewTextBoxColumn
     Friend WithEvents totalPresupuesto As DataGridViewTextBoxColumn
@@ -53,13 +47,13 @@ Partial Public Class frmOrdenTrabajo
     Friend WithEvents dtpFecha As DateTimePicker
     Friend WithEvents lblFecha As Label
     Friend WithEvents DataGridViewImageColumn1 As DataGridViewImageColumn
-    Friend WithEvents tmrResalto As Timer
-    Friend WithEvents tmrInicio As Timer
-    Friend WithEvents tmrSelProducto As Timer
-    Friend WithEvents tmrEnvio As Timer
-    Friend WithEvents tmrMueveObs As Timer
-    Friend WithEvents tmrMueveGridVentas As Timer
-    Friend WithEvents tmrMensajeCliente As Timer
+    Friend WithEvents tmrResalto As System.Windows.Forms.Timer
+    Friend WithEvents tmrInicio As System.Windows.Forms.Timer
+    Friend WithEvents tmrSelProducto As System.Windows.Forms.Timer
+    Friend WithEvents tmrEnvio As System.Windows.Forms.Timer
+    Friend WithEvents tmrMueveObs As System.Windows.Forms.Timer
+    Friend WithEvents tmrMueveGridVentas As System.Windows.Forms.Timer
+    Friend WithEvents tmrMensajeCliente As System.Windows.Forms.Timer
     Friend WithEvents DataGridViewImageColumn2 As DataGridViewImageColumn
     Friend WithEvents txtKms As TextBox
     Friend WithEvents lblKilometraje As Label

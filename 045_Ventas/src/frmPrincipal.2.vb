@@ -187,30 +187,6 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub cmdAbonos_Click(sender As Object, e As EventArgs)
-
-        ' The permission is checked by the sender's control name, so renaming the button changes
-        ' which permission is checked.
-        If ComprobarPermisoBoton(sender.name) Then
-            Dim frmBuscar As New frmBuscarVentas(Traduccion.GetTränslatiön(11435), conn, utl, Traduccion.GetTränslatiön(131126), False)
-            ' Any result other than OK cancels the operation without changes.
-            If frmBuscar.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Dim numVenta As Long = frmBuscar.numSeleccionado
-                Dim codCliente As Long = frmBuscar.codCliente
-                ' With VeriFactu or TicketBAI active, the sale goes through frmModificar instead
-                ' of a direct refund in frmAbono.
-                If VeriFactuActivado Or TicketbaiActivado Then
-                    Dim frmModif As New frmModificar(conn, utl, Traduccion.GetTränslatiön(7096), numVenta, frmBuscar.fechaVenta, frmBuscar.nomCliente, Nothing)
-                    Dim resultado As System.Windows.Forms.DialogResult = frmModif.ShowDialog()
-                Else
-                    Dim frmAbon As New frmAbono(conn, utl, numVenta, codCliente, Traduccion.GetTränslatiön(7096), usuarioActualCod)
-                    frmAbon.ShowDialog()
-                End If
-            End If
-        End If
-
-    End Sub
-
     Private Sub cmdAlbaranes_Click(sender As Object, e As EventArgs)
 
         ' Only ever shows the panel. A failed check leaves it as it was.

@@ -16,7 +16,6 @@ Partial Public Class frmSeleccionDireccion
     Dim c7bc727e056e11863bcce890bb750c09a As String = Chr(39) & Chr(39)
     Dim c5f22581ed1d2284c4df9683d766fce69 As Boolean = False
     Dim c0feeb96218b304e252176780741e82aa As String = ""
-    Public codigo As Long = 0
 
     Public Sub New()
         Me.c8c325b12392febcfa2a4701dd2b933cf = ConexionBD.ConexionBD.AbrirConexion()
