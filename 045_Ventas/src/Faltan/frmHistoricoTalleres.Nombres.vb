@@ -1,0 +1,161 @@
+' Names that the files of frmHistoricoTalleres use and no file declares, outside the jobs' paths: declared with the
+' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
+' beside the code that uses them.
+
+Partial Class frmHistoricoTalleres
+
+    Private strTipoImporte As Object
+    Private cFecFactura As Object
+    Private cHorFactura As Object
+    Private cNumFactura As Object
+    Private cNomCliente As Object
+    Private cMatricula As Object
+    Private cNombre As Object
+    Private cObservaciones As Object
+    Private cTipoEstado As Object
+    Private cEstado As Object
+    Private cImporte As Object
+    Private cDni As Object
+    Private cCampaña As Object
+    Private cDetalle As Object
+    Private cServ As Object
+    Private cRef As Object
+    Private cResumen As Object
+    Private cDesglosado As Object
+    Private cTipoImporte As Object
+    Private cImporteCalculado As Object
+    Private Meta_Group As Object
+    Private Meta_Group2 As Object
+    Private Meta_Aviso As Object
+    Private Meta_DebePendiente As Object
+    Private Meta_Group3 As Object
+    Private Meta_NoSePuedeBorrar As Object
+    Private Meta_ClienteHaPagado As Object
+    Private Meta_AvisoImportante As Object
+    Private Meta_GroupAnulacion As Object
+    Private codEmpresa As Object
+    Private Function CambiarIdiomaForm(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CancelarAnticipos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargaGridHistorico(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargarHistorial(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConpagosYanticiposHabilitarcontroles(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ConsultaBD_DataTableReader(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function convertirPresupuestoAAlbaran(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function LimpiarDatosReparacion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function M_Campo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function M_Recuperar_lastIndex_TRAT_IMPORT(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerDatosAccion(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function ObtenerImporteTipo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function Update_BD_Local_WorkOrders(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Class BD_BODY
+        Friend Class Tablas
+            Friend Class Servicio_Ventas
+                Public Shared ReadOnly numero_venta As Object
+            End Class
+            Friend Class Ventas
+                Public Shared ReadOnly TABLA_VENTAS As Object
+            End Class
+        End Class
+    End Class
+    Friend Class BD_PRIVA
+        Friend Class Tablas
+            Friend Class Servicio_Ventas
+                Public Shared ReadOnly numero_venta As Object
+            End Class
+            Friend Class Ventas
+                Public Shared ReadOnly TABLA_VENTAS As Object
+            End Class
+        End Class
+    End Class
+    Friend Class BD_REPA
+        Friend Class Tablas
+            Friend Class Ventas
+                Public Shared ReadOnly TABLA_VENTAS As Object
+            End Class
+        End Class
+    End Class
+    Friend Class BD_SERVI
+        Friend Class Tablas
+            Friend Class Servicio_Ventas
+                Public Shared ReadOnly numero_venta As Object
+                Public Shared ReadOnly tabla_servicio_ventas As Object
+            End Class
+            Friend Class Ventas
+                Public Shared ReadOnly TABLA_VENTAS As Object
+            End Class
+        End Class
+    End Class
+    Friend Class Codigos
+        Friend Class BBDD
+            Public Shared ReadOnly BODY_SHOP As Object
+            Public Shared ReadOnly PRIVADO As Object
+            Public Shared ReadOnly REPARACIONES As Object
+            Public Shared ReadOnly SEPARADOR_VALOR As Object
+            Public Shared ReadOnly SERVIDOR As Object
+            Public Shared ReadOnly TALLERES As Object
+        End Class
+        Friend Class ColumnasGrid
+            Public Shared ReadOnly NUMERO_PRESUPUESTO As Object
+        End Class
+        Friend Class Directorios
+            Public Shared ReadOnly BODY_SHOP_VENTAS As Object
+            Public Shared ReadOnly PRIVADO_VENTAS As Object
+            Public Shared ReadOnly REPARACIONES_VENTAS As Object
+            Public Shared ReadOnly SERVIDOR_VENTAS As Object
+        End Class
+        Friend Class FC_Incidencias
+            Public Shared ReadOnly ID_PRESUPUESTO_VENTAS As Object
+        End Class
+        Friend Class OpcionesMenu
+            Public Shared ReadOnly HIST_BODY_SHOP As Object
+            Public Shared ReadOnly HIST_PRESUPUESTO As Object
+            Public Shared ReadOnly HIST_PRIVADO As Object
+            Public Shared ReadOnly HIST_REPARACIONES As Object
+            Public Shared ReadOnly HIST_SERVIDOR As Object
+        End Class
+        Friend Class Servicio
+            Public Shared ReadOnly tabla As Object
+        End Class
+    End Class
+    Friend Class s_punto
+        Public Shared ReadOnly color As Object
+        Public Shared ReadOnly combustible As Object
+        Public Shared ReadOnly fecha_entrada As Object
+        Public Shared ReadOnly km As Object
+        Public Shared ReadOnly marca As Object
+        Public Shared ReadOnly matricula As Object
+        Public Shared ReadOnly modelo As Object
+        Public Shared ReadOnly modo_entrada As Object
+        Public Shared ReadOnly observaciones As Object
+        Public Shared ReadOnly telefono_cliente As Object
+        Public Shared ReadOnly vin As Object
+    End Class
+
+End Class

@@ -1,0 +1,41 @@
+' Names that the files of frmPrincipal use and no file declares, outside the jobs' paths: declared with the
+' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
+' beside the code that uses them.
+
+Partial Class frmPrincipal
+
+    Private EntornoTrabajo As Object
+    Private cambiarBoletasFacSimp As Object
+    Private usuarioActualCod As Object
+    Private Function ComprobarPermisoBoton(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function permiso(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function sinUsuarioActivo(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function tieneAcceso(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Class EntornosTrabajo
+        Public Shared ReadOnly Hosteleria As Object
+        Public Shared ReadOnly TiendaRopa As Object
+    End Class
+    Friend Class codigosPermiso
+        Public Shared ReadOnly COBRAR_ALBARANES As Object
+        Public Shared ReadOnly COBRAR_FACTURAS As Object
+        Public Shared ReadOnly CONSULTAR_ABONOS As Object
+        Public Shared ReadOnly CONSULTAR_ALBARANES As Object
+        Public Shared ReadOnly CONSULTAR_BOLETAS As Object
+        Public Shared ReadOnly CONSULTAR_DEVOLUCIONES_ALBARAN As Object
+        Public Shared ReadOnly CONSULTAR_FACTURAS As Object
+        Public Shared ReadOnly CONSULTAR_PRESUPUESTOS As Object
+        Public Shared ReadOnly CONSULTAR_REMESAS As Object
+        Public Shared ReadOnly CONSULTAR_REMESAS_ALBARANES As Object
+        Public Shared ReadOnly REIMPRIMIR_FACTURAS As Object
+    End Class
+
+End Class
