@@ -34,76 +34,72 @@ Partial Module Principal
     Friend motivoMovVentaCONVERSION_A_TIPO_VENTA As Object
     Friend simbolo_SUMA As Object
     Friend tipoMovVentaCONVERSION As Object
-    Friend FacturasRectActivado As Object
-    Friend TicketbaiActivado As Object
-    Friend VeriFactuActivado As Object
     Friend EsRepDominicana As Object
+    Friend formaPago As Object
     Friend BDatos As Object
     Friend SET_STOCK As Object
+    Friend usuario_activo As Object
     Friend TICKETS As Object
     Friend frmHistoricoRemesas As Object
-    Friend TallerEsWelvavo As Object
-    Friend PasswordEmpleado As Object
     Friend CentralActual As Object
-    Friend gb_Almacen As Object
-    Friend esNorma34 As Object
-    Friend nombreEmpresa As Object
-    Friend rutaInformesVentas As Object
-    Friend _empAcceso As Object
-    Friend empresa As Object
-    Friend USAR_COMANDAS As Object
-    Friend NumeroFacturaUnica As Object
-    Friend EmpleadoAcceso As Object
-    Friend Trabajador As Object
-    Friend ComprobacionEspecial As Object
-    Friend permisos_Form_ComoMuestraPago As Object
-    Friend USAMOS_TICKETBAI As Object
-    Friend almacenEspecial As Object
-    Friend controlStock As Object
-    Friend clienteEmpresa As Object
-    Friend NUM_DECIMALES_MOSTRAR As Object
-    Friend Empleados As Object
-    Friend logoEmpresa As Object
-    Friend MAXIMOS_DECIMALES As Object
-    Friend Telefono As Object
-    Friend RestaStockTaller As Object
-    Friend TelefonoMostrar As Object
-    Friend FILAVACIA As Object
-    Friend Proveedor_Propio As Object
-    Friend DatosAplicacion As Object
-    Friend rutaInformes As Object
-    Friend Todas As Object
-    Friend ModuloMovimientosStocks As Object
-    Friend NUMERODECIMALESAMOSTRAR As Object
-    Friend MySQl_ON As Object
-    Friend usaClienteEmpresa As Object
-    Friend nombreCentral As Object
-    Friend puntoventaSegSocial As Object
-    Friend ConsultarPromos As Object
-    Friend RegistrarMovimientos As Object
-    Friend usuarioAcceso As Object
-    Friend DosLugares As Object
-    Friend configuracionEspecial As Object
-    Friend usuarioEmpleado As Object
-    Friend ModuloMantenimiento As Object
-    Friend gb_LetraAlmacen As Object
-    Friend GrupoTrabajo As Object
-    Friend STOCK_PRODUCTOS As Object
-    Friend HoraReferenciaClienteString As Object
-    Friend nTiendaActual As Object
-    Friend PersonalizarFechaTicket As Object
-    Friend usuarioActual As Object
-    Friend agencia As Object
-    Friend VolverAtras As Object
-    Friend puntoventa As Object
-    Friend usaCentrales As Object
-    Friend NumeroCaja As Object
-    Friend NombreEmpleado As Object
     Friend NombreSoftware As Object
+    Friend rutaInformesVentas As Object
+    Friend controlStock As Object
+    Friend puntoventaSegSocial As Object
+    Friend usuarioEmpleado As Object
+    Friend MySQl_ON As Object
+    Friend USAMOS_TICKETBAI As Object
+    Friend RestaStockTaller As Object
+    Friend permisos_Form_ComoMuestraPago As Object
+    Friend EmpleadoAcceso As Object
+    Friend empresa As Object
+    Friend nTiendaActual As Object
+    Friend ConsultarPromos As Object
+    Friend ComprobacionEspecial As Object
+    Friend nombreEmpresa As Object
+    Friend PersonalizarFechaTicket As Object
+    Friend NUMERODECIMALESAMOSTRAR As Object
+    Friend clienteEmpresa As Object
+    Friend usaCentrales As Object
+    Friend Empleados As Object
+    Friend NumeroFacturaUnica As Object
+    Friend rutaInformes As Object
+    Friend HoraReferenciaClienteString As Object
+    Friend USAR_COMANDAS As Object
+    Friend gb_Almacen As Object
+    Friend puntoventa As Object
+    Friend agencia As Object
+    Friend nombreCentral As Object
+    Friend GrupoTrabajo As Object
+    Friend ModuloMovimientosStocks As Object
+    Friend usaClienteEmpresa As Object
+    Friend gb_LetraAlmacen As Object
+    Friend VolverAtras As Object
+    Friend configuracionEspecial As Object
+    Friend TallerEsWelvavo As Object
+    Friend NumeroCaja As Object
+    Friend esNorma34 As Object
+    Friend DosLugares As Object
+    Friend FILAVACIA As Object
+    Friend RegistrarMovimientos As Object
+    Friend almacenEspecial As Object
+    Friend Telefono As Object
+    Friend PasswordEmpleado As Object
+    Friend DatosAplicacion As Object
+    Friend Proveedor_Propio As Object
+    Friend TelefonoMostrar As Object
+    Friend NombreEmpleado As Object
+    Friend STOCK_PRODUCTOS As Object
+    Friend ModuloMantenimiento As Object
+    Friend logoEmpresa As Object
+    Friend Trabajador As Object
     Friend Function CalculaSaldoTodos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function cmdRegresar_Click(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function ComprobarFechaVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function ComprobarMovimientosEtiquetas(ByVal ParamArray valores() As Object) As Object
@@ -190,6 +186,9 @@ Partial Module Principal
     Friend Function obtenerAlbaranes_Distribucion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
+    Friend Function ObtenerDatosFactura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
     Friend Function ObtenerDescripcionDescuento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -241,9 +240,6 @@ Partial Module Principal
     Friend Function ObtenerNumVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function ObtenerStock(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function ObtenerTerminal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -251,6 +247,9 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function obtenerTotalPagado(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Friend Function obtenerUltimoDebe(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function ObtenerUltimoNumFacReal(ByVal ParamArray valores() As Object) As Object
@@ -272,12 +271,6 @@ Partial Module Principal
         Return Nothing
     End Function
 
-    Friend Class Caja
-        Friend Class frm_Caja
-            Public Shared ReadOnly get_Instance As Object
-            Public Shared ReadOnly Instance As Object
-        End Class
-    End Class
     Friend Class Comunes
         Public Shared ReadOnly articuloVenta As Object
         Public Shared ReadOnly campoDescripcion As Object
@@ -327,14 +320,6 @@ Partial Module Principal
         Public Shared ReadOnly GetText As Object
         Public Shared ReadOnly RetornarTraduccion As Object
     End Class
-    Friend Class PosicionFormulario
-        Public Shared ReadOnly X As Object
-        Public Shared ReadOnly Y As Object
-    End Class
-    Friend Class PosicionVentana
-        Public Shared ReadOnly X As Object
-        Public Shared ReadOnly Y As Object
-    End Class
     Friend Class Tablas_BD
         Public Shared ReadOnly AlbaranesVenta As Object
         Friend Class Presupuestos_Aseg
@@ -345,14 +330,6 @@ Partial Module Principal
         Friend Class Ventas
             Public Shared ReadOnly codigo_cliente As Object
         End Class
-    End Class
-    Friend Class TamanoVentana
-        Public Shared ReadOnly Height As Object
-        Public Shared ReadOnly Width As Object
-    End Class
-    Friend Class TamañoFormulario
-        Public Shared ReadOnly Height As Object
-        Public Shared ReadOnly Width As Object
     End Class
     Friend Class o
         Public Shared ReadOnly COD_ALBARAN As Object

@@ -50,7 +50,6 @@ Partial Class frmAccionesGuardar
     Private gTipoFactura As Object
     Private gTipoTicket As Object
     Private CLIENTE_CONTADO As Object
-    Private usuario As Object
     Private FormatoFechaMySQL As Object
     Private FacturaAParcial As Object
     Private PresupuestoReal As Object
@@ -72,9 +71,6 @@ Partial Class frmAccionesGuardar
         Return Nothing
     End Function
     Private Function MostrarNumeroFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerDatosFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerNumAbonoRectificativo(ByVal ParamArray valores() As Object) As Object

@@ -8,11 +8,9 @@ Partial Class frmCobroFactura
     Private estructCliente As Object
     Private NombreClienteCodigo As Object
     Private ClienteSeleccionado As Object
-    Private numDecimales As Object
     Private EsProfesional As Object
     Private tpvTipoDoc As Object
     Private TipoDocFacRapida As Object
-    Private formaPago As Object
     Private FPagoTarjeta As Object
     Private Import_Pagado_Ant As Object
     Private EsReparacion As Object
@@ -42,7 +40,6 @@ Partial Class frmCobroFactura
     Private TipoDocFacVenta As Object
     Private TipoDocIngVenta As Object
     Private TipoDocFactRapida As Object
-    Private numFactRectificativa As Object
     Private NumNulo As Object
     Private tpvContinuar As Object
     Private Function Enviar_Factura_AVendedor(ByVal ParamArray valores() As Object) As Object

@@ -86,7 +86,6 @@ Partial Class frmFactura
     Private DB_AL_ALTA As Object
     Private DB_ACTUALIZADO As Object
     Private RegistrarMovimientosStock As Object
-    Private UsuarioActual As Object
     Private ModificandoSinCambios As Object
     Private conObtenerInfoCliente As Object
     Private gbDescActivo As Object
@@ -199,6 +198,10 @@ Partial Class frmFactura
         Friend Class TiposLinea
             Public Shared ReadOnly Producto As Object
         End Class
+    End Class
+    Friend Class TipoLinea
+        Public Shared ReadOnly Producto As Object
+        Public Shared ReadOnly Servicio As Object
     End Class
     Friend Class gridDetallesCol
         Public Shared ReadOnly Cantidad As Object

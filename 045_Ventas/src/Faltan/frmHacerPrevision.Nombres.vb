@@ -7,6 +7,10 @@ Partial Class frmHacerPrevision
     Private Function AnadirLineaDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
+    Private TABLA_VENTAS_FACTURA As Object
+    Private TABLA_VENTAS_ALBARAN As Object
+    Private TABLA_VENTAS_FACTURA_SIN_IVA As Object
+    Private TABLA_VENTAS_PEDIDO As Object
     Private iTipoDoc As Object
     Private CAMPO_CAJA As Object
     Private cajaActual As Object

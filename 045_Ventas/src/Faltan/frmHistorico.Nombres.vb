@@ -7,6 +7,10 @@ Partial Class frmHistorico
     Private Function ActualizarHistorico(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
+    Private gcTipoProducto As Object
+    Private gcTipoPendiente As Object
+    Private gcTipoCompra As Object
+    Private gcTipoServicio As Object
     Private ServidorBD As Object
     Private PuertoBD As Object
     Private UsuarioBD As Object
@@ -58,7 +62,6 @@ Partial Class frmHistorico
     Private colMatAdicVenta As Object
     Private colRequerimientosVenta As Object
     Private colEstadoVenta As Object
-    Private usuario_activo As Object
     Private WINNUMALB As Object
     Private COMPGRUPSERV As Object
     Private TALLER As Object
@@ -83,6 +86,12 @@ Partial Class frmHistorico
         Return Nothing
     End Function
     Private Function Busca_Factura(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cc15b3258a6474002287922a0ada9f212(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function cc332e0e87889a31736853f4086b3ba0c(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CrearChartFacturas(ByVal ParamArray valores() As Object) As Object

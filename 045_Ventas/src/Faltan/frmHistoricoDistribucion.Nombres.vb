@@ -133,9 +133,6 @@ Partial Class frmHistoricoDistribucion
     Private Function ObtenerMesesVencimiento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerUltimoDebe(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
     Friend Class ClsPermisosEmpleado
         Public Shared ReadOnly PAIS_ESPAÑA As Object

@@ -4,6 +4,14 @@
 
 Partial Class frmHistoricoTalleres
 
+    Private cTotal As Object
+    Private dblTotal As Object
+    Private cMedia As Object
+    Private dblMediaRueda As Object
+    Private cCompraRueda As Object
+    Private dblCompraRueda As Object
+    Private cZona As Object
+    Private dblZona As Object
     Private strTipoImporte As Object
     Private cFecFactura As Object
     Private cHorFactura As Object

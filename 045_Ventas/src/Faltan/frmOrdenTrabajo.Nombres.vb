@@ -4,6 +4,9 @@
 
 Partial Class frmOrdenTrabajo
 
+    Private Function ActivaGrabacionObservaciones(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
     Private Function agregar_Fila_GridDetalles(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -17,6 +20,9 @@ Partial Class frmOrdenTrabajo
     Private g_Producto_Sistema As Object
     Private DINERO As Object
     Private CambiosSegunPreferencias As Object
+    Private Function BuscarProductos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
     Private Function calculaBotones(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -35,9 +41,6 @@ Partial Class frmOrdenTrabajo
     Private Function ComprobarCamposClientes(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ComprobarFechaVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function elimina_Foto_Touch(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -53,10 +56,10 @@ Partial Class frmOrdenTrabajo
     Private Function GuardarCabecera(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function LimpiarFormulario(ByVal ParamArray valores() As Object) As Object
+    Private Function InsertaProducto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerValorImpuesto(ByVal ParamArray valores() As Object) As Object
+    Private Function LimpiarFormulario(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function tam_Columnas_GridDetalles(ByVal ParamArray valores() As Object) As Object

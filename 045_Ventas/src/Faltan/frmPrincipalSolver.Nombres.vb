@@ -4,10 +4,8 @@
 
 Partial Class frmPrincipalSolver
 
-    Private MostrarBotonVeriFactu As Object
     Private TipoCiudad As Object
     Private proc_indice As Object
-    Private MostrarBotonTicketBai As Object
     Private Function ClienteIncompletoTicketbai(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -21,9 +19,6 @@ Partial Class frmPrincipalSolver
         Return Nothing
     End Function
     Private Function GestionPermisos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function TieneConexionAInternet(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
 

@@ -14,6 +14,12 @@ Partial Class frmSeleccionDireccion
     Private Function CargarColores(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
+    Private Function CargoContactos(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function CargoEmpresa(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
     Private Function limpiar_formulario(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

@@ -15,7 +15,7 @@ Namespace My.Resources
                 Return ""
             End Get
         End Property
-        Friend ReadOnly Property Conversi As String
+        Friend ReadOnly Property Conversión As String
             Get
                 Return ""
             End Get
@@ -50,7 +50,7 @@ Namespace My.Resources
                 Return ""
             End Get
         End Property
-        Friend ReadOnly Property Eliminaci As String
+        Friend ReadOnly Property Eliminación As String
             Get
                 Return ""
             End Get
@@ -80,7 +80,7 @@ Namespace My.Resources
                 Return ""
             End Get
         End Property
-        Friend ReadOnly Property Impresi As String
+        Friend ReadOnly Property Impresión As String
             Get
                 Return ""
             End Get
@@ -90,7 +90,7 @@ Namespace My.Resources
                 Return ""
             End Get
         End Property
-        Friend ReadOnly Property Modificaci As String
+        Friend ReadOnly Property Modificación As String
             Get
                 Return ""
             End Get
@@ -223,9 +223,9 @@ Namespace My.Resources
                 Return False
             End Get
         End Property
-        Friend ReadOnly Property D_Char_CR As String
+        Friend ReadOnly Property D_Char_CR As Char
             Get
-                Return ""
+                Return Nothing
             End Get
         End Property
         Friend ReadOnly Property D_Double_0 As Double

@@ -1,0 +1,91 @@
+Imports System.Net.NetworkInformation
+
+''' <summary>
+''' The state and helpers of the sales module that the files read from Principal and no file held.
+''' </summary>
+Partial Public Module Principal
+
+    ' Electronic invoicing (TicketBAI, VERI*FACTU) and corrective invoices: off until the program's
+    ' configuration turns them on.
+    Friend TicketbaiActivado As Boolean
+    Friend VeriFactuActivado As Boolean
+    Friend FacturasRectActivado As Boolean
+    Friend MostrarBotonTicketBai As Boolean
+    Friend MostrarBotonVeriFactu As Boolean
+    ' The corrective invoice being made, when there is one.
+    Friend numFactRectificativa As Long
+
+    ' Decimals of amounts.
+    Friend numDecimales As Integer = 2
+    Friend NUM_DECIMALES_MOSTRAR As Integer = 2
+    Friend MAXIMOS_DECIMALES As Integer = 2
+
+    ' Size and place of the dialogs a screen opens over itself.
+    Friend TamanoVentana As Size
+    Friend PosicionVentana As Point
+    Friend TamañoFormulario As Size
+    Friend PosicionFormulario As Point
+
+    ' The employee working, read by the screens under these names too.
+    Friend Property usuarioAcceso As PermisosEmpleado.PermisosEmpleado
+        Get
+            Return EmpleadoActual
+        End Get
+        Set(value As PermisosEmpleado.PermisosEmpleado)
+            EmpleadoActual = value
+        End Set
+    End Property
+    Friend Property Todas As PermisosEmpleado.PermisosEmpleado
+        Get
+            Return EmpleadoActual
+        End Get
+        Set(value As PermisosEmpleado.PermisosEmpleado)
+            EmpleadoActual = value
+        End Set
+    End Property
+    Friend Property UsuarioActual As PermisosEmpleado.PermisosEmpleado
+        Get
+            Return EmpleadoActual
+        End Get
+        Set(value As PermisosEmpleado.PermisosEmpleado)
+            EmpleadoActual = value
+        End Set
+    End Property
+    Friend Property usuario As PermisosEmpleado.PermisosEmpleado
+        Get
+            Return EmpleadoActual
+        End Get
+        Set(value As PermisosEmpleado.PermisosEmpleado)
+            EmpleadoActual = value
+        End Set
+    End Property
+    Friend Property _empAcceso As PermisosEmpleado.PermisosEmpleado
+        Get
+            Return EmpleadoActual
+        End Get
+        Set(value As PermisosEmpleado.PermisosEmpleado)
+            EmpleadoActual = value
+        End Set
+    End Property
+
+    ''' <summary>Whether the machine has a working network connection.</summary>
+    Friend Function TieneConexionAInternet() As Boolean
+        Return NetworkInterface.GetIsNetworkAvailable()
+    End Function
+
+    ''' <summary>The stock of a product (0 when the product is not found).</summary>
+    Friend Function ObtenerStock(ByVal bd As ConexionBD.ConexionBD, ByVal codigo As Object) As Double
+        Dim valor As Object = bd.ConsultaBD_Rapida("SELECT Stock FROM Producto WHERE Codigo='" & Replace(CStr(codigo), "'", "''") & "'", 0)
+        Return CDbl(valor)
+    End Function
+
+    ''' <summary>
+    ''' The tax of an amount at a rate in percent: when the amount includes the tax, the part of it
+    ''' that is tax (121 at 21 gives 21); otherwise the tax to add (100 at 21 gives 21).
+    ''' </summary>
+    Friend Function ObtenerValorImpuesto(ByVal impuestoIncluido As Boolean, ByVal base As Double, ByVal tipoImpuesto As Double) As Double
+        If impuestoIncluido Then Return base - base / (1 + tipoImpuesto / 100)
+        Return base * tipoImpuesto / 100
+    End Function
+
+End Module
