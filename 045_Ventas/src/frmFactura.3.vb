@@ -56,7 +56,7 @@ Partial Public Class frmFactura
         ' whatever other code reads from there.
         Principal.empAcceso = _empAcceso
         codCliente = _codCliente
-        codigoVehiculo = _codVehiculo
+        vehiculoSeleccionado = _codVehiculo
         ' This must run last, because Constructor reads bdConsulta and clasesUt and both have to
         ' be set first.
         Constructor()

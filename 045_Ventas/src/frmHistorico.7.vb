@@ -134,17 +134,17 @@ Partial Public Class frmHistorico
 
     Private Sub cmdImprimir_Click(sender As Object, e As EventArgs)
 
-        If Me.estado = TALLER Then
+        If Me.tipoDocumento = TALLER Then
             Dim r = New MostrarReportTalleres(conexionBDLocal, TALLER, idServicio, "", Principal.PasswordEmpleado, 0)
         Else
-            Dim r = New MostrarReport(conexionBDLocal, Me.estado, idServicio, "", Principal.PasswordEmpleado, False)
+            Dim r = New ImpresionVentas.MostrarReport(conexionBDLocal, Me.tipoDocumento, idServicio, "", Principal.PasswordEmpleado, False)
         End If
     End Sub
 
 #End Region
 
     Private Sub gridVentas_DoubleClick(sender As Object, e As EventArgs)
-        ImprimirFactura(conexionBDLocal, Utilidades, estado, idServicio, nombreCliente, idCliente)
+        ImprimirFactura(conexionBDLocal, Utilidades, tipoDocumento, idServicio, nombreCliente, idCliente)
 
     End Sub
 
@@ -222,7 +222,7 @@ Partial Public Class frmHistorico
         res = MsgBox(msgBorrarFactura, MsgBoxStyle.OkCancel, msgCaption)
         If res = MsgBoxResult.Ok Then
             ' The id is read from the row that is current when OK is pressed.
-            BorrarFactura(estado, CLng(gridVentas.CurrentRow.Cells(C_ID).Value))
+            BorrarFactura(tipoDocumento, CLng(gridVentas.CurrentRow.Cells(C_ID).Value))
             Me.Busca_Factura(False, False)
 
         End If
@@ -234,7 +234,7 @@ Partial Public Class frmHistorico
         ' numFact starts at 0 and is passed to Borrar, and the calls below use whatever value it
         ' holds afterwards. None of the registry or electronic steps run unless Borrar returns
         ' True.
-        If Borrar(estado, IdVenta, numFact) Then
+        If BorrarVenta(estado, IdVenta, numFact) Then
 
             BorrarRegistroHacienda(estado, IdVenta, numFact)
 

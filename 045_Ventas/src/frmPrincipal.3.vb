@@ -112,7 +112,7 @@ Partial Public Class frmPrincipal
 
     Private Sub cmdHistoricoRemesas_Click(sender As Object, e As EventArgs)
         If tieneAcceso(sender.Name) Then
-            Dim f As frmHistoricoRemesas = frmHistoricoRemesas.Instance(conBD, util, Principal.EmpleadoActual, Recursos.Cadenas.Obtener(7096))
+            Dim f As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(conBD)
             f.Show()
         End If
     End Sub

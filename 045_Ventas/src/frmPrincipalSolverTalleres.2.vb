@@ -36,7 +36,7 @@ Partial Public Class frmPrincipalSolverTalleres
 
     Private Sub btnHistoricoRemesas_Click(sender As Object, e As EventArgs)
         If ButtonEnable(sender.Name) Then
-            Dim formualarios As frmHistoricoRemesas = frmHistoricoRemesas.Instance(Me.conn, Me.util, Principal.Todas, ventasTalleres.frmHistoricoRemesas_Etiqueta)
+            Dim formualarios As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(Me.conn)
             formualarios.Show()
         End If
     End Sub

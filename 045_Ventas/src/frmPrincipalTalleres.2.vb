@@ -25,7 +25,7 @@ Partial Public Class frmPrincipalTalleres
                 Case "FACTURAS_DELET"
                     tabla = Name_Facturas_Delet_Talleres
             End Select
-            f = frmHistoricoTalleres.get_Instance(clspub, clss, tabla, Principal.usuarioAcceso, True, False, False, 0)
+            f = frmHistoricoTalleres.Instance(clspub, clss, tabla, Principal.usuarioAcceso, True, False, False, 0)
             f.Show()
         End If
     End Sub
@@ -78,7 +78,7 @@ Partial Public Class frmPrincipalTalleres
 
     Private Sub cmdHistoricoTalleres_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As frmHistoricoTalleres = frmHistoricoTalleres.get_Instance(clspub, clss, Name_Facturas_Talleres, Principal.usuarioAcceso, True, False, False, 0)
+            Dim f As frmHistoricoTalleres = frmHistoricoTalleres.Instance(clspub, clss, Name_Facturas_Talleres, Principal.usuarioAcceso, True, False, False, 0)
             f.Show()
         End If
     End Sub
@@ -87,28 +87,28 @@ Partial Public Class frmPrincipalTalleres
         If ControlAcceso(sender.tag) Then
             ' Pending and paid invoices use the same form. Only the boolean flag and the button
             ' text passed in differ.
-            Dim f As frmPagoFactura = frmPagoFactura.get_Instance(clspub, clss, False, cmdFacturasPendientes.Text, Name_Facturas_Archi_Talleres, Principal.usuarioAcceso)
+            Dim f As frmPagoFactura = frmPagoFactura.Instance(clspub, clss, False, cmdFacturasPendientes.Text, Name_Facturas_Archi_Talleres, Principal.usuarioAcceso)
             f.Show()
         End If
     End Sub
 
     Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As frmPagoFactura = frmPagoFactura.get_Instance(clspub, clss, True, cmdFacturasPagadas.Text, Name_Facturas_Archi_Talleres, Principal.usuarioAcceso)
+            Dim f As frmPagoFactura = frmPagoFactura.Instance(clspub, clss, True, cmdFacturasPagadas.Text, Name_Facturas_Archi_Talleres, Principal.usuarioAcceso)
             f.Show()
         End If
     End Sub
 
     Private Sub cmdRemesaSalida_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As frmNuevaRemesa = frmNuevaRemesa.get_Instance(clspub, clss, Principal.usuarioAcceso, Name_Facturas_Archi_Talleres)
+            Dim f As frmNuevaRemesa = frmNuevaRemesa.Instance(clspub, clss, Principal.usuarioAcceso, Name_Facturas_Archi_Talleres)
             f.Show()
         End If
     End Sub
 
     Private Sub cmdHistoricoRemesasSalida_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As frmHistoricoRemesas = frmHistoricoRemesas.get_Instance(clspub, clss, Principal.usuarioAcceso, Name_Facturas_Archi_Talleres)
+            Dim f As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(clspub)
             f.Show()
         End If
     End Sub
@@ -121,7 +121,7 @@ Partial Public Class frmPrincipalTalleres
             If buscador.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim idVenta As Long = buscador.numSeleccionado
                 Dim cod_cliente As Long = buscador.codCliente
-                Dim f As frmFactura = frmFactura.get_Instance(idVenta, clspub, clss, Principal.usuarioAcceso, Name_Facturas_Presu_Talleres)
+                Dim f As frmFactura = frmFactura.Instance(idVenta, clspub, clss, Principal.usuarioAcceso, Name_Facturas_Presu_Talleres)
                 Dim z As DialogResult = f.ShowDialog
             End If
         End If
@@ -129,14 +129,14 @@ Partial Public Class frmPrincipalTalleres
 
     Private Sub cmdCajaRegistradora_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As Caja.frm_Caja = Caja.frm_Caja.get_Instance(clspub, clss, Principal.usuarioAcceso, 0, Name_Facturas_Archi_Talleres, False)
+            Dim f As Caja.frm_Caja = Caja.frm_Caja.Instance(clspub, clss, Principal.usuarioAcceso, 0, Name_Facturas_Archi_Talleres, False)
             f.Show()
         End If
     End Sub
 
     Private Sub cmdCajaEntrada_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As Caja.frm_Caja = Caja.frm_Caja.get_Instance(clspub, clss, Principal.usuarioAcceso, OrganizaBotonesAgenda.ENTRADA, Name_Facturas_Delet_Talleres, False)
+            Dim f As Caja.frm_Caja = Caja.frm_Caja.Instance(clspub, clss, Principal.usuarioAcceso, OrganizaBotonesAgenda.ENTRADA, Name_Facturas_Delet_Talleres, False)
             f.Show()
         End If
     End Sub
@@ -172,7 +172,7 @@ Partial Public Class frmPrincipalTalleres
             msg.Show()
         Else
             If ControlAcceso(sender.tag) Then
-                Dim tarifa As Tarifas.frmPrincipal = Tarifas.frmPrincipal.get_Instance(clspub, clss, Principal.usuarioAcceso)
+                Dim tarifa As Tarifas.frmPrincipal = Tarifas.frmPrincipal.Instance(clspub, clss, Principal.usuarioAcceso)
                 tarifa.Show()
             End If
         End If
@@ -185,14 +185,14 @@ Partial Public Class frmPrincipalTalleres
     Private Sub cmdReimprimirFactura_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
             ' The invoice and workshop-customer reprints differ only in the document type passed.
-            Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(clspub, clss, TipoDocumentoImpreso.Factura, clss.disco_num & clss.proc)
+            Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(clspub, clss, TipoDocumentoImpreso.Factura, clss.disco_num & clss.proc)
             f.Show()
         End If
     End Sub
 
     Private Sub cmdReimprimirTallerCliente_Click(sender As Object, e As EventArgs)
         If ControlAcceso(sender.tag) Then
-            Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(clspub, clss, TipoDocumentoImpreso.TallerCliente, clss.disco_num & clss.proc)
+            Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(clspub, clss, TipoDocumentoImpreso.TallerCliente, clss.disco_num & clss.proc)
             f.Show()
         End If
     End Sub

@@ -10,20 +10,20 @@ Partial Public Class frmPrincipalTalleres
         ' TienePermiso checks.
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' The & joins disco_num and proc into one string before it is passed on.
-            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(conn, USU, 173876 / 21907, USU.disco_num & USU.proc)
+            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 173876 / 21907, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
     Private Sub CmdReimprimirFactVentaGA_Click(sender As Object, e As EventArgs)
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
-            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(conn, USU, 173884 / 15422, USU.disco_num & USU.proc)
+            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 173884 / 15422, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
 
     Private Sub CmdReimprimirFactVentaTIENDA_Click(sender As Object, e As EventArgs)
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
-            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(conn, USU, 173892 / 19861, USU.disco_num & USU.proc)
+            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 173892 / 19861, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
@@ -37,13 +37,13 @@ Partial Public Class frmPrincipalTalleres
 
     Private Sub CmdNuevaRemesa_Click(sender As Object, e As EventArgs)
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
-            Dim FrEmitirreme As frmNuevaRemesa = frmNuevaRemesa.get_Instance(conn, USU, EjerConta, 5168 / 3607)
+            Dim FrEmitirreme As frmNuevaRemesa = frmNuevaRemesa.Instance(conn, USU, EjerConta, 5168 / 3607)
             FrEmitirreme.Show()
         End If
     End Sub
     Private Sub CmdVerRemesa_Click(sender As Object, e As EventArgs)
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
-            Dim FrHistRemesas As frmHistoricoRemesas = frmHistoricoRemesas.get_Instance(conn, USU, EjerConta, 5168 / 3607)
+            Dim FrHistRemesas As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(conn)
             FrHistRemesas.Show()
         End If
     End Sub
@@ -67,7 +67,7 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
     Private Sub CmdVerAbonosMerc_Click(sender As Object, e As EventArgs)
-        Dim FrHistAbonos As frmHistoricoDevoluciones = frmHistoricoDevoluciones.get_Instance(conn, USU, EjerConta, 5168 / 3607)
+        Dim FrHistAbonos As frmHistoricoDevoluciones = frmHistoricoDevoluciones.Instance(conn, USU, EjerConta, 5168 / 3607)
         FrHistAbonos.Show()
     End Sub
 
@@ -75,7 +75,7 @@ Partial Public Class frmPrincipalTalleres
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' The caption of cmdAlbaranesPendientes is passed as data, so editing that button's
             ' text changes what frmPagoFactura receives.
-            Dim FrAnulaFac As frmPagoFactura = frmPagoFactura.get_Instance(conn, USU, 173928 / 36780, cmdAlbaranesPendientes.Text,
+            Dim FrAnulaFac As frmPagoFactura = frmPagoFactura.Instance(conn, USU, 173928 / 36780, cmdAlbaranesPendientes.Text,
                                                  5168 / 3607, EjerConta)
             FrAnulaFac.Show()
         End If
@@ -85,7 +85,7 @@ Partial Public Class frmPrincipalTalleres
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' This handler differs from CmdAnularFacturas_Click only in the numeric argument and
             ' in passing the caption of cmdAlbaranesPagados.
-            Dim FrAnulaFac As frmPagoFactura = frmPagoFactura.get_Instance(conn, USU, 173936 / 36780, cmdAlbaranesPagados.Text,
+            Dim FrAnulaFac As frmPagoFactura = frmPagoFactura.Instance(conn, USU, 173936 / 36780, cmdAlbaranesPagados.Text,
                                                  5168 / 3607, EjerConta)
             FrAnulaFac.Show()
         End If
@@ -98,7 +98,7 @@ Partial Public Class frmPrincipalTalleres
     End Sub
 
     Private Sub CmdAnalisisVentas_Click(sender As Object, e As EventArgs)
-        Dim FrEstaVentas As Estadisticas.frmVentasDia = Estadisticas.frmVentasDia.get_Instance(conn, USU, EjerConta, 173948 / 40555)
+        Dim FrEstaVentas As Estadisticas.frmVentasDia = Estadisticas.frmVentasDia.Instance(conn, USU, EjerConta, 173948 / 40555)
         FrEstaVentas.Show()
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public Class frmPrincipalTalleres
             If CodCliente > 173968 / 25201 Then
                 ' The value after EjerConta is the same one CmdHistOrdenTrabajo and
                 ' CmdHistPresupuestosTaller pass to frmHistoricoTalleres. Keep these in step.
-                Dim frANadirOT As frmOrdenTrabajo = frmOrdenTrabajo.get_Instance(conn, USU, EjerConta, 20544 / 20096, CodCliente,
+                Dim frANadirOT As frmOrdenTrabajo = frmOrdenTrabajo.Instance(conn, USU, EjerConta, 20544 / 20096, CodCliente,
                                                                                  173972 / 24668)
                 If frANadirOT.ShowDialog() = 173976 / 14323 Then
                 End If
@@ -129,7 +129,7 @@ Partial Public Class frmPrincipalTalleres
                     ' only if that code passes the same kind of threshold test.
                     CodCliente = BuscarCli1.CrearClienteTalleres(conn, USU, EjerConta)
                     If CodCliente > 173980 / 28673 Then
-                        Dim frANadirOT As frmOrdenTrabajo = frmOrdenTrabajo.get_Instance(conn, USU, EjerConta, 20544 / 20096, CodCliente,
+                        Dim frANadirOT As frmOrdenTrabajo = frmOrdenTrabajo.Instance(conn, USU, EjerConta, 20544 / 20096, CodCliente,
                                                                                          173984 / 15008)
                         If frANadirOT.ShowDialog() = 173988 / 1121 Then
                         End If
@@ -153,7 +153,7 @@ Partial Public Class frmPrincipalTalleres
             If CodCliente > 174008 / 19103 Then
                 ' This value matches the one CmdHistRecogidas_Click gives frmHistoricoTalleres.
                 ' The flow mirrors cmdNuevaOT_Click but opens frmRecogida.
-                Dim frANadirOT As frmRecogida = frmRecogida.get_Instance(conn, USU, EjerConta, 23779 / 23555, CodCliente,
+                Dim frANadirOT As frmRecogida = frmRecogida.Instance(conn, USU, EjerConta, 23779 / 23555, CodCliente,
                                                                          174012 / 14384)
                 If frANadirOT.ShowDialog() = 174016 / 18983 Then
                 End If
@@ -162,7 +162,7 @@ Partial Public Class frmPrincipalTalleres
                     Dim BuscarCli1 As New Ventas_Clientes.AbreClientes()
                     CodCliente = BuscarCli1.CrearClienteTalleres(conn, USU, EjerConta)
                     If CodCliente > 174020 / 12805 Then
-                        Dim frANadirOT As frmRecogida = frmRecogida.get_Instance(conn, USU, EjerConta, 23779 / 23555, CodCliente,
+                        Dim frANadirOT As frmRecogida = frmRecogida.Instance(conn, USU, EjerConta, 23779 / 23555, CodCliente,
                                                                                  174024 / 27159)
                         If frANadirOT.ShowDialog() = 174028 / 12111 Then
                         End If
@@ -175,43 +175,43 @@ Partial Public Class frmPrincipalTalleres
     Private Sub CmdHistRecogidas_Click(sender As Object, e As EventArgs)
         ' The pickup history and both work-order histories share frmHistoricoTalleres. They differ
         ' in the first numeric value and in the four trailing quotients.
-        Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.get_Instance(conn, USU, 23779 / 23555, EjerConta,
+        Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.Instance(conn, USU, 23779 / 23555, EjerConta,
                                                                                       174032 / 32471, 174036 / 16441, 174040 / 16258, 174044 / 16252)
         FrHistoTaller.Show()
     End Sub
 
     Private Sub CmdReimprimirFactRecogida1_Click(sender As Object, e As EventArgs)
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
-            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(conn, USU, 174052 / 23417, USU.disco_num & USU.proc)
+            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 174052 / 23417, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
     Private Sub CmdReimprimirFactOrden_Click(sender As Object, e As EventArgs)
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
-            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(conn, USU, 174060 / 16693, USU.disco_num & USU.proc)
+            Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 174060 / 16693, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
 
     Private Sub CmdHistOrdenTrab_Click(sender As Object, e As EventArgs)
-        Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.get_Instance(conn, USU, 20544 / 20096, EjerConta,
+        Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.Instance(conn, USU, 20544 / 20096, EjerConta,
                                                                                       174112 / 25945, 174116 / 31724, 174120 / 17973, 174124 / 15369)
         FrHistoTaller.Show()
     End Sub
 
     Private Sub CmdHistPresupuestosTaller_Click(sender As Object, e As EventArgs)
-        Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.get_Instance(conn, USU, 20544 / 20096, EjerConta,
+        Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.Instance(conn, USU, 20544 / 20096, EjerConta,
                                                                                       174128 / 27605, 174132 / 17804, 174136 / 17122, 174140 / 14926)
         FrHistoTaller.Show()
     End Sub
 
     Private Sub cmdAvisosTaller_Click(sender As Object, e As EventArgs)
-        Dim FrAviso47 As Clientes.frmAvisosTalleres = Clientes.frmAvisosTalleres.get_Instance(conn, USU, EjerConta)
+        Dim FrAviso47 As Clientes.frmAvisosTalleres = Clientes.frmAvisosTalleres.Instance(conn, USU, EjerConta)
         FrAviso47.Show()
     End Sub
 
     Private Sub cmdReimprimirFactVenta_Click(sender As Object, e As EventArgs)
-        Dim RepImpVentaGLOBAL As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.get_Instance(conn, USU, 174144 / 17569, USU.disco_num & USU.proc)
+        Dim RepImpVentaGLOBAL As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 174144 / 17569, USU.disco_num & USU.proc)
         RepImpVentaGLOBAL.Show()
     End Sub
 End Class

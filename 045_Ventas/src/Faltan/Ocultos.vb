@@ -120,3 +120,12 @@ Friend Module Ocultos
         Return Nothing
     End Function
 End Module
+
+Namespace Global.A
+    Friend Class Text
+        ' The program's own amount format is hidden with the rest: the amount is given as it comes.
+        Public Shared Function F_FormatoCantidades(ByVal valor As Object) As Object
+            Return valor
+        End Function
+    End Class
+End Namespace

@@ -199,10 +199,6 @@ Partial Class frmFactura
             Public Shared ReadOnly Producto As Object
         End Class
     End Class
-    Friend Class TipoLinea
-        Public Shared ReadOnly Producto As Object
-        Public Shared ReadOnly Servicio As Object
-    End Class
     Friend Class gridDetallesCol
         Public Shared ReadOnly Cantidad As Object
         Public Shared ReadOnly DTO_SIN_IVA_UNIDAD As Object

@@ -64,7 +64,6 @@ Partial Class frmHistorico
     Private colEstadoVenta As Object
     Private WINNUMALB As Object
     Private COMPGRUPSERV As Object
-    Private TALLER As Object
     Private C_ESTADO As Object
     Private BORRADOR As Object
     Private EsVentas As Object
@@ -83,6 +82,9 @@ Partial Class frmHistorico
         Return Nothing
     End Function
     Private Function BorrarRegistroHacienda(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
+    End Function
+    Private Function BorrarVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function Busca_Factura(ByVal ParamArray valores() As Object) As Object

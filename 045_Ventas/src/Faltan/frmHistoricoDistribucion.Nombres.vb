@@ -11,8 +11,6 @@ Partial Class frmHistoricoDistribucion
     Private rectificativa As Object
     Private ID_VENTA_REFERECIA As Object
     Private MiFormatoFechaConHora As Object
-    Private frmCalendarioOT As Object
-    Private frmSeleccionPrevision As Object
     Private Mimevex As Object
     Private GestionDistribucion As Object
     Private ValvoTia As Object
@@ -143,6 +141,9 @@ Partial Class frmHistoricoDistribucion
             Public Shared ReadOnly Buscar As Object
         End Class
         Public Shared ReadOnly habitual As Object
+    End Class
+    Friend Class IdiomaSistema
+        Public Shared ReadOnly GetText As Object
     End Class
     Friend Class NombresParametros
         Public Shared ReadOnly FECHAS_PORDEFECTO_EN_HISTORICO As Object

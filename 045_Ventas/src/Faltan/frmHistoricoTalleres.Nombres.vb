@@ -4,6 +4,7 @@
 
 Partial Class frmHistoricoTalleres
 
+    Private nombre_cliente As Object
     Private cTotal As Object
     Private dblTotal As Object
     Private cMedia As Object

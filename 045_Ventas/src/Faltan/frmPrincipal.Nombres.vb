@@ -7,16 +7,10 @@ Partial Class frmPrincipal
     Private EntornoTrabajo As Object
     Private cambiarBoletasFacSimp As Object
     Private usuarioActualCod As Object
-    Private Function ComprobarPermisoBoton(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function permiso(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function sinUsuarioActivo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function tieneAcceso(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
 

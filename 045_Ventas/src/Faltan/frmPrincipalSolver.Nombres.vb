@@ -5,7 +5,6 @@
 Partial Class frmPrincipalSolver
 
     Private TipoCiudad As Object
-    Private proc_indice As Object
     Private Function ClienteIncompletoTicketbai(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

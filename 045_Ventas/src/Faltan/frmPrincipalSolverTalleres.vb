@@ -1,0 +1,11 @@
+''' <summary>How the workshop Solver sales menu is built.</summary>
+Partial Public Class frmPrincipalSolverTalleres
+
+    Public Sub New(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1, ByVal empleado As PermisosEmpleado.PermisosEmpleado)
+        InitializeComponent()
+        conn = bd : MiConexion = bd
+        util = ut : MisUtilidades = ut
+        Principal.EmpleadoActual = empleado
+    End Sub
+
+End Class
