@@ -638,7 +638,17 @@ CREATE TABLE ventas (
     total DOUBLE,
     Observacion TEXT,
     estado TEXT,
-    nomEmpleado TEXT
+    nomEmpleado TEXT,
+    baseImponible DOUBLE,
+    cuotaIva DOUBLE,
+    descuento DOUBLE,
+    porcentajeIrpf DOUBLE,
+    irpf DOUBLE,
+    porcentajeRE DOUBLE,
+    recargo DOUBLE,
+    numOrigen INTEGER,
+    formaPago TEXT,
+    fechaCobro DATETIME
 );
 
 -- 018_PermisosEmpleado
@@ -836,4 +846,29 @@ CREATE TABLE AUDIOS_AYUDA (
     Boton TEXT,
     NomPrograma TEXT,
     FechaAlta DATETIME
+);
+
+-- 045_Ventas (the sales documents are the rows of ventas, numbered in one sequence; their lines)
+CREATE TABLE DetallesVentas (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    numVenta INTEGER,
+    codigo TEXT,
+    referencia TEXT,
+    descripcion TEXT,
+    precio DOUBLE,
+    cantidad DOUBLE,
+    importe DOUBLE,
+    impuesto DOUBLE,
+    tipoIva DOUBLE,
+    descuento DOUBLE,
+    tipo TEXT,
+    idEquipamiento INTEGER,
+    descripcionSuplido TEXT,
+    fechaServicio DATETIME,
+    facturaOrigen INTEGER
+);
+CREATE TABLE Bancos (
+    codigo INTEGER,
+    nombre TEXT,
+    iban TEXT
 );

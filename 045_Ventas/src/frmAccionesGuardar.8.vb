@@ -16,7 +16,7 @@ Partial Public Class frmAccionesGuardar
 
 #End Region
 
-	Private Sub frmAccionesGuardar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub frmAccionesGuardar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
 		VentaConCitaCE = False
 

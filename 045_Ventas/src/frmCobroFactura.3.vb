@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmCobroFactura
     Inherits System.Windows.Forms.Form
 
-    Private Sub cmdAceptarPago2_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmdAceptarPago2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAceptarPago2.Click
         ' A quick invoice for a repair is always blocked. The message and exit happen before
         ' anything is written.
         If Not EsProfesional OrElse tpvTipoDoc = TipoDocFacRapida Then

@@ -86,7 +86,7 @@ Partial Public Class frmCrearOTDistribucion
         Me.cmdGuardar.Visible = True
     End Sub
 
-    Private Sub gridDetalles_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub gridDetalles_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridDetalles.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             If Me.gridDetalles.CurrentCell.ColumnIndex = Me.gridDetalles.Columns("Uds").Index Then
                 Dim i As Integer = 1

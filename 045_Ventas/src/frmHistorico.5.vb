@@ -15,7 +15,7 @@ Partial Public Class frmHistorico
 
     Friend idVentaNew As Long
 
-    Private Sub btnConvertirPresupuestoFactura_Click(sender As Object, e As EventArgs)
+    Private Sub btnConvertirPresupuestoFactura_Click(sender As Object, e As EventArgs) Handles btnConvertirPresupuestoFactura.Click
         ' comprobar acceso a la factura, en caso de tener el Ticketbai activado
         If TicketbaiActivado Then
             If ClienteIncompletoTicketbai(_idOrigen) = True Then Exit Sub 'KO

@@ -20,7 +20,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Buscar Factura"
 
-    Private Sub cmdBuscarFactura_Click(sender As Object, e As EventArgs)
+    Private Sub cmdBuscarFactura_Click(sender As Object, e As EventArgs) Handles cmdBuscarFactura.Click
         Me.txtBuscaCliente.Text = ""
 
         Me.cmdPendientes.BackColor = Color.White
@@ -46,7 +46,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Buscar por Estados"
 
-    Private Sub cmdEstados_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEstados_Click(sender As Object, e As EventArgs) Handles cmdEstados.Click
 
         Me.txtNumFactura.Text = ""
 
@@ -74,7 +74,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Buscar por Fecha"
 
-    Private Sub cmdFechas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFechas_Click(sender As Object, e As EventArgs) Handles cmdFechas.Click
         Me.txtNumFactura.Text = ""
 
         Me.txtBuscaCliente.Text = ""
@@ -95,7 +95,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Buscar por Cliente"
 
-    Private Sub cmdBuscarCliente_Click(sender As Object, e As EventArgs)
+    Private Sub cmdBuscarCliente_Click(sender As Object, e As EventArgs) Handles cmdBuscarCliente.Click
 
         Me.txtNumFactura.Text = ""
 
@@ -115,7 +115,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Ir a Caja"
 
-    Private Sub cmdIrCaja_Click(sender As Object, e As EventArgs)
+    Private Sub cmdIrCaja_Click(sender As Object, e As EventArgs) Handles cmdIrCaja.Click
         Me.frRegistroAlbaranes.Visible = True
         Me.frPagos.Visible = True
     End Sub
@@ -124,7 +124,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Devolucion"
 
-    Private Sub cmdDevoluciones_Click(sender As Object, e As EventArgs)
+    Private Sub cmdDevoluciones_Click(sender As Object, e As EventArgs) Handles cmdDevoluciones.Click
         Busca_Factura(True, True)
     End Sub
 
@@ -132,7 +132,7 @@ Partial Public Class frmHistorico
 
 #Region "Click Imprimir"
 
-    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs)
+    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs) Handles cmdImprimir.Click
 
         If Me.tipoDocumento = TALLER Then
             Dim r = New MostrarReportTalleres(conexionBDLocal, TALLER, idServicio, "", Principal.PasswordEmpleado, 0)
@@ -143,14 +143,14 @@ Partial Public Class frmHistorico
 
 #End Region
 
-    Private Sub gridVentas_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub gridVentas_DoubleClick(sender As Object, e As EventArgs) Handles gridVentas.DoubleClick
         ImprimirFactura(conexionBDLocal, Utilidades, tipoDocumento, idServicio, nombreCliente, idCliente)
 
     End Sub
 
 #Region "Pasar A Factura"
 
-    Private Sub btnPasarAFactura_Click(sender As Object, e As EventArgs)
+    Private Sub btnPasarAFactura_Click(sender As Object, e As EventArgs) Handles btnPasarAFactura.Click
         ' A DBNull state becomes an empty string so CStr does not fail. The comparison is
         ' lower-cased, so draft rows are refused in any casing.
         Dim estadoFactura As String = CStr(IIf(IsDBNull(gridVentas.CurrentRow.Cells(C_ESTADO).Value), "", gridVentas.CurrentRow.Cells(C_ESTADO).Value))
@@ -207,7 +207,7 @@ Partial Public Class frmHistorico
 
 #Region "BorrarFactura"
 
-    Private Sub btBorrarFactura_Click(sender As Object, e As EventArgs)
+    Private Sub btBorrarFactura_Click(sender As Object, e As EventArgs) Handles btBorrarFactura.Click
         ' Client data required by TicketBAI or VeriFactu is checked before the confirmation
         ' prompt, and an incomplete client stops the deletion.
         If Principal.TicketbaiActivado Then

@@ -13,7 +13,7 @@ Partial Public Class frmHistoricoTalleres
     ''' Deletes the shown record. Meta_Group and Meta_Group2 records are blocked when the last
     ''' amount owed exceeds the total paid. Meta_Group3 records are always blocked here.
     ''' </summary>
-    Private Sub btnEliminar_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnEliminar_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
 
         Dim pago As Boolean = True
 

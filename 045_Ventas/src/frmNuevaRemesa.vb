@@ -9,7 +9,7 @@ Partial Public Class frmNuevaRemesa
     Dim idPagoAEliminar As Long
     Dim filaAct As DataGridViewRow
 
-    Private Sub btnAceptarRecibo_Click(sender As Object, e As EventArgs)
+    Private Sub btnAceptarRecibo_Click(sender As Object, e As EventArgs) Handles btnAceptarRecibo.Click
         Dim total As Double = 0
 
         ' Only emptiness is checked here; text that is not a number makes CDbl throw.
@@ -85,7 +85,7 @@ Partial Public Class frmNuevaRemesa
     End Sub
 
     'Cancela añadir recibo 
-    Private Sub btnCancelarRecibo_Click(sender As Object, e As EventArgs)
+    Private Sub btnCancelarRecibo_Click(sender As Object, e As EventArgs) Handles btnCancelarRecibo.Click
         filaAct = Nothing
 
         frGrid.Enabled = True
@@ -114,7 +114,7 @@ Partial Public Class frmNuevaRemesa
         frPagos.Visible = True
     End Sub
 
-    Private Sub gridPagos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub gridPagos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridPagos.CellContentClick
         If e.RowIndex > -1 Then
             ' Stored on any cell click, before the column check; btnSiEliminarAbono_Click deletes
             ' whatever was clicked last.
@@ -167,12 +167,12 @@ Partial Public Class frmNuevaRemesa
         End If
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
 
         frEliminarPago.Visible = False
     End Sub
 
-    Private Sub btnSiEliminarAbono_Click(sender As Object, e As EventArgs)
+    Private Sub btnSiEliminarAbono_Click(sender As Object, e As EventArgs) Handles btnSiEliminarAbono.Click
         ' Eliminar registro de abono o pago
         Dim result1 = _BD.Delete_BD_Local(TABLA_BBDD_CONTABILIDAD_PAGOS, "IdAbono = " & CStr(idPagoAEliminar) & " AND Serie = " & filaAct.Cells("Serie").Value)
         frEliminarPago.Visible = False
@@ -180,22 +180,22 @@ Partial Public Class frmNuevaRemesa
         MostrarPagos()
     End Sub
 
-    Private Sub btnNoEliminarAbono_Click(sender As Object, e As EventArgs)
+    Private Sub btnNoEliminarAbono_Click(sender As Object, e As EventArgs) Handles btnNoEliminarAbono.Click
 
         frEliminarPago.Visible = False
     End Sub
 
     'Buscar los pagos que corresponden a la factura de la serie que está seleccionada
-    Private Sub button3_Click(sender As Object, e As EventArgs)
+    Private Sub button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         MostrarInforme("Pagos de la factura", ObtenerPagosFactura(_BD, "Pagos", CLng(filaAct.Cells("Serie").Value), CStr(filaAct.Cells("Serie").Value), gridPagos, True))
     End Sub
 
-    Private Sub btnVolverPagos_Click(sender As Object, e As EventArgs)
+    Private Sub btnVolverPagos_Click(sender As Object, e As EventArgs) Handles btnVolverPagos.Click
         frMovimientos.Visible = False
         frPagos.Visible = True
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         Dim frBancos As New Bancos.frmPrincipal(_BD, _Utilidades)
         Dim dr As DialogResult = frBancos.ShowDialog()
@@ -204,7 +204,7 @@ Partial Public Class frmNuevaRemesa
 
     End Sub
 
-    Private Sub frmNuevaRemesa_Shown(sender As Object, e As EventArgs)
+    Private Sub frmNuevaRemesa_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' The receipts grid is usable only while the amount panel is open.
         gridRecibos.Enabled = (frImporteRecibo.Visible = True)
     End Sub

@@ -82,7 +82,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
         End Try
     End Function
 
-    Private Sub lblEmail_Click(sender As Object, e As EventArgs)
+    Private Sub lblEmail_Click(sender As Object, e As EventArgs) Handles lblEmail.Click
         EnviarOrdenTrabajoPorEmail(conexion, util, clave, idOrdenTrabajo, lblEmail.Text, empresa)
     End Sub
 End Class

@@ -98,7 +98,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 		End If
 	End Sub
 
-	Private Sub txtObservaciones_Enter(sender As Object, e As System.EventArgs)
+	Private Sub txtObservaciones_Enter(sender As Object, e As System.EventArgs) Handles txtObservaciones.Enter
 
 		If txtObservaciones.ReadOnly = True Then
 			' A read-only box gets the default colour while it has focus.
@@ -107,7 +107,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 		End If
 	End Sub
 
-	Private Sub txtObservaciones_Leave(sender As Object, e As System.EventArgs)
+	Private Sub txtObservaciones_Leave(sender As Object, e As System.EventArgs) Handles txtObservaciones.Leave
 		txtObservaciones.BackColor = Color.White
 	End Sub
 
@@ -117,7 +117,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 		End If
 	End Sub
 
-	Private Sub tmrMueveObs_Tick(sender As Object, e As System.EventArgs)
+	Private Sub tmrMueveObs_Tick(sender As Object, e As System.EventArgs) Handles tmrMueveObs.Tick
 		If mover = True Then
 			' The panel moves up one pixel per tick until its bottom edge meets the bottom of
 			' Panel3. Then the timer stops and the buttons come back.
@@ -143,7 +143,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 		End If
 	End Sub
 
-	Private Sub Button2_Click(sender As Object, e As System.EventArgs)
+	Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles Button2.Click
 		' The button's Tag sets which way the panel slides.
 		If sender.Tag = "Mostrar Observaciones" Then
 			mover = True
@@ -155,7 +155,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 #End Region
 
 #Region "Selección del Producto/Servicio"
-	Private Sub frSelProducto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub frSelProducto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles frSelProducto.KeyPress
 		' Enter adds the first row of the visible grid. With no product rows, it runs the search
 		' instead.
 		If e.KeyChar = Convert.ToChar(Keys.Enter) Then

@@ -178,7 +178,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub cmdHistoricoDevoluciones_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoDevoluciones_Click(sender As Object, e As EventArgs) Handles cmdHistoricoDevoluciones.Click
 
         ' Opened with Show, not ShowDialog, so the main window stays usable while the history is
         ' open.
@@ -187,7 +187,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub cmdAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAlbaranes_Click(sender As Object, e As EventArgs) Handles cmdAlbaranes.Click
 
         ' Only ever shows the panel. A failed check leaves it as it was.
         If ComprobarPermisoBoton(sender.name) Then frAlbaranes.Visible = True

@@ -22,7 +22,7 @@ Partial Public Class frmPrincipal
     ''' button is shown and there is an internet connection. Both dialogs are modal, so the customer
     ''' form only opens after they close.
     ''' </summary>
-    Private Sub cmdClientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdClientes_Click(sender As Object, e As EventArgs) Handles cmdClientes.Click
         If Principal.TicketbaiActivado And Principal.MostrarBotonTicketBai Then
             If Principal.TieneConexionAInternet() Then
                 Dim ubicacion As New Point(Recursos.Enteros.Obtener(142052), Recursos.Enteros.Obtener(142056))
@@ -78,7 +78,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdHistorico_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistorico_Click(sender As Object, e As EventArgs) Handles cmdHistorico.Click
         ' Access is looked up by the clicking control's Name, so renaming a button changes which
         ' permission applies. Reading Name from an Object sender uses late binding.
         If tieneAcceso(sender.Name) Then
@@ -87,7 +87,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdFacturasPendientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPendientes_Click(sender As Object, e As EventArgs) Handles cmdFacturasPendientes.Click
         If tieneAcceso(sender.Name) Then
             ' Pending and paid invoices share frmPagoFactura. The two buttons differ only in the
             ' flag and in passing their own caption.
@@ -96,28 +96,28 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs) Handles cmdFacturasPagadas.Click
         If tieneAcceso(sender.Name) Then
             Dim f As frmPagoFactura = frmPagoFactura.Instance(conBD, util, Recursos.Enteros.Obtener(142164) <> 0, cmdFacturasPagadas.Text, Recursos.Cadenas.Obtener(7096), Principal.EmpleadoActual)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdNuevaRemesa_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNuevaRemesa_Click(sender As Object, e As EventArgs) Handles cmdNuevaRemesa.Click
         If tieneAcceso(sender.Name) Then
             Dim f As frmNuevaRemesa = frmNuevaRemesa.Instance(conBD, util, Principal.EmpleadoActual, Recursos.Cadenas.Obtener(7096))
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdHistoricoRemesas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoRemesas_Click(sender As Object, e As EventArgs) Handles cmdHistoricoRemesas.Click
         If tieneAcceso(sender.Name) Then
             Dim f As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(conBD)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdAbonosRecibidos_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAbonosRecibidos_Click(sender As Object, e As EventArgs) Handles cmdAbonosRecibidos.Click
         If tieneAcceso(sender.Name) Then
             Dim f As New frmBuscarVentas("T", conBD, util, Recursos.Cadenas.Obtener(131126), Recursos.Enteros.Obtener(142180) <> 0)
             ' Only an OK result opens the selected invoice. Cancelling leaves nothing open.
@@ -131,7 +131,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdCaja_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCaja_Click(sender As Object, e As EventArgs) Handles cmdCaja.Click
         If tieneAcceso(sender.Name) Then
             ' The register and cash movements use the same frm_Caja. They differ only in the
             ' integer, caption and flag passed.
@@ -140,20 +140,20 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdMovimientosCaja_Click(sender As Object, e As EventArgs)
+    Private Sub cmdMovimientosCaja_Click(sender As Object, e As EventArgs) Handles cmdMovimientosCaja.Click
         If tieneAcceso(sender.Name) Then
             Dim f As Caja.frm_Caja = Caja.frm_Caja.Instance(conBD, util, Principal.EmpleadoActual, Recursos.Enteros.Obtener(142204), Recursos.Cadenas.Obtener(5202), Recursos.Enteros.Obtener(142208) <> 0)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdBoletas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdBoletas_Click(sender As Object, e As EventArgs) Handles cmdBoletas.Click
         ' Visibility is set to a fixed value, not toggled, so clicking again does not hide the
         ' panel.
         If tieneAcceso(sender.Name) Then frBoletas.Visible = Recursos.Enteros.Obtener(142216) <> 0
     End Sub
 
-    Private Sub cmdAbonos_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAbonos_Click(sender As Object, e As EventArgs) Handles cmdAbonos.Click
         ' The licence check runs before the permission check. With this licence type, the expiry
         ' notice shows even to employees without access. The notice is modeless.
         If util.ObtenerTipoLic() = Recursos.Enteros.Obtener(142220) Then
@@ -172,7 +172,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdTarifas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdTarifas_Click(sender As Object, e As EventArgs) Handles cmdTarifas.Click
         ' This compares two Booleans, so it acts as "equal or not". If the flag is nonzero, the
         ' notice shows when the licence type matches. If the flag is zero, it shows when the type
         ' differs.
@@ -187,11 +187,11 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdReimprimir_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimir_Click(sender As Object, e As EventArgs) Handles cmdReimprimir.Click
         If tieneAcceso(sender.Name) Then frReimprimir.Visible = Recursos.Enteros.Obtener(142252) <> 0
     End Sub
 
-    Private Sub cmdReimprimirFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimirFacturas_Click(sender As Object, e As EventArgs) Handles cmdReimprimirFacturas.Click
         If tieneAcceso(sender.Name) Then
             ' The three reprint buttons share frmReimpresion and differ only in the integer
             ' passed. The last argument joins disco_num and proc as text.
@@ -200,14 +200,14 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub cmdReimprimirAbonos_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimirAbonos_Click(sender As Object, e As EventArgs) Handles cmdReimprimirAbonos.Click
         If tieneAcceso(sender.Name) Then
             Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conBD, util, Recursos.Enteros.Obtener(142268), util.disco_num & util.proc)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdReimprimirBoletas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimirBoletas_Click(sender As Object, e As EventArgs) Handles cmdReimprimirBoletas.Click
         If tieneAcceso(sender.Name) Then
             Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conBD, util, Recursos.Enteros.Obtener(142276), util.disco_num & util.proc)
             f.Show()

@@ -15,7 +15,7 @@ Partial Public Class frmPrincipalSolver
     ''' The permission check runs first, so a user without rights gets no pending-submissions screen
     ''' and no panel change.
     ''' </summary>
-    Private Sub frFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub frFacturas_Click(sender As Object, e As EventArgs) Handles frFacturas.Click
         If GestionPermisos(sender.tag) Then
             ' TicketBAI is tested before VeriFactu, so if both are active only the TicketBAI path
             ' runs. Plain And evaluates both operands.
@@ -53,7 +53,7 @@ Partial Public Class frmPrincipalSolver
 
     End Sub
 
-    Private Sub frAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub frAlbaranes_Click(sender As Object, e As EventArgs) Handles frAlbaranes.Click
         If GestionPermisos(sender.tag) Then
             frAlbaranes.Visible = 1
         End If
@@ -63,7 +63,7 @@ Partial Public Class frmPrincipalSolver
     ''' Online, pending submissions are shown modally before the customer picker. Offline, the
     ''' picker opens directly. Every branch ends in a customer picker.
     ''' </summary>
-    Private Sub frPresupuestos_Click(sender As Object, e As EventArgs)
+    Private Sub frPresupuestos_Click(sender As Object, e As EventArgs) Handles frPresupuestos.Click
         If GestionPermisos(sender.tag) Then
             If TicketbaiActivado And MostrarBotonTicketBai Then
                 If (TieneConexionAInternet() = True) Then
@@ -143,13 +143,13 @@ Partial Public Class frmPrincipalSolver
         End If
     End Sub
 
-    Private Sub frBoletas_Click(sender As Object, e As EventArgs)
+    Private Sub frBoletas_Click(sender As Object, e As EventArgs) Handles frBoletas.Click
         If GestionPermisos(sender.tag) Then
             frBoletas.Visible = 1
         End If
     End Sub
 
-    Private Sub frDistribucion_Click(sender As Object, e As EventArgs)
+    Private Sub frDistribucion_Click(sender As Object, e As EventArgs) Handles frDistribucion.Click
         ' The licence check comes before the permission check. If it fails, the warning is shown
         ' and permissions are never checked.
         If NuevaFactura() = True Then
@@ -160,7 +160,7 @@ Partial Public Class frmPrincipalSolver
         End If
     End Sub
 
-    Private Sub frReimprimir_Click(sender As Object, e As EventArgs)
+    Private Sub frReimprimir_Click(sender As Object, e As EventArgs) Handles frReimprimir.Click
         frReimprimir.Visible = 1
     End Sub
 
@@ -182,7 +182,7 @@ Partial Public Class frmPrincipalSolver
         Return valor
     End Function
 
-    Private Sub frClientes_Click(sender As Object, e As EventArgs)
+    Private Sub frClientes_Click(sender As Object, e As EventArgs) Handles frClientes.Click
         If GestionPermisos(sender.tag) Then
 
             Dim nombre_tabla As String = ""

@@ -8,7 +8,7 @@ Partial Public Class frmPrincipalSolverTalleres
     Dim util As Utilidades.Utilidades1
 
 
-    Private Sub brnFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub brnFacturas_Click(sender As Object, e As EventArgs) Handles brnFacturas.Click
         ' Permission is looked up by the control's Name, so renaming a button in the designer
         ' changes which right is checked. Because sender is typed Object, the .Name call is
         ' late-bound and needs Option Strict Off.
@@ -22,7 +22,7 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnNuevaRemesa_Click(sender As Object, e As EventArgs)
+    Private Sub btnNuevaRemesa_Click(sender As Object, e As EventArgs) Handles btnNuevaRemesa.Click
 
         If ButtonEnable(sender.Name) Then
             ' Child windows come from each form's Instance method instead of New and are shown
@@ -34,14 +34,14 @@ Partial Public Class frmPrincipalSolverTalleres
 
     End Sub
 
-    Private Sub btnHistoricoRemesas_Click(sender As Object, e As EventArgs)
+    Private Sub btnHistoricoRemesas_Click(sender As Object, e As EventArgs) Handles btnHistoricoRemesas.Click
         If ButtonEnable(sender.Name) Then
             Dim formualarios As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(Me.conn)
             formualarios.Show()
         End If
     End Sub
 
-    Private Sub cmdDevoluciones_Click(sender As Object, e As EventArgs)
+    Private Sub cmdDevoluciones_Click(sender As Object, e As EventArgs) Handles cmdDevoluciones.Click
         If ButtonEnable(sender.Name) Then
             Dim Texto As String = "Cliente "
             Dim modo As Boolean = Usuario1.Devoluciones_Ver
@@ -71,12 +71,12 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnHistorialDevolucion_Click(sender As Object, e As EventArgs)
+    Private Sub btnHistorialDevolucion_Click(sender As Object, e As EventArgs) Handles btnHistorialDevolucion.Click
         Dim Formularios As frmHistoricoDevoluciones = frmHistoricoDevoluciones.Instance(Me.conn, Me.util, Principal.Todas, ventasTalleres.frmHistoricoDevoluciones_Etiqueta)
         Formularios.Show()
     End Sub
 
-    Private Sub cmdFacturasPendientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPendientes_Click(sender As Object, e As EventArgs) Handles cmdFacturasPendientes.Click
         If ButtonEnable(sender.Name) Then
             ' False lists pending invoices and True lists paid ones. The button caption becomes
             ' the title, so changing the caption also changes the window's title.
@@ -85,14 +85,14 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs) Handles cmdFacturasPagadas.Click
         If ButtonEnable(sender.Name) Then
             Dim Form As frmPagoFactura = frmPagoFactura.Instance(Me.conn, Me.util, True, cmdFacturasPagadas.Text, ventasTalleres.frmPagoFactura_Etiqueta, Principal.Todas)
             Form.Show()
         End If
     End Sub
 
-    Private Sub brnAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub brnAlbaranes_Click(sender As Object, e As EventArgs) Handles brnAlbaranes.Click
         ' This handler checks only AlbaranesActivos, not ButtonEnable. It sets the collection,
         ' returns and remittance panels but leaves frFacturas as it is.
         If AlbaranesActivos() Then
@@ -102,7 +102,7 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnBuscarAlbaran_Click(sender As Object, e As EventArgs)
+    Private Sub btnBuscarAlbaran_Click(sender As Object, e As EventArgs) Handles btnBuscarAlbaran.Click
         If ButtonEnable(sender.Name) Then
             Dim Texto As String = ""
             Dim modo As Boolean = Usuario1.Albaranes_Ver
@@ -122,7 +122,7 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub cmdJuntarAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdJuntarAlbaranes_Click(sender As Object, e As EventArgs) Handles cmdJuntarAlbaranes.Click
         ' The delivery-notes feature is checked before the button permission, so ButtonEnable is
         ' never reached while the feature is off.
         If AlbaranesActivos() Then
@@ -133,14 +133,14 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnCaja_Click(sender As Object, e As EventArgs)
+    Private Sub btnCaja_Click(sender As Object, e As EventArgs) Handles btnCaja.Click
         If ButtonEnable(sender.Name) Then
             Dim Formulario As Caja.frm_Caja = Caja.frm_Caja.Instance(Me.conn, Me.util, Principal.Todas, ventasTalleres.frm_Caja_Etiqueta, False)
             Formulario.Show()
         End If
     End Sub
 
-    Private Sub btnDevolucionAlbaran_Click(sender As Object, e As EventArgs)
+    Private Sub btnDevolucionAlbaran_Click(sender As Object, e As EventArgs) Handles btnDevolucionAlbaran.Click
         If AlbaranesActivos() Then
             If ButtonEnable(sender.Name) Then
                 Dim Texto As String = "Cliente "
@@ -162,7 +162,7 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnReimpresionFactura_Click(sender As Object, e As EventArgs)
+    Private Sub btnReimpresionFactura_Click(sender As Object, e As EventArgs) Handles btnReimpresionFactura.Click
         If ButtonEnable(sender.Name) Then
             ' All five reprint handlers pass identical arguments, so the reprint form gets nothing
             ' telling it which button opened it.
@@ -171,41 +171,41 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnReimpresionPedidosCliente_Click(sender As Object, e As EventArgs)
+    Private Sub btnReimpresionPedidosCliente_Click(sender As Object, e As EventArgs) Handles btnReimpresionPedidosCliente.Click
         If ButtonEnable(sender.Name) Then
             Dim Formularios As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(Me.conn, Me.util, ventasTalleres.frmReimpresion_Etiqueta, Me.util.disco_num & Me.util.proc)
             Formularios.Show()
         End If
     End Sub
 
-    Private Sub btnReimpresionAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub btnReimpresionAlbaranes_Click(sender As Object, e As EventArgs) Handles btnReimpresionAlbaranes.Click
         If ButtonEnable(sender.Name) Then
             Dim Formularios As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(Me.conn, Me.util, ventasTalleres.frmReimpresion_Etiqueta, Me.util.disco_num & Me.util.proc)
             Formularios.Show()
         End If
     End Sub
 
-    Private Sub btnReimpresionTickets_Click(sender As Object, e As EventArgs)
+    Private Sub btnReimpresionTickets_Click(sender As Object, e As EventArgs) Handles btnReimpresionTickets.Click
         If ButtonEnable(sender.Name) Then
             Dim Formularios As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(Me.conn, Me.util, ventasTalleres.frmReimpresion_Etiqueta, Me.util.disco_num & Me.util.proc)
             Formularios.Show()
         End If
     End Sub
 
-    Private Sub btnReimpresionPresupuestos_Click(sender As Object, e As EventArgs)
+    Private Sub btnReimpresionPresupuestos_Click(sender As Object, e As EventArgs) Handles btnReimpresionPresupuestos.Click
         If ButtonEnable(sender.Name) Then
             Dim Formularios As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(Me.conn, Me.util, ventasTalleres.frmReimpresion_Etiqueta, Me.util.disco_num & Me.util.proc)
             Formularios.Show()
         End If
     End Sub
 
-    Private Sub brnCobroAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub brnCobroAlbaranes_Click(sender As Object, e As EventArgs) Handles brnCobroAlbaranes.Click
         ' Albaranes_Ver controls the collection panel here and in brnRemesasAlbaranes_Click. Keep
         ' the two in step.
         If ButtonEnable(sender.Name) Then Me.frCobroAlbaranes.Visible = Usuario1.Albaranes_Ver
     End Sub
 
-    Private Sub cmdAlbaranesPendientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAlbaranesPendientes_Click(sender As Object, e As EventArgs) Handles cmdAlbaranesPendientes.Click
         If ButtonEnable(sender.Name) Then
             ' Unlike the invoice buttons, this passes the delivery-note series code in the fifth
             ' argument instead of a label.
@@ -214,7 +214,7 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub cmdAlbaranesPagados_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAlbaranesPagados_Click(sender As Object, e As EventArgs) Handles cmdAlbaranesPagados.Click
         If ButtonEnable(sender.Name) Then
             Dim Form As frmPagoFactura = frmPagoFactura.Instance(Me.conn, Me.util, True, cmdAlbaranesPagados.Text, Utilidades.CodigoSeries.Albaran, Principal.Todas)
             Form.Show()
@@ -222,7 +222,7 @@ Partial Public Class frmPrincipalSolverTalleres
     End Sub
 
 
-    Private Sub brnRemesasAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub brnRemesasAlbaranes_Click(sender As Object, e As EventArgs) Handles brnRemesasAlbaranes.Click
         If AlbaranesActivos() Then
             Me.frCobroAlbaranes.Visible = Usuario1.Albaranes_Ver
             ' Remittance rights for delivery notes are separate from Remesas_Ver, which the
@@ -232,7 +232,7 @@ Partial Public Class frmPrincipalSolverTalleres
         End If
     End Sub
 
-    Private Sub btnNuevaRemesaAlbaran_Click(sender As Object, e As EventArgs)
+    Private Sub btnNuevaRemesaAlbaran_Click(sender As Object, e As EventArgs) Handles btnNuevaRemesaAlbaran.Click
         If ButtonEnable(sender.Name) Then
             ' This takes the delivery-note series code where the invoice remittance passes its
             ' label, so one form serves both kinds.

@@ -7,7 +7,7 @@ Partial Public Class frmPrincipalTalleres
     Private clspub As ConexionBD.ConexionBD
     Private clss As Utilidades.Utilidades1
 
-    Private Sub cmdHistoricoFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoFacturas_Click(sender As Object, e As EventArgs) Handles cmdHistoricoFacturas.Click
         ' The button's Tag is both the access key checked here and the selector for the table
         ' below.
         If ControlAcceso(sender.tag) Then
@@ -30,7 +30,7 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdNuevaVenta_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNuevaVenta_Click(sender As Object, e As EventArgs) Handles cmdNuevaVenta.Click
         Dim permitido As Boolean
         ' Pending electronic-invoice submissions are shown modally before customer entry, so they
         ' are dealt with first. Each dialog appears only when its feature is enabled, its button
@@ -76,14 +76,14 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdHistoricoTalleres_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoTalleres_Click(sender As Object, e As EventArgs) Handles cmdHistoricoTalleres.Click
         If ControlAcceso(sender.tag) Then
             Dim f As frmHistoricoTalleres = frmHistoricoTalleres.Instance(clspub, clss, Name_Facturas_Talleres, Principal.usuarioAcceso, True, False, False, 0)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdFacturasPendientes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPendientes_Click(sender As Object, e As EventArgs) Handles cmdFacturasPendientes.Click
         If ControlAcceso(sender.tag) Then
             ' Pending and paid invoices use the same form. Only the boolean flag and the button
             ' text passed in differ.
@@ -92,28 +92,28 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFacturasPagadas_Click(sender As Object, e As EventArgs) Handles cmdFacturasPagadas.Click
         If ControlAcceso(sender.tag) Then
             Dim f As frmPagoFactura = frmPagoFactura.Instance(clspub, clss, True, cmdFacturasPagadas.Text, Name_Facturas_Archi_Talleres, Principal.usuarioAcceso)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdRemesaSalida_Click(sender As Object, e As EventArgs)
+    Private Sub cmdRemesaSalida_Click(sender As Object, e As EventArgs) Handles cmdRemesaSalida.Click
         If ControlAcceso(sender.tag) Then
             Dim f As frmNuevaRemesa = frmNuevaRemesa.Instance(clspub, clss, Principal.usuarioAcceso, Name_Facturas_Archi_Talleres)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdHistoricoRemesasSalida_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoRemesasSalida_Click(sender As Object, e As EventArgs) Handles cmdHistoricoRemesasSalida.Click
         If ControlAcceso(sender.tag) Then
             Dim f As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(clspub)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdBuscarVentas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdBuscarVentas_Click(sender As Object, e As EventArgs) Handles cmdBuscarVentas.Click
         If ControlAcceso(sender.tag) Then
             Dim buscador As New frmBuscarVentas(NAME_LISTA_VENTAS, clspub, clss, FACTURA, False)
             ' Only an OK result opens the invoice. The selected sale number is read from the
@@ -127,26 +127,26 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdCajaRegistradora_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCajaRegistradora_Click(sender As Object, e As EventArgs) Handles cmdCajaRegistradora.Click
         If ControlAcceso(sender.tag) Then
             Dim f As Caja.frm_Caja = Caja.frm_Caja.Instance(clspub, clss, Principal.usuarioAcceso, 0, Name_Facturas_Archi_Talleres, False)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdCajaEntrada_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCajaEntrada_Click(sender As Object, e As EventArgs) Handles cmdCajaEntrada.Click
         If ControlAcceso(sender.tag) Then
             Dim f As Caja.frm_Caja = Caja.frm_Caja.Instance(clspub, clss, Principal.usuarioAcceso, OrganizaBotonesAgenda.ENTRADA, Name_Facturas_Delet_Talleres, False)
             f.Show()
         End If
     End Sub
 
-    Private Sub cmdBoletas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdBoletas_Click(sender As Object, e As EventArgs) Handles cmdBoletas.Click
         ' This only reveals the panel of further options. Nothing is opened here.
         If ControlAcceso(sender.tag) Then frBoletas.Visible = True
     End Sub
 
-    Private Sub cmdAbono_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAbono_Click(sender As Object, e As EventArgs) Handles cmdAbono.Click
         ' With an expired licence, the notice is shown without waiting and the access check is not
         ' run.
         If clss.ObtenerTipoLic = Constantes.ID_LICENCIA_CADUCADA Then
@@ -166,7 +166,7 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdPresupuesto_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPresupuesto_Click(sender As Object, e As EventArgs) Handles cmdPresupuesto.Click
         If Not (clss.ObtenerTipoLic = Constantes.ID_LICENCIA_CADUCADA) Then
             Dim msg As New frmModCaducado
             msg.Show()
@@ -178,11 +178,11 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdReimprimir_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimir_Click(sender As Object, e As EventArgs) Handles cmdReimprimir.Click
         If ControlAcceso(sender.tag) Then frReimprimir.Visible = True
     End Sub
 
-    Private Sub cmdReimprimirFactura_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimirFactura_Click(sender As Object, e As EventArgs) Handles cmdReimprimirFactura.Click
         If ControlAcceso(sender.tag) Then
             ' The invoice and workshop-customer reprints differ only in the document type passed.
             Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(clspub, clss, TipoDocumentoImpreso.Factura, clss.disco_num & clss.proc)
@@ -190,7 +190,7 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdReimprimirTallerCliente_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimirTallerCliente_Click(sender As Object, e As EventArgs) Handles cmdReimprimirTallerCliente.Click
         If ControlAcceso(sender.tag) Then
             Dim f As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(clspub, clss, TipoDocumentoImpreso.TallerCliente, clss.disco_num & clss.proc)
             f.Show()

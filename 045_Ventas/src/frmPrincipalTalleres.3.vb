@@ -4,7 +4,7 @@ Partial Public Class frmPrincipalTalleres
     Dim conn As ConexionBD.ConexionBD
     Dim USU As Utilidades.Utilidades1
 
-    Private Sub CmdReimprimirFactVentaGR_Click(sender As Object, e As EventArgs)
+    Private Sub CmdReimprimirFactVentaGR_Click(sender As Object, e As EventArgs) Handles CmdReimprimirFactVentaGR.Click
         ' The property to read is named at run time through CallByName, so a sender without that
         ' member fails here rather than at compile time. CStr turns the value into the key that
         ' TienePermiso checks.
@@ -14,20 +14,20 @@ Partial Public Class frmPrincipalTalleres
             RepImpVenta.Show()
         End If
     End Sub
-    Private Sub CmdReimprimirFactVentaGA_Click(sender As Object, e As EventArgs)
+    Private Sub CmdReimprimirFactVentaGA_Click(sender As Object, e As EventArgs) Handles CmdReimprimirFactVentaGA.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 173884 / 15422, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
 
-    Private Sub CmdReimprimirFactVentaTIENDA_Click(sender As Object, e As EventArgs)
+    Private Sub CmdReimprimirFactVentaTIENDA_Click(sender As Object, e As EventArgs) Handles CmdReimprimirFactVentaTIENDA.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 173892 / 19861, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
-    Private Sub cmdCobroAlbaranes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCobroAlbaranes_Click(sender As Object, e As EventArgs) Handles cmdCobroAlbaranes.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' The quotient is a Double. Converting it to Boolean gives True for any nonzero value
             ' and False only for zero.
@@ -35,20 +35,20 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub CmdNuevaRemesa_Click(sender As Object, e As EventArgs)
+    Private Sub CmdNuevaRemesa_Click(sender As Object, e As EventArgs) Handles cmdNuevaRemesa.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim FrEmitirreme As frmNuevaRemesa = frmNuevaRemesa.Instance(conn, USU, EjerConta, 5168 / 3607)
             FrEmitirreme.Show()
         End If
     End Sub
-    Private Sub CmdVerRemesa_Click(sender As Object, e As EventArgs)
+    Private Sub CmdVerRemesa_Click(sender As Object, e As EventArgs) Handles CmdVerRemesa.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim FrHistRemesas As Pedidos.frmHistoricoRemesas = Pedidos.frmHistoricoRemesas.Instance(conn)
             FrHistRemesas.Show()
         End If
     End Sub
 
-    Private Sub CmdEmitirAbonoMerc_Click(sender As Object, e As EventArgs)
+    Private Sub CmdEmitirAbonoMerc_Click(sender As Object, e As EventArgs) Handles CmdEmitirAbonoMerc.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' The search dialog is modal, so frmAbono opens only after it closes with the matching
             ' result.
@@ -66,12 +66,12 @@ Partial Public Class frmPrincipalTalleres
             End If
         End If
     End Sub
-    Private Sub CmdVerAbonosMerc_Click(sender As Object, e As EventArgs)
+    Private Sub CmdVerAbonosMerc_Click(sender As Object, e As EventArgs) Handles CmdVerAbonosMerc.Click
         Dim FrHistAbonos As frmHistoricoDevoluciones = frmHistoricoDevoluciones.Instance(conn, USU, EjerConta, 5168 / 3607)
         FrHistAbonos.Show()
     End Sub
 
-    Private Sub CmdAnularFacturas_Click(sender As Object, e As EventArgs)
+    Private Sub CmdAnularFacturas_Click(sender As Object, e As EventArgs) Handles CmdAnularFacturas.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' The caption of cmdAlbaranesPendientes is passed as data, so editing that button's
             ' text changes what frmPagoFactura receives.
@@ -81,7 +81,7 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdPagoFactura_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPagoFactura_Click(sender As Object, e As EventArgs) Handles cmdPagoFactura.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             ' This handler differs from CmdAnularFacturas_Click only in the numeric argument and
             ' in passing the caption of cmdAlbaranesPagados.
@@ -91,24 +91,24 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub Ver_Click(sender As Object, e As EventArgs)
+    Private Sub Ver_Click(sender As Object, e As EventArgs) Handles Ver.Click
         ' Both panels are set together from their own quotients. Any nonzero value shows a panel.
         frCobroAlbaranes.Visible = 173940 / 100160
         frRemesasAlbaranes.Visible = 173944 / 100160
     End Sub
 
-    Private Sub CmdAnalisisVentas_Click(sender As Object, e As EventArgs)
+    Private Sub CmdAnalisisVentas_Click(sender As Object, e As EventArgs) Handles CmdAnalisisVentas.Click
         Dim FrEstaVentas As Estadisticas.frmVentasDia = Estadisticas.frmVentasDia.Instance(conn, USU, EjerConta, 173948 / 40555)
         FrEstaVentas.Show()
     End Sub
 
-    Private Sub cmdOrdenTrabajo_Click(sender As Object, e As EventArgs)
+    Private Sub cmdOrdenTrabajo_Click(sender As Object, e As EventArgs) Handles cmdOrdenTrabajo.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             frOrdenesTrabajo.Visible = 173956 / 22361
         End If
     End Sub
 
-    Private Sub cmdNuevaOT_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNuevaOT_Click(sender As Object, e As EventArgs) Handles cmdNuevaOT.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim BuscarCli As New Ventas_Clientes.AbreClientes()
             Dim SinNumero As Boolean = 173964 / 30240
@@ -139,13 +139,13 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub cmdRecogidas_Click(sender As Object, e As EventArgs)
+    Private Sub cmdRecogidas_Click(sender As Object, e As EventArgs) Handles cmdRecogidas.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             frRecepcion.Visible = 173996 / 26053
         End If
     End Sub
 
-    Private Sub cmdNuevaRecogida_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNuevaRecogida_Click(sender As Object, e As EventArgs) Handles cmdNuevaRecogida.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim BuscarCli As New Ventas_Clientes.AbreClientes()
             Dim SinNumero As Boolean = 174004 / 27717
@@ -172,7 +172,7 @@ Partial Public Class frmPrincipalTalleres
         End If
     End Sub
 
-    Private Sub CmdHistRecogidas_Click(sender As Object, e As EventArgs)
+    Private Sub CmdHistRecogidas_Click(sender As Object, e As EventArgs) Handles CmdHistRecogidas.Click
         ' The pickup history and both work-order histories share frmHistoricoTalleres. They differ
         ' in the first numeric value and in the four trailing quotients.
         Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.Instance(conn, USU, 23779 / 23555, EjerConta,
@@ -180,37 +180,37 @@ Partial Public Class frmPrincipalTalleres
         FrHistoTaller.Show()
     End Sub
 
-    Private Sub CmdReimprimirFactRecogida1_Click(sender As Object, e As EventArgs)
+    Private Sub CmdReimprimirFactRecogida1_Click(sender As Object, e As EventArgs) Handles CmdReimprimirFactRecogida1.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 174052 / 23417, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
-    Private Sub CmdReimprimirFactOrden_Click(sender As Object, e As EventArgs)
+    Private Sub CmdReimprimirFactOrden_Click(sender As Object, e As EventArgs) Handles CmdReimprimirFactOrden.Click
         If TienePermiso(CStr(CallByName(sender, 62633 / 3607, CallType.Get))) Then
             Dim RepImpVenta As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 174060 / 16693, USU.disco_num & USU.proc)
             RepImpVenta.Show()
         End If
     End Sub
 
-    Private Sub CmdHistOrdenTrab_Click(sender As Object, e As EventArgs)
+    Private Sub CmdHistOrdenTrab_Click(sender As Object, e As EventArgs) Handles CmdHistOrdenTrab.Click
         Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.Instance(conn, USU, 20544 / 20096, EjerConta,
                                                                                       174112 / 25945, 174116 / 31724, 174120 / 17973, 174124 / 15369)
         FrHistoTaller.Show()
     End Sub
 
-    Private Sub CmdHistPresupuestosTaller_Click(sender As Object, e As EventArgs)
+    Private Sub CmdHistPresupuestosTaller_Click(sender As Object, e As EventArgs) Handles CmdHistPresupuestosTaller.Click
         Dim FrHistoTaller As frmHistoricoTalleres = frmHistoricoTalleres.Instance(conn, USU, 20544 / 20096, EjerConta,
                                                                                       174128 / 27605, 174132 / 17804, 174136 / 17122, 174140 / 14926)
         FrHistoTaller.Show()
     End Sub
 
-    Private Sub cmdAvisosTaller_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAvisosTaller_Click(sender As Object, e As EventArgs) Handles cmdAvisosTaller.Click
         Dim FrAviso47 As Clientes.frmAvisosTalleres = Clientes.frmAvisosTalleres.Instance(conn, USU, EjerConta)
         FrAviso47.Show()
     End Sub
 
-    Private Sub cmdReimprimirFactVenta_Click(sender As Object, e As EventArgs)
+    Private Sub cmdReimprimirFactVenta_Click(sender As Object, e As EventArgs) Handles cmdReimprimirFactVenta.Click
         Dim RepImpVentaGLOBAL As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(conn, USU, 174144 / 17569, USU.disco_num & USU.proc)
         RepImpVentaGLOBAL.Show()
     End Sub

@@ -51,14 +51,14 @@ Partial Public Class frmRecogida
             Exit Sub
         End If
     End Sub
-    Private Sub cmdProductos_Click(sender As Object, e As EventArgs) 
+    Private Sub cmdProductos_Click(sender As Object, e As EventArgs)  Handles cmdProductos.Click
         TopMost = False
         Dim FProductos = New Productos.frmPrincipal(cBD, cUtilidades, EmpleadoRecogida,,)
         Dim response As Integer = FProductos.ShowDialog
         If response = DialogResult.OK Then
         End If
     End Sub
-    Private Sub frmVenta_Load(sender As Object, e As EventArgs) 
+    Private Sub frmVenta_Load(sender As Object, e As EventArgs)  Handles Me.Load
         frObservaciones.Visible = False
 
         cmdServicios.Visible = False

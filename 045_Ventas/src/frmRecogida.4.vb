@@ -21,7 +21,7 @@ Partial Public Class frmRecogida
     Private posicion As Integer
 
 
-    Private Sub frmPresupuesto_Load(sender As Object, e As EventArgs)
+    Private Sub frmPresupuesto_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.TopMost = True
 
         Dim aviso As String = ""
@@ -89,7 +89,7 @@ Partial Public Class frmRecogida
         Return existe
     End Function
 
-    Private Sub gridDetalles_CellContentClick(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub gridDetalles_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridDetalles.CellContentClick
         gridDetalles.Rows(e.RowIndex).Cells(COL_0323).Tag = gridDetalles.Rows(e.RowIndex).Cells(COL_0323).Value
         Call EditorClick(True)
     End Sub

@@ -133,7 +133,7 @@ Partial Public Class frmRecogida
         Return salir
     End Function
 
-    Private Sub lblEmail_Click(sender As Object, e As EventArgs)
+    Private Sub lblEmail_Click(sender As Object, e As EventArgs) Handles lblEmail.Click
 
         FacturaHistoricoventa(miConexion, miUtilidades, estado, idTicketVentaInsertado, lblEmail.Text, nuevaRecogida)
 

@@ -40,7 +40,11 @@ Friend Module Disposicion
                     If control.Text = "" Then control.Text = Rotulo(nombre)
                     control.AutoSize = Not TypeOf control Is GroupBox
                 End If
-                If TypeOf control Is DataGridView Then control.Size = New Size(ancho - 40, 200)
+                If TypeOf control Is DataGridView Then
+                    ' The screens add and read their rows in code: no blank row to type a new one.
+                    DirectCast(control, DataGridView).AllowUserToAddRows = False
+                    control.Size = New Size(ancho - 40, 200)
+                End If
                 flujo.Controls.Add(control)
             End If
         Next

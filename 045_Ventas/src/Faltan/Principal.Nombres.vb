@@ -40,58 +40,58 @@ Partial Module Principal
     Friend SET_STOCK As Object
     Friend usuario_activo As Object
     Friend TICKETS As Object
-    Friend nombreCentral As Object
     Friend usaClienteEmpresa As Object
-    Friend puntoventa As Object
-    Friend configuracionEspecial As Object
-    Friend almacenEspecial As Object
-    Friend puntoventaSegSocial As Object
-    Friend NumeroFacturaUnica As Object
-    Friend STOCK_PRODUCTOS As Object
     Friend DosLugares As Object
-    Friend Telefono As Object
-    Friend VolverAtras As Object
-    Friend esNorma34 As Object
-    Friend Trabajador As Object
-    Friend TallerEsWelvavo As Object
-    Friend controlStock As Object
-    Friend usuarioEmpleado As Object
-    Friend NumeroCaja As Object
-    Friend USAMOS_TICKETBAI As Object
-    Friend usaCentrales As Object
-    Friend nTiendaActual As Object
-    Friend NUMERODECIMALESAMOSTRAR As Object
-    Friend rutaInformes As Object
-    Friend EmpleadoAcceso As Object
-    Friend HoraReferenciaClienteString As Object
-    Friend NombreSoftware As Object
-    Friend permisos_Form_ComoMuestraPago As Object
-    Friend ModuloMovimientosStocks As Object
-    Friend GrupoTrabajo As Object
     Friend clienteEmpresa As Object
-    Friend Proveedor_Propio As Object
-    Friend USAR_COMANDAS As Object
-    Friend gb_Almacen As Object
-    Friend TelefonoMostrar As Object
-    Friend PasswordEmpleado As Object
-    Friend CentralActual As Object
-    Friend agencia As Object
-    Friend nombreEmpresa As Object
-    Friend ConsultarPromos As Object
-    Friend PersonalizarFechaTicket As Object
-    Friend RegistrarMovimientos As Object
-    Friend MySQl_ON As Object
-    Friend DatosAplicacion As Object
-    Friend Empleados As Object
-    Friend gb_LetraAlmacen As Object
-    Friend logoEmpresa As Object
-    Friend ModuloMantenimiento As Object
     Friend ComprobacionEspecial As Object
-    Friend rutaInformesVentas As Object
-    Friend NombreEmpleado As Object
-    Friend FILAVACIA As Object
-    Friend empresa As Object
+    Friend usuarioEmpleado As Object
+    Friend Telefono As Object
+    Friend NombreSoftware As Object
+    Friend USAR_COMANDAS As Object
+    Friend logoEmpresa As Object
+    Friend VolverAtras As Object
+    Friend PasswordEmpleado As Object
+    Friend nombreEmpresa As Object
+    Friend CentralActual As Object
+    Friend USAMOS_TICKETBAI As Object
+    Friend Empleados As Object
+    Friend RegistrarMovimientos As Object
+    Friend esNorma34 As Object
     Friend RestaStockTaller As Object
+    Friend usaCentrales As Object
+    Friend PersonalizarFechaTicket As Object
+    Friend agencia As Object
+    Friend rutaInformes As Object
+    Friend almacenEspecial As Object
+    Friend MySQl_ON As Object
+    Friend ConsultarPromos As Object
+    Friend TelefonoMostrar As Object
+    Friend NumeroCaja As Object
+    Friend GrupoTrabajo As Object
+    Friend controlStock As Object
+    Friend FILAVACIA As Object
+    Friend puntoventa As Object
+    Friend empresa As Object
+    Friend nombreCentral As Object
+    Friend permisos_Form_ComoMuestraPago As Object
+    Friend EmpleadoAcceso As Object
+    Friend puntoventaSegSocial As Object
+    Friend NUMERODECIMALESAMOSTRAR As Object
+    Friend nTiendaActual As Object
+    Friend Trabajador As Object
+    Friend NumeroFacturaUnica As Object
+    Friend ModuloMantenimiento As Object
+    Friend NombreEmpleado As Object
+    Friend ModuloMovimientosStocks As Object
+    Friend gb_LetraAlmacen As Object
+    Friend DatosAplicacion As Object
+    Friend HoraReferenciaClienteString As Object
+    Friend TallerEsWelvavo As Object
+    Friend gb_Almacen As Object
+    Friend configuracionEspecial As Object
+    Friend Proveedor_Propio As Object
+    Friend STOCK_PRODUCTOS As Object
+    Friend rutaInformesVentas As Object
     Friend Function CalculaSaldoTodos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -105,21 +105,6 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function convertirPresupuesto_ActualizarPedido(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function convertirPresupuesto_Comprobacion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function convertirPresupuesto_Factura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function convertirPresupuesto_FacturaElectronica(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function convertirPresupuesto_Historial(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function convertirPresupuesto_ModificarFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function CrearAbonoOrdenTrabajo_DesdeFacturas_Trans(ByVal ParamArray valores() As Object) As Object
@@ -194,9 +179,6 @@ Partial Module Principal
     Friend Function ObtenerDeudaVentaHastaNumMovimiento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function obtenerFecha_PresupuestoFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function obtenerFechaCambioUltimoEstado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -234,9 +216,6 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function ObtenerNumUltimaModificacion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function ObtenerNumVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function ObtenerTerminal(ByVal ParamArray valores() As Object) As Object

@@ -127,6 +127,7 @@ Partial Class frmCobroFactura
         Me.cmdRenovacion = New System.Windows.Forms.Button()
         Me.cmbRepDom = New System.Windows.Forms.ComboBox()
         Me.cmdBonoDenda = New System.Windows.Forms.Button()
+        Me.cmdAceptarPago2 = New System.Windows.Forms.Button()
         Disposicion.Columnas(Me.gridPagos, Me.borrar, Me.NroMovimiento, Me.fechapago, Me.Debe, Me.Haber, Me.Saldo, Me.importePago, Me.Pago)
         Disposicion.Columnas(Me.gridPagos, Me.Devolucion, Me.Deuda, Me.PagoXDevolucion, Me.Forma_Pago, Me.ModificarFPago, Me.codFPagoGrid, Me.Observacion, Me.DataGridViewTextBoxColumn1)
         Disposicion.Columnas(Me.gridPagos, Me.num_pago, Me.num_Abono)

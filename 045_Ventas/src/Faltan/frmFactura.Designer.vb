@@ -1,5 +1,6 @@
 ' The plainest layout of frmFactura, whose designer code is not in the repository: it creates the
-' controls that the form's files declare and places them (see Disposicion).
+' controls that the form's files declare and places them (see Disposicion); the grids' columns carry
+' the names the form's code reads them by.
 
 Partial Class frmFactura
 
@@ -291,17 +292,48 @@ Partial Class frmFactura
         Me.frDatosEntregaCliente = New System.Windows.Forms.Panel()
         Me.lblSelProd = New System.Windows.Forms.Label()
         Me.lblListaProd = New System.Windows.Forms.Label()
+        ' Products to pick (the names the product click reads), services to pick, the document's lines
+        ' (the names the save, the totals and the line loaders read), the totals, the tax breakdown.
+        Me.codigo.Name = "colIdProducto" : Me.codigoBarrasProd.Name = "colCodBarras" : Me.DescripcionProd.Name = "colProducto"
+        Me.PrecioProd.Name = "colUnitario" : Me.impuestoprod.Name = "colImpuesto" : Me.DataGridViewTextBoxColumn7.Name = "colLote"
+        Me.Stock.Name = "colStock" : Me.coste.Name = "colCoste"
+        Disposicion.Columnas(Me.gridProductos, Me.codigo, Me.codigoBarrasProd, Me.DescripcionProd, Me.PrecioProd, Me.impuestoprod, Me.Stock,
+                             Me.Ubicacion, Me.Pasillo, Me.Fila, Me.Columna, Me.coste, Me.seccion_prod, Me.subseccion_prod, Me.DataGridViewTextBoxColumn7)
+        Me.codigoServ.Name = "codigo" : Me.codigobarrasServ.Name = "codigoBarras" : Me.DescripcionServ.Name = "descripcion"
+        Me.PrecioServ.Name = "precio" : Me.impuestoServ.Name = "impuesto"
+        Disposicion.Columnas(Me.gridServicios, Me.codigoServ, Me.codigobarrasServ, Me.DescripcionServ, Me.PrecioServ, Me.impuestoServ,
+                             Me.seccion_serv, Me.subseccion_serv, New DataGridViewTextBoxColumn With {.Name = "unidades", .Visible = False})
+        Me.codigo_Interno.Name = "codigo" : Me.codigoBarras.Name = "referencia" : Me.Descripcion.Name = "descripcion"
+        Me.cantidad.Name = "Cantidad" : Me.preciounitario.Name = "precio" : Me.descuento.Name = "Dto" : Me.desc_unitario.Name = "importeDescuento"
+        Me.Total.Name = "Importe" : Me.Impuesto.Name = "tipoIva" : Me.TipoItemDetalle.Name = "tipo"
+        Disposicion.Columnas(Me.gridDetalles, Me.Eliminar, Me.indice, Me.codigo_Interno, Me.codigoBarras, Me.Descripcion, Me.cantidad, Me.preciounitario,
+                             Me.bruto, Me.descuento, Me.desc_unitario, Me.Total, Me.Impuesto, Me.importeImpuesto, Me.TipoItemDetalle, Me.Ubicacion_Item,
+                             Me.PorcentajeDesc, Me.num_Albaran, Me.fecha_albaran, Me.Modificable, Me.Borrado,
+                             New DataGridViewTextBoxColumn With {.Name = "totalLinea"}, New DataGridViewTextBoxColumn With {.Name = "PrecioCompra", .Visible = False},
+                             New DataGridViewTextBoxColumn With {.Name = "EquipamentoID", .Visible = False}, New DataGridViewTextBoxColumn With {.Name = "DescripcionSuplido", .Visible = False},
+                             New DataGridViewTextBoxColumn With {.Name = "FechaServicio", .Visible = False}, New DataGridViewCheckBoxColumn With {.Name = "facturaCliente", .Visible = False})
+        Me.TotalBruto.Name = "CabeceraCuota" : Me.TotalDescuento.Name = "Base" : Me.Neto.Name = "CabeceraBase" : Me.ImpTotal.Name = "CuotaReq"
+        Me.IRPF.Name = "DtoPP" : Me.REquiv.Name = "RE" : Me.totalGeneral.Name = "Cuota"
+        Disposicion.Columnas(Me.gridTotales, Me.TotalBruto, Me.TotalDescuento, Me.Neto, Me.IRPF, Me.REquiv, Me.ImpTotal, Me.totalGeneral)
+        Me.baseImp.Name = "Base" : Me.tipoImp.Name = "Porcentaje" : Me.cuotaImp.Name = "Cuota" : Me.TotalImpuesto.Name = "Desglose"
+        Disposicion.Columnas(Me.gridImpuesto, Me.tipoImp, Me.baseImp, Me.cuotaImp, Me.TotalImpuesto)
+        Disposicion.Columnas(Me.DataGridView1, New DataGridViewTextBoxColumn With {.Name = "Total"})
+        Disposicion.Columnas(Me.gridVentas, Me.borrar, Me.numero, Me.fecha, Me.datoscliente, Me.cliente, Me.estado, Me.totalPresupuesto, Me.valirpf,
+                             Me.irpf_porcentaje, Me.valrEquiv, Me.rEquiv_porcentaje)
         Disposicion.Columnas(Me.gridVehiculos, Me.codigovehiculo, Me.matricula, Me.Nommarca, Me.Nommodelo)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.DataGridViewTextBoxColumn17, Me.DataGridViewTextBoxColumn18, Me.DataGridViewTextBoxColumn19, Me.DataGridViewTextBoxColumn20, Me.DataGridViewTextBoxColumn21, Me.DataGridViewTextBoxColumn22, Me.DataGridViewTextBoxColumn23, Me.TotalBruto)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.TotalDescuento, Me.Neto, Me.IRPF, Me.REquiv, Me.ImpTotal, Me.totalGeneral, Me.baseImp, Me.tipoImp)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.cuotaImp, Me.TotalImpuesto, Me.Eliminar, Me.indice, Me.codigoBarras, Me.codigo_Interno, Me.Descripcion, Me.Ubicacion_Item)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.cantidad, Me.bruto, Me.preciounitario, Me.descuento, Me.PorcentajeDesc, Me.Impuesto, Me.importeImpuesto, Me.Total)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.TipoItemDetalle, Me.desc_unitario, Me.num_Albaran, Me.fecha_albaran, Me.Modificable, Me.Borrado, Me.DataGridViewImageColumn3, Me.indice_2)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.DataGridViewTextBoxColumn1, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3, Me.Column1, Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn8)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.Column2, Me.DataGridViewTextBoxColumn9, Me.DataGridViewTextBoxColumn10, Me.DataGridViewTextBoxColumn11, Me.DataGridViewTextBoxColumn12, Me.DataGridViewTextBoxColumn13, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn15)
-        Disposicion.Columnas(Me.gridVentaTotal, Me.DataGridViewTextBoxColumn16, Me.Modificable1, Me.Borrado1)
-        Disposicion.Columnas(Me.DataGridView1, Me.borrar, Me.numero, Me.fecha, Me.datoscliente, Me.cliente, Me.estado, Me.totalPresupuesto, Me.valirpf)
-        Disposicion.Columnas(Me.DataGridView1, Me.irpf_porcentaje, Me.valrEquiv, Me.rEquiv_porcentaje)
+        Disposicion.Columnas(Me.gridVentaTotal, Me.DataGridViewTextBoxColumn17, Me.DataGridViewTextBoxColumn18, Me.DataGridViewTextBoxColumn19,
+                             Me.DataGridViewTextBoxColumn20, Me.DataGridViewTextBoxColumn21, Me.DataGridViewTextBoxColumn22, Me.DataGridViewTextBoxColumn23)
+        Disposicion.Columnas(Me.gridVenta, Me.DataGridViewImageColumn3, Me.indice_2, Me.DataGridViewTextBoxColumn1, Me.DataGridViewTextBoxColumn2,
+                             Me.DataGridViewTextBoxColumn3, Me.Column1, Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6,
+                             Me.DataGridViewTextBoxColumn8, Me.Column2, Me.DataGridViewTextBoxColumn9, Me.DataGridViewTextBoxColumn10, Me.DataGridViewTextBoxColumn11,
+                             Me.DataGridViewTextBoxColumn12, Me.DataGridViewTextBoxColumn13, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn15,
+                             Me.DataGridViewTextBoxColumn16, Me.Modificable1, Me.Borrado1)
+        ' The withholding and the surcharge are chosen apart, so each radio button has a panel of its own.
+        Me.frIrpfREquiv.Controls.Add(Me.chkIRPF)
+        Me.frDescuento.Controls.Add(Me.chkREquiv)
+        Me.chkIRPF.Text = "IRPF" : Me.chkREquiv.Text = "Recargo de equivalencia"
+        Me.chkIRPF.Location = New Point(3, 3) : Me.chkREquiv.Location = New Point(3, 3)
+        Me.chkIRPF.AutoSize = True : Me.chkREquiv.AutoSize = True
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

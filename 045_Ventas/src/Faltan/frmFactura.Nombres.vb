@@ -102,31 +102,13 @@ Partial Class frmFactura
     Private Function cadaCantidad(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CalculoRE(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function cargarCredito(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CargarDetallesAlRejilla(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CargarGridVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function CargarLineaServicio_O_Producto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cargarLineaVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ColorLineasRectActivado(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function GeneraIRPF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function GenerarLineaLibre(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerFilaXIndiceYCodigo(ByVal ParamArray valores() As Object) As Object
@@ -145,81 +127,6 @@ Partial Class frmFactura
         Return Nothing
     End Function
 
-    Friend Class AppConstants
-        Friend Class Comportamientos
-            Public Shared ReadOnly Abono As Object
-            Public Shared ReadOnly CrearAbono As Object
-            Public Shared ReadOnly FacturaRectificativa As Object
-            Public Shared ReadOnly FacturarPresupuesto As Object
-        End Class
-        Friend Class Sql
-            Friend Class MasCampos
-                Public Shared ReadOnly Campos As Object
-                Public Shared ReadOnly CamposCantidad As Object
-                Public Shared ReadOnly CamposDesc As Object
-                Public Shared ReadOnly CamposDescripcionSuplido As Object
-                Public Shared ReadOnly CamposDto As Object
-                Public Shared ReadOnly CamposEquipamento As Object
-                Public Shared ReadOnly CamposFacturaOrigen As Object
-                Public Shared ReadOnly CamposFechaServicio As Object
-                Public Shared ReadOnly CamposIdFactura As Object
-                Public Shared ReadOnly CamposImporte As Object
-                Public Shared ReadOnly CamposImpuesto As Object
-                Public Shared ReadOnly CamposPrecio As Object
-                Public Shared ReadOnly CamposRef As Object
-                Public Shared ReadOnly CamposTipo As Object
-                Public Shared ReadOnly CamposTotalImpuesto As Object
-                Public Shared ReadOnly Coma As Object
-            End Class
-            Friend Class Stock
-                Public Shared ReadOnly CamposCantidad As Object
-                Public Shared ReadOnly CamposCodigo As Object
-                Public Shared ReadOnly CamposComportamiento As Object
-                Public Shared ReadOnly CamposDescripcion As Object
-                Public Shared ReadOnly CamposEmpleado As Object
-                Public Shared ReadOnly CamposFecha As Object
-                Public Shared ReadOnly CamposIdFactura As Object
-                Public Shared ReadOnly CampoStock As Object
-                Public Shared ReadOnly CondicionCodigo As Object
-                Public Shared ReadOnly TipoEntrada As Object
-                Public Shared ReadOnly TipoSalida As Object
-            End Class
-            Friend Class Tablas
-                Public Shared ReadOnly DetallesAbonos As Object
-                Public Shared ReadOnly DetallesAbonosRectificativos As Object
-                Public Shared ReadOnly DetallesFacturasRectificativas As Object
-                Public Shared ReadOnly DetallesFacturasRelacionadas As Object
-                Public Shared ReadOnly DetallesFacturasVentas As Object
-                Public Shared ReadOnly DetallesPresupuestos As Object
-                Public Shared ReadOnly MovimientosStock As Object
-                Public Shared ReadOnly Productos As Object
-            End Class
-        End Class
-        Friend Class TiposLinea
-            Public Shared ReadOnly Producto As Object
-        End Class
-    End Class
-    Friend Class gridDetallesCol
-        Public Shared ReadOnly Cantidad As Object
-        Public Shared ReadOnly DTO_SIN_IVA_UNIDAD As Object
-        Public Shared ReadOnly IMPORTE As Object
-        Public Shared ReadOnly IMPORTE_IVA As Object
-        Public Shared ReadOnly IVA As Object
-        Public Shared ReadOnly PVP_c_IVA As Object
-        Public Shared ReadOnly PVP_SIN_IVA As Object
-        Public Shared ReadOnly Tipo As Object
-    End Class
-    Friend Class gridTotalCols
-        Public Shared ReadOnly Base As Object
-        Public Shared ReadOnly CABECERA_BASE As Object
-        Public Shared ReadOnly CABECERA_CUOTA As Object
-        Public Shared ReadOnly Cuota As Object
-        Public Shared ReadOnly CuotaReq As Object
-        Public Shared ReadOnly DESGLOSE As Object
-        Public Shared ReadOnly Documento As Object
-        Public Shared ReadOnly DTO_PP_TEXT As Object
-        Public Shared ReadOnly Porcentaje As Object
-        Public Shared ReadOnly RE_VAL As Object
-    End Class
+
 
 End Class

@@ -16,12 +16,6 @@ Partial Class frmHistorico
     Private UsuarioBD As Object
     Private PassBD As Object
     Private FuncionesGlobales As Object
-    Private chkMesGraf As Object
-    Private cmbTipoGrafMeses As Object
-    Private chkPorMesDias As Object
-    Private cmbTipoMesDias As Object
-    Private chkTipo As Object
-    Private cmbTipo As Object
     Private Tique As Object
     Private Presupuesto As Object
     Private Factura As Object

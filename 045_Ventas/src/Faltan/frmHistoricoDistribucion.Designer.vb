@@ -174,6 +174,7 @@ Partial Class frmHistoricoDistribucion
         Me.cmdSalir = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lblTitulo = New System.Windows.Forms.Label()
+        Me.cbTipoInforme = New System.Windows.Forms.ComboBox()
         Disposicion.Columnas(Me.gridRegistroAlbaranes, Me.DataGridViewImageColumn3)
         Disposicion.Columnas(Me.gridPagos, Me.borrar, Me.Historial, Me.NroMovimiento, Me.fechapago, Me.Debe, Me.Haber, Me.Saldo, Me.importePago)
         Disposicion.Columnas(Me.gridPagos, Me.Pago, Me.Devolucion, Me.Deuda, Me.PagoXDevolucion, Me.Forma_Pago, Me.ModificarFPago, Me.numero, Me.NumOtIndice)

@@ -27,7 +27,6 @@ Partial Class frmHistoricoDistribucion
     Private ConsultaFormasPagoActivas As Object
     Private TextoIdFormasPagos As Object
     Private TextoDescripcionFormasPago As Object
-    Private cbTipoInforme As Object
     Private CancelarDistribucion As Object
     Private IdHistoricoOp As Object
     Private IdOperacion As Object

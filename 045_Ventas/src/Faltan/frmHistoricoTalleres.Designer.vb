@@ -175,6 +175,7 @@ Partial Class frmHistoricoTalleres
         Me.Modificar = New System.Windows.Forms.DataGridViewImageColumn()
         Me.Eliminar = New System.Windows.Forms.DataGridViewImageColumn()
         Me.Reparar = New System.Windows.Forms.DataGridViewImageColumn()
+        Me.btnEliminar = New System.Windows.Forms.Button()
         Disposicion.Columnas(Me.gridVentas, Me.DataGridViewImageColumn2, Me.NomEmpleado, Me.codFPagoGrid, Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn7, Me.DataGridViewTextBoxColumn8)
         Disposicion.Columnas(Me.gridVentas, Me.DataGridViewTextBoxColumn9, Me.DataGridViewTextBoxColumn10, Me.DataGridViewTextBoxColumn11, Me.DataGridViewTextBoxColumn12, Me.DataGridViewTextBoxColumn13, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn15, Me.DataGridViewTextBoxColumn16)
         Disposicion.Columnas(Me.gridVentas, Me.DataGridViewTextBoxColumn17, Me.DataGridViewTextBoxColumn3, Me.DataGridViewImageColumn1, Me.DataGridViewTextBoxColumn2)

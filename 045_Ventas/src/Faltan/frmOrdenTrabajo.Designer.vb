@@ -215,6 +215,8 @@ Partial Class frmOrdenTrabajo
         Me.frIrpfREquiv = New System.Windows.Forms.Panel()
         Me.gridTotales = New System.Windows.Forms.DataGridView()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.btEspera = New System.Windows.Forms.Button()
+        Me.cmdMover = New System.Windows.Forms.Button()
         Disposicion.Columnas(Me.gridServicios, Me.codigobarrasServ, Me.DescripcionServ, Me.PrecioServ, Me.codigoServ, Me.impuestoServ, Me.seccion_serv, Me.subseccion_serv, Me.valirpf)
         Disposicion.Columnas(Me.gridProductos, Me.codigoBarrasProd, Me.DescripcionProd, Me.Stock, Me.PrecioProd, Me.codigo, Me.coste, Me.impuestoprod, Me.seccion_prod)
         Disposicion.Columnas(Me.gridProductos, Me.subseccion_prod)

@@ -139,6 +139,16 @@ Partial Class frmPrincipal
         Me.cmdTicketsPendientes = New System.Windows.Forms.Button()
         Me.cmdAsistenteIA = New System.Windows.Forms.Button()
         Me.Panel6 = New System.Windows.Forms.GroupBox()
+        Me.cmdAbonos = New System.Windows.Forms.Button()
+        Me.cmdAbonosRecibidos = New System.Windows.Forms.Button()
+        Me.cmdHistorico = New System.Windows.Forms.Button()
+        Me.cmdHistoricoDevoluciones = New System.Windows.Forms.Button()
+        Me.cmdMovimientosCaja = New System.Windows.Forms.Button()
+        Me.cmdReimprimir = New System.Windows.Forms.Button()
+        Me.cmdReimprimirAbonos = New System.Windows.Forms.Button()
+        Me.cmdReimprimirBoletas = New System.Windows.Forms.Button()
+        Me.cmdReimprimirFacturas = New System.Windows.Forms.Button()
+        Me.cmdTarifas = New System.Windows.Forms.Button()
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

@@ -111,6 +111,8 @@ Partial Class frmPrincipalSolver
         Me.cmdVerAlbaran = New System.Windows.Forms.Button()
         Me.cmdTicketsPendientes = New System.Windows.Forms.Button()
         Me.cmdAsistenteIA = New System.Windows.Forms.Button()
+        Me.frClientes = New System.Windows.Forms.Panel()
+        Me.frDistribucion = New System.Windows.Forms.Panel()
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

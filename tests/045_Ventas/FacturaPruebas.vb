@@ -1,0 +1,66 @@
+Imports Ventas
+
+''' <summary>045: the document editor (frmFactura) making an invoice, a quote turned into an invoice and a credit note.</summary>
+Public Class FacturaPruebas
+
+    Private Shared Function Abrir(bd As BaseDatosPrueba, tipo As String, Optional numVenta As Long = 0) As frmFactura
+        Dim con As New ConexionBD.ConexionBD(bd.Conexion)
+        Dim ut As New Utilidades.Utilidades1(bd.Conexion, "", "", "", "")
+        Dim emp As New PermisosEmpleado.PermisosEmpleado(1, "Ana")
+        Dim f As frmFactura = If(numVenta > 0, frmFactura.Instance(numVenta, con, ut, emp, tipo), frmFactura.Instance(con, ut, emp, tipo, 0))
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Sub Catalogo(bd As BaseDatosPrueba)
+        bd.Ejecutar("INSERT INTO Clientes (codigo_cli, nombre, cif) VALUES (7, 'Talleres Sur', 'B12345678')")
+        bd.Ejecutar("INSERT INTO Producto (Codigo, Nombre, Precio_Venta, Porcentaje_IVA, Stock) VALUES ('10', 'Filtro', 20, 21, 5)")
+        bd.Ejecutar("INSERT INTO Tienda_serv (Codigo, Descripcion, Precio, Tipo_IVA) VALUES (3, 'Mano de obra', 30, 21)")
+    End Sub
+
+    Private Shared Sub Elegir(grid As DataGridView, fila As Integer)
+        grid.CurrentCell = grid.Rows(fila).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        CierreDialogos.PulsarCelda(grid, fila, grid.CurrentCell.ColumnIndex)
+    End Sub
+
+    <Fact>
+    Public Sub FacturaConLineasDescuentoIrpfYRecargoSeGuardaConSuNumero()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Catalogo(bd)
+            bd.Ejecutar("INSERT INTO ventas (numVenta, tipo) VALUES (41, 'FACTURA')")
+            Dim f As frmFactura = Abrir(bd, "FACTURA")
+            Try
+                Ctl(Of TextBox)(f, "txtBuscaCliente").Text = "Sur"
+                Dim clientes As ListBox = Ctl(Of ListBox)(f, "lbClientes")
+                clientes.SelectedIndex = 0
+                CierreDialogos.Pulsar(clientes)
+                Elegir(Ctl(Of DataGridView)(f, "gridProductos"), 0)
+                Elegir(Ctl(Of DataGridView)(f, "gridServicios"), 0)
+                Ctl(Of TextBox)(f, "txtDescuentoPorcentaje").Text = "10"
+                Ctl(Of Button)(f, "cmdAplicarDescuento").PerformClick()
+                Ctl(Of RadioButton)(f, "chkIRPF").Checked = True
+                Ctl(Of TextBox)(f, "txtIrpf").Text = "15"
+                Ctl(Of RadioButton)(f, "chkREquiv").Checked = True
+                Ctl(Of TextBox)(f, "txtREquiv").Text = "5,2"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+
+                ' Base (20 + 30) less 10% = 45; VAT 21% = 9.45; IRPF 15% = 6.75; surcharge 5.2% = 2.34.
+                Assert.Equal("FACTURA", bd.Valor("SELECT tipo FROM ventas WHERE numVenta = 42"))
+                Assert.Equal(7L, CLng(bd.Valor("SELECT codCliente FROM ventas WHERE numVenta = 42")))
+                Assert.Equal(45.0, CDbl(bd.Valor("SELECT baseImponible FROM ventas WHERE numVenta = 42")), 2)
+                Assert.Equal(9.45, CDbl(bd.Valor("SELECT cuotaIva FROM ventas WHERE numVenta = 42")), 2)
+                Assert.Equal(6.75, CDbl(bd.Valor("SELECT irpf FROM ventas WHERE numVenta = 42")), 2)
+                Assert.Equal(2.34, CDbl(bd.Valor("SELECT recargo FROM ventas WHERE numVenta = 42")), 2)
+                Assert.Equal(50.04, CDbl(bd.Valor("SELECT total FROM ventas WHERE numVenta = 42")), 2)
+                Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM DetallesVentas WHERE numVenta = 42")))
+                Assert.Equal(18.0, CDbl(bd.Valor("SELECT importe FROM DetallesVentas WHERE numVenta = 42 AND tipo = 'P'")), 2)
+                ' The product sold leaves the stock.
+                Assert.Equal(4.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo = '10'")), 2)
+                Assert.Equal("42", Ctl(Of Label)(f, "lblNumPresupuesto").Text)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+End Class
