@@ -872,3 +872,30 @@ CREATE TABLE Bancos (
     nombre TEXT,
     iban TEXT
 );
+-- A work order saved as a delivery note: its header and its lines (frmOrdenTrabajo).
+CREATE TABLE Albaranes (
+    nv_id INTEGER,
+    nv_fecha DATETIME,
+    nv_cliente INTEGER,
+    nv_nombre TEXT,
+    nv_total DOUBLE,
+    nv_tipo TEXT,
+    nv_observaciones TEXT,
+    nv_estado TEXT
+);
+CREATE TABLE Albaranes_Det (
+    nv_det_id INTEGER,
+    nv_det_cod INTEGER,
+    nv_det_ref TEXT,
+    nv_det_desc TEXT,
+    nv_det_importe DOUBLE,
+    nv_det_cantidad DOUBLE,
+    nv_det_pvpuni DOUBLE,
+    nv_det_impuesto DOUBLE,
+    nv_det_tipo_IVA DOUBLE,
+    nv_det_descuento DOUBLE,
+    nv_det_tipo TEXT,
+    nv_det_linea INTEGER,
+    nv_det_id_ser INTEGER,
+    nv_det_num_linea_ser INTEGER
+);

@@ -63,32 +63,32 @@ Partial Public Class frmOrdenTrabajo
                 Dim _varchar As String = ""
                 ' The line is keyed by the serial number, not by _id_documento. Text fields double
                 ' their single quotes so a quote in the data does not end the literal.
-                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id='" & _num_factura_serie & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cod='" & _id & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_ref='" & Replace(_ref, "'", "''") & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_desc='" & Replace(_desc, "'", "''") & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_importe='" & _importe & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cantidad='" & _cantidad & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_pvpuni='" & _precio & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_impuesto='" & _impuesto & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo_IVA='" & _porc_IVA & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_descuento='" & _descuento & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo='" & Replace(_tipo, "'", "''") & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_linea='" & _num_linea & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id_ser='" & _id_servicio & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_num_linea_ser='" & _lineaServicio & "'"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id@" & _num_factura_serie & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cod@" & _id & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_ref@" & Replace(_ref, "'", "''") & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_desc@" & Replace(_desc, "'", "''") & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_importe@" & _importe & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cantidad@" & _cantidad & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_pvpuni@" & _precio & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_impuesto@" & _impuesto & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo_IVA@" & _porc_IVA & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_descuento@" & _descuento & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo@" & Replace(_tipo, "'", "''") & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_linea@" & _num_linea & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id_ser@" & _id_servicio & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_num_linea_ser@" & _lineaServicio & ";"
 
                 ' Only invoices carry the source delivery note. A number of zero or less, or the
                 ' date 1/1/1900, counts as none and is left out.
                 If _tipo_documento = Constantes.STR_FACTURAS Then
                     If IsDBNull(row.Cells(Constantes.colAlbaran).Value) = False Then
                         If row.Cells(Constantes.colAlbaran).Value > 0 And IsNothing(row.Cells(Constantes.colAlbaran).Value) = False Then
-                            _varchar = _varchar & ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_albaran='" & row.Cells(Constantes.colAlbaran).Value & "'"
+                            _varchar = _varchar & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_albaran@" & row.Cells(Constantes.colAlbaran).Value & ";"
                         End If
                     End If
                     If IsDBNull(row.Cells(Constantes.colFechaAlbaran).Value) = False Then
                         If row.Cells(Constantes.colFechaAlbaran).Value <> #1/1/1900# And IsNothing(row.Cells(Constantes.colFechaAlbaran).Value) = False Then
-                            _varchar = _varchar & ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_fecha_albaran='" & row.Cells(Constantes.colFechaAlbaran).Value & "'"
+                            _varchar = _varchar & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_fecha_albaran@" & row.Cells(Constantes.colFechaAlbaran).Value & ";"
                         End If
                     End If
                 End If
@@ -103,7 +103,7 @@ Partial Public Class frmOrdenTrabajo
                         ' negative quantity raises it.
                         Dim _stock_actual As Double = ObtenerStock(conBD, _id)
                         'Update del stock
-                        Dim _update_stock As Integer = conBD.Update_BD_Local(Constantes.strTablaProductos, Constantes.strStock & "='" & _stock_actual - _cantidad & "'", Constantes.strCodigo & "=" & _id)
+                        Dim _update_stock As Integer = conBD.Update_BD_Local(Constantes.strTablaProductos, Constantes.strStock & "@" & _stock_actual - _cantidad & ";", Constantes.strCodigo & "=" & _id)
 
                         ' The movement log depends on global stock control, but the stock update
                         ' above runs either way.

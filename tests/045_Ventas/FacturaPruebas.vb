@@ -63,4 +63,57 @@ Public Class FacturaPruebas
         End Using
     End Sub
 
+    Private Shared Sub Documento(bd As BaseDatosPrueba, numero As Long, tipo As String)
+        bd.Ejecutar("INSERT INTO ventas (numVenta, tipo, fecha, codCliente, nomCliente, total, baseImponible, cuotaIva, estado) " &
+                    "VALUES (" & numero & ", '" & tipo & "', '2024-03-01', 7, 'Talleres Sur', 48.4, 40, 8.4, 'PENDIENTE')")
+        bd.Ejecutar("INSERT INTO DetallesVentas (numVenta, codigo, referencia, descripcion, precio, cantidad, importe, impuesto, tipoIva, descuento, tipo) " &
+                    "VALUES (" & numero & ", '10', '10', 'Filtro', 20, 2, 40, 8.4, 21, 0, 'P')")
+    End Sub
+
+    <Fact>
+    Public Sub PresupuestoPasaAFacturaConSusLineas()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Catalogo(bd)
+            Documento(bd, 5, "PRESUPUESTO")
+            dialogos.Respuesta = DialogResult.OK
+            Dim f As frmFactura = Abrir(bd, "PRESUPUESTO", 5)
+            Try
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridDetalles").Rows.Count)
+                Ctl(Of Button)(f, "cmdPasarAFactura").PerformClick()
+                Assert.Equal("FACTURA", bd.Valor("SELECT tipo FROM ventas WHERE numVenta = 6"))
+                Assert.Equal(5L, CLng(bd.Valor("SELECT numOrigen FROM ventas WHERE numVenta = 6")))
+                Assert.Equal(48.4, CDbl(bd.Valor("SELECT total FROM ventas WHERE numVenta = 6")), 2)
+                Assert.Equal("FACTURADO", bd.Valor("SELECT estado FROM ventas WHERE numVenta = 5"))
+                Assert.Equal(2.0, CDbl(bd.Valor("SELECT cantidad FROM DetallesVentas WHERE numVenta = 6")), 2)
+                Assert.Equal(3.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo = '10'")), 2)
+                Assert.Equal("6", Ctl(Of Label)(f, "lblNumPresupuesto").Text)
+                ' An invoiced quote is not invoiced twice.
+                Assert.False(Ventas.Principal.convertirPresupuesto_Factura(New ConexionBD.ConexionBD(bd.Conexion), 5, 7, "FACTURA"))
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AbonoDeUnaFacturaEsUnDocumentoNegativoQueLaNombra()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Catalogo(bd)
+            Documento(bd, 8, "FACTURA")
+            Dim f As frmFactura = Abrir(bd, "FACTURA", 8)
+            Try
+                Ctl(Of Button)(f, "cmdAbono").PerformClick()
+                Assert.Equal("ABONO", bd.Valor("SELECT tipo FROM ventas WHERE numVenta = 9"))
+                Assert.Equal(8L, CLng(bd.Valor("SELECT numOrigen FROM ventas WHERE numVenta = 9")))
+                Assert.Equal(-48.4, CDbl(bd.Valor("SELECT total FROM ventas WHERE numVenta = 9")), 2)
+                Assert.Equal(-2.0, CDbl(bd.Valor("SELECT cantidad FROM DetallesVentas WHERE numVenta = 9")), 2)
+                ' The invoice stays as it was, and so does the stock.
+                Assert.Equal(48.4, CDbl(bd.Valor("SELECT total FROM ventas WHERE numVenta = 8")), 2)
+                Assert.Equal(5.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo = '10'")), 2)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -30,9 +30,9 @@ Friend Class Constantes
     Public Const colAlbaran As String = "albaran"
     Public Const colFechaAlbaran As String = "fechaAlbaran"
     ' Stock of a product.
-    Public Const strTablaProductos As String = "Productos"
-    Public Const strStock As String = "stock"
-    Public Const strCodigo As String = "codigo"
+    Public Const strTablaProductos As String = "Producto"
+    Public Const strStock As String = "Stock"
+    Public Const strCodigo As String = "Codigo"
     Public Const strTablaCAMBIOS_STOCK As String = "CAMBIOS_STOCK"
     ' The licence type that ObtenerTipoLic gives when no licence is in force.
     Public Const ID_LICENCIA_CADUCADA As Integer = Utilidades.Utilidades1.Licencias.modoCaducado

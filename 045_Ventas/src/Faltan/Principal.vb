@@ -88,4 +88,9 @@ Partial Public Module Principal
         Return base * tipoImpuesto / 100
     End Function
 
+    ''' <summary>A sale's date is right when it is not after today.</summary>
+    Friend Function ComprobarFechaVenta(ByVal fecha As Date, ByVal avisar As Boolean) As Boolean
+        Return fecha.Date <= Date.Today
+    End Function
+
 End Module

@@ -4,44 +4,10 @@
 
 Partial Class frmAccionesGuardar
 
-    Private VENTAS_TIPO_FACTURA As Object
-    Private TEXTO As Object
-    Private STRING_COBRAR_FACTURA As Object
-    Private STRING_GUARDAR As Object
-    Private STRING_IMPRIMIR As Object
-    Private STRING_ENVIAR_EMAIL As Object
-    Private STRING_COBRAR As Object
-    Private STRING_IMPRIMIR_PARA_COBRAR_EN_VENTANAS As Object
-    Private modificando As Object
-    Private VENTAS_TIPO_FACTURA_RECTIFICATIVA As Object
-    Private STRING_COBRAR_FACTURA_RECTIFICATIVA As Object
-    Private STRING_FACTURA_RECTIFICATIVA As Object
-    Private VENTAS_TIPO_INUTILIZAR As Object
-    Private STRING_INUTILIZAR As Object
-    Private VENTAS_TIPO_PRESUPUESTO As Object
-    Private STRING_PRESUPUESTO As Object
-    Private STRING_CRITERIO_CAJA_COBRO As Object
-    Private STRING_INFO_VENTA_TRARJA_PAGO As Object
-    Private margen As Object
-    Private ut As Object
-    Private BASE_DATOS_MULTISERVICIO_PRUEBAS As Object
-    Private BASE_DATOS_MULTISERVICIO As Object
     Private tickets As Object
     Private FORMATO_A5_ORDEN_TRABAJO As Object
-    Private BASE_DATOS_PRIDABEX As Object
-    Private BASE_DATOS_TOYOTA_GRUPO_VALRONEX_SN As Object
-    Private BASE_DATOS_TOYOTA_GRUPO_VALRONEX_VDA As Object
     Private esTaller As Object
-    Private impFactura As Object
-    Private email As Object
-    Private numVale As Object
-    Private importeVale As Object
-    Private convirtiendo As Object
     Private CONTADORES As Object
-    Private VENTAS_TIPO_TICKET As Object
-    Private STRING_COBRAR_TICKET As Object
-    Private VENTAS_TIPO_FACTURA_SIMPLIFICADA As Object
-    Private STRING_COBRAR_FACTURA_SIMPLIFICADA As Object
     Private TIPO_CLIENTE_FRANQUICIA As Object
     Private gTipoAbono As Object
     Private gTipoAbonoRectificativo As Object

@@ -223,6 +223,15 @@ Partial Class frmOrdenTrabajo
         Disposicion.Columnas(Me.gridVehiculos, Me.codigovehiculo, Me.matricula, Me.Nommarca, Me.Nommodelo)
         Disposicion.Columnas(Me.gridImpuesto, Me.baseImp, Me.tipoImp, Me.cuotaImp, Me.TotalImpuesto)
         Disposicion.Columnas(Me.gridVentas, Me.borrar, Me.numero, Me.fecha, Me.datoscliente, Me.cliente)
+        ' The lines of the order carry the column names its save reads (Constantes); the products' and
+        ' services' lists carry a discount column that the line loader reads.
+        Disposicion.Columnas(Me.gridProductos, New DataGridViewTextBoxColumn With {.Name = "descuentoProd", .Visible = False})
+        Disposicion.Columnas(Me.gridServicios, New DataGridViewTextBoxColumn With {.Name = "descuentoServ", .Visible = False})
+        For Each columna As String In {Constantes.colNumLinea, Constantes.colCodigo, Constantes.colRef, Constantes.colDescripcion, Constantes.colCantidades,
+                                       Constantes.colPrecio, Constantes.colDescuento, Constantes.colDesc, Constantes.colImporte, Constantes.colIVA,
+                                       Constantes.colTipo, Constantes.colServicio, Constantes.colLineaServicio, Constantes.colAlbaran, Constantes.colFechaAlbaran}
+            Me.gridDetalles.Columns.Add(columna, columna)
+        Next
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

@@ -35,9 +35,6 @@ Partial Class frmOrdenTrabajo
     Private Function CargarConfiguracion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function cmdLibre_Click(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ComprobarCamposClientes(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -47,19 +44,7 @@ Partial Class frmOrdenTrabajo
     Private Function FichasDescuentos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FinalizarGuardado(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function getAlturaControlesToolStrip(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function GuardarCabecera(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function InsertaProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function LimpiarFormulario(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function tam_Columnas_GridDetalles(ByVal ParamArray valores() As Object) As Object
@@ -68,24 +53,7 @@ Partial Class frmOrdenTrabajo
     Private Function TituloFormulario(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ValidarDatos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
-    Friend Class ModProductos
-        Public Shared ReadOnly grIdProductosCodigo As Object
-        Public Shared ReadOnly grIdProductosDescuento As Object
-        Public Shared ReadOnly grIdProductosDesProducto As Object
-        Public Shared ReadOnly grIdProductosIDProducto As Object
-        Public Shared ReadOnly grIdProductosPrecioVenta As Object
-    End Class
-    Friend Class ModServicios
-        Public Shared ReadOnly grIdServiciosCodigo As Object
-        Public Shared ReadOnly grIdServiciosDescuento As Object
-        Public Shared ReadOnly grIdServiciosDesServicio As Object
-        Public Shared ReadOnly grIdServiciosIDServicio As Object
-        Public Shared ReadOnly grIdServiciosPrecioVenta As Object
-    End Class
     Friend Class ModTaller
         Public Shared ReadOnly DEPOSITO As Object
         Public Shared ReadOnly INTERVENCION As Object
@@ -101,10 +69,6 @@ Partial Class frmOrdenTrabajo
         Public Shared ReadOnly NumMesa As Object
         Public Shared ReadOnly Vehiculo As Object
         Public Shared ReadOnly Vendedor As Object
-    End Class
-    Friend Class Tablas
-        Public Shared ReadOnly SERVICIO As Object
-        Public Shared ReadOnly VEHICULO As Object
     End Class
 
 End Class
