@@ -899,3 +899,15 @@ CREATE TABLE Albaranes_Det (
     nv_det_id_ser INTEGER,
     nv_det_num_linea_ser INTEGER
 );
+-- What was paid or charged of each sales document.
+CREATE TABLE MovimientosVentas (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    formaPago TEXT,
+    concepto TEXT,
+    empleado INTEGER,
+    debe DOUBLE,
+    haber DOUBLE
+);

@@ -108,4 +108,25 @@ Partial Public Module Principal
         Return convertirPresupuesto_ModificarFactura(bd, numPresupuesto, tipoVenta) AndAlso convertirPresupuesto_Historial(bd, numPresupuesto, tipoVenta)
     End Function
 
+    ''' <summary>
+    ''' A payment or charge of a sales document (what the collection and the till record): one row of
+    ''' MovimientosVentas; the document is collected once what was paid of it reaches its total.
+    ''' </summary>
+    Friend Sub GuardarMovimientoVenta(ByVal bd As ConexionBD.ConexionBD, ByVal tipoVenta As Object, ByVal numVenta As Long, ByVal fecha As Object,
+                                      ByVal formaPago As Object, ByVal concepto As Object, ByVal empleado As Long, ByVal debe As Double, ByVal haber As Double,
+                                      Optional ByVal documento As Object = Nothing)
+        EjecutarSQL(bd, "INSERT INTO MovimientosVentas (numVenta, tipo, fecha, formaPago, concepto, empleado, debe, haber) VALUES (?, ?, ?, ?, ?, ?, ?, ?)",
+                    numVenta, "" & tipoVenta, CDate(fecha), "" & formaPago, "" & concepto, empleado, debe, haber)
+        Dim venta As DataTable = ConsultaSQL(bd, "SELECT total FROM ventas WHERE numVenta = ?", numVenta)
+        If venta.Rows.Count > 0 AndAlso Not IsDBNull(venta.Rows(0)(0)) AndAlso ImporteCobrado(bd, numVenta) >= CDbl(venta.Rows(0)(0)) Then
+            EjecutarSQL(bd, "UPDATE ventas SET estado = ?, fechaCobro = ?, formaPago = ? WHERE numVenta = ?", ESTADO_COBRADA, CDate(fecha), "" & formaPago, numVenta)
+        End If
+    End Sub
+
+    ''' <summary>What has been paid of a sales document.</summary>
+    Friend Function ImporteCobrado(ByVal bd As ConexionBD.ConexionBD, ByVal numVenta As Long) As Double
+        Dim pagado As DataTable = ConsultaSQL(bd, "SELECT SUM(haber) - SUM(debe) FROM MovimientosVentas WHERE numVenta = ?", numVenta)
+        Return If(IsDBNull(pagado.Rows(0)(0)), 0, CDbl(pagado.Rows(0)(0)))
+    End Function
+
 End Module

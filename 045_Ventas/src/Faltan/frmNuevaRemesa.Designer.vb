@@ -123,13 +123,23 @@ Partial Class frmNuevaRemesa
         Me.btnSiEliminarAbono = New System.Windows.Forms.Button()
         Me.btnVolverPagos = New System.Windows.Forms.Button()
         Me.Button4 = New System.Windows.Forms.Button()
-        Disposicion.Columnas(Me.gridVentas, Me.DataGridViewImageColumn1)
-        Disposicion.Columnas(Me.gridPagos, Me.borrar, Me.NroMovimiento, Me.fechapago, Me.Debe, Me.Haber, Me.Saldo, Me.importePago, Me.Pago)
-        Disposicion.Columnas(Me.gridPagos, Me.Devolucion, Me.Deuda, Me.PagoXDevolucion, Me.Forma_Pago, Me.Observacion, Me.Empleado, Me.num_pago, Me.num_Abono)
-        Disposicion.Columnas(Me.gridPagos, Me.borrarRecibo, Me.NomCliente, Me.CIFCliente, Me.codCliente, Me.emailCliente, Me.Cuenta, Me.Concepto, Me.Banco)
-        Disposicion.Columnas(Me.gridPagos, Me.Importe, Me.Pendiente_Factura, Me.NumFactura, Me.Enviar, Me.enviar_Original, Me.Movimientos, Me.numero, Me.fecha)
-        Disposicion.Columnas(Me.gridPagos, Me.datoscliente, Me.cliente, Me.CifClienteFac, Me.envioAvisoClienteFac, Me.emailClienteFac, Me.Dia_Vencimiento1, Me.Dia_Vencimiento2, Me.Dia_Vencimiento3)
-        Disposicion.Columnas(Me.gridPagos, Me.totalPresupuesto, Me.Importe_Pendiente, Me.CuentaBancaria, Me.NomBanco, Me.DataGridViewImageColumn2, Me.DataGridViewImageColumn3)
+        ' The invoices to collect, the remittance's receipts and an invoice's payments, with the column
+        ' names the remittance's code reads them by.
+        Me.numero.Name = "Serie" : Me.fecha.Name = "Fecha" : Me.totalPresupuesto.Name = "Total" : Me.Importe_Pendiente.Name = "PendienteFactura"
+        Disposicion.Columnas(Me.gridVentas, Me.numero, New DataGridViewTextBoxColumn With {.Name = "id", .Visible = False},
+                             New DataGridViewTextBoxColumn With {.Name = "CodigoCliente"}, Me.fecha, Me.datoscliente, Me.cliente, Me.totalPresupuesto,
+                             Me.Importe_Pendiente, New DataGridViewTextBoxColumn With {.Name = "ModoPago"}, New DataGridViewTextBoxColumn With {.Name = "FechaVto"},
+                             New DataGridViewTextBoxColumn With {.Name = "Vehiculo", .Visible = False}, Me.CifClienteFac, Me.envioAvisoClienteFac,
+                             Me.emailClienteFac, Me.Dia_Vencimiento1, Me.Dia_Vencimiento2, Me.Dia_Vencimiento3, Me.CuentaBancaria, Me.NomBanco)
+        Me.NumFactura.Name = "NumeroFactura" : Me.codCliente.Name = "CodigoCliente" : Me.NomCliente.Name = "Cliente" : Me.Pendiente_Factura.Name = "Pendiente"
+        Disposicion.Columnas(Me.gridRecibos, Me.borrarRecibo, New DataGridViewTextBoxColumn With {.Name = "Serie"}, Me.NumFactura, Me.codCliente,
+                             New DataGridViewTextBoxColumn With {.Name = "NumeroRecibo"}, New DataGridViewTextBoxColumn With {.Name = "Fecha"}, Me.Importe,
+                             Me.NomCliente, New DataGridViewTextBoxColumn With {.Name = "ModoPago"}, New DataGridViewTextBoxColumn With {.Name = "FechaVto"},
+                             Me.Pendiente_Factura, New DataGridViewTextBoxColumn With {.Name = "Vehiculo"}, New DataGridViewTextBoxColumn With {.Name = "Matricula"},
+                             Me.CIFCliente, Me.emailCliente, Me.Cuenta, Me.Concepto, Me.Banco, Me.Enviar, Me.enviar_Original, Me.Movimientos)
+        Me.borrar.Name = "Eliminar" : Me.NroMovimiento.Name = "IdPago" : Me.importePago.Name = "ImporteCobrado" : Me.num_Abono.Name = "IdAbono"
+        Disposicion.Columnas(Me.gridPagos, Me.borrar, Me.NroMovimiento, Me.fechapago, Me.Debe, Me.Haber, Me.Saldo, Me.importePago, Me.Pago, Me.Devolucion,
+                             Me.Deuda, Me.PagoXDevolucion, Me.Forma_Pago, Me.Observacion, Me.Empleado, Me.num_pago, Me.num_Abono)
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

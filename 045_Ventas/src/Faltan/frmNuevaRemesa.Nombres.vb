@@ -4,8 +4,6 @@
 
 Partial Class frmNuevaRemesa
 
-    Private TABLA_BBDD_VENTAS_FACTURAS As Object
-    Private DECIMALES_WS As Object
     Private PASS As Object
     Private USUARIO As Object
     Private TABLA_BBDD_CONTABILIDAD_PAGOS As Object
