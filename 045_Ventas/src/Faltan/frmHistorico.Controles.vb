@@ -19,7 +19,7 @@ Partial Class frmHistorico
     Friend WithEvents cmdBuscarCliente As System.Windows.Forms.Button
     Friend WithEvents cmdBuscarFactura As System.Windows.Forms.Button
     Friend WithEvents cmdDevoluciones As System.Windows.Forms.Button
-    Friend WithEvents cmdEstados As System.Windows.Forms.Button
+    Friend WithEvents cmdEstados As System.Windows.Forms.ComboBox
     Friend WithEvents cmdFechas As System.Windows.Forms.Button
     Friend WithEvents cmdIrCaja As System.Windows.Forms.Button
 

@@ -189,18 +189,21 @@ Partial Class frmHistorico
         Me.cmdBuscarCliente = New System.Windows.Forms.Button()
         Me.cmdBuscarFactura = New System.Windows.Forms.Button()
         Me.cmdDevoluciones = New System.Windows.Forms.Button()
-        Me.cmdEstados = New System.Windows.Forms.Button()
+        Me.cmdEstados = New System.Windows.Forms.ComboBox()
         Me.cmdFechas = New System.Windows.Forms.Button()
         Me.cmdIrCaja = New System.Windows.Forms.Button()
-        Disposicion.Columnas(Me.gridPagos, Me.DataGridViewImageColumn1, Me.DataGridViewImageColumn2)
-        Disposicion.Columnas(Me.gridRegistroAlbaranes, Me.DataGridViewImageColumn3, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3, Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn7, Me.DataGridViewTextBoxColumn8)
-        Disposicion.Columnas(Me.gridRegistroAlbaranes, Me.DataGridViewTextBoxColumn9, Me.DataGridViewTextBoxColumn10, Me.DataGridViewTextBoxColumn11, Me.DataGridViewTextBoxColumn12, Me.DataGridViewTextBoxColumn13, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn15, Me.DataGridViewTextBoxColumn16)
-        Disposicion.Columnas(Me.gridRegistroAlbaranes, Me.DataGridViewTextBoxColumn17)
-        Disposicion.Columnas(Me.gridVentas, Me.borrar, Me.Historial, Me.NroMovimiento, Me.fechapago, Me.Debe, Me.Haber, Me.Saldo, Me.importePago)
-        Disposicion.Columnas(Me.gridVentas, Me.Pago, Me.Devolucion, Me.Deuda, Me.PagoXDevolucion, Me.Forma_Pago, Me.ModificarFPago, Me.codFPagoGrid, Me.Observacion)
-        Disposicion.Columnas(Me.gridVentas, Me.NomEmpleado, Me.num_pago, Me.num_Abono, Me.numero, Me.NumAbono, Me.Tipo, Me.fecha, Me.Forma)
-        Disposicion.Columnas(Me.gridVentas, Me.datoscliente, Me.cliente, Me.emailCliente, Me.total, Me.FormaPago, Me.Empleado, Me.estado, Me.FacturaTicket)
-        Disposicion.Columnas(Me.gridVentas, Me.reparar)
+        ' The documents listed and the payments of the one chosen.
+        Me.numero.Name = "numVenta"
+        Disposicion.Columnas(Me.gridVentas, Me.borrar, Me.Historial, Me.numero, Me.NumAbono, Me.Tipo, Me.fecha, Me.Forma, Me.datoscliente, Me.cliente,
+                             Me.emailCliente, Me.total, Me.FormaPago, Me.Empleado, Me.estado, Me.FacturaTicket, Me.reparar)
+        Disposicion.Columnas(Me.gridPagos, Me.DataGridViewImageColumn1, Me.DataGridViewImageColumn2, Me.NroMovimiento, Me.fechapago, Me.Debe, Me.Haber,
+                             Me.Saldo, Me.importePago, Me.Pago, Me.Devolucion, Me.Deuda, Me.PagoXDevolucion, Me.Forma_Pago, Me.ModificarFPago, Me.codFPagoGrid,
+                             Me.Observacion, Me.NomEmpleado, Me.num_pago, Me.num_Abono)
+        Disposicion.Columnas(Me.gridRegistroAlbaranes, Me.DataGridViewImageColumn3, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3,
+                             Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn7,
+                             Me.DataGridViewTextBoxColumn8, Me.DataGridViewTextBoxColumn9, Me.DataGridViewTextBoxColumn10, Me.DataGridViewTextBoxColumn11,
+                             Me.DataGridViewTextBoxColumn12, Me.DataGridViewTextBoxColumn13, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn15,
+                             Me.DataGridViewTextBoxColumn16, Me.DataGridViewTextBoxColumn17)
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

@@ -58,11 +58,6 @@ Partial Class frmHistorico
     Private colEstadoVenta As Object
     Private WINNUMALB As Object
     Private COMPGRUPSERV As Object
-    Private C_ESTADO As Object
-    Private BORRADOR As Object
-    Private EsVentas As Object
-    Private COMPLETADO As Object
-    Private C_ID As Object
     Private msgBorrarFactura As Object
     Private msgCaption As Object
     Private IdiomaBD As Object
@@ -79,9 +74,6 @@ Partial Class frmHistorico
         Return Nothing
     End Function
     Private Function BorrarVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Busca_Factura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function cc15b3258a6474002287922a0ada9f212(ByVal ParamArray valores() As Object) As Object

@@ -1,0 +1,59 @@
+Imports Ventas
+
+''' <summary>045: the sales history (frmHistorico) and its filters, as the shop's sales menu opens it.</summary>
+Public Class HistoricoPruebas
+
+    Private Shared Function Numeros(grid As DataGridView) As String
+        Return String.Join(",", grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("numVenta").Value)))
+    End Function
+
+    <Fact>
+    Public Sub FiltrosPorNumeroClienteEstadoFechasYAbonos()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("INSERT INTO ventas (numVenta, tipo, fecha, nomCliente, total, estado) VALUES (2024000001, 'FACTURA', '2024-01-10', 'Bar Central', 100, 'PENDIENTE')")
+            bd.Ejecutar("INSERT INTO ventas (numVenta, tipo, fecha, nomCliente, total, estado) VALUES (2024000002, 'FACTURA', '2024-02-10', 'Talleres Sur', 50, 'COBRADA')")
+            bd.Ejecutar("INSERT INTO ventas (numVenta, tipo, fecha, nomCliente, total, estado, numOrigen) VALUES (2024000003, 'ABONO', '2024-02-20', 'Talleres Sur', -30, 'PENDIENTE', 2024000002)")
+            Dim f As frmHistorico = frmHistorico.Instance(New ConexionBD.ConexionBD(bd.Conexion), New Utilidades.Utilidades1(bd.Conexion, "", "", "", ""), "",
+                                                          New PermisosEmpleado.PermisosEmpleado(1, "Ana"), False, False)
+            f.Show()
+            Try
+                Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridVentas")
+                Assert.Equal("2024000003,2024000002,2024000001", Numeros(grid))
+                Assert.Equal(50.0, CDbl(Ctl(Of TextBox)(f, "txtTotalPagado").Text), 2)
+                Assert.Equal(100.0, CDbl(Ctl(Of TextBox)(f, "txtTotalPendiente").Text), 2)
+
+                ' A number needs its ten digits: a shorter one is refused and the list stays.
+                Ctl(Of TextBox)(f, "txtNumFactura").Text = "2"
+                Ctl(Of Button)(f, "cmdBuscarFactura").PerformClick()
+                Assert.Equal(3, grid.Rows.Count)
+                Ctl(Of TextBox)(f, "txtNumFactura").Text = "2024000002"
+                Ctl(Of Button)(f, "cmdBuscarFactura").PerformClick()
+                Assert.Equal("2024000002", Numeros(grid))
+
+                Ctl(Of Button)(f, "cmdBuscarCliente").PerformClick()
+                Ctl(Of TextBox)(f, "txtBuscaCliente").Text = "Bar"
+                Ctl(Of Button)(f, "cmdAceptarFecha").PerformClick()
+                Assert.Equal("2024000001", Numeros(grid))
+
+                Dim estados As ComboBox = Ctl(Of ComboBox)(f, "cmdEstados")
+                estados.SelectedItem = "COBRADA"
+                CierreDialogos.Pulsar(estados)
+                Ctl(Of Button)(f, "cmdAceptarFecha").PerformClick()
+                Assert.Equal("2024000002", Numeros(grid))
+
+                Ctl(Of Button)(f, "cmdFechas").PerformClick()
+                Ctl(Of DateTimePicker)(f, "dtpDesde").Value = #2/15/2024#
+                Ctl(Of DateTimePicker)(f, "dtpHasta").Value = #2/29/2024#
+                Ctl(Of Button)(f, "cmdAceptarFecha").PerformClick()
+                Assert.Equal("2024000003", Numeros(grid))
+
+                Ctl(Of Button)(f, "cmdDevoluciones").PerformClick()
+                Assert.Equal("2024000003", Numeros(grid))
+                Assert.Equal(-30.0, CDbl(Ctl(Of TextBox)(f, "txtTotalDevuelto").Text), 2)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+End Class
