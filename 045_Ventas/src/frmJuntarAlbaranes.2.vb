@@ -52,6 +52,7 @@ Partial Public Class frmJuntarAlbaranes
     End Property
 
     Private Sub GestionInicio()
+        InitializeComponent()
         '---- Redimensiona el form al tamaño del escritorio     
         Call cambiaResolucion()
 

@@ -40,58 +40,58 @@ Partial Module Principal
     Friend SET_STOCK As Object
     Friend usuario_activo As Object
     Friend TICKETS As Object
-    Friend rutaInformesVentas As Object
-    Friend configuracionEspecial As Object
-    Friend TallerEsWelvavo As Object
-    Friend nombreEmpresa As Object
-    Friend DosLugares As Object
-    Friend NumeroFacturaUnica As Object
-    Friend MySQl_ON As Object
-    Friend PasswordEmpleado As Object
-    Friend almacenEspecial As Object
-    Friend Empleados As Object
-    Friend PersonalizarFechaTicket As Object
-    Friend USAMOS_TICKETBAI As Object
-    Friend nTiendaActual As Object
-    Friend DatosAplicacion As Object
-    Friend usaCentrales As Object
-    Friend puntoventa As Object
-    Friend controlStock As Object
-    Friend agencia As Object
-    Friend Proveedor_Propio As Object
-    Friend ConsultarPromos As Object
-    Friend EmpleadoAcceso As Object
-    Friend ModuloMovimientosStocks As Object
     Friend rutaInformes As Object
-    Friend NombreSoftware As Object
-    Friend nombreCentral As Object
-    Friend gb_Almacen As Object
-    Friend ComprobacionEspecial As Object
-    Friend usuarioEmpleado As Object
-    Friend FILAVACIA As Object
-    Friend esNorma34 As Object
-    Friend NombreEmpleado As Object
-    Friend clienteEmpresa As Object
-    Friend usaClienteEmpresa As Object
-    Friend STOCK_PRODUCTOS As Object
-    Friend ModuloMantenimiento As Object
-    Friend HoraReferenciaClienteString As Object
-    Friend gb_LetraAlmacen As Object
-    Friend RestaStockTaller As Object
-    Friend CentralActual As Object
-    Friend Telefono As Object
     Friend NumeroCaja As Object
-    Friend logoEmpresa As Object
-    Friend GrupoTrabajo As Object
-    Friend Trabajador As Object
-    Friend empresa As Object
-    Friend puntoventaSegSocial As Object
-    Friend TelefonoMostrar As Object
+    Friend MySQl_ON As Object
     Friend permisos_Form_ComoMuestraPago As Object
-    Friend USAR_COMANDAS As Object
-    Friend VolverAtras As Object
-    Friend RegistrarMovimientos As Object
+    Friend esNorma34 As Object
+    Friend TelefonoMostrar As Object
+    Friend puntoventa As Object
+    Friend GrupoTrabajo As Object
+    Friend nTiendaActual As Object
+    Friend clienteEmpresa As Object
+    Friend CentralActual As Object
+    Friend logoEmpresa As Object
+    Friend controlStock As Object
+    Friend Telefono As Object
+    Friend usaClienteEmpresa As Object
     Friend NUMERODECIMALESAMOSTRAR As Object
+    Friend RestaStockTaller As Object
+    Friend DatosAplicacion As Object
+    Friend NumeroFacturaUnica As Object
+    Friend ConsultarPromos As Object
+    Friend agencia As Object
+    Friend nombreEmpresa As Object
+    Friend PersonalizarFechaTicket As Object
+    Friend gb_LetraAlmacen As Object
+    Friend STOCK_PRODUCTOS As Object
+    Friend TallerEsWelvavo As Object
+    Friend Trabajador As Object
+    Friend usaCentrales As Object
+    Friend RegistrarMovimientos As Object
+    Friend ComprobacionEspecial As Object
+    Friend empresa As Object
+    Friend DosLugares As Object
+    Friend Empleados As Object
+    Friend almacenEspecial As Object
+    Friend rutaInformesVentas As Object
+    Friend FILAVACIA As Object
+    Friend VolverAtras As Object
+    Friend usuarioEmpleado As Object
+    Friend HoraReferenciaClienteString As Object
+    Friend NombreSoftware As Object
+    Friend puntoventaSegSocial As Object
+    Friend gb_Almacen As Object
+    Friend ModuloMovimientosStocks As Object
+    Friend NombreEmpleado As Object
+    Friend USAR_COMANDAS As Object
+    Friend EmpleadoAcceso As Object
+    Friend ModuloMantenimiento As Object
+    Friend Proveedor_Propio As Object
+    Friend PasswordEmpleado As Object
+    Friend nombreCentral As Object
+    Friend configuracionEspecial As Object
+    Friend USAMOS_TICKETBAI As Object
     Friend Function CalculaSaldoTodos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

@@ -8,40 +8,15 @@ Partial Class frmCobroFactura
     Private estructCliente As Object
     Private NombreClienteCodigo As Object
     Private ClienteSeleccionado As Object
-    Private EsProfesional As Object
-    Private tpvTipoDoc As Object
-    Private TipoDocFacRapida As Object
-    Private FPagoTarjeta As Object
-    Private Import_Pagado_Ant As Object
-    Private EsReparacion As Object
-    Private bloquearCobro As Object
-    Private Import_Tarjeta_Ant As Object
-    Private intVenta As Object
-    Private FPagoEfectMixto As Object
-    Private Import_TarjetaMix_Ant As Object
-    Private Import_EfectMix_Ant As Object
-    Private FormatFechaSql As Object
     Private FNula As Object
-    Private FPagoAplazadoId As Object
-    Private FPagoMixto As Object
-    Private FPagoEfectivo As Object
-    Private TipoDocTicket As Object
-    Private TipoDocFactura As Object
-    Private NomTablaCobroFact As Object
     Private vendedorEMail As Object
     Private empEmpresa As Object
     Private clienteEMail As Object
     Private IrA As Object
     Private FechaNula As Object
     Private WhereMasUno As Object
-    Private pagaParaFact As Object
-    Private PagaFacturaSelecc As Object
     Private obsVentaDet As Object
-    Private TipoDocFacVenta As Object
-    Private TipoDocIngVenta As Object
-    Private TipoDocFactRapida As Object
     Private NumNulo As Object
-    Private tpvContinuar As Object
     Private Function Enviar_Factura_AVendedor(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -82,9 +57,6 @@ Partial Class frmCobroFactura
         Return Nothing
     End Function
     Private Function ObtenerNumValeDescuento(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ParaOrdenTrabajo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
 
