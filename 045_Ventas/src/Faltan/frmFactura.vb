@@ -519,4 +519,63 @@ Partial Public Class frmFactura
 
 #End Region
 
+    Private Sub frmFactura_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        txtBuscaCliente.Focus()
+    End Sub
+
+    ''' <summary>Enter takes the first customer the search leaves.</summary>
+    Private Sub txtBuscaCliente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtBuscaCliente.KeyPress
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso codigosClientes.Count > 0 Then
+            lbClientes.SelectedIndex = 0
+            SeleccionarCliente(codigosClientes(0))
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>Starts a new quote on an empty editor.</summary>
+    Private Sub cmdNuevoPresupuesto_Click(sender As Object, e As EventArgs) Handles cmdNuevoPresupuesto.Click
+        gridDetalles.Rows.Clear()
+        numeroVenta = 0 : _numVenta = 0 : codVenta = 0
+        _tipo = Principal.TIPO_PRESUPUESTO : tipo = _tipo
+        lblTitulo.Text = _tipo
+        lblNumPresupuesto.Text = ""
+        CargarGridVenta()
+    End Sub
+
+    ''' <summary>Opens the customer's card.</summary>
+    Private Sub cmdIrAFichaCliente_Click(sender As Object, e As EventArgs) Handles cmdIrAFichaCliente.Click
+        If _codCliente <= 0 Then Return
+        Dim codigo As Long = New Ventas_Clientes.AbreClientes().MostrarCliente(_bd, _ut, Principal.EmpleadoActual, _codCliente, TipoVentaDocumento())
+        SeleccionarCliente(_codCliente)
+    End Sub
+
+    Private Sub cmdDatosFact_Click(sender As Object, e As EventArgs) Handles cmdDatosFact.Click
+        frDatosEntregaCliente.Visible = False
+        frDatosFactCliente.Visible = True
+    End Sub
+
+    Private Sub cmdDatosEnvio_Click(sender As Object, e As EventArgs) Handles cmdDatosEnvio.Click
+        frDatosFactCliente.Visible = False
+        frDatosEntregaCliente.Visible = True
+    End Sub
+
+    ''' <summary>Opens the history of the documents of this kind.</summary>
+    Private Sub cmdHistorico_Click(sender As Object, e As EventArgs) Handles cmdHistorico.Click
+        frmHistorico.Instance(_bd, _ut, TipoVentaDocumento(), Principal.EmpleadoActual, False, False).Show()
+    End Sub
+
+    Private Sub cmdRegresar_Click(sender As Object, e As EventArgs) Handles cmdRegresar.Click
+        frSelProducto.Visible = False
+    End Sub
+
+    Private Sub cmdMoverObs_Click(sender As Object, e As EventArgs) Handles cmdMoverObs.Click
+        frObservaciones.Visible = Not frObservaciones.Visible
+    End Sub
+
+    ''' <summary>Prints the saved document.</summary>
+    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs) Handles cmdImprimir.Click
+        If numeroVenta <= 0 Then Return
+        Dim informe As New ImpresionVentas.MostrarReport(_bd, TipoVentaDocumento(), numeroVenta, "", False, False)
+    End Sub
+
 End Class
