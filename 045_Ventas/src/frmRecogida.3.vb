@@ -53,7 +53,7 @@ Partial Public Class frmRecogida
     End Sub
     Private Sub cmdProductos_Click(sender As Object, e As EventArgs)  Handles cmdProductos.Click
         TopMost = False
-        Dim FProductos = New Productos.frmPrincipal(cBD, cUtilidades, EmpleadoRecogida,,)
+        Dim FProductos = New Productos.frmPrincipal(cBD, cUtilidades, EmpleadoRecogida, False)
         Dim response As Integer = FProductos.ShowDialog
         If response = DialogResult.OK Then
         End If

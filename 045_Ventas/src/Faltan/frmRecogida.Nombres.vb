@@ -4,7 +4,6 @@
 
 Partial Class frmRecogida
 
-    Private EmpleadoRecogida As Object
     Private EmpleadoSupervisor As Object
     Private COL_0321 As Object
     Private COL_0324 As Object
