@@ -185,4 +185,60 @@ Partial Public Class frmOrdenTrabajo
         If _instancia Is Me Then _instancia = Nothing
     End Sub
 
+    Private Sub cmdProductos_Click(sender As Object, e As EventArgs) Handles cmdProductos.Click
+        gridServicios.Visible = False
+        gridProductos.Visible = True
+        frSelProducto.Visible = True
+    End Sub
+
+    Private Sub cmdServicios_Click(sender As Object, e As EventArgs) Handles cmdServicios.Click
+        gridProductos.Visible = False
+        gridServicios.Visible = True
+        frSelProducto.Visible = True
+    End Sub
+
+    Private Sub cmdRegresar_Click(sender As Object, e As EventArgs) Handles cmdRegresar.Click
+        frSelProducto.Visible = False
+    End Sub
+
+    ''' <summary>The lists show only the products and services whose name holds the text typed.</summary>
+    Private Sub txtBuscaProducto_TextChanged(sender As Object, e As EventArgs) Handles txtBuscaProducto.TextChanged
+        Dim texto As String = UCase(txtBuscaProducto.Text)
+        gridProductos.CurrentCell = Nothing
+        gridServicios.CurrentCell = Nothing
+        For Each fila As DataGridViewRow In gridProductos.Rows
+            fila.Visible = UCase("" & fila.Cells(ModProductos.grIdProductosDesProducto).Value).Contains(texto)
+        Next
+        For Each fila As DataGridViewRow In gridServicios.Rows
+            fila.Visible = UCase("" & fila.Cells(ModServicios.grIdServiciosDesServicio).Value).Contains(texto)
+        Next
+    End Sub
+
+    ''' <summary>Opens the customer's card.</summary>
+    Private Sub cmdIrAFichaCliente_Click(sender As Object, e As EventArgs) Handles cmdIrAFichaCliente.Click
+        If codCliente <= 0 Then Return
+        Dim codigo As Long = New Ventas_Clientes.AbreClientes().MostrarClienteTalleres(bd, ut, Principal.EmpleadoActual, codCliente, tipo)
+        MostrarCliente(codCliente)
+    End Sub
+
+    ''' <summary>Percentages take only digits, one decimal separator and editing keys.</summary>
+    Private Sub txtIrpf_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtIrpf.KeyPress, txtREquiv.KeyPress
+        e.Handled = Not (Char.IsDigit(e.KeyChar) OrElse Char.IsControl(e.KeyChar) OrElse e.KeyChar = ","c OrElse e.KeyChar = "."c)
+    End Sub
+
+    ''' <summary>The box being typed in shows in the selection colour.</summary>
+    Private Sub CampoTexto_GotFocus(sender As Object, e As EventArgs) Handles txtBuscaCliente.GotFocus, txtBuscaProducto.GotFocus, txtIrpf.GotFocus, txtREquiv.GotFocus
+        DirectCast(sender, Control).BackColor = colorSeleccion
+    End Sub
+
+    Private Sub CampoTexto_LostFocus(sender As Object, e As EventArgs) Handles txtBuscaCliente.LostFocus, txtBuscaProducto.LostFocus, txtIrpf.LostFocus, txtREquiv.LostFocus
+        DirectCast(sender, Control).BackColor = Color.White
+    End Sub
+
+    ''' <summary>Prints the saved order as the workshop's delivery note.</summary>
+    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs) Handles cmdImprimir.Click
+        If _num_factura_serie <= 0 Then Return
+        Dim informe As New ImpresionVentas.MostrarReportTalleres(bd, _tipo_documento, _num_factura_serie)
+    End Sub
+
 End Class
