@@ -116,4 +116,32 @@ Public Class FacturaPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SinLineasOSinDescripcionNoSeGuardaYUnPresupuestoNoSeAbona()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Catalogo(bd)
+            Dim f As frmFactura = Abrir(bd, "PRESUPUESTO")
+            Try
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                ' A free line with no text is refused too.
+                Ctl(Of Button)(f, "cmdLibre").PerformClick()
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM ventas")))
+                Assert.Equal(2, dialogos.Vistos.Count)
+
+                Ctl(Of DataGridView)(f, "gridDetalles").Rows(0).Cells("descripcion").Value = "Revisión"
+                Elegir(Ctl(Of DataGridView)(f, "gridProductos"), 0)
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM DetallesVentas WHERE numVenta = 1")))
+                Assert.Equal("PRESUPUESTO", bd.Valor("SELECT tipo FROM ventas WHERE numVenta = 1"))
+                ' A quote is not credited, and its lines leave the stock alone.
+                Ctl(Of Button)(f, "cmdAbono").PerformClick()
+                Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM ventas")))
+                Assert.Equal(5.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo = '10'")), 2)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class
