@@ -1,0 +1,32 @@
+Imports Ventas
+
+''' <summary>045: the shop's sales menu as 041's main menu opens it (Instance), and the screens its buttons open.</summary>
+Public Class MenuPruebas
+
+    Private Shared Function Abierto(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
+    End Function
+
+    <Fact>
+    Public Sub MenuAbreRemesaEHistoricoYSinLicenciaAvisaEnLosAbonos()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim menu As Ventas.frmPrincipal = Ventas.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion), New Utilidades.Utilidades1(bd.Conexion, "", "", "", ""),
+                                                                           New PermisosEmpleado.PermisosEmpleado(1, "Ana"))
+            menu.Show()
+            Try
+                Ctl(Of Button)(menu, "cmdNuevaRemesa").PerformClick()
+                Assert.NotNull(Abierto(Of frmNuevaRemesa)())
+                Ctl(Of Button)(menu, "cmdHistorico").PerformClick()
+                Assert.NotNull(Abierto(Of frmHistorico)())
+                ' Without a licence in force the credit notes show the expiry notice instead.
+                Ctl(Of Button)(menu, "cmdAbonos").PerformClick()
+                Assert.NotNull(Abierto(Of Avisos.frmModCaducado)())
+            Finally
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    f.Close()
+                Next
+            End Try
+        End Using
+    End Sub
+
+End Class
