@@ -40,58 +40,58 @@ Partial Module Principal
     Friend SET_STOCK As Object
     Friend usuario_activo As Object
     Friend TICKETS As Object
-    Friend Empleados As Object
+    Friend MySQl_ON As Object
+    Friend gb_LetraAlmacen As Object
+    Friend controlStock As Object
+    Friend gb_Almacen As Object
+    Friend usuarioEmpleado As Object
+    Friend USAR_COMANDAS As Object
+    Friend Proveedor_Propio As Object
+    Friend CentralActual As Object
+    Friend clienteEmpresa As Object
+    Friend logoEmpresa As Object
+    Friend rutaInformes As Object
+    Friend usaCentrales As Object
+    Friend Telefono As Object
+    Friend PersonalizarFechaTicket As Object
+    Friend GrupoTrabajo As Object
     Friend VolverAtras As Object
-    Friend TelefonoMostrar As Object
-    Friend rutaInformesVentas As Object
-    Friend DosLugares As Object
+    Friend nombreCentral As Object
+    Friend NombreSoftware As Object
+    Friend ComprobacionEspecial As Object
+    Friend TallerEsWelvavo As Object
+    Friend PasswordEmpleado As Object
+    Friend RegistrarMovimientos As Object
+    Friend NUMERODECIMALESAMOSTRAR As Object
+    Friend ConsultarPromos As Object
+    Friend NumeroCaja As Object
     Friend nTiendaActual As Object
     Friend configuracionEspecial As Object
-    Friend NombreEmpleado As Object
-    Friend empresa As Object
-    Friend USAR_COMANDAS As Object
-    Friend MySQl_ON As Object
-    Friend esNorma34 As Object
-    Friend GrupoTrabajo As Object
-    Friend Proveedor_Propio As Object
-    Friend clienteEmpresa As Object
-    Friend NombreSoftware As Object
-    Friend ModuloMantenimiento As Object
-    Friend nombreCentral As Object
-    Friend PasswordEmpleado As Object
-    Friend CentralActual As Object
-    Friend Telefono As Object
-    Friend FILAVACIA As Object
-    Friend puntoventaSegSocial As Object
-    Friend gb_Almacen As Object
-    Friend RestaStockTaller As Object
-    Friend rutaInformes As Object
-    Friend almacenEspecial As Object
-    Friend USAMOS_TICKETBAI As Object
-    Friend usaCentrales As Object
-    Friend logoEmpresa As Object
-    Friend ComprobacionEspecial As Object
-    Friend NUMERODECIMALESAMOSTRAR As Object
-    Friend NumeroCaja As Object
-    Friend EmpleadoAcceso As Object
-    Friend agencia As Object
-    Friend permisos_Form_ComoMuestraPago As Object
-    Friend STOCK_PRODUCTOS As Object
-    Friend nombreEmpresa As Object
-    Friend controlStock As Object
-    Friend gb_LetraAlmacen As Object
-    Friend PersonalizarFechaTicket As Object
-    Friend TallerEsWelvavo As Object
-    Friend puntoventa As Object
-    Friend DatosAplicacion As Object
     Friend usaClienteEmpresa As Object
-    Friend ConsultarPromos As Object
-    Friend RegistrarMovimientos As Object
+    Friend TelefonoMostrar As Object
+    Friend almacenEspecial As Object
+    Friend agencia As Object
+    Friend EmpleadoAcceso As Object
+    Friend NombreEmpleado As Object
     Friend Trabajador As Object
+    Friend USAMOS_TICKETBAI As Object
+    Friend RestaStockTaller As Object
+    Friend puntoventaSegSocial As Object
     Friend HoraReferenciaClienteString As Object
-    Friend usuarioEmpleado As Object
-    Friend NumeroFacturaUnica As Object
+    Friend DatosAplicacion As Object
+    Friend permisos_Form_ComoMuestraPago As Object
+    Friend DosLugares As Object
+    Friend ModuloMantenimiento As Object
+    Friend Empleados As Object
     Friend ModuloMovimientosStocks As Object
+    Friend rutaInformesVentas As Object
+    Friend FILAVACIA As Object
+    Friend puntoventa As Object
+    Friend NumeroFacturaUnica As Object
+    Friend empresa As Object
+    Friend nombreEmpresa As Object
+    Friend STOCK_PRODUCTOS As Object
+    Friend esNorma34 As Object
     Friend Function CalculaSaldoTodos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

@@ -93,4 +93,17 @@ Partial Public Module Principal
         Return fecha.Date <= Date.Today
     End Function
 
+    ''' <summary>
+    ''' Whether the employee working may use a menu's option (the button's name or tag): denied when
+    ''' the employee's restrictions hold that form and option, and then the denial notice shows.
+    ''' </summary>
+    Friend Function PermisoOpcion(ByVal formulario As Form, ByVal opcion As Object) As Boolean
+        Dim empleado As PermisosEmpleado.PermisosEmpleado = EmpleadoActual
+        If empleado Is Nothing OrElse empleado.ListaRestricciones Is Nothing Then Return True
+        If Not empleado.ListaRestricciones.Contains(New PermisosEmpleado.Permisos("Ventas", formulario.Name, "" & CStr(opcion))) Then Return True
+        Dim aviso As New Avisos.frmPermisoDenegado()
+        aviso.ShowDialog()
+        Return False
+    End Function
+
 End Module

@@ -26,17 +26,9 @@ Partial Public Class frmPrincipal
         End Get
     End Property
 
-    ''' <summary>
-    ''' Whether the employee may use the button: denied when the employee's restrictions hold this
-    ''' form and button, and then the denial notice shows.
-    ''' </summary>
-    Private Function tieneAcceso(ByVal boton As String) As Boolean
-        Dim empleado As PermisosEmpleado.PermisosEmpleado = Principal.EmpleadoActual
-        If empleado Is Nothing OrElse empleado.ListaRestricciones Is Nothing Then Return True
-        If Not empleado.ListaRestricciones.Contains(New PermisosEmpleado.Permisos("Ventas", Name, boton)) Then Return True
-        Dim aviso As New Avisos.frmPermisoDenegado()
-        aviso.ShowDialog()
-        Return False
+    ''' <summary>The employee's permission for the option (see Principal.PermisoOpcion).</summary>
+    Private Function tieneAcceso(ByVal boton As Object) As Boolean
+        Return Principal.PermisoOpcion(Me, boton)
     End Function
 
     Private Function ComprobarPermisoBoton(ByVal boton As String) As Boolean

@@ -17,9 +17,6 @@ Partial Class frmPrincipalSolver
     Private Function DatosIncompletosVeriFactu(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function GestionPermisos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
 
 

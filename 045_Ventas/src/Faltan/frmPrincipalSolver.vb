@@ -23,4 +23,9 @@ Partial Public Class frmPrincipalSolver
         End Get
     End Property
 
+    ''' <summary>The employee's permission for the option (see Principal.PermisoOpcion).</summary>
+    Private Function GestionPermisos(ByVal opcion As Object) As Boolean
+        Return Principal.PermisoOpcion(Me, opcion)
+    End Function
+
 End Class

@@ -7,9 +7,6 @@ Partial Class frmPrincipalSolverTalleres
     Private Function AlbaranesActivos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ButtonEnable(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
     Friend Class Usuario1
         Public Shared ReadOnly Albaranes_Ver As Object

@@ -8,4 +8,9 @@ Partial Public Class frmPrincipalSolverTalleres
         Principal.EmpleadoActual = empleado
     End Sub
 
+    ''' <summary>The employee's permission for the option (see Principal.PermisoOpcion).</summary>
+    Private Function ButtonEnable(ByVal opcion As Object) As Boolean
+        Return Principal.PermisoOpcion(Me, opcion)
+    End Function
+
 End Class

@@ -16,12 +16,6 @@ Partial Class frmPrincipalTalleres
     Private registroPrincipal As Object
     Private crearTicket As Object
     Private CLIENTE_PUBLICO As Object
-    Private Function ControlAcceso(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function TienePermiso(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
     Friend Class OrganizaBotonesAgenda
         Public Shared ReadOnly ENTRADA As Object

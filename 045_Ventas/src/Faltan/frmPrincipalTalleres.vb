@@ -23,4 +23,14 @@ Partial Public Class frmPrincipalTalleres
         End Get
     End Property
 
+    ''' <summary>The employee's permission for the option (see Principal.PermisoOpcion).</summary>
+    Private Function ControlAcceso(ByVal opcion As Object) As Boolean
+        Return Principal.PermisoOpcion(Me, opcion)
+    End Function
+
+    ''' <summary>The employee's permission for the option (see Principal.PermisoOpcion).</summary>
+    Private Function TienePermiso(ByVal opcion As Object) As Boolean
+        Return Principal.PermisoOpcion(Me, opcion)
+    End Function
+
 End Class
