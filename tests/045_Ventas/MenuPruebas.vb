@@ -29,4 +29,21 @@ Public Class MenuPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EmpleadoSinPermisoNoAbreLaOpcion()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim empleado As New PermisosEmpleado.PermisosEmpleado(2, "Luis")
+            empleado.ListaRestricciones.Add(New PermisosEmpleado.Permisos("Ventas", "frmPrincipal", "cmdNuevaRemesa"))
+            Dim menu As Ventas.frmPrincipal = Ventas.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion), New Utilidades.Utilidades1(bd.Conexion, "", "", "", ""), empleado)
+            menu.Show()
+            Try
+                Ctl(Of Button)(menu, "cmdNuevaRemesa").PerformClick()
+                Assert.Null(Abierto(Of frmNuevaRemesa)())
+                Assert.Contains(dialogos.Vistos, Function(v) v.StartsWith("frmPermisoDenegado"))
+            Finally
+                menu.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class

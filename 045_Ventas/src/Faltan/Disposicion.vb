@@ -17,6 +17,7 @@ Friend Module Disposicion
     ''' <summary>Names, captions and places every control field of the form that has no parent yet.</summary>
     Friend Sub Colocar(ByVal formulario As Form, ByVal ancho As Integer, ByVal alto As Integer)
         formulario.SuspendLayout()
+        If formulario.Name = "" Then formulario.Name = formulario.GetType().Name
         formulario.ClientSize = New Size(ancho, alto)
         Dim flujo As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
         Dim campos As New List(Of FieldInfo)
