@@ -17,6 +17,23 @@ CREATE TABLE INCIDENCIAS (
     VALOR_CAMPO_INICIAL2 TEXT,
     textolibre TEXT,
     CODIGO_EMPLEADO_AUTOR INTEGER,
+    ID INTEGER,
+    COD_CLIENTE INTEGER,
+    INCIDENCIA MEMO,
+    FECHA DATETIME,
+    HORA TEXT,
+    EMPLEADO TEXT,
+    PRIORIDAD INTEGER,
+    ESTADO TEXT,
+    TIPO TEXT,
+    SUGERENCIA BIT,
+    OPERARIO_EMAIL TEXT,
+    idOrdenTrabajo INTEGER,
+    idUsuario INTEGER,
+    tareaEmpresarial BIT,
+    fechaCierre DATETIME,
+    idCliente INTEGER,
+    tienda INTEGER,
     num_incidencia INTEGER,
     num_disco TEXT
 );
@@ -65,11 +82,17 @@ CREATE TABLE proveedores (
     youtube TEXT,
     color TEXT,
     imagen TEXT,
-    forpago TEXT
+    forpago TEXT,
+    custom TEXT,
+    empresa TEXT,
+    tabla TEXT,
+    nombrecolor TEXT
 );
 CREATE TABLE tiendas (
     prov_codigo INTEGER,
-    imagen INTEGER
+    imagen INTEGER,
+    idTIENDA INTEGER,
+    encargado INTEGER
 );
 CREATE TABLE Gestion (
     id INTEGER
@@ -232,7 +255,11 @@ CREATE TABLE tarifa (
     id INTEGER,
     nombre TEXT,
     desde DATETIME,
-    hasta DATETIME
+    hasta DATETIME,
+    IdTarifa INTEGER,
+    Tarifa TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
 );
 
 -- Utilidades
@@ -284,7 +311,9 @@ CREATE TABLE Empleado (
     Contraseña TEXT,
     Color INTEGER,
     idCliente INTEGER,
-    tienda INTEGER
+    tienda INTEGER,
+    Clave TEXT,
+    Cargo TEXT
 );
 
 CREATE TABLE Empleados (
@@ -307,7 +336,23 @@ CREATE TABLE Empleados (
     Provincia TEXT,
     fecha_cambio_pwd DATETIME,
     apellido_madre_cambio_pwd TEXT,
-    id_cliente INTEGER
+    id_cliente INTEGER,
+    APELLIDOS TEXT,
+    DNI TEXT,
+    TELEFONO TEXT,
+    MOVIL TEXT,
+    EMAIL TEXT,
+    OBSERVACIONES MEMO,
+    MOSTRAR_AGENDA BIT,
+    FECHA_ALTA DATETIME,
+    NOMBANCO TEXT,
+    IBAN TEXT,
+    SWIFT TEXT,
+    CUENTABANCARIA TEXT,
+    COLOR INTEGER,
+    IMAGEN TEXT,
+    POSICION INTEGER,
+    ACTIVO BIT
 );
 
 -- 024_Actualizaciones
@@ -564,6 +609,30 @@ CREATE TABLE CL_PV_SUCURSALES (
     otro_nacional_inscrito BIT DEFAULT 0,
     cliente_generico INTEGER DEFAULT 0
 );
+-- The TicketBAI menu (frmOpciones): whether TicketBAI is on, and the shop's country.
+CREATE TABLE CONTAB_Datos_Contables (
+    TicketBai TEXT
+);
+CREATE TABLE DatosTienda (
+    pais TEXT,
+    loc TEXT
+);
+-- Manual sending (frmEnvioFactura): the presentation of the invoices and whether it numbers twice.
+CREATE TABLE cyd (
+    presentacionbarra INTEGER
+);
+CREATE TABLE dtt (
+    Denominacion TEXT,
+    DoblePase TEXT
+);
+-- Service sign-up (frmAltaServicioTB/VF): the service's price and the customer's consent.
+CREATE TABLE tprecios (
+    idprecio TEXT,
+    preciohora DOUBLE
+);
+CREATE TABLE tfactu_consentimiento (
+    fecha DATETIME
+);
 -- Documents waiting to be sent (FrmEnviosPendientesVF) and the VERI*FACTU licence date of the terminal.
 CREATE TABLE fac_registro (
     serieF TEXT,
@@ -605,6 +674,153 @@ CREATE TABLE facturas_electronicas_pvarios (
     cod_impuesto_facturae TEXT,
     clave_integrador TEXT,
     url_qr TEXT
+);
+
+-- 029_Incidencias
+CREATE TABLE constantes (
+    nextIncidencia INTEGER,
+    idCliente INTEGER
+);
+
+CREATE TABLE incidenciasNoPrioritarias (
+    idIncidencia INTEGER
+);
+
+CREATE TABLE ordenesTrabajo (
+    idOrdenTrabajo INTEGER,
+    observacionesAnteriores MEMO,
+    entregadoCliente BIT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE t_Incidencia (
+    ID INTEGER PRIMARY KEY,
+    nombre_cliente TEXT,
+    empresa TEXT,
+    telefono_cliente TEXT,
+    direccion TEXT,
+    observaciones MEMO,
+    idEstadoIncidencia INTEGER,
+    Fecha_creacion TEXT,
+    Hora_creacion TEXT,
+    Fecha_modificado_estado TEXT,
+    Hora_modificado_estado TEXT,
+    Fecha_modificado_estado_cerrada TEXT,
+    Hora_modificado_estado_cerrada TEXT,
+    idEmpleado_modificado_estado TEXT,
+    idEmpleado_modificado_estado_cerrada TEXT,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
+-- 010_GestionConocimiento
+CREATE TABLE ConocimientoRespuestas (
+    codRespuesta INTEGER PRIMARY KEY,
+    Descripcion MEMO,
+    Firma TEXT
+);
+
+CREATE TABLE ConocimientoPreguntas (
+    codPregunta INTEGER PRIMARY KEY,
+    Pregunta MEMO,
+    codRespuesta INTEGER
+);
+
+-- 006_ControlHorario
+CREATE TABLE MOVIMIENTO (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    CODIGO INTEGER,
+    CODIGOEMPLEADO INTEGER,
+    FECHAINICIO DATETIME,
+    HORAINICIO DATETIME,
+    TIPOMOVIMIENTO INTEGER,
+    FECHAFIN DATETIME,
+    FECHASALIDA DATETIME
+);
+
+CREATE TABLE config (
+    ContadorContraseñasErroneas INTEGER
+);
+
+-- 039_Configuracion: its invoice settings (the company data are columns of configuracion).
+-- The invoice settings (039's frmPrincipal reads them by name, as saved queries).
+CREATE TABLE detalleconfig (
+    nombre_cuenta TEXT,
+    nombre_pie TEXT,
+    MostrarDesglose BIT,
+    MostrarObsPago BIT,
+    PidePWCliente BIT,
+    a4 TEXT,
+    num_anyo BIT,
+    duracion_presupuesto INTEGER,
+    numeracionino TEXT,
+    idcliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE numeracionconfig (
+    num_factura TEXT,
+    idcliente INTEGER,
+    tienda INTEGER
+);
+
+CREATE TABLE datosempresa (
+    idcliente INTEGER,
+    Tienda INTEGER,
+    Logotipo TEXT,
+    pais INTEGER
+);
+
+CREATE TABLE configuraciontpv (
+    dobleNumeracion BIT
+);
+
+CREATE TABLE LIQUIDACIONES (
+    concepto TEXT,
+    cantidad DOUBLE,
+    fecha DATETIME
+);
+
+CREATE TABLE Bandera (
+    Nombre TEXT,
+    Imagen TEXT
+);
+
+CREATE TABLE BD_Clientes_IdFiscal (
+    Abreviado TEXT,
+    Nombre TEXT
+);
+
+CREATE TABLE CLIENTE_CONTRATO (
+    mcontrato MEMO,
+    IMPRIMIR_CONTRATO BIT,
+    NOMBRE TEXT,
+    SI TEXT
+);
+
+-- Bancos, TipoCliente, Zonas, Paises (catalogues of the maintenance menu; FormasPago is 014's table)
+CREATE TABLE Bancos (
+    codBanco INTEGER PRIMARY KEY,
+    Nombre TEXT,
+    IBAN TEXT,
+    SWIFT TEXT
+);
+
+CREATE TABLE TipoClientes (
+    codTipoCliente INTEGER PRIMARY KEY,
+    desTipoCliente TEXT
+);
+
+CREATE TABLE Zonas (
+    idZona INTEGER PRIMARY KEY,
+    Nombre TEXT
+);
+
+CREATE TABLE PAIS (
+    IDPAIS INTEGER PRIMARY KEY,
+    NOMBRE TEXT,
+    Activado BIT
 );
 
 -- 021_JalnoLix (the customer card and the customer search; its columns of clientes are in 025's table)
@@ -782,6 +998,8 @@ CREATE TABLE FormasPago (
     Nombre TEXT,
     Activo BIT,
     IdFormaPagoPadre INTEGER,
+    FormaPago TEXT,
+    AccionEspecial BIT DEFAULT 0,
     idCliente INTEGER,
     idTienda INTEGER,
     tipoDocumento INTEGER,
@@ -805,15 +1023,34 @@ CREATE TABLE ventas (
     Observacion TEXT,
     estado TEXT,
     nomEmpleado TEXT,
+    codEmpleado INTEGER,
+    formaPago TEXT,
+    pagada BIT DEFAULT 0,
+    eliminada BIT DEFAULT 0,
+    fechaEliminacion DATETIME,
+    numFacturaDestino INTEGER,
+    codAseguradora INTEGER,
+    codVehiculo INTEGER,
+    irpf DOUBLE DEFAULT 0,
+    terminal INTEGER,
+    codVenta INTEGER,
+    comentarios TEXT,
+    codTienda INTEGER,
+    cerrada BIT DEFAULT 0,
+    num_cierre INTEGER,
+    Codigo INTEGER,
+    ptePago DOUBLE,
+    recargo DOUBLE,
+    valRecargo DOUBLE,
+    RecargoDev DOUBLE,
+    transferencia DOUBLE,
+    TransferenciaDev DOUBLE,
     baseImponible DOUBLE,
     cuotaIva DOUBLE,
     descuento DOUBLE,
     porcentajeIrpf DOUBLE,
-    irpf DOUBLE,
     porcentajeRE DOUBLE,
-    recargo DOUBLE,
     numOrigen INTEGER,
-    formaPago TEXT,
     fechaCobro DATETIME
 );
 
@@ -886,6 +1123,8 @@ CREATE TABLE Clientes (
     tienda INTEGER DEFAULT 0,
     codCliente INTEGER,
     Empresa TEXT,
+    codTipoCliente INTEGER,
+    codEmpleado INTEGER,
     NIF TEXT,
     Apellidos TEXT,
     DNI TEXT,
@@ -898,13 +1137,34 @@ CREATE TABLE configuracion (
     imagen1 TEXT,
     id_usuario INTEGER,
     id_tienda INTEGER,
+    cod_pedido INTEGER,
     Codigo TEXT,
     Clave TEXT,
     indicador BIT,
     ImprimirCodBarrasEnFactura TEXT,
     valeDescuento TEXT,
     mostrarDesglose TEXT,
-    mostrarObsPago TEXT
+    mostrarObsPago TEXT,
+    NombreBD TEXT,
+    Direccion TEXT,
+    Poblacion TEXT,
+    Provincia TEXT,
+    Pais TEXT,
+    CP TEXT,
+    CIF TEXT,
+    Telefono TEXT,
+    Movil TEXT,
+    Email TEXT,
+    Web TEXT,
+    NumDecimales TEXT,
+    Moneda TEXT,
+    NIF_CIF TEXT,
+    NomImpuesto TEXT,
+    IncluirIVA BIT,
+    Logo TEXT,
+    idCliente INTEGER,
+    idTienda INTEGER,
+    LogoEmail TEXT
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,
@@ -1019,6 +1279,443 @@ CREATE TABLE AUDIOS_AYUDA (
     FechaAlta DATETIME
 );
 
+-- 042_Listados
+CREATE TABLE linventas (
+    numVenta INTEGER,
+    codProducto INTEGER,
+    descripcion TEXT,
+    tipoItem TEXT,
+    unidades DOUBLE,
+    precio DOUBLE,
+    coste DOUBLE,
+    importe DOUBLE,
+    idSeccion INTEGER,
+    idProveedor INTEGER
+);
+CREATE TABLE TarjetaRegalo (
+    numtarjeta INTEGER,
+    importe DOUBLE,
+    ImporteConsumo DOUBLE,
+    fechaEmision DATETIME,
+    fechaCaducidad DATETIME
+);
+CREATE TABLE Vales (
+    Codigo INTEGER,
+    IdCliente INTEGER,
+    Desde DATETIME,
+    Hasta DATETIME,
+    Vales INTEGER,
+    Importe DOUBLE,
+    Solicitud TEXT
+);
+CREATE TABLE AperturasPrograma (
+    fecha DATETIME,
+    tipo TEXT,
+    terminal TEXT,
+    empleado TEXT
+);
+CREATE TABLE empresa_v (
+    nombre_emp TEXT,
+    direccion_emp TEXT,
+    cif_emp TEXT,
+    poblacion_emp TEXT,
+    provincia_emp TEXT,
+    cp_emp TEXT
+);
+CREATE TABLE ImageComercio (
+    idCliente INTEGER,
+    idTienda INTEGER,
+    strImagen TEXT
+);
+CREATE TABLE CabeceraFacturas (
+    Numero INTEGER,
+    Fecha DATETIME,
+    CIF TEXT,
+    Nombre TEXT,
+    TipoIVA TEXT,
+    Contabilizado BIT DEFAULT 0,
+    VariosConta DOUBLE DEFAULT 0,
+    VariosConta2 TEXT,
+    VariosConta3 DOUBLE DEFAULT 0,
+    Serie TEXT,
+    FechaSII TEXT,
+    Proveedor TEXT,
+    Niva DOUBLE,
+    qty DOUBLE,
+    idempresa INTEGER
+);
+CREATE TABLE LineasFacturas (
+    NumeroFactura INTEGER,
+    BaseImponible DOUBLE,
+    ImporteIVA DOUBLE,
+    Importe DOUBLE,
+    CuotaIVA DOUBLE,
+    Aux7 DOUBLE
+);
+CREATE TABLE CabeceraServicios (
+    Numero INTEGER,
+    Fecha DATETIME,
+    CIF TEXT,
+    Nombre TEXT,
+    TipoIVA TEXT,
+    Contabilizado BIT DEFAULT 0,
+    VariosConta DOUBLE DEFAULT 0,
+    VariosConta2 TEXT,
+    VariosConta3 DOUBLE DEFAULT 0,
+    Serie TEXT,
+    FechaSII TEXT,
+    Proveedor TEXT,
+    Niva DOUBLE,
+    qty DOUBLE,
+    idempresa INTEGER
+);
+CREATE TABLE LineasServicios (
+    NumeroFactura INTEGER,
+    BaseImponible DOUBLE,
+    ImporteIVA DOUBLE,
+    Importe DOUBLE,
+    CuotaIVA DOUBLE,
+    Aux7 DOUBLE
+);
+
+-- 008_Pedidos
+-- Pedidos a proveedor (tipo PEDIDO) y entradas de mercancía (tipo ENTRADA, con el pedido de origen).
+CREATE TABLE Pedidos (
+    cod_pedido INTEGER,
+    IdPedido INTEGER,
+    Completado BIT DEFAULT 0,
+    cod_proveedor INTEGER,
+    fecha DATETIME,
+    total DOUBLE,
+    importe DOUBLE,
+    estado TEXT,
+    tipo TEXT,
+    pedido_origen INTEGER,
+    num_entrega TEXT,
+    observaciones MEMO,
+    idcliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+CREATE TABLE LineasPedido (
+    Cod_Pedido INTEGER,
+    IdPedido INTEGER,
+    IdArticulo INTEGER,
+    Cantidad DOUBLE,
+    Pedir TEXT,
+    Recibido BIT DEFAULT 0,
+    Cod_Detalle INTEGER,
+    cod_producto INTEGER,
+    nomprod_pedido TEXT,
+    descripcion TEXT,
+    ubicación TEXT,
+    unidades DOUBLE,
+    coste DOUBLE,
+    precio DOUBLE,
+    importe DOUBLE,
+    impuesto DOUBLE
+);
+CREATE TABLE cuentasbancarias (
+    IdCuentaBanco INTEGER,
+    Nombre TEXT,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
+CREATE TABLE tes_CobrosCab (
+    IdCobro INTEGER,
+    idCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0,
+    Pedido INTEGER,
+    Fecha DATETIME,
+    codProveedor INTEGER,
+    proveedor TEXT,
+    Entrega TEXT,
+    Neto DOUBLE,
+    Impuesto DOUBLE,
+    Importe DOUBLE,
+    FechaPago INTEGER,
+    TotalPagado DOUBLE,
+    Pagado BIT,
+    parcial DOUBLE,
+    remesado BIT,
+    visaEntrega BIT,
+    Pan_Con_idPREPEDIDO INTEGER,
+    Pan_Con_Fecha DATETIME,
+    Pan_Con_CantidadAPagar DOUBLE,
+    Pan_Con_CantidadPagada DOUBLE
+);
+CREATE TABLE Pan_PAGOS (
+    Idpago INTEGER PRIMARY KEY AUTOINCREMENT,
+    idPREPEDIDO INTEGER,
+    idUSER INTEGER,
+    Fecha DATETIME,
+    CentroProduccion INTEGER,
+    FPago INTEGER,
+    Cantidad DOUBLE,
+    Banco INTEGER,
+    Vcto DATETIME,
+    Pagado BIT,
+    Repartidor INTEGER
+);
+CREATE TABLE Pan_PREPEDIDO (
+    idPREPEDIDO INTEGER,
+    idTIENDA INTEGER
+);
+CREATE TABLE Pan_Empleado (
+    Codigo INTEGER,
+    idUSER INTEGER,
+    id_MASTER INTEGER
+);
+CREATE TABLE NumeroRemesa (
+    IdNumeroRemesa INTEGER
+);
+CREATE TABLE Remesas (
+    IdRemesa INTEGER,
+    FechaRemesa DATETIME,
+    Importe DOUBLE,
+    idCliente INTEGER DEFAULT 0,
+    IdTienda INTEGER DEFAULT 0
+);
+CREATE TABLE RelPedidosRemesa (
+    IdRemesa INTEGER,
+    IdProveedor INTEGER,
+    IdTienda INTEGER DEFAULT 0,
+    idTipoPago INTEGER,
+    idCliente INTEGER DEFAULT 0
+);
+CREATE TABLE Entidades (
+    idProveedor INTEGER,
+    idTienda INTEGER DEFAULT 0,
+    Nombre TEXT,
+    idCliente INTEGER DEFAULT 0
+);
+CREATE TABLE cabeceraPedido (
+    totalPedido DOUBLE,
+    pedidoAlbaran INTEGER,
+    cajaAlbaran INTEGER,
+    terminalAlbaran INTEGER,
+    TipoAlbaran TEXT,
+    estado INTEGER
+);
+CREATE TABLE remesa (
+    num_remesa INTEGER,
+    fecha DATETIME,
+    Num_Pedido INTEGER,
+    Num_Caja INTEGER,
+    Num_Terminal INTEGER,
+    Tipo_Pedido TEXT
+);
+
+-- 052_Stock
+CREATE TABLE PROVEEDOR (
+    IDCOMPROBANTE INTEGER,
+    Nombre TEXT
+);
+CREATE TABLE Inventarios (
+    Fecha DATETIME
+);
+CREATE TABLE LineasInventario (
+    IdArticulo INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE TarjetasVenta (
+    IdtarjetaVenta INTEGER,
+    IdArticulo INTEGER
+);
+CREATE TABLE LineasVenta (
+    IdtarjetaVenta INTEGER,
+    Cantidad DOUBLE
+);
+CREATE TABLE articulosLin (
+    idle INTEGER,
+    cliente INTEGER,
+    tienda INTEGER,
+    preciout DOUBLE
+);
+
+-- 019_Caja
+CREATE TABLE C_ConfiguracionCampos (
+    sTabla TEXT,
+    sNombreCampo TEXT,
+    sValorCampo TEXT
+);
+CREATE TABLE SeccionesTactil (
+    codsecc INTEGER,
+    nombre_secc TEXT,
+    custom TEXT,
+    imagen TEXT,
+    tabla TEXT
+);
+CREATE TABLE devolucion (
+    tiva TEXT,
+    id_tipoventa TEXT
+);
+CREATE TABLE Usuario (
+    ImprimirTicket TEXT,
+    cajetin TEXT
+);
+CREATE TABLE VentasCabecera (
+    NumPedido INTEGER,
+    clientes TEXT,
+    total DOUBLE,
+    empleado INTEGER,
+    fecha DATETIME,
+    obs_factura TEXT,
+    codigobarras TEXT,
+    deudor TEXT
+);
+CREATE TABLE FacturasTemp_Det (
+    NumFactura INTEGER,
+    Linea INTEGER,
+    Codigo TEXT,
+    Denominaacion TEXT,
+    Cantidad DOUBLE,
+    Precio DOUBLE,
+    Impuesto DOUBLE,
+    Importe DOUBLE
+);
+CREATE TABLE FacturasABono (
+    IdFactura INTEGER,
+    TipoIdentificador TEXT,
+    Identificador TEXT,
+    FechaFactura DATETIME,
+    Cliente TEXT,
+    FechaOperacion DATETIME,
+    Fecha DATETIME,
+    NumFormaPago INTEGER,
+    Trabajador TEXT,
+    CantidadEntregada DOUBLE,
+    Tarjeta DOUBLE,
+    FormaPago TEXT,
+    Forma_Pago TEXT,
+    visa BIT,
+    AbonoVenta BIT,
+    ImportePagado DOUBLE,
+    codigobarras TEXT,
+    obs_factura TEXT,
+    deudor TEXT
+);
+CREATE TABLE FacturasABono_Det (
+    IdFactura INTEGER,
+    Linea INTEGER,
+    Codigo TEXT,
+    Denominacion TEXT,
+    Cantidad DOUBLE,
+    Precio DOUBLE,
+    Impuesto DOUBLE,
+    Importe DOUBLE,
+    Empleado INTEGER
+);
+CREATE TABLE Facturas_Clientes (
+    IdFactura INTEGER,
+    Identificador TEXT,
+    Cliente TEXT,
+    Nombre TEXT,
+    NIF TEXT,
+    Fecha DATETIME
+);
+CREATE TABLE hco_operaciones_facturas (
+    Identificador TEXT,
+    IdFactura INTEGER,
+    FechaFactura DATETIME,
+    Total DOUBLE,
+    Fecha DATETIME,
+    Cliente TEXT,
+    Anulada BIT,
+    Cobrada BIT,
+    Pendiente BIT,
+    Boleta BIT,
+    ImportePagado DOUBLE
+);
+CREATE TABLE observaciones (
+    id_observacion TEXT,
+    tipo_observacion TEXT,
+    linea INTEGER,
+    texto TEXT
+);
+CREATE TABLE tarifalocalarticulo (
+    id INTEGER,
+    id_tarifa INTEGER,
+    id_articulo INTEGER,
+    precio_especacional DOUBLE
+);
+
+-- 030_ConteoCierreCaja (each till's closing number stands in its own table numcierre_<disk><processor>)
+CREATE TABLE indicescierrecaja (
+    D TEXT,
+    C TEXT
+);
+CREATE TABLE tipocierre (
+    numcierre INTEGER,
+    tipocierre TEXT,
+    numfac INTEGER,
+    fuente TEXT,
+    impresora TEXT
+);
+CREATE TABLE diferimiento (
+    numcierre INTEGER,
+    tipocierre TEXT
+);
+CREATE TABLE cierrecaja (
+    num_cierre INTEGER,
+    tiempocuadre TEXT,
+    diferencia DOUBLE,
+    encargado TEXT,
+    retirado DOUBLE
+);
+CREATE TABLE saldocaja (
+    fecha DATETIME,
+    numcierre INTEGER,
+    num_cierre INTEGER,
+    saldo DOUBLE
+);
+CREATE TABLE aportes (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    importe DOUBLE,
+    anulado BIT DEFAULT 0
+);
+CREATE TABLE aportes_pendientes (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    total DOUBLE,
+    anulado BIT DEFAULT 0
+);
+CREATE TABLE retiradas (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    importe DOUBLE,
+    tipo TEXT
+);
+CREATE TABLE recogidas (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    importe DOUBLE,
+    tipo TEXT,
+    D TEXT
+);
+CREATE TABLE recogidas_pendientes (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    total DOUBLE,
+    tipo TEXT
+);
+CREATE TABLE cobros (
+    num_cierre INTEGER,
+    numcierre INTEGER,
+    D TEXT,
+    importe DOUBLE
+);
+CREATE TABLE pagos (
+    fecha DATETIME,
+    numcierre INTEGER,
+    importe DOUBLE
+);
+CREATE TABLE obscierre (
+    num_cierre INTEGER,
+    linea INTEGER,
+    obs TEXT
+);
+
 -- 045_Ventas (the sales documents are the rows of ventas, numbered in one sequence; their lines)
 CREATE TABLE DetallesVentas (
     id INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -1038,10 +1735,17 @@ CREATE TABLE DetallesVentas (
     fechaServicio DATETIME,
     facturaOrigen INTEGER
 );
-CREATE TABLE Bancos (
-    codigo INTEGER,
-    nombre TEXT,
-    iban TEXT
+-- What was paid or charged of each sales document.
+CREATE TABLE MovimientosVentas (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    formaPago TEXT,
+    concepto TEXT,
+    empleado INTEGER,
+    debe DOUBLE,
+    haber DOUBLE
 );
 -- A work order saved as a delivery note: its header and its lines (frmOrdenTrabajo).
 CREATE TABLE Albaranes (
@@ -1069,16 +1773,4 @@ CREATE TABLE Albaranes_Det (
     nv_det_linea INTEGER,
     nv_det_id_ser INTEGER,
     nv_det_num_linea_ser INTEGER
-);
--- What was paid or charged of each sales document.
-CREATE TABLE MovimientosVentas (
-    id INTEGER PRIMARY KEY AUTOINCREMENT,
-    numVenta INTEGER,
-    tipo TEXT,
-    fecha DATETIME,
-    formaPago TEXT,
-    concepto TEXT,
-    empleado INTEGER,
-    debe DOUBLE,
-    haber DOUBLE
 );

@@ -135,7 +135,7 @@ Partial Public Class frmPrincipalSolverTalleres
 
     Private Sub btnCaja_Click(sender As Object, e As EventArgs) Handles btnCaja.Click
         If ButtonEnable(sender.Name) Then
-            Dim Formulario As Caja.frm_Caja = Caja.frm_Caja.Instance(Me.conn, Me.util, Principal.Todas, ventasTalleres.frm_Caja_Etiqueta, False)
+            Dim Formulario As Caja.frm_Caja = Caja.frm_Caja.Instance(Me.conn, Me.util, Principal.Todas, -1, ventasTalleres.frm_Caja_Etiqueta, False)
             Formulario.Show()
         End If
     End Sub

@@ -9,6 +9,12 @@ Public NotInheritable Class CierreDialogos
     Private ReadOnly _reloj As New Timer With {.Interval = 20}
     Public ReadOnly Property Vistos As New List(Of String)
     Public Property Respuesta As DialogResult = DialogResult.Cancel
+    Private ReadOnly _acciones As New Dictionary(Of Type, Action(Of Form))
+
+    ''' <summary>The next window of type T that opens is driven by the action instead of being closed.</summary>
+    Public Sub Al(Of T As Form)(accion As Action(Of T))
+        _acciones(GetType(T)) = Sub(f) accion(DirectCast(f, T))
+    End Sub
 
     Public Sub New()
         AddHandler _reloj.Tick, AddressOf Cerrar
@@ -17,6 +23,12 @@ Public NotInheritable Class CierreDialogos
 
     Private Sub Cerrar(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Dim accion As Action(Of Form) = Nothing
+            If f.Modal AndAlso f.Visible AndAlso _acciones.TryGetValue(f.GetType(), accion) Then
+                _acciones.Remove(f.GetType())
+                accion(f)
+                Continue For
+            End If
             If f.Modal Then
                 Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Vistos.Add(f.GetType().Name & "|" & f.Text & "|" & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
@@ -47,5 +59,14 @@ End Class
 Public Module Pantalla
     Public Function Ctl(Of T As Control)(f As Form, nombre As String) As T
         Return DirectCast(f.Controls.Find(nombre, True).Single(), T)
+    End Function
+
+    ''' <summary>Clicks the button with that text inside a container (a touch panel's buttons have no name).</summary>
+    Public Function PulsarBoton(contenedor As Control, texto As String) As Boolean
+        For Each c As Control In contenedor.Controls
+            If TypeOf c Is Button AndAlso c.Text = texto Then CierreDialogos.Pulsar(c) : Return True
+            If PulsarBoton(c, texto) Then Return True
+        Next
+        Return False
     End Function
 End Module
