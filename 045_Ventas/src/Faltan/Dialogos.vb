@@ -2,7 +2,7 @@
 ''' The small dialogs that the sales screens open and no file held: each has only the members its
 ''' callers use, a plain layout, and answers with its DialogResult.
 ''' </summary>
-Friend MustInherit Class DialogoVentas
+Public MustInherit Class DialogoVentas
     Inherits Form
 
     Protected ReadOnly lblPregunta As New Label With {.AutoSize = False, .Dock = DockStyle.Top, .Height = 60, .TextAlign = ContentAlignment.MiddleCenter}
@@ -155,7 +155,7 @@ End Class
 ''' Finds a sale to work on (credit notes, reprints, invoices of a customer): the sales listed newest
 ''' first, narrowed by the number or customer typed; OK gives the one selected.
 ''' </summary>
-Friend Class frmBuscarVentas
+Public Class frmBuscarVentas
     Inherits DialogoVentas
     Private ReadOnly txtBuscar As New TextBox With {.Dock = DockStyle.Top}
     Private ReadOnly gridVentas As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
@@ -201,7 +201,7 @@ Friend Class frmBuscarVentas
 End Class
 
 ''' <summary>Turns a quote or delivery note into an invoice: shows its customer and amount and asks the invoice date.</summary>
-Friend Class frPasarAFactura
+Public Class frPasarAFactura
     Inherits DialogoVentas
     Public ReadOnly dtpFechaFactura As New DateTimePicker With {.Dock = DockStyle.Top}
 
