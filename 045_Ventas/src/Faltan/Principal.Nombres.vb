@@ -39,7 +39,6 @@ Partial Module Principal
     Friend BDatos As Object
     Friend SET_STOCK As Object
     Friend usuario_activo As Object
-    Friend TICKETS As Object
     Friend MySQl_ON As Object
     Friend gb_LetraAlmacen As Object
     Friend controlStock As Object
@@ -62,7 +61,6 @@ Partial Module Principal
     Friend TallerEsWelvavo As Object
     Friend PasswordEmpleado As Object
     Friend RegistrarMovimientos As Object
-    Friend NUMERODECIMALESAMOSTRAR As Object
     Friend ConsultarPromos As Object
     Friend NumeroCaja As Object
     Friend nTiendaActual As Object
@@ -92,9 +90,6 @@ Partial Module Principal
     Friend nombreEmpresa As Object
     Friend STOCK_PRODUCTOS As Object
     Friend esNorma34 As Object
-    Friend Function CalculaSaldoTodos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function cmdRegresar_Click(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -155,9 +150,6 @@ Partial Module Principal
     Friend Function introducirConversionPresupuestoOrdenTrabajo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function LocalONube(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function obtenerAlbaranes(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -165,9 +157,6 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function ObtenerDatosFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function ObtenerDescripcionDescuento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function ObtenerDeudaVentaHastaNumMovimiento(ByVal ParamArray valores() As Object) As Object
@@ -289,16 +278,12 @@ Partial Module Principal
         Public Shared ReadOnly tipoServicio As Object
     End Class
     Friend Class Idioma
-        Public Shared ReadOnly GetText As Object
         Public Shared ReadOnly RetornarTraduccion As Object
     End Class
     Friend Class Tablas_BD
-        Public Shared ReadOnly AlbaranesVenta As Object
         Friend Class Presupuestos_Aseg
             Public Shared ReadOnly tb_presu_aseg As Object
         End Class
-        Public Shared ReadOnly Productos As Object
-        Public Shared ReadOnly StocksHistoricoOperaciones As Object
         Friend Class Ventas
             Public Shared ReadOnly codigo_cliente As Object
         End Class

@@ -26,21 +26,6 @@ Partial Class frmHistorico
     Private Previsp As Object
     Private Previsf As Object
     Private Proforma As Object
-    Private strTitResultados As Object
-    Private strResultados As Object
-    Private strEje As Object
-    Private MarkerStyle As Object
-    Private PuntoServicio As Object
-    Private strTitVentas As Object
-    Private strTitVentasMensual As Object
-    Private strTitVentasClientes As Object
-    Private strTitCobrosCajero As Object
-    Private strTitTecnico As Object
-    Private strTitVentasMesFinalMensual As Object
-    Private strYear As Object
-    Private strMonth As Object
-    Private strTitVentasMes As Object
-    Private strDay As Object
     Private colFechaVenta As Object
     Private colFacturadoVenta As Object
     Private tipoProVenta As Object
@@ -74,12 +59,6 @@ Partial Class frmHistorico
         Return Nothing
     End Function
     Private Function BorrarVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cc15b3258a6474002287922a0ada9f212(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cc332e0e87889a31736853f4086b3ba0c(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CrearChartFacturas(ByVal ParamArray valores() As Object) As Object

@@ -5,34 +5,6 @@
 Partial Class frmHistoricoTalleres
 
     Private nombre_cliente As Object
-    Private cTotal As Object
-    Private dblTotal As Object
-    Private cMedia As Object
-    Private dblMediaRueda As Object
-    Private cCompraRueda As Object
-    Private dblCompraRueda As Object
-    Private cZona As Object
-    Private dblZona As Object
-    Private strTipoImporte As Object
-    Private cFecFactura As Object
-    Private cHorFactura As Object
-    Private cNumFactura As Object
-    Private cNomCliente As Object
-    Private cMatricula As Object
-    Private cNombre As Object
-    Private cObservaciones As Object
-    Private cTipoEstado As Object
-    Private cEstado As Object
-    Private cImporte As Object
-    Private cDni As Object
-    Private cCampaña As Object
-    Private cDetalle As Object
-    Private cServ As Object
-    Private cRef As Object
-    Private cResumen As Object
-    Private cDesglosado As Object
-    Private cTipoImporte As Object
-    Private cImporteCalculado As Object
     Private Meta_Group As Object
     Private Meta_Group2 As Object
     Private Meta_Aviso As Object
@@ -42,26 +14,13 @@ Partial Class frmHistoricoTalleres
     Private Meta_ClienteHaPagado As Object
     Private Meta_AvisoImportante As Object
     Private Meta_GroupAnulacion As Object
-    Private codEmpresa As Object
     Private Function CambiarIdiomaForm(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CancelarAnticipos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CargaGridHistorico(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function CargarHistorial(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ConpagosYanticiposHabilitarcontroles(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ConsultaBD_DataTableReader(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function convertirPresupuestoAAlbaran(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LimpiarDatosReparacion(ByVal ParamArray valores() As Object) As Object
@@ -71,15 +30,6 @@ Partial Class frmHistoricoTalleres
         Return Nothing
     End Function
     Private Function M_Recuperar_lastIndex_TRAT_IMPORT(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerDatosAccion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerImporteTipo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Update_BD_Local_WorkOrders(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
 

@@ -5,7 +5,6 @@
 Partial Class frmNuevaRemesa
 
     Private PASS As Object
-    Private USUARIO As Object
     Private TABLA_BBDD_CONTABILIDAD_PAGOS As Object
     Private Function CargarBancos(ByVal ParamArray valores() As Object) As Object
         Return Nothing

@@ -4,26 +4,6 @@
 
 Partial Class frmOrdenTrabajoDistribucion
 
-    Private Function ActualizarPantalla(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private variacionNormal As Object
-    Private varNormalGlobal As Object
-    Private variacionGrande As Object
-    Private varGrandeGlobal As Object
-    Private Precios_Con_IVA_Incluido As Object
-    Private perfilEmpleadoActual As Object
-    Private servicioYoutube As Object
-    Private Ultima_Columna_Modificada_En_Totales As Object
-    Private Ventas_A_Distribuidor As Object
-    Private showPrecioCoste As Object
-    Private decimalesMoneda As Object
-    Private AColorVeryLightGray As Object
-    Private monedaTienda As Object
-    Private idTipoIVA As Object
-    Private monedaCliente As Object
-    Private nomCIF As Object
-    Private verPrecioCoste As Object
     Private formatoFechaTactil As Object
     Private VentasTactil As Object
     Private tlblServicio As Object
@@ -84,25 +64,13 @@ Partial Class frmOrdenTrabajoDistribucion
     Private Function cancelarAntiguo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CargaDatosTienda(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function cargarConfiguracion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function claveGuardar(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ComponerTitulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ComprobarContrasena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ConfiguraBotones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ConfiguraGrids(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function controllimiteFactura(ByVal ParamArray valores() As Object) As Object
@@ -135,12 +103,6 @@ Partial Class frmOrdenTrabajoDistribucion
     Private Function TotalRecargoEquivalencia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function VariacionPrecio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function VariacionPrecioGrande(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
     Friend Class Globales
         Friend Class GlobalVariables
@@ -149,11 +111,6 @@ Partial Class frmOrdenTrabajoDistribucion
             Public Shared ReadOnly gs_Perfil_Auxiliar_Oficina As Object
             Public Shared ReadOnly gs_Perfil_Jefe_Taller As Object
         End Class
-    End Class
-    Friend Class posicionFormulario
-        Public Shared ReadOnly ancho As Object
-        Public Shared ReadOnly X As Object
-        Public Shared ReadOnly Y As Object
     End Class
 
 End Class

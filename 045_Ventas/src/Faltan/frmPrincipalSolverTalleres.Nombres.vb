@@ -23,7 +23,6 @@ Partial Class frmPrincipalSolverTalleres
         Public Shared ReadOnly frmAbonoAlbaran_Etiqueta As Object
         Public Shared ReadOnly frmBuscarVenta_Cliente As Object
         Public Shared ReadOnly frmHistoricoDevoluciones_Etiqueta As Object
-        Public Shared ReadOnly frmHistoricoRemesas_Etiqueta As Object
         Public Shared ReadOnly frmModificar_Etiqueta As Object
         Public Shared ReadOnly frmNuevaRemesa_Etiqueta As Object
         Public Shared ReadOnly frmPagoFactura_Etiqueta As Object
