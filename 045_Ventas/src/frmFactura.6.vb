@@ -109,7 +109,7 @@ Partial Public Class frmFactura
                 cargarLineaVenta(row.Cells("colIdProducto").Value, row.Cells("colCodBarras").Value, row.Cells("colProducto").Value, 1, Precio5, row.Cells("colImpuesto").Value, Precio5, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
                 ' Pro is the gift product's id. The gift goes on its own line at price 0 with
                 ' "Regalo: " before its name.
-                Dim regalo As Principal.Item = CType(buscarProducto(conn, CStr(Pro), "Producto"), Principal.Item)
+                Dim regalo As Principal.Item = CType(BuscarProductoVenta(conn, CStr(Pro), "Productos"), Principal.Item)
                 cargarLineaVenta(Pro, regalo.codBarras, "Regalo: " & regalo.nombre, 1, 0, regalo.Impuesto, 0, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
             ElseIf TipoOferta = 8 Then
                 ' The free unit is a separate zero-price line named with the promotion message. If

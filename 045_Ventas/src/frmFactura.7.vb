@@ -70,7 +70,7 @@ Partial Public Class frmFactura
         ' Promotions are looked up only for "Bizum" or "Tarjeta" payments; any other payment type
         ' adds the service at full price.
         If tipoFormaPago = "Bizum" Or tipoFormaPago = "Tarjeta" Then
-            tipoPromo = tipoPromocion(row.Cells("codigoBarras").Value, cantidad, regalo, nuevoPrecio)
+            tipoPromo = Me.tipoPromo(row.Cells("codigoBarras").Value, cantidad, regalo, nuevoPrecio)
             If (tipoPromo > 0) Then
                 Select Case tipoPromo
                     Case 1 'Porcentaje descuento

@@ -182,7 +182,7 @@ Partial Public Class frmPrincipal
 
         ' Opened with Show, not ShowDialog, so the main window stays usable while the history is
         ' open.
-        Dim frm As frmHistoricoDevoluciones = frmHistoricoDevoluciones.Instance(conn, Utl, usuarioActualCod, Traduccion.GetTränslatiön(7096))
+        Dim frm As frmHistoricoDevoluciones = frmHistoricoDevoluciones.Instance(conn, Utl, Principal.EmpleadoActual, Traduccion.GetTränslatiön(7096))
         frm.Show()
 
     End Sub

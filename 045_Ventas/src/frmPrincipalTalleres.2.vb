@@ -115,7 +115,7 @@ Partial Public Class frmPrincipalTalleres
 
     Private Sub cmdBuscarVentas_Click(sender As Object, e As EventArgs) Handles cmdBuscarVentas.Click
         If ControlAcceso(sender.tag) Then
-            Dim buscador As New frmBuscarVentas(NAME_LISTA_VENTAS, clspub, clss, FACTURA, False)
+            Dim buscador As New frmBuscarVentas(NAME_LISTA_VENTAS, clspub, clss, Utilidades.CodigoSeries.Factura, False)
             ' Only an OK result opens the invoice. The selected sale number is read from the
             ' search form after it closes.
             If buscador.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -154,7 +154,7 @@ Partial Public Class frmPrincipalTalleres
             msg.Show()
         Else
             If ControlAcceso(sender.tag) Then
-                Dim buscador As New frmBuscarVentas(NAME_LISTA_ABONOS, clspub, clss, FACTURA, False)
+                Dim buscador As New frmBuscarVentas(NAME_LISTA_ABONOS, clspub, clss, Utilidades.CodigoSeries.Factura, False)
                 ' The credit note is built from both the selected sale and its customer code.
                 If buscador.ShowDialog = Windows.Forms.DialogResult.OK Then
                     Dim idVenta As Long = buscador.numSeleccionado

@@ -48,7 +48,6 @@ Partial Module Principal
     Friend Proveedor_Propio As Object
     Friend CentralActual As Object
     Friend clienteEmpresa As Object
-    Friend logoEmpresa As Object
     Friend rutaInformes As Object
     Friend usaCentrales As Object
     Friend Telefono As Object
@@ -61,7 +60,6 @@ Partial Module Principal
     Friend TallerEsWelvavo As Object
     Friend PasswordEmpleado As Object
     Friend RegistrarMovimientos As Object
-    Friend ConsultarPromos As Object
     Friend NumeroCaja As Object
     Friend nTiendaActual As Object
     Friend configuracionEspecial As Object
@@ -74,7 +72,6 @@ Partial Module Principal
     Friend Trabajador As Object
     Friend USAMOS_TICKETBAI As Object
     Friend RestaStockTaller As Object
-    Friend puntoventaSegSocial As Object
     Friend HoraReferenciaClienteString As Object
     Friend DatosAplicacion As Object
     Friend permisos_Form_ComoMuestraPago As Object
@@ -84,12 +81,10 @@ Partial Module Principal
     Friend ModuloMovimientosStocks As Object
     Friend rutaInformesVentas As Object
     Friend FILAVACIA As Object
-    Friend puntoventa As Object
     Friend NumeroFacturaUnica As Object
     Friend empresa As Object
     Friend nombreEmpresa As Object
     Friend STOCK_PRODUCTOS As Object
-    Friend esNorma34 As Object
     Friend Function cmdRegresar_Click(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -199,9 +194,6 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function ObtenerNumUltimaModificacion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function ObtenerTerminal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function obtenerTotalAPagar(ByVal ParamArray valores() As Object) As Object

@@ -15,6 +15,14 @@ Partial Public Module Principal
     ' The corrective invoice being made, when there is one.
     Friend numFactRectificativa As Long
 
+    ' What the invoice editor sets by the customer's database (logo, SEPA remittances, point of sale),
+    ' and whether the editor asks for the products' promotions: nothing turns that on.
+    Friend logoEmpresa As String = ""
+    Friend esNorma34 As Boolean
+    Friend puntoventa As String = ""
+    Friend puntoventaSegSocial As String = ""
+    Friend ConsultarPromos As Boolean
+
     ' Decimals of amounts.
     Friend numDecimales As Integer = 2
     Friend NUM_DECIMALES_MOSTRAR As Integer = 2

@@ -37,7 +37,6 @@ Partial Class frmFactura
     Private DGVC_TIPO As Object
     Private DB_AL_ARTICULO As Object
     Private COLUMNA_CODIGO_PRODUCTO As Object
-    Private BD_Local As Object
     Private ComillaSimple As Object
     Private WHERE_CODIGO_SIN_COMILLAS As Object
     Private TABLA_PRODUCTOS As Object
@@ -85,8 +84,6 @@ Partial Class frmFactura
     Private COLUMNA_PRODUCTO As Object
     Private DB_AL_ALTA As Object
     Private DB_ACTUALIZADO As Object
-    Private RegistrarMovimientosStock As Object
-    Private ModificandoSinCambios As Object
     Private conObtenerInfoCliente As Object
     Private gbDescActivo As Object
     Private descFinalVenta As Object
@@ -96,12 +93,6 @@ Partial Class frmFactura
     Private gbIRPFActivo As Object
     Private gsEstadoFact As Object
     Private descPermitido As Object
-    Private Function buscarProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cadaCantidad(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function cargarCredito(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -118,9 +109,6 @@ Partial Class frmFactura
         Return Nothing
     End Function
     Private Function REDONDEO_PRECIO(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function tipoPromocion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ValidarDato(ByVal ParamArray valores() As Object) As Object

@@ -578,4 +578,20 @@ Partial Public Class frmFactura
         Dim informe As New ImpresionVentas.MostrarReport(_bd, TipoVentaDocumento(), numeroVenta, "", False, False)
     End Sub
 
+    ' The editor's connection under the name its invoice-modification pieces read (UnirDatos sets it).
+    Private BD_Local As ConexionBD.ConexionBD
+    ' Whether the stock changes of a sale are also written as stock movements, and whether the
+    ' document is being modified with no change of its lines: nothing turns either on.
+    Private RegistrarMovimientosStock As Boolean
+    Private ModificandoSinCambios As Boolean
+
+    ''' <summary>The units of a product (or service) already in the document's lines.</summary>
+    Private Function cadaCantidad(ByVal idProducto As Object, ByVal grid As DataGridView, ByVal tipo As String) As Double
+        Dim unidades As Double = 0
+        For Each fila As DataGridViewRow In grid.Rows
+            If "" & fila.Cells("colTipo").Value = tipo AndAlso "" & fila.Cells("colProd1").Value = "" & idProducto Then unidades += Val("" & fila.Cells("colCantidad").Value)
+        Next
+        Return unidades
+    End Function
+
 End Class

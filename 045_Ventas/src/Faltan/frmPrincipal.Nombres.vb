@@ -1,12 +1,11 @@
-' Names that the files of frmPrincipal use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that only ConfigurarPermisos uses, and no file declares: nothing calls ConfigurarPermisos (its
+' panels' layout comes from another version of the menu), so they stay declared with the empty value
+' of their kind (Nothing) so that the class compiles.
 
 Partial Class frmPrincipal
 
     Private EntornoTrabajo As Object
     Private cambiarBoletasFacSimp As Object
-    Private usuarioActualCod As Object
     Private Function permiso(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

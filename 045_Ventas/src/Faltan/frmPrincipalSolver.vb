@@ -28,4 +28,35 @@ Partial Public Class frmPrincipalSolver
         Return Principal.PermisoOpcion(Me, opcion)
     End Function
 
+    ''' <summary>The sales history's check of a customer's TicketBAI data (frmHistorico.ClienteIncompletoTicketbai).</summary>
+    Private Function ClienteIncompletoTicketbai(ByVal codigo As Long) As Boolean
+        Using historico As New frmHistorico(CONN, U, "", proc_indice, False, False)
+            Return historico.ClienteIncompletoTicketbai(codigo)
+        End Using
+    End Function
+
+    ''' <summary>The sales history's check of a customer's VERI*FACTU data (frmHistorico.ClienteIncompletoVeriFactu).</summary>
+    Private Function ClienteIncompletoVeriFactu(ByVal codigo As Long) As Boolean
+        Using historico As New frmHistorico(CONN, U, "", proc_indice, False, False)
+            Return historico.ClienteIncompletoVeriFactu(codigo)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Before an invoice, with TicketBAI on: the company's data that the invoice carries
+    ''' (Principal.ComprobarDatosEmpresa) must be complete, or the employee is told.
+    ''' </summary>
+    Private Sub DatosIncompletosTicketbai()
+        If TicketbaiActivado AndAlso Not Principal.ComprobarDatosEmpresa(CONN) Then
+            MessageBox.Show("Faltan datos de la empresa (razón social, CIF, dirección, código postal, población o email) para TicketBAI.", "TicketBAI")
+        End If
+    End Sub
+
+    ''' <summary>As DatosIncompletosTicketbai, with VERI*FACTU on.</summary>
+    Private Sub DatosIncompletosVeriFactu()
+        If VeriFactuActivado AndAlso Not Principal.ComprobarDatosEmpresa(CONN) Then
+            MessageBox.Show("Faltan datos de la empresa (razón social, CIF, dirección, código postal, población o email) para VERI*FACTU.", "VERI*FACTU")
+        End If
+    End Sub
+
 End Class

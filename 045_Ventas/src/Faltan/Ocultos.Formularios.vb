@@ -1,0 +1,62 @@
+' Hidden texts and numbers of the sales screens: names whose value the program keeps with its hidden
+' texts (the same argument, at the same call of a sister screen, comes from Recursos.Cadenas/Enteros,
+' Traduccion or another hidden getter), and whose data is not in the repository. Each holds the empty
+' value of its type ("", 0); none decodes anything.
+
+Partial Class frmPrincipalTalleres
+    ' The document type and caption each screen of the workshop menu is opened with; the shop's menu
+    ' passes the same arguments as Recursos.Cadenas.Obtener(7096), (5168), (5202), (131126), (19978).
+    Private ReadOnly Name_Facturas_Talleres As String = ""
+    Private ReadOnly Name_Facturas_Archi_Talleres As String = ""
+    Private ReadOnly Name_Facturas_Presu_Talleres As String = ""
+    Private ReadOnly Name_Facturas_Delet_Talleres As String = ""
+    Private ReadOnly Name_Facturas_Ayuda_Talleres As String = ""
+    Private ReadOnly NAME_LISTA_VENTAS As String = ""
+    Private ReadOnly NAME_LISTA_ABONOS As String = ""
+    ' The restriction that stops a new sale (module, form, button): the shop's menu builds it from
+    ' Recursos.Cadenas.Obtener(131435), (131454), (131479).
+    Private ReadOnly VENTA As String = ""
+    Private ReadOnly registroPrincipal As String = ""
+    Private ReadOnly crearTicket As String = ""
+    ' The customer a new workshop sale starts on, the till's opening mode and the reprint types: the
+    ' shop's menu passes Recursos.Enteros.Obtener(142136), (142192), (142260).
+    Private ReadOnly CLIENTE_PUBLICO As Integer = 0
+    Private NotInheritable Class OrganizaBotonesAgenda
+        Public Const ENTRADA As Integer = 0
+    End Class
+    Private NotInheritable Class TipoDocumentoImpreso
+        Public Const Factura As Integer = 0
+        Public Const TallerCliente As Integer = 0
+    End Class
+End Class
+
+Partial Class frmPrincipalSolverTalleres
+    ' The document type or caption each screen of the workshop Solver menu is opened with (the shop's
+    ' menu passes Recursos.Cadenas.Obtener(7096), (5202), (131126) and Recursos.Enteros.Obtener(142260)).
+    Private NotInheritable Class ventasTalleres
+        Public Shared ReadOnly frm_Caja_Etiqueta As String = ""
+        Public Shared ReadOnly frmAbono_Etiqueta As String = ""
+        Public Shared ReadOnly frmAbonoAlbaran_Etiqueta As String = ""
+        Public Shared ReadOnly frmBuscarVenta_Cliente As String = ""
+        Public Shared ReadOnly frmHistoricoDevoluciones_Etiqueta As String = ""
+        Public Shared ReadOnly frmModificar_Etiqueta As String = ""
+        Public Shared ReadOnly frmNuevaRemesa_Etiqueta As String = ""
+        Public Shared ReadOnly frmPagoFactura_Etiqueta As String = ""
+        Public Shared ReadOnly frmReimpresion_Etiqueta As Integer = 0
+    End Class
+End Class
+
+Partial Class frmPrincipalSolver
+    ' What picks the distribution customers ("G") over the plain ones; the shop's menu makes the same
+    ' choice by hidden texts (TamTexto against Recursos.Cadenas.Obtener(130834), (130922)), and no
+    ' file sets it.
+    Private ReadOnly TipoCiudad As String = ""
+End Class
+
+Partial Module Principal
+    ' The terminal that the invoice editor looks up by disk number and processor: its SQL is hidden in
+    ' the only lookup the tree holds under that key (022's frm_Impresoras.ObtenerTerminal reads it
+    ' through StringTable.String_Encriptado); nothing reads what it finds.
+    Friend Sub ObtenerTerminal(ByVal bd As ConexionBD.ConexionBD, ByVal clave As String)
+    End Sub
+End Module
