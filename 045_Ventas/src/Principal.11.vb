@@ -103,11 +103,11 @@ Partial Public Module Principal
         End If
         Dim result As Boolean = False
         ' 1/1/1900 marks that no date was passed, so the date is read from the work order instead.
-        If fechaFactura = #1/1/1900# Then fechaFactura = FechaOT2(bd, numPresupuesto, tipoVenta)
+        If fechaFactura = #1/1/1900# Then fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
 
         ' Numbering always uses the work-order date from FechaOT2, not fechaFactura, so a
         ' caller-supplied date only reaches the copied lines.
-        If obtenerNumFacturasAlbaran(tipoVenta, bd, numPresupuesto, numFactura, FechaOT2(bd, numPresupuesto, tipoVenta)) Then
+        If obtenerNumFacturasAlbaran(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
             ' Lines are copied only after numbering succeeds, and the result stays False if either
             ' step fails.
             If obtenerLineasVentaAlbaran(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
@@ -138,9 +138,9 @@ Partial Public Module Principal
             c60d242242178b2641d76a9fb31886dfd = _empAcceso
         End If
         Dim result As Boolean = False
-        If fechaFactura = #1/1/1900# Then fechaFactura = FechaOT2(bd, numPresupuesto, tipoVenta)
+        If fechaFactura = #1/1/1900# Then fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
 
-        If obtenerNumFacturas(tipoVenta, bd, numPresupuesto, numFactura, FechaOT2(bd, numPresupuesto, tipoVenta)) Then
+        If obtenerNumFacturas(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
             If obtenerLineasVenta(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
                 If tipoVenta = "PRESUPUESTO" And cff963fbe0dfda06ce4d91812d03d3891 And bd.idCliente = 1 Then
                     bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
@@ -163,9 +163,9 @@ Partial Public Module Principal
             c60d242242178b2641d76a9fb31886dfd = _empAcceso
         End If
         Dim result As Boolean = False
-        If fechaFactura = #1/1/1900# Then fechaFactura = FechaOT2(bd, numPresupuesto, tipoVenta)
+        If fechaFactura = #1/1/1900# Then fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
 
-        If obtenerNumFacturas(tipoVenta, bd, numPresupuesto, numFactura, FechaOT2(bd, numPresupuesto, tipoVenta)) Then
+        If obtenerNumFacturas(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
             If obtenerLineasVenta(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
                 If tipoVenta = "PRESUPUESTO" And cff963fbe0dfda06ce4d91812d03d3891 And bd.idCliente = 1 Then
                     Dim updated = bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)

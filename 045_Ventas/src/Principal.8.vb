@@ -96,12 +96,12 @@ Partial Public Module Principal
         If CDate(fechaFactura) = #1/1/1900# Then
             ' The 1/1/1900 default means no date was given, so the date of the last state change
             ' is used.
-            fechaFactura = obtenerFechaCambioUltimoEstado(bd, numPresupuesto, tipoVenta)
+            fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
         End If
 
         ' The delivery check always receives the last state change date, even when the caller
         ' supplied a different invoice date.
-        If verificarEntregaPresente(tipoVenta, bd, numPresupuesto, numFactura, obtenerFechaCambioUltimoEstado(bd, numPresupuesto, tipoVenta)) Then
+        If verificarEntregaPresente(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
             ' The extra fields must be saved before any conversion is attempted.
             If guardarEntreCamposExtras(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
                 'Si VENTA_OT es == 'true' o Se convierte también a Orden de Trabajo la recepción.
@@ -133,10 +133,10 @@ Partial Public Module Principal
 
         'Revisamos si fechaFactura es vacío y lo sustituimos por la fecha del último estado del presupuesto
         If CDate(fechaFactura) = #1/1/1900# Then
-            fechaFactura = obtenerFechaCambioUltimoEstado(bd, numPresupuesto, tipoVenta)
+            fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
         End If
 
-        If verificarEntregaPresente(tipoVenta, bd, numPresupuesto, numFactura, obtenerFechaCambioUltimoEstado(bd, numPresupuesto, tipoVenta)) Then
+        If verificarEntregaPresente(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
             If guardarEntreCamposExtras(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
 
                 'Si VENTA_OT es == 'true' o Se convierte también a Orden de Trabajo la recepción.

@@ -55,7 +55,7 @@ Partial Public Class frmCobroFactura
                     ' The final detail and header are read from the pending sale. The pending rows
                     ' must therefore be deleted only after both are written.
                     cFact_Venta.GrabarDetalle_Factura(BDatos, numVenta, intVenta, True, vendedorEMail, CLng(usuarioActivo.codigo), siFActParcial)
-                    cFact_Venta.GrabarCabecera_Factura(BDatos, empEmpresa.disco_num & empEmpresa.proc, numVenta, intVenta, lblNomFPago.Tag, importe, True, False, CDate(fechaVenta.ToString(FormatFechaSql)), txtObsVenta.Text, importe, siFActParcial, obsVentaDet)
+                    cFact_Venta.GrabarCabecera_Factura(BDatos, UtilidadesVarias.disco_num & UtilidadesVarias.proc, numVenta, intVenta, lblNomFPago.Tag, importe, True, False, CDate(fechaVenta.ToString(FormatFechaSql)), txtObsVenta.Text, importe, siFActParcial, obsVentaDet)
                     cFact_Venta.BorrarDetalle_Factura_Temp(BDatos, intVenta, CInt(0), "", FNula)
                     cFact_Venta.BorrarCabecera_Factura_Temp(BDatos, intVenta)
                     If EsRepDominicana Then GrabarTablaRepDominicana(BDatos, numVenta)
@@ -159,7 +159,7 @@ Partial Public Class frmCobroFactura
                 lblAvisoPago.Text = lblNomCliente.Text & ", ha pagado: " & importe
                 lblAvisoPago.Visible = True
                 If chkEnviar.Checked = True Then
-                    Enviar_Factura_AVendedor(BDatos, empEmpresa, tpvTipoDoc, intVenta, clienteEMail, vendedorEMail)
+                    Enviar_Factura_AVendedor(BDatos, UtilidadesVarias, tpvTipoDoc, intVenta, lblEmail.Text, vendedorEMail)
                 End If
                 If chkImprimir.Checked = True Then
                     Dim ImpFacturaVenta As New ImpresionVentas.MostrarReport(BDatos, tpvTipoDoc, intVenta, "", IrA, False)
@@ -185,7 +185,7 @@ Partial Public Class frmCobroFactura
                             ' voucher issued today runs for a month, stored as a short date in the
                             ' current culture.
                             Dim fechaLim As String = Convert.ToDateTime(DateTime.Now).AddDays(Vale_NumDias).ToShortDateString
-                            GrabarCabecera_ValeAMano(BDatos, empEmpresa.disco_num & empEmpresa.proc, numVale, Vale_Importe, fechaLim, Vale_TotalPago)
+                            GrabarCabecera_ValeAMano(BDatos, UtilidadesVarias.disco_num & UtilidadesVarias.proc, numVale, Vale_Importe, fechaLim, Vale_TotalPago)
                             guardoVale(BDatos, numVale, numVenta, 0, Vale_Importe, DateTime.Now, IIf(fechaLim.Length = 0, FechaNula, fechaLim), Vale_TotalPago, IIf(tpvTipoDoc = TipoDocFactura, True, False), 0)
                         End If
                     End If
@@ -217,7 +217,7 @@ Partial Public Class frmCobroFactura
                 lblAvisoPago.Text = "Ha pagado: " & importe & " € de " & lblNomCliente.Text
                 lblAvisoPago.Visible = True
                 If chkEnviar.Checked = True Then
-                    Enviar_Factura_AVendedor(BDatos, empEmpresa, "", intVenta, clienteEMail, vendedorEMail)
+                    Enviar_Factura_AVendedor(BDatos, UtilidadesVarias, "", intVenta, lblEmail.Text, vendedorEMail)
                 End If
                 If chkImprimir.Checked = True Then
                     ' The invoice report is printed for the document being credited when the
@@ -225,7 +225,7 @@ Partial Public Class frmCobroFactura
                     If optFactura.Checked Then
                         Dim ImpFacturaVenta As New ImpresionVentas.MostrarReport(BDatos, "", pagaParaFact, "", IrA, False)
                     Else
-                        Dim impreso As Boolean = ImprimirTicketAbono(BDatos, pagaParaFact, empEmpresa.disco_num & empEmpresa.proc)
+                        Dim impreso As Boolean = ImprimirTicketAbono(BDatos, pagaParaFact, UtilidadesVarias.disco_num & UtilidadesVarias.proc)
                     End If
                 End If
             End If

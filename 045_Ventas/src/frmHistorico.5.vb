@@ -33,8 +33,8 @@ Partial Public Class frmHistorico
         Dim F As New frPasarAFactura(_conBD, _Tablas, lblCliente.Text, idVentaNew, lblImporte.Text, False)
         If F.ShowDialog = DialogResult.OK Then
 
-            Dim idFactura = ObtenerNumVenta(_conBD, WINNUMALB)
-            If convertirPresupuesto_Factura(_conBD, idVentaNew, idFactura, WINNUMALB, Principal.usuario_activo, F.dtpFechaFactura.Value) Then
+            Dim idFactura = ObtenerNumVenta(_conBD, Principal.TIPO_FACTURA)
+            If convertirPresupuesto_Factura(_conBD, idVentaNew, idFactura, Principal.TIPO_FACTURA, Principal.EmpleadoActual, F.dtpFechaFactura.Value) Then
                 ' enviar factura a la hacienda foral
                 If TicketbaiActivado Then
                     EnviarTicketBai(idFactura, True)
@@ -43,12 +43,12 @@ Partial Public Class frmHistorico
                 End If
 
                 Dim fcerrar As New frmAccionesGuardar(
-                    _conBD, _Tablas, WINNUMALB, idFactura, _idOrigen, CDbl(lblImporte.Text), _DescPresupuesto, usuario_activo, False, False, 0, 0, False)
+                    _conBD, _Tablas, Principal.TIPO_FACTURA, idFactura, _idOrigen, CDbl(lblImporte.Text), _DescPresupuesto, Principal.EmpleadoActual, False, False, 0, 0, False)
 
                 Dim r = fcerrar.ShowDialog()
                 fcerrar.Dispose()
 
-                ActualizarHistorico(True, False)
+                Busca_Factura(True, False)
                 frDatos.Visible = False
 
             End If
@@ -103,7 +103,7 @@ Partial Public Class frmHistorico
                         strInsert = strInsert & "'" & Convert.ToString(resultados("texto")).Replace("'", "''") & "'" & ","
                         strInsert = strInsert & "'" & TextoSQL(resultados("cantidad")) & "'" & ","
                         strInsert = strInsert & "'" & Date.Now.ToShortDateString & "'" & ","
-                        strInsert = strInsert & "'" & usuario_activo.codigo & "'" & ","
+                        strInsert = strInsert & "'" & Principal.EmpleadoActual.codigo & "'" & ","
                         strInsert = strInsert & "0,"
                         strInsert = strInsert & "'" & grupo & "'"
                         strInsert = strInsert & ")"

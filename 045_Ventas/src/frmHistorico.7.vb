@@ -164,8 +164,8 @@ Partial Public Class frmHistorico
                 ' convertirOrdenTrabajo_Factura returns False, the order keeps its state and the
                 ' grid is not refreshed.
                 Dim numeronuevo As Long = Principal.ObtenerNumVenta(conexionBDLocal, CLIENTES, True)
-                If Principal.convertirOrdenTrabajo_Factura(conexionBDLocal, idServicio, numeronuevo, VENTAS, Principal.NombreEmpleado, frApCliente.dtpFechaFactura.Value) Then
-                    Dim g As New frmAccionesGuardar(conexionBDLocal, Utilidades, CLIENTES, numeronuevo, idCliente, Me.lblImporte.Text, nombreCliente, Principal.NombreEmpleado, False, False, 0, 0, False)
+                If Principal.convertirOrdenTrabajo_Factura(conexionBDLocal, idServicio, numeronuevo, VENTAS, Principal.EmpleadoActual, frApCliente.dtpFechaFactura.Value) Then
+                    Dim g As New frmAccionesGuardar(conexionBDLocal, Utilidades, CLIENTES, numeronuevo, idCliente, Me.lblImporte.Text, nombreCliente, Principal.EmpleadoActual, False, False, 0, 0, False)
                     Dim result = g.ShowDialog()
                     g.Dispose()
                     ' The original work order is marked completed only after the conversion

@@ -72,7 +72,7 @@ Partial Public Class frmModificar
     ' With no permissions passed, Principal.EmpleadoAcceso and EsRapido keep whatever values they
     ' already had.
     If _empAcceso IsNot Nothing Then
-      Principal.EmpleadoAcceso = _empAcceso
+      Principal.EmpleadoActual = _empAcceso
       EsRapido = (A.c6cce473baeeae476c9cb7a06e78e132a.cd6d6f34d2c82c9c9b04e8336c1ee6609(106528) <> 0)
     End If
     ' This assigns a Long to Text and relies on implicit conversion to String.

@@ -18,7 +18,7 @@ Partial Public Class frmOrdenTrabajo
     ''' Alt+F4, so the confirmation cannot be bypassed by closing another way.
     ''' </summary>
     Private Sub frmOrdenTrabajo_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        If cambiosRealizados Then
+        If cambiosPendientes Then
             ' DefaultButton2 makes "No" the default button, so pressing Enter at the prompt keeps
             ' the screen and its unsaved changes rather than discarding them.
             Dim resp As MsgBoxResult = MsgBox(Idioma.RetornarTraduccion(1136), MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Idioma.RetornarTraduccion(429))

@@ -107,7 +107,7 @@ Partial Public Class frmOrdenTrabajo
 
                         ' The movement log depends on global stock control, but the stock update
                         ' above runs either way.
-                        If g_Control_Stock = True Then
+                        If Principal.controlStock = True Then
                             _varchar = ""
                             _varchar &= PREFIJO_CAMPOS_PRODUCTOS & "STOCK_Id='" & _id & "'"
                             _varchar &= ", " & PREFIJO_CAMPOS_PRODUCTOS & "STOCK_Descripcion='" & Replace(_desc, "'", "''") & "'"
@@ -115,7 +115,7 @@ Partial Public Class frmOrdenTrabajo
                             ' Movements are stamped with the current time, not the document date.
                             _varchar &= ", " & PREFIJO_CAMPOS_PRODUCTOS & "STOCK_Fecha='" & Date.Now.ToString(g_Formato_Fecha) & "'"
                             _varchar &= ", " & PREFIJO_CAMPOS_PRODUCTOS & "STOCK_NumDocumento='" & _num_factura_serie & "'"
-                            _varchar &= ", " & PREFIJO_CAMPOS_CAMBIOSTOCK & "ID_Receptor='" & g_Producto_Sistema.codigo & "'"
+                            _varchar &= ", " & PREFIJO_CAMPOS_CAMBIOSTOCK & "ID_Receptor='" & Principal.empAcceso.codigo & "'"
                             If _cantidad < 0 And _tipo_documento = Constantes.STR_DEVOLUCIONES Then
                                 _varchar &= ", " & PREFIJO_CAMPOS_CAMBIOSTOCK & "Estado='V'"
                             Else
@@ -159,7 +159,7 @@ Partial Public Class frmOrdenTrabajo
                     Dim _enviar_email As Boolean = False
                     ' Reads the first cell of the first row of DataGridView1, so that grid must
                     ' hold a row.
-                    Dim frm As New frmAccionesGuardar(conBD, utl, _tipo_documento, _num_factura_serie, _id_documento, CDbl(DataGridView1.Rows(0).Cells(0).Value), lblEmail.Text, g_Producto_Sistema, _enviar_email, False, 0, 0, False)
+                    Dim frm As New frmAccionesGuardar(conBD, utl, _tipo_documento, _num_factura_serie, _id_documento, CDbl(DataGridView1.Rows(0).Cells(0).Value), lblEmail.Text, Principal.empAcceso, _enviar_email, False, 0, 0, False)
                     ' Cancel keeps the form and its data as they are. Any other result clears the
                     ' form and closes it with OK.
                     If frm.ShowDialog() = DialogResult.Cancel Then

@@ -83,6 +83,6 @@ Partial Public Class frmOrdenTrabajoDistribucion
     End Function
 
     Private Sub lblEmail_Click(sender As Object, e As EventArgs) Handles lblEmail.Click
-        EnviarOrdenTrabajoPorEmail(conexion, util, clave, idOrdenTrabajo, lblEmail.Text, empresa)
+        Global.Utilidades.EmailsSesion.EnviarCorreoBelbedex(conexion, util, clave, idOrdenTrabajo, lblEmail.Text, empresa)
     End Sub
 End Class

@@ -57,7 +57,7 @@ Partial Public Class frmRecogida
                     Me.TopMost = False
                     Dim guardado As Boolean = False
 
-                    Dim frmG = New frmAccionesGuardar(conn, util, tipo_documento, idFactura, numFactura, 0, lblEmail.Text, Principal.permisos_Form_ComoMuestraPago, False, False, 0, 0, False)
+                    Dim frmG = New frmAccionesGuardar(conn, util, tipo_documento, idFactura, numFactura, 0, lblEmail.Text, EmpleadoRecogida, False, False, 0, 0, False)
                     ' Cancel leaves this form open without setting DialogResult.
                     If frmG.ShowDialog = Windows.Forms.DialogResult.Cancel Then
 

@@ -60,3 +60,71 @@ Partial Module Principal
     Friend Sub ObtenerTerminal(ByVal bd As ConexionBD.ConexionBD, ByVal clave As String)
     End Sub
 End Module
+
+Partial Module Principal
+    ' The texts the work order reads by number (the closing question and its title).
+    Friend NotInheritable Class Idioma
+        Public Shared Function RetornarTraduccion(ByVal numero As Integer) As String
+            Return ""
+        End Function
+    End Class
+End Module
+
+Partial Class frmRecogida
+    ' The pick-up's messages, titles and grid columns read by text number (MSGnnnn, TITULOnnnn,
+    ' COL_nnnn and the totals' columns beside them): texts of the program's hidden table.
+    Private ReadOnly COL_0321 As String = ""
+    Private ReadOnly COL_0324 As String = ""
+    Private ReadOnly COL_0325 As String = ""
+    Private ReadOnly COL_0326 As String = ""
+    Private ReadOnly COL_0801 As String = ""
+    Private ReadOnly COL_0327 As String = ""
+    Private ReadOnly COL_0317 As String = ""
+    Private ReadOnly COL_0328 As String = ""
+    Private ReadOnly COL_0329 As String = ""
+    Private ReadOnly COL_0330 As String = ""
+    Private ReadOnly COL_0331 As String = ""
+    Private ReadOnly COL_0160 As String = ""
+    Private ReadOnly COL_BASE_IMP As String = ""
+    Private ReadOnly COL_IMP_BASEIMP As String = ""
+    Private ReadOnly COL_TOTAL_IMP As String = ""
+    Private ReadOnly COL_0332 As String = ""
+    Private ReadOnly MSG0321 As String = ""
+    Private ReadOnly MSG0322 As String = ""
+    Private ReadOnly MSG0333 As String = ""
+    Private ReadOnly MSG0334 As String = ""
+    Private ReadOnly MSG0124 As String = ""
+    Private ReadOnly TITULO0122 As String = ""
+    Private ReadOnly MSG0246 As String = ""
+    Private ReadOnly COL_0323 As String = ""
+End Class
+
+Partial Class frmCobroFactura
+    ' The paper the collection's documents print on, and the set clause of a refund's update of the
+    ' collection row: the other set clauses of this code are hidden text (empty in the first commit).
+    Private ReadOnly IrA As String = ""
+    Private ReadOnly WhereMasUno As String = ""
+End Class
+
+Partial Module Principal
+    ' The paper the sales history prints on (MostrarReport's size), read under this name.
+    Friend ReadOnly PasswordEmpleado As String = ""
+End Module
+
+Partial Class frmHistoricoTalleres
+    ' The document groups (tables) whose deletion is checked, the e-invoice cancellation's caption and
+    ' the messages of the deletion: the program's hidden texts.
+    Private ReadOnly Meta_Group As String = ""
+    Private ReadOnly Meta_Group2 As String = ""
+    Private ReadOnly Meta_Group3 As String = ""
+    Private ReadOnly Meta_GroupAnulacion As String = ""
+    Private ReadOnly Meta_DebePendiente As String = ""
+    Private ReadOnly Meta_Aviso As String = ""
+    Private ReadOnly Meta_NoSePuedeBorrar As String = ""
+    Private ReadOnly Meta_ClienteHaPagado As String = ""
+    Private ReadOnly Meta_AvisoImportante As String = ""
+
+    ''' <summary>The screen's texts in the employee's language come from the program's hidden translations: nothing to change.</summary>
+    Private Sub CambiarIdiomaForm()
+    End Sub
+End Class

@@ -25,8 +25,6 @@ Partial Module Principal
     Friend patron_DISTRIBUCION As Object
     Friend PROVISIONAL_DALVERIA_CANARIAS As Object
     Friend patron_ORDENES_TRABAJO As Object
-    Friend all_mal As Object
-    Friend all_bien As Object
     Friend tabla_PRESUPUESTOS_TOTALES_DETALLES As Object
     Friend tabla_ORDENES_TRABAJO_TOTALES_DETALLES As Object
     Friend descripcionMovVentaCONVERSION_OT As Object
@@ -34,56 +32,37 @@ Partial Module Principal
     Friend motivoMovVentaCONVERSION_A_TIPO_VENTA As Object
     Friend simbolo_SUMA As Object
     Friend tipoMovVentaCONVERSION As Object
-    Friend EsRepDominicana As Object
     Friend formaPago As Object
     Friend BDatos As Object
     Friend SET_STOCK As Object
-    Friend usuario_activo As Object
     Friend MySQl_ON As Object
-    Friend gb_LetraAlmacen As Object
-    Friend controlStock As Object
-    Friend gb_Almacen As Object
     Friend usuarioEmpleado As Object
     Friend USAR_COMANDAS As Object
     Friend Proveedor_Propio As Object
     Friend CentralActual As Object
     Friend clienteEmpresa As Object
-    Friend rutaInformes As Object
     Friend usaCentrales As Object
-    Friend Telefono As Object
     Friend PersonalizarFechaTicket As Object
     Friend GrupoTrabajo As Object
     Friend VolverAtras As Object
     Friend nombreCentral As Object
-    Friend NombreSoftware As Object
-    Friend ComprobacionEspecial As Object
-    Friend TallerEsWelvavo As Object
-    Friend PasswordEmpleado As Object
     Friend RegistrarMovimientos As Object
     Friend NumeroCaja As Object
     Friend nTiendaActual As Object
-    Friend configuracionEspecial As Object
     Friend usaClienteEmpresa As Object
-    Friend TelefonoMostrar As Object
-    Friend almacenEspecial As Object
     Friend agencia As Object
-    Friend EmpleadoAcceso As Object
-    Friend NombreEmpleado As Object
     Friend Trabajador As Object
     Friend USAMOS_TICKETBAI As Object
     Friend RestaStockTaller As Object
     Friend HoraReferenciaClienteString As Object
     Friend DatosAplicacion As Object
-    Friend permisos_Form_ComoMuestraPago As Object
     Friend DosLugares As Object
     Friend ModuloMantenimiento As Object
     Friend Empleados As Object
     Friend ModuloMovimientosStocks As Object
-    Friend rutaInformesVentas As Object
     Friend FILAVACIA As Object
     Friend NumeroFacturaUnica As Object
     Friend empresa As Object
-    Friend nombreEmpresa As Object
     Friend STOCK_PRODUCTOS As Object
     Friend Function cmdRegresar_Click(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -115,16 +94,10 @@ Partial Module Principal
     Friend Function EsProgramadorOrDeveloper(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function esWelvavo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function existenRecepcionesPedido(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function existeTablaServicio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function FechaOT2(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function FormatNumero(ByVal ParamArray valores() As Object) As Object
@@ -155,9 +128,6 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function ObtenerDeudaVentaHastaNumMovimiento(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function obtenerFechaCambioUltimoEstado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function obtenerFechaFacturacion_Presupuesto(ByVal ParamArray valores() As Object) As Object
@@ -268,9 +238,6 @@ Partial Module Principal
         Public Shared ReadOnly tablaVentasFacturacion As Object
         Public Shared ReadOnly tipoArticulo As Object
         Public Shared ReadOnly tipoServicio As Object
-    End Class
-    Friend Class Idioma
-        Public Shared ReadOnly RetornarTraduccion As Object
     End Class
     Friend Class Tablas_BD
         Friend Class Presupuestos_Aseg

@@ -22,6 +22,34 @@ Partial Public Module Principal
     Friend puntoventa As String = ""
     Friend puntoventaSegSocial As String = ""
     Friend ConsultarPromos As Boolean
+    ' What the work order sets by the customer's database (the company's name, a special set-up and the
+    ' reports' folders), and whether stock changes are logged: nothing turns that on.
+    Friend nombreEmpresa As String = ""
+    Friend configuracionEspecial As Boolean
+    Friend rutaInformes As String = ""
+    Friend rutaInformesVentas As String = ""
+    Friend controlStock As Boolean
+
+    ' What the sales history of the workshop sets by the customer's database (the program's name and
+    ' phone shown), the warehouse that merging delivery notes sets from hidden texts, and whether the
+    ' program runs for the Dominican Republic: nothing else sets them.
+    Friend NombreSoftware As String = ""
+    Friend TallerEsWelvavo As Boolean
+    Friend Telefono As String = ""
+    Friend TelefonoMostrar As String = ""
+    Friend gb_LetraAlmacen As String = ""
+    Friend gb_Almacen As String = ""
+    Friend almacenEspecial As String = ""
+    Friend ComprobacionEspecial As Boolean
+    Friend EsRepDominicana As Boolean
+    ' What a conversion gives when it went through, or not.
+    Friend Const all_bien As Boolean = True
+    Friend Const all_mal As Boolean = False
+
+    ''' <summary>Whether the database is the one the workshop history marked (TallerEsWelvavo).</summary>
+    Friend Function esWelvavo(ByVal bd As ConexionBD.ConexionBD) As Boolean
+        Return TallerEsWelvavo
+    End Function
 
     ' Decimals of amounts.
     Friend numDecimales As Integer = 2

@@ -6,7 +6,6 @@ Partial Class frmAccionesGuardar
 
     Private tickets As Object
     Private FORMATO_A5_ORDEN_TRABAJO As Object
-    Private esTaller As Object
     Private CONTADORES As Object
     Private TIPO_CLIENTE_FRANQUICIA As Object
     Private gTipoAbono As Object
@@ -20,7 +19,6 @@ Partial Class frmAccionesGuardar
     Private FacturaAParcial As Object
     Private PresupuestoReal As Object
     Private PresupuestoAParcial As Object
-    Private numFacturaReal As Object
     Private Function CargaDatosSegunCliente(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -34,9 +32,6 @@ Partial Class frmAccionesGuardar
         Return Nothing
     End Function
     Private Function Inicializa(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function MostrarNumeroFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerNumAbonoRectificativo(ByVal ParamArray valores() As Object) As Object

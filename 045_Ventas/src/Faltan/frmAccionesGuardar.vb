@@ -72,4 +72,15 @@ Partial Public Class frmAccionesGuardar
         Left = margen
     End Sub
 
+    ' The invoice number the save gave, and whether the document is a workshop's (set when the form
+    ' opens; nothing else reads them).
+    Private numFacturaReal As Long
+    Private esTaller As Boolean
+
+    ''' <summary>Shows the number the document was saved under.</summary>
+    Private Sub MostrarNumeroFactura(ByVal numero As String)
+        lblNumVenta.Text = numero
+        frDatosVenta.Visible = True
+    End Sub
+
 End Class

@@ -4,19 +4,8 @@
 
 Partial Class frmCobroFactura
 
-    Private _colorVale As Object
-    Private estructCliente As Object
-    Private NombreClienteCodigo As Object
-    Private ClienteSeleccionado As Object
-    Private FNula As Object
     Private vendedorEMail As Object
-    Private empEmpresa As Object
-    Private clienteEMail As Object
-    Private IrA As Object
-    Private FechaNula As Object
-    Private WhereMasUno As Object
     Private obsVentaDet As Object
-    Private NumNulo As Object
     Private Function Enviar_Factura_AVendedor(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -51,9 +40,6 @@ Partial Class frmCobroFactura
         Return Nothing
     End Function
     Private Function MostrarEnTextBox(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerFechaVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerNumValeDescuento(ByVal ParamArray valores() As Object) As Object

@@ -79,4 +79,21 @@ Partial Public Class frmCobroFactura
         Return True
     End Function
 
+    ' The sister payment code (frmAccionesGuardar) passes 0 where this one passes FNula; a null number
+    ' and a null date are the program's own (#1/1/1900# stands for no date).
+    Private Const FNula As Integer = 0
+    Private Const NumNulo As Long = 0
+    Private ReadOnly FechaNula As Date = #1/1/1900#
+    ' The vouchers' colour and the customer some databases start the collection on (set by the
+    ' constructor; nothing else reads them).
+    Private _colorVale As String = ""
+    Private estructCliente As Boolean
+    Private NombreClienteCodigo As String = ""
+    Private ClienteSeleccionado As String = ""
+
+    ''' <summary>The date of the sale collected (Principal.obtenerFecha_PresupuestoFactura reads it).</summary>
+    Private Function obtenerFechaVenta(ByVal bd As ConexionBD.ConexionBD, ByVal numVenta As Long) As Date
+        Return Principal.obtenerFecha_PresupuestoFactura(bd, numVenta, tpvTipoDoc)
+    End Function
+
 End Class

@@ -4,9 +4,6 @@
 
 Partial Class frmHistorico
 
-    Private Function ActualizarHistorico(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private gcTipoProducto As Object
     Private gcTipoPendiente As Object
     Private gcTipoCompra As Object
@@ -41,10 +38,7 @@ Partial Class frmHistorico
     Private colMatAdicVenta As Object
     Private colRequerimientosVenta As Object
     Private colEstadoVenta As Object
-    Private WINNUMALB As Object
     Private COMPGRUPSERV As Object
-    Private msgBorrarFactura As Object
-    Private msgCaption As Object
     Private IdiomaBD As Object
     Private NOMBRE_TABLA_MOVIMIENTOS As Object
     Private NOMBRE_ALBARANES As Object
@@ -56,9 +50,6 @@ Partial Class frmHistorico
         Return Nothing
     End Function
     Private Function BorrarRegistroHacienda(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function BorrarVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CrearChartFacturas(ByVal ParamArray valores() As Object) As Object
@@ -74,9 +65,6 @@ Partial Class frmHistorico
         Return Nothing
     End Function
     Private Function GraficoLineas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ImprimirFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerEstadoVenta(ByVal ParamArray valores() As Object) As Object

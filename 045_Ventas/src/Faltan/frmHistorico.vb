@@ -115,4 +115,26 @@ Partial Public Class frmHistorico
         lblFecha.Text = "" & fila.Cells("fecha").Value
     End Sub
 
+    ' The question before deleting a document.
+    Private Const msgBorrarFactura As String = "¿Desea borrar el documento seleccionado?"
+    Private Const msgCaption As String = "Borrar"
+
+    ''' <summary>
+    ''' Deletes the sales document with its lines and payments; gives in numFact the number of the
+    ''' document deleted, which the e-invoicing steps after it report.
+    ''' </summary>
+    Private Function BorrarVenta(ByVal estado As String, ByVal idVenta As Long, ByRef numFact As Long) As Boolean
+        If Principal.EjecutarSQL(conexionBDLocal, "DELETE FROM ventas WHERE numVenta = ?", idVenta) <> 1 Then Return False
+        Principal.EjecutarSQL(conexionBDLocal, "DELETE FROM DetallesVentas WHERE numVenta = ?", idVenta)
+        Principal.EjecutarSQL(conexionBDLocal, "DELETE FROM MovimientosVentas WHERE numVenta = ?", idVenta)
+        numFact = idVenta
+        Return True
+    End Function
+
+    ''' <summary>Prints the document double-clicked, as the print button does.</summary>
+    Private Sub ImprimirFactura(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Global.Utilidades.Utilidades1, ByVal tipo As String, ByVal numero As Long,
+                                ByVal cliente As String, ByVal codCliente As Long)
+        Dim informe As New ImpresionVentas.MostrarReport(bd, tipo, numero)
+    End Sub
+
 End Class

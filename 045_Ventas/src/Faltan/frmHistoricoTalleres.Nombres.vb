@@ -5,18 +5,6 @@
 Partial Class frmHistoricoTalleres
 
     Private nombre_cliente As Object
-    Private Meta_Group As Object
-    Private Meta_Group2 As Object
-    Private Meta_Aviso As Object
-    Private Meta_DebePendiente As Object
-    Private Meta_Group3 As Object
-    Private Meta_NoSePuedeBorrar As Object
-    Private Meta_ClienteHaPagado As Object
-    Private Meta_AvisoImportante As Object
-    Private Meta_GroupAnulacion As Object
-    Private Function CambiarIdiomaForm(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function CancelarAnticipos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

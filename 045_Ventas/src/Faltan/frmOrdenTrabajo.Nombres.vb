@@ -4,32 +4,16 @@
 
 Partial Class frmOrdenTrabajo
 
-    Private Function ActivaGrabacionObservaciones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function agregar_Fila_GridDetalles(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private cambiosRealizados As Object
-    Private servicioCargado As Object
     Private manejoClick As Object
-    Private g_Control_Stock As Object
     Private PREFIJO_CAMPOS_PRODUCTOS As Object
     Private g_Formato_Fecha As Object
     Private PREFIJO_CAMPOS_CAMBIOSTOCK As Object
-    Private g_Producto_Sistema As Object
     Private DINERO As Object
     Private CambiosSegunPreferencias As Object
-    Private Function BuscarProductos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function calculaBotones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function calculaIRPF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function calculaRE(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CargarConfiguracion(ByVal ParamArray valores() As Object) As Object

@@ -203,7 +203,11 @@ Partial Public Class frmOrdenTrabajo
 
     ''' <summary>The lists show only the products and services whose name holds the text typed.</summary>
     Private Sub txtBuscaProducto_TextChanged(sender As Object, e As EventArgs) Handles txtBuscaProducto.TextChanged
-        Dim texto As String = UCase(txtBuscaProducto.Text)
+        BuscarProductos(txtBuscaProducto.Text)
+    End Sub
+
+    Private Sub BuscarProductos(ByVal busqueda As String)
+        Dim texto As String = UCase(busqueda)
         gridProductos.CurrentCell = Nothing
         gridServicios.CurrentCell = Nothing
         For Each fila As DataGridViewRow In gridProductos.Rows
@@ -240,5 +244,33 @@ Partial Public Class frmOrdenTrabajo
         If _num_factura_serie <= 0 Then Return
         Dim informe As New ImpresionVentas.MostrarReportTalleres(bd, _tipo_documento, _num_factura_serie)
     End Sub
+
+    ' The order loaded in the screen, released when it closes (FormClosing); nothing else reads it.
+    Private servicioCargado As Object
+
+    ''' <summary>Observations typed on a saved order are a change still to save (the close asks about it).</summary>
+    Private Sub ActivaGrabacionObservaciones(ByVal activa As Boolean)
+        cambiosPendientes = activa
+    End Sub
+
+    ''' <summary>The withholding: the percentage in txtIrpf of the order's base, when IRPF is chosen.</summary>
+    Private Function calculaIRPF() As Double
+        If Not chkIRPF.Checked Then Return 0
+        Dim base As Double = 0
+        For Each fila As DataGridViewRow In gridDetalles.Rows
+            base += Val("" & fila.Cells(Constantes.colImporte).Value)
+        Next
+        Return base * Val(txtIrpf.Text.Replace(",", ".")) / 100
+    End Function
+
+    ''' <summary>The equivalence surcharge: the percentage in txtREquiv of the base of the lines with VAT, when it is chosen.</summary>
+    Private Function calculaRE() As Double
+        If Not chkREquiv.Checked Then Return 0
+        Dim base As Double = 0
+        For Each fila As DataGridViewRow In gridDetalles.Rows
+            If Val("" & fila.Cells(Constantes.colIVA).Value) <> 0 Then base += Val("" & fila.Cells(Constantes.colImporte).Value)
+        Next
+        Return base * Val(txtREquiv.Text.Replace(",", ".")) / 100
+    End Function
 
 End Class

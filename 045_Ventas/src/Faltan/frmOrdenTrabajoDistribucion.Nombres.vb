@@ -79,9 +79,6 @@ Partial Class frmOrdenTrabajoDistribucion
     Private Function DevolverStock(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function EnviarOrdenTrabajoPorEmail(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function finRefresh(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

@@ -5,30 +5,6 @@
 Partial Class frmRecogida
 
     Private EmpleadoSupervisor As Object
-    Private COL_0321 As Object
-    Private COL_0324 As Object
-    Private COL_0325 As Object
-    Private COL_0326 As Object
-    Private COL_0801 As Object
-    Private COL_0327 As Object
-    Private COL_0317 As Object
-    Private COL_0328 As Object
-    Private COL_0329 As Object
-    Private COL_0330 As Object
-    Private COL_0331 As Object
-    Private COL_0160 As Object
-    Private COL_BASE_IMP As Object
-    Private COL_IMP_BASEIMP As Object
-    Private COL_TOTAL_IMP As Object
-    Private COL_0332 As Object
-    Private MSG0321 As Object
-    Private MSG0322 As Object
-    Private MSG0333 As Object
-    Private MSG0334 As Object
-    Private MSG0124 As Object
-    Private TITULO0122 As Object
-    Private MSG0246 As Object
-    Private COL_0323 As Object
     Private Function DeshacerEstadosFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
