@@ -140,8 +140,8 @@ Partial Public Module Principal
         Dim result As Boolean = False
         If fechaFactura = #1/1/1900# Then fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
 
-        If obtenerNumFacturas(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
-            If obtenerLineasVenta(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
+        If convertirPresupuesto_Comprobacion(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
+            If convertirPresupuesto_FacturaElectronica(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
                 If tipoVenta = "PRESUPUESTO" And cff963fbe0dfda06ce4d91812d03d3891 And bd.idCliente = 1 Then
                     bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
                     result = True
@@ -165,8 +165,8 @@ Partial Public Module Principal
         Dim result As Boolean = False
         If fechaFactura = #1/1/1900# Then fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
 
-        If obtenerNumFacturas(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
-            If obtenerLineasVenta(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
+        If convertirPresupuesto_Comprobacion(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
+            If convertirPresupuesto_FacturaElectronica(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
                 If tipoVenta = "PRESUPUESTO" And cff963fbe0dfda06ce4d91812d03d3891 And bd.idCliente = 1 Then
                     Dim updated = bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
                     result = True

@@ -128,3 +128,24 @@ Partial Class frmHistoricoTalleres
     Private Sub CambiarIdiomaForm()
     End Sub
 End Class
+
+Partial Class frmHistoricoDistribucion
+    ' The kinds of management (scrambled names whose texts the program hides), the notice without
+    ' coordinates (a number), the questions and titles of a refused deletion, and the paper its documents
+    ' print on (MostrarReport's size, read under the name Usuario).
+    Private ReadOnly Mimevex As String = ""
+    Private ReadOnly ValvoTia As String = ""
+    Private ReadOnly ixtera As String = ""
+    Private ReadOnly SolvorioMiveren As String = ""
+    Private ReadOnly EvvaNex As String = ""
+    Private ReadOnly MIVEREN As String = ""
+    Private ReadOnly No_hay_coordenadas As Integer = 0
+    Private ReadOnly Usuario As String = ""
+    Private NotInheritable Class Preguntas
+        Public Const MSG_NoEliminarFacturaConVales As String = ""
+        Public Const MSG_NoEliminarTicketFactura As String = ""
+        Public Const MSG_NoEliminarTicketFacturaFactorZ As String = ""
+        Public Const TIT_NoEliminarFacturaConVales As String = ""
+        Public Const TIT_NoEliminarTicketFactura As String = ""
+    End Class
+End Class

@@ -129,4 +129,11 @@ Partial Public Module Principal
         Return If(IsDBNull(pagado.Rows(0)(0)), 0, CDbl(pagado.Rows(0)(0)))
     End Function
 
+    ''' <summary>The name of a customer by its code ("" when there is none).</summary>
+    Friend Function devolverNombreCliente(ByVal bd As ConexionBD.ConexionBD, ByVal codCliente As Long) As String
+        Dim cliente As DataTable = ConsultaSQL(bd, "SELECT nombre FROM Clientes WHERE codigo_cli = ?", codCliente)
+        If cliente.Rows.Count = 0 Then Return ""
+        Return "" & cliente.Rows(0)(0).ToString()
+    End Function
+
 End Module

@@ -82,9 +82,6 @@ Partial Module Principal
     Friend Function devBonoActivoCliente(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function devolverNombreCliente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function EsPaisPeruChile(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -145,9 +142,6 @@ Partial Module Principal
     Friend Function ObtenerImporteGastosSuplidos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function obtenerLineasVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function obtenerLineasVenta_Distribucion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -155,9 +149,6 @@ Partial Module Principal
         Return Nothing
     End Function
     Friend Function ObtenerNombreCategoria(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function obtenerNumFacturas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function obtenerNumFacturasAlbaran(ByVal ParamArray valores() As Object) As Object

@@ -4,4 +4,8 @@ Partial Class frmHistoricoDistribucion
 
     Friend WithEvents cbTipoInforme As System.Windows.Forms.ComboBox
 
+    ' Yes and no, as the screen's visibility reads them.
+    Private Const Boleano_si As Boolean = True
+    Private Const Boleano_no As Boolean = False
+
 End Class

@@ -11,23 +11,13 @@ Partial Class frmHistoricoDistribucion
     Private rectificativa As Object
     Private ID_VENTA_REFERECIA As Object
     Private MiFormatoFechaConHora As Object
-    Private Mimevex As Object
     Private GestionDistribucion As Object
-    Private ValvoTia As Object
-    Private ixtera As Object
-    Private No_hay_coordenadas As Object
-    Private Boleano_no As Object
-    Private SolvorioMiveren As Object
     Private ComprobarAcceso_fechas As Object
     Private ComprobarAcceso_fechasHasta As Object
-    Private EvvaNex As Object
     Private Empresa As Object
-    Private MIVEREN As Object
-    Private Boleano_si As Object
     Private ConsultaFormasPagoActivas As Object
     Private TextoIdFormasPagos As Object
     Private TextoDescripcionFormasPago As Object
-    Private Usuario As Object
     Private c_Nuevo As Object
     Private c_Modificar As Object
     Private c_Eliminar As Object
@@ -67,13 +57,6 @@ Partial Class frmHistoricoDistribucion
     End Class
     Friend Class NombresParametros
         Public Shared ReadOnly FECHAS_PORDEFECTO_EN_HISTORICO As Object
-    End Class
-    Friend Class Preguntas
-        Public Shared ReadOnly MSG_NoEliminarFacturaConVales As Object
-        Public Shared ReadOnly MSG_NoEliminarTicketFactura As Object
-        Public Shared ReadOnly MSG_NoEliminarTicketFacturaFactorZ As Object
-        Public Shared ReadOnly TIT_NoEliminarFacturaConVales As Object
-        Public Shared ReadOnly TIT_NoEliminarTicketFactura As Object
     End Class
     Friend Class enumTipoInformeDistribucionVendedor
         Public Shared ReadOnly DistribucionReal As Object
