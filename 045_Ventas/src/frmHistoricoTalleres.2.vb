@@ -47,6 +47,7 @@ Partial Public Class frmHistoricoTalleres
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _tipoVenta As String, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado, ByVal _vieneFrmFactura As Boolean, Optional ByVal ConvertirPresupuestoenFactura As Boolean = False, Optional ByVal ConvertirPresupuestoenAlbaran As Boolean = False, Optional codClienteHist As Long = -1)
 
+        InitializeComponent()
         con = _bd
         ut = _ut
         Me.TipoVenta = _tipoVenta

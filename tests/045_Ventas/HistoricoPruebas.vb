@@ -56,4 +56,32 @@ Public Class HistoricoPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BorrarUnDocumentoQuitaSusLineasYCobrosSoloSiSeAcepta()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("INSERT INTO ventas (numVenta, tipo, fecha, nomCliente, total, estado) VALUES (11, 'FACTURA', '2024-01-10', 'Bar Central', 100, 'PENDIENTE')")
+            bd.Ejecutar("INSERT INTO ventas (numVenta, tipo, fecha, nomCliente, total, estado) VALUES (12, 'FACTURA', '2024-01-11', 'Talleres Sur', 50, 'PENDIENTE')")
+            bd.Ejecutar("INSERT INTO DetallesVentas (numVenta, codigo, descripcion, cantidad, precio) VALUES (11, '10', 'Filtro', 1, 100)")
+            bd.Ejecutar("INSERT INTO MovimientosVentas (numVenta, tipo, fecha, formaPago, debe, haber) VALUES (11, 'FACTURA', '2024-01-12', 'EFECTIVO', 0, 20)")
+            Dim f As frmHistorico = frmHistorico.Instance(Conexion(bd), Util(bd), "", New PermisosEmpleado.PermisosEmpleado(1, "Ana"), False, False)
+            f.Show()
+            Try
+                Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridVentas")
+                grid.CurrentCell = grid.Rows(1).Cells("numVenta")
+                Assert.Equal(11L, CLng(grid.CurrentRow.Cells("numVenta").Value))
+                ' Cancelling the question keeps the document.
+                Ctl(Of Button)(f, "btBorrarFactura").PerformClick()
+                Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM ventas")))
+                dialogos.Respuesta = DialogResult.OK
+                Ctl(Of Button)(f, "btBorrarFactura").PerformClick()
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM ventas WHERE numVenta = 11")))
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM DetallesVentas")))
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM MovimientosVentas")))
+                Assert.Equal("12", Numeros(grid))
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class

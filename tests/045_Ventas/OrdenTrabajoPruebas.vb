@@ -31,4 +31,36 @@ Public Class OrdenTrabajoPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ClienteTecleadoYRetencionYRecargoDeLaOrden()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("INSERT INTO Clientes (codigo_cli, nombre) VALUES (7, 'Talleres Sur')")
+            bd.Ejecutar("INSERT INTO Clientes (codigo_cli, nombre) VALUES (8, 'Bar Central')")
+            bd.Ejecutar("INSERT INTO Producto (Codigo, Nombre, Precio_Venta, Porcentaje_IVA, Stock) VALUES ('10', 'Filtro', 20, 21, 5)")
+            bd.Ejecutar("INSERT INTO Tienda_serv (Codigo, Descripcion, Precio, Tipo_IVA) VALUES (3, 'Mano de obra', 30, 0)")
+            Dim f As frmOrdenTrabajo = frmOrdenTrabajo.Instance(Conexion(bd), Util(bd), New PermisosEmpleado.PermisosEmpleado(1, "Ana"), "Ordenes Trabajo", 0, -1)
+            f.Show()
+            Try
+                Dim busca As TextBox = Ctl(Of TextBox)(f, "txtBuscaCliente")
+                busca.Text = "sur"
+                Assert.Equal(1, Ctl(Of ListBox)(f, "lbClientes").Items.Count)
+                ' Enter takes the customer the search leaves.
+                GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(busca, {New KeyPressEventArgs(ChrW(Keys.Enter))})
+                Assert.Equal("Talleres Sur", Ctl(Of Label)(f, "lblNomCliente").Text)
+
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridProductos"), 0)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridServicios"), 0)
+                ' The withholding takes the whole base (20 + 30); the surcharge only the lines with VAT.
+                Ctl(Of RadioButton)(f, "chkIRPF").Checked = True
+                Ctl(Of TextBox)(f, "txtIrpf").Text = "15"
+                Assert.Equal(7.5, CDbl(Ctl(Of Label)(f, "lblValIRPF").Text), 2)
+                Ctl(Of RadioButton)(f, "chkREquiv").Checked = True
+                Ctl(Of TextBox)(f, "txtREquiv").Text = "5.2"
+                Assert.Equal(1.04, CDbl(Ctl(Of Label)(f, "lblValREquiv").Text), 2)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -149,3 +149,9 @@ Partial Class frmHistoricoDistribucion
         Public Const TIT_NoEliminarTicketFactura As String = ""
     End Class
 End Class
+
+Partial Module Principal
+    ' The address of the screens' video tutorials: the other parts open theirs from hidden texts
+    ' (039's StringTable.ReadEncodedString(1659)).
+    Friend ReadOnly DireccionVideos As String = ""
+End Module

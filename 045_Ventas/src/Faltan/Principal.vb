@@ -142,4 +142,22 @@ Partial Public Module Principal
         Return False
     End Function
 
+    ''' <summary>
+    ''' A screen's help: the PDF named after its title in the AYUDAS folder beside the program (as the
+    ''' catalogues' help opens it), or the notice that it is not installed.
+    ''' </summary>
+    Friend Sub AbrirAyuda(ByVal titulo As String)
+        Dim pdf As String = IO.Path.Combine(Application.StartupPath, "AYUDAS", LCase(titulo) & ".pdf")
+        If IO.File.Exists(pdf) Then
+            Process.Start(pdf)
+        Else
+            MsgBox("No existe el archivo de ayuda: '" & LCase(titulo) & ".pdf'", MsgBoxStyle.Information, "Ayuda no disponible")
+        End If
+    End Sub
+
+    ''' <summary>The screens' video tutorial, at the address the program keeps (DireccionVideos).</summary>
+    Friend Sub AbrirVideo()
+        If DireccionVideos <> "" Then Process.Start(DireccionVideos)
+    End Sub
+
 End Module

@@ -568,7 +568,7 @@ Partial Public Class frmFactura
         frSelProducto.Visible = False
     End Sub
 
-    Private Sub cmdMoverObs_Click(sender As Object, e As EventArgs) Handles cmdMoverObs.Click
+    Private Sub cmdMoverObs_Click(sender As Object, e As EventArgs) Handles cmdMoverObs.Click, Button2.Click
         frObservaciones.Visible = Not frObservaciones.Visible
     End Sub
 
@@ -593,5 +593,90 @@ Partial Public Class frmFactura
         Next
         Return unidades
     End Function
+
+#Region "Eventos"
+
+    ''' <summary>The editor's help, as the other screens open theirs.</summary>
+    Private Sub cmdAyuda_Click(sender As Object, e As EventArgs) Handles cmdAyuda.Click
+        Principal.AbrirAyuda(lblTitulo.Text)
+    End Sub
+
+    Private Sub cmdYoutube_Click(sender As Object, e As EventArgs) Handles cmdYoutube.Click
+        Principal.AbrirVideo()
+    End Sub
+
+    ''' <summary>Sends the saved document to the customer's mail (025's sender).</summary>
+    Private Sub cmdEnviarEmail_Click(sender As Object, e As EventArgs) Handles cmdEnviarEmail.Click
+        If numeroVenta <= 0 OrElse lblEmail.Text = "" Then Return
+        Dim documento As String = TipoVentaDocumento() & " " & numeroVenta
+        Dim correo As New EnvioEmail.EnviarCorreo(_bd, _ut)
+        correo.EnviarMensajeSimple(lblEmail.Text, documento, documento & " - " & lblNomCliente.Text, "")
+    End Sub
+
+    ''' <summary>A new product (044's products screen); the list shows it after.</summary>
+    Private Sub cmdNuevoProd_Click(sender As Object, e As EventArgs) Handles cmdNuevoProd.Click
+        Dim pantallaProductos As New Productos.frmPrincipal(_bd, _ut, Principal.EmpleadoActual, False)
+        pantallaProductos.ShowDialog()
+        CargarProductos()
+    End Sub
+
+    ''' <summary>A new service (048's services screen); the list shows it after.</summary>
+    Private Sub cmdNuevoServ_Click(sender As Object, e As EventArgs) Handles cmdNuevoServ.Click
+        Servicios.frmPrincipal.Instance(_bd, _ut, False).ShowDialog()
+        CargarServicios()
+    End Sub
+
+    ''' <summary>A new insurer (007's insurers screen).</summary>
+    Private Sub picNuevoSeguro_Click(sender As Object, e As EventArgs) Handles picNuevoSeguro.Click
+        Aseguradoras.frmPrincipal.Instance(_bd, _ut, Principal.EmpleadoActual).ShowDialog()
+    End Sub
+
+    Private Sub frSelProducto_VisibleChanged(sender As Object, e As EventArgs) Handles frSelProducto.VisibleChanged
+        If frSelProducto.Visible Then txtBuscaProducto.Focus()
+    End Sub
+
+    ''' <summary>The editor's start: the customer search takes the focus, once.</summary>
+    Private Sub tmrInicio_Tick(sender As Object, e As EventArgs) Handles tmrInicio.Tick
+        tmrInicio.Enabled = False
+        txtBuscaCliente.Focus()
+    End Sub
+
+    ''' <summary>The product search takes the focus once the picker shows.</summary>
+    Private Sub tmrSelProducto_Tick(sender As Object, e As EventArgs) Handles tmrSelProducto.Tick
+        tmrSelProducto.Enabled = False
+        If frSelProducto.Visible Then txtBuscaProducto.Focus()
+    End Sub
+
+    ''' <summary>The lines scroll to the last one added.</summary>
+    Private Sub tmrMueveGridVentas_Tick(sender As Object, e As EventArgs) Handles tmrMueveGridVentas.Tick
+        tmrMueveGridVentas.Enabled = False
+        If gridDetalles.Rows.Count > 0 Then gridDetalles.FirstDisplayedScrollingRowIndex = gridDetalles.Rows.Count - 1
+    End Sub
+
+    ''' <summary>The observations panel comes up into view, 10 points a tick.</summary>
+    Private Sub tmrMueveObs_Tick(sender As Object, e As EventArgs) Handles tmrMueveObs.Tick
+        If frObservaciones.Parent IsNot Nothing AndAlso frObservaciones.Bottom > frObservaciones.Parent.ClientSize.Height Then
+            frObservaciones.Top -= 10
+        Else
+            tmrMueveObs.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>The sale's data blink in the highlight colour three times, when a customer is chosen.</summary>
+    Private Sub tmrResalto_Tick(sender As Object, e As EventArgs) Handles tmrResalto.Tick
+        contadorResalto += 1
+        frInfoVenta.BackColor = If(contadorResalto Mod 2 = 1, colorResalto, colorNormal)
+        If contadorResalto >= 6 Then
+            tmrResalto.Enabled = False
+            contadorResalto = 0
+        End If
+    End Sub
+
+    ''' <summary>The customer's notice blinks while the timer runs.</summary>
+    Private Sub tmrMensajeCliente_Tick(sender As Object, e As EventArgs) Handles tmrMensajeCliente.Tick
+        lblInfoDescuento.Visible = Not lblInfoDescuento.Visible
+    End Sub
+
+#End Region
 
 End Class

@@ -8,4 +8,10 @@ Partial Class frmHistoricoDistribucion
     Private Const Boleano_si As Boolean = True
     Private Const Boleano_no As Boolean = False
 
+
+    ''' <summary>The history's help, as the other screens open theirs.</summary>
+    Private Sub cmdAyuda_Click(sender As Object, e As EventArgs) Handles cmdAyuda.Click
+        Principal.AbrirAyuda(lblTitulo.Text)
+    End Sub
+
 End Class

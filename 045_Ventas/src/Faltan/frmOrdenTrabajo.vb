@@ -273,4 +273,148 @@ Partial Public Class frmOrdenTrabajo
         Return base * Val(txtREquiv.Text.Replace(",", ".")) / 100
     End Function
 
+#Region "Eventos"
+
+    ''' <summary>The work order's help, as the other screens open theirs.</summary>
+    Private Sub cmdAyuda_Click(sender As Object, e As EventArgs) Handles cmdAyuda.Click
+        Principal.AbrirAyuda(lblTitulo.Text)
+    End Sub
+
+    Private Sub cmdYoutube_Click(sender As Object, e As EventArgs) Handles cmdYoutube.Click
+        Principal.AbrirVideo()
+    End Sub
+
+    ''' <summary>A new product (044's products screen).</summary>
+    Private Sub cmdNuevoProd_Click(sender As Object, e As EventArgs) Handles cmdNuevoProd.Click
+        Dim pantallaProductos As New Productos.frmPrincipal(bd, ut, Principal.empAcceso, False)
+        pantallaProductos.ShowDialog()
+    End Sub
+
+    ''' <summary>A new service (048's services screen).</summary>
+    Private Sub cmdNuevoServ_Click(sender As Object, e As EventArgs) Handles cmdNuevoServ.Click
+        Servicios.frmPrincipal.Instance(bd, ut, False).ShowDialog()
+    End Sub
+
+    ''' <summary>A new insurer (007's insurers screen).</summary>
+    Private Sub picNuevoSeguro_Click(sender As Object, e As EventArgs) Handles picNuevoSeguro.Click
+        Aseguradoras.frmPrincipal.Instance(bd, ut, Principal.empAcceso).ShowDialog()
+    End Sub
+
+    ''' <summary>A new vehicle of the order's customer (031's vehicles screen).</summary>
+    Private Sub btnNuevoVehiculo_Click(sender As Object, e As EventArgs) Handles btnNuevoVehiculo.Click
+        Vehiculos.frmPrincipal.Instance(bd, ut, CInt(codCliente), True).ShowDialog()
+    End Sub
+
+    ''' <summary>The vehicle clicked is the order's.</summary>
+    Private Sub gridVehiculos_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridVehiculos.CellClick
+        If e.RowIndex < 0 Then Return
+        filaVehiculo = e.RowIndex
+        codVehiculo = CLng(Val("" & gridVehiculos.Rows(e.RowIndex).Cells("codigovehiculo").Value))
+    End Sub
+
+    ''' <summary>The credit note of the saved order (frmAbono, as the menus open it).</summary>
+    Private Sub cmdAbono_Click(sender As Object, e As EventArgs) Handles cmdAbono.Click
+        If _num_factura_serie <= 0 Then Return
+        Dim abono As New frmAbono(bd, ut, _num_factura_serie, codCliente, _tipo_documento, Principal.empAcceso)
+        abono.ShowDialog()
+    End Sub
+
+    ''' <summary>The history of the documents of this kind.</summary>
+    Private Sub cmdHistorico_Click(sender As Object, e As EventArgs) Handles cmdHistorico.Click
+        frmHistorico.Instance(bd, ut, tipo, Principal.empAcceso, False, False).Show()
+    End Sub
+
+    ''' <summary>Starts a new quote on an empty order.</summary>
+    Private Sub cmdNuevoPresupuesto_Click(sender As Object, e As EventArgs) Handles cmdNuevoPresupuesto.Click
+        LimpiarFormulario(False)
+        _num_factura_serie = 0 : _id_documento = 0
+        esPresupuesto = True
+        lblTitulo.Text = Principal.TIPO_PRESUPUESTO
+    End Sub
+
+    ''' <summary>Turns the saved order into an invoice on the date asked for, as the history does.</summary>
+    Private Sub cmdPasarAFactura_Click(sender As Object, e As EventArgs) Handles cmdPasarAFactura.Click
+        If _num_factura_serie <= 0 Then Return
+        Dim pasar As New frPasarAFactura(bd, ut, lblNomCliente.Text, _num_factura_serie, CStr(DataGridView1.Rows(0).Cells(0).Value), False)
+        If pasar.ShowDialog() <> DialogResult.OK Then Return
+        Dim numFactura As Long = Principal.ObtenerNumVenta(bd, Principal.TIPO_FACTURA)
+        If Not Principal.convertirOrdenTrabajo_Factura(bd, _num_factura_serie, numFactura, Principal.TIPO_FACTURA, Principal.empAcceso, pasar.dtpFechaFactura.Value) Then
+            MsgBox("La orden no se ha podido pasar a factura.", MsgBoxStyle.Exclamation, "Aviso")
+        End If
+    End Sub
+
+    ' The customers the list shows, in its order.
+    Private ReadOnly codigosClientes As New List(Of Long)
+
+    ''' <summary>The customers whose name holds the text typed.</summary>
+    Private Sub txtBuscaCliente_TextChanged(sender As Object, e As EventArgs) Handles txtBuscaCliente.TextChanged
+        lbClientes.Items.Clear()
+        codigosClientes.Clear()
+        If txtBuscaCliente.Text = "" Then
+            lbClientes.Visible = False
+            Return
+        End If
+        For Each c As DataRow In Principal.ConsultaSQL(bd, "SELECT codigo_cli, nombre FROM Clientes WHERE nombre LIKE ? ORDER BY nombre", "%" & txtBuscaCliente.Text & "%").Rows
+            codigosClientes.Add(CLng(c("codigo_cli")))
+            lbClientes.Items.Add("" & c("nombre").ToString())
+        Next
+        lbClientes.Visible = lbClientes.Items.Count > 0
+    End Sub
+
+    Private Sub lbClientes_Click(sender As Object, e As EventArgs) Handles lbClientes.Click
+        If lbClientes.SelectedIndex < 0 Then Return
+        MostrarCliente(codigosClientes(lbClientes.SelectedIndex))
+        lbClientes.Visible = False
+    End Sub
+
+    ''' <summary>Enter takes the first customer the search leaves.</summary>
+    Private Sub txtBuscaCliente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtBuscaCliente.KeyPress
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso codigosClientes.Count > 0 Then
+            lbClientes.SelectedIndex = 0
+            lbClientes_Click(lbClientes, EventArgs.Empty)
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>The withholding and the surcharge follow the percentages typed.</summary>
+    Private Sub txtIrpf_TextChanged(sender As Object, e As EventArgs) Handles txtIrpf.TextChanged, txtREquiv.TextChanged
+        lblValIRPF.Text = FormatNumber(calculaIRPF(), Principal.numDecimales)
+        lblValREquiv.Text = FormatNumber(calculaRE(), Principal.numDecimales)
+    End Sub
+
+    ''' <summary>The order's start: the customer search takes the focus, once.</summary>
+    Private Sub tmrInicio_Tick(sender As Object, e As EventArgs) Handles tmrInicio.Tick
+        tmrInicio.Enabled = False
+        txtBuscaCliente.Focus()
+    End Sub
+
+    ''' <summary>The product search takes the focus once the picker shows.</summary>
+    Private Sub tmrSelProducto_Tick(sender As Object, e As EventArgs) Handles tmrSelProducto.Tick
+        tmrSelProducto.Enabled = False
+        If frSelProducto.Visible Then txtBuscaProducto.Focus()
+    End Sub
+
+    ''' <summary>The lines scroll to the last one added.</summary>
+    Private Sub tmrMueveGridVentas_Tick(sender As Object, e As EventArgs) Handles tmrMueveGridVentas.Tick
+        tmrMueveGridVentas.Enabled = False
+        If gridDetalles.Rows.Count > 0 Then gridDetalles.FirstDisplayedScrollingRowIndex = gridDetalles.Rows.Count - 1
+    End Sub
+
+    ''' <summary>The sale's data blink in the highlight colour three times, when a customer is chosen.</summary>
+    Private Sub tmrResalto_Tick(sender As Object, e As EventArgs) Handles tmrResalto.Tick
+        contadorResalto += 1
+        frInfoVenta.BackColor = If(contadorResalto Mod 2 = 1, colorResalto, colorNormal)
+        If contadorResalto >= 6 Then
+            tmrResalto.Enabled = False
+            contadorResalto = 0
+        End If
+    End Sub
+
+    ''' <summary>The customer's notice blinks while the timer runs.</summary>
+    Private Sub tmrMensajeCliente_Tick(sender As Object, e As EventArgs) Handles tmrMensajeCliente.Tick
+        lblInfoDescuento.Visible = Not lblInfoDescuento.Visible
+    End Sub
+
+#End Region
+
 End Class
