@@ -1,6 +1,83 @@
-' Names that the files of Principal use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls ActualizarDatosFacVentas (40 names).
+' - nothing in the build calls MostrarFacturaAlbaran (28 names).
+' - nothing in the build opens frmHistoricoDistribucion (15 names).
+' - guardarConversionPresupuestoOrdenTrabajo: called only by the two conversions above (10 names).
+' - convertirPresupuesto_OrdenTrabajo_Distribucion: called only by 021's frmClientesDistribucion, which is
+'   left out of the build (7 names).
+' - nothing in the build calls SumarInsertarProductos (7 names).
+' - convertirPresupuesto_OrdenTrabajo: called only by 021's frmClientesDistribucion, which is left out of
+'   the build (5 names).
+' - nothing in the build calls InsertarMovimientosProveedores (frmAbono) (5 names).
+' - nothing in the build calls Insert_Venta_Y_Movimientos_Copia (frmHistorico) (5 names).
+' - nothing in the build opens frmOrdenTrabajoDistribucion (4 names: NumeroFacturaUnica,
+'   cmdRegresar_Click, ObtenerDeudaVentaHastaNumMovimiento, TotalFactura).
+' - nothing in the build calls crear_OrdenTrabajo_Distribucion (4 names:
+'   CrearAbonoOrdenTrabajo_DesdeFacturas_Trans, CrearOrdenTrabajo_DesdeAlbaran,
+'   obtenerFechaFacturacion_Presupuesto, obtenerIDfactura).
+' - nothing in the build calls InsertarMovimientosProveedores_Anticipos (frmAbono) (3 names:
+'   nTiendaActual, FormatNumero, GetFecha).
+' - nothing in the build calls EditarPresupuestoLocal (frmHistoricoTalleres) (3 names: empresa,
+'   Tablas_BD.Presupuestos_Aseg.tb_presu_aseg, Tablas_BD.Ventas.codigo_cliente).
+' - nothing in the build calls DescontarStockEtiquetas (3 names: ComprobarMovimientosEtiquetas,
+'   esProductoElaborado, ObtenerUnidadMedida).
+' - nothing in the build calls btnImprimirFacFija_Click (frmAccionesGuardar) (3 names:
+'   GrabarTablaRepDominicana, ObtenerDatosFactura, obtenerFechaVencimientoTemp).
+' - frmAccionesGuardar_Load: the document types of the Load's conversion (FacturaAParcial,
+'   PresupuestoAParcial, PresupuestoReal), the due date of a pending sale and the invoice's totals (004
+'   holds an ObtenerDatosFactura over facturas/boletas, tables the schema lacks) are in no file;
+'   GrabarTablaRepDominicana runs only for the Dominican Republic, which nothing turns on (3 names:
+'   GrabarTablaRepDominicana, ObtenerDatosFactura, obtenerFechaVencimientoTemp).
+' - nothing in the build calls convertirAlbaran_FacturaTaller (3 names: obtenerAlbaranes,
+'   obtenerLineasVentaAlbaran, obtenerNumFacturasAlbaran).
+' - nothing in the build calls GenerarRegistroVenta (frmHacerPrevision) (3 names:
+'   ObtenerDeudaVentaHastaNumMovimiento, ObtenerFechaVencimiento, TotalFactura).
+' - nothing in the build calls convertirPresupuesto_GuardarMovimiento (2 names: _TipoVenta_Pedido,
+'   convertirPresupuesto_ActualizarPedido).
+' - nothing in the build calls Comprobacion_Guardar_Detalle_Modificacion_Facturacion (frmFactura) (2
+'   names: SET_STOCK, FILAVACIA).
+' - nothing in the build calls DesbloquearEmpleados (frmOrdenTrabajo) (2 names: Proveedor_Propio,
+'   HoraReferenciaClienteString).
+' - nothing in the build calls CrearLineaTrabajo_VentaLinea (frmHistoricoTalleres) (2 names:
+'   RestaStockTaller, Empleados).
+' - cmdAceptarPago2_Click: the collection's further steps (vouchers, card and mixed marks, the seller's
+'   mail, the credit ticket, the payment's observations, TicketBAI and VERI*FACTU sends of a repair) work
+'   on tables, fields and services that no file names, and nothing in the build opens the collection
+'   screen (2 names: GrabarTablaRepDominicana, obtenerFechaVencimientoTemp).
+' - nothing in the build calls convertirOrdenTrabajo_Factura_Distribucion (2 names:
+'   obtenerAlbaranes_Distribucion, obtenerLineasVenta_Distribucion).
+' - nothing in the build calls cmdCrearPresupuestoAsegurado_ClickSegundaParte (frmAccionesGuardar) (2
+'   names: ObtenerImporteGastosSuplidos, ObtenerUltimoNumFacReal).
+' - btnEliminar_Click_1: they run only for the document groups whose names are hidden texts (empty), so
+'   never (2 names: obtenerTotalPagado, obtenerUltimoDebe).
+' - convertirPresupuesto_Pedido: called only by 021's frmClientesDistribucion, which is left out of the
+'   build (1 name: _TipoVenta_Pedido).
+' - nothing in the build calls DatosDocumento (1 name: VERDADERO).
+' - nothing in the build calls RestaurarIndices (frmHistorico) (1 name: BDatos).
+' - only frmHistoricoDistribucion.5, left out of the build, opens frmCrearOTDistribucion (1 name:
+'   usuarioEmpleado).
+' - nothing in the build calls QuitarPrevision (frmHacerPrevision) (1 name: VolverAtras).
+' - nothing in the build calls CrearLineaTrabajo_VentasMecanicos (frmHistoricoTalleres) (1 name:
+'   NumeroCaja).
+' - nothing in the build calls historico_paretoClick (frmHistoricoTalleres) (1 name: agencia).
+' - nothing in the build calls RehacerAlbaranes (frmHistorico) (1 name: USAMOS_TICKETBAI).
+' - nothing in the build calls AgruparPrecio (frmRecogida) (1 name: DosLugares).
+' - nothing in the build calls ActualizarEstadoCitasRecogida (frmRecogida) (1 name: ModuloMantenimiento).
+' - nothing in the build calls ComprobarAnadirNumeroOrdenADetalle (frmHistorico) (1 name:
+'   ModuloMovimientosStocks).
+' - nothing in the build calls InsertarComisionesRecogida (frmRecogida) (1 name: empresa).
+' - nothing in the build calls cargarFacturacionClienteFranquicia (frmFactura) (1 name:
+'   devBonoActivoCliente).
+' - New: nothing says which list it fills; the payment methods are chosen elsewhere (1 name:
+'   EsPaisPeruChile).
+' - convertirOrdenTrabajo_Factura: obtenerAlbaranes marks the delivery notes of the converted order; their
+'   table and fields are in no file (1 name: obtenerAlbaranes).
+' - nothing in the build calls TotalFacturaAlbaran (1 name: ObtenerNumUltimaModificacion).
+' - nothing in the build calls cmdCrearPresupuestoAsegurado_Click (frmAccionesGuardar) (1 name:
+'   ObtenerUltimoNumFacReal).
+' - nothing in the build calls DescontarStockPreparados (1 name: ObtenerUnidadMedida).
+' - nothing in the build calls Sobrescribir_Citas_Mod2 (1 name: Sobrescribir_Eventos_Lineas).
 
 Partial Module Principal
 

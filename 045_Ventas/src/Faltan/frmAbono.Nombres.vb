@@ -1,6 +1,7 @@
-' Names that the files of frmAbono use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls InsertarMovimientosProveedores (10 names).
+' - nothing in the build calls InsertarMovimientosProveedores_Anticipos (10 names).
 
 Partial Class frmAbono
 

@@ -1,6 +1,9 @@
-' Names that the files of frmCobroFactura use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - cmdAceptarPago2_Click: the collection's further steps (vouchers, card and mixed marks, the seller's
+'   mail, the credit ticket, the payment's observations, TicketBAI and VERI*FACTU sends of a repair) work
+'   on tables, fields and services that no file names, and nothing in the build opens the collection
+'   screen (15 names).
 
 Partial Class frmCobroFactura
 

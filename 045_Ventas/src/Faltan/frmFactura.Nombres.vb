@@ -1,6 +1,12 @@
-' Names that the files of frmFactura use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls Comprobacion_Guardar_Detalle_Modificacion_Facturacion (52 names).
+' - nothing in the build calls GuardarDatosFacturaCliente (20 names).
+' - nothing in the build calls cargarFacturacionClienteFranquicia (12 names).
+' - nothing in the build calls existeFactura (7 names).
+' - nothing in the build calls CargarValoresFicha (2 names: CargarDetallesAlRejilla,
+'   ColorLineasRectActivado).
+' - Constructor: nothing says which grid's height ArreglarAlturaGrid fixes (1 name: ArreglarAlturaGrid).
 
 Partial Class frmFactura
 

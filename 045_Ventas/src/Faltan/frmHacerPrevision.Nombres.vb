@@ -1,6 +1,9 @@
-' Names that the files of frmHacerPrevision use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls GenerarRegistroVenta (58 names).
+' - read in a Select that only compiles with it; the method holding it is called by nothing (6 names).
+' - nothing in the build calls mostrarDetallesPrevision (2 names: AnadirLineaDetalle, Ofertas).
+' - nothing in the build calls CargarDatos (2 names: cargarTiempos, cargarTotales).
 
 Partial Class frmHacerPrevision
 

@@ -1,6 +1,21 @@
-' Names that the files of frmHistorico use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls Insert_Venta_Y_Movimientos_Copia (30 names).
+' - nothing in the build calls VentasCliente (19 names).
+' - nothing in the build calls InfoUltimas (18 names).
+' - nothing in the build calls RestaurarIndices (12 names).
+' - read in a Select that only compiles with it; the method holding it is called by nothing (4 names:
+'   gcTipoProducto, gcTipoPendiente, gcTipoCompra, gcTipoServicio).
+' - BorrarFactura: the e-invoice cancellation of a deleted document (004's senders, which the licence
+'   service refuses here) is in no file under these names (2 names: BorrarFacturaVeriFactu,
+'   BorrarRegistroHacienda).
+' - nothing in the build calls ActualizarImportesIndices (1 name: FuncionesGlobales).
+' - nothing in the build calls Insert_BD_Mensajes (1 name: COMPGRUPSERV).
+' - btnGraficoFacturasProductos_Click: as btnGraficoFacturas_Click (1 name: CrearChartFacturas).
+' - btnGraficoFacturasPagadas_Click: as btnGraficoFacturas_Click (1 name: CrearChartFacturas).
+' - btnGraficoFacturas_Click: the charts are drawn by frmHistorico.3's CargarGrafico, left out of the
+'   build (the chart stand-in lacks its members) (1 name: CrearChartFacturas).
+' - Graficos: as btnGraficoFacturas_Click (1 name: GraficoFacturas).
 
 Partial Class frmHistorico
 

@@ -1,6 +1,10 @@
-' Names that the files of frmHistoricoTalleres use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls EditarPresupuestoLocal (36 names).
+' - nothing in the build calls historico_paretoClick (5 names).
+' - btnEliminar_Click_1: they run only for the document groups whose names are hidden texts (empty), so
+'   never (3 names: CancelarAnticipos, ConpagosYanticiposHabilitarcontroles, LimpiarDatosReparacion).
+' - nothing in the build calls RestaurarIndices (2 names: M_Campo, M_Recuperar_lastIndex_TRAT_IMPORT).
 
 Partial Class frmHistoricoTalleres
 

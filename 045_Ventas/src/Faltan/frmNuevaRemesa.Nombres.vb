@@ -1,6 +1,8 @@
-' Names that the files of frmNuevaRemesa use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - the payments' table (IdAbono, Serie, ImporteCobrado), the password asked to delete a credit note and
+'   the payments' report are in no file, and the payments' grid columns the code reads are not the ones
+'   its layout holds (7 names).
 
 Partial Class frmNuevaRemesa
 

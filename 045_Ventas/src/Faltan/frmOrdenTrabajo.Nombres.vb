@@ -1,6 +1,19 @@
-' Names that the files of frmOrdenTrabajo use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls InsertaObservaciones_BD_DralaLia (8 names).
+' - nothing in the build calls MostrarObservaciones (8 names).
+' - nothing in the build calls btEspera_Click (7 names).
+' - nothing in the build calls chTouch_ChClicked (6 names).
+' - nothing in the build calls valida_Usuario_Permiso_Eliminar (5 names).
+' - GuardarDetalles: the stock-change log runs only with stock control on, which nothing turns on; its
+'   table's column prefix and date format are in no file (3 names: PREFIJO_CAMPOS_PRODUCTOS,
+'   g_Formato_Fecha, PREFIJO_CAMPOS_CAMBIOSTOCK).
+' - nothing in the build calls CargarDatosCliente (3 names: ComprobarCamposClientes, FichasDescuentos,
+'   TituloFormulario).
+' - nothing in the build calls DesbloquearEmpleados (2 names: DINERO, CambiosSegunPreferencias).
+' - gridDetalles_CellBeginEdit: nothing says which buttons calculaBotones sets (1 name: calculaBotones).
+' - gridDetalles_CellClick: nothing says which buttons calculaBotones sets (1 name: calculaBotones).
+' - Inicializar: nothing says which settings CargarConfiguracion loads (1 name: CargarConfiguracion).
 
 Partial Class frmOrdenTrabajo
 

@@ -1,6 +1,6 @@
-' Names that only ConfigurarPermisos uses, and no file declares: nothing calls ConfigurarPermisos (its
-' panels' layout comes from another version of the menu), so they stay declared with the empty value
-' of their kind (Nothing) so that the class compiles.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build calls ConfigurarPermisos (17 names).
 
 Partial Class frmPrincipal
 

@@ -1,6 +1,15 @@
-' Names that the files of frmRecogida use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - frmPresupuesto_Load: they run only when posicion > 0, which nothing sets (EditorClick: nothing says
+'   what it edits) (4 names: DeshacerEstadosFactura, EditorClick, ExisteClienteEnFactura,
+'   InBorrarFactura).
+' - nothing in the build calls ComprobarDatosVenta (3 names: LimpiaDatosPantalla, MuestraLineasPago,
+'   MuestraTotales).
+' - nothing in the build calls BorraPago (2 names: EmpleadoSupervisor, ProcesaBorradoVenta).
+' - nothing in the build calls AgruparPrecio (2 names: IRPFTotal, RecargoEquivalenciaTotal).
+' - gridDetalles_CellContentClick: nothing says what EditorClick edits (1 name: EditorClick).
+' - lblEmail_Click: nothing says which document or text FacturaHistoricoventa mails (1 name:
+'   FacturaHistoricoventa).
 
 Partial Class frmRecogida
 

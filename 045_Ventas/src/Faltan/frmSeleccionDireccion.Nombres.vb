@@ -1,6 +1,6 @@
-' Names that the files of frmSeleccionDireccion use and no file declares, outside the jobs' paths: declared with the
-' empty value of their kind (Nothing) so that the class compiles; the jobs' own names are written in full
-' beside the code that uses them.
+' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
+' that the class compiles. None of them is filled, for the reason their readers give:
+' - nothing in the build opens frmSeleccionDireccion (12 names).
 
 Partial Class frmSeleccionDireccion
 
