@@ -1774,3 +1774,13 @@ CREATE TABLE Albaranes_Det (
     nv_det_id_ser INTEGER,
     nv_det_num_linea_ser INTEGER
 );
+-- The collection rows of invoices and of tickets that the collection screen (frmCobroFactura) brings up
+-- to date by invoice number: their due date (the other fields it writes are hidden text).
+CREATE TABLE CobrosFacturas (
+    NumFactura INTEGER,
+    Vencimiento DATETIME
+);
+CREATE TABLE CobrosFacturasVentas (
+    NumFactura INTEGER,
+    Vencimiento DATETIME
+);
