@@ -769,7 +769,8 @@ CREATE TABLE datosempresa (
     idcliente INTEGER,
     Tienda INTEGER,
     Logotipo TEXT,
-    pais INTEGER
+    pais INTEGER,
+    Fichero_Bd TEXT
 );
 
 CREATE TABLE configuraciontpv (
@@ -1707,4 +1708,14 @@ CREATE TABLE obscierre (
     num_cierre INTEGER,
     linea INTEGER,
     obs TEXT
+);
+
+-- 041_Inicio (la agenda del menú, Agenda.frm_General)
+CREATE TABLE Agendas (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    FECHA DATETIME,
+    HORA TEXT,
+    CODIGO_EMPLEADO INTEGER,
+    CLIENTE TEXT,
+    ASUNTO TEXT
 );

@@ -229,7 +229,7 @@ Partial Public Class frmPrincipal
 
     Private Sub OnSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConfiguracion.Click
         'Si no está bloqueado el botón configuracion
-        If CheckAccess(sender.Name) Then
+        If Not CheckAccess(sender.Name) Then
             Dim FConfi As Configuracion.frmPrincipal = Configuracion.frmPrincipal.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)
             ' A particular result from the settings dialog also closes the main menu.
             If FConfi.ShowDialog() = NumericConstants.GetValue(1276) Then Me.Close()
@@ -240,8 +240,8 @@ Partial Public Class frmPrincipal
     Private Sub OnMaintenanceClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMantenimiento.Click
         ' Maintenance needs both the licence-state check and the access check. Settings only
         ' checks access.
-        If CheckLicenseState() = (NumericConstants.GetValue(1280) <> 0) Then
-            If CheckAccess(sender.Name) Then
+        If CheckLicenseState() Then
+            If Not CheckAccess(sender.Name) Then
                 Dim mantenimientos As Mantenimiento.frmPrincipal = Mantenimiento.frmPrincipal.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)
                 mantenimientos.Show()
             End If

@@ -23,12 +23,14 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
+#If VENTAS_045 Then
+' Fuera hasta que 045_Ventas esté en la compilación (abre un formulario que depende de 045).
     Private Sub OpenSalesForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVentas.Click
 
         If CheckLicenseState() = True Then
             ' The clicked button's Name is the permission key. This is a late-bound call on
             ' sender.
-            If CheckAccess(sender.Name) = True Then
+            If Not CheckAccess(sender.Name) Then
                 Dim frmVentas As Ventas.frmPrincipal = Ventas.frmPrincipal.Instance(Licensing.StartupModule.Database, _utilidades, _permisosEmpleado)
                 frmVentas.Show()
             Else
@@ -37,6 +39,7 @@ Partial Public Class frmPrincipal
 
         End If
     End Sub
+#End If
 
     Private Sub OpenAttendanceForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAsistencia.Click
         Dim frmAsistencia As Asistencia.frmPrincipal = Asistencia.frmPrincipal.Instance(Licensing.StartupModule.Connection, Licensing.StartupModule.ProductCode, Licensing.StartupModule.ProcessorId)

@@ -138,7 +138,7 @@ Namespace Inicio
                 Else
                     ' sender.Name is late-bound, so this needs Option Strict Off and a sender that
                     ' exposes Name.
-                    If CheckAccess(CStr(sender.Name)) Then
+                    If Not CheckAccess(CStr(sender.Name)) Then
                         If StringTable.ReadEncodedString(2683).Contains(StringTable.ReadEncodedString(2767)) Then
                             Dim f As Estadisticas.frmMenu = Estadisticas.frmMenu.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)
                             f.Show()
@@ -152,7 +152,7 @@ Namespace Inicio
         End Sub
 
         Private Sub OpenWorkshops(sender As System.Object, e As System.EventArgs) Handles cmdListados.Click
-            If CheckAccess(CStr(sender.Name)) Then
+            If Not CheckAccess(CStr(sender.Name)) Then
                 If StringTable.ReadEncodedString(2683).Contains(StringTable.ReadEncodedString(2767)) Then
                     Dim f As Listados.frmtalleres = Listados.frmtalleres.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)
                     f.Show()
@@ -166,7 +166,7 @@ Namespace Inicio
 
         Private Sub OpenExpenses(sender As System.Object, e As System.EventArgs) Handles cmdGastos.Click
             If CheckLicenseState() Then
-                If CheckAccess(CStr(sender.Name)) Then
+                If Not CheckAccess(CStr(sender.Name)) Then
                     Dim f As Gastos.frmPrincipal = Gastos.frmPrincipal.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)
                     f.Show()
                 End If
@@ -210,19 +210,22 @@ Namespace Inicio
                 Dim f As New Avisos.frmModCaducado
                 f.Show()
             Else
-                If CheckAccess(CStr(sender.Name)) Then
+                If Not CheckAccess(CStr(sender.Name)) Then
                     Dim f As Agenda.frm_General = Agenda.frm_General.Instance(StartupModule.Database, _utilidades, "")
                     f.Show()
                 End If
             End If
         End Sub
 
-        Private Sub OpenStock(sender As System.Object, e As System.EventArgs)
-            If CheckAccess(CStr(sender.Name)) Then
+#If VENTAS_045 Then
+' Fuera hasta que 045_Ventas esté en la compilación (abre un formulario que depende de 045).
+        Private Sub OpenStock(sender As System.Object, e As System.EventArgs) Handles cmdStockFacturacion.Click
+            If Not CheckAccess(CStr(sender.Name)) Then
                 Dim f As Stock.frmPrincipal = Stock.frmPrincipal.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)
                 f.Show()
             End If
         End Sub
+#End If
 
         Public Function PidePassword(ByVal tipolic As Integer) As Boolean
             Dim pass As Boolean = True

@@ -83,11 +83,13 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub OnUnusedClick(sender As Object, e As EventArgs)
+    Private Sub OnUnusedClick(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click
 
     End Sub
 
 #Region "Menu_Facturas"
+#If VENTAS_045 Then
+' Fuera hasta que 045_Ventas esté en la compilación (abre un formulario que depende de 045).
     Private Sub OpenStock2(sender As Object, e As EventArgs) Handles cmdStock.Click
 
         ' Stock opens without the license check used by clients, the cash register and SMS.
@@ -99,6 +101,7 @@ Partial Public Class frmPrincipal
         End If
 
     End Sub
+#End If
 
     Private Sub OpenWebsite(sender As Object, e As EventArgs) Handles cmdAyuda.Click
         System.Diagnostics.Process.Start("http://www.software-comercio.example/novedades.htm")

@@ -1,7 +1,8 @@
 Namespace Inicio
 Partial Public Class frmPrincipal
     ' El diseñador de este formulario no trae InitializeComponent: crea los controles que usa el código
-    ' y los coloca por filas en sus paneles (los textos los pone el código al cargar).
+    ' y los coloca por filas en sus paneles. Los botones llevan el texto de su nombre; las etiquetas, el
+    ' que les pone el código al cargar. Los botones sin trabajo en el código quedan ocultos.
     Private Sub InitializeComponent()
         _components = New System.ComponentModel.Container()
         Me.Button1 = New Button() With {.Name = "Button1"}
@@ -109,6 +110,47 @@ Partial Public Class frmPrincipal
         Me.frFacturacion = New Panel() With {.Name = "frFacturacion"}
         Me.Label15 = New Label() With {.Name = "Label15"}
         Me.Label1 = New Label() With {.Name = "Label1"}
+        Me.cmdVentas.Text = "Ventas"
+        Me.cmdTPV.Text = "TPV"
+        Me.cmdClientes.Text = "Clientes"
+        Me.cmdStock.Text = "Stock"
+        Me.cmdStockFacturacion.Text = "Stock"
+        Me.cmdConfiguracion.Text = "Configuración"
+        Me.cmdMantenimiento.Text = "Mantenimiento"
+        Me.cmdListados.Text = "Listados"
+        Me.cmdEstadisticas.Text = "Estadísticas"
+        Me.cmdGastos.Text = "Gastos"
+        Me.cmdAgenda.Text = "Agenda"
+        Me.cmdAsistencia.Text = "Asistencia"
+        Me.cmdSMS.Text = "SMS"
+        Me.cmdCorreo.Text = "Correo"
+        Me.cmdWhatsApp.Text = "WhatsApp"
+        Me.bt_controlhorario.Text = "Control horario"
+        Me.cmdFacturaE.Text = "Factura electrónica"
+        Me.cmdNivelesAcceso.Text = "Niveles de acceso"
+        Me.cmdActivarLicencia.Text = "Activar licencia"
+        Me.cmdCondicionesUso.Text = "Condiciones de uso"
+        Me.cmdConectarEnRed.Text = "Conectar en red"
+        Me.cmdTienda.Text = "Tienda"
+        Me.cmdTipoLicencia.Text = "Tipo de licencia"
+        Me.cmdPasarBasica.Text = "Pasar a básica"
+        Me.cmdPasarBasicoInfo.Text = "Pasar a básica"
+        Me.cmdInfoGratuita.Text = "Versión gratuita"
+        Me.cmdAyuda.Text = "Novedades"
+        Me.Button13.Text = "Acerca de"
+        Me.cmd_Salir.Text = "Salir"
+        Me.cmdSalirTipoLicencia.Text = "Salir"
+        Me.cmdComprarPromo.Text = "Comprar"
+        Me.GroupBox1.Text = "Facturas"
+        Me.Button1.Visible = False
+        Me.Button2.Visible = False
+        Me.Button3.Visible = False
+        Me.Button4.Visible = False
+        Me.Button5.Visible = False
+        Me.Button6.Visible = False
+        Me.cmdCompras.Visible = False
+        Me.cmdVentasFacturacion.Visible = False
+        Me.cmdOrdenTrabajo.Visible = False
         Me.tmrResaltoTipoLicencia.Interval = 500
         Me.tmr_Promo_1.Interval = 1000
         Me.TmrBanner.Interval = 200
@@ -141,7 +183,7 @@ Partial Public Class frmPrincipal
         Colocar(Me.frFacturacion, {Me.Label15, Me.Label1})
         Colocar(Me.frTipoLicencia, {Me.Label9, Me.Label10, Me.gridTiposLicencia, Me.DataGridView1, Me.cmdSalirTipoLicencia})
         Colocar(Me.Panel1, {Me.lblTitulo, Me.Label4, Me.lblBanner, Me.lblIDAzure, Me.lblTerminal, Me.Bandera, Me.lblNomUsuario, Me.cmdNivelesAcceso, Me.cmd_Salir})
-        Colocar(Me.Panel3, {Me.Button1, Me.Button2, Me.Button3, Me.Button4, Me.cmdCompras, Me.cmdStockFacturacion, Me.cmdVentasFacturacion, Me.cmdVentas, Me.cmdStock, Me.cmdInfoGratuita, Me.Button5, Me.cmdAyuda, Me.cmdTPV, Me.Button6, Me.cmdFacturaE, Me.bt_controlhorario, Me.cmdCorreo, Me.cmdSMS, Me.cmdWhatsApp, Me.cmdOrdenTrabajo, Me.cmdListados, Me.cmdConfiguracion, Me.cmdGastos, Me.cmdEstadisticas, Me.cmdMantenimiento, Me.cmdConectarEnRed, Me.cmdCondicionesUso, Me.cmdActivarLicencia, Me.cmdTienda, Me.cmdAsistencia, Me.Button13, Me.GroupBox1, Me.cmdAgenda, Me.cmdClientes})
+        Colocar(Me.Panel3, {Me.cmdStockFacturacion, Me.cmdVentas, Me.cmdStock, Me.cmdInfoGratuita, Me.cmdAyuda, Me.cmdTPV, Me.cmdFacturaE, Me.bt_controlhorario, Me.cmdCorreo, Me.cmdSMS, Me.cmdWhatsApp, Me.cmdListados, Me.cmdConfiguracion, Me.cmdGastos, Me.cmdEstadisticas, Me.cmdMantenimiento, Me.cmdConectarEnRed, Me.cmdCondicionesUso, Me.cmdActivarLicencia, Me.cmdTienda, Me.cmdAsistencia, Me.Button13, Me.GroupBox1, Me.cmdAgenda, Me.cmdClientes, Me.Button1, Me.Button2, Me.Button3, Me.Button4, Me.Button5, Me.Button6, Me.cmdCompras, Me.cmdVentasFacturacion, Me.cmdOrdenTrabajo})
         Colocar(Me.Panel2, {Me.lblTipoLicencia, Me.cmdTipoLicencia, Me.lblInfoLicencia, Me.lblGratuita, Me.Label2, Me.Label12, Me.cmdPasarBasica, Me.cmdPasarBasicoInfo, Me.Panel4, Me.Panel6, Me.Panel5, Me.PanelGrati, Me.PromoFrame, Me.frFacturacion})
         Me.Controls.AddRange(New Control() {Me.frTipoLicencia, Me.Panel1, Me.Panel3, Me.Panel2})
         Me.ClientSize = New Size(1000, 700)

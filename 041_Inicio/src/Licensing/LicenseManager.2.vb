@@ -4,7 +4,7 @@ Namespace Licensing
 Partial Friend Class LicenseManager
 
 #Region "Nuevos sectores"
-    Friend Sub ShowWarnings()
+    Friend Sub StartSession()
         LogActivity(StringTable.ReadEncodedString(3226))
         LogActivity(StringTable.ReadEncodedString(35441))
 
