@@ -23,8 +23,6 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-#If VENTAS_045 Then
-' Fuera hasta que 045_Ventas esté en la compilación (abre un formulario que depende de 045).
     Private Sub OpenSalesForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVentas.Click
 
         If CheckLicenseState() = True Then
@@ -39,7 +37,6 @@ Partial Public Class frmPrincipal
 
         End If
     End Sub
-#End If
 
     Private Sub OpenAttendanceForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAsistencia.Click
         Dim frmAsistencia As Asistencia.frmPrincipal = Asistencia.frmPrincipal.Instance(Licensing.StartupModule.Connection, Licensing.StartupModule.ProductCode, Licensing.StartupModule.ProcessorId)

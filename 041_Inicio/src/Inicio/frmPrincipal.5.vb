@@ -217,8 +217,8 @@ Namespace Inicio
             End If
         End Sub
 
-#If VENTAS_045 Then
-' Fuera hasta que 045_Ventas esté en la compilación (abre un formulario que depende de 045).
+#If STOCK_052 Then
+' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
         Private Sub OpenStock(sender As System.Object, e As System.EventArgs) Handles cmdStockFacturacion.Click
             If Not CheckAccess(CStr(sender.Name)) Then
                 Dim f As Stock.frmPrincipal = Stock.frmPrincipal.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)

@@ -88,8 +88,8 @@ Partial Public Class frmPrincipal
     End Sub
 
 #Region "Menu_Facturas"
-#If VENTAS_045 Then
-' Fuera hasta que 045_Ventas esté en la compilación (abre un formulario que depende de 045).
+#If STOCK_052 Then
+' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
     Private Sub OpenStock2(sender As Object, e As EventArgs) Handles cmdStock.Click
 
         ' Stock opens without the license check used by clients, the cash register and SMS.

@@ -5,7 +5,7 @@ Imports System.Runtime.Serialization
 ''' 041: the main menu (Inicio.frmPrincipal) that the start shows: its buttons open the other parts'
 ''' screens, the employee's restrictions refuse them, and the licence decides which modules open.
 ''' </summary>
-Public Class MenuPruebas
+Public Class MenuPrincipalPruebas
 
     ''' <summary>
     ''' The menu as the start leaves it once loaded: its controls, the machine's utilities and licence code
@@ -93,7 +93,7 @@ Public Class MenuPruebas
         Using bd As New BaseDatosPrueba()
             ConLicencia(bd)
             Using f = Menu(bd)
-                For Each boton In {"cmdClientes", "cmdTPV", "cmdSMS", "cmdGastos", "cmdEstadisticas", "cmdMantenimiento"}
+                For Each boton In {"cmdVentas", "cmdClientes", "cmdTPV", "cmdSMS", "cmdGastos", "cmdEstadisticas", "cmdMantenimiento"}
                     Assert.Equal({"frmModCaducadoGrati"}, Pulsar(f, boton).ToArray())
                 Next
                 Assert.Equal({"frmModCaducado"}, Pulsar(f, "cmdAgenda").ToArray())
