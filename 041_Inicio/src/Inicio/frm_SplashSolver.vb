@@ -259,7 +259,7 @@ Public Class frm_SplashSolver
         sender.BackColor = Color.Transparent
     End Sub
 
-    Private Sub fr_SeparacionH1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub fr_SeparacionH1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles fr_SeparacionH1.Paint
         'Primero pintamos el degradado.
         'Definimos el origen del degradado
         Dim X0Degradado As Integer = 0
