@@ -192,7 +192,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     ''' <summary>Añade los controles al contenedor y los coloca por filas, de izquierda a derecha.</summary>
-    Private Shared Sub Colocar(ByVal contenedor As Control, ByVal controles As Control())
+    Friend Shared Sub Colocar(ByVal contenedor As Control, ByVal controles As Control())
         Dim x As Integer = 6, y As Integer = 6, alto As Integer = 0
         For Each c As Control In controles
             If TypeOf c Is Button Then

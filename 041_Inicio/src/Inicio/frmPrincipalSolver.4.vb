@@ -66,8 +66,10 @@ Partial Public Class frmPrincipalSolver
     Private Sub OnPasswordClick(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click, Button8.Click
         PedirPassword()
     End Sub
-    Private Sub OnUnusedClick(sender As Object, e As EventArgs)
+    Private Sub OnUnusedClick(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click
     End Sub
+#If STOCK_052 Then
+' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipalSolver) esté en la compilación.
     Private Sub OpenStock(sender As Object, e As EventArgs) Handles cmdStock.Click
         If CheckLicenseState() Then
             If CheckPermission(sender.Name) Then
@@ -77,6 +79,7 @@ Partial Public Class frmPrincipalSolver
             End If
         End If
     End Sub
+#End If
 #End Region
     Private Sub OnMarqueePaint(sender As Object, e As PaintEventArgs) Handles ChildPanel.Paint
 

@@ -10,7 +10,7 @@ Partial Public Class frmPrincipalSolver
 #End Region
 
 #Region "Configuracion TPV"
-    Private Sub ShowConnectionDialog(sender As Object, e As EventArgs)
+    Private Sub ShowConnectionDialog(sender As Object, e As EventArgs) Handles cmd_Terminal.Click
         Dim frm As New frmConexionBDTPV
         Dim rst As DialogResult
         rst = frm.ShowDialog
@@ -31,7 +31,7 @@ Partial Public Class frmPrincipalSolver
 
     Private Sub UpdateClock(sender As Object, e As EventArgs) Handles tmr_Reloj.Tick
         ' Setting lblHora raises TextChanged, which copies the time onto cmdHora.
-        Me.lblHora.Text = FormatDateTime(TimeOfDay, DateFormat.ShortTime)
+        Me.lblHora.Text = FormatDateTime(TimeOfDay, Microsoft.VisualBasic.DateFormat.ShortTime)
         Me.lbl_Reloj.Text = TimeOfDay
     End Sub
 
@@ -96,6 +96,8 @@ Partial Public Class frmPrincipalSolver
     End Sub
 
 #Region "Promociones"
+#If REACTIVACION_032 Then
+' Fuera hasta que la oferta de reactivación de 032 (Buscar_Actualizaciones.frmReActivacion) esté en la compilación.
     Private Sub OpenReactivation(sender As Object, e As EventArgs) Handles frDescuento.Click, Label7.Click, picDescuento50.Click, picDescuento30.Click, Label8.Click, lblDesc.Click
         Dim d As Double
 
@@ -105,6 +107,7 @@ Partial Public Class frmPrincipalSolver
         Dim rst As DialogResult
         rst = frm.ShowDialog()
     End Sub
+#End If
 
     Private Sub OnDiscountChanged(value As Integer)
     End Sub
