@@ -1785,3 +1785,9 @@ CREATE TABLE Agendas (
     CLIENTE TEXT,
     ASUNTO TEXT
 );
+
+-- 041_Inicio (opciones de la instalación de las ediciones Solver y TalmeLin: el sitio de descarga)
+CREATE TABLE TBl_CONFIG_GENERAL (
+    Opcion_Config TEXT,
+    Valor_Config TEXT
+);

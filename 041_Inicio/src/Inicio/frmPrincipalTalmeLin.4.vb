@@ -23,7 +23,7 @@ Partial Public Class frmPrincipalTalmeLin
 
         ' Unless the value from DatosConfig equals the day of the month, FECHASISTEMA and the
         ' first three characters of a decoded string joined together, the form closes.
-        If DatosConfig.GoTo10() <> Day(DateTime.Now) & FECHASISTEMA & Cadenas.Descifrar(3538).Substring(0, 3) Then Me.Close()
+        If DatosConfig.GoTo10() <> Microsoft.VisualBasic.Day(DateTime.Now) & FECHASISTEMA & Cadenas.Descifrar(3538).Substring(0, 3) Then Me.Close()
 
         If PidePassword() = True Then
             '' Pedimos password y obtenemos permisos.
@@ -37,6 +37,7 @@ Partial Public Class frmPrincipalTalmeLin
         Else
             ' With no password, the user gets ID -1 and a fixed decoded name.
             datosUser = New PermisosEmpleado.PermisosEmpleado(-1, Cadenas.Descifrar(3604))
+            permisoEmp = datosUser : objPermisosEmpleado = datosUser : PermisosUsuario = datosUser
             lblNomUsuario.Text = ""
             lblNomUsuario.Left = ClientSize.Width - lblNomUsuario.Width - 2
             lblUsuario.Text = Cadenas.Descifrar(3604)
@@ -174,6 +175,8 @@ Partial Public Class frmPrincipalTalmeLin
         Dim tipoLicencia As Integer = 0
 
         DatosConfig = New Utilidades.Utilidades1(ADMINISTRADOR, FECHASISTEMA, SISTEMA_OPERATIVO, Cadenas.Descifrar(3538), Application.StartupPath)
+        ' Las otras piezas de este menú leen las mismas utilidades con estos nombres.
+        util = DatosConfig : idioma = DatosConfig : objUtilidades = DatosConfig
         tipoLicencia = DatosConfig.ObtenerTipoLic
         DatosConfig.cod_tipo_programa = 94
         DatosConfig.procAzure = PROCESADOR_DE_AZURE

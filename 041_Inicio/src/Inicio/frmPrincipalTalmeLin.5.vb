@@ -108,10 +108,12 @@ Partial Public Class frmPrincipalTalmeLin
         End If
     End Sub
 
+#If MANTENIMIENTO_TALMELIN Then
+' Fuera hasta que el menú de mantenimiento de TalmeLin (053, Mantenimiento.frmPrincipalTalmeLin, en C#) esté en la compilación.
     Private Sub cmdMantenimiento_Click(sender As Object, e As EventArgs) Handles cmdMantenimiento.Click
 
         Dim blnPermisoAcceso As Boolean
-        Dim frmPantallaPermiso As Mantenimiento.frmPrincipalSolverTalleres
+        Dim frmPantallaPermiso As Mantenimiento.frmPrincipalTalleres
         ' Maintenance opens only when the workshop permission check returns False and the
         ' permission for this button passes. The screen is shown modelessly through its Instance
         ' accessor.
@@ -127,6 +129,7 @@ Partial Public Class frmPrincipalTalmeLin
         End If
 
     End Sub
+#End If
 
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Dim frmAcerca As AcercaDe.frmPrincipalSolver = AcercaDe.frmPrincipalSolver.Instance(gstr_USUARIO_ONLINE,

@@ -274,7 +274,7 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
 
-    Private Sub Button8_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button8_Click_1(sender As Object, e As EventArgs) Handles Button8.Click
 
     End Sub
 
@@ -310,6 +310,7 @@ Partial Public Class frmPrincipalTalmeLin
         Else
             ' From here on, permissions and module launches use the user returned by the dialog.
             permisoEmp = Password.permisoEmp
+            objPermisosEmpleado = permisoEmp : PermisosUsuario = permisoEmp
 
             lblNomUsuario.Text = "Usuario: " & permisoEmp.nombre
 
@@ -346,10 +347,12 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
 
-    Private Sub cmdNivelesAcceso_Click_1(sender As Object, e As EventArgs)
+    Private Sub cmdNivelesAcceso_Click_1(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click
 
     End Sub
 
+#If STOCK_052 Then
+' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipalSolver) esté en la compilación.
     Private Sub cmdStock_Click(sender As Object, e As EventArgs) Handles cmdStock.Click
         If Not ModuloCaducado() Then
             If ComprobarPermisos(sender.Name) Then
@@ -358,6 +361,7 @@ Partial Public Class frmPrincipalTalmeLin
             End If
         End If
     End Sub
+#End If
 
     Private Sub frmHijo_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles frHijo.Paint
     End Sub
@@ -377,8 +381,8 @@ Partial Public Class frmPrincipalTalmeLin
     Private Sub menuAyuda()
         frMarquesina.Visible = True
         frMarquesina.Size = cmd_Ayuda.Size
-        cmd_Ayuda.Location = New Point(0, 0)
-        cmdTipoRegistro.Location = New Point(0, cmd_Ayuda.Height)
+        cmd_Ayuda.Location = New Drawing.Point(0, 0)
+        cmdTipoRegistro.Location = New Drawing.Point(0, cmd_Ayuda.Height)
         cmd_Terminal.Location = cmdTipoRegistro.Location
         cmd_usuario.Location = cmdTipoRegistro.Location
         cmd_Hora.Location = cmdTipoRegistro.Location

@@ -108,7 +108,7 @@ Partial Public Class frmPrincipalTalmeLin
         Dim x = Process.Start(PATH_VIDEO_2)
     End Sub
 
-    Private Sub cmd_Terminal_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_Terminal_Click(sender As Object, e As EventArgs) Handles cmd_Terminal.Click
         Dim f As New frmConexionBDTPV
 
 
@@ -205,6 +205,8 @@ Partial Public Class frmPrincipalTalmeLin
         Dim x = Process.Start(j)
     End Sub
 
+#If REACTIVACION_032 Then
+' Fuera hasta que la oferta de reactivación de 032 (Buscar_Actualizaciones.frmReActivacion) esté en la compilación.
     Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click, frDescuento.Click, lblDesc.Click, picDescuento30.Click, picDescuento50.Click, Label7.Click
         ' frDescuento.Tag must hold a number, because it is passed on as the discount.
         Dim d = CDbl(frDescuento.Tag)
@@ -212,6 +214,7 @@ Partial Public Class frmPrincipalTalmeLin
         f.ShowDialog()
 
     End Sub
+#End If
 
     Private Sub tmrOferta_Tick(sender As Integer)
 
@@ -236,6 +239,8 @@ Partial Public Class frmPrincipalTalmeLin
 
     End Sub
 
+#If CAJA_OTRA_VERSION Then
+' Fuera: abre la caja en la forma de otra versión (un usuario del sistema con NombreUsuario, sus claves y cinco argumentos) que ningún tipo de aquí tiene; ningún botón de este menú se llama cmd_ventas.
     Private Sub cmd_ventas_Click(sender As Object, e As EventArgs)
 
         ' The till opens only when no expiry notice was raised and the user has permission for
@@ -248,6 +253,7 @@ Partial Public Class frmPrincipalTalmeLin
         End If
 
     End Sub
+#End If
 
 
     ''' <summary>

@@ -109,7 +109,7 @@ Partial Public Class frmPrincipalTalmeLin
     Private Sub bt_controlhorario_Click(sender As Object, e As EventArgs) Handles bt_controlhorario.Click
         ' The button's Tag holds the permission that is checked.
         If ComprobarPermisoUsuario(sender.Tag) Then
-            Dim frm As Control_Horario.frmOpciones = Control_Horario.frmOpciones.Instance(Conexion, idioma)
+            Dim frm As Control_Horario.frmControl_Horario = Control_Horario.frmControl_Horario.Instance(Conexion)
             frm.Show()
         End If
 
