@@ -124,4 +124,19 @@ Public Class MenuPrincipalPruebas
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub LaRutaDeFacturasSoloSustituyeUnaRutaGuardadaDeCincuentaCaracteres()
+        Using bd As New BaseDatosPrueba()
+            Using f = Menu(bd)
+                Ctl(Of TextBox)(f, "ct_FacturaPymes").Text = "C:\Facturas"
+                bd.Ejecutar("INSERT INTO DatosEmpresa (Fichero_Bd) VALUES ('" & New String("x"c, 49) & "')")
+                Invocar(f, "CargarDatosTipoPrograma")
+                Assert.Equal(New String("x"c, 49), bd.Valor("SELECT Fichero_Bd FROM DatosEmpresa"))
+                bd.Ejecutar("UPDATE DatosEmpresa SET Fichero_Bd = '" & New String("x"c, 50) & "'")
+                Invocar(f, "CargarDatosTipoPrograma")
+                Assert.Equal("C:\Facturas\", bd.Valor("SELECT Fichero_Bd FROM DatosEmpresa"))
+            End Using
+        End Using
+    End Sub
 End Class
