@@ -769,7 +769,8 @@ CREATE TABLE datosempresa (
     idcliente INTEGER,
     Tienda INTEGER,
     Logotipo TEXT,
-    pais INTEGER
+    pais INTEGER,
+    Fichero_Bd TEXT
 );
 
 CREATE TABLE configuraciontpv (
@@ -1773,4 +1774,14 @@ CREATE TABLE Albaranes_Det (
     nv_det_linea INTEGER,
     nv_det_id_ser INTEGER,
     nv_det_num_linea_ser INTEGER
+);
+
+-- 041_Inicio (la agenda del menú, Agenda.frm_General)
+CREATE TABLE Agendas (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    FECHA DATETIME,
+    HORA TEXT,
+    CODIGO_EMPLEADO INTEGER,
+    CLIENTE TEXT,
+    ASUNTO TEXT
 );
