@@ -5,4 +5,4 @@ cd "$(dirname "$0")/.."
 dotnet build Solucion.sln -nologo -v q -clp:ErrorsOnly
 packages="${NUGET_PACKAGES:-$HOME/.nuget/packages}"
 export MONO_IOMAP=all
-xvfb-run -a mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Debug/net48/Tests.dll -noshadow -parallel none
+xvfb-run -a -n $((RANDOM % 400 + 100)) -s "-screen 0 1280x1024x24" mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Debug/net48/Tests.dll -noshadow -parallel none
