@@ -769,7 +769,8 @@ CREATE TABLE datosempresa (
     idcliente INTEGER,
     Tienda INTEGER,
     Logotipo TEXT,
-    pais INTEGER
+    pais INTEGER,
+    Fichero_Bd TEXT
 );
 
 CREATE TABLE configuraciontpv (
@@ -1783,4 +1784,20 @@ CREATE TABLE CobrosFacturas (
 CREATE TABLE CobrosFacturasVentas (
     NumFactura INTEGER,
     Vencimiento DATETIME
+);
+
+-- 041_Inicio (la agenda del menú, Agenda.frm_General)
+CREATE TABLE Agendas (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    FECHA DATETIME,
+    HORA TEXT,
+    CODIGO_EMPLEADO INTEGER,
+    CLIENTE TEXT,
+    ASUNTO TEXT
+);
+
+-- 041_Inicio (opciones de la instalación de las ediciones Solver y TalmeLin: el sitio de descarga)
+CREATE TABLE TBl_CONFIG_GENERAL (
+    Opcion_Config TEXT,
+    Valor_Config TEXT
 );
