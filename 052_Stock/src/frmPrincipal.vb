@@ -181,7 +181,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub UpdateLayout(sender As Object, e As EventArgs)
+    Private Sub UpdateLayout(sender As Object, e As EventArgs) Handles Me.Load
 
         ' Gratification employees see PanelGrati in Panel4's place instead of Panel4.
         If AppState.DefaultLabel.Contains(Constantes.cEmpleadoGratificacion) Then
