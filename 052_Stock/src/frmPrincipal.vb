@@ -110,8 +110,9 @@ Partial Public Class frmPrincipal
     End Function
 
     Private Sub OpenWarehouseListings(sender As Object, e As EventArgs) Handles Button7.Click
-        Dim listadoProductos As frmListadosAlmacen
-        listadoProductos = frmListadosAlmacen.Instance(AppState.Database)
+        ' The warehouse listings (stock, adjustments, goods in) are 042's general listings menu.
+        Dim listadoProductos As Listados.frmListadosGenerales
+        listadoProductos = New Listados.frmListadosGenerales(AppState.Database, AppState.Utilities, AppState.Permissions)
         listadoProductos.Show()
     End Sub
 

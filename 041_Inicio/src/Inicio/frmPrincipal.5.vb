@@ -217,7 +217,6 @@ Namespace Inicio
             End If
         End Sub
 
-#If STOCK_052 Then
 ' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
         Private Sub OpenStock(sender As System.Object, e As System.EventArgs) Handles cmdStockFacturacion.Click
             If Not CheckAccess(CStr(sender.Name)) Then
@@ -225,7 +224,6 @@ Namespace Inicio
                 f.Show()
             End If
         End Sub
-#End If
 
         Public Function PidePassword(ByVal tipolic As Integer) As Boolean
             Dim pass As Boolean = True

@@ -88,7 +88,6 @@ Partial Public Class frmPrincipal
     End Sub
 
 #Region "Menu_Facturas"
-#If STOCK_052 Then
 ' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
     Private Sub OpenStock2(sender As Object, e As EventArgs) Handles cmdStock.Click
 
@@ -101,7 +100,6 @@ Partial Public Class frmPrincipal
         End If
 
     End Sub
-#End If
 
     Private Sub OpenWebsite(sender As Object, e As EventArgs) Handles cmdAyuda.Click
         System.Diagnostics.Process.Start("http://www.software-comercio.example/novedades.htm")

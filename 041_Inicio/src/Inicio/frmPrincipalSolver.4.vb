@@ -68,7 +68,6 @@ Partial Public Class frmPrincipalSolver
     End Sub
     Private Sub OnUnusedClick(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click
     End Sub
-#If STOCK_052 Then
 ' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipalSolver) esté en la compilación.
     Private Sub OpenStock(sender As Object, e As EventArgs) Handles cmdStock.Click
         If CheckLicenseState() Then
@@ -79,7 +78,6 @@ Partial Public Class frmPrincipalSolver
             End If
         End If
     End Sub
-#End If
 #End Region
     Private Sub OnMarqueePaint(sender As Object, e As PaintEventArgs) Handles ChildPanel.Paint
 

@@ -351,7 +351,6 @@ Partial Public Class frmPrincipalTalmeLin
 
     End Sub
 
-#If STOCK_052 Then
 ' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipalSolver) esté en la compilación.
     Private Sub cmdStock_Click(sender As Object, e As EventArgs) Handles cmdStock.Click
         If Not ModuloCaducado() Then
@@ -361,7 +360,6 @@ Partial Public Class frmPrincipalTalmeLin
             End If
         End If
     End Sub
-#End If
 
     Private Sub frmHijo_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles frHijo.Paint
     End Sub
