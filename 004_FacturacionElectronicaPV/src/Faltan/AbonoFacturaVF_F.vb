@@ -1,16 +1,6 @@
 Partial Class AbonoFacturaVF_F
 
     ' Fields the files read and set here but that no file declares.
-    Private Asiento1 As Object
-    Private Asiento1v1 As Object
-    Private cIdMovimiento As Object
-    Private ESTRUCTURAV1 As Object
-    Private StrDonanIdMovimiento As Object
-    Private StrFiltroFactura As Object
-    Private StrFiltroFacturaMonitoreo As Object
-    Private strIdFactura As Object
-    Private strIdFacturaMonitoreo As Object
-    Private Strsql1 As Object
     Private SubtotalAbono As Object
     Private TotalAbono As Object
     Private TotalAbonoConExento As Object

@@ -2,6 +2,5 @@ Partial Class EnviarFacturaVF_R
 
     ' Fields the files read and set here but that no file declares.
     Private ClienteVarios As Object
-    Private DirectoryV As Object
 
 End Class

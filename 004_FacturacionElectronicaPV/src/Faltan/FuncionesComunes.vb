@@ -13,7 +13,6 @@ Partial Module FuncionesComunes
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.
-    Friend IVA_VDI As Object
 
     ' Stand-in for the hidden default version text ObtenerVersion starts from: empty; nothing is decoded.
     Private Version As String = ""

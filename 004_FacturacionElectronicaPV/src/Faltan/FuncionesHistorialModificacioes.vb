@@ -1,8 +1,6 @@
 Partial Module FuncionesHistorialModificacioes
 
     ' Fields the files read and set here but that no file declares.
-    Private ConstInMod As Object
-    Private ConstInsert As Object
     Private escmceven As Object
     Private escmdld As Object
     Private escovcan As Object

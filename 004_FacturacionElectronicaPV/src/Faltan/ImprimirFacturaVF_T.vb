@@ -1,36 +1,13 @@
 Partial Class ImprimirFacturaVF_T
 
     ' Fields the files read and set here but that no file declares.
-    Private BDLocal As ConexionNet
-    Private CadenaConexionLocal As String
-    Private CajaActiva As Object
-    Private cfdi33 As Object
-    Private cm_BD As ConexionNet
-    Private cnd As ConexionNet
-    Private conexionOleDb As OleDb.OleDbConnection
     Private cta_serie As Object
-    Private descripcionCliente As Object
-    Private domicilioCliente As Object
-    Private emailCliente As Object
     Private fol_ctb As Object
-    Private folio As Object
-    Private formaPago As Object
     Private GenerarUUID As Object
-    Private Grabacion As ConexionNet
     Private inscripcionA As Object
-    Private int_cliente As Object
     Private mostrarEurosPorfact As Object
     Private nifCliente As Object
-    Private nom_clie As Object
-    Private observaciones As Object
-    Private observacionesAdicionales As Object
-    Private paisCliente As Object
     Private preciosIvaIncluido As Object
-    Private RFC As Object
-    Private sucursal As Object
-    Private TasaIva As Object
-    Private techo As Object
-    Private tlfnoCliente As Object
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.

@@ -4,18 +4,12 @@ Partial Class ImprimirVF_F
     Private _origen As Object
     Private bFormatoAmplio As Object
     Private bmpLogoCanvas As Object
-    Private CharEstandarCodigosBarra As Object
-    Private CharEstandarNoImprimir As Object
     Private CharEstandarSoloTxt As Object
-    Private conexionBD As ConexionNet
     Private ConfigImp As Object
-    Private espacio As Object
     Private formaPago As Object
     Private formatoAncho As Object
-    Private getFuente As Object
     Private getTamLetraCabecera As Object
     Private getTamLetraDetalle As Object
-    Private Globales As ConexionNet
     Private gsMonedaLetras As Object
     Private img_h As Object
     Private img_w As Object
@@ -34,11 +28,8 @@ Partial Class ImprimirVF_F
     Private numeroLineasFactura As Object
     Private numeroRecibi As Object
     Private NumFac As Object
-    Private objConexion As ConexionNet
     Private omitirCifNifEmpresa As Object
     Private soloFechaFactura As Object
-    Private textoFinalTicket As String
-    Private textoFirma As String
     Private tipoDocumento As Object
     Private tipoPresupuesto As Object
 

@@ -1,83 +1,40 @@
 Partial Class ImprimirVF_R
 
     ' Fields the files read and set here but that no file declares.
-    Private C16 As Object
-    Private cabecera As ConexionNet
-    Private CADENA_TEXTO_COMANDA_ETIQ As Object
-    Private CADENA_TEXTO_COMANDA_ETIQ_ As Object
-    Private CADENA_TEXTO_COMANDA_TITU As Object
-    Private CADENA_TEXTO_NEGRITA As Object
-    Private CADENA_TEXTO_NEGRITA_ANAQUELES As Object
-    Private CADENA_TEXTO_NEGRITA_REST As Object
-    Private CADENA_TEXTO_NORMAL As Object
-    Private CADENA_TEXTO_NORMAL_ As Object
-    Private CADENA_TEXTO_NORMAL_MARKET As Object
     Private carpagina As Object
-    Private ClienteTitulo As Object
-    Private CODIGO_NEGOCIO_FARMACIA As Object
-    Private CODIGO_NEGOCIO_MARKET As Object
     Private codMoneda As Object
     Private columnasAnchas As Object
-    Private conexionBD As ConexionNet
-    Private CteVIP As Object
-    Private cx As ConexionNet
     Private Deimpvf As Object
     Private esImpresoraCocina As Object
     Private FacturaEnvioRestaurante As Object
-    Private FAMILIA_DEL_PRODUCTO As Object
     Private gCadenaSaltoLinea As Object
     Private gCodigoCliente As Object
     Private gCodigoNegocio As String
     Private gFechaDocumento As Object
-    Private gIdEnvioCocina As Object
     Private gNumeroCaja As Object
-    Private gNumeroComanda As Object
     Private gNumeroMesa As String
     Private gNumeroTransaccion As Object
-    Private gTipoDocFiscal As String
     Private gTrazaFechasEnvio As Object
     Private HabilitarBusquedasNumVenta As String
-    Private ID_GRUPO_COCINA_DEFECTO As Object
     Private imagenlogo As Object
     Private ImprimirEnDolares As Object
     Private ImprimirEnEuros As Object
     Private ImprimirEnOtraMoneda As Object
     Private IncluyeQR As Object
     Private LineaPuntos As String
-    Private LineasEnBlanco As Object
     Private longitudLineaDetalleImpresionLocalCocina As Object
     Private LopdActivado As Object
-    Private lRs As Object
     Private MaxCaracterDecimales As Object
     Private modoCompacto As Object
     Private monedaLetras As Object
     Private MostrarPagoPendiente As Object
     Private NuevoDocumento As Object
-    Private numeroControlNotaCreditoStr As Object
     Private numeroPersonas As Object
     Private NumFact As Object
     Private OcultarDatosCliente As Object
     Private SaltoLineaPendiente As Object
-    Private SC_NC_TIPO_Corto As Object
-    Private SC_NC_TITULO_Corto As Object
-    Private SC_NO_DEFINIDO As Object
-    Private SC_VF_Factura_TIPO As Object
-    Private SC_VF_Factura_TIPO_Electronica As Object
-    Private SC_VF_Factura_TITULO As Object
     Private SC_VF_Formato_Fecha_NET As Object
     Private Soles As Object
-    Private Sp01 As Object
-    Private Sp02 As Object
-    Private Sp03 As Object
-    Private Sp12 As Object
-    Private SqlFacBoleta1 As Object
-    Private SqlFacBoleta2 As Object
-    Private SqlFacSoloCliente1 As Object
-    Private SqlFacSoloCliente2 As Object
-    Private SqlParametroFAB As Object
-    Private SqlSoloVentas As Object
-    Private SqlTituloEncabezado As Object
-    Private textofinal As String
     Private TextoPie1 As Object
     Private TextoPie2 As Object
     Private TipoFacturaName As String
@@ -601,31 +558,25 @@ Partial Class ImprimirVF_R
     End Sub
     Private Sub doc_PrintPaymentRopaOK()
     End Sub
-    Friend c04afefdc47bb9e6b124b77c86c7f3850 As Object
     Friend c232e87f18fad1594db9008eedf8e193d As Object
-    Friend c41ee3b7a12b06dee3539336cbe7a8f98 As Object
     Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend c51df7c9a2079c88fbb27f1f45cefcd7b As Object
     Friend c608eefc0dcfd66ef02107a44805938ef As Object
-    Friend c67549401bae699e488cdc3696b7c29f5 As Object
     Friend Function c7102ad21f291778c9b65d160e047bfbb(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend c83a9cf42330a27a4c17c57f758a365c4 As Object
     Friend Function c8dca2e82d79f20fc7b0698676f815d4e(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend c93960e7be17fa48c854f5c3beaea418d As Object
-    Friend c95cdf29b18215fc99ecad53e52e32157 As Object
     Friend Function ca67b90ba78000054be9294f4201bd9a8(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function cbc20b31c599cc45b04d6e85c7cfbf9f6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend cc544c9419009f854645d4e111855f984 As Object
     Friend cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
 
     Private Function armarLinea(ByVal texto As String, ByVal anchoPapel As Integer) As String

@@ -1,7 +1,6 @@
 Partial Class ImprimirVF_T
 
     ' Fields the files read and set here but that no file declares.
-    Private AbreNegrita As Object
     Private altoLogo As Object
     Private ancho As Object
     Private anchoLogo As Object
@@ -11,55 +10,21 @@ Partial Class ImprimirVF_T
     Private CodigoBarras As Object
     Private columnaExtendida As Object
     Private columnasMaximoLineas As Object
-    Private ComunicacionBD As ConexionNet
     Private ConfiguracionTicket As String
-    Private ConstanteDescuento As Object
-    Private ConstanteDescuento2 As Object
-    Private ConstanteEspacioLibre As Object
-    Private ConstanteEtiquetaErrores As Object
-    Private ConstanteMarcaEntidad As Object
-    Private ConstanteNegrita As Object
-    Private ConstanteNull As Object
-    Private ConstantePago As Object
-    Private ConstantePagoDev As Object
-    Private ConstantePrefijoReferencia As Object
-    Private ConstanteSaltoDeLinea As Object
-    Private ConstantesAnularNegrita As Object
-    Private ConstantesAnularSaltarComa As Object
-    Private ConstantesAnularSaltarUn As Object
-    Private ConstanteSeparadorDescripcion As Object
-    Private ConstanteSimboloErrores As Object
-    Private ConstanteSimboloSerie As Object
-    Private ConstanteSimboloSinValor As Object
-    Private ConstanteStringMenos As Object
-    Private ConstanteStringPago As Object
-    Private ConstanteTituloDescripcionFactura As Object
     Private cuantos_decimales As Object
     Private Efectivo As String
     Private firmaCliente As String
     Private Folio As Object
-    Private GetNumNLinesTicketPie As Object
-    Private GetTamFuenteImpresora1 As Object
-    Private GetTamFuenteImpresora2 As Object
     Private identificadorEmpresa As String
     Private importeCambio As Object
     Private importeEntregado As String
-    Private Letra7 As Object
-    Private LineaBlanco As Object
-    Private LineaDomi As Object
-    Private LineaSeparadoraCortaSimple As Object
     Private logo As Object
     Private Moneda As Object
     Private MostrarPrecioUnitario As Object
     Private nombreMoneda As Object
     Private numFactura As Object
-    Private oConexionBD As ConexionNet
     Private PBX As Object
     Private PBY As Object
-    Private PuntosSuspensivos As Object
-    Private sMoneda As Object
-    Private sNombreBaseDatos As String
-    Private TextoCorte As String
     Private tipoDocumento As Object
     Private wIncluyeDescuentoLinea As Object
     Private wMonedaLetras As Object

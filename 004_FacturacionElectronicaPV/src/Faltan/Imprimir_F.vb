@@ -4,7 +4,6 @@ Partial Class Imprimir_F
     Private ReadOnly Textos As New Textos()
 
     ' Fields the files read and set here but that no file declares.
-    Private _dbManager As ConexionNet
     Private _monedaActual As Object
     Private _mostrarColumnaExtra As Object
     Private _numDecimales As Object
@@ -12,47 +11,22 @@ Partial Class Imprimir_F
     Private AplicarFormatoFecha As Object
     Private bCuatroDecimalesEnPrecios As Object
     Private bParamFechaCorte As Object
-    Private C_CLEAR_FONT As Object
-    Private C_SALTO As Object
-    Private Caracter_Centrar As Object
-    Private caracterEspacio As Object
-    Private CD_TIPOTRIBUTO_DESCRIPCION As Object
     Private cod_factura As Object
     Private cod_impresion As Object
     Private cod_Imprimir As String
-    Private colCodigo As Object
-    Private colNombre As Object
     Private ColumnasPorLinea As Object
-    Private consultaEmpresas As Object
-    Private consultaPOSPagos As Object
     Private formatoAncho As Object
     Private iAltoImagen As Object
     Private iAnchoImagen As Object
     Private iCaracteresLinea1 As Object
-    Private IdiomaSegundario As Object
     Private img_logo As Object
     Private img_logo_height As Object
     Private img_logo_width As Object
     Private keyImage As Object
-    Private MENSAJE_ESPANIOL As String
-    Private MENSAJE_SEGUNDARIO As String
     Private monedaEnLetras As Object
-    Private oAccesoDatos As ConexionNet
     Private oImagenReporte As Object
-    Private ParamNumAbonoImpresionF As Object
     Private RegimenSimple As String
-    Private REMPLAZAR_CARACTER_NEWLINE As Object
     Private Reporte As Object
-    Private Representante_Segunda_Linea_Mensaje_Two As Object
-    Private Resaltar_Completo As Object
-    Private retorneLinea As Object
-    Private sEmpresaFacturacion As String
-    Private sFormatoNumero As Object
-    Private sMonedaImporteLetras As Object
-    Private sParamOpcionPortugal As Object
-    Private sTextoOrigen As String
-    Private sTextoPagos As String
-    Private sTotalPagar As String
     Private TotDesct As String
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;

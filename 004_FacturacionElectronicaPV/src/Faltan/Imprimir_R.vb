@@ -2,49 +2,14 @@ Partial Class Imprimir_R
 
     ' Fields the files read and set here but that no file declares.
     Private _LineasTicket As Object
-    Private _Nombre_Columna_Nombre_Empresa As Object
-    Private _Sentencia_Datos_Empresa As Object
-    Private accesoBD As ConexionNet
     Private AltoLogo As Object
     Private anchoLogo As Object
     Private anchoTicket As Object
-    Private APP_MULTI As Object
     Private bloqueoCodigoNotasPresencialesEnvioCocina As Object
     Private bnd_alineacionDerecha As Object
-    Private Campo_Articulos As Object
-    Private Campo_CampoTienda As Object
-    Private Campo_Descripcion As Object
-    Private Campo_PrecioArticulo As Object
-    Private Campo_RazonSocial As Object
-    Private Campo_TimeStamp As Object
-    Private cCampoDireccion As Object
-    Private cCampoFijo As Object
-    Private cCampoImpresoraModo As Object
-    Private cCampoMovilesAtencionCliente As Object
-    Private cCampoNIF As Object
-    Private cCampoNombreEmpresa As Object
-    Private cCampoNulo As Object
-    Private cCampoTelefono As Object
-    Private cCampoValor As Object
-    Private cFinCampo As Object
-    Private CHR_0_167_A3 As Object
-    Private CHR_10 As Object
-    Private CHR_2 As Object
-    Private CHR_27_116 As Object
-    Private CHR_27_264_CHR_2 As Object
-    Private CHR_27_77 As Object
-    Private cIntroducidoPor As Object
-    Private Cmd_codigoNP As Object
     Private CodClienteSeleccionado As Object
     Private codigoCliente As Object
     Private columnasAnchas As Object
-    Private ConexionBDLocal As ConexionNet
-    Private ConstCorte As Object
-    Private cPDF As Object
-    Private cPuntoYComa As Object
-    Private cRecibo As Object
-    Private cTablaTempTicket As Object
-    Private ENTER As Object
     Private EsFacMN As Object
     Private esReimpresion As Object
     Private EsSerieTicket As Object
@@ -60,72 +25,22 @@ Partial Class Imprimir_R
     Private ImportePersonas As Object
     Private ImportePorPersona As Object
     Private In32 As Object
-    Private linea_base As Object
-    Private linea_cab_cant As Object
-    Private linea_cab_dia As Object
-    Private linea_cab_fech As Object
-    Private linea_cab_IVA As Object
-    Private linea_empleado As Object
-    Private linea_hora As Object
-    Private linea_iva As Object
-    Private linea_producto As Object
-    Private linea_pvp As Object
-    Private linea_pvp_sin_iva As Object
-    Private linea_pvp_total As Object
-    Private linea_referencia As Object
     Private lMaxCaracteres As Object
     Private Logo As Object
-    Private ls_cn_MO As Object
-    Private ls_cn_mysql As Object
-    Private ls_cn_mysql_Atendido As Object
-    Private ls_cn_Referencia As String
     Private ls_cn_RV As String
-    Private ls_obtenerIdEnviococina As Object
     Private MAX_CARACT_X_LINEA As Object
     Private modoCompacto As Object
     Private moneda As Object
-    Private moneda_1 As Object
-    Private msg_Articulos_PagadosEnEstaTienda As Object
-    Private msg_Cierre As Object
-    Private msg_Cifra_Pagada As Object
-    Private msg_Cliente As Object
-    Private msg_Descripcion As Object
-    Private msg_Descripcion_Defecto As Object
-    Private msg_Descuento As Object
-    Private msg_Devolucion As Object
-    Private msg_Establecimiento As Object
-    Private msg_Establecimiento_Devolucion As Object
-    Private msg_Fecha_Devolucion As Object
-    Private msg_Fecha_Impresion As Object
-    Private msg_FechaNC As Object
-    Private msg_No_Identificacion As Object
-    Private msg_No_Unidades As Object
-    Private msg_No_Unidades_Devueltas As Object
-    Private msg_Observaciones As Object
-    Private msg_Separador_Fecha As Object
-    Private msg_Total_Pagado As Object
-    Private new_line As Object
     Private numeroComensales As Object
     Private numeroPedido As Object
     Private observacionesDespuesReferencia As Object
-    Private Param2 As Object
     Private PrimeraLineaTicket As Object
-    Private Recibo1 As Object
     Private Reimprimir_EnvioCocina As Object
     Private s_Detalle As String
     Private SaltoLinea As Object
     Private secuenciaEnvioCocina As Object
     Private Serie As String
     Private showPrice As Object
-    Private SQL_Articulos_Devueltos As Object
-    Private SQL_Articulos_Pagados As Object
-    Private SQL_Datos_Ticket_Carrito As Object
-    Private SQL_Detalle_Ticket As Object
-    Private SQL_From_DatosFiscales As Object
-    Private SQL_Texto_Descripcion As Object
-    Private SQLObtenerCodigoLocalCOCI As Object
-    Private TextoFormaPago As Object
-    Private textoTextoFinalTicket As String
     Private ticketera As Object
     Private Tiquet_Selecionado As Object
     Private Titulo As Object

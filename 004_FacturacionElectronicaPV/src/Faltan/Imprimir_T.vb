@@ -3,11 +3,7 @@ Partial Class Imprimir_T
     ' Fields the files read and set here but that no file declares.
     Private AltoLogo As Object
     Private AnchoLogo As Object
-    Private c679cf273b86a88113767c4ae289848e9 As Object
-    Private CadenaConfiguracion As String
-    Private CadenaOpciones As String
     Private CantCaracterxLinea As Object
-    Private cLanzaComprobantes As ConexionNet
     Private ClsP_LimpiaRepLegacy_LencezuelasActivas As Object
     Private ClsP_LimpiaRepLegacy_TipoMoneda As Object
     Private ColumnasAnchas As Object
@@ -24,12 +20,9 @@ Partial Class Imprimir_T
     Private NomMoneda As Object
     Private NumAbono As Object
     Private numMaxCaracPrinter As Object
-    Private oBD As ConexionNet
     Private p_nomAbrTipoCompr As String
     Private p_NomMoneda As Object
     Private Selecto As Object
-    Private TablaDocumento As Object
-    Private TextoAdicional As String
     Private TipoFactura As String
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;

@@ -47,14 +47,11 @@ Partial Module Principal
     Friend Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend cadenaautenthisdll As Object
-    Friend codPais As Object
     Friend Function esrecepcion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function getImagenFacturar(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend titulo As Object
 
 End Module

@@ -1,14 +1,6 @@
 Partial Class frmConsultaFacturas
 
     ' Fields the files read and set here but that no file declares.
-    Private CAMPO_ID As Object
-    Private COMTICKERBAI_COLUMNA_NUMERO As Object
-    Private EnvioAnulacionTicketBai As Object
-    Private EnvioTicketBai As Object
-    Private EnvioTicketBaiAbonos As Object
-    Private LLAMADA_AbonoFactura As Object
-    Private LLAMADA_EmiteAnulacionFactura As Object
-    Private LLAMADA_EmiteFactura As Object
 
     Private Function AbrirFichero(ByVal ParamArray valores() As Object) As Object
         Return Nothing

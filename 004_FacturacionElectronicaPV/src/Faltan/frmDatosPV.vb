@@ -1,11 +1,6 @@
 Partial Class frmDatosPV
 
     ' Fields the files read and set here but that no file declares.
-    Private COMUNICACION_SERVIDOR As Object
-    Private ENLACE_INSTALACION_FACTURACION_ELECTRONICA As Object
-    Private MODO_AUTOMATICO As Object
-    Private MODO_DEMO As Object
-    Private MOSTRAR_PASS As Object
 
     Private Function Cargar_Empresa(ByVal ParamArray valores() As Object) As Object
         Return Nothing

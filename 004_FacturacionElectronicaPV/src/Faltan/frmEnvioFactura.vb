@@ -4,12 +4,6 @@ Partial Class frmEnvioFactura
     Private blnDobleNumeracion As Object
     Private dsFacturas As Object
     Private sFacturaDatos As Object
-    Private Sql_RecAbono As Object
-    Private Sql_RecFactura As Object
-    Private SQL_RecFacturasSimplificadas As Object
-    Private Sql_RecFacturasSimplificadasAnulacion As Object
-    Private Sql_RecRectificativa_abono As Object
-    Private SQL_RecRectificativasAnulacion As Object
 
     Private Function calculo_totales(ByVal ParamArray valores() As Object) As Object
         Return Nothing

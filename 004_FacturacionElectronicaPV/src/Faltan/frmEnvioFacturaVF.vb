@@ -2,16 +2,7 @@ Partial Class frmEnvioFacturaVF
 
     ' Fields the files read and set here but that no file declares.
     Private bdDoble As Object
-    Private CODIGO_CLIENTE As Object
-    Private CodigoCliente As Object
     Private dtsFacturas As Object
-    Private MSG_CAMBIO_ADMIN As Object
-    Private MSG_FACT As Object
-    Private MSG_NO_RESPUESTA As Object
-    Private NumeroFactura As Object
-    Private NumeroOriginal As Object
-    Private SELECT_CODCLI_VFS As Object
-    Private TipoFacturaFormato As Object
 
     Private Function buscarColumnasConDecimales(ByVal ParamArray valores() As Object) As Object
         Return Nothing

@@ -2,65 +2,22 @@ Partial Class frmOpcionesVF
 
     ' Fields the files read and set here but that no file declares.
     Private activadoVeriFactActions As Object
-    Private activar_verifactActions As Object
-    Private actualizarVersionVeriFactActions As Object
     Private atributoVacioActions As Object
-    Private cadenaConexionActions As Object
-    Private cadenaConexionArchivoAccdbDatosActions As Object
-    Private campoDiscoActions As Object
-    Private campoEmpresaActions As Object
-    Private campoNHGM As Object
-    Private campoPaisKeyActions As Object
-    Private campoProcesadorActions As Object
     Private CodEmpleadoActions As Object
-    Private consulta_DatosGeneralesVeriFactuActions As Object
-    Private consulta_SELECT_FROM_actions As Object
-    Private consultaContadorNhgActions As Object
-    Private consultaDiscoProcesadorActions As Object
-    Private consultaEmpresaActions As Object
-    Private consultaPaisActions As Object
-    Private dalronixServerKeyActions As Object
-    Private dalronixServicesActionsSQL As Object
-    Private diiNoVeriFactActions As Object
     Private espacioBlancoActions As Object
     Private fecha_verifacActions As Object
-    Private formatoFechaFacturaActions As Object
-    Private formatoFechaHoraFacturaActions As Object
-    Private formatoFechaKeyActions As Object
-    Private formatoMMSS As Object
-    Private formatoNHGMActionsSQL As Object
-    Private formatoSS As Object
-    Private formatosSQLActions As Object
-    Private formatoTABDDKeyActions As Object
     Private generarFEV4Actions As Object
     Private guionKeyActions As Object
     Private idiomaCastellanoActions As Object
-    Private mdbAccessFicherosFiltroKey As Object
     Private modoUsoPasosActions As Object
-    Private modoWayActionsSQL As Object
     Private nombreModoUsoVeriFactActions As Object
-    Private online_verifacActions As Object
-    Private patron_MM_SS As Object
     Private patronSoloNumerosyPuntos As Object
     Private pendienteActions As Object
     Private puntoActions As Object
-    Private simboloHastaActions As Object
     Private simboloInterrogacionCierraActions As Object
-    Private textoEmpleadoCompletoKeyActions As Object
-    Private textoEmpleadoKeyActions As Object
-    Private textoHoraKeyActions As Object
-    Private textoLiteralApellidosKeyActions As Object
-    Private textoLiteralNombrekeyAFEActions As Object
-    Private TextoNoActivadoKeyActions As Object
-    Private textoSinEmpleadoKeyActions As Object
-    Private TituloOpenDialogKeyActions As Object
     Private vacioBackUpBDActions As Object
     Private vacioPrinActions As Object
-    Private valorModoVerifacVeriFacActions As Object
     Private versionActualizacionActions As Object
-    Private versionCeroActions As Object
-    Private versionMayorVersionVeriFactActions As Object
     Private versionVacio2Actions As Object
-    Private versionVeriFactuControlKeyActions As Object
 
 End Class

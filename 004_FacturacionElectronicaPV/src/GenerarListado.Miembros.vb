@@ -1,0 +1,53 @@
+Partial Class GenerarListado
+
+    ' The connection the files use under these names: the one the constructor keeps as bd.
+    Private ReadOnly Property accesoDatos As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property conexionBD As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property oConsulta As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property conn2 As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property CapaDatos As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property ConsultaDB As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property cConexion As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property cBD As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+    Private ReadOnly Property cn2 As ConexionNet
+        Get
+            Return bd
+        End Get
+    End Property
+
+    ' Set by the report screens before a pick-up listing; nothing in the listing reads it.
+    Friend btnPrespuestoTaller As Integer
+
+End Class
