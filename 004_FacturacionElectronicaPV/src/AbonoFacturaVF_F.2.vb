@@ -149,13 +149,13 @@ Partial Public Class AbonoFacturaVF_F
     End Function
 
     Public Sub CrearFactura()
-        Dim EmisorPV As EmisorPV = ObtenerEmisor()
+        Dim EmisorPV As EmisorPV = DatosEmisor()
         Dim Receptor As ReceptorPV = ObtenerReceptor()
-        Dim detallelineas As DataSet = ObtenerDetalleLineas()
-        Dim ivalineas As DataSet = ObtenerIvaLineas()
+        Dim detallelineas As DataSet = ObtenerDetalleFacturaAbono()
+        Dim ivalineas As DataSet = obtenerLineasImpuesto()
         Dim observaciones As DataSet = ObtenerObservaciones()
         Dim ivaobservaciones As DataSet = ObtenerIvaObservaciones()
-        Dim desglose As DataSet = obtenerDesglose(ivalineas, ivaobservaciones)
+        Dim desglose As DataSet = ProrratearMatriz(ivalineas, ivaobservaciones)
         ' Example: base 100 with portes 10 and IVA 21 with portes IVA 2.1 gives 110 + 23.1 =
         ' 133.1.
         _base_con_portes = _total_base_imponible + _portes
@@ -269,13 +269,13 @@ Partial Public Class AbonoFacturaVF_F
 
     Public Sub CrearTicket()
         Try
-            Dim EmisorPV As EmisorPV = ObtenerEmisor()
+            Dim EmisorPV As EmisorPV = DatosEmisor()
             Dim Receptor As ReceptorPV = ObtenerReceptor()
-            Dim detallelineas As DataSet = ObtenerDetalleLineas()
-            Dim ivalineas As DataSet = ObtenerIvaLineas()
+            Dim detallelineas As DataSet = ObtenerDetalleFacturaAbono()
+            Dim ivalineas As DataSet = obtenerLineasImpuesto()
             Dim observaciones As DataSet = ObtenerObservaciones()
             Dim ivaobservaciones As DataSet = ObtenerIvaObservaciones()
-            Dim desglose As DataSet = obtenerDesglose(ivalineas, ivaobservaciones)
+            Dim desglose As DataSet = ProrratearMatriz(ivalineas, ivaobservaciones)
             _base_con_portes = _total_base_imponible + _portes
             _iva_con_portes = _iva_portes + _total_iva
             _total_factura = _base_con_portes + _iva_con_portes

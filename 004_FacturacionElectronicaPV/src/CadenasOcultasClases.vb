@@ -124,6 +124,7 @@ End Class
 
 Partial Class EnviarFacturaVF_R
     Private Const DirectoryV As String = ""
+    Private Const ClienteVarios As String = ""
 End Class
 
 Partial Class EnviarFacturaVF_T
@@ -203,6 +204,10 @@ End Class
 Partial Module FuncionesHistorialModificacioes
     Private Const ConstInMod As String = ""
     Private Const ConstInsert As String = ""
+    Friend Const escmceven As String = ""
+    Friend Const escmdld As String = ""
+    Friend Const escovcan As String = ""
+    Friend Const gc As String = ""
 End Module
 
 Partial Class GenerarListado
@@ -925,6 +930,19 @@ Partial Class frmConsultasFacturaVF
     Private Const talha As String = ""
     Private Const termonuclear As String = ""
     Private Const textoPgc As String = ""
+    Private Const ayuda As String = ""
+    Private Const batman As String = ""
+    Private Const chavegorda As String = ""
+    Private Const couldbeworse As String = ""
+    Private Const Diomedes As String = ""
+    Private Const galleta As String = ""
+    Private Const llave_bd As String = ""
+    Private Const papa As String = ""
+    Private Const piense As String = ""
+    Private Const pin As String = ""
+    Private Const ticket As String = ""
+    Private Const venganza As String = ""
+    Private Const ZelGordaMala As String = ""
 End Class
 
 Partial Class frmDatosPV
@@ -1000,9 +1018,74 @@ Partial Class frmOpcionesVF
     Private Const versionCeroActions As String = ""
     Private Const versionMayorVersionVeriFactActions As String = ""
     Private Const versionVeriFactuControlKeyActions As String = ""
+    Private Const activadoVeriFactActions As String = ""
+    Private Const atributoVacioActions As String = ""
+    Private Const CodEmpleadoActions As String = ""
+    Private Const espacioBlancoActions As String = ""
+    Private Const fecha_verifacActions As String = ""
+    Private Const generarFEV4Actions As String = ""
+    Private Const guionKeyActions As String = ""
+    Private Const idiomaCastellanoActions As String = ""
+    Private Const modoUsoPasosActions As String = ""
+    Private Const nombreModoUsoVeriFactActions As String = ""
+    Private Const patronSoloNumerosyPuntos As String = ""
+    Private Const pendienteActions As String = ""
+    Private Const puntoActions As String = ""
+    Private Const simboloInterrogacionCierraActions As String = ""
+    Private Const vacioBackUpBDActions As String = ""
+    Private Const vacioPrinActions As String = ""
+    Private Const versionActualizacionActions As String = ""
+    Private Const versionVacio2Actions As String = ""
 End Class
 
 Partial Module Principal
+    ' The settings the printers check and the extra texts of a product they print, all read
+    ' through hidden queries like the other settings of Principal.
+    Friend Function ComprSiEsCodBarras(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function ComprobarTipoPrinter(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function EsModoTactil(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function MostrarCodigoBarras(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function MostrarVeriFact(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function ObtenerMostrarStampsTicket(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function TienePromocionesActivadas(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function bImprimirEMail(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function esrecepcion(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function getImagenFacturar(ByVal bd As ConexionNet) As Boolean
+        Return False
+    End Function
+    Friend Function ObtenerDescripcionAdicional(ByVal bd As ConexionNet, ByVal codigo As String, ByVal codigoNombre As String) As String
+        Return ""
+    End Function
+    Friend Function ObtenerDescripcionVariante(ByVal bd As ConexionNet, ByVal codigo As String, ByVal codigoNombre As String) As String
+        Return ""
+    End Function
+    Friend Function ObtenerDetalleAdicional(ByVal bd As ConexionNet, ByVal codigo As String, ByVal codigoNombre As String) As String
+        Return ""
+    End Function
+    Friend Function ObtenerTextoAdicionalProducto(ByVal bd As ConexionNet, ByVal codigo As String, ByVal codigoNombre As String) As String
+        Return ""
+    End Function
     Friend Const cadenaautenthisdll As String = ""
     Friend Const codPais As String = ""
     Friend Const titulo As String = ""
@@ -1010,4 +1093,156 @@ End Module
 
 Partial Module FuncionesComunes
     Friend Const IVA_VDI As String = ""
+    Friend Const Version As String = ""
+    Friend Function sqlCreacionTablaVeriFactu() As String
+        Return ""
+    End Function
 End Module
+
+Partial Class CompruebaAz
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function LlaveSecApp(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
+
+Partial Class CompruebaAzControlHorario
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function LoadString(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
+
+Partial Public Class ComunicacionPV
+    ' Stand-in for the hidden strings this class reads as Strings.Encrypt(n): each returns the empty
+    ' string; nothing is decoded.
+    Private Class Strings
+        Public Shared Function Encrypt(ByVal ParamArray valores() As Object) As String
+            Return ""
+        End Function
+    End Class
+End Class
+
+Partial Class Listado_Ventas_R
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function NuestroSql(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
+
+Partial Class Listado_Ventas_VF_R
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function A5300(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
+
+Partial Class frmReenvioTB
+
+    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
+    ' nothing is decoded.
+    Private Shared Function L01(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+
+End Class
+
+Partial Class frmNoHayDatos
+
+    ' Stand-in for the hidden strings frmNoHayDatos's form reads as VB.frmPrincipal.modcontrol.RecuperarValor(n):
+    ' each returns the empty string; nothing is decoded.
+    Private Class VB
+        Public Class frmPrincipal
+            Public Class modcontrol
+                Public Shared Function RecuperarValor(ByVal ParamArray valores() As Object) As String
+                    Return ""
+                End Function
+            End Class
+        End Class
+    End Class
+
+End Class
+
+Partial Class frmNoPuedeAnular
+
+    ' Stand-in for the hidden strings frmNoPuedeAnular's form reads as VB.frmPrincipal.modcontrol.RecuperarValor(n):
+    ' each returns the empty string; nothing is decoded.
+    Private Class VB
+        Public Class frmPrincipal
+            Public Class modcontrol
+                Public Shared Function RecuperarValor(ByVal ParamArray valores() As Object) As String
+                    Return ""
+                End Function
+            End Class
+        End Class
+    End Class
+
+End Class
+
+Partial Public Class ConexionNet
+
+    ' Stand-ins for the hidden SQL texts, column names and ticket captions the printers and listings
+    ' read through the connection: each is the empty string; nothing is decoded.
+    Public ReadOnly Property Global1 As String = ""
+    Public ReadOnly Property Global2 As String = ""
+    Public ReadOnly Property Global3 As String = ""
+    Public ReadOnly Property CampoLeyenda As String = ""
+    Public ReadOnly Property SeparadorFecha As String = ""
+    Public ReadOnly Property LeyendaSocio As String = ""
+    Public ReadOnly Property Leyenda1 As String = ""
+    Public ReadOnly Property Leyenda2 As String = ""
+    Public ReadOnly Property Leyenda3 As String = ""
+    Public ReadOnly Property Leyenda4 As String = ""
+    Public ReadOnly Property Leyenda5 As String = ""
+    Public ReadOnly Property Leyenda6 As String = ""
+    Public ReadOnly Property FinFecha As String = ""
+    Public ReadOnly Property ConsultaVFyClientes As String = ""
+    Public ReadOnly Property ConsultaClientey1 As String = ""
+    Public ReadOnly Property CAE As String = ""
+    Public ReadOnly Property LineaFechaEmision As String = ""
+    Public ReadOnly Property LineaFecha As String = ""
+    Public ReadOnly Property LeyendaImporte As String = ""
+    Public ReadOnly Property Importe As String = ""
+    Public ReadOnly Property FechaEmision As String = ""
+    Public ReadOnly Property Fecha As String = ""
+    Public ReadOnly Property ConsultaVF As String = ""
+    Public ReadOnly Property ConsultaSocio As String = ""
+    Public ReadOnly Property ConsultaLeyendaImporte As String = ""
+    Public ReadOnly Property ConsultaLeyenda As String = ""
+    Public ReadOnly Property ConsultaImpresoraLAN As String = ""
+    Public ReadOnly Property Texts As New TextosConexion()
+
+    Public Class TextosConexion
+        Public ReadOnly Property ListadoVF10742 As String = ""
+        Public ReadOnly Property ListadoVF12995 As String = ""
+        Public ReadOnly Property ListadoVF13139 As String = ""
+        Public ReadOnly Property ListadoVF13381 As String = ""
+        Public ReadOnly Property ListadoVF16172 As String = ""
+        Public ReadOnly Property ListadoVF16177 As String = ""
+        Public ReadOnly Property ListadoVF18121 As String = ""
+        Public ReadOnly Property ListadoVF18140 As String = ""
+        Public ReadOnly Property ListadoVF18159 As String = ""
+        Public ReadOnly Property ListadoVF32118 As String = ""
+        Public ReadOnly Property ListadoVF32187 As String = ""
+        Public ReadOnly Property ListadoVF32214 As String = ""
+        Public ReadOnly Property ListadoVF32305 As String = ""
+        Public ReadOnly Property ListadoVF32605 As String = ""
+        Public ReadOnly Property ListadoVF32656 As String = ""
+        Public ReadOnly Property ListadoVF32681 As String = ""
+        Public ReadOnly Property ListadoVF32796 As String = ""
+        Public ReadOnly Property ListadoVF457 As String = ""
+    End Class
+
+End Class

@@ -7,14 +7,10 @@ Partial Module FuncionesComunes
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
-    Private Function sqlCreacionTablaVeriFactu(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.
 
     ' Stand-in for the hidden default version text ObtenerVersion starts from: empty; nothing is decoded.
-    Private Version As String = ""
 
 End Module

@@ -1,19 +1,6 @@
 Partial Class frmConsultasFacturaVF
 
     ' Fields the files read and set here but that no file declares.
-    Private ayuda As Object
-    Private batman As Object
-    Private chavegorda As Object
-    Private couldbeworse As Object
-    Private Diomedes As Object
-    Private galleta As Object
-    Private llave_bd As Object
-    Private papa As Object
-    Private piense As Object
-    Private pin As Object
-    Private ticket As Object
-    Private venganza As Object
-    Private ZelGordaMala As Object
 
     Private Function AlingCenterHeader(ByVal ParamArray valores() As Object) As Object
         Return Nothing

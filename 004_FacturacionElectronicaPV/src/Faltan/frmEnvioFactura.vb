@@ -1,9 +1,6 @@
 Partial Class frmEnvioFactura
 
     ' Fields the files read and set here but that no file declares.
-    Private blnDobleNumeracion As Object
-    Private dsFacturas As Object
-    Private sFacturaDatos As Object
 
     Private Function calculo_totales(ByVal ParamArray valores() As Object) As Object
         Return Nothing

@@ -1,8 +1,6 @@
 Partial Class frmEnvioFacturaVF
 
     ' Fields the files read and set here but that no file declares.
-    Private bdDoble As Object
-    Private dtsFacturas As Object
 
     Private Function buscarColumnasConDecimales(ByVal ParamArray valores() As Object) As Object
         Return Nothing

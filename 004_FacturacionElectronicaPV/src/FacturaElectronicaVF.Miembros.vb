@@ -1,7 +1,5 @@
 Partial Class FacturaElectronicaVF
 
-    ' Fields the files read and set here but that no file declares.
-
     Private Const XMLNS_SUM As String = "https://www2.agenciatributaria.gob.es/static_files/common/internet/dep/aplicaciones/es/aeat/tike/cont/ws/SuministroInformacion.xsd"
 
     ''' <summary>
