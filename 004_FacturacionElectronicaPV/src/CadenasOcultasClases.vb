@@ -1246,3 +1246,15 @@ Partial Public Class ConexionNet
     End Class
 
 End Class
+
+Partial Class frmEnvioFacturaVF
+    Private Shared Function ValorDefecto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class frmEnvioFactura
+    Private Shared Function C(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class

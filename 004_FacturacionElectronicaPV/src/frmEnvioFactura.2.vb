@@ -15,7 +15,7 @@ Partial Public Class frmEnvioFactura
         dpDesde.Value = System.DateTime.Now.AddDays(-30)
         dpHasta.Value = System.DateTime.Now
 
-        dsFacturas = New DataSet
+        ds_Facturas = New DataSet
         lblPais.Text = "España"
 
         sFacturaDatos = listaCamposFacturas()

@@ -18,7 +18,7 @@ Partial Public Class frmEnvioFactura
     Dim ds_Facturas As DataSet
     Dim incluirAnuladas As Boolean
 
-    Friend strDateFormat As String
+    Friend strDateFormat As String = "MM/dd/yyyy"
 
     Private Sub CargarFacturasSimplifCompleta()
 

@@ -307,7 +307,7 @@ Partial Public Class frmEnvioFactura
             grid_Facturas.Rows.Clear()
         End If
         Me.tipoFormulario = False
-        Call CargaFacturas()
+        Call CargarFacturas()
         Call EnviarMasivo()
         Call DevueltoMasivo()
         Me.txtCantidad.Text = grid_Facturas.Rows.Count
@@ -328,14 +328,14 @@ Partial Public Class frmEnvioFactura
         Me.tipoFormulario = True
         tipo_programa = tipo_programa.ToLower
         If tipo_programa.Contains("ticketbai") Or tipo_programa.Contains("t.vaga") Or tipo_programa.Contains("semi-auto") Then
-            Call CargaTicketsFacturas()
-            Call EnviarMasivoTickets()
+            Call CargarFacturasSimplifCompleta()
+            Call EnviarMasivo()
         ElseIf tipo_programa.Contains("pedidos") Or tipo_programa.Contains("albaranes") Then
-            Call CargaTicketsFacturas()
-            Call EnviarMasivoTickets()
+            Call CargarFacturasSimplifCompleta()
+            Call EnviarMasivo()
         Else
-            Call CargarTickets()
-            Call EnviarMasivoTickets()
+            Call CargarFacturasSimplif()
+            Call EnviarMasivo()
         End If
         Me.txtCantidad.Text = grid_Facturas.Rows.Count
     End Sub

@@ -438,9 +438,9 @@ Partial Public Class frmEnvioFacturaVF
 
         ' Set before the loaders run, and later read by the send button to reload the same view.
         esTicket = False
-        definirCorreccion()
-        definirPeriodo()
-        definirCliente()
+        CargarFacturasRectificativas()
+        CargarFacturas()
+        cargarGridFacturasFechasPorUsuario()
         txtCantidad.Text = grid_Facturas.Rows.Count
     End Sub
     Private Sub btnTicket_Click(sender As Object, e As EventArgs) Handles btnTicket.Click
@@ -459,13 +459,13 @@ Partial Public Class frmEnvioFacturaVF
         esTicket = True
         modo = modo.ToLower
         If modo.Contains("august") Or modo.Contains("leroy") Or modo.Contains("fashionadicct") Then
-            cargarTicketsPuro()
+            CargarDatos()
             cmdMostrarReporte()
         ElseIf modo.Contains("jmp") Or modo.Contains("vade") Then
-            cargarTicketsPuro()
+            CargarDatos()
             cmdMostrarReporte()
         Else
-            cargarTickets_Terminar()
+            cargarGridFacturasFechas()
             cmdMostrarReporte()
 
         End If

@@ -625,6 +625,20 @@ CREATE TABLE dtt (
     Denominacion TEXT,
     DoblePase TEXT
 );
+-- The invoices it lists for sending (its invoice and ticket views).
+CREATE TABLE Facturas_F (
+    ID INTEGER,
+    ID_Simplificada INTEGER,
+    Num_Factura TEXT,
+    Factura_Ampliada TEXT,
+    Factura_Ampliada2 TEXT,
+    Tipo_Factura TEXT,
+    FechaFactura DATETIME,
+    ESTADO TEXT,
+    Restablecer TEXT,
+    Matricula TEXT,
+    FSel TEXT
+);
 -- Service sign-up (frmAltaServicioTB/VF): the service's price and the customer's consent.
 CREATE TABLE tprecios (
     idprecio TEXT,
