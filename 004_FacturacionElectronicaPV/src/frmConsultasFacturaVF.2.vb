@@ -52,7 +52,7 @@ Partial Public Class frmConsultasFacturaVF
         If (grid_Facturas.RowCount > 0) Then
             grid_Facturas.Rows.Clear()
         End If
-        RellenarGridFacturas()
+        ConsultaFacturas()
         RellenarGridFacturasMF()
         RellenarGridFacturasWS()
 

@@ -3,7 +3,7 @@ Partial Public Class frmConsultasFacturaVF
 
     Dim strSQL As String
     Friend formatoFecha As String
-    Dim strFicheros As String
+    Dim strFicheros As String = ""
     Dim bNoRectificativa As Boolean
 
     Private Sub ConsultaFacturas()

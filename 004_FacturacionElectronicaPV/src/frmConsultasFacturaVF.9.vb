@@ -189,9 +189,9 @@ Partial Public Class frmConsultasFacturaVF
         ' type only loads the classic header.
         If (Principal.tipo_programa.ToUpper.Contains("PROSEGUR") Or Principal.tipo_programa.ToUpper.Contains("TIENDA")) Then
 
-            ObtenerDatosTicketCabecera()
+            cargarGrid()
 
-            RellenarGridConceptosTicket()
+            Refresh_Click()
 
             RellenarGridTicketTotales()
 
@@ -216,9 +216,9 @@ Partial Public Class frmConsultasFacturaVF
         Else
             If (Principal.tipo_programa.ToUpper.Contains("PROSEGUR") Or Principal.tipo_programa.ToUpper.Contains("TIENDA")) Then
 
-                ObtenerDatosTicketCabecera()
+                cargarGrid()
 
-                RellenarGridConceptosTicket()
+                Refresh_Click()
 
             Else
                 RellenarGridTicketsCabeceraClasico()
@@ -245,9 +245,9 @@ Partial Public Class frmConsultasFacturaVF
         Else
             If (Principal.tipo_programa.ToUpper.Contains("PROSEGUR") Or Principal.tipo_programa.ToUpper.Contains("TIENDA")) Then
 
-                ObtenerDatosTicketCabecera()
+                cargarGrid()
 
-                RellenarGridConceptosTicket()
+                Refresh_Click()
 
             Else
 
@@ -272,9 +272,9 @@ Partial Public Class frmConsultasFacturaVF
         Else
             If (Principal.tipo_programa.ToUpper.Contains("PROSEGUR") Or Principal.tipo_programa.ToUpper.Contains("TIENDA")) Then
 
-                ObtenerDatosTicketCabecera()
+                cargarGrid()
 
-                RellenarGridConceptosTicket()
+                Refresh_Click()
 
             Else
                 RellenarGridTicketsCabeceraClasico()
@@ -298,9 +298,9 @@ Partial Public Class frmConsultasFacturaVF
             RellenarGridConceptosFacturas()
         Else
             If (Principal.tipo_programa.ToUpper.Contains("PROSEGUR") Or Principal.tipo_programa.ToUpper.Contains("TIENDA")) Then
-                ObtenerDatosTicketCabecera()
+                cargarGrid()
 
-                RellenarGridConceptosTicket()
+                Refresh_Click()
             Else
                 RellenarGridTicketsCabeceraClasico()
 

@@ -236,7 +236,7 @@ Partial Public Class frmDatosVF
             ObtenerNumSerie()
             MsgBox("Datos modificados correctamente.", MsgBoxStyle.Information, "Info")
             ConfigurarRecursosIdiomaControles()
-            PonerDatosIniciales()
+            frmDatosVF_Load()
             PonerBuscadores(False)
         End If
     End Sub
@@ -264,7 +264,7 @@ Partial Public Class frmDatosVF
     ''' </summary>
     Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
         ConfigurarRecursosIdiomaControles()
-        PonerDatosIniciales()
+        frmDatosVF_Load()
         PonerBuscadores(False)
     End Sub
 

@@ -8,12 +8,6 @@ Imports ComprobacionQR
 Partial Public Class frmDatosVF
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Gates the CheckedChanged handlers below: while this is False, toggling a control changes
-    ''' nothing on disk. Set it True only once the controls hold their loaded values, or loading
-    ''' itself would trigger saves.
-    ''' </summary>
-    Dim desbloqueo As Boolean
 
 
     Private Sub cmdLocal_Click(sender As Object, e As EventArgs) Handles cmdLocal.Click
@@ -50,26 +44,26 @@ Partial Public Class frmDatosVF
     ''' </summary>
     Private Sub rbCanarias_CheckedChanged(sender As Object, e As EventArgs) Handles rbCanarias.CheckedChanged
         If desbloqueo Then
-            grabarCambios(True)
+            Guardar()
         End If
 
     End Sub
 
     Private Sub rbPeninsula_CheckedChanged(sender As Object, e As EventArgs) Handles rbPeninsula.CheckedChanged
         If desbloqueo Then
-            grabarCambios(True)
+            Guardar()
         End If
     End Sub
 
     Private Sub rbOnline_CheckedChanged(sender As Object, e As EventArgs) Handles rbOnline.CheckedChanged
         If desbloqueo Then
-            grabarCambios(True)
+            Guardar()
         End If
     End Sub
 
     Private Sub rbOffLine_CheckedChanged(sender As Object, e As EventArgs) Handles rbOffLine.CheckedChanged
         If desbloqueo Then
-            grabarCambios(True)
+            Guardar()
         End If
     End Sub
 
@@ -169,7 +163,7 @@ Partial Public Class frmDatosVF
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
 
         If desbloqueo Then
-            grabarCambios(True)
+            Guardar()
         End If
 
     End Sub
@@ -205,7 +199,7 @@ Partial Public Class frmDatosVF
 
     Private Sub rbMelilla_CheckedChanged(sender As Object, e As EventArgs) Handles rbMelilla.CheckedChanged
         If desbloqueo Then
-            grabarCambios(True)
+            Guardar()
         End If
 
     End Sub

@@ -2,13 +2,7 @@ Partial Class frmConsultaFacturas
 
     ' Fields the files read and set here but that no file declares.
 
-    Private Function AbrirFichero(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function bajarColores(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function calculaSubTotalConsultaFacturas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CargaClientes(ByVal ParamArray valores() As Object) As Object
@@ -24,9 +18,6 @@ Partial Class frmConsultaFacturas
         Return Nothing
     End Function
     Private Function CargarTicketsNoEnviados(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function centrarColumnas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function MuestraFacturasAEnviar(ByVal ParamArray valores() As Object) As Object

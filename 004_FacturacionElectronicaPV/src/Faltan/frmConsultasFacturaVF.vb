@@ -2,9 +2,6 @@ Partial Class frmConsultasFacturaVF
 
     ' Fields the files read and set here but that no file declares.
 
-    Private Function AlingCenterHeader(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function cargarMediosPagoFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -14,19 +11,10 @@ Partial Class frmConsultasFacturaVF
     Private Function ObtenerDatosFacturasCabecera(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerDatosTicketCabecera(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function RellenarGridCabeceraFacturas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function RellenarGridConceptosFacturas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function RellenarGridConceptosTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function RellenarGridFacturas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function RellenarGridFacturasMF(ByVal ParamArray valores() As Object) As Object
@@ -39,9 +27,6 @@ Partial Class frmConsultasFacturaVF
         Return Nothing
     End Function
     Private Function RellenarGridTicketTotales(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function RestaNotasCredito(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
 
