@@ -668,6 +668,11 @@ Partial Class ImprimirFactura_T
 End Class
 
 Partial Class ImprimirVF_F
+    ' Whether the ticket shows the series: a setting read, like this printer's other settings,
+    ' through a hidden query.
+    Private Function ObtenerMostrarSerie() As Boolean
+        Return False
+    End Function
     Private Const CharEstandarCodigosBarra As String = ""
     Private Const CharEstandarNoImprimir As String = ""
     Private Const espacio As String = ""
@@ -1256,5 +1261,62 @@ End Class
 Partial Class frmEnvioFactura
     Private Shared Function C(ByVal ParamArray valores() As Object) As String
         Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_F
+    Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_R
+    Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+' Values the printers read through members whose names are hidden and that take nothing: their
+' texts, flags and settings are not in the repository, so each gives back the empty value.
+
+Partial Class ImprimirVF_R
+    Private Function c47adc03c5a741a925b441418b47b952c() As Object
+        Return Nothing
+    End Function
+    Private Function ca7d55d54b0c6039bf4109fc8363dc30c() As Object
+        Return Nothing
+    End Function
+    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79() As Object
+        Return Nothing
+    End Function
+    Private Function ca67b90ba78000054be9294f4201bd9a8() As Object
+        Return Nothing
+    End Function
+End Class
+
+Partial Class Imprimir_R
+    Private Function c6242f4d18b3e9bf8e52395e3919b39c9() As Object
+        Return Nothing
+    End Function
+    Private Function ca7d55d54b0c6039bf4109fc8363dc30c() As Object
+        Return Nothing
+    End Function
+End Class
+
+Partial Class Imprimir_T
+    Private Function c47adc03c5a741a925b441418b47b952c() As Object
+        Return Nothing
+    End Function
+    Private Function c6242f4d18b3e9bf8e52395e3919b39c9() As Object
+        Return Nothing
+    End Function
+    Private Function c8bb8a2be804196ee7e54a31d9247f6af() As Object
+        Return Nothing
+    End Function
+    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79() As Object
+        Return Nothing
+    End Function
+    Private Function ccd2e6da109c6c02a0866449d4293ea3b() As Object
+        Return Nothing
     End Function
 End Class

@@ -81,4 +81,27 @@ Friend Module FormatoTexto
         Return sb.ToString().Normalize(System.Text.NormalizationForm.FormC)
     End Function
 
+    Public Function AlinearIzquierda(ByVal a As Object, ByVal b As Object) As String
+        If TypeOf a Is String Then Return AlinearTexto(a, b, False, HorizontalAlignment.Left)
+        Return AlinearTexto(b, a, False, HorizontalAlignment.Left)
+    End Function
+
+    ''' <summary>
+    ''' One line of ancho characters with izquierda at its start and derecha at its end (a label and
+    ''' its value, a document number and its date); izquierda is cut when both do not fit.
+    ''' </summary>
+    Public Function Extremos(ByVal ancho As Object, ByVal izquierda As Object, ByVal derecha As Object) As String
+        Dim n As Integer = CInt(Val(ancho))
+        Dim i As String = If(izquierda Is Nothing OrElse IsDBNull(izquierda), "", CStr(izquierda))
+        Dim d As String = If(derecha Is Nothing OrElse IsDBNull(derecha), "", CStr(derecha))
+        If n <= 0 Then Return i & " " & d
+        If i.Length + d.Length + 1 > n Then i = i.Substring(0, Math.Max(0, n - d.Length - 1))
+        Return i.PadRight(Math.Max(0, n - d.Length)) & d
+    End Function
+
+    ''' <summary>A row of the given character as wide as the paper (dashes, stars, dots).</summary>
+    Public Function RepetirCaracter(ByVal ancho As Object, ByVal caracter As Char) As String
+        Return New String(caracter, Math.Max(0, CInt(Val(ancho))))
+    End Function
+
 End Module

@@ -193,7 +193,7 @@ Partial Public Class ImprimirVF_F
             ' An empty printer name shows the ticket in a modal on-screen preview instead of
             ' printing.
             If impresora.Length > 0 Then
-                ImprimirTermiVeriFactu(textoTicket, impresora, secuenciaCorte, IsEncrypt, numVenta, Nothing, 0)
+                ImprimirProducto(textoTicket, impresora, secuenciaCorte, IsEncrypt, numVenta, Nothing, 0)
             Else
                 Dim ImprimirTicket As New frmTicketPantalla(textoTicket)
                 ImprimirTicket.ShowDialog()
@@ -235,7 +235,7 @@ Partial Public Class ImprimirVF_F
                 If impresora.Length > 0 Then
                     ' The thermal path always drops the QR image, even when one was passed in.
                     imageQr = Nothing
-                    ImprimirTermiVeriFactu(ParamString3, impresora, secuenciaCorte, IsEncrypt, numVenta, imageQr, 0)
+                    ImprimirProducto(ParamString3, impresora, secuenciaCorte, IsEncrypt, numVenta, imageQr, 0)
                     If secuenciaCorte.Length > 0 Then
                         CortarTicket(impresora, secuenciaCorte, "")
                     End If

@@ -17,4 +17,93 @@ Partial Class ImprimirVF_R
         End Get
     End Property
 
+    ' The layout helpers this printer names in its own words: each hands on to the shared
+    ' ticket layout (FormatoTexto).
+    Private Function Ajustar_Ancho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function Ajustar_Ancho_Texto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function ajustaTexto_Rfcm(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function alineaDerecha_Rfcm(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function AlinearCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function c678ead7fa553a46e863ab43379528aae(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function CentraCadena(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrar_Texto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function centraTexto_Rfcm(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function crearCelda(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Felina(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Generar_Linea_Separacion_2(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function GenerarLineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function GenerarTextoCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Linea_Separacion(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function lineaGuiones(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function LineaSeparadoraComanda(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+
+    ' More layout helpers under this printer's own names, handing on to the shared ticket layout.
+    Private Function AlinearExtremos(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function Alinear_Izquierda_Derecha(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function Eliminar_caracteres_no_ASCII(ByVal a0 As Object) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+    Private Function JustificaCadena(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AlinearIzquierda(a0, a1)
+    End Function
+    Private Function ObtenerRaya45(ByVal a0 As Object) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function lineaAsteriscos(ByVal a0 As Object) As String
+        Return FormatoTexto.RepetirCaracter(a0, "*"c)
+    End Function
+
+    ' Layout helpers under names the files hide, handing on to the shared ticket layout: a text
+    ' wrapped to a width, and a text fitted to a width.
+    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+
 End Class

@@ -12,4 +12,78 @@ Partial Class ImprimirVF_T
         End Get
     End Property
 
+    ' The layout helpers this printer names in its own words: each hands on to the shared
+    ' ticket layout (FormatoTexto).
+    Private Function Ajustar_linea(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarAncho(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarLinea(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function cAlinearDerecha(ByVal a0, ByVal a1) As String
+        Return FormatoTexto.AlinearDerecha(a0, a1)
+    End Function
+    Private Function cCentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function Centrado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function CentrarCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function Crearlineaguiones(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function EliminarTildes(ByVal a0) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+    Private Function FormatearTextoFicha(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function GenerarCadenaCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function LineaSeparadora(ByVal a0) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+    Private Function quitarAcentosString(ByVal a0) As String
+        Return FormatoTexto.QuitarAcentos(a0)
+    End Function
+
+    ' More layout helpers under this printer's own names, handing on to the shared ticket layout.
+    Private Function AlinearTexto(ByVal a0 As Object, Optional ByVal a1 As Object = 0, Optional ByVal a2 As Object = False, Optional ByVal a3 As HorizontalAlignment = HorizontalAlignment.Left) As String
+        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
+    End Function
+    Private Function DividirCadena(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function JustificarCadena(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function LineaAsteriscos(ByVal a0 As Object) As String
+        Return FormatoTexto.RepetirCaracter(a0, "*"c)
+    End Function
+    Private Function PartirTexto(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function cen(ByVal a0 As Object, ByVal a1 As Object, Optional ByVal a2 As Object = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+    Private Function sStrCentrado(ByVal a0 As Object, ByVal a1 As Object, Optional ByVal a2 As Object = Nothing) As String
+        Return FormatoTexto.Centrar(a0, a1)
+    End Function
+
 End Class

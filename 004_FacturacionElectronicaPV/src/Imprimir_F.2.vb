@@ -166,7 +166,7 @@ Partial Public Class Imprimir_F
             ' An empty printer name shows the ticket on screen in a modal window instead of
             ' printing it.
             If impresora.Length > 0 Then
-                imprimirTextoTicket(resultadoTicket, impresora, secuenciaCorte, ProlongarSegundaMitad, numVenta, Nothing, 0)
+                ImagenTextoPrinter(resultadoTicket, impresora, secuenciaCorte, ProlongarSegundaMitad, numVenta, Nothing, 0)
             Else
                 Dim frmTicket = New frmTicketPantalla(resultadoTicket)
                 frmTicket.ShowDialog()
@@ -193,7 +193,7 @@ Partial Public Class Imprimir_F
 
                 If impresora.Length > 0 Then
                     imagenPublicidad = Nothing
-                    imprimirTextoTicket(resultadoTicketAbono, impresora, secuenciaCorte, ProlongarSegundaMitad, numVenta, imagenPublicidad, 0)
+                    ImagenTextoPrinter(resultadoTicketAbono, impresora, secuenciaCorte, ProlongarSegundaMitad, numVenta, imagenPublicidad, 0)
                     If secuenciaCorte.Length > 0 Then
                         CortarTicket(impresora, secuenciaCorte, "")
                     End If

@@ -38,27 +38,6 @@ Partial Class ImprimirVF_F
     Private Function AdaptaLineaTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Ajustar_Texto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTextoRecuadro(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function alinDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function AlineadoRight(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function AlinearTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Cabecera(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -68,22 +47,7 @@ Partial Class ImprimirVF_F
     Private Function cabeceraTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CabeceraVF_F(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function CabeceraVF_F_Termi(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function CentraLinea(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function Centrar_Texto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
-    Private Function Centrar_Texto_Punteado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CodigoSubArticulo(ByVal ParamArray valores() As Object) As Object
@@ -120,9 +84,6 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
     Private Function dev_ModuloAbonoCabecera(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function DividirTextoEnLineas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function EsFacturaRectificativa(ByVal ParamArray valores() As Object) As Object
@@ -167,9 +128,6 @@ Partial Class ImprimirVF_F
     Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function GenerarSeparadorDashes(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function GenerarTarjetaRegaloFormateado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -194,23 +152,11 @@ Partial Class ImprimirVF_F
     Private Function ImprimirClienteEnTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function IsEncryptNumVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Justificar_Texto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function LineaEncabezado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function LineasVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LTCaracteresN(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function ModificacionBANCO1(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -257,9 +203,6 @@ Partial Class ImprimirVF_F
     Private Function ObtenerCadenaFuente(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerCadenaLineaHorizontal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerCadenaTresColumnas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -282,9 +225,6 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
     Private Function ObtenerLineaTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerMostrarSerie(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerNombreEmpresa(ByVal ParamArray valores() As Object) As Object
@@ -323,32 +263,17 @@ Partial Class ImprimirVF_F
     Private Function ObtieneFolio(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function PartirTextoEnLineas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function PasarCaracteresExtranyosImpresora(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function PieImpresionTrabajoTaller(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function PieNoFiscal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function PonerEnRenglones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function PonerPalabrasEnTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ProcesarLineaAlineada(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function ProcesarLineaTresColumnas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function ProcesarSeparador(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function ProcesarTextoAlineado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -408,28 +333,16 @@ Partial Class ImprimirVF_F
     Private Function AlineadoSize(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CortarTicketNumero(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function CuerpoVF_F(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function dev_ModuloAbonoProductos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function dev_ModuloAbonoTotales(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function EmpresaVF_F(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Imprimirdocumento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ImprimirImagenAlbaran(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ImprimirTermiVeriFactu(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ImprimirTexto(ByVal ParamArray valores() As Object) As Object
@@ -462,9 +375,6 @@ Partial Class ImprimirVF_F
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
     Private Shared Function Obtener_Text_Documento_Formateado(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
@@ -486,8 +396,5 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
 
-    Private Function AlinearDerecha(ByVal texto As Object, ByVal ancho As Object) As String
-        Return FormatoTexto.AlinearDerecha(texto, ancho)
-    End Function
 
 End Class

@@ -48,30 +48,6 @@ Partial Class ImprimirVF_R
     Private Function AddTAbuladores(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Ajustar_Ancho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function Ajustar_Ancho_Texto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function ajustaTexto_Rfcm(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function alineaDerecha_Rfcm(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function Alinear_Izquierda_Derecha(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
-    Private Function AlinearExtremos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function AsignaSiguienteEtiqueta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -99,12 +75,6 @@ Partial Class ImprimirVF_R
     Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c47adc03c5a741a925b441418b47b952c(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function c678ead7fa553a46e863ab43379528aae(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -120,25 +90,16 @@ Partial Class ImprimirVF_R
     Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c9724f3c97765eaef5296f0517261ad97(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function CabeceraEmpresa(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CabeceraTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function Cad(ByVal ParamArray valores() As Object) As Object
@@ -171,15 +132,6 @@ Partial Class ImprimirVF_R
     Private Function ce4cd1e8d52b771e8c1c559f23eee1b1a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CentraCadena(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function Centrar_Texto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function CentrarCadena(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -188,9 +140,6 @@ Partial Class ImprimirVF_R
     End Function
     Private Function CentrarEncabezado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function centraTexto_Rfcm(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function cf1c7205da326c9546b70b9de12e59a6a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -210,9 +159,6 @@ Partial Class ImprimirVF_R
     Private Function ConstruirFinPrint(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function crearCelda(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function crearFilaDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -231,9 +177,6 @@ Partial Class ImprimirVF_R
     Private Function DocumentoImprimir(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Eliminar_caracteres_no_ASCII(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function EncabezadatoLinea1(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -245,9 +188,6 @@ Partial Class ImprimirVF_R
     End Function
     Private Function Fecha_Hora_Ticket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function Felina(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function Formatear_Numero(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -282,15 +222,6 @@ Partial Class ImprimirVF_R
     Private Function FuenteImpresion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Generar_Linea_Separacion_2(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function GenerarLineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function GenerarTextoCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function GenerarTextoEnvioCocina(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -303,32 +234,14 @@ Partial Class ImprimirVF_R
     Private Function ImprimirWifi(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function JustificaCadena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function linea_Resumen01_Rfcm(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function linea_Resumen_eanCod(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Linea_Separacion(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function lineaAsteriscos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function lineaGuiones(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function Lineas_Pie(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function LineaSeparadoraComanda(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function LineasFinTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -403,9 +316,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Private Function ObtenerProximaFila(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerRaya45(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerReferenciaDocumento(ByVal ParamArray valores() As Object) As Object
@@ -571,9 +481,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Friend c93960e7be17fa48c854f5c3beaea418d As Object
-    Friend Function ca67b90ba78000054be9294f4201bd9a8(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function cbc20b31c599cc45b04d6e85c7cfbf9f6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

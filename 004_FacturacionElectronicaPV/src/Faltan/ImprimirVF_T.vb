@@ -37,24 +37,6 @@ Partial Class ImprimirVF_T
     Private Function _textoDetallePB_PD(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Ajustar_linea(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarAncho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarLinea(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function AlinearTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function cabeceracaja(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -69,24 +51,6 @@ Partial Class ImprimirVF_T
     End Function
     Private Function cadenaimprimible(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function cAlinearDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function cCentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function cen(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Centrado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
-    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function CentrarCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function CFDObservacionesTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -109,20 +73,11 @@ Partial Class ImprimirVF_T
     Private Function CptoGeneralAnexoFuente(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Crearlineaguiones(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function CriptarTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function DecodificarTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function DividirCadena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function EliminarTildes(ByVal a0) As String
-        Return FormatoTexto.QuitarAcentos(a0)
     End Function
     Private Function Escape_serialPrinter(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -162,9 +117,6 @@ Partial Class ImprimirVF_T
     End Function
     Private Function FormatearLineaTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function FormatearTextoFicha(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function FormatearTextoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -211,9 +163,6 @@ Partial Class ImprimirVF_T
     Private Function GenerarCabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function GenerarCadenaCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function GenerarCuerpoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -259,12 +208,6 @@ Partial Class ImprimirVF_T
     Private Function ImprimirTamaño(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function JustificarCadena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function LineaAsteriscos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function LineaComprobanteYFecha(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -282,9 +225,6 @@ Partial Class ImprimirVF_T
     End Function
     Private Function Lineas_Salto_Papel(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function LineasRellenoPiePagina(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -409,17 +349,11 @@ Partial Class ImprimirVF_T
     Private Function ObtieneFuentePredeterminada(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function PartirTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function PrintReportSerial(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ProcesarTextoLinea(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function quitarAcentosString(ByVal a0) As String
-        Return FormatoTexto.QuitarAcentos(a0)
     End Function
     Private Function QuitarLineasExcess(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -440,9 +374,6 @@ Partial Class ImprimirVF_T
         Return Nothing
     End Function
     Private Function sDetalleTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function sStrCentrado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function stringBuilder(ByVal ParamArray valores() As Object) As Object

@@ -31,29 +31,8 @@ Partial Class Imprimir_F
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
-    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
     Private Function AlguienTieneValorEnDom(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function alineaExtremos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearEtiquetaValor(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function alinearRigthTextoxLineaImpresionF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
-    Private Function armaLinea(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function cabeceraAlbaran(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -76,14 +55,8 @@ Partial Class Imprimir_F
     Private Function CalcularListaipTotalF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Centrar(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function Centrar_Izquierda(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function CentraTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function CNCI(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -115,9 +88,6 @@ Partial Class Imprimir_F
     Private Function ContenidoTicketTarjetaRegalo_PdfFactory(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CortarTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function CrearCadena_Cita(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -136,19 +106,10 @@ Partial Class Imprimir_F
     Private Function EtiquetaConValor(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function fAlinearCentro(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function fFormatearLineaEncabezado(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function fFormatearLineaLeyenda(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function FilaImpresionFormateadaF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FiltroCaracteresEspecialesImpresionF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function fObtenerLeyendaRecibo(ByVal ParamArray valores() As Object) As Object
@@ -160,14 +121,8 @@ Partial Class Imprimir_F
     Private Function FormateaLineaDescripcionColumnasF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FormateaLineaDescripcionImpresionF(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function Formatear_Cadena(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function FormatearCelda(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function FormatearColumnasImpuesto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -229,9 +184,6 @@ Partial Class Imprimir_F
     Private Function Letras_Pipe(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function limpiarTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function LineaAviso(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -243,9 +195,6 @@ Partial Class Imprimir_F
     End Function
     Private Function LineasEncabezadoColumnasImpresionF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function LineasImpuestoIncluidoF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -352,20 +301,11 @@ Partial Class Imprimir_F
     Private Function ReemplazarVariables(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function rellenarString(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function rellenarStringDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
     Private Function ReportarColombia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ReportarDelega(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function STA(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function Tamaño_reporte(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -382,12 +322,6 @@ Partial Class Imprimir_F
     Private Function TextoTicketSolicitud(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function TextWrapImpresionF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Tildes(ByVal a0) As String
-        Return FormatoTexto.QuitarAcentos(a0)
-    End Function
     Private Function TraerDetalle_Renglon(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -402,9 +336,6 @@ Partial Class Imprimir_F
         Return Nothing
     End Function
     Private Function ImprimirTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function imprimirTextoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ImprimirTicketImagen(ByVal ParamArray valores() As Object) As Object
@@ -454,22 +385,10 @@ Partial Class Imprimir_F
     End Sub
     Private Sub pr_ImprimirTicketCodigoBarras()
     End Sub
-    Friend Function Ajusta_Texto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function Alinea_Columnas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function Alinea_Izquierda(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function Centrar_Texto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Friend Function Interlineado_Despues_Final_Total(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend Function Linea_Separadora(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function Sangria(ByVal ParamArray valores() As Object) As Object
@@ -496,8 +415,5 @@ Partial Class Imprimir_F
     Friend Sub imprime_Document_PdfFactory()
     End Sub
 
-    Private Function CentrarTexto(ByVal texto As Object, ByVal ancho As Object) As String
-        Return FormatoTexto.Centrar(texto, ancho)
-    End Function
 
 End Class

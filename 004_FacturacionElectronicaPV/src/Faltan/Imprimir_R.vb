@@ -51,30 +51,6 @@ Partial Class Imprimir_R
 
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
-    Private Function AjustarDetalle(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarLinea(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustaTextoAncho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function AlinearTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearTextoDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
     Private Function ArmaCodigoComprobante(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -87,19 +63,10 @@ Partial Class Imprimir_R
     Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c6242f4d18b3e9bf8e52395e3919b39c9(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function c9dddaf8f060739789da10709d33e071a(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function Cabecera(ByVal ParamArray valores() As Object) As Object
@@ -144,12 +111,6 @@ Partial Class Imprimir_R
     Private Function cargartotal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function CentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function cFormatTk(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -169,9 +130,6 @@ Partial Class Imprimir_R
         Return Nothing
     End Function
     Private Function DevuelveProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function DividirEnLineas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ESC(ByVal ParamArray valores() As Object) As Object
@@ -228,9 +186,6 @@ Partial Class Imprimir_R
     Private Function FormatearTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FormatearTextoHtml(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -285,23 +240,8 @@ Partial Class Imprimir_R
     Private Function InfoTotalesDeuda(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function justificado(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function JustificarTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function LimpiaTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
-    Private Function Linea_Separacion(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function LineaFinal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaGuiones(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function LineaInferiorTkReg(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -309,17 +249,11 @@ Partial Class Imprimir_R
     Private Function LineaPorCaracteresEspaciosIguales(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function LineaPorCaracteresGuiones(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function lineaProductoPresentaCtoCo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LineaResaltada(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function LineasFinalTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -441,23 +375,14 @@ Partial Class Imprimir_R
     Private Function tamañoLetraEmp(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function TextoPOS(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function tipoLetraEmp(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function TotalDiferenciaLineasGiftCard(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Tx_CentrarTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function Tx_ConvStrWI_RE(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function Tx_LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function UsaNumeracionPropia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -496,9 +421,6 @@ Partial Class Imprimir_R
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function c2116125bdef47f9f4bdc5304693b00c1(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.

@@ -33,21 +33,6 @@ Partial Class Imprimir_T
     Private Function AdicionesTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function AjustarDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function AjustarTexto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AjustarTextoAncho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AlinearDerecha(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function ArmarLineaTotal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -63,12 +48,6 @@ Partial Class Imprimir_T
     Private Function c3aa6df111ad8eef4326f4be212104ce6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c47adc03c5a741a925b441418b47b952c(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function c6242f4d18b3e9bf8e52395e3919b39c9(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function c678ead7fa553a46e863ab43379528aae(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -78,12 +57,6 @@ Partial Class Imprimir_T
     Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c8bb8a2be804196ee7e54a31d9247f6af(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -91,9 +64,6 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
     Private Function CabeceraTotal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CadenaCita(ByVal ParamArray valores() As Object) As Object
@@ -111,25 +81,10 @@ Partial Class Imprimir_T
     Private Function cc6ae1a3d863510c4cf122611a3981ea8(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ccd2e6da109c6c02a0866449d4293ea3b(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function centrarEnCaracteres(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function centrarVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function centraTexto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function comentarioValeSesion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function completaEspacios(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ConstruirCuerpoTicketVale(ByVal ParamArray valores() As Object) As Object
@@ -141,9 +96,6 @@ Partial Class Imprimir_T
     Private Function ConsultaBD_DataTableReader(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CortarTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function CrearSubLinea(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -152,9 +104,6 @@ Partial Class Imprimir_T
     End Function
     Private Function DatosProducto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function EliminarAcentos(ByVal a0) As String
-        Return FormatoTexto.QuitarAcentos(a0)
     End Function
     Private Function esFinEtiqueta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -198,14 +147,8 @@ Partial Class Imprimir_T
     Private Function FormatearTotal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function func_AjustarTexto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
     Private Function func_EtiquetaValor(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function func_FormatoLinea(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function func_FormatoRenglon(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -215,9 +158,6 @@ Partial Class Imprimir_T
     End Function
     Private Function func_GenerarCodigo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function func_LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function func_ObtenerFolio(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -264,17 +204,8 @@ Partial Class Imprimir_T
     Private Function insertarSaltos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function justificarTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function line80(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Linea(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function MapearTicketParaImpresoraTermicaTarjetaRegalo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -289,9 +220,6 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
     Private Function NoCadenas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function normalizarString(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function numeroLineasFinales(ByVal ParamArray valores() As Object) As Object
@@ -434,9 +362,6 @@ Partial Class Imprimir_T
     End Function
     Private Function Traduccirtextambcirftc_idioma(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function zAlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function zLineasAvance(ByVal ParamArray valores() As Object) As Object
         Return Nothing
