@@ -1320,3 +1320,489 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
 End Class
+
+' Getters the files call with numeric keys (or a group and a key) for texts the repository does not
+' hold: each returns the empty string; nothing is decoded.
+
+Partial Class GenerarListadoVF
+    Private Shared Function LetterToNumber(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirFacturaVF_T
+    Private Shared Function LogSCP(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_F
+    Private Shared Function Obtener_Text_Documento_Formateado(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function ObtenerTexto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_R
+    Private Shared Function AString(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_T
+    Private Shared Function rbConsultaBD(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_F
+    Private Shared Function Descifrar(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_T
+    Private Shared Function Cadena(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function L(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Shared Function ObtenerCadena(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class GenerarListado
+    Private Function RecuperarDatos(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+' Getters the files call with numeric keys (or a group and a key) for texts the repository does not
+' hold: each returns the empty string; nothing is decoded.
+
+Partial Class GenerarListado
+    Private Shared Function DatosIniciales(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_T
+    Private Shared Function ObtenerConsulta(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+' Data the printers and report builders read from fields that no file sets: the company's, customer's,
+' vehicle's and user's details, logos and printing options, which the program loads through queries
+' and settings the repository hides. Each is the empty value of its type; nothing is decoded.
+
+Partial Class GenerarListado
+    Private Const bLimpiarCentroOperativo As String = ""
+    Private Const Caja As String = ""
+    Private Const chasis As String = ""
+    Private Const CifCentro As String = ""
+    Private Const cifEurope As String = ""
+    Private Const CodigoPostal As String = ""
+    Private Const Comentario As String = ""
+    Private Const comillas As String = ""
+    Private Const ComprobarVencimiento As Boolean = False
+    Private Const CPEmpresa As String = ""
+    Private Const cuentaBancoDesdeFactura As Boolean = False
+    Private Const Decimales As Integer = 0
+    Private Const decimalesRedondeo As Integer = 0
+    Private Const decimalesUnidades As Integer = 0
+    Private Const descgrupoCliente As String = ""
+    Private Const Descuento As Integer = 0
+    Private Const DesignFacturaCabeceraPDF As String = ""
+    Private Const direccionClienteAjeno As String = ""
+    Private Const DireccionEmpresa As String = ""
+    Private Const DomicilioFiscal As String = ""
+    Private Const eliminarDecimalesTotal As Integer = 0
+    Private Const EmailEmpresa As String = ""
+    Private Const Empresa As String = ""
+    Private Const empresaDireccion As String = ""
+    Private Const empresaEmail As String = ""
+    Private Const empresaFax As String = ""
+    Private Const empresaMostrarSerie As Boolean = False
+    Private Const empresaPoblacion As String = ""
+    Private Const empresaTelefono As String = ""
+    Private Const empresaWeb As String = ""
+    Private Const esMultiCliente As Boolean = False
+    Private Const Facturacion_DatosExtTicketJSON As Boolean = False
+    Private Const FacturaEmitidaAnyoActual As Boolean = False
+    Private Const fecha_entrega As String = ""
+    Private Const ficheroLogo As String = ""
+    Private Const historicoNumeroCodigoBarra As Boolean = False
+    Private Const identFiscalAjeno As String = ""
+    Private Const identificadorModulo As String = ""
+    Private Const idiomaUsuario As String = ""
+    Private Const l_id As String = ""
+    Private Const l_nombre As String = ""
+    Private Const l_textos As String = ""
+    Private Const l_textos_ultimoId As String = ""
+    Private Const LetraController As String = ""
+    Private Const LetraSerie As String = ""
+    Private Const letraVenta As String = ""
+    Private Const Localidad As String = ""
+    Private Const LocalObra As String = ""
+    Private Const LogoCentroVentas As String = ""
+    Private Const LogoEmpresa As String = ""
+    Private Const logoTienda As String = ""
+    Private Const logotipoEmpresa As String = ""
+    Private Const logoTipoFirma As String = ""
+    Private Const LongitudSalto As Integer = 0
+    Private Const medico As String = ""
+    Private Const memoFactura As String = ""
+    Private Const modelo As String = ""
+    Private Const mostrarAnoEnNumero As Boolean = False
+    Private Const MostrarVendedor As Boolean = False
+    Private Const muestraserie As Boolean = False
+    Private Const MugaEmpresa As String = ""
+    Private Const NombreClienteAjeno As String = ""
+    Private Const NumBastidor As String = ""
+    Private Const NumDecimales As Integer = 0
+    Private Const NumeroDecimales As Integer = 0
+    Private Const NumeroLineaImprimir As String = ""
+    Private Const numeroPedidoVL As String = ""
+    Private Const NumMatricula As String = ""
+    Private Const NumMotor As String = ""
+    Private Const Poblacion As String = ""
+    Private Const PoblacionEmpresa As String = ""
+    Private Const porcentaje As String = ""
+    Private Const Provincia As String = ""
+    Private Const ProvinciaEmpresa As String = ""
+    Private Const RazonSocialEmpresa As String = ""
+    Private Const RutaDefectoVentas As String = ""
+    Private Const SDx As String = ""
+    Private Const Sector As String = ""
+    Private Const Serie As String = ""
+    Private Const SiglasIva As String = ""
+    Private Const SubDocumento As String = ""
+    Private Const Taller As String = ""
+    Private Const TD_Factura As String = ""
+    Private Const Telefono As String = ""
+    Private Const Telefono2Emp As String = ""
+    Private Const TelefonoEmpresa As String = ""
+    Private Const tickecolor_Principal As String = ""
+    Private Const tickecolor_Secundario As String = ""
+    Private Const tickecolor_Tercario As String = ""
+    Private Const tipoPresupuesto As String = ""
+    Private Const TipoSerieTaller As String = ""
+    Private Const traerAno As Boolean = False
+    Private Const TxtColor As String = ""
+    Private Const TxtEspacio As String = ""
+    Private Const TxtMatricula As String = ""
+    Private Const TxtNo As String = ""
+    Private Const TxtSeparadorDoc As String = ""
+    Private Const TxtSi As String = ""
+    Private Const TxtSinBastidor As String = ""
+    Private Const TxtSinColor As String = ""
+    Private Const TxtSinMarca As String = ""
+    Private Const TxtSinMatricula As String = ""
+    Private Const TxtSinModelo As String = ""
+    Private Const TxtSinPoliza As String = ""
+    Private Const UsarAnyoDocumento As String = ""
+    Private Const UsarConexionEntrega As String = ""
+    Private Const usarDatosEnvioAlternativos As String = ""
+    Private Const v6impcomet As String = ""
+    Private Const v6plancab As String = ""
+    Private Const v6plazomont As String = ""
+    Private Const VehiculoPedido As String = ""
+    Private Const Vendedor As String = ""
+    Private Const verdadero As Boolean = False
+    Private Const CodigoDocumento As String = ""
+    Private Const logo_trazar As String = ""
+    Private Const tmpColor As String = ""
+    Private Const tmpMarca As String = ""
+    Private Const tmpMatricula As String = ""
+    Private Const tmpModelo As String = ""
+    Private Const tmpNombrefichero As String = ""
+    Private Const tmpNumBastidor As String = ""
+    Private Const tmpSerieContrato As String = ""
+    Private Const tmxBastidor As String = ""
+    Private Const tmxColor As String = ""
+    Private Const tmxMarca As String = ""
+    Private Const tmxMatricula As String = ""
+    Private Const tmxModelo As String = ""
+    Private Const usuario_codigopostal As String = ""
+    Private Const usuario_correo As String = ""
+    Private Const usuario_direccion As String = ""
+    Private Const usuario_dni As String = ""
+    Private Const usuario_marca As String = ""
+    Private Const usuario_modelo As String = ""
+    Private Const usuario_poblacion As String = ""
+    Private Const usuario_provincia As String = ""
+    Private Const usuario_vendedor As String = ""
+End Class
+
+Partial Class GenerarListadoVF
+    Private Const apartadoUsuario As String = ""
+    Private Const AutoPresConcatenarSeguro As String = ""
+    Private Const BArsNumRedondeo As Integer = 0
+    Private Const basedatos As String = ""
+    Private Const baseImponible As Integer = 0
+    Private Const bGarantiaProveedor As Boolean = False
+    Private Const chkMostrarAnyoRectificativa As Boolean = False
+    Private Const cifEmpresa As String = ""
+    Private Const ciudadEmpresa As String = ""
+    Private Const ClienteGT As Boolean = False
+    Private Const cooperativaUsuario As String = ""
+    Private Const cpEmpresa As String = ""
+    Private Const decimales As Integer = 0
+    Private Const decimalesTotal As Integer = 0
+    Private Const direccionEmpresa As String = ""
+    Private Const EmpCiudad As String = ""
+    Private Const EmpDireccion As String = ""
+    Private Const EmpEmail As String = ""
+    Private Const EmpNIF As String = ""
+    Private Const EmpNorma As String = ""
+    Private Const Empresa_Asunto_XDefecto As String = ""
+    Private Const Empresa_Metodopago_XDefecto As String = ""
+    Private Const Empresa_Observaciones_XDefecto As String = ""
+    Private Const EmpTelefono As String = ""
+    Private Const EmpWeb As String = ""
+    Private Const EsFacturacionEspana As Boolean = False
+    Private Const extensionUsuario As String = ""
+    Private Const fact_f_l As String = ""
+    Private Const fact_f_r As String = ""
+    Private Const faxUsuario As String = ""
+    Private Const Fecha As String = ""
+    Private Const FlagAnioActualTicket As Boolean = False
+    Private Const Flogo As String = ""
+    Private Const IDDelegacion As String = ""
+    Private Const iDec As Integer = 0
+    Private Const imagenfondo As String = ""
+    Private Const LimitarAño As Boolean = False
+    Private Const LogoIMP As String = ""
+    Private Const LogoPiePaginaVertical As String = ""
+    Private Const logoPV As String = ""
+    Private Const mailUsuario As String = ""
+    Private Const Marca As String = ""
+    Private Const matricula As String = ""
+    Private Const Modelo As String = ""
+    Private Const mostrarAnoEnNumero As Boolean = False
+    Private Const Mostraranyoenserie As Boolean = False
+    Private Const mostrarClienteAsociado As Boolean = False
+    Private Const movilUsuario As String = ""
+    Private Const noDecimales As Integer = 0
+    Private Const nombreArchivoLogo As String = ""
+    Private Const nombreBBDD As String = ""
+    Private Const nombreImagenLogo As String = ""
+    Private Const numeroDecimales As Integer = 0
+    Private Const numFacturaEmpieZeroCeros As Boolean = False
+    Private Const observacion2 As String = ""
+    Private Const observacionesDetalle As String = ""
+    Private Const observacionesDocumento As String = ""
+    Private Const paginaWebUsuario As String = ""
+    Private Const paisEmpresa As String = ""
+    Private Const PaisFacturacion As String = ""
+    Private Const prevDireccion As String = ""
+    Private Const prevEmail As String = ""
+    Private Const prevLocalidadProvincia As String = ""
+    Private Const prevTelefono As String = ""
+    Private Const prevWEB As String = ""
+    Private Const RutaFirmaDist As String = ""
+    Private Const RutaImagenPieFactura As String = ""
+    Private Const SerieFactura As String = ""
+    Private Const telefonoEmpresa As String = ""
+    Private Const TextoObservaciones As String = ""
+    Private Const TipocarroceriaReg As String = ""
+    Private Const TipoCombustible As String = ""
+    Private Const tlfUsuario As String = ""
+    Private Const TotalDecimalesImpresion As Integer = 0
+    Private Const usarDatosBanco As Boolean = False
+    Private Const UsarDatosEnvioVenta As Boolean = False
+    Private Const UsarSituacionBanco As Boolean = False
+    Private Const VariosAlbaran As String = ""
+    Private Const VentaCIF As String = ""
+    Private Const VerEnvio_Seguimiento_Activado As Boolean = False
+End Class
+
+Partial Class ImprimirFacturaVF_R
+    Private Const empCodigoPostal As String = ""
+    Private Const esVeriFactu As Boolean = False
+    Private Const esVisor As Boolean = False
+    Private Const FacturaA5H As String = ""
+    Private Const FormatoFechaPD As String = ""
+    Private Const nDecimales As String = ""
+    Private Const nSerie As String = ""
+    Private Const rptSinBB As String = ""
+    Private Const TipoDocumentoReceptor As String = ""
+End Class
+
+Partial Class ImprimirFacturaVF_T
+    Private Const cta_serie As String = ""
+    Private Const fol_ctb As String = ""
+    Private Const GenerarUUID As Boolean = False
+    Private Const inscripcionA As String = ""
+    Private Const mostrarEurosPorfact As Boolean = False
+    Private Const nifCliente As String = ""
+    Private Const preciosIvaIncluido As Boolean = False
+End Class
+
+Partial Class ImprimirFactura_T
+    Private Const ambiente As String = ""
+    Private Const apruebaFacturacionElectronica As Boolean = False
+    Private Const cuentaCliente As String = ""
+    Private Const facturaElectronica As Boolean = False
+    Private Const HayQueNOMBSinIVA As Boolean = False
+    Private Const idTransaccionInsert As Boolean = False
+    Private Const ImproPrecioSimple As String = ""
+    Private Const modoDevolucion As Boolean = False
+    Private Const nombreCliente As String = ""
+    Private Const nombreDeudor As String = ""
+    Private Const numeroPuntoEmision As String = ""
+    Private Const terminalId As String = ""
+    Private Const vImprimirNumeroFamAcreditadaAlbaran As Boolean = False
+End Class
+
+Partial Class ImprimirVF_F
+    Private Const _origen As String = ""
+    Private ReadOnly bmpLogoCanvas As Image
+    Private Const CharEstandarSoloTxt As String = ""
+    Private Const formaPago As String = ""
+    Private Const getTamLetraCabecera As String = ""
+    Private Const getTamLetraDetalle As String = ""
+    Private Const gsMonedaLetras As String = ""
+    Private Const importeCambio As String = ""
+    Private Const importeEfectivo As String = ""
+    Private Const importeEntregado As String = ""
+    Private ReadOnly logoEmpresa As Image
+    Private Const Moneda As String = ""
+    Private Const monedaFactura As String = ""
+    Private Const nombreMoneda As String = ""
+    Private Const Numerador As String = ""
+    Private Const numerador_habilitado As Boolean = False
+    Private Const NumFac As String = ""
+    Private Const soloFechaFactura As Boolean = False
+    Private Const tipoDocumento As String = ""
+    Private Const tipoPresupuesto As String = ""
+End Class
+
+Partial Class ImprimirVF_R
+    Private Const codMoneda As String = ""
+    Private Const Deimpvf As String = ""
+    Private Const FacturaEnvioRestaurante As Boolean = False
+    Private Const gCadenaSaltoLinea As String = ""
+    Private Const gCodigoCliente As Integer = 0
+    Private Const gFechaDocumento As String = ""
+    Private Const gNumeroCaja As String = ""
+    Private Const gNumeroMesa As String = ""
+    Private Const gNumeroTransaccion As String = ""
+    Private Const gTrazaFechasEnvio As String = ""
+    Private Const HabilitarBusquedasNumVenta As String = ""
+    Private ReadOnly imagenlogo As Image
+    Private Const ImprimirEnDolares As Boolean = False
+    Private Const ImprimirEnEuros As Boolean = False
+    Private Const ImprimirEnOtraMoneda As Boolean = False
+    Private Const LineaPuntos As String = ""
+    Private Const longitudLineaDetalleImpresionLocalCocina As Integer = 0
+    Private Const LopdActivado As Boolean = False
+    Private Const MaxCaracterDecimales As Integer = 0
+    Private Const modoCompacto As Boolean = False
+    Private Const monedaLetras As String = ""
+    Private Const MostrarPagoPendiente As Boolean = False
+    Private Const NuevoDocumento As Boolean = False
+    Private Const numeroPersonas As String = ""
+    Private Const NumFact As String = ""
+    Private Const OcultarDatosCliente As Boolean = False
+    Private Const SC_VF_Formato_Fecha_NET As String = ""
+    Private Const Soles As String = ""
+    Private Const TextoPie1 As String = ""
+    Private Const TextoPie2 As String = ""
+    Private Const TipoFacturaName As String = ""
+    Private Const usarTituloAlterno As Boolean = False
+    Private Const c232e87f18fad1594db9008eedf8e193d As Integer = 0
+    Private Const c51df7c9a2079c88fbb27f1f45cefcd7b As String = ""
+    Private Const c93960e7be17fa48c854f5c3beaea418d As String = ""
+End Class
+
+Partial Class ImprimirVF_T
+    Private ReadOnly ByteImageLogotipo As Image
+    Private Const Cambio As String = ""
+    Private Const ConfiguracionTicket As String = ""
+    Private Const cuantos_decimales As String = ""
+    Private Const Efectivo As String = ""
+    Private Const firmaCliente As String = ""
+    Private Const Folio As String = ""
+    Private Const identificadorEmpresa As String = ""
+    Private Const importeCambio As String = ""
+    Private Const importeEntregado As String = ""
+    Private ReadOnly logo As Image
+    Private Const Moneda As String = ""
+    Private Const nombreMoneda As String = ""
+    Private Const numFactura As String = ""
+    Private Const tipoDocumento As String = ""
+    Private Const wMonedaLetras As String = ""
+End Class
+
+Partial Class Imprimir_F
+    Private Const _monedaActual As String = ""
+    Private Const _numDecimales As String = ""
+    Private Const _Tipo_Letra As String = ""
+    Private Const AplicarFormatoFecha As Boolean = False
+    Private Const bParamFechaCorte As Boolean = False
+    Private Const cod_factura As String = ""
+    Private Const cod_impresion As String = ""
+    Private Const cod_Imprimir As String = ""
+    Private ReadOnly img_logo As Image
+    Private Const monedaEnLetras As String = ""
+    Private ReadOnly oImagenReporte As Image
+    Private Const RegimenSimple As String = ""
+    Private Const Reporte As String = ""
+    Private Const TotDesct As String = ""
+End Class
+
+Partial Class Imprimir_R
+    Private Const _LineasTicket As String = ""
+    Private Const anchoTicket As Integer = 0
+    Private Const bloqueoCodigoNotasPresencialesEnvioCocina As String = ""
+    Private Const CodClienteSeleccionado As Integer = 0
+    Private Const codigoCliente As Integer = 0
+    Private Const EsFacMN As Boolean = False
+    Private Const esReimpresion As Boolean = False
+    Private Const EsSerieTicket As Boolean = False
+    Private Const FacturaOriginal As String = ""
+    Private Const formaPago As String = ""
+    Private Const idPedido As String = ""
+    Private Const idPuntoVenta As String = ""
+    Private Const ImporteDolares As Boolean = False
+    Private Const ImporteEuros As Boolean = False
+    Private Const ImporteOtro As Boolean = False
+    Private Const ImportePersonas As String = ""
+    Private Const ImportePorPersona As Boolean = False
+    Private ReadOnly Logo As Image
+    Private Const modoCompacto As Boolean = False
+    Private Const moneda As String = ""
+    Private Const numeroComensales As String = ""
+    Private Const numeroPedido As String = ""
+    Private Const observacionesDespuesReferencia As Boolean = False
+    Private Const Reimprimir_EnvioCocina As Boolean = False
+    Private Const s_Detalle As String = ""
+    Private Const secuenciaEnvioCocina As String = ""
+    Private Const Serie As String = ""
+    Private Const ticketera As String = ""
+    Private Const Tiquet_Selecionado As String = ""
+    Private Const Titulo As String = ""
+    Private Const UsuarioNombre As String = ""
+End Class
+
+Partial Class Imprimir_T
+    Private Const ClsP_LimpiaRepLegacy_TipoMoneda As String = ""
+    Private Const FirmaCliente As String = ""
+    Private Const IdDocumento As String = ""
+    Private ReadOnly Img_Prin As Image
+    Private Const ImporteCambio As String = ""
+    Private Const ImporteEntregado As String = ""
+    Private ReadOnly LogoFact As Image
+    Private Const Moneda As String = ""
+    Private Const NomMoneda As String = ""
+    Private Const NumAbono As String = ""
+    Private Const p_nomAbrTipoCompr As String = ""
+    Private Const p_NomMoneda As String = ""
+    Private Const TipoFactura As String = ""
+End Class

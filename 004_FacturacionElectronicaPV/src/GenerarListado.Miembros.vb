@@ -50,4 +50,16 @@ Partial Class GenerarListado
     ' Set by the report screens before a pick-up listing; nothing in the listing reads it.
     Friend btnPrespuestoTaller As Integer
 
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private cargoCli As Object
+    Private coloresFacturaSimplificadaAmericana As Object
+    Private EsAbono As Object
+    Private esCorrecta As Object
+    Private esNotaEntrega As Object
+    Private PresentadoenBase As Object
+    Private sinImpuestos As Object
+    Private SinIVA As Object
+    Private totalNegativo As Object
+    Private trazaIVA As Object
+
 End Class

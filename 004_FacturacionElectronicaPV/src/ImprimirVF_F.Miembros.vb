@@ -170,4 +170,17 @@ Partial Class ImprimirVF_F
         Return FormatoTexto.LineaSeparadora(a0)
     End Function
 
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private bFormatoAmplio As Object
+    Private ConfigImp As Object
+    Private formatoAncho As Object
+    Private img_h As Object
+    Private img_w As Object
+    Private limiteCaracteresPorLineaProducto As Object
+    Private logoAltoDestino As Object
+    Private logoAnchoDestino As Object
+    Private numeroLineasFactura As Object
+    Private numeroRecibi As Object
+    Private omitirCifNifEmpresa As Object
+
 End Class

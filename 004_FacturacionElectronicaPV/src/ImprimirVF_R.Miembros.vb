@@ -106,4 +106,17 @@ Partial Class ImprimirVF_R
         Return FormatoTexto.AjustarTexto(a0, a1)
     End Function
 
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private carpagina As Object
+    Private columnasAnchas As Object
+    Private esImpresoraCocina As Object
+    Private gCodigoNegocio As String
+    Private IncluyeQR As Object
+    Private SaltoLineaPendiente As Object
+    Private variableEncabHeight As Object
+    Private variableEncabwidth As Object
+    Private vigFormatoAncho As Object
+    Private c608eefc0dcfd66ef02107a44805938ef As Object
+    Private cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
+
 End Class

@@ -86,4 +86,22 @@ Partial Class ImprimirVF_T
         Return FormatoTexto.Centrar(a0, a1)
     End Function
 
+    ''' <summary>A text fitted to a length (cut or padded), handing on to the shared ticket layout.</summary>
+    Private Function Cadena(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AlinearIzquierda(a0, a1)
+    End Function
+
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private altoLogo As Object
+    Private ancho As Object
+    Private anchoLogo As Object
+    Private bDetalleAncho As Object
+    Private CodigoBarras As Object
+    Private columnaExtendida As Object
+    Private columnasMaximoLineas As Object
+    Private MostrarPrecioUnitario As Object
+    Private PBX As Object
+    Private PBY As Object
+    Private wIncluyeDescuentoLinea As Object
+
 End Class

@@ -101,4 +101,16 @@ Partial Class Imprimir_F
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
 
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private _mostrarColumnaExtra As Object
+    Private bCuatroDecimalesEnPrecios As Object
+    Private ColumnasPorLinea As Object
+    Private formatoAncho As Object
+    Private iAltoImagen As Object
+    Private iAnchoImagen As Object
+    Private iCaracteresLinea1 As Object
+    Private img_logo_height As Object
+    Private img_logo_width As Object
+    Private keyImage As Object
+
 End Class

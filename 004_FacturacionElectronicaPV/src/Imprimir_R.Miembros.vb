@@ -98,4 +98,27 @@ Partial Class Imprimir_R
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
 
+    ''' <summary>A printer escape sequence: ESC followed by the given code.</summary>
+    Private Function ESC(ByVal codigo As Integer) As String
+        Return Chr(27) & Chr(codigo)
+    End Function
+
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private AltoLogo As Object
+    Private anchoLogo As Object
+    Private bnd_alineacionDerecha As Object
+    Private columnasAnchas As Object
+    Private font_Family As String
+    Private IdentificadorTerminal As String
+    Private In32 As Object
+    Private lMaxCaracteres As Object
+    Private ls_cn_RV As String
+    Private MAX_CARACT_X_LINEA As Object
+    Private PrimeraLineaTicket As Object
+    Private SaltoLinea As Object
+    Private showPrice As Object
+    Private vm_font_address_size As Object
+    Private vm_font_size As Object
+    Private vm_Verificar_2DO_Print_DatosCliente As Object
+
 End Class

@@ -75,4 +75,16 @@ Partial Class Imprimir_T
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
 
+    ' State the printer or report builder sets and reads as it works, which no file declared.
+    Private AltoLogo As Object
+    Private AnchoLogo As Object
+    Private CantCaracterxLinea As Object
+    Private ClsP_LimpiaRepLegacy_LencezuelasActivas As Object
+    Private ColumnasAnchas As Object
+    Private Img_LogoAVerFin As Object
+    Private Img_LogoAVerIni As Object
+    Private MostrarColumnaExtra As Object
+    Private numMaxCaracPrinter As Object
+    Private Selecto As Object
+
 End Class

@@ -1,16 +1,6 @@
 Partial Class ImprimirFacturaVF_R
 
     ' Fields the files read and set here but that no file declares.
-    Private empCodigoPostal As Object
-    Private esVeriFactu As Object
-    Private esVisor As Object
-    Private FacturaA5H As Object
-    Private FormatoFechaPD As Object
-    Private nDecimales As Object
-    Private nSerie As Object
-    Private rptSinBB As Object
-    Private TipoDocumentoReceptor As String
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function FObtenerTIPOVEHICULOAgencia(ByVal ParamArray valores() As Object) As Object

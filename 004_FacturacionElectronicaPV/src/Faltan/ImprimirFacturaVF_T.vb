@@ -1,14 +1,6 @@
 Partial Class ImprimirFacturaVF_T
 
     ' Fields the files read and set here but that no file declares.
-    Private cta_serie As Object
-    Private fol_ctb As Object
-    Private GenerarUUID As Object
-    Private inscripcionA As Object
-    Private mostrarEurosPorfact As Object
-    Private nifCliente As Object
-    Private preciosIvaIncluido As Object
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function FormatearNumeroFactura(ByVal ParamArray valores() As Object) As Object
@@ -36,9 +28,6 @@ Partial Class ImprimirFacturaVF_T
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function LogSCP(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     Private Function generarQR(ByVal ParamArray valores() As Object) As Object
         Return Nothing

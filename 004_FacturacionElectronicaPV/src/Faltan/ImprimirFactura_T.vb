@@ -1,20 +1,6 @@
 Partial Class ImprimirFactura_T
 
     ' Fields the files read and set here but that no file declares.
-    Private ambiente As Object
-    Private apruebaFacturacionElectronica As Object
-    Private cuentaCliente As Object
-    Private facturaElectronica As Object
-    Private HayQueNOMBSinIVA As Object
-    Private idTransaccionInsert As Object
-    Private ImproPrecioSimple As Object
-    Private modoDevolucion As Object
-    Private nombreCliente As Object
-    Private nombreDeudor As Object
-    Private numeroPuntoEmision As Object
-    Private terminalId As Object
-    Private vImprimirNumeroFamAcreditadaAlbaran As Object
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function ActualizarDatosPedido(ByVal ParamArray valores() As Object) As Object

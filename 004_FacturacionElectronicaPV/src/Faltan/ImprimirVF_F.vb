@@ -1,38 +1,6 @@
 Partial Class ImprimirVF_F
 
     ' Fields the files read and set here but that no file declares.
-    Private _origen As Object
-    Private bFormatoAmplio As Object
-    Private bmpLogoCanvas As Object
-    Private CharEstandarSoloTxt As Object
-    Private ConfigImp As Object
-    Private formaPago As Object
-    Private formatoAncho As Object
-    Private getTamLetraCabecera As Object
-    Private getTamLetraDetalle As Object
-    Private gsMonedaLetras As Object
-    Private img_h As Object
-    Private img_w As Object
-    Private importeCambio As String
-    Private importeEfectivo As String
-    Private importeEntregado As String
-    Private limiteCaracteresPorLineaProducto As Object
-    Private logoAltoDestino As Object
-    Private logoAnchoDestino As Object
-    Private logoEmpresa As Object
-    Private Moneda As Object
-    Private monedaFactura As Object
-    Private nombreMoneda As Object
-    Private Numerador As Object
-    Private numerador_habilitado As Object
-    Private numeroLineasFactura As Object
-    Private numeroRecibi As Object
-    Private NumFac As Object
-    Private omitirCifNifEmpresa As Object
-    Private soloFechaFactura As Object
-    Private tipoDocumento As Object
-    Private tipoPresupuesto As Object
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function AdaptaLineaTexto(ByVal ParamArray valores() As Object) As Object
@@ -375,12 +343,6 @@ Partial Class ImprimirVF_F
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function Obtener_Text_Documento_Formateado(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
-    Private Shared Function ObtenerTexto(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.

@@ -1,48 +1,6 @@
 Partial Class ImprimirVF_R
 
     ' Fields the files read and set here but that no file declares.
-    Private carpagina As Object
-    Private codMoneda As Object
-    Private columnasAnchas As Object
-    Private Deimpvf As Object
-    Private esImpresoraCocina As Object
-    Private FacturaEnvioRestaurante As Object
-    Private gCadenaSaltoLinea As Object
-    Private gCodigoCliente As Object
-    Private gCodigoNegocio As String
-    Private gFechaDocumento As Object
-    Private gNumeroCaja As Object
-    Private gNumeroMesa As String
-    Private gNumeroTransaccion As Object
-    Private gTrazaFechasEnvio As Object
-    Private HabilitarBusquedasNumVenta As String
-    Private imagenlogo As Object
-    Private ImprimirEnDolares As Object
-    Private ImprimirEnEuros As Object
-    Private ImprimirEnOtraMoneda As Object
-    Private IncluyeQR As Object
-    Private LineaPuntos As String
-    Private longitudLineaDetalleImpresionLocalCocina As Object
-    Private LopdActivado As Object
-    Private MaxCaracterDecimales As Object
-    Private modoCompacto As Object
-    Private monedaLetras As Object
-    Private MostrarPagoPendiente As Object
-    Private NuevoDocumento As Object
-    Private numeroPersonas As Object
-    Private NumFact As Object
-    Private OcultarDatosCliente As Object
-    Private SaltoLineaPendiente As Object
-    Private SC_VF_Formato_Fecha_NET As Object
-    Private Soles As Object
-    Private TextoPie1 As Object
-    Private TextoPie2 As Object
-    Private TipoFacturaName As String
-    Private usarTituloAlterno As Object
-    Private variableEncabHeight As Object
-    Private variableEncabwidth As Object
-    Private vigFormatoAncho As Object
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function AddTAbuladores(ByVal ParamArray valores() As Object) As Object
@@ -448,9 +406,6 @@ Partial Class ImprimirVF_R
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function AString(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.
@@ -468,24 +423,18 @@ Partial Class ImprimirVF_R
     End Sub
     Private Sub doc_PrintPaymentRopaOK()
     End Sub
-    Friend c232e87f18fad1594db9008eedf8e193d As Object
     Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend c51df7c9a2079c88fbb27f1f45cefcd7b As Object
-    Friend c608eefc0dcfd66ef02107a44805938ef As Object
     Friend Function c7102ad21f291778c9b65d160e047bfbb(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function c8dca2e82d79f20fc7b0698676f815d4e(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend c93960e7be17fa48c854f5c3beaea418d As Object
     Friend Function cbc20b31c599cc45b04d6e85c7cfbf9f6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
-
     Private Function armarLinea(ByVal texto As String, ByVal anchoPapel As Integer) As String
         Return armarLinea(texto, "", "", anchoPapel)
     End Function

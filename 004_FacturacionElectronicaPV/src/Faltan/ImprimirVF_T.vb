@@ -1,34 +1,6 @@
 Partial Class ImprimirVF_T
 
     ' Fields the files read and set here but that no file declares.
-    Private altoLogo As Object
-    Private ancho As Object
-    Private anchoLogo As Object
-    Private bDetalleAncho As Object
-    Private ByteImageLogotipo As Object
-    Private Cambio As Object
-    Private CodigoBarras As Object
-    Private columnaExtendida As Object
-    Private columnasMaximoLineas As Object
-    Private ConfiguracionTicket As String
-    Private cuantos_decimales As Object
-    Private Efectivo As String
-    Private firmaCliente As String
-    Private Folio As Object
-    Private identificadorEmpresa As String
-    Private importeCambio As Object
-    Private importeEntregado As String
-    Private logo As Object
-    Private Moneda As Object
-    Private MostrarPrecioUnitario As Object
-    Private nombreMoneda As Object
-    Private numFactura As Object
-    Private PBX As Object
-    Private PBY As Object
-    Private tipoDocumento As Object
-    Private wIncluyeDescuentoLinea As Object
-    Private wMonedaLetras As Object
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function _textoDetalleLinea_PD(ByVal ParamArray valores() As Object) As Object
@@ -41,9 +13,6 @@ Partial Class ImprimirVF_T
         Return Nothing
     End Function
     Private Function CabeceraResumen(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Cadena(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function cadenadeimprimirvale(ByVal ParamArray valores() As Object) As Object
@@ -422,9 +391,6 @@ Partial Class ImprimirVF_T
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function rbConsultaBD(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.

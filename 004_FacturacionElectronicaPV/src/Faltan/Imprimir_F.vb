@@ -4,31 +4,6 @@ Partial Class Imprimir_F
     Private ReadOnly Textos As New Textos()
 
     ' Fields the files read and set here but that no file declares.
-    Private _monedaActual As Object
-    Private _mostrarColumnaExtra As Object
-    Private _numDecimales As Object
-    Private _Tipo_Letra As Object
-    Private AplicarFormatoFecha As Object
-    Private bCuatroDecimalesEnPrecios As Object
-    Private bParamFechaCorte As Object
-    Private cod_factura As Object
-    Private cod_impresion As Object
-    Private cod_Imprimir As String
-    Private ColumnasPorLinea As Object
-    Private formatoAncho As Object
-    Private iAltoImagen As Object
-    Private iAnchoImagen As Object
-    Private iCaracteresLinea1 As Object
-    Private img_logo As Object
-    Private img_logo_height As Object
-    Private img_logo_width As Object
-    Private keyImage As Object
-    Private monedaEnLetras As Object
-    Private oImagenReporte As Object
-    Private RegimenSimple As String
-    Private Reporte As Object
-    Private TotDesct As String
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function AlguienTieneValorEnDom(ByVal ParamArray valores() As Object) As Object
@@ -371,9 +346,6 @@ Partial Class Imprimir_F
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function Descifrar(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.

@@ -1,54 +1,6 @@
 Partial Class Imprimir_R
 
     ' Fields the files read and set here but that no file declares.
-    Private _LineasTicket As Object
-    Private AltoLogo As Object
-    Private anchoLogo As Object
-    Private anchoTicket As Object
-    Private bloqueoCodigoNotasPresencialesEnvioCocina As Object
-    Private bnd_alineacionDerecha As Object
-    Private CodClienteSeleccionado As Object
-    Private codigoCliente As Object
-    Private columnasAnchas As Object
-    Private EsFacMN As Object
-    Private esReimpresion As Object
-    Private EsSerieTicket As Object
-    Private FacturaOriginal As Object
-    Private font_Family As String
-    Private formaPago As Object
-    Private IdentificadorTerminal As String
-    Private idPedido As Object
-    Private idPuntoVenta As Object
-    Private ImporteDolares As Object
-    Private ImporteEuros As Object
-    Private ImporteOtro As Object
-    Private ImportePersonas As Object
-    Private ImportePorPersona As Object
-    Private In32 As Object
-    Private lMaxCaracteres As Object
-    Private Logo As Object
-    Private ls_cn_RV As String
-    Private MAX_CARACT_X_LINEA As Object
-    Private modoCompacto As Object
-    Private moneda As Object
-    Private numeroComensales As Object
-    Private numeroPedido As Object
-    Private observacionesDespuesReferencia As Object
-    Private PrimeraLineaTicket As Object
-    Private Reimprimir_EnvioCocina As Object
-    Private s_Detalle As String
-    Private SaltoLinea As Object
-    Private secuenciaEnvioCocina As Object
-    Private Serie As String
-    Private showPrice As Object
-    Private ticketera As Object
-    Private Tiquet_Selecionado As Object
-    Private Titulo As Object
-    Private UsuarioNombre As String
-    Private vm_font_address_size As Object
-    Private vm_font_size As Object
-    Private vm_Verificar_2DO_Print_DatosCliente As Object
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function ArmaCodigoComprobante(ByVal ParamArray valores() As Object) As Object
@@ -130,9 +82,6 @@ Partial Class Imprimir_R
         Return Nothing
     End Function
     Private Function DevuelveProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ESC(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function esCoctelConAlcohol(ByVal ParamArray valores() As Object) As Object

@@ -1,30 +1,6 @@
 Partial Class Imprimir_T
 
     ' Fields the files read and set here but that no file declares.
-    Private AltoLogo As Object
-    Private AnchoLogo As Object
-    Private CantCaracterxLinea As Object
-    Private ClsP_LimpiaRepLegacy_LencezuelasActivas As Object
-    Private ClsP_LimpiaRepLegacy_TipoMoneda As Object
-    Private ColumnasAnchas As Object
-    Private FirmaCliente As String
-    Private IdDocumento As Object
-    Private Img_LogoAVerFin As Object
-    Private Img_LogoAVerIni As Object
-    Private Img_Prin As Object
-    Private ImporteCambio As Object
-    Private ImporteEntregado As String
-    Private LogoFact As Object
-    Private Moneda As Object
-    Private MostrarColumnaExtra As Object
-    Private NomMoneda As Object
-    Private NumAbono As Object
-    Private numMaxCaracPrinter As Object
-    Private p_nomAbrTipoCompr As String
-    Private p_NomMoneda As Object
-    Private Selecto As Object
-    Private TipoFactura As String
-
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
     ' the rest give back the empty value until their work is written.
     Private Function AdicionesBoleta(ByVal ParamArray valores() As Object) As Object
@@ -409,18 +385,6 @@ Partial Class Imprimir_T
 
     ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
     ' nothing is decoded.
-    Private Shared Function Cadena(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
-    Private Shared Function L(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
-    Private Shared Function ObtenerCadena(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
-    Private Shared Function ObtenerConsulta(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.
