@@ -1806,3 +1806,473 @@ Partial Class Imprimir_T
     Private Const p_NomMoneda As String = ""
     Private Const TipoFactura As String = ""
 End Class
+
+' The texts, fonts, sizes, codes and settings the printers and report builders read for a ticket or a
+' document (its configured header and footer texts, font and letter sizes, line counts, product
+' codes and references, the SQL of their headers): read, like their other settings, through queries
+' and texts the repository hides. Each gives back the empty value of its type; nothing is decoded.
+
+Partial Class GenerarListadoVF
+    Private Function ObtenerNumero(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTipoVentaTickets(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirFactura_T
+    Private Function ObtenerCodigoImpuesto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_F
+    Private Function GetLineasPieFacturas(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function HayModuloCabeceraNuevo(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ImprimirClienteEnFactura(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ImprimirClienteEnTicket(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function MostrarTextoRecibi(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ObtenerCadena(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerCadenaFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerCodigoVerificacion(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerImporteAnticipos(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNombreEmpresa(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumLineasAvance(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerPieRegalo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerReferenciaArticulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamañoFuenteDetalles(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamañoFuenteTitulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoDescClientes(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoPieValeDevolucion(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoRegistro(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoTarjetaRegalo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoVenta(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function Obtener_Num_Arreglos_Pedido(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function RequiereNCF(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function UsaPrescripcionImpresaSegunFechaVigencia(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function getCopiasTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_R
+    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerDescripcionEnvioCocina(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerDiseñoImpresion(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerLugarEntrega(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNombreSalon(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoEmpleado(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoFinal(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVenta(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaCliente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaComprobante(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaDireccion(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaEmpresa(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaFechaHora(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaFolio(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaNota(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaTelefono(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function SQLInfoEncabezadoVentaVisita(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function TieneFolioFiscal(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function esPVTU(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function mostrarLogoPrimero(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function obtenerCodigoArticulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerFuenteBoton(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerImagenCodigo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerNombreFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerReferenciaDocumento(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerSizeBoton(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamañoFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class ImprimirVF_T
+    Private Function EsPeru(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function GetFuenteImpresora(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function MostrarLeyendaDeClienteEnTicket(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerCodigoBarras(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFactorLetra(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFolioFiscal(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerImporteAnticipo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroLineasFinales(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerPrefijoProducto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerReferenciaArticulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamanioFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamanioFuente2(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamanoLetra(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoPago(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerCadenaCodigoQr(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerFuenteImprimir(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamFuenteImprimir(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamFuenteLineaImprimir(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_F
+    Private Function EsUsuarioAdministrador(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ObtenerCadenaLibreTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFirmaDigital(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ObtenerNombreProducto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerPrefijoLinea(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamanioLetraLineasTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamanioLetraTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenFuenteTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenLineasPieTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenNumeroAutorizacion(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenTamFuenteProductosTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenTamFuenteTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerLetraImpresionF(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamañoLetraImpresionF(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamañoLetraImpresionFPie(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_R
+    Private Function ComprobarImpresora(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function EsDiseñoEcuador(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ObtenerCodigoArticulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerDescripcionComanda(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerDescripcionServicio(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerEspaciadoEntreLineas(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFSCuerpoFactura(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFSTitulosFactura(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFuenteFactura(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerFuenteTicket(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerInfoDesgloseLineas(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerMontoAnticipo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNombreFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerQuery_VentasDetalles_NN_X_IdWWWS(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerReferencia(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoPedido(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function Obtener_Lineas_Finales(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function UsaNumeracionPropia(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function VerificarImprimirFechas(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function VerificarValoresCampo(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function obtenerIPImpresora_Via_IP(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class
+
+Partial Class Imprimir_T
+    Private Function GetCadenaPosPedido(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function GetNumSaltos(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function GetPrefijoIva(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function MostrarDatosCliente(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function MostrarTipoServicio(ByVal ParamArray valores() As Object) As Boolean
+        Return False
+    End Function
+    Private Function ObtenerCodigoBarras(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerCodigoProducto(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerConsulta2(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerMensajePie(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNomTipoLetra(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNombreAtendio(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNombreFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNroComprobante(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerNumeroFactura(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerPagoAnticipos(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerPrefijoArticulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamLetraDetalle(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamLetraTitulo(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamañoFuenteGrande(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function ObtenerTamañoFuentePequeño(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerFuente(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamano(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+    Private Function obtenerTamanoGrande(ByVal ParamArray valores() As Object) As String
+        Return ""
+    End Function
+End Class

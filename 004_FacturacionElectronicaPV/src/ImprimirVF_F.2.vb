@@ -300,7 +300,7 @@ Partial Public Class ImprimirVF_F
                 Ticket.DefaultPageSettings.PaperSource = tamanioPapel
                 ' A new PrintDocument is built on every call, so the handler is attached exactly
                 ' once per print.
-                AddHandler Ticket.PrintPage, AddressOf Me.CuerpoTextoVeriFactuPDNEW
+                AddHandler Ticket.PrintPage, AddressOf Me.ImprimirFacturaVF
                 Ticket.Print()
             End If
         Else

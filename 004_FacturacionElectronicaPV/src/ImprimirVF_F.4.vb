@@ -218,7 +218,7 @@ Partial Public Class ImprimirVF_F
                 ps.RawKind = 276
                 pd.DefaultPageSettings.PaperSource = ps
 
-                AddHandler pd.PrintPage, AddressOf PrintHandler
+                AddHandler pd.PrintPage, AddressOf imprimir_PrintPage
 
                 pd.Print()
                 ' Print raises every PrintPage event before it returns, so disposing here happens

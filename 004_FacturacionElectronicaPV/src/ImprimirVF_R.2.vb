@@ -243,7 +243,7 @@ Partial Public Class ImprimirVF_R
 
                 ' The handler is attached to this PrintDocument only, so disposing it afterwards
                 ' leaves no handler behind for the next ticket.
-                AddHandler printDoc.PrintPage, AddressOf PageToPrintEventHandlerPD
+                AddHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
                 printDoc.Print()
                 printDoc.Dispose()
             End If

@@ -259,7 +259,7 @@ Partial Public Class ImprimirVF_T
 
                 ' A new document is created on each call, so the handler fires only for this
                 ' print.
-                AddHandler prnDoc.PrintPage, AddressOf Me.PrintDocument1_PrintPage
+                AddHandler prnDoc.PrintPage, AddressOf Me.PrintDocument1_PrintPageVentas
                 prnDoc.Print()
             End If
         Else

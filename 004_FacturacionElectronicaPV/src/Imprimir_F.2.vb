@@ -259,7 +259,7 @@ Partial Public Class Imprimir_F
 
                 ' The handler is attached to a new PrintDocument on each call, so one job never
                 ' fires it twice.
-                AddHandler doc.PrintPage, AddressOf ImprimirTextoTicketPD
+                AddHandler doc.PrintPage, AddressOf pr_ImprimirEnTicket
                 doc.Print()
             End If
         Else

@@ -219,7 +219,7 @@ Partial Public Class Imprimir_R
                 Papel.SourceName = "Forzar Avance"
                 Papel.RawKind = 276
                 Imprimir.DefaultPageSettings.PaperSource = Papel
-                AddHandler Imprimir.PrintPage, AddressOf Imprimir_PrintPage
+                AddHandler Imprimir.PrintPage, AddressOf imprimirTicket
                 Imprimir.Print()
                 ' Print returns only after the pages have been sent, so the document can be
                 ' disposed right away.

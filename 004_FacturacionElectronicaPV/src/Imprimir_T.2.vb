@@ -225,7 +225,7 @@ Partial Public Class Imprimir_T
                 printDoc.DefaultPageSettings.PaperSource = myPaper
                 ' A new PrintDocument is created each call, so the handler is attached only once
                 ' per print.
-                AddHandler printDoc.PrintPage, AddressOf printDoc_PrintTicketBaiPD
+                AddHandler printDoc.PrintPage, AddressOf pd_PrintPage
                 printDoc.Print()
             End If
         Else

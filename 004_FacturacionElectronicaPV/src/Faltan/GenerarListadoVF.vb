@@ -21,16 +21,10 @@ Partial Class GenerarListadoVF
     Private Function ExisteFacturaRectificativa(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerNumero(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerPrecioConIVA(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerServicioEsGarantia(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTipoVentaTickets(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerTotalesPorIvas(ByVal ParamArray valores() As Object) As Object

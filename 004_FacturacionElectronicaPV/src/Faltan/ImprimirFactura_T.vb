@@ -12,9 +12,6 @@ Partial Class ImprimirFactura_T
     Private Function ObtenerCadenaSAT(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerCodigoImpuesto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerObservacion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

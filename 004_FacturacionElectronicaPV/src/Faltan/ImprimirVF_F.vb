@@ -99,25 +99,10 @@ Partial Class ImprimirVF_F
     Private Function GenerarTarjetaRegaloFormateado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function getCopiasTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function GetLineasPieFacturas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function grDrtoEmite18(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function HayModuloCabeceraNuevo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ImagenCodigoFolio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ImprimirClienteEnFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ImprimirClienteEnTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LineaEncabezado(ByVal ParamArray valores() As Object) As Object
@@ -133,9 +118,6 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
     Private Function ModuloTicketCabecera(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function MostrarTextoRecibi(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function NumeroSaltosLinea(ByVal ParamArray valores() As Object) As Object
@@ -156,34 +138,19 @@ Partial Class ImprimirVF_F
     Private Function Obtener_ImpresionTextoTicketCabeceraNumeroVentaCopia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Obtener_Num_Arreglos_Pedido(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Obtener_ReglasOpercaionales_Impresion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerCabeceraTicketRegalo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerCadena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCadenaFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerCadenaTresColumnas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoVerificacion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerDescripcionTipoComprobante(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerDiferencia(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerImporteAnticipos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerLineaDesdeTexto(ByVal ParamArray valores() As Object) As Object
@@ -193,39 +160,6 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
     Private Function ObtenerLineaTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreEmpresa(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumLineasAvance(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerPieRegalo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerReferenciaArticulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamañoFuenteDetalles(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamañoFuenteTitulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoDescClientes(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoPieValeDevolucion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoRegistro(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoTarjetaRegalo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtieneFolio(ByVal ParamArray valores() As Object) As Object
@@ -244,9 +178,6 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
     Private Function ProcesarTextoAlineado(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function RequiereNCF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function rutinasImpresion_GetMidaFuente(ByVal ParamArray valores() As Object) As Object
@@ -286,9 +217,6 @@ Partial Class ImprimirVF_F
         Return Nothing
     End Function
     Private Function UnirEtiqueta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function UsaPrescripcionImpresaSegunFechaVigencia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function vCodeSecurity(ByVal ParamArray valores() As Object) As Object
@@ -348,11 +276,7 @@ Partial Class ImprimirVF_F
     ' handlers the files hand to AddressOf print nothing until their work is written.
     Private Sub ImprimirTarjetaRegaloRaw_event_PrintPage()
     End Sub
-    Private Sub PrintHandler()
-    End Sub
     Private Sub PrintPageImagen()
-    End Sub
-    Friend Sub CuerpoTextoVeriFactuPDNEW()
     End Sub
     Friend Function GenerarTicketCita(ByVal ParamArray valores() As Object) As Object
         Return Nothing

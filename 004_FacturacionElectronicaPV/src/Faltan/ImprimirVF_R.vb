@@ -141,9 +141,6 @@ Partial Class ImprimirVF_R
     Private Function EncabezadoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function esPVTU(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Fecha_Hora_Ticket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -210,9 +207,6 @@ Partial Class ImprimirVF_R
     Private Function Margen_Izquierdo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function mostrarLogoPrimero(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function NombreEmpTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -220,15 +214,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Private Function NumeroTextoMilesSalon(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerCodigoArticulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerCuerpoTicketCom(ByVal ParamArray valores() As Object) As Object
@@ -240,49 +225,13 @@ Partial Class ImprimirVF_R
     Private Function ObtenerCuerpoTicketPago(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerDescripcionEnvioCocina(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerDetalleServicio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerDiseñoImpresion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerEntradaMercancia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerFuenteBoton(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerImagenCodigo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerLugarEntrega(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreSalon(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerProximaFila(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerReferenciaDocumento(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerSizeBoton(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamañoFuente(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function pintaLineaFactR_Rfcm(ByVal ParamArray valores() As Object) As Object
@@ -312,45 +261,6 @@ Partial Class ImprimirVF_R
     Private Function Sangria(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function SQLInfoEncabezadoEmpleado(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoFinal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaCliente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaComprobante(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaDireccion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaEmpresa(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaFechaHora(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaFolio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaNota(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaTelefono(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaVisita(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Sustituir_Variables(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -367,9 +277,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Private Function TextoLineaDetalleComanda(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function TieneFolioFiscal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function VerificarSiEsCanastillaOMaletin(ByVal ParamArray valores() As Object) As Object
@@ -412,8 +319,6 @@ Partial Class ImprimirVF_R
     Private Sub EnvioCocina_PrintPage()
     End Sub
     Private Sub ImprimirEnvioCocinaImp()
-    End Sub
-    Private Sub PageToPrintEventHandlerPD()
     End Sub
     Private Sub c8bfa9bc7bb500eff62b420d95c4e18bc()
     End Sub

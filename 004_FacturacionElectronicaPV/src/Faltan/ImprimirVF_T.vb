@@ -57,9 +57,6 @@ Partial Class ImprimirVF_T
     Private Function EsFinVariable(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function EsPeru(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function esTextoGraficoCaracteristicasImpresora(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -141,9 +138,6 @@ Partial Class ImprimirVF_T
     Private Function GenerarLinea(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function GetFuenteImpresora(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ImagenQR(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -210,9 +204,6 @@ Partial Class ImprimirVF_T
     Private Function mostrarFacturasDeUnaFacturaVentaCredito(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function MostrarLeyendaDeClienteEnTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function numeroCopiasAvance(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -225,34 +216,10 @@ Partial Class ImprimirVF_T
     Private Function NumLongitudLinea(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerCadenaCodigoQr(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoBarras(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerDescuentos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerFactorLetra(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function obtenerFacturasDeUnaFacturaVentaCredito(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFolioFiscal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerFuenteImprimir(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerImporteAnticipo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerImporteVales(ByVal ParamArray valores() As Object) As Object
@@ -267,34 +234,7 @@ Partial Class ImprimirVF_T
     Private Function ObtenerMontoOtrosPagos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroLineasFinales(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerPrefijoProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerPromociones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerReferenciaArticulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamanioFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamanioFuente2(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamanoLetra(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamFuenteImprimir(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamFuenteLineaImprimir(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerTEXTO_CABECERAGenericoValoresDesc(ByVal ParamArray valores() As Object) As Object
@@ -304,12 +244,6 @@ Partial Class ImprimirVF_T
         Return Nothing
     End Function
     Private Function ObtenerTextoFacturaPieV2(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoPago(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtienefuente(ByVal ParamArray valores() As Object) As Object
@@ -404,8 +338,6 @@ Partial Class ImprimirVF_T
     Friend Function EsServicioDomicilio(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Sub PrintDocument1_PrintPage()
-    End Sub
 
     Private Function EsPeruChile() As Boolean
         Return Principal.EsPeruChile(Principal.bd)

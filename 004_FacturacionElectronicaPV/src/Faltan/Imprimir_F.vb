@@ -75,9 +75,6 @@ Partial Class Imprimir_F
     Private Function EscribirNumeroClientes(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function EsUsuarioAdministrador(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function EtiquetaConValor(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -192,40 +189,10 @@ Partial Class Imprimir_F
     Private Function NumFoliosImpresosEmpresas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerCadenaLibreTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFirmaDigital(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerImporteImpuesto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerLetraImpresionF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerPrefijoLinea(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function obtenerRecepcionVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamanioLetraLineasTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamanioLetraTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamañoLetraImpresionF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamañoLetraImpresionFPie(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerTextoCabecera(ByVal ParamArray valores() As Object) As Object
@@ -237,28 +204,10 @@ Partial Class Imprimir_F
     Private Function obtenerTextoCabeceraRegalo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerTextoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerTextoValeDescuento(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenFuenteTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenLineasPieTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenNumeroAutorizacion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenTamFuenteProductosTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenTamFuenteTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function partirNumeroAutorizacion(ByVal ParamArray valores() As Object) As Object
@@ -349,8 +298,6 @@ Partial Class Imprimir_F
 
     ' Members the other files reach here (by name, through Me or the class) that no file holds;
     ' handlers the files hand to AddressOf print nothing until their work is written.
-    Private Sub ImprimirTextoTicketPD()
-    End Sub
     Private Sub pd_imprimirEtiquetaA()
     End Sub
     Private Sub pr_ImprimirImagenTicket()

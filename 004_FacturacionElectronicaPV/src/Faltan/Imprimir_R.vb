@@ -75,9 +75,6 @@ Partial Class Imprimir_R
     Private Function ComprobarClienteConMarcador(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ComprobarImpresora(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function concatenarEspacios(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -85,9 +82,6 @@ Partial Class Imprimir_R
         Return Nothing
     End Function
     Private Function esCoctelConAlcohol(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function EsDiseñoEcuador(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function Espacio(ByVal ParamArray valores() As Object) As Object
@@ -159,9 +153,6 @@ Partial Class Imprimir_R
     Private Function ImprimirDetallefactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function imprimirEnvioCocinaGrafico(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ImprimirFacturaA4_PrefacturaFinNue(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -225,70 +216,7 @@ Partial Class Imprimir_R
     Private Function NumeroComprobanteLbl(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Obtener_Lineas_Finales(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoArticulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerDescripcionComanda(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerDescripcionServicio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerEspaciadoEntreLineas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFSCuerpoFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFSTitulosFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFuenteFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerFuenteTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerIncrementoAlturaPedidoTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerInfoDesgloseLineas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerIPImpresora_Via_IP(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerMontoAnticipo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroComprobante(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerQuery_VentasDetalles_NN_X_IdWWWS(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerReferencia(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoPedido(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTextoPie(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function PrefijoDetalle(ByVal ParamArray valores() As Object) As Object
@@ -333,15 +261,6 @@ Partial Class Imprimir_R
     Private Function Tx_ConvStrWI_RE(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function UsaNumeracionPropia(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function VerificarImprimirFechas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function VerificarValoresCampo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
 
     Private Function ca85dcfdd28bfd56a73ae9d1c10e405c0(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -381,8 +300,6 @@ Partial Class Imprimir_R
     End Sub
     Private Sub ImprimirTextoImagen()
     End Sub
-    Private Sub Imprimir_PrintPage()
-    End Sub
     Private Sub pd_imprimirticket_Piepagina()
     End Sub
     Friend Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
@@ -394,6 +311,10 @@ Partial Class Imprimir_R
 
     Private Function ObtenerNomRepartidor(ByVal codRepartidor As Long) As String
         Return ObtenerNomRepartidor(bd, codRepartidor)
+    End Function
+
+    Private Function imprimirEnvioCocinaGrafico(ByVal ParamArray valores() As Object) As Object
+        Return Nothing
     End Function
 
 End Class

@@ -159,15 +159,6 @@ Partial Class Imprimir_T
     Private Function GetCadenaPedidoRegalo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function GetCadenaPosPedido(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function GetNumSaltos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function GetPrefijoIva(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ImprimirFacturaPointMedidaLetraNoFiscal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -189,12 +180,6 @@ Partial Class Imprimir_T
     Private Function MormatearStringResponsivo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function MostrarDatosCliente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function MostrarTipoServicio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function NoCadenas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -205,15 +190,6 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
     Private Function ObtenerCabeceraTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoBarras(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerConsulta2(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerCuerpoTicket(ByVal ParamArray valores() As Object) As Object
@@ -237,9 +213,6 @@ Partial Class Imprimir_T
     Private Function obtenerEncabezadoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerImporteCargo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -249,30 +222,6 @@ Partial Class Imprimir_T
     Private Function ObtenerLineas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerMensajePie(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreAtendio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNomTipoLetra(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNroComprobante(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroFactura(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerPagoAnticipos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerPagoCreditos(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -280,27 +229,6 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
     Private Function ObtenerPieTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerPrefijoArticulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamano(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamanoGrande(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamañoFuenteGrande(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamañoFuentePequeño(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamLetraDetalle(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerTamLetraTitulo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function obtenerValorEtiqueta(ByVal ParamArray valores() As Object) As Object
@@ -391,8 +319,6 @@ Partial Class Imprimir_T
     Private Sub ImprimirFacturaRegalo()
     End Sub
     Private Sub PrintPageVale()
-    End Sub
-    Private Sub printDoc_PrintTicketBaiPD()
     End Sub
 
     Private Function FormatearLinea(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object, ByVal a4 As Object, ByVal a5 As Object, ByVal a6 As Object) As Object
