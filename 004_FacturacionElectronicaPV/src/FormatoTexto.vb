@@ -104,4 +104,15 @@ Friend Module FormatoTexto
         Return New String(caracter, Math.Max(0, CInt(Val(ancho))))
     End Function
 
+    ''' <summary>
+    ''' One line of ancho characters in three columns (a description and two amounts or headings): the
+    ''' first on the left, the other two aligned right in a quarter of the width each.
+    ''' </summary>
+    Public Function TresColumnas(ByVal ancho As Object, ByVal primera As Object, ByVal segunda As Object, ByVal tercera As Object) As String
+        Dim n As Integer = CInt(Val(ancho))
+        Dim columna As Integer = Math.Max(1, n \ 4)
+        Return AlinearTexto(primera, Math.Max(0, n - 2 * columna)) & AlinearTexto(segunda, columna, False, HorizontalAlignment.Right) &
+               AlinearTexto(tercera, columna, False, HorizontalAlignment.Right)
+    End Function
+
 End Module

@@ -183,4 +183,9 @@ Partial Class ImprimirVF_F
     Private numeroRecibi As Object
     Private omitirCifNifEmpresa As Object
 
+    ' More layout helpers under this printer's own names, handing on to the shared ticket layout.
+    Private Function FormatearLineaImpuesto(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+
 End Class

@@ -119,4 +119,21 @@ Partial Class ImprimirVF_R
     Private c608eefc0dcfd66ef02107a44805938ef As Object
     Private cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
 
+    ' More layout helpers under this printer's own names, handing on to the shared ticket layout.
+    Private Function crearLineaTotal(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function crearFilaTresColumnas(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearRenglonImpuesto(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearTexto(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function crearLinea(ByVal a0 As Object) As String
+        Return FormatoTexto.LineaSeparadora(a0)
+    End Function
+
 End Class

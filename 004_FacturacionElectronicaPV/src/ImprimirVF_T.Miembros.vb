@@ -104,4 +104,27 @@ Partial Class ImprimirVF_T
     Private PBY As Object
     Private wIncluyeDescuentoLinea As Object
 
+    ' More layout helpers under this printer's own names, handing on to the shared ticket layout.
+    Private Function LineaEtiquetaValor(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function LineaComprobanteYFecha(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function LineaImpuesto(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearLineaImpuesto(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function FormatoFormaPago(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearTextoTicket(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+    Private Function FormateaTextoCorrecto(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AlinearIzquierda(a0, a1)
+    End Function
+
 End Class

@@ -113,4 +113,21 @@ Partial Class Imprimir_F
     Private img_logo_width As Object
     Private keyImage As Object
 
+    ' More layout helpers under this printer's own names, handing on to the shared ticket layout.
+    Private Function FormatearEtiquetaImporte(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object) As String
+        Return FormatoTexto.Extremos(a0, a1, a2)
+    End Function
+    Private Function LineaTresColumnas(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function FormatearColumnasImpuesto(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function LineasImpuestoIncluidoF(ByVal a0 As Object, ByVal a1 As Object, ByVal a2 As Object, ByVal a3 As Object) As String
+        Return FormatoTexto.TresColumnas(a0, a1, a2, a3)
+    End Function
+    Private Function Formatear_Cadena(ByVal a0 As Object, ByVal a1 As Object) As String
+        Return FormatoTexto.AjustarTexto(a0, a1)
+    End Function
+
 End Class

@@ -84,9 +84,6 @@ Partial Class ImprimirVF_F
     Private Function FormatearLineaDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FormatearLineaImpuesto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function FormatearLineaVacia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function

@@ -123,15 +123,6 @@ Partial Class ImprimirVF_R
     Private Function crearFilaEncabezado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function crearFilaTresColumnas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function crearLinea(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function crearLineaTotal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function DocumentoImprimir(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -160,12 +151,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Private Function FormatearRenglonDetalle(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormatearRenglonImpuesto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormatearTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function FormatearTitulo(ByVal ParamArray valores() As Object) As Object

@@ -75,25 +75,13 @@ Partial Class ImprimirVF_T
     Private Function FormatearLineaArticulo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FormatearLineaImpuesto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function FormatearLineamientoFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function FormatearLineaTexto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FormatearTextoTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormateaTextoCorrecto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function FormateaTextoFraVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormatoFormaPago(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function FormatoLineaEncabezado(ByVal ParamArray valores() As Object) As Object
@@ -171,19 +159,10 @@ Partial Class ImprimirVF_T
     Private Function ImprimirTamaño(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function LineaComprobanteYFecha(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function LineaDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function LineaEtiquetaValor(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function LineaImprimir(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function LineaImpuesto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function Lineas_Salto_Papel(ByVal ParamArray valores() As Object) As Object

@@ -93,15 +93,6 @@ Partial Class Imprimir_F
     Private Function FormateaLineaDescripcionColumnasF(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Formatear_Cadena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormatearColumnasImpuesto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormatearEtiquetaImporte(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function FormatearLineaDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -166,12 +157,6 @@ Partial Class Imprimir_F
         Return Nothing
     End Function
     Private Function LineasEncabezadoColumnasImpresionF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function LineasImpuestoIncluidoF(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function LineaTresColumnas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function MontaLineaImprimiblePrint(ByVal ParamArray valores() As Object) As Object
