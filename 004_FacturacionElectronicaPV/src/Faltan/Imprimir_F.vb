@@ -1,7 +1,5 @@
 Partial Class Imprimir_F
 
-    ' imprimir_F.22.vb reads the hidden texts as Textos(n).
-    Private ReadOnly Textos As New Textos()
 
     ' Fields the files read and set here but that no file declares.
     ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
