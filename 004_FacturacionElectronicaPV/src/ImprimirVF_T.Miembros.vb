@@ -127,4 +127,10 @@ Partial Class ImprimirVF_T
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
 
+    ' Sends a ready ticket text to the printer, followed by its cut sequence.
+    Private Sub ImprimirTicket(ByVal texto As String, ByVal impresora As String, ByVal secuenciaCorte As String,
+                               ByVal abrirCajon As Boolean, ByVal numero As Object, ByVal logo As Object)
+        RawPrinterHelper.SendStringToPrinter(impresora, texto & secuenciaCorte)
+    End Sub
+
 End Class

@@ -1,8 +1,7 @@
 Partial Class ImprimirFacturaVF_R
 
-    ' Fields the files read and set here but that no file declares.
-    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
-    ' the rest give back the empty value until their work is written.
+    ' Functions the files call here that no file holds and whose work is not written yet: each
+    ' gives back the empty value.
     Private Function FObtenerTIPOVEHICULOAgencia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -28,6 +27,5 @@ Partial Class ImprimirFacturaVF_R
     Private Function RealizarImpresionFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-
 
 End Class

@@ -1,8 +1,7 @@
 Partial Class ImprimirFacturaVF_T
 
-    ' Fields the files read and set here but that no file declares.
-    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
-    ' the rest give back the empty value until their work is written.
+    ' Functions the files call here that no file holds and whose work is not written yet: each
+    ' gives back the empty value.
     Private Function FormatearNumeroFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -25,9 +24,6 @@ Partial Class ImprimirFacturaVF_T
     Private Function RellenarImprimir(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-
-    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
-    ' nothing is decoded.
 
     Private Function generarQR(ByVal ParamArray valores() As Object) As Object
         Return Nothing

@@ -1,8 +1,7 @@
 Partial Class ImprimirVF_T
 
-    ' Fields the files read and set here but that no file declares.
-    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
-    ' the rest give back the empty value until their work is written.
+    ' Functions the files call here that no file holds and whose work is not written yet: each
+    ' gives back the empty value.
     Private Function _textoDetalleLinea_PD(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -302,11 +301,8 @@ Partial Class ImprimirVF_T
         Return Nothing
     End Function
 
-    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
-    ' nothing is decoded.
-
-    ' Members the other files reach here (by name, through Me or the class) that no file holds;
-    ' handlers the files hand to AddressOf print nothing until their work is written.
+    ' Members the other files reach here (by name, through Me or the class) that no file holds and
+    ' whose work is not written yet; the handlers the files hand to AddressOf print nothing.
     Private Sub ImprimirPDPersonalizada()
     End Sub
     Private Sub imprimirfra_tiket()
@@ -321,11 +317,5 @@ Partial Class ImprimirVF_T
     Private Function EsPeruChile() As Boolean
         Return Principal.EsPeruChile(Principal.bd)
     End Function
-
-    ' Sends a ready ticket text to the printer, followed by its cut sequence.
-    Private Sub ImprimirTicket(ByVal texto As String, ByVal impresora As String, ByVal secuenciaCorte As String,
-                               ByVal abrirCajon As Boolean, ByVal numero As Object, ByVal logo As Object)
-        RawPrinterHelper.SendStringToPrinter(impresora, texto & secuenciaCorte)
-    End Sub
 
 End Class

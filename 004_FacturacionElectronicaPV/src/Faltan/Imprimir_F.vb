@@ -1,9 +1,7 @@
 Partial Class Imprimir_F
 
-
-    ' Fields the files read and set here but that no file declares.
-    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
-    ' the rest give back the empty value until their work is written.
+    ' Functions the files call here that no file holds and whose work is not written yet: each
+    ' gives back the empty value.
     Private Function AlguienTieneValorEnDom(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -276,11 +274,8 @@ Partial Class Imprimir_F
         Return Nothing
     End Function
 
-    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
-    ' nothing is decoded.
-
-    ' Members the other files reach here (by name, through Me or the class) that no file holds;
-    ' handlers the files hand to AddressOf print nothing until their work is written.
+    ' Members the other files reach here (by name, through Me or the class) that no file holds and
+    ' whose work is not written yet; the handlers the files hand to AddressOf print nothing.
     Private Sub pd_imprimirEtiquetaA()
     End Sub
     Private Sub pr_ImprimirImagenTicket()
@@ -316,6 +311,5 @@ Partial Class Imprimir_F
     End Function
     Friend Sub imprime_Document_PdfFactory()
     End Sub
-
 
 End Class

@@ -1,7 +1,5 @@
 Partial Class frmConsultasFacturaVF
 
-    ' Fields the files read and set here but that no file declares.
-
     Private Function cargarMediosPagoFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
