@@ -1,119 +1,9 @@
 Partial Class ImprimirVF_R
 
-    ' Fields the files read and set here but that no file declares.
-    Private C16 As Object
-    Private cabecera As ConexionNet
-    Private CADENA_TEXTO_COMANDA_ETIQ As Object
-    Private CADENA_TEXTO_COMANDA_ETIQ_ As Object
-    Private CADENA_TEXTO_COMANDA_TITU As Object
-    Private CADENA_TEXTO_NEGRITA As Object
-    Private CADENA_TEXTO_NEGRITA_ANAQUELES As Object
-    Private CADENA_TEXTO_NEGRITA_REST As Object
-    Private CADENA_TEXTO_NORMAL As Object
-    Private CADENA_TEXTO_NORMAL_ As Object
-    Private CADENA_TEXTO_NORMAL_MARKET As Object
-    Private carpagina As Object
-    Private ClienteTitulo As Object
-    Private CODIGO_NEGOCIO_FARMACIA As Object
-    Private CODIGO_NEGOCIO_MARKET As Object
-    Private codMoneda As Object
-    Private columnasAnchas As Object
-    Private conexionBD As ConexionNet
-    Private CteVIP As Object
-    Private cx As ConexionNet
-    Private Deimpvf As Object
-    Private esImpresoraCocina As Object
-    Private FacturaEnvioRestaurante As Object
-    Private FAMILIA_DEL_PRODUCTO As Object
-    Private gCadenaSaltoLinea As Object
-    Private gCodigoCliente As Object
-    Private gCodigoNegocio As String
-    Private gFechaDocumento As Object
-    Private gIdEnvioCocina As Object
-    Private gNumeroCaja As Object
-    Private gNumeroComanda As Object
-    Private gNumeroMesa As String
-    Private gNumeroTransaccion As Object
-    Private gTipoDocFiscal As String
-    Private gTrazaFechasEnvio As Object
-    Private HabilitarBusquedasNumVenta As String
-    Private ID_GRUPO_COCINA_DEFECTO As Object
-    Private imagenlogo As Object
-    Private ImprimirEnDolares As Object
-    Private ImprimirEnEuros As Object
-    Private ImprimirEnOtraMoneda As Object
-    Private IncluyeQR As Object
-    Private LineaPuntos As String
-    Private LineasEnBlanco As Object
-    Private longitudLineaDetalleImpresionLocalCocina As Object
-    Private LopdActivado As Object
-    Private lRs As Object
-    Private MaxCaracterDecimales As Object
-    Private modoCompacto As Object
-    Private monedaLetras As Object
-    Private MostrarPagoPendiente As Object
-    Private NuevoDocumento As Object
-    Private numeroControlNotaCreditoStr As Object
-    Private numeroPersonas As Object
-    Private NumFact As Object
-    Private OcultarDatosCliente As Object
-    Private SaltoLineaPendiente As Object
-    Private SC_NC_TIPO_Corto As Object
-    Private SC_NC_TITULO_Corto As Object
-    Private SC_NO_DEFINIDO As Object
-    Private SC_VF_Factura_TIPO As Object
-    Private SC_VF_Factura_TIPO_Electronica As Object
-    Private SC_VF_Factura_TITULO As Object
-    Private SC_VF_Formato_Fecha_NET As Object
-    Private Soles As Object
-    Private Sp01 As Object
-    Private Sp02 As Object
-    Private Sp03 As Object
-    Private Sp12 As Object
-    Private SqlFacBoleta1 As Object
-    Private SqlFacBoleta2 As Object
-    Private SqlFacSoloCliente1 As Object
-    Private SqlFacSoloCliente2 As Object
-    Private SqlParametroFAB As Object
-    Private SqlSoloVentas As Object
-    Private SqlTituloEncabezado As Object
-    Private textofinal As String
-    Private TextoPie1 As Object
-    Private TextoPie2 As Object
-    Private TipoFacturaName As String
-    Private usarTituloAlterno As Object
-    Private variableEncabHeight As Object
-    Private variableEncabwidth As Object
-    Private vigFormatoAncho As Object
-
-    ' Functions the files call here that no file holds: the layout ones hand on to FormatoTexto;
-    ' the rest give back the empty value until their work is written.
+    ' Functions the files call here that no file holds and whose work is not written yet: each
+    ' gives back the empty value.
     Private Function AddTAbuladores(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function Ajustar_Ancho(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function Ajustar_Ancho_Texto(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function ajustaTexto_Rfcm(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function alineaDerecha_Rfcm(ByVal a0, ByVal a1) As String
-        Return FormatoTexto.AlinearDerecha(a0, a1)
-    End Function
-    Private Function Alinear_Izquierda_Derecha(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearCadena(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
-    Private Function AlinearExtremos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function AsignaSiguienteEtiqueta(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -142,12 +32,6 @@ Partial Class ImprimirVF_R
     Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c47adc03c5a741a925b441418b47b952c(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function c678ead7fa553a46e863ab43379528aae(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -163,25 +47,16 @@ Partial Class ImprimirVF_R
     Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c9724f3c97765eaef5296f0517261ad97(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ca7d55d54b0c6039bf4109fc8363dc30c(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function CabeceraEmpresa(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CabeceraTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function cacd3b666ef40f41ed2ddafb2f1e12c79(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function Cad(ByVal ParamArray valores() As Object) As Object
@@ -214,15 +89,6 @@ Partial Class ImprimirVF_R
     Private Function ce4cd1e8d52b771e8c1c559f23eee1b1a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function CentraCadena(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function Centrar(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
-    Private Function Centrar_Texto(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
-    End Function
     Private Function CentrarCadena(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -231,9 +97,6 @@ Partial Class ImprimirVF_R
     End Function
     Private Function CentrarEncabezado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function centraTexto_Rfcm(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function cf1c7205da326c9546b70b9de12e59a6a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -253,28 +116,13 @@ Partial Class ImprimirVF_R
     Private Function ConstruirFinPrint(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function crearCelda(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function crearFilaDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function crearFilaEncabezado(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function crearFilaTresColumnas(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function crearLinea(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function crearLineaTotal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function DocumentoImprimir(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function Eliminar_caracteres_no_ASCII(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function EncabezadatoLinea1(ByVal ParamArray valores() As Object) As Object
@@ -283,14 +131,8 @@ Partial Class ImprimirVF_R
     Private Function EncabezadoTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function esPVTU(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Fecha_Hora_Ticket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function Felina(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
     Private Function Formatear_Numero(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -310,12 +152,6 @@ Partial Class ImprimirVF_R
     Private Function FormatearRenglonDetalle(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function FormatearRenglonImpuesto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function FormatearTexto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function FormatearTitulo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -324,15 +160,6 @@ Partial Class ImprimirVF_R
     End Function
     Private Function FuenteImpresion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function Generar_Linea_Separacion_2(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function GenerarLineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function GenerarTextoCentrado(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
-        Return FormatoTexto.Centrar(a0, a1)
     End Function
     Private Function GenerarTextoEnvioCocina(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -346,32 +173,14 @@ Partial Class ImprimirVF_R
     Private Function ImprimirWifi(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function JustificaCadena(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function linea_Resumen01_Rfcm(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function linea_Resumen_eanCod(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function Linea_Separacion(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function lineaAsteriscos(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function lineaGuiones(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
     Private Function Lineas_Pie(ByVal ParamArray valores() As Object) As Object
         Return Nothing
-    End Function
-    Private Function LineaSeparadora(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
-    End Function
-    Private Function LineaSeparadoraComanda(ByVal a0) As String
-        Return FormatoTexto.LineaSeparadora(a0)
     End Function
     Private Function LineasFinTicket(ByVal ParamArray valores() As Object) As Object
         Return Nothing
@@ -380,9 +189,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Private Function Margen_Izquierdo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function mostrarLogoPrimero(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function NombreEmpTicket(ByVal ParamArray valores() As Object) As Object
@@ -394,15 +200,6 @@ Partial Class ImprimirVF_R
     Private Function NumeroTextoMilesSalon(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerClaveProducto(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerCodigoArticulo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerCodigoVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerCuerpoTicketCom(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -412,52 +209,13 @@ Partial Class ImprimirVF_R
     Private Function ObtenerCuerpoTicketPago(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function ObtenerDescripcionEnvioCocina(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerDetalleServicio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerDiseñoImpresion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ObtenerEntradaMercancia(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function obtenerFuenteBoton(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerImagenCodigo(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerLineasAvance(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerLugarEntrega(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerNombreFuente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNombreSalon(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerNumeroImpresiones(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function ObtenerProximaFila(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function ObtenerRaya45(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerReferenciaDocumento(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerSizeBoton(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function obtenerTamañoFuente(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function pintaLineaFactR_Rfcm(ByVal ParamArray valores() As Object) As Object
@@ -487,45 +245,6 @@ Partial Class ImprimirVF_R
     Private Function Sangria(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function SQLInfoEncabezadoEmpleado(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoFinal(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVenta(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaCliente(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaComprobante(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaDireccion(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaEmpresa(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaFechaHora(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaFolio(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaNota(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaTelefono(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaTicket(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function SQLInfoEncabezadoVentaVisita(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
     Private Function Sustituir_Variables(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
@@ -542,9 +261,6 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
     Private Function TextoLineaDetalleComanda(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Private Function TieneFolioFiscal(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function VerificarSiEsCanastillaOMaletin(ByVal ParamArray valores() As Object) As Object
@@ -579,19 +295,11 @@ Partial Class ImprimirVF_R
         Return Nothing
     End Function
 
-    ' Stand-ins for the hidden strings these files read by key: each returns the empty string;
-    ' nothing is decoded.
-    Private Shared Function AString(ByVal ParamArray valores() As Object) As String
-        Return ""
-    End Function
-
-    ' Members the other files reach here (by name, through Me or the class) that no file holds;
-    ' handlers the files hand to AddressOf print nothing until their work is written.
+    ' Members the other files reach here (by name, through Me or the class) that no file holds and
+    ' whose work is not written yet; the handlers the files hand to AddressOf print nothing.
     Private Sub EnvioCocina_PrintPage()
     End Sub
     Private Sub ImprimirEnvioCocinaImp()
-    End Sub
-    Private Sub PageToPrintEventHandlerPD()
     End Sub
     Private Sub c8bfa9bc7bb500eff62b420d95c4e18bc()
     End Sub
@@ -601,33 +309,18 @@ Partial Class ImprimirVF_R
     End Sub
     Private Sub doc_PrintPaymentRopaOK()
     End Sub
-    Friend c04afefdc47bb9e6b124b77c86c7f3850 As Object
-    Friend c232e87f18fad1594db9008eedf8e193d As Object
-    Friend c41ee3b7a12b06dee3539336cbe7a8f98 As Object
     Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend c51df7c9a2079c88fbb27f1f45cefcd7b As Object
-    Friend c608eefc0dcfd66ef02107a44805938ef As Object
-    Friend c67549401bae699e488cdc3696b7c29f5 As Object
     Friend Function c7102ad21f291778c9b65d160e047bfbb(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend c83a9cf42330a27a4c17c57f758a365c4 As Object
     Friend Function c8dca2e82d79f20fc7b0698676f815d4e(ByVal ParamArray valores() As Object) As Object
-        Return Nothing
-    End Function
-    Friend c93960e7be17fa48c854f5c3beaea418d As Object
-    Friend c95cdf29b18215fc99ecad53e52e32157 As Object
-    Friend Function ca67b90ba78000054be9294f4201bd9a8(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function cbc20b31c599cc45b04d6e85c7cfbf9f6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend cc544c9419009f854645d4e111855f984 As Object
-    Friend cf15eccb9baf6fb144e72e1b1eabf63d8 As Object
-
     Private Function armarLinea(ByVal texto As String, ByVal anchoPapel As Integer) As String
         Return armarLinea(texto, "", "", anchoPapel)
     End Function
