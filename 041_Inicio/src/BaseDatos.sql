@@ -625,6 +625,20 @@ CREATE TABLE dtt (
     Denominacion TEXT,
     DoblePase TEXT
 );
+-- The invoices it lists for sending (its invoice and ticket views).
+CREATE TABLE Facturas_F (
+    ID INTEGER,
+    ID_Simplificada INTEGER,
+    Num_Factura TEXT,
+    Factura_Ampliada TEXT,
+    Factura_Ampliada2 TEXT,
+    Tipo_Factura TEXT,
+    FechaFactura DATETIME,
+    ESTADO TEXT,
+    Restablecer TEXT,
+    Matricula TEXT,
+    FSel TEXT
+);
 -- Service sign-up (frmAltaServicioTB/VF): the service's price and the customer's consent.
 CREATE TABLE tprecios (
     idprecio TEXT,
@@ -769,7 +783,8 @@ CREATE TABLE datosempresa (
     idcliente INTEGER,
     Tienda INTEGER,
     Logotipo TEXT,
-    pais INTEGER
+    pais INTEGER,
+    Fichero_Bd TEXT
 );
 
 CREATE TABLE configuraciontpv (
@@ -1044,7 +1059,14 @@ CREATE TABLE ventas (
     valRecargo DOUBLE,
     RecargoDev DOUBLE,
     transferencia DOUBLE,
-    TransferenciaDev DOUBLE
+    TransferenciaDev DOUBLE,
+    baseImponible DOUBLE,
+    cuotaIva DOUBLE,
+    descuento DOUBLE,
+    porcentajeIrpf DOUBLE,
+    porcentajeRE DOUBLE,
+    numOrigen INTEGER,
+    fechaCobro DATETIME
 );
 
 -- 018_PermisosEmpleado
@@ -1707,4 +1729,89 @@ CREATE TABLE obscierre (
     num_cierre INTEGER,
     linea INTEGER,
     obs TEXT
+);
+
+-- 045_Ventas (the sales documents are the rows of ventas, numbered in one sequence; their lines)
+CREATE TABLE DetallesVentas (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    numVenta INTEGER,
+    codigo TEXT,
+    referencia TEXT,
+    descripcion TEXT,
+    precio DOUBLE,
+    cantidad DOUBLE,
+    importe DOUBLE,
+    impuesto DOUBLE,
+    tipoIva DOUBLE,
+    descuento DOUBLE,
+    tipo TEXT,
+    idEquipamiento INTEGER,
+    descripcionSuplido TEXT,
+    fechaServicio DATETIME,
+    facturaOrigen INTEGER
+);
+-- What was paid or charged of each sales document.
+CREATE TABLE MovimientosVentas (
+    id INTEGER PRIMARY KEY AUTOINCREMENT,
+    numVenta INTEGER,
+    tipo TEXT,
+    fecha DATETIME,
+    formaPago TEXT,
+    concepto TEXT,
+    empleado INTEGER,
+    debe DOUBLE,
+    haber DOUBLE
+);
+-- A work order saved as a delivery note: its header and its lines (frmOrdenTrabajo).
+CREATE TABLE Albaranes (
+    nv_id INTEGER,
+    nv_fecha DATETIME,
+    nv_cliente INTEGER,
+    nv_nombre TEXT,
+    nv_total DOUBLE,
+    nv_tipo TEXT,
+    nv_observaciones TEXT,
+    nv_estado TEXT
+);
+CREATE TABLE Albaranes_Det (
+    nv_det_id INTEGER,
+    nv_det_cod INTEGER,
+    nv_det_ref TEXT,
+    nv_det_desc TEXT,
+    nv_det_importe DOUBLE,
+    nv_det_cantidad DOUBLE,
+    nv_det_pvpuni DOUBLE,
+    nv_det_impuesto DOUBLE,
+    nv_det_tipo_IVA DOUBLE,
+    nv_det_descuento DOUBLE,
+    nv_det_tipo TEXT,
+    nv_det_linea INTEGER,
+    nv_det_id_ser INTEGER,
+    nv_det_num_linea_ser INTEGER
+);
+-- The collection rows of invoices and of tickets that the collection screen (frmCobroFactura) brings up
+-- to date by invoice number: their due date (the other fields it writes are hidden text).
+CREATE TABLE CobrosFacturas (
+    NumFactura INTEGER,
+    Vencimiento DATETIME
+);
+CREATE TABLE CobrosFacturasVentas (
+    NumFactura INTEGER,
+    Vencimiento DATETIME
+);
+
+-- 041_Inicio (la agenda del menú, Agenda.frm_General)
+CREATE TABLE Agendas (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    FECHA DATETIME,
+    HORA TEXT,
+    CODIGO_EMPLEADO INTEGER,
+    CLIENTE TEXT,
+    ASUNTO TEXT
+);
+
+-- 041_Inicio (opciones de la instalación de las ediciones Solver y TalmeLin: el sitio de descarga)
+CREATE TABLE TBl_CONFIG_GENERAL (
+    Opcion_Config TEXT,
+    Valor_Config TEXT
 );

@@ -63,32 +63,32 @@ Partial Public Class frmOrdenTrabajo
                 Dim _varchar As String = ""
                 ' The line is keyed by the serial number, not by _id_documento. Text fields double
                 ' their single quotes so a quote in the data does not end the literal.
-                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id='" & _num_factura_serie & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cod='" & _id & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_ref='" & Replace(_ref, "'", "''") & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_desc='" & Replace(_desc, "'", "''") & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_importe='" & _importe & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cantidad='" & _cantidad & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_pvpuni='" & _precio & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_impuesto='" & _impuesto & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo_IVA='" & _porc_IVA & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_descuento='" & _descuento & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo='" & Replace(_tipo, "'", "''") & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_linea='" & _num_linea & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id_ser='" & _id_servicio & "'"
-                _varchar &= ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_num_linea_ser='" & _lineaServicio & "'"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id@" & _num_factura_serie & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cod@" & _id & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_ref@" & Replace(_ref, "'", "''") & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_desc@" & Replace(_desc, "'", "''") & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_importe@" & _importe & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_cantidad@" & _cantidad & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_pvpuni@" & _precio & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_impuesto@" & _impuesto & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo_IVA@" & _porc_IVA & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_descuento@" & _descuento & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_tipo@" & Replace(_tipo, "'", "''") & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_linea@" & _num_linea & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_id_ser@" & _id_servicio & ";"
+                _varchar &= Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_num_linea_ser@" & _lineaServicio & ";"
 
                 ' Only invoices carry the source delivery note. A number of zero or less, or the
                 ' date 1/1/1900, counts as none and is left out.
                 If _tipo_documento = Constantes.STR_FACTURAS Then
                     If IsDBNull(row.Cells(Constantes.colAlbaran).Value) = False Then
                         If row.Cells(Constantes.colAlbaran).Value > 0 And IsNothing(row.Cells(Constantes.colAlbaran).Value) = False Then
-                            _varchar = _varchar & ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_albaran='" & row.Cells(Constantes.colAlbaran).Value & "'"
+                            _varchar = _varchar & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_albaran@" & row.Cells(Constantes.colAlbaran).Value & ";"
                         End If
                     End If
                     If IsDBNull(row.Cells(Constantes.colFechaAlbaran).Value) = False Then
                         If row.Cells(Constantes.colFechaAlbaran).Value <> #1/1/1900# And IsNothing(row.Cells(Constantes.colFechaAlbaran).Value) = False Then
-                            _varchar = _varchar & ", " & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_fecha_albaran='" & row.Cells(Constantes.colFechaAlbaran).Value & "'"
+                            _varchar = _varchar & Constantes.PREFIJO_CAMPOS_NOTAS_VENTAS & "_det_fecha_albaran@" & row.Cells(Constantes.colFechaAlbaran).Value & ";"
                         End If
                     End If
                 End If
@@ -103,11 +103,11 @@ Partial Public Class frmOrdenTrabajo
                         ' negative quantity raises it.
                         Dim _stock_actual As Double = ObtenerStock(conBD, _id)
                         'Update del stock
-                        Dim _update_stock As Integer = conBD.Update_BD_Local(Constantes.strTablaProductos, Constantes.strStock & "='" & _stock_actual - _cantidad & "'", Constantes.strCodigo & "=" & _id)
+                        Dim _update_stock As Integer = conBD.Update_BD_Local(Constantes.strTablaProductos, Constantes.strStock & "@" & _stock_actual - _cantidad & ";", Constantes.strCodigo & "=" & _id)
 
                         ' The movement log depends on global stock control, but the stock update
                         ' above runs either way.
-                        If g_Control_Stock = True Then
+                        If Principal.controlStock = True Then
                             _varchar = ""
                             _varchar &= PREFIJO_CAMPOS_PRODUCTOS & "STOCK_Id='" & _id & "'"
                             _varchar &= ", " & PREFIJO_CAMPOS_PRODUCTOS & "STOCK_Descripcion='" & Replace(_desc, "'", "''") & "'"
@@ -115,7 +115,7 @@ Partial Public Class frmOrdenTrabajo
                             ' Movements are stamped with the current time, not the document date.
                             _varchar &= ", " & PREFIJO_CAMPOS_PRODUCTOS & "STOCK_Fecha='" & Date.Now.ToString(g_Formato_Fecha) & "'"
                             _varchar &= ", " & PREFIJO_CAMPOS_PRODUCTOS & "STOCK_NumDocumento='" & _num_factura_serie & "'"
-                            _varchar &= ", " & PREFIJO_CAMPOS_CAMBIOSTOCK & "ID_Receptor='" & g_Producto_Sistema.codigo & "'"
+                            _varchar &= ", " & PREFIJO_CAMPOS_CAMBIOSTOCK & "ID_Receptor='" & Principal.empAcceso.codigo & "'"
                             If _cantidad < 0 And _tipo_documento = Constantes.STR_DEVOLUCIONES Then
                                 _varchar &= ", " & PREFIJO_CAMPOS_CAMBIOSTOCK & "Estado='V'"
                             Else
@@ -159,7 +159,7 @@ Partial Public Class frmOrdenTrabajo
                     Dim _enviar_email As Boolean = False
                     ' Reads the first cell of the first row of DataGridView1, so that grid must
                     ' hold a row.
-                    Dim frm As New frmAccionesGuardar(conBD, utl, _tipo_documento, _num_factura_serie, _id_documento, CDbl(DataGridView1.Rows(0).Cells(0).Value), lblEmail.Text, g_Producto_Sistema, _enviar_email, False, 0, 0, False)
+                    Dim frm As New frmAccionesGuardar(conBD, utl, _tipo_documento, _num_factura_serie, _id_documento, CDbl(DataGridView1.Rows(0).Cells(0).Value), lblEmail.Text, Principal.empAcceso, _enviar_email, False, 0, 0, False)
                     ' Cancel keeps the form and its data as they are. Any other result clears the
                     ' form and closes it with OK.
                     If frm.ShowDialog() = DialogResult.Cancel Then

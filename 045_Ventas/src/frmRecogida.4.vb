@@ -21,7 +21,7 @@ Partial Public Class frmRecogida
     Private posicion As Integer
 
 
-    Private Sub frmPresupuesto_Load(sender As Object, e As EventArgs)
+    Private Sub frmPresupuesto_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.TopMost = True
 
         Dim aviso As String = ""
@@ -57,7 +57,7 @@ Partial Public Class frmRecogida
                     Me.TopMost = False
                     Dim guardado As Boolean = False
 
-                    Dim frmG = New frmAccionesGuardar(conn, util, tipo_documento, idFactura, numFactura, 0, lblEmail.Text, Principal.permisos_Form_ComoMuestraPago, False, False, 0, 0, False)
+                    Dim frmG = New frmAccionesGuardar(conn, util, tipo_documento, idFactura, numFactura, 0, lblEmail.Text, EmpleadoRecogida, False, False, 0, 0, False)
                     ' Cancel leaves this form open without setting DialogResult.
                     If frmG.ShowDialog = Windows.Forms.DialogResult.Cancel Then
 
@@ -89,7 +89,7 @@ Partial Public Class frmRecogida
         Return existe
     End Function
 
-    Private Sub gridDetalles_CellContentClick(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub gridDetalles_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridDetalles.CellContentClick
         gridDetalles.Rows(e.RowIndex).Cells(COL_0323).Tag = gridDetalles.Rows(e.RowIndex).Cells(COL_0323).Value
         Call EditorClick(True)
     End Sub

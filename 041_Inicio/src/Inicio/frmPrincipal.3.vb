@@ -28,7 +28,7 @@ Partial Public Class frmPrincipal
         If CheckLicenseState() = True Then
             ' The clicked button's Name is the permission key. This is a late-bound call on
             ' sender.
-            If CheckAccess(sender.Name) = True Then
+            If Not CheckAccess(sender.Name) Then
                 Dim frmVentas As Ventas.frmPrincipal = Ventas.frmPrincipal.Instance(Licensing.StartupModule.Database, _utilidades, _permisosEmpleado)
                 frmVentas.Show()
             Else

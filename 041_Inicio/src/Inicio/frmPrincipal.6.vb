@@ -83,11 +83,12 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub OnUnusedClick(sender As Object, e As EventArgs)
+    Private Sub OnUnusedClick(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click
 
     End Sub
 
 #Region "Menu_Facturas"
+' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
     Private Sub OpenStock2(sender As Object, e As EventArgs) Handles cmdStock.Click
 
         ' Stock opens without the license check used by clients, the cash register and SMS.
