@@ -26,7 +26,7 @@ Public Class MarcasPruebas
                 Assert.Equal(2, Ctl(Of DataGridView)(f, "gridSecciones").Rows.Count)
                 Ctl(Of TextBox)(f, "txtBuscaNombre").Text = ""
 
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridSecciones"), 1, 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridSecciones"), 1, 1)
                 Assert.Equal("Bosch", Ctl(Of TextBox)(f, "txtNombre").Text)
                 Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
                 Ctl(Of TextBox)(f, "txtNombre").Text = "Bosch Hogar"
@@ -48,7 +48,7 @@ Public Class MarcasPruebas
             bd.Ejecutar("INSERT INTO FYA_SECCIONES (codigo_secc, nombre) VALUES (1, 'Acme'), (2, 'Bosch')")
             Dim f = Abrir(bd)
             Try
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridSecciones"), 1, 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridSecciones"), 1, 1)
                 Ctl(Of Button)(f, "cmdEliminar").PerformClick()
                 Assert.True(Ctl(Of Panel)(f, "frEliminar").Visible)
                 Assert.Equal("Bosch", Ctl(Of Label)(f, "lblDescripcion").Text)

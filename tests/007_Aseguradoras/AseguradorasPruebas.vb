@@ -46,7 +46,7 @@ Public Class AseguradorasPruebas
             Try
                 Dim grid = Ctl(Of DataGridView)(f, "gridProveedores")
                 Assert.Equal(2, grid.Rows.Count)
-                PulsarCelda(grid, 1, 1)
+                CierreDialogos.PulsarCelda(grid, 1, 1)
                 Assert.Equal(2L, f.codigo)
                 Assert.Equal("Allianz", Ctl(Of TextBox)(f, "txtNombre").Text)
                 Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
@@ -95,7 +95,7 @@ Public Class AseguradorasPruebas
             DosAseguradoras(bd)
             Dim f = Abrir(bd)
             Try
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridProveedores"), 0, 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridProveedores"), 0, 1)
                 Ctl(Of Button)(f, "cmdEliminar").PerformClick()
                 Assert.True(Ctl(Of Panel)(f, "frEliminar").Visible)
                 Ctl(Of Button)(f, "cmdEliminarProveedor").PerformClick()

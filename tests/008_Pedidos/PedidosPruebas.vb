@@ -24,9 +24,9 @@ Public Class PedidosPruebas
 
     Private Shared Sub PedirProducto(f As frmPedidos, nombre As String, unidades As String)
         Dim productos As DataGridView = Ctl(Of DataGridView)(f, "gridProductos")
-        PulsarCelda(productos, Fila(productos, "name", nombre))
+        CierreDialogos.PulsarCelda(productos, Fila(productos, "name", nombre))
         Ctl(Of TextBox)(f, "txtUnidades").Text = unidades
-        Pulsar(Ctl(Of Button)(f, "cmdPedir"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPedir"))
     End Sub
 
     <Fact>
@@ -37,7 +37,7 @@ Public Class PedidosPruebas
                 f.Show()
                 Assert.True(PulsarBoton(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
                 Assert.Equal(2, Ctl(Of DataGridView)(f, "gridProductos").Rows.Count)
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridProductos"), 0)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridProductos"), 0)
                 Assert.Equal("10", Ctl(Of Label)(f, "lblStockActual").Text)
                 PedirProducto(f, "Folios", "4")
                 PedirProducto(f, "Folios", "1")
@@ -47,7 +47,7 @@ Public Class PedidosPruebas
                 Assert.Equal(5.0, CDbl(pedido.Rows(0).Cells("Cant").Value))
                 Assert.Equal(15.5, CDbl(Ctl(Of TextBox)(f, "txtNeto").Text))
 
-                Pulsar(Ctl(Of Button)(f, "cmdGrabarPedido"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGrabarPedido"))
                 Assert.Equal(1L, CLng(bd.Valor("SELECT cod_pedido FROM Pedidos WHERE tipo = 'PEDIDO' AND estado = 'PENDIENTE' AND cod_proveedor = 7")))
                 Assert.Equal(15.5, CDbl(bd.Valor("SELECT importe FROM Pedidos")))
                 Assert.Equal(8.0, CDbl(bd.Valor("SELECT SUM(unidades) FROM LineasPedido WHERE Cod_Pedido = 1")))
@@ -55,7 +55,7 @@ Public Class PedidosPruebas
                 Assert.True(Ctl(Of Button)(f, "cmdImprimir").Visible)
 
                 ' Imprimir lleva las líneas del pedido al informe.
-                Pulsar(Ctl(Of Button)(f, "cmdImprimir"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdImprimir"))
                 Dim informe As frmGrafico = Application.OpenForms.OfType(Of frmGrafico)().Single()
                 Assert.Equal(2, informe.tabla.Count)
                 Assert.Equal("Papelería Sur", informe.tabla(0).Texto3)
@@ -80,11 +80,11 @@ Public Class PedidosPruebas
                 Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridHistorico")
                 Assert.Equal(1, grid.Rows.Count)
                 Ctl(Of DateTimePicker)(f, "dtpDesde").Value = Date.Today.AddMonths(-3)
-                Pulsar(Ctl(Of Button)(f, "Button1"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "Button1"))
                 Assert.Equal(2, grid.Rows.Count)
 
                 ' Ver: lo pedido junto a lo recibido en su entrada.
-                PulsarCelda(grid, Fila(grid, "cod_pedido", 1), grid.Columns("Ver").Index)
+                CierreDialogos.PulsarCelda(grid, Fila(grid, "cod_pedido", 1), grid.Columns("Ver").Index)
                 Assert.True(Ctl(Of Panel)(f, "frEstadoPedido").Visible)
                 Dim detalle As DataGridView = Ctl(Of DataGridView)(f, "gridPedido")
                 Assert.Equal(3.0, CDbl(detalle.Rows(0).Cells("Cant_Entrega").Value))
@@ -92,7 +92,7 @@ Public Class PedidosPruebas
                 Assert.Equal(7.2, CDbl(Ctl(Of TextBox)(f, "txtTotalEntrega").Text))
 
                 ' Modificar abre el pedido con sus líneas.
-                Pulsar(Ctl(Of Button)(f, "cmdModificar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdModificar"))
                 Dim p As frmPedidos = Application.OpenForms.OfType(Of frmPedidos)().Single()
                 Assert.Equal(1, Ctl(Of DataGridView)(p, "gridPedido").Rows.Count)
                 Assert.Equal("1", Ctl(Of Label)(p, "lblNumPedido").Text)
@@ -117,31 +117,31 @@ Public Class PedidosPruebas
             Dim f As frmEntradaPedido = frmEntradaPedido.Instance(con, Util(bd), Nothing)
             Try
                 f.Show()
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridPedidos"), 0, 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridPedidos"), 0, 1)
                 Assert.Equal(1L, CLng(bd.Valor("SELECT pedido_origen FROM Pedidos WHERE cod_pedido = 2 AND tipo = 'ENTRADA'")))
                 Assert.Equal("2", Ctl(Of TextBox)(f, "txtPedido").Text)
                 Dim detalle As DataGridView = Ctl(Of DataGridView)(f, "gridDetallesPedido")
                 Assert.Equal(5.0, CDbl(detalle.Rows(0).Cells("Cant").Value))
 
-                PulsarCelda(detalle, 0, 1)
+                CierreDialogos.PulsarCelda(detalle, 0, 1)
                 Assert.Equal("Folios", Ctl(Of Label)(f, "lblNomProducto").Text)
                 Assert.Equal("5", Ctl(Of TextBox)(f, "txtUnidades").Text)
                 Ctl(Of TextBox)(f, "txtUnidades").Text = "3"
-                Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
                 Assert.Equal(13.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo_Cliente = 101")))
                 Assert.Equal(7.5, CDbl(bd.Valor("SELECT importe FROM Pedidos WHERE cod_pedido = 2")))
                 Assert.Equal(2.0, CDbl(detalle.Rows(0).Cells("Cant").Value))
 
                 ' Quitar la línea recibida devuelve el stock.
                 dialogos.Respuesta = DialogResult.Yes
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridEntrada"), 0, 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridEntrada"), 0, 1)
                 Assert.Equal(10.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo_Cliente = 101")))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM LineasPedido WHERE Cod_Pedido = 2")))
                 Assert.Equal(0, Ctl(Of DataGridView)(f, "gridEntrada").Rows.Count)
 
                 Ctl(Of TextBox)(f, "txtCodProducto").Text = "101"
                 Ctl(Of TextBox)(f, "txtUnidades").Text = "5"
-                Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
                 Assert.Equal(15.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo_Cliente = 101")))
                 Assert.Equal(0.0, CDbl(detalle.Rows(0).Cells("Cant").Value))
             Finally
@@ -156,20 +156,20 @@ Public Class PedidosPruebas
             Dim f As frmEntradaPedido = frmEntradaPedido.Instance(Datos(bd), Util(bd), Nothing)
             Try
                 f.Show()
-                Pulsar(Ctl(Of Button)(f, "cmdSinPedido"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSinPedido"))
                 Assert.Single(dialogos.Vistos)
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM Pedidos")))
 
                 Assert.True(PulsarBoton(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
-                Pulsar(Ctl(Of Button)(f, "cmdSinPedido"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSinPedido"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT pedido_origen FROM Pedidos WHERE tipo = 'ENTRADA' AND cod_proveedor = 7")))
                 Ctl(Of TextBox)(f, "txtCodProducto").Text = "999"
-                Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
                 Assert.Equal(2, dialogos.Vistos.Count)
                 Ctl(Of TextBox)(f, "txtCodProducto").Text = "8402"
                 Assert.Equal("Sobres", Ctl(Of Label)(f, "lblNomProducto").Text)
                 Ctl(Of TextBox)(f, "txtUnidades").Text = "2"
-                Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
                 Assert.Equal(2.0, CDbl(bd.Valor("SELECT Stock FROM Producto WHERE Codigo_Cliente = 102")))
             Finally
                 f.Close()
@@ -194,18 +194,18 @@ Public Class PedidosPruebas
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal("1", Ctl(Of Label)(f, "lblNumRemesa").Text)
 
-                PulsarCelda(grid, 0, grid.Columns("Remesa").Index)
+                CierreDialogos.PulsarCelda(grid, 0, grid.Columns("Remesa").Index)
                 Assert.True(Ctl(Of Panel)(f, "frPago").Visible)
                 Assert.Equal(60.0, CDbl(Ctl(Of Label)(f, "lblPendientePago").Text))
-                Pulsar(Ctl(Of Button)(f, "cmdNuevoPago"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevoPago"))
                 Ctl(Of TextBox)(f, "txtImporte").Text = "60"
                 Ctl(Of ComboBox)(f, "cbFPago").SelectedIndex = 0
                 Ctl(Of ComboBox)(f, "cbBancos").SelectedIndex = 0
-                Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
                 Assert.Equal(60.0, CDbl(bd.Valor("SELECT Cantidad FROM Pan_PAGOS WHERE idPREPEDIDO = 10 AND Banco = 4 AND FPago = 1")))
                 Assert.False(Ctl(Of Panel)(f, "frPago").Visible)
 
-                Pulsar(Ctl(Of Button)(f, "cmdNuevaRemesa"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevaRemesa"))
                 Assert.Equal("2", Ctl(Of Label)(f, "lblNumRemesa").Text)
                 Assert.Equal(2L, CLng(bd.Valor("SELECT IdNumeroRemesa FROM NumeroRemesa")))
             Finally
@@ -228,7 +228,7 @@ Public Class PedidosPruebas
                 Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridHistorico")
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal(80.0, CDbl(grid.Rows(0).Cells("ImporteRemesa").Value))
-                PulsarCelda(grid, 0)
+                CierreDialogos.PulsarCelda(grid, 0)
                 Dim informe As frmGrafico = Application.OpenForms.OfType(Of frmGrafico)().Single()
                 Assert.Equal(80.0, informe.tabla.Single().Numerico4)
                 informe.Close()

@@ -18,7 +18,7 @@ Public Class ConocimientoPruebas
             Dim form = Abrir(bd)
             Try
                 Escribir(form, "txtPreguntaCliente", "La impresora no saca tickets")
-                PulsarCelda(Ctl(Of DataGridView)(form, "gridRespuestas"), 0, 3)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(form, "gridRespuestas"), 0, 3)
                 Assert.Equal("Reinicie la impresora", Ctl(Of TextBox)(form, "txtRespuestaCliente").Text)
                 Escribir(form, "txtEmail", "cliente@tienda.example")
                 ' The mail account the mailer (025) sends through is set, so it opens no settings dialog.
@@ -48,11 +48,11 @@ Public Class ConocimientoPruebas
                 bd.Ejecutar("INSERT INTO ConocimientoPreguntas (codPregunta, Pregunta, codRespuesta) VALUES (9, 'Cajón cerrado', 1)")
 
                 Dim grid = Ctl(Of DataGridView)(form, "gridRespuestas")
-                PulsarCelda(grid, 0, 0)
+                CierreDialogos.PulsarCelda(grid, 0, 0)
                 Pulsar(form, "cmdEliminarProveedor")
                 Assert.Equal(1, CInt(bd.Valor("SELECT COUNT(*) FROM ConocimientoRespuestas")))
 
-                PulsarCelda(grid, 0, 0)
+                CierreDialogos.PulsarCelda(grid, 0, 0)
                 Pulsar(form, "cmdEliminarProveedor")
                 Assert.Equal(0, CInt(bd.Valor("SELECT COUNT(*) FROM ConocimientoRespuestas")))
                 Assert.Equal(0, grid.Rows.Count)

@@ -27,7 +27,7 @@ Public Class TipoRevisionPruebas
 
                 ' The list is sorted by name: Aceite (2) comes first; renaming it updates that row only.
                 Dim grid As DataGridView = Ctl(Of DataGridView)(f, "gridSecciones")
-                PulsarCelda(grid, 0, 1)
+                CierreDialogos.PulsarCelda(grid, 0, 1)
                 Assert.Equal(2L, f.codigo)
                 Ctl(Of TextBox)(f, "txtNombre").Text = "Cambio de aceite"
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()

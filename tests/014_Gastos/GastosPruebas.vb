@@ -11,16 +11,16 @@ Public Class GastosPruebas
 
     ''' <summary>Un gasto de 100 € al 21 % de IVA, con los pasos del asistente.</summary>
     Private Shared Sub RellenarGasto(f As frmAltaGastos, documento As String)
-        Pulsar(Ctl(Of Button)(f, "cmdGastoFiscal"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGastoFiscal"))
         Assert.True(PulsarBoton(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
-        Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
         Ctl(Of TextBox)(f, "txtNumDoc").Text = documento
         Ctl(Of ComboBox)(f, "cbConceptos").Text = "Material de oficina"
         Ctl(Of TextBox)(f, "txtNeto").Text = "100"
         Ctl(Of TextBox)(f, "txtTipoImpuesto").Text = "21"
         Assert.Equal(121.0, CDbl(Ctl(Of TextBox)(f, "txtImporte").Text))
-        Pulsar(Ctl(Of Button)(f, "btnGuardarDetalle"))
-        Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "btnGuardarDetalle"))
+        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdSiguiente"))
     End Sub
 
     <Fact>
@@ -32,7 +32,7 @@ Public Class GastosPruebas
                 RellenarGasto(f, "F-1")
                 Assert.True(Ctl(Of Button)(f, "cmdGuardar").Visible)
                 Assert.True(PulsarBoton(Ctl(Of Control)(f, "PanelFPago"), "Efectivo"))
-                Pulsar(Ctl(Of Button)(f, "cmdNuevoGasto"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevoGasto"))
 
                 Assert.Equal(121.0, CDbl(bd.Valor("SELECT importe FROM GastosCab WHERE num_factura = 'F-1'")))
                 Assert.Equal(0.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab")))
@@ -59,7 +59,7 @@ Public Class GastosPruebas
                 Ctl(Of RadioButton)(f, "optPendiente").Checked = True
                 Assert.True(Ctl(Of DateTimePicker)(f, "dtpFechaPago").Visible)
                 Ctl(Of DateTimePicker)(f, "dtpFechaPago").Value = New Date(2030, 1, 31)
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
 
                 Assert.Equal(121.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab")))
                 Assert.Equal("Pendiente", bd.Valor("SELECT estado FROM GastosCab"))
@@ -101,17 +101,17 @@ Public Class GastosPruebas
                 Ctl(Of CheckBox)(f, "chkPagados").Checked = False
                 Assert.Equal(1, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
 
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
-                Pulsar(Ctl(Of Button)(f, "cmdPagarGasto"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPagarGasto"))
                 Assert.Equal(100.0, CDbl(Ctl(Of TextBox)(f, "txtPago").Text))
                 Ctl(Of TextBox)(f, "txtPago").Text = "60"
-                Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
                 Assert.Equal(40.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab WHERE numGasto = 2")))
                 Assert.Equal("Pendiente", bd.Valor("SELECT estado FROM GastosCab WHERE numGasto = 2"))
 
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
-                Pulsar(Ctl(Of Button)(f, "cmdPagarGasto"))
-                Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPagarGasto"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
                 Assert.Equal("Pagado", bd.Valor("SELECT estado FROM GastosCab WHERE numGasto = 2"))
                 Assert.Equal(0, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
             Finally
@@ -131,9 +131,9 @@ Public Class GastosPruebas
                 f.Show()
                 Assert.Equal(1, Ctl(Of DataGridView)(f, "gridGastos").Rows.Count)
                 Assert.Equal(0, Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2))
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
                 Assert.True(Ctl(Of Button)(f, "cmdPagoGasto").Visible)
-                Pulsar(Ctl(Of Button)(f, "cmdPagoGasto"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdPagoGasto"))
                 Assert.Equal(30.0, CDbl(Ctl(Of TextBox)(f, "txtPago").Text))
             Finally
                 f.Close()
@@ -150,18 +150,18 @@ Public Class GastosPruebas
             Dim f As New frmHistoricoGastos(con, Util(bd))
             Try
                 f.Show()
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
-                Pulsar(Ctl(Of Button)(f, "cmdVerMovimientos"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdVerMovimientos"))
                 Assert.Equal(1, Ctl(Of DataGridView)(f, "gridPagos").Rows.Count)
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridPagos"), 0, Ctl(Of DataGridView)(f, "gridPagos").Columns("borrar").Index)
-                Pulsar(Ctl(Of Button)(f, "Button4"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridPagos"), 0, Ctl(Of DataGridView)(f, "gridPagos").Columns("borrar").Index)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "Button4"))
                 Assert.Equal(80.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab")))
                 Assert.Equal("Pendiente", bd.Valor("SELECT estado FROM GastosCab"))
 
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
-                Pulsar(Ctl(Of Button)(f, "cmdEliminarGasto"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), 0, 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminarGasto"))
                 Assert.Equal("G1", Ctl(Of TextBox)(f, "txtNumero").Text)
-                Pulsar(Ctl(Of Button)(f, "cmdEliminar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminar"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM GastosCab")))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM GastosDet")))
             Finally
@@ -180,19 +180,19 @@ Public Class GastosPruebas
             Try
                 f.Show()
                 ' Sin nada pagado no hay nada que devolver.
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 2), 1)
                 Assert.False(Ctl(Of Button)(f, "cmdDevolverGasto").Enabled)
 
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 1), 1)
-                Pulsar(Ctl(Of Button)(f, "cmdDevolverGasto"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 1), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdDevolverGasto"))
                 Assert.Equal(100.0, CDbl(Ctl(Of Label)(f, "lblPendientePago").Text))
                 Ctl(Of TextBox)(f, "txtPago").Text = "40"
-                Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardarPago"))
                 Assert.Equal(40.0, CDbl(bd.Valor("SELECT devuelto FROM GastosCab WHERE numGasto = 1")))
                 Assert.Equal(0.0, CDbl(bd.Valor("SELECT deuda_actual FROM GastosCab WHERE numGasto = 1")))
 
-                PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 1), 1)
-                Pulsar(Ctl(Of Button)(f, "cmdDevolverGasto"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridGastos"), Fila(Ctl(Of DataGridView)(f, "gridGastos"), 1), 1)
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdDevolverGasto"))
                 Assert.Equal(60.0, CDbl(Ctl(Of Label)(f, "lblPendientePago").Text))
             Finally
                 f.Close()
@@ -208,7 +208,7 @@ Public Class GastosPruebas
             Dim menu As Gastos.frmPrincipal = Gastos.frmPrincipal.Instance(con, Util(bd), Nothing)
             Try
                 menu.Show()
-                Pulsar(Ctl(Of Button)(menu, "cmdPagarGastos"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(menu, "cmdPagarGastos"))
                 Dim h As frmHistoricoGastos = Application.OpenForms.OfType(Of frmHistoricoGastos)().Single()
                 Assert.Equal("Seleccion de Gastos a pagar", Ctl(Of Label)(h, "lblTitulo").Text)
                 Assert.Equal(1, Ctl(Of DataGridView)(h, "gridGastos").Rows.Count)

@@ -42,7 +42,7 @@ Public Class CajaPruebas
     Private Shared Function Cobrar(dialogos As CierreDialogos, f As frm_Caja, entrega As String) As Double
         Dim cambio As Double = Double.NaN
         dialogos.Al(Of frmCobrar)(Sub(c)
-                                      Pulsar(BotonDe(Ctl(Of Control)(c, "panelFormasPago"), "Efectivo"))
+                                      CierreDialogos.Pulsar(BotonDe(Ctl(Of Control)(c, "panelFormasPago"), "Efectivo"))
                                       Ctl(Of TextBox)(c, "txtEntrega").Text = entrega
                                       cambio = CDbl(Ctl(Of TextBox)(c, "txtCambio").Text)
                                       Ctl(Of Button)(c, "cmdTerminarVenta").PerformClick()
@@ -123,7 +123,7 @@ Public Class CajaPruebas
             Preparar(bd, "Tactil")
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
-                Pulsar(BotonDe(Ctl(Of Control)(f, "PanelItems"), "Queso"))
+                CierreDialogos.Pulsar(BotonDe(Ctl(Of Control)(f, "PanelItems"), "Queso"))
                 Assert.True(Ctl(Of Panel)(f, "frVentaPeso").Visible)
                 Assert.Equal("2000001", Ctl(Of TextBox)(f, "txtCod").Text)
                 Assert.Equal(12.0, CDbl(Ctl(Of TextBox)(f, "txtPrecio").Text))
@@ -202,7 +202,7 @@ Public Class CajaPruebas
                 Assert.NotEqual(venta, Lookup.AppState.CurrentUserCode)
                 Assert.Equal("", Ctl(Of TextBox)(f, "txtnomCliente").Text)
 
-                dialogos.Al(Of frmVentasActivas)(Sub(v) Pulsar(BotonDe(Ctl(Of Control)(v, "panelVentasActivas"), "5--Ana Ruiz")))
+                dialogos.Al(Of frmVentasActivas)(Sub(v) CierreDialogos.Pulsar(BotonDe(Ctl(Of Control)(v, "panelVentasActivas"), "5--Ana Ruiz")))
                 Ctl(Of Button)(f, "cmd_VentasActivas").PerformClick()
                 Assert.Equal(venta, Lookup.AppState.CurrentUserCode)
                 Assert.Equal("Ana Ruiz", Ctl(Of TextBox)(f, "txtnomCliente").Text)
@@ -236,7 +236,7 @@ Public Class CajaPruebas
                 ' Sin forma de pago, lo entregado no deja terminar.
                 Ctl(Of TextBox)(cobro, "txtEntrega").Text = "20"
                 Assert.False(Ctl(Of Button)(cobro, "cmdTerminarVenta").Visible)
-                Pulsar(BotonDe(Ctl(Of Control)(cobro, "panelFormasPago"), "Efectivo"))
+                CierreDialogos.Pulsar(BotonDe(Ctl(Of Control)(cobro, "panelFormasPago"), "Efectivo"))
                 Assert.Equal(-40.0, CDbl(Ctl(Of TextBox)(cobro, "txtCambio").Text))
                 Assert.True(Ctl(Of Button)(cobro, "cmdDeuda").Visible)
                 dialogos.Al(Of frmInfoDeuda)(Sub(d) Ctl(Of Button)(d, "cmdAceptar").PerformClick())
@@ -261,7 +261,7 @@ Public Class CajaPruebas
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
                 Dim elegir = Sub(c As frmPedirClave, clave As String)
-                                 Pulsar(BotonDe(Ctl(Of Control)(c, "panelEmpleados"), "Marta"))
+                                 CierreDialogos.Pulsar(BotonDe(Ctl(Of Control)(c, "panelEmpleados"), "Marta"))
                                  Ctl(Of TextBox)(c, "txtClaveEmpleado").Text = clave
                                  Ctl(Of Button)(c, "Button1").PerformClick()
                              End Sub

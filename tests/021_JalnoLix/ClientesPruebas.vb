@@ -22,7 +22,7 @@ Public Class ClientesPruebas
                 Ctl(Of Button)(f, "cmdBuscar").PerformClick()
                 Dim grid = Ctl(Of DataGridView)(f, "gridClientes")
                 Assert.Equal(1, grid.Rows.Count)
-                PulsarCelda(grid, 0, 0)
+                CierreDialogos.PulsarCelda(grid, 0, 0)
                 Assert.Equal(8L, f.codigoSeleccionado)
                 Assert.Equal(DialogResult.OK, f.DialogResult)
             End Using

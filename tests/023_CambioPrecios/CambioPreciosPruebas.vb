@@ -22,7 +22,7 @@ Public Class CambioPreciosPruebas
                 Ctl(Of Button)(f, "cmdBuscarCodigo").PerformClick()
                 Assert.Equal(2, grid.Rows.Count)
 
-                PulsarCelda(grid, 1)
+                CierreDialogos.PulsarCelda(grid, 1)
                 Assert.Equal("Aceite", Ctl(Of TextBox)(f, "txtNomProd").Text)
                 Assert.Equal("Sur", Ctl(Of TextBox)(f, "txtProveedor").Text)
                 Assert.True(Ctl(Of Panel)(f, "frDatos").Visible)
@@ -46,7 +46,7 @@ Public Class CambioPreciosPruebas
             Dim f = Abrir(bd)
             Try
                 Ctl(Of Button)(f, "cmdBuscarNombre").PerformClick()
-                PulsarCelda(Ctl(Of DataGridView)(f, "grid_Stock"), 0)
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "grid_Stock"), 0)
                 Ctl(Of TextBox)(f, "txtPrecio").Text = ""
                 Ctl(Of Button)(f, "cmdAceptar").PerformClick()
                 Assert.Contains("Precio", dialogos.Vistos.Last())
@@ -73,10 +73,10 @@ Public Class CambioPreciosPruebas
                 Dim secciones = Ctl(Of PanelTactil.PanelTactil)(f, "panelSecciones")
                 Assert.True(secciones.Visible)
                 Dim boton = BotonDe(secciones, "Bebidas")
-                Pulsar(boton)
+                CierreDialogos.Pulsar(boton)
                 Assert.Equal(2, grid.Rows.Count)
                 Ctl(Of Button)(f, "cmdBuscarXProveedor").PerformClick()
-                Pulsar(BotonDe(Ctl(Of PanelTactil.PanelTactil)(f, "panelProveedor"), "Sur"))
+                CierreDialogos.Pulsar(BotonDe(Ctl(Of PanelTactil.PanelTactil)(f, "panelProveedor"), "Sur"))
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal("Aceite", grid.Rows(0).Cells("Nombre").Value)
             Finally

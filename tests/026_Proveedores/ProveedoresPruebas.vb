@@ -106,15 +106,15 @@ Public Class ProveedoresPruebas
 
                 ' A web address must start with http.
                 Ctl(Of TextBox)(f, "txtTwitter").Text = "twitter.com/norte"
-                Pulsar(Ctl(Of PictureBox)(f, "picTwitter"))
+                CierreDialogos.Pulsar(Ctl(Of PictureBox)(f, "picTwitter"))
                 Assert.Contains("http", dialogos.Vistos.Last())
 
                 ' Mail needs an address; with one, the mail panel opens addressed to it.
-                Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo1"))
+                CierreDialogos.Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo1"))
                 Assert.Contains("correo", dialogos.Vistos.Last())
                 Assert.False(Ctl(Of Panel)(f, "frEnviarEmail").Visible)
                 Ctl(Of TextBox)(f, "txtEmail2").Text = "compras@norte.example"
-                Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo2"))
+                CierreDialogos.Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo2"))
                 Assert.True(Ctl(Of Panel)(f, "frEnviarEmail").Visible)
                 Assert.Equal("compras@norte.example", Ctl(Of TextBox)(f, "txtDirEnvio").Text)
                 Ctl(Of TextBox)(f, "txtMensajeCorreo").Text = "Hola"
@@ -143,7 +143,7 @@ Public Class ProveedoresPruebas
                 Ctl(Of TextBox)(f, "txtBuscaNombre").Text = "r"
                 Ctl(Of Button)(f, "cmdBuscar").PerformClick()
                 Assert.Equal(2, grid.Rows.Count)
-                PulsarCelda(grid, 1)
+                CierreDialogos.PulsarCelda(grid, 1)
                 Assert.Equal(DialogResult.OK, f.DialogResult)
                 Assert.Equal(2L, f.provSeleccionado)
                 Assert.Equal("Sur", f.nomProvSeleccionado)

@@ -14,12 +14,12 @@ Public Class CatalogosTallerPruebas
             Dim grid = Ctl(Of DataGridView)(f, "gridSecciones")
             Assert.Equal(2, grid.Rows.Count)
 
-            PulsarCelda(grid, 1, 1) ' sorted by name: Uno
+            CierreDialogos.PulsarCelda(grid, 1, 1) ' sorted by name: Uno
             Ctl(Of TextBox)(f, "txtNombre").Text = "Primero"
             Ctl(Of Button)(f, "cmdGuardar").PerformClick()
             Assert.Equal("Primero", bd.Valor("SELECT nombre FROM " & tabla & " WHERE codigo = 1"))
 
-            PulsarCelda(grid, 0, 1) ' Dos
+            CierreDialogos.PulsarCelda(grid, 0, 1) ' Dos
             Ctl(Of Button)(f, "cmdEliminar").PerformClick()
             Ctl(Of Button)(f, "cmdEliminarSi").PerformClick()
             Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM " & tabla)))

@@ -61,7 +61,7 @@ Public Class VehiculosPruebas
                 Assert.Equal("1.9 TDI", Ctl(Of TextBox)(f, "txtMotor").Text)
                 Assert.Equal("Ibiza", Ctl(Of ComboBox)(f, "cbModelos").Text)
 
-                PulsarCelda(grid, 1, grid.Columns("colVeh_matricula").Index)
+                CierreDialogos.PulsarCelda(grid, 1, grid.Columns("colVeh_matricula").Index)
                 Assert.Equal(2L, f.codigo)
                 Ctl(Of TextBox)(f, "txtMotor").Text = "2.0"
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()

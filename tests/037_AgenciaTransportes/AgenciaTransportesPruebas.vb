@@ -17,12 +17,12 @@ Public Class AgenciaTransportesPruebas
             Agencia(bd, 4, "Portes Norte")
             Dim f = Abrir(bd)
             Try
-                Pulsar(Ctl(Of Button)(f, "NuevoButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "NuevoButton"))
                 Assert.True(Ctl(Of Panel)(f, "FrOkCancel").Visible)
                 Ctl(Of TextBox)(f, "txtNombre").Text = "Envíos Rápidos"
                 Ctl(Of TextBox)(f, "Cif").Text = "B123"
                 Ctl(Of TextBox)(f, "txtTelefono").Text = "911"
-                Pulsar(Ctl(Of Button)(f, "GuardarButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "GuardarButton"))
                 Assert.Equal(5L, CLng(bd.Valor("SELECT codigo_prov FROM AgenciasTransportes WHERE nombre = 'Envíos Rápidos'")))
                 Assert.Equal(2, Ctl(Of DataGridView)(f, "AgenciaTransportesGrid").Rows.Count)
                 Assert.False(Ctl(Of Panel)(f, "FrOkCancel").Visible)
@@ -31,7 +31,7 @@ Public Class AgenciaTransportesPruebas
                 Assert.Equal("B123", Ctl(Of TextBox)(f, "Cif").Text)
                 Ctl(Of TextBox)(f, "txtTelefono").Text = "912"
                 Assert.True(Ctl(Of Panel)(f, "FrOkCancel").Visible)
-                Pulsar(Ctl(Of Button)(f, "GuardarButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "GuardarButton"))
                 Assert.Equal("912", bd.Valor("SELECT telefono FROM AgenciasTransportes WHERE codigo_prov = 5"))
                 Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM AgenciasTransportes")))
             Finally
@@ -45,12 +45,12 @@ Public Class AgenciaTransportesPruebas
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             Dim f = Abrir(bd)
             Try
-                Pulsar(Ctl(Of Button)(f, "NuevoButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "NuevoButton"))
                 Ctl(Of TextBox)(f, "txtNombre").Text = "Sin CIF"
-                Pulsar(Ctl(Of Button)(f, "GuardarButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "GuardarButton"))
                 Ctl(Of TextBox)(f, "txtNombre").Text = ""
                 Ctl(Of TextBox)(f, "Cif").Text = "B1"
-                Pulsar(Ctl(Of Button)(f, "GuardarButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "GuardarButton"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM AgenciasTransportes")))
                 Assert.Equal(2, dialogos.Vistos.Count)
             Finally
@@ -70,13 +70,13 @@ Public Class AgenciaTransportesPruebas
                 Dim lista As DataGridView = Ctl(Of DataGridView)(f, "AgenciaTransportesGrid")
                 Ctl(Of TextBox)(f, "BuscaNombre").Text = "beta"
                 Assert.Equal(1, lista.Rows.Count)
-                PulsarCelda(lista, 0, 1)
+                CierreDialogos.PulsarCelda(lista, 0, 1)
                 Assert.Equal("Beta Logística", Ctl(Of TextBox)(f, "txtNombre").Text)
                 Assert.Equal(1, Ctl(Of DataGridView)(f, "grid").Rows.Count)
 
-                Pulsar(Ctl(Of Button)(f, "EliminarButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "EliminarButton"))
                 Assert.True(Ctl(Of Panel)(f, "FrEliminar").Visible)
-                Pulsar(Ctl(Of Button)(f, "EliminarProveedorButton"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "EliminarProveedorButton"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM AgenciasTransportes WHERE codigo_prov = 2")))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM DocumentosAgencias")))
                 Ctl(Of TextBox)(f, "BuscaNombre").Text = ""
@@ -97,7 +97,7 @@ Public Class AgenciaTransportesPruebas
             Try
                 Dim docs As DataGridView = Ctl(Of DataGridView)(f, "grid")
                 Assert.Equal(2, docs.Rows.Count)
-                PulsarCelda(docs, 1, docs.Columns("EliminarDoc").Index)
+                CierreDialogos.PulsarCelda(docs, 1, docs.Columns("EliminarDoc").Index)
                 Assert.Equal("a.pdf", bd.Valor("SELECT NomDocumento FROM DocumentosAgencias"))
                 Assert.Equal(1, docs.Rows.Count)
             Finally
@@ -114,11 +114,11 @@ Public Class AgenciaTransportesPruebas
             bd.Ejecutar("UPDATE AgenciasTransportes SET emailcontacto = 'beta@correo.example' WHERE codigo_prov = 2")
             Dim f = Abrir(bd)
             Try
-                Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo1"))
+                CierreDialogos.Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo1"))
                 Assert.False(Ctl(Of Panel)(f, "frEnviarEmail").Visible)
                 Assert.Single(dialogos.Vistos)
-                PulsarCelda(Ctl(Of DataGridView)(f, "AgenciaTransportesGrid"), 1, 1)
-                Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo1"))
+                CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "AgenciaTransportesGrid"), 1, 1)
+                CierreDialogos.Pulsar(Ctl(Of PictureBox)(f, "picEnviarCorreo1"))
                 Assert.True(Ctl(Of Panel)(f, "frEnviarEmail").Visible)
                 Assert.Equal("beta@correo.example", Ctl(Of TextBox)(f, "txtDirEnvio").Text)
             Finally

@@ -41,7 +41,7 @@ Public Class LocucionVozPruebas
                     Assert.Equal(1, filas.Count)
                     Assert.Equal("7", filas(0)("IdAudio"))
                     ' Choosing a row removes that audio from the list table and speaks its text.
-                    PulsarCelda(grid, 0)
+                    CierreDialogos.PulsarCelda(grid, 0)
                     Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM AUDIOS_AYUDA WHERE IdAudio = '7'")))
                     Assert.Equal("Elija el cliente", SpeechSynthesizer.Dichos.Last())
                 Finally

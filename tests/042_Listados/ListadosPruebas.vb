@@ -34,7 +34,7 @@ Public Class ListadosPruebas
     ''' <summary>Clicks the menu's button with every dialog it opens accepted (or cancelled).</summary>
     Private Shared Function Pulsar(f As Form, boton As String, Optional respuesta As DialogResult = DialogResult.OK) As List(Of String)
         Using dialogos As New CierreDialogos With {.Respuesta = respuesta}
-            Pantalla.Pulsar(Ctl(Of Control)(f, boton))
+            CierreDialogos.Pulsar(Ctl(Of Control)(f, boton))
             Return dialogos.Vistos
         End Using
     End Function
@@ -215,8 +215,8 @@ Public Class ListadosPruebas
                 f.Show()
                 Using dialogos As New CierreDialogos With {.Respuesta = DialogResult.OK}
                     dialogos.Al(Of Control_Horario.frmEmpleados)(
-                        Sub(e) Pantalla.Pulsar(e.Controls.Find("cmdBoton", True).First(Function(b) CType(b.Parent, PanelTactil.ObjetoPanel).Valor.nombre = "Luis")))
-                    Pantalla.Pulsar(Ctl(Of Control)(f, "btnListadoFichar"))
+                        Sub(e) CierreDialogos.Pulsar(e.Controls.Find("cmdBoton", True).First(Function(b) CType(b.Parent, PanelTactil.ObjetoPanel).Valor.nombre = "Luis")))
+                    CierreDialogos.Pulsar(Ctl(Of Control)(f, "btnListadoFichar"))
                 End Using
                 Dim fila = Assert.Single(Filas(Informe()))
                 Assert.Equal({"Luis", 1.5}, {fila.Texto2, fila.Numerico4})

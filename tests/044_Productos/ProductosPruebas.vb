@@ -35,10 +35,10 @@ Public Class ProductosPruebas
     Public Sub ProductoNuevoSeGuardaConSuStockYSeBusca()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             Using f = Preparar(bd)
-                Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
                 Rellenar(f, "P1", "Agua mineral")
                 Ctl(Of TextBox)(f, "txtStock").Text = "12"
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
                 Assert.Empty(dialogos.Vistos)
                 Assert.Equal("Agua mineral", bd.Valor("SELECT Nombre FROM Producto WHERE Codigo_Cliente = 1 AND Codigo = 'P1' AND Id_Proveedor = 2 AND Id_Seccion = 7"))
                 Assert.Equal(2.5, CDbl(bd.Valor("SELECT Precio_Venta FROM Producto")))
@@ -46,9 +46,9 @@ Public Class ProductosPruebas
                 ' The opening stock is recorded as an entry movement.
                 Assert.Equal(12.0, CDbl(bd.Valor("SELECT Cantidad FROM Movimientos_Stock WHERE Cod_Producto = 1 AND Tipo = 1")))
 
-                Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
                 Rellenar(f, "P2", "Zumo")
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
                 Assert.Equal("Zumo", bd.Valor("SELECT Nombre FROM Producto WHERE Codigo_Cliente = 2"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM Movimientos_Stock WHERE Cod_Producto = 2")))
 
@@ -59,10 +59,10 @@ Public Class ProductosPruebas
                 Ctl(Of TextBox)(f, "txtBuscaNombre").Text = ""
 
                 ' Clicking a product shows it; an edit saves over it.
-                PulsarCelda(grid, 0)
+                CierreDialogos.PulsarCelda(grid, 0)
                 Assert.Equal("Agua mineral", Ctl(Of TextBox)(f, "txtDescripcion").Text)
                 Ctl(Of TextBox)(f, "txtPrecio").Text = "3"
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
                 Assert.Equal(3.0, CDbl(bd.Valor("SELECT Precio_Venta FROM Producto WHERE Codigo_Cliente = 1 AND Codigo = 'P1'")))
                 Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM Producto")))
             End Using
@@ -74,23 +74,23 @@ Public Class ProductosPruebas
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             bd.Ejecutar("INSERT INTO Producto (Codigo_Cliente, Codigo, Nombre) VALUES (1, 'P1', 'Agua')")
             Using f = Preparar(bd)
-                Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
                 Rellenar(f, "P1", "Otra agua")
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
                 Assert.Contains("Ya existe el código de producto 1", dialogos.Vistos.Last())
 
                 Rellenar(f, "P2", "")
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
                 Rellenar(f, "P2", "Otra agua")
                 Ctl(Of ComboBox)(f, "cbSeccion").SelectedIndex = -1
-                Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdGuardar"))
                 Assert.Equal(3, dialogos.Vistos.Count)
                 Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM Producto")))
 
                 ' Past the licence's limit of products no new one is started.
                 bd.Ejecutar("INSERT INTO LIMITE_ELEMENTOS (TABLA, MAXIMO) VALUES ('" & Utilidades.Utilidades1.LIMITE_PRODUCTOS & "', 1)")
                 Ctl(Of TextBox)(f, "txtDescripcion").Text = "borrador"
-                Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdNuevo"))
                 Assert.StartsWith("frmAvisoLimite", dialogos.Vistos.Last())
                 Assert.Equal("borrador", Ctl(Of TextBox)(f, "txtDescripcion").Text)
 
@@ -109,9 +109,9 @@ Public Class ProductosPruebas
             Using f = Preparar(bd)
                 f.codigo = 2
                 Ctl(Of TextBox)(f, "txtDescripcion").Text = "Zumo"
-                Pulsar(Ctl(Of Button)(f, "cmdEliminar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminar"))
                 Assert.Equal("Zumo", Ctl(Of Label)(f, "lblDescripcion").Text)
-                Pulsar(Ctl(Of Button)(f, "cmdEliminarProducto"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminarProducto"))
                 Assert.Equal("Agua", bd.Valor("SELECT Nombre FROM Producto"))
                 Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM INCIDENCIAS WHERE textolibre = 'borrado el producto: Zumo'")))
                 Assert.Empty(dialogos.Vistos)
@@ -145,18 +145,18 @@ Public Class ProductosPruebas
                 Ctl(Of ComboBox)(f, "cbProveedor").SelectedValue = 2
                 Dim aux = Ctl(Of ComboBox)(f, "cbProveedorAux")
                 aux.SelectedValue = 2
-                Pulsar(Ctl(Of Button)(f, "cmdAddProveedor"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAddProveedor"))
                 Assert.Contains("proveedor principal", dialogos.Vistos.Last())
                 aux.SelectedValue = 1
                 Ctl(Of TextBox)(f, "txtCosteAux").Text = "1.1"
-                Pulsar(Ctl(Of Button)(f, "cmdAddProveedor"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAddProveedor"))
                 Assert.Equal(1.1, CDbl(bd.Valor("SELECT Coste FROM TCostesProveedor WHERE Codigo = 1 AND IdProveedor = 1")))
                 Dim costes = Ctl(Of DataGridView)(f, "gridProveedores")
                 Assert.Equal("Norte", costes.Rows(0).Cells("Proveedor").Value)
 
                 ' A copy takes the first free code after the product's.
                 bd.Ejecutar("INSERT INTO Producto (Codigo_Cliente, Codigo, Nombre) VALUES (2, 'P1-1', 'Agua copia')")
-                Pulsar(Ctl(Of Button)(f, "cmdCopiarProducto"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdCopiarProducto"))
                 Assert.Equal("P1-2", Ctl(Of TextBox)(f, "txtCodigo").Text)
                 Assert.Equal(-1L, f.codigo)
             End Using

@@ -29,7 +29,7 @@ Public Class AbreClientesPruebas
                 dialogos.Al(Of Clientes.frmBuscarClientes)(Sub(f)
                                                                Ctl(Of TextBox)(f, "txtTelefono").Text = "976"
                                                                Ctl(Of Button)(f, "cmdBuscar").PerformClick()
-                                                               PulsarCelda(Ctl(Of DataGridView)(f, "gridClientes"), 0, 0)
+                                                               CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "gridClientes"), 0, 0)
                                                            End Sub)
                 Assert.Equal(7L, New AbreClientes().BuscarCliente(Conexion(bd), Util(bd), nuevo))
             End Using

@@ -29,7 +29,7 @@ Public Class ServiciosPruebas
 
                 ' Clicking the first row shows it.
                 Ctl(Of TextBox)(f, "txtDescripcion").Text = "borrador"
-                PulsarCelda(grid, 0, 5)
+                CierreDialogos.PulsarCelda(grid, 0, 5)
                 Assert.Equal("Cambio de aceite", Ctl(Of TextBox)(f, "txtDescripcion").Text)
 
                 Ctl(Of TextBox)(f, "txtPrecio").Text = "45"

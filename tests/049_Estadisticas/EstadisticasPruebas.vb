@@ -33,8 +33,8 @@ Public Class EstadisticasPruebas
                 Assert.Equal(120.0, comparativa.Series(1).Points(2).YValues(0))
 
                 Ctl(Of ComboBox)(f, "cbMesFactura").SelectedIndex = 2
-                Pulsar(Ctl(Of Button)(f, "cmdCambiaFacturas"))
-                Pulsar(Ctl(Of Button)(f, "cmdMensualFacturas"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdCambiaFacturas"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdMensualFacturas"))
                 Assert.Equal(31, facturas.Series(0).Points.Count)
                 Assert.Equal(100.0, facturas.Series(0).Points(9).YValues(0))
                 Assert.Equal(20.0, facturas.Series(0).Points(19).YValues(0))
@@ -60,11 +60,11 @@ Public Class EstadisticasPruebas
                 Assert.Equal(35.0, CDbl(Ctl(Of TextBox)(f, "txtAlbaranes").Text))
                 Assert.Equal(55.0, CDbl(Ctl(Of TextBox)(f, "lblTotal").Text))
 
-                Pulsar(Ctl(Of Button)(f, "cmdAlbaranes"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAlbaranes"))
                 Assert.Equal(2L, CLng(grid.Rows(0).Cells("numVenta").Value))
 
                 Ctl(Of DateTimePicker)(f, "dtpDesde").Value = Date.Today.AddDays(-1)
-                Pulsar(Ctl(Of Button)(f, "cmdFactura"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdFactura"))
                 Assert.Equal(2, grid.Rows.Count)
                 Assert.Equal(520.0, CDbl(Ctl(Of TextBox)(f, "txtFacturas").Text))
             Finally
@@ -104,7 +104,7 @@ Public Class EstadisticasPruebas
                 Assert.Equal(15.0, CDbl(anual.Rows(0).Cells(12).Value))
 
                 Ctl(Of ComboBox)(f, "cbMeses").SelectedIndex = 11
-                Pulsar(Ctl(Of Button)(f, "cmdActualizarMensual"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdActualizarMensual"))
                 Dim mensual As DataGridView = Ctl(Of DataGridView)(f, "gridPresupuestosMes")
                 Assert.Equal(CStr(Anyo - 2), mensual.Columns(9).HeaderText)
                 Assert.Equal(7.0, CDbl(mensual.Rows(0).Cells(9).Value))
@@ -121,7 +121,7 @@ Public Class EstadisticasPruebas
             Dim menu As frmMenu = frmMenu.Instance(Conexion(bd), Util(bd), Nothing)
             Try
                 menu.Show()
-                Pulsar(Ctl(Of Button)(menu, "cmdVentasDia"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(menu, "cmdVentasDia"))
                 Dim v As frmVentasDia = Application.OpenForms.OfType(Of frmVentasDia)().Single()
                 v.Close()
             Finally

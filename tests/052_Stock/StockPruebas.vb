@@ -13,10 +13,10 @@ Public Class StockPruebas
                 Assert.True(PulsarBoton(Ctl(Of Control)(f, "panelProveedor"), "Papelería Sur"))
                 Assert.True(PulsarBoton(Ctl(Of Control)(f, "panelProveedor"), "Todos"))
 
-                Pulsar(Ctl(Of Button)(f, "cmdComenzarInventario"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdComenzarInventario"))
                 Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM Inventarios")))
                 dialogos.Respuesta = DialogResult.OK
-                Pulsar(Ctl(Of Button)(f, "cmdComenzarInventario"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdComenzarInventario"))
                 Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM Inventarios WHERE Fecha IS NOT NULL")))
             Finally
                 f.Close()

@@ -19,12 +19,12 @@ Public Class SeccionesPruebas
                 Assert.Equal(1, grid.Rows.Count)
                 Ctl(Of TextBox)(f, "txtBuscaNombre").Text = ""
 
-                PulsarCelda(grid, 0, 1)
+                CierreDialogos.PulsarCelda(grid, 0, 1)
                 Ctl(Of TextBox)(f, "txtNombre").Text = "Refrescos"
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("Refrescos", bd.Valor("SELECT nombre FROM FYA_SECCIONES WHERE codigo_secc = 1"))
 
-                PulsarCelda(grid, 0, 1)
+                CierreDialogos.PulsarCelda(grid, 0, 1)
                 Ctl(Of Button)(f, "cmdEliminar").PerformClick()
                 Ctl(Of Button)(f, "cmdEliminarSeccion").PerformClick()
                 Assert.Equal("Refrescos", bd.Valor("SELECT nombre FROM FYA_SECCIONES"))

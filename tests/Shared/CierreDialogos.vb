@@ -59,6 +59,16 @@ Public NotInheritable Class CierreDialogos
         Next
     End Sub
 
+    ''' <summary>Clicks a grid's cell as the user does (raises CellClick).</summary>
+    Public Shared Sub PulsarCelda(grid As DataGridView, fila As Integer, Optional columna As Integer = 0)
+        Lanzar(grid, "CellClick", New DataGridViewCellEventArgs(columna, fila))
+    End Sub
+
+    ''' <summary>Clicks a control as the user does, also one with no PerformClick (a picture, a panel).</summary>
+    Public Shared Sub Pulsar(c As Control)
+        Lanzar(c, "Click", EventArgs.Empty)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Stop()
         _reloj.Dispose()
@@ -104,19 +114,9 @@ Public Module Pantalla
         Ctl(Of Button)(padre, boton).PerformClick()
     End Sub
 
-    ''' <summary>Clicks a control as the user does, also one with no PerformClick (a picture, a panel).</summary>
-    Public Sub Pulsar(c As Control)
-        Lanzar(c, "Click", EventArgs.Empty)
-    End Sub
-
     ''' <summary>Raises a control's event through its protected On(Event) method, as the user's action does.</summary>
     Public Sub Lanzar(c As Control, evento As String, args As EventArgs)
         Invocar(c, "On" & evento, args)
-    End Sub
-
-    ''' <summary>Clicks a grid's cell as the user does (raises CellClick).</summary>
-    Public Sub PulsarCelda(grid As DataGridView, fila As Integer, Optional columna As Integer = 0)
-        Lanzar(grid, "CellClick", New DataGridViewCellEventArgs(columna, fila))
     End Sub
 
     ''' <summary>The visible button with that text inside a container (a touch panel's buttons have no name).</summary>
@@ -126,7 +126,7 @@ Public Module Pantalla
 
     Public Function PulsarBoton(contenedor As Control, texto As String) As Boolean
         Dim b As Button = BotonDe(contenedor, texto)
-        If b IsNot Nothing Then Pulsar(b)
+        If b IsNot Nothing Then CierreDialogos.Pulsar(b)
         Return b IsNot Nothing
     End Function
 
