@@ -108,8 +108,6 @@ Partial Public Class frmPrincipalTalmeLin
         End If
     End Sub
 
-#If MANTENIMIENTO_TALMELIN Then
-' Fuera hasta que el menú de mantenimiento de TalmeLin (053, Mantenimiento.frmPrincipalTalmeLin, en C#) esté en la compilación.
     Private Sub cmdMantenimiento_Click(sender As Object, e As EventArgs) Handles cmdMantenimiento.Click
 
         Dim blnPermisoAcceso As Boolean
@@ -120,7 +118,7 @@ Partial Public Class frmPrincipalTalmeLin
         If seleccionarFormularioPermisosTalleres() = False Then
             If SeleccionarFormularioPermisos(TryCast(sender, Button).Name) Then
                 blnPermisoAcceso = False
-                Dim frmMantenimiento As Mantenimiento.frmPrincipalTalmeLin = Mantenimiento.frmPrincipalTalmeLin.Instance(gclase_BD_Info_Cliente,
+                Dim frmMantenimiento As Mantenimiento.frmPrincipalTalmeLin = Mantenimiento.frmPrincipalTalmeLin.get_Instance(gclase_BD_Info_Cliente,
                                                                                                                          objUtilidades,
                                                                                                                          objPermisosEmpleado)
                 frmMantenimiento.Show()
@@ -129,7 +127,6 @@ Partial Public Class frmPrincipalTalmeLin
         End If
 
     End Sub
-#End If
 
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Dim frmAcerca As AcercaDe.frmPrincipalSolver = AcercaDe.frmPrincipalSolver.Instance(gstr_USUARIO_ONLINE,
