@@ -493,6 +493,12 @@ Partial Public Class frm_Caja
         ficha.ShowDialog()
     End Sub
 
+    ''' <summary>The agenda (Agenda.frm_General, as the menus open it); the sale's customer, if any, is the new appointments'.</summary>
+    Private Sub cmd_Agenda_Click(sender As Object, e As EventArgs) Handles cmd_Agenda.Click
+        Dim generalAgenda As Agenda.frm_General = Agenda.frm_General.Instance(AppState.Database, AppState.GestorLic, If(_rateSettings.Codigo = 0, "", _rateSettings.Nombre))
+        generalAgenda.Show()
+    End Sub
+
     ''' <summary>What the sale's customer still owes (invoices not fully paid), shown for a while.</summary>
     Private Sub cmdClientesDeuda_Click(sender As Object, e As EventArgs) Handles cmdClientesDeuda.Click
         If _rateSettings.Codigo = 0 AndAlso SelectClient() Then Return

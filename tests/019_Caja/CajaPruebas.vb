@@ -248,6 +248,27 @@ Public Class CajaPruebas
     End Sub
 
     <Fact>
+    Public Sub LaAgendaSeAbreConElClienteDeLaVenta()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                dialogos.Al(Of Clientes.frmBuscarClientes)(Sub(b)
+                                                              b.codigoSeleccionado = 5
+                                                              b.DialogResult = DialogResult.OK
+                                                          End Sub)
+                Ctl(Of Button)(f, "cmdBuscar").PerformClick()
+                Ctl(Of Button)(f, "cmd_Agenda").PerformClick()
+                Dim agenda As Agenda.frm_General = Application.OpenForms.OfType(Of Agenda.frm_General)().Single()
+                Assert.Equal("Ana Ruiz", Ctl(Of TextBox)(agenda, "txtCliente").Text)
+                agenda.Close()
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CobroInsuficienteQuedaADeberConLoEntregado()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             Preparar(bd)
