@@ -117,6 +117,31 @@ Public Class FacturaPruebas
     End Sub
 
     <Fact>
+    Public Sub ElAvisoDePagoMuestraGuardarEnLaFacturaYEnLaOrden()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Catalogo(bd)
+            Documento(bd, 8, "FACTURA")
+            Dim f As frmFactura = Abrir(bd, "FACTURA", 8)
+            Dim orden As frmOrdenTrabajo = frmOrdenTrabajo.Instance(New ConexionBD.ConexionBD(bd.Conexion), New Utilidades.Utilidades1(bd.Conexion, "", "", "", ""),
+                                                                    New PermisosEmpleado.PermisosEmpleado(1, "Ana"), "Ordenes Trabajo", 7, -1)
+            orden.Show()
+            Try
+                For Each pantalla As Form In New Form() {f, orden}
+                    Dim guardar As Button = Ctl(Of Button)(pantalla, "cmdGuardar")
+                    Dim aviso As Label = Ctl(Of Label)(pantalla, "lblInfoPago")
+                    guardar.Visible = False
+                    Assert.False(aviso.Visible)
+                    aviso.Visible = True
+                    Assert.True(guardar.Visible, pantalla.Name)
+                Next
+            Finally
+                orden.Close()
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SinLineasOSinDescripcionNoSeGuardaYUnPresupuestoNoSeAbona()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             Catalogo(bd)

@@ -334,6 +334,8 @@ Partial Class frmFactura
         Me.chkIRPF.Text = "IRPF" : Me.chkREquiv.Text = "Recargo de equivalencia"
         Me.chkIRPF.Location = New Point(3, 3) : Me.chkREquiv.Location = New Point(3, 3)
         Me.chkIRPF.AutoSize = True : Me.chkREquiv.AutoSize = True
+        ' The payment notice starts hidden: the save button shows with it (as the pick-up's load reads it).
+        Me.lblInfoPago.Visible = False
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 

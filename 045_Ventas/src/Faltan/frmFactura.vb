@@ -677,6 +677,11 @@ Partial Public Class frmFactura
         lblInfoDescuento.Visible = Not lblInfoDescuento.Visible
     End Sub
 
+    ''' <summary>The save button shows with the payment notice, as the pick-up's load has it follow the notice.</summary>
+    Private Sub lblInfoPago_VisibleChanged(sender As Object, e As EventArgs) Handles lblInfoPago.VisibleChanged
+        If lblInfoPago.Visible Then cmdGuardar.Visible = True
+    End Sub
+
 #End Region
 
 End Class

@@ -232,6 +232,8 @@ Partial Class frmOrdenTrabajo
                                        Constantes.colTipo, Constantes.colServicio, Constantes.colLineaServicio, Constantes.colAlbaran, Constantes.colFechaAlbaran}
             Me.gridDetalles.Columns.Add(columna, columna)
         Next
+        ' The payment notice starts hidden: the save button shows with it (as the pick-up's load reads it).
+        Me.lblInfoPago.Visible = False
         Disposicion.Colocar(Me, 1000, 700)
     End Sub
 
