@@ -36,6 +36,9 @@ Public Class Utilidades1
     ' Principio de los filtros por cliente y tienda que se añaden a una consulta.
     Public vb_IdCliente As String = "IDCLIENTE = "
     Public vb_Tienda As String = "TIENDA = "
+    ' Textos de los vales de la oferta de reactivación (032), que el programa oculta: valor vacío.
+    Public msg_RacoCupoAct30 As String = ""
+    Public msg_RacoCupoAct50 As String = ""
 
     Private conexion As OleDbConnection
     Private rutaPrograma As String

@@ -1815,3 +1815,11 @@ CREATE TABLE TBl_CONFIG_GENERAL (
     Opcion_Config TEXT,
     Valor_Config TEXT
 );
+
+-- 032_BuscarActualizaciones (la oferta de reactivación: lo que el equipo dejó en Twitter o por correo y el
+-- envío de la solicitud de descuento)
+CREATE TABLE TICKETS (
+    TICKET TEXT,
+    DISCONUMERO TEXT,
+    REFERIDO TEXT
+);

@@ -1,6 +1,7 @@
 // Stand-in for the vendor's licence web service (WCF, contract IService1 of http://tempuri.org/). It
 // refuses every licence: ComprobarLicencia, LicenciaActiva and GenerarNuevaLicencia answer False,
-// GenerarLicencia makes no number, and nothing is granted back
+// GenerarLicencia makes no number, a discount request (ActualizarInfoFacebook) is not taken, and nothing
+// is granted back
 // (EstaActivo answers True: the service is up). The clients reach it
 // through their endpoint setting, pointed at this machine. Only the operations the program calls.
 using System;
@@ -35,6 +36,10 @@ namespace ServicioLicencias
 
         [OperationContract]
         int CambiarEstadoLicenciasCaducadas();
+
+        // 032's re-activation offer: a discount request.
+        [OperationContract]
+        bool ActualizarInfoFacebook(string registro, int programa, string tabla, string nick, double descuento, DateTime fechaAltaFacebook, string email, string nomPrograma);
     }
 
     // Requests are served on the host's own threads, not posted to the window thread that opened it.
@@ -83,6 +88,11 @@ namespace ServicioLicencias
         public int CambiarEstadoLicenciasCaducadas()
         {
             return 0;
+        }
+
+        public bool ActualizarInfoFacebook(string registro, int programa, string tabla, string nick, double descuento, DateTime fechaAltaFacebook, string email, string nomPrograma)
+        {
+            return false;
         }
 
         /// <summary>Starts the service at the given address (http://localhost:…).</summary>

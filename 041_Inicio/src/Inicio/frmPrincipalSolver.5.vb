@@ -96,8 +96,6 @@ Partial Public Class frmPrincipalSolver
     End Sub
 
 #Region "Promociones"
-#If REACTIVACION_032 Then
-' Fuera hasta que la oferta de reactivación de 032 (Buscar_Actualizaciones.frmReActivacion) esté en la compilación.
     Private Sub OpenReactivation(sender As Object, e As EventArgs) Handles frDescuento.Click, Label7.Click, picDescuento50.Click, picDescuento30.Click, Label8.Click, lblDesc.Click
         Dim d As Double
 
@@ -107,7 +105,6 @@ Partial Public Class frmPrincipalSolver
         Dim rst As DialogResult
         rst = frm.ShowDialog()
     End Sub
-#End If
 
     Private Sub OnDiscountChanged(value As Integer)
     End Sub

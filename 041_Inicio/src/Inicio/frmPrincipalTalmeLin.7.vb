@@ -205,8 +205,6 @@ Partial Public Class frmPrincipalTalmeLin
         Dim x = Process.Start(j)
     End Sub
 
-#If REACTIVACION_032 Then
-' Fuera hasta que la oferta de reactivación de 032 (Buscar_Actualizaciones.frmReActivacion) esté en la compilación.
     Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click, frDescuento.Click, lblDesc.Click, picDescuento30.Click, picDescuento50.Click, Label7.Click
         ' frDescuento.Tag must hold a number, because it is passed on as the discount.
         Dim d = CDbl(frDescuento.Tag)
@@ -214,7 +212,6 @@ Partial Public Class frmPrincipalTalmeLin
         f.ShowDialog()
 
     End Sub
-#End If
 
     Private Sub tmrOferta_Tick(sender As Integer)
 
