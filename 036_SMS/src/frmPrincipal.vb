@@ -161,7 +161,7 @@ Public Class frmPrincipal
 
     End Sub
 
-    Private Sub lblTitulo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblTitulo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTitulo.Click
 
         If IO.File.Exists(Application.StartupPath & "\" & LCase(Replace(Me.lblTitulo.Text, "Backup", "")) & ".url") Then
             System.Diagnostics.Process.Start(Application.StartupPath & "\" & LCase(Replace(Me.lblTitulo.Text, "Backup", "")) & ".url")
