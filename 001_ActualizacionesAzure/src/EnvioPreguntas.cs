@@ -1,4 +1,4 @@
-using ChatAsistente.ActualizacionesAzure;
+using FacturacionElectronicaPV.ActualizacionesAzure;
 using System;
 using System.ServiceModel;
 

@@ -2,7 +2,7 @@ Imports ConexionBD
 Imports Utilidades
 Imports EnvioEmail
 Imports PermisosEmpleado
-Imports Clientes.ServiceReference1
+Imports FacturacionElectronicaPV.ActualizacionesAzure
 Imports System.ServiceModel
 Imports PanelTactil
 
@@ -172,7 +172,7 @@ Public Class RegistroAzure
                 Dim channelFactory As New ChannelFactory(Of IService1)(binding, endpoint)
                 Dim wcfClient As IService1 = channelFactory.CreateChannel()
                 If wcfClient.EstaActivo() Then
-                    generoLicencia = wcfClient.GenerarNuevaLicencia(Me.lblNumRegistro.Text, Me.calFechaCaducidad.SelectionEnd, CInt(Me.lblPrograma.Tag), Me.codTipoLicencia, Me.cifCliente, Me.telefonoCliente, Me.emailCliente, Me.nombreCliente, Me.direccionCliente, Trim(Me.txtId.Text))
+                    generoLicencia = wcfClient.GenerarNuevaLicencia(Me.lblNumRegistro.Text, Me.calFechaCaducidad.SelectionEnd, CInt(Me.lblPrograma.Tag), Me.codTipoLicencia, Me.cifCliente, Me.telefonoCliente, Me.emailCliente, Me.nombreCliente, Me.direccionCliente, Trim(Me.txtId.Text), 0)
                 End If
 
                 CType(wcfClient, IClientChannel).Close()

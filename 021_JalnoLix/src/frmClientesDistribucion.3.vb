@@ -28,7 +28,7 @@ Partial Public Class frmClientesDistribucion
         If vExisteCliente Then
             Dim value As Integer = 0
             Try
-                Dim cliente As New Clientes.ServiceReference2.Service1Client
+                Dim cliente As New FacturacionElectronicaPV.ActualizacionesAzure.Service1Client(New System.ServiceModel.BasicHttpBinding(), New System.ServiceModel.EndpointAddress(RutaServicioLicencias))
 
                 ' A failing service call is caught, so the form still finishes loading. The rest
                 ' of the branch runs either way.

@@ -318,10 +318,10 @@ Public Class frm_Registro
     ''' </summary>
     Private Sub ActualizarTabla(ByVal clave As String, ByVal tipo As String, ByVal fechaCaducidad As String)
         Try
-            Dim servicio As ServicioAz.IService1 = ServicioAz.Servicio.Abrir()
+            Dim servicio = ServicioAz.Servicio.Abrir()
             Dim datoTPV As String = ""
-            servicio.GrabarLicencia(clave, CDate(fechaCaducidad), 0, CInt(Val(tipo)), "", "", "", "", "", datoTPV, NumberGenerator.ProcessCode, NumberGenerator.UnitCode, "", 0, 0)
-            CType(servicio, System.ServiceModel.IClientChannel).Close()
+            servicio.GrabarLicencia(clave, Date.Today, CDate(fechaCaducidad), 0, CInt(Val(tipo)), "", "", "", "", "", datoTPV, 0, NumberGenerator.ProcessCode, NumberGenerator.UnitCode, "", 0, 0, "")
+            servicio.Close()
         Catch ex As Exception
         End Try
     End Sub

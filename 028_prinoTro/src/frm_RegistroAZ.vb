@@ -199,10 +199,9 @@ Partial Public Class frm_RegistroAZ
                     Try
                         Dim lBasichttp As New BasicHttpBinding
                         Dim lurl As New EndpointAddress(My.Settings.ServicioAz)
-                        Dim lICF As New ChannelFactory(Of ServicioAz.IService1)(lBasichttp, lurl)
-                        Dim lIS As ServicioAz.IService1 = lICF.CreateChannel
+                        Dim lIS As New FacturacionElectronicaPV.ActualizacionesAzure.Service1Client(lBasichttp, lurl)
                         If lIS.EstaActivo = True Then
-                            If lIS.RegistrarLicencia(CodigoGenerado, NumberGenerator.ProcessCode, NumberGenerator.ReferenceText, NumberGenerator.Tag, ficheroXML) = True Then
+                            If lIS.RegistrarLicencia(CodigoGenerado, NumberGenerator.ProcessCode, NumberGenerator.ReferenceText, NumberGenerator.Tag, ficheroXML, 0, 0) = True Then
                                 BorrarLicencia()
                                 GuardarLicencia(CodigoGenerado, ficheroXML)
                                 Dim ticksHex As String = ficheroXML.Split("$")(0)
@@ -226,7 +225,7 @@ Partial Public Class frm_RegistroAZ
                                 End If
                             End If
                         End If
-                        Dim serv As IClientChannel = lIS
+                        Dim serv As ICommunicationObject = lIS
                         serv.Close()
 
 

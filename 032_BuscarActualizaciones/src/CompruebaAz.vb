@@ -1,5 +1,5 @@
 Imports System.ServiceModel
-Imports Buscar_Actualizaciones.ActualizacionesAzure
+Imports FacturacionElectronicaPV.ActualizacionesAzure
 
 ''' <summary>
 ''' Comprobación de la licencia de este equipo con el servicio de licencias (como la de

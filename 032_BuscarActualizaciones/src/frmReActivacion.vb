@@ -132,9 +132,9 @@ Public Class frmReActivacion
             Try
                 Dim Binding = New BasicHttpBinding
                 Dim EndPoint = New EndpointAddress(RutaServiciosAzure)
-                Dim Connector = New ChannelFactory(Of Buscar_Actualizaciones.ActualizacionesAzure.IService1)(Binding, EndPoint)
+                Dim Connector = New ChannelFactory(Of FacturacionElectronicaPV.ActualizacionesAzure.IService1)(Binding, EndPoint)
 
-                Dim Proxy As ActualizacionesAzure.IService1 = Connector.CreateChannel
+                Dim Proxy As FacturacionElectronicaPV.ActualizacionesAzure.IService1 = Connector.CreateChannel
 
                 ' The request is sent and logged only when the service reports itself active; an
                 ' exception skips both the log and closing the channel.

@@ -21,18 +21,20 @@ namespace ServicioLicencias
         [OperationContract]
         bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje);
 
+        // RegistrarLicencia, GrabarLicencia and GenerarNuevaLicencia as the clients send them
+        // (FacturacionElectronicaPV.ActualizacionesAzure's contract: 028's registration, 034, 021).
         [OperationContract]
-        bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV);
+        bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV, ref int codMensaje, ref long id);
 
         [OperationContract]
-        bool GrabarLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, ref string DatoTPV, string Disco, string proc, string version, long nroAccesos, long nroVentas);
+        bool GrabarLicencia(string licencia, DateTime fechaInstalacion, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, ref string DatoTPV, ref int codMensaje, string Disco, string proc, string version, long nroAccesos, long nroVentas, string numLicenciaTemp);
 
-        // The vendor's back-office (021 RegistroAzure, frmClientesDistribucion through 050's client).
+        // The vendor's back-office (021 RegistroAzure, frmClientesDistribucion).
         [OperationContract]
         string GenerarLicencia(int nroDias, DateTime fechaCaducidad, int programa, int Tipolicencia);
 
         [OperationContract]
-        bool GenerarNuevaLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, string numLicenciaTemp);
+        bool GenerarNuevaLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, string numLicenciaTemp, int codMensaje);
 
         [OperationContract]
         int CambiarEstadoLicenciasCaducadas();
@@ -62,13 +64,13 @@ namespace ServicioLicencias
             return false;
         }
 
-        public bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV)
+        public bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV, ref int codMensaje, ref long id)
         {
             DatoTPV = "";
             return false;
         }
 
-        public bool GrabarLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, ref string DatoTPV, string Disco, string proc, string version, long nroAccesos, long nroVentas)
+        public bool GrabarLicencia(string licencia, DateTime fechaInstalacion, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, ref string DatoTPV, ref int codMensaje, string Disco, string proc, string version, long nroAccesos, long nroVentas, string numLicenciaTemp)
         {
             DatoTPV = "";
             return false;
@@ -80,7 +82,7 @@ namespace ServicioLicencias
             return "";
         }
 
-        public bool GenerarNuevaLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, string numLicenciaTemp)
+        public bool GenerarNuevaLicencia(string licencia, DateTime fechaCaducidad, int programa, int Tipolicencia, string ciudad, string pais, string email, string nombre, string telefono, string numLicenciaTemp, int codMensaje)
         {
             return false;
         }

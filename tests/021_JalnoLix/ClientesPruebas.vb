@@ -100,4 +100,35 @@ Public Class ClientesPruebas
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub LicenciaDesdeLaFichaLaRechazaElServicioDeLicencias()
+        Using bd As New BaseDatosPrueba()
+            DosClientes(bd)
+            Dim vistos As New List(Of String)
+            EnHiloAparte(
+                Sub()
+                    Dim f = Ficha(bd, 3)
+                    Dim host As ServiceModel.ServiceHost = ServicioLicencias.Servicio.Iniciar(Clientes.RutaServiciosAzure)
+                    Try
+                        CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdRegistroNew"))
+                        Dim registro = Ctl(Of Control)(f, "regAz")
+                        Dim numero = Ctl(Of Label)(registro, "lblNumRegistro")
+                        ' The service makes no number for the licence type chosen.
+                        CierreDialogos.Pulsar(Ctl(Of Button)(registro, "cmdAnual"))
+                        Assert.Equal("", numero.Text)
+                        ' Nor does it take a number in: nothing is sent to the customer.
+                        numero.Text = "NUM-1"
+                        Using dialogos As New CierreDialogos()
+                            CierreDialogos.Pulsar(Ctl(Of Button)(registro, "Button1"))
+                            vistos.AddRange(dialogos.Vistos)
+                        End Using
+                    Finally
+                        host.Close()
+                        f.Close()
+                    End Try
+                End Sub)
+            Assert.Contains(vistos, Function(v) v.Contains("No se ha generado el registro del programa"))
+        End Using
+    End Sub
 End Class

@@ -1,11 +1,11 @@
 Namespace ServicioAz
     ''' <summary>
-    ''' Opens a channel to the licence service at the address in the settings (My.Settings.ServicioAz).
+    ''' Opens the client of the licence service (the contract FacturacionElectronicaPV.ActualizacionesAzure holds)
+    ''' at the address in the settings (My.Settings.ServicioAz).
     ''' </summary>
     Public Module Servicio
-        Public Function Abrir() As IService1
-            Dim fabrica As New System.ServiceModel.ChannelFactory(Of IService1)(New System.ServiceModel.BasicHttpBinding, New System.ServiceModel.EndpointAddress(My.Settings.ServicioAz))
-            Return fabrica.CreateChannel
+        Public Function Abrir() As FacturacionElectronicaPV.ActualizacionesAzure.Service1Client
+            Return New FacturacionElectronicaPV.ActualizacionesAzure.Service1Client(New System.ServiceModel.BasicHttpBinding, New System.ServiceModel.EndpointAddress(My.Settings.ServicioAz))
         End Function
     End Module
 End Namespace

@@ -301,10 +301,10 @@ Public Class frm_Registro
     ''' </summary>
     Private Sub InsertarRegAzure(ByVal codigo As String, ByVal tipo As String, ByVal fechaCaducidad As String)
         Try
-            Dim servicio As prinoTro.ServicioAz.IService1 = prinoTro.ServicioAz.Servicio.Abrir()
+            Dim servicio = prinoTro.ServicioAz.Servicio.Abrir()
             Dim datoTPV As String = ""
-            servicio.GrabarLicencia(codigo, CDate(fechaCaducidad), 0, 0, "", "", "", "", "", datoTPV, TrialValidator.UserName, TrialValidator.ProductKey, "", 0, 0)
-            CType(servicio, System.ServiceModel.IClientChannel).Close()
+            servicio.GrabarLicencia(codigo, Date.Today, CDate(fechaCaducidad), 0, 0, "", "", "", "", "", datoTPV, 0, TrialValidator.UserName, TrialValidator.ProductKey, "", 0, 0, "")
+            servicio.Close()
         Catch ex As Exception
         End Try
     End Sub

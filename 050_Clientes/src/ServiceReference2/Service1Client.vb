@@ -13,10 +13,11 @@ Namespace ServiceReference2
         Implements Clientes.ServiceReference2.IService1
 
         ''' <summary>
-        ''' Uses the licence service at the address of the program's RutaServiciosAzure setting.
+        ''' Uses the single client endpoint configured for this contract; construction fails if none
+        ''' or more than one is configured.
         ''' </summary>
         Public Sub New()
-            MyBase.New(New System.ServiceModel.BasicHttpBinding(), New System.ServiceModel.EndpointAddress(RutaServiciosAzure))
+            MyBase.New
         End Sub
 
         ''' <summary>
