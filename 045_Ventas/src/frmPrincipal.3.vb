@@ -173,10 +173,10 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub cmdTarifas_Click(sender As Object, e As EventArgs) Handles cmdTarifas.Click
-        ' This compares two Booleans, so it acts as "equal or not". If the flag is nonzero, the
-        ' notice shows when the licence type matches. If the flag is zero, it shows when the type
-        ' differs.
-        If (util.ObtenerTipoLic() = Recursos.Enteros.Obtener(142236)) = (Recursos.Enteros.Obtener(142240) <> 0) Then
+        ' The licence check's own result decides, as for the credit notes. Compared with the hidden
+        ' flag (its stand-in gives 0, so False), the rates opened for the very licence type that gets
+        ' the notice, which is the type of a machine without a licence.
+        If util.ObtenerTipoLic() = Recursos.Enteros.Obtener(142236) Then
             Dim aviso As New Avisos.frmModCaducado()
             aviso.Show()
         Else

@@ -167,7 +167,9 @@ Partial Public Class frmPrincipalTalleres
     End Sub
 
     Private Sub cmdPresupuesto_Click(sender As Object, e As EventArgs) Handles cmdPresupuesto.Click
-        If Not (clss.ObtenerTipoLic = Constantes.ID_LICENCIA_CADUCADA) Then
+        ' An expired licence gets the notice, as in cmdAbono: with Not, the rates opened for the expired
+        ' licence (and without any licence) and every licence in force got the expiry notice.
+        If clss.ObtenerTipoLic = Constantes.ID_LICENCIA_CADUCADA Then
             Dim msg As New frmModCaducado
             msg.Show()
         Else

@@ -46,4 +46,26 @@ Public Class MenuPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TarifasSinLicenciaMuestranElAvisoYConLicenciaSeAbren()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim menu As Ventas.frmPrincipal = Ventas.frmPrincipal.Instance(New ConexionBD.ConexionBD(bd.Conexion), New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "", ""),
+                                                                           New PermisosEmpleado.PermisosEmpleado(1, "Ana"))
+            menu.Show()
+            Try
+                Ctl(Of Button)(menu, "cmdTarifas").PerformClick()
+                Assert.NotNull(Abierto(Of Avisos.frmModCaducado)())
+                Assert.Null(Abierto(Of Tarifas.frmPrincipal)())
+
+                bd.Ejecutar("INSERT INTO LICENCIAS (DISCO, PROCESADOR, CLAVE, TIPO_LICENCIA, REGISTRADO, FECHA_CADUCIDAD) VALUES ('D1', 'P1', 'estadoLic', 2, -1, '2099-01-01')")
+                Ctl(Of Button)(menu, "cmdTarifas").PerformClick()
+                Assert.NotNull(Abierto(Of Tarifas.frmPrincipal)())
+            Finally
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    f.Close()
+                Next
+            End Try
+        End Using
+    End Sub
+
 End Class

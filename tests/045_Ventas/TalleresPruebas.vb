@@ -58,4 +58,20 @@ Public Class TalleresPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PresupuestoSinLicenciaMuestraElAvisoDeCaducado()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim menu As New frmPrincipalTalleres(Conexion(bd), Util(bd), New PermisosEmpleado.PermisosEmpleado(1, "Ana"))
+            menu.Show()
+            Try
+                CierreDialogos.Pulsar(Ctl(Of Button)(menu, "cmdPresupuesto"))
+                Assert.NotEmpty(Application.OpenForms.OfType(Of Avisos.frmModCaducado)())
+                Assert.Empty(Application.OpenForms.OfType(Of Tarifas.frmPrincipal)())
+            Finally
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    f.Close()
+                Next
+            End Try
+        End Using
+    End Sub
 End Class
