@@ -1,5 +1,5 @@
 // Stand-in for the vendor's licence web service (WCF, contract IService1 of http://tempuri.org/). It
-// refuses every licence: ComprobarLicencia, LicenciaActiva and GenerarNuevaLicencia answer False,
+// refuses every licence: ComprobarLicencia and GenerarNuevaLicencia answer False,
 // GenerarLicencia makes no number, a discount request (ActualizarInfoFacebook) is not taken, and nothing
 // is granted back
 // (EstaActivo answers True: the service is up). The clients reach it
@@ -17,9 +17,6 @@ namespace ServicioLicencias
 
         [OperationContract]
         bool EstaActivo();
-
-        [OperationContract]
-        bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje);
 
         // RegistrarLicencia, GrabarLicencia and GenerarNuevaLicencia as the clients send them
         // (FacturacionElectronicaPV.ActualizacionesAzure's contract: 028's registration, 034, 021).
@@ -57,11 +54,6 @@ namespace ServicioLicencias
         public bool EstaActivo()
         {
             return true;
-        }
-
-        public bool LicenciaActiva(string Licencia, string disco, string procesador, long nroAccesos, string ciudad, string pais, int programa, string email, DateTime fechaCaducidad, int tipoLicencia, string version, long nroFacturas, string Nombre, string telefono, string mensaje)
-        {
-            return false;
         }
 
         public bool RegistrarLicencia(string registro, string disco, string procesador, string programa, ref string DatoTPV, ref int codMensaje, ref long id)
