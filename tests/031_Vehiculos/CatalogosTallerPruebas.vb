@@ -11,7 +11,7 @@ Public Class CatalogosTallerPruebas
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()
             Next
             Assert.Equal("Dos", bd.Valor("SELECT nombre FROM " & tabla & " WHERE codigo = 2"))
-            Dim grid = Ctl(Of DataGridView)(f, "gridSecciones")
+            Dim grid = Ctl(Of DataGridView)(f, "gridCatalogo")
             Assert.Equal(2, grid.Rows.Count)
 
             CierreDialogos.PulsarCelda(grid, 1, 1) ' sorted by name: Uno
@@ -21,7 +21,7 @@ Public Class CatalogosTallerPruebas
 
             CierreDialogos.PulsarCelda(grid, 0, 1) ' Dos
             Ctl(Of Button)(f, "cmdEliminar").PerformClick()
-            Ctl(Of Button)(f, "cmdEliminarSi").PerformClick()
+            Ctl(Of Button)(f, "cmdEliminarConfirmar").PerformClick()
             Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM " & tabla)))
             Assert.Equal(1, grid.Rows.Count)
         Finally
@@ -30,25 +30,11 @@ Public Class CatalogosTallerPruebas
     End Sub
 
     <Fact>
-    Public Sub TiposDeVehiculo()
+    Public Sub TiposDeVehiculoCambioYCombustible()
         Using bd As New BaseDatosPrueba()
             ConLicencia(bd)
             AltaCambioYBaja(bd, TipoVehiculo.frmPrincipal.Instance(Conexion(bd), Util(bd)), "TiposVehiculo")
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub TiposDeCambio()
-        Using bd As New BaseDatosPrueba()
-            ConLicencia(bd)
             AltaCambioYBaja(bd, TipoCambio.frmPrincipal.Instance(Conexion(bd), Util(bd)), "TiposCambio")
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub TiposDeCombustible()
-        Using bd As New BaseDatosPrueba()
-            ConLicencia(bd)
             AltaCambioYBaja(bd, TipoCombustible.frmPrincipal.Instance(Conexion(bd), Util(bd)), "TiposCombustible")
         End Using
     End Sub
@@ -63,7 +49,7 @@ Public Class CatalogosTallerPruebas
             f.Show()
             Try
                 Dim marca = Ctl(Of ComboBox)(f, "cbMarca")
-                Dim grid = Ctl(Of DataGridView)(f, "gridSecciones")
+                Dim grid = Ctl(Of DataGridView)(f, "gridCatalogo")
                 Assert.Equal(2L, CLng(marca.SelectedValue)) ' Audi, first by name: no models yet
                 Assert.Equal(0, grid.Rows.Count)
                 Ctl(Of Button)(f, "cmdNuevo").PerformClick()
@@ -74,7 +60,7 @@ Public Class CatalogosTallerPruebas
 
                 marca.SelectedValue = 1
                 Assert.Equal(1, grid.Rows.Count)
-                Assert.Equal("Ibiza", grid.Rows(0).Cells("nombre").Value)
+                Assert.Equal("Ibiza", grid.Rows(0).Cells("colNombre").Value)
             Finally
                 f.Close()
             End Try

@@ -66,7 +66,7 @@ Public Class CatalogosPruebas
             form.Show()
             Try
                 Escribir(form, "txtBuscaNombre", "Su")
-                Assert.Equal(1, Ctl(Of DataGridView)(form, "gridZonas").Rows.Count)
+                Assert.Equal(1, Ctl(Of DataGridView)(form, "gridCatalogo").Rows.Count)
                 Assert.Equal("Sur", Ctl(Of TextBox)(form, "txtNombre").Text)
 
                 Pulsar(form, "cmdNuevo")

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class frmPrincipal
+Partial Class frmCatalogo
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -30,7 +30,7 @@ Partial Class frmPrincipal
         Me.Label2 = New System.Windows.Forms.Label()
         Me.txtNombre = New System.Windows.Forms.TextBox()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.gridZonas = New System.Windows.Forms.DataGridView()
+        Me.gridCatalogo = New System.Windows.Forms.DataGridView()
         Me.colCodigo = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colNombre = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Panel5 = New System.Windows.Forms.Panel()
@@ -49,229 +49,126 @@ Partial Class frmPrincipal
         'Panel1
         '
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Location = New System.Drawing.Point(0, 0)
-        Me.Panel1.Size = New System.Drawing.Size(1032, 83)
+        Me.Panel1.SetBounds(0, 0, 1032, 83)
         Me.Panel1.BackColor = System.Drawing.Color.FromArgb(103, 115, 118)
         Me.Controls.Add(Me.Panel1)
-        '
-        'lblTitulo
-        '
         Me.lblTitulo.Name = "lblTitulo"
-        Me.lblTitulo.Location = New System.Drawing.Point(20, 18)
-        Me.lblTitulo.Size = New System.Drawing.Size(600, 45)
-        Me.lblTitulo.Text = "Zonas"
+        Me.lblTitulo.SetBounds(20, 18, 600, 45)
         Me.lblTitulo.Font = New System.Drawing.Font("Microsoft Sans Serif", 24.0!)
         Me.lblTitulo.ForeColor = System.Drawing.Color.White
         Me.Panel1.Controls.Add(Me.lblTitulo)
         '
-        'Panel3
+        'Panel3: the entry's data, the list and the search; frEliminar covers it while a delete is confirmed.
         '
         Me.Panel3.Name = "Panel3"
-        Me.Panel3.Location = New System.Drawing.Point(0, 84)
-        Me.Panel3.Size = New System.Drawing.Size(1032, 560)
+        Me.Panel3.SetBounds(0, 84, 1032, 560)
         Me.Controls.Add(Me.Panel3)
-        '
-        'frEliminar
-        '
         Me.frEliminar.Name = "frEliminar"
-        Me.frEliminar.Location = New System.Drawing.Point(0, 0)
-        Me.frEliminar.Size = New System.Drawing.Size(1032, 560)
+        Me.frEliminar.SetBounds(0, 0, 1032, 560)
         Me.frEliminar.Visible = False
         Me.Panel3.Controls.Add(Me.frEliminar)
-        '
-        'Panel4
-        '
         Me.Panel4.Name = "Panel4"
-        Me.Panel4.Location = New System.Drawing.Point(316, 160)
-        Me.Panel4.Size = New System.Drawing.Size(400, 230)
+        Me.Panel4.SetBounds(316, 160, 400, 230)
         Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.frEliminar.Controls.Add(Me.Panel4)
-        '
-        'Label23
-        '
         Me.Label23.Name = "Label23"
-        Me.Label23.Location = New System.Drawing.Point(10, 10)
-        Me.Label23.Size = New System.Drawing.Size(380, 30)
-        Me.Label23.Text = "¿Desea eliminar la zona?"
+        Me.Label23.SetBounds(10, 10, 380, 30)
+        Me.Label23.Text = "¿Desea eliminar este elemento?"
         Me.Label23.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.Panel4.Controls.Add(Me.Label23)
-        '
-        'lblDescripcion
-        '
         Me.lblDescripcion.Name = "lblDescripcion"
-        Me.lblDescripcion.Location = New System.Drawing.Point(10, 50)
-        Me.lblDescripcion.Size = New System.Drawing.Size(380, 60)
-        Me.lblDescripcion.Text = ""
+        Me.lblDescripcion.SetBounds(10, 50, 380, 60)
         Me.lblDescripcion.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.Panel4.Controls.Add(Me.lblDescripcion)
-        '
-        'cmdEliminarConfirmar
-        '
         Me.cmdEliminarConfirmar.Name = "cmdEliminarConfirmar"
-        Me.cmdEliminarConfirmar.Location = New System.Drawing.Point(40, 150)
-        Me.cmdEliminarConfirmar.Size = New System.Drawing.Size(140, 50)
+        Me.cmdEliminarConfirmar.SetBounds(40, 150, 140, 50)
         Me.cmdEliminarConfirmar.Text = "Eliminar"
         Me.Panel4.Controls.Add(Me.cmdEliminarConfirmar)
-        '
-        'cmdCancelarEliminar
-        '
         Me.cmdCancelarEliminar.Name = "cmdCancelarEliminar"
-        Me.cmdCancelarEliminar.Location = New System.Drawing.Point(220, 150)
-        Me.cmdCancelarEliminar.Size = New System.Drawing.Size(140, 50)
+        Me.cmdCancelarEliminar.SetBounds(220, 150, 140, 50)
         Me.cmdCancelarEliminar.Text = "Cancelar"
         Me.Panel4.Controls.Add(Me.cmdCancelarEliminar)
-        '
-        'GroupBox1
-        '
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Location = New System.Drawing.Point(20, 35)
-        Me.GroupBox1.Size = New System.Drawing.Size(540, 420)
+        Me.GroupBox1.SetBounds(20, 35, 540, 420)
         Me.GroupBox1.Text = "Datos"
         Me.Panel3.Controls.Add(Me.GroupBox1)
-        '
-        'Label2
-        '
         Me.Label2.Name = "Label2"
-        Me.Label2.Location = New System.Drawing.Point(15, 35)
-        Me.Label2.Size = New System.Drawing.Size(100, 22)
+        Me.Label2.SetBounds(15, 35, 100, 22)
         Me.Label2.Text = "Nombre"
         Me.GroupBox1.Controls.Add(Me.Label2)
-        '
-        'txtNombre
-        '
         Me.txtNombre.Name = "txtNombre"
-        Me.txtNombre.Location = New System.Drawing.Point(120, 33)
-        Me.txtNombre.Size = New System.Drawing.Size(400, 22)
+        Me.txtNombre.SetBounds(120, 33, 400, 22)
         Me.GroupBox1.Controls.Add(Me.txtNombre)
-        '
-        'Label8
-        '
         Me.Label8.Name = "Label8"
-        Me.Label8.Location = New System.Drawing.Point(596, 5)
-        Me.Label8.Size = New System.Drawing.Size(300, 25)
-        Me.Label8.Text = "Zonas"
+        Me.Label8.SetBounds(596, 5, 300, 25)
         Me.Panel3.Controls.Add(Me.Label8)
-        '
-        'gridZonas
-        '
-        Me.gridZonas.Name = "gridZonas"
-        Me.gridZonas.Location = New System.Drawing.Point(596, 35)
-        Me.gridZonas.Size = New System.Drawing.Size(413, 420)
-        Me.gridZonas.AllowUserToAddRows = False
-        Me.gridZonas.AllowUserToDeleteRows = False
-        Me.gridZonas.ReadOnly = True
-        Me.gridZonas.RowHeadersVisible = False
-        Me.gridZonas.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.gridZonas.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colCodigo, Me.colNombre})
-        Me.gridZonas.AutoGenerateColumns = False
-        Me.gridZonas.BackgroundColor = System.Drawing.Color.White
-        Me.gridZonas.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.Panel3.Controls.Add(Me.gridZonas)
-        '
-        'colCodigo
-        '
+        Me.gridCatalogo.Name = "gridCatalogo"
+        Me.gridCatalogo.SetBounds(596, 35, 413, 380)
+        Me.gridCatalogo.AllowUserToAddRows = False
+        Me.gridCatalogo.AllowUserToDeleteRows = False
+        Me.gridCatalogo.ReadOnly = True
+        Me.gridCatalogo.RowHeadersVisible = False
+        Me.gridCatalogo.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.gridCatalogo.AutoGenerateColumns = False
+        Me.gridCatalogo.BackgroundColor = System.Drawing.Color.White
+        Me.gridCatalogo.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.colCodigo.Name = "colCodigo"
         Me.colCodigo.HeaderText = "Código"
-        Me.colCodigo.DataPropertyName = "idZona"
         Me.colCodigo.Visible = False
-        '
-        'colNombre
-        '
         Me.colNombre.Name = "colNombre"
         Me.colNombre.HeaderText = "Nombre"
-        Me.colNombre.DataPropertyName = "Nombre"
         Me.colNombre.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
-        '
-        'Panel5
-        '
+        Me.gridCatalogo.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colCodigo, Me.colNombre})
+        Me.Panel3.Controls.Add(Me.gridCatalogo)
         Me.Panel5.Name = "Panel5"
-        Me.Panel5.Location = New System.Drawing.Point(596, 465)
-        Me.Panel5.Size = New System.Drawing.Size(413, 40)
+        Me.Panel5.SetBounds(596, 425, 413, 80)
         Me.Panel3.Controls.Add(Me.Panel5)
-        '
-        'Label10
-        '
         Me.Label10.Name = "Label10"
-        Me.Label10.Location = New System.Drawing.Point(5, 10)
-        Me.Label10.Size = New System.Drawing.Size(100, 22)
+        Me.Label10.SetBounds(5, 10, 100, 22)
         Me.Label10.Text = "Buscar"
         Me.Panel5.Controls.Add(Me.Label10)
-        '
-        'txtBuscaNombre
-        '
         Me.txtBuscaNombre.Name = "txtBuscaNombre"
-        Me.txtBuscaNombre.Location = New System.Drawing.Point(110, 8)
-        Me.txtBuscaNombre.Size = New System.Drawing.Size(295, 22)
+        Me.txtBuscaNombre.SetBounds(110, 8, 295, 22)
         Me.Panel5.Controls.Add(Me.txtBuscaNombre)
         '
-        'Panel2
+        'Panel2: new, delete, help and exit; frOkCancel covers it while an entry is written.
         '
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Location = New System.Drawing.Point(0, 645)
-        Me.Panel2.Size = New System.Drawing.Size(1032, 75)
+        Me.Panel2.SetBounds(0, 645, 1032, 75)
         Me.Controls.Add(Me.Panel2)
-        '
-        'frOkCancel
-        '
         Me.frOkCancel.Name = "frOkCancel"
-        Me.frOkCancel.Location = New System.Drawing.Point(0, 0)
-        Me.frOkCancel.Size = New System.Drawing.Size(1032, 75)
+        Me.frOkCancel.SetBounds(0, 0, 1032, 75)
         Me.frOkCancel.Visible = False
         Me.Panel2.Controls.Add(Me.frOkCancel)
-        '
-        'cmdGuardar
-        '
         Me.cmdGuardar.Name = "cmdGuardar"
-        Me.cmdGuardar.Location = New System.Drawing.Point(700, 12)
-        Me.cmdGuardar.Size = New System.Drawing.Size(150, 50)
+        Me.cmdGuardar.SetBounds(700, 12, 150, 50)
         Me.cmdGuardar.Text = "Guardar"
         Me.frOkCancel.Controls.Add(Me.cmdGuardar)
-        '
-        'cmdCancelar
-        '
         Me.cmdCancelar.Name = "cmdCancelar"
-        Me.cmdCancelar.Location = New System.Drawing.Point(860, 12)
-        Me.cmdCancelar.Size = New System.Drawing.Size(150, 50)
+        Me.cmdCancelar.SetBounds(860, 12, 150, 50)
         Me.cmdCancelar.Text = "Cancelar"
         Me.frOkCancel.Controls.Add(Me.cmdCancelar)
-        '
-        'cmdNuevo
-        '
         Me.cmdNuevo.Name = "cmdNuevo"
-        Me.cmdNuevo.Location = New System.Drawing.Point(20, 12)
-        Me.cmdNuevo.Size = New System.Drawing.Size(150, 50)
+        Me.cmdNuevo.SetBounds(20, 12, 150, 50)
         Me.cmdNuevo.Text = "Nuevo"
         Me.Panel2.Controls.Add(Me.cmdNuevo)
-        '
-        'cmdEliminar
-        '
         Me.cmdEliminar.Name = "cmdEliminar"
-        Me.cmdEliminar.Location = New System.Drawing.Point(180, 12)
-        Me.cmdEliminar.Size = New System.Drawing.Size(150, 50)
+        Me.cmdEliminar.SetBounds(180, 12, 150, 50)
         Me.cmdEliminar.Text = "Eliminar"
         Me.Panel2.Controls.Add(Me.cmdEliminar)
-        '
-        'cmdAyuda
-        '
         Me.cmdAyuda.Name = "cmdAyuda"
-        Me.cmdAyuda.Location = New System.Drawing.Point(700, 12)
-        Me.cmdAyuda.Size = New System.Drawing.Size(150, 50)
+        Me.cmdAyuda.SetBounds(700, 12, 150, 50)
         Me.cmdAyuda.Text = "Ayuda"
         Me.Panel2.Controls.Add(Me.cmdAyuda)
-        '
-        'cmdSalir
-        '
         Me.cmdSalir.Name = "cmdSalir"
-        Me.cmdSalir.Location = New System.Drawing.Point(860, 12)
-        Me.cmdSalir.Size = New System.Drawing.Size(150, 50)
+        Me.cmdSalir.SetBounds(860, 12, 150, 50)
         Me.cmdSalir.Text = "Salir"
         Me.Panel2.Controls.Add(Me.cmdSalir)
         '
-        'frmPrincipal
+        'frmCatalogo
         '
         Me.ClientSize = New System.Drawing.Size(1032, 720)
         Me.Name = "frmPrincipal"
-        Me.Text = "Zonas"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.ResumeLayout(False)
     End Sub
@@ -289,7 +186,7 @@ Partial Class frmPrincipal
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents txtNombre As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents gridZonas As System.Windows.Forms.DataGridView
+    Protected Friend WithEvents gridCatalogo As System.Windows.Forms.DataGridView
     Friend WithEvents colCodigo As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colNombre As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
