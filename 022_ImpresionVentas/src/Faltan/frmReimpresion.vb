@@ -69,13 +69,9 @@ Partial Public Class frmReimpresion
             End If
             cmd.CommandText = "SELECT * FROM " & tabla & If(condiciones.Count > 0, " WHERE " & String.Join(" AND ", condiciones), "") & " ORDER BY fecha DESC, numero DESC"
             Dim documentos As New DataTable
-            Try
-                Using adaptador As New OleDb.OleDbDataAdapter(cmd)
-                    adaptador.Fill(documentos)
-                End Using
-            Catch ex As OleDb.OleDbException
-                ' A database without this kind of document lists nothing.
-            End Try
+            Using adaptador As New OleDb.OleDbDataAdapter(cmd)
+                adaptador.Fill(documentos)
+            End Using
             gridVentas.DataSource = documentos
         End Using
     End Sub

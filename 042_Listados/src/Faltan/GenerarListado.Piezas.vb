@@ -225,7 +225,7 @@ Partial Public Class GenerarListado
     Private Function ConsultarZonaPadreParaOrdenar(ByVal codigoNodo As Long) As String
         Dim actual As Long = codigoNodo
         For i As Integer = 1 To 50
-            Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT CodigoNodoPadre FROM contabilidad WHERE CodigoNodo = " & actual)
+            Dim dr As DataTableReader = LeerDatos("SELECT CodigoNodoPadre FROM contabilidad WHERE CodigoNodo = ?", actual)
             If dr Is Nothing OrElse Not dr.Read OrElse IsDBNull(dr(0)) OrElse CLng(dr(0)) < 0 OrElse CLng(dr(0)) = actual Then Exit For
             actual = CLng(dr(0))
         Next
@@ -370,9 +370,22 @@ Partial Public Class GenerarListado
 #End Region
 
 #Region "Datos de un documento"
+    ''' <summary>The rows of the query, its ? taking the values given.</summary>
+    Private Function LeerDatos(ByVal consulta As String, ByVal ParamArray valores() As Object) As DataTableReader
+        Dim tabla As New DataTable
+        Using cmd As New OleDbCommand(consulta, _bd.conexion)
+            For Each v As Object In valores
+                cmd.Parameters.AddWithValue("?", v)
+            Next
+            Using da As New OleDbDataAdapter(cmd)
+                da.Fill(tabla)
+            End Using
+        End Using
+        Return tabla.CreateDataReader
+    End Function
     ''' <summary>The kind of the sale numbered so (ventas.tipo), or the listing's own kind when there is none.</summary>
     Private Function ObtenerTipoDocumento(ByVal tipo As String, ByVal numero As Object) As String
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT tipo FROM ventas WHERE numVenta = " & Val(CStr(numero)))
+        Dim dr As DataTableReader = LeerDatos("SELECT tipo FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
         If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("tipo")) Then Return CStr(dr("tipo"))
         Return tipo
     End Function
@@ -384,20 +397,20 @@ Partial Public Class GenerarListado
     End Function
     ''' <summary>The observation written on the sale numbered so.</summary>
     Private Function extraertextoDocumento(ByVal tipo As String, ByVal numero As Object) As String
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT Observacion FROM ventas WHERE numVenta = " & Val(CStr(numero)))
+        Dim dr As DataTableReader = LeerDatos("SELECT Observacion FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
         If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("Observacion")) Then Return CStr(dr("Observacion"))
         Return ""
     End Function
     ''' <summary>The client's code of the sale numbered so.</summary>
     Private Function ObtenerCuentaCliente(ByVal tipo As String, ByVal numero As Object) As String
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT codCliente FROM ventas WHERE numVenta = " & Val(CStr(numero)))
+        Dim dr As DataTableReader = LeerDatos("SELECT codCliente FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
         If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("codCliente")) Then Return CStr(dr("codCliente"))
         Return ""
     End Function
     ''' <summary>The VAT rates of the sale numbered so, as "21%, 10%".</summary>
     Private Function calcularIva(ByVal tipo As String, ByVal numero As Object) As String
         Dim tipos As New List(Of String)
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT DISTINCT iva FROM desgloseLDVenta WHERE numVenta = " & Val(CStr(numero)))
+        Dim dr As DataTableReader = LeerDatos("SELECT DISTINCT iva FROM desgloseLDVenta WHERE numVenta = ?", Val(CStr(numero)))
         While dr IsNot Nothing AndAlso dr.Read
             If Not IsDBNull(dr("iva")) Then tipos.Add(dr("iva") & "%")
         End While
@@ -405,13 +418,13 @@ Partial Public Class GenerarListado
     End Function
     ''' <summary>The amount of the credit note numbered so (0 when there is none).</summary>
     Private Function getImporteAbono(ByVal numero As Object) As Double
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT total FROM ventas WHERE tipo = 'ABONO' AND numVenta = " & Val(CStr(numero)))
+        Dim dr As DataTableReader = LeerDatos("SELECT total FROM ventas WHERE tipo = 'ABONO' AND numVenta = ?", Val(CStr(numero)))
         If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("total")) Then Return CDbl(dr("total"))
         Return 0
     End Function
     ''' <summary>The name of the section (FYA_SECCIONES); the family's code when the section has none.</summary>
     Private Function ObtenerNombreSeccion(ByVal seccion As Long, ByVal familia As String) As String
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT nombre FROM FYA_SECCIONES WHERE codigo_secc = " & seccion)
+        Dim dr As DataTableReader = LeerDatos("SELECT nombre FROM FYA_SECCIONES WHERE codigo_secc = ?", seccion)
         If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("nombre")) Then Return CStr(dr("nombre"))
         Return familia
     End Function
@@ -420,7 +433,7 @@ Partial Public Class GenerarListado
     End Function
     ''' <summary>The vehicle of the sale numbered so (-1 when it has none).</summary>
     Private Function obtenerCodVehiculoXNumFactura(ByVal numero As Object) As Long
-        Dim dr As DataTableReader = _bd.ConsultaBD_DataTableReader("SELECT codVehiculo FROM ventas WHERE numVenta = " & Val(CStr(numero)))
+        Dim dr As DataTableReader = LeerDatos("SELECT codVehiculo FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
         If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("codVehiculo")) Then Return CLng(dr("codVehiculo"))
         Return -1
     End Function

@@ -18,21 +18,26 @@ Public Class frmFiltroListado
         InitializeComponent()
     End Sub
 
-    ''' <param name="consulta">SELECT of two columns: the code and the name shown.</param>
-    Protected Sub New(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1, ByVal titulo As String, ByVal consulta As String)
+    ''' <param name="consulta">SELECT of two columns: the code and the name shown; its ? take the values given.</param>
+    Protected Sub New(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1, ByVal titulo As String, ByVal consulta As String, ByVal ParamArray valores() As Object)
         _bd = bd
         _ut = ut
         InitializeComponent()
         lblTitulo.Text = titulo
         Me.Text = titulo
         cbSeleccion.Items.Add(New KeyValuePair(Of Long, String)(-1, "(Todos)"))
-        Dim dr As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
-        If dr IsNot Nothing Then
-            While dr.Read
-                If Not IsDBNull(dr(0)) Then cbSeleccion.Items.Add(New KeyValuePair(Of Long, String)(CLng(dr(0)), CStr(IIf(IsDBNull(dr(1)), "", dr(1)))))
-            End While
-            dr.Close()
-        End If
+        Dim tabla As New DataTable
+        Using cmd As New OleDb.OleDbCommand(consulta, bd.conexion)
+            For Each v As Object In valores
+                cmd.Parameters.AddWithValue("?", v)
+            Next
+            Using da As New OleDb.OleDbDataAdapter(cmd)
+                da.Fill(tabla)
+            End Using
+        End Using
+        For Each fila As DataRow In tabla.Rows
+            If Not IsDBNull(fila(0)) Then cbSeleccion.Items.Add(New KeyValuePair(Of Long, String)(CLng(fila(0)), CStr(IIf(IsDBNull(fila(1)), "", fila(1)))))
+        Next
         cbSeleccion.SelectedIndex = 0
     End Sub
 
@@ -203,7 +208,7 @@ Public Class frmListaProductos
 
     ''' <param name="filtro">Only the products whose name contains it (all when empty).</param>
     Public Sub New(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1, ByVal filtro As String, ByVal soloActivos As Boolean)
-        MyBase.New(bd, ut, "Productos", "SELECT Codigo_Cliente, Nombre FROM Producto WHERE Nombre LIKE '%" & Replace(filtro, "'", "''") & "%'" & IIf(soloActivos, " AND Activo = True", "") & " ORDER BY Nombre")
+        MyBase.New(bd, ut, "Productos", "SELECT Codigo_Cliente, Nombre FROM Producto WHERE Nombre LIKE ?" & IIf(soloActivos, " AND Activo = True", "") & " ORDER BY Nombre", "%" & filtro & "%")
     End Sub
 
     Public ReadOnly Property codigoProducto As Long
