@@ -226,7 +226,7 @@ Partial Public Class GenerarListado
         Dim actual As Long = codigoNodo
         For i As Integer = 1 To 50
             Dim dr As DataTableReader = LeerDatos("SELECT CodigoNodoPadre FROM contabilidad WHERE CodigoNodo = ?", actual)
-            If dr Is Nothing OrElse Not dr.Read OrElse IsDBNull(dr(0)) OrElse CLng(dr(0)) < 0 OrElse CLng(dr(0)) = actual Then Exit For
+            If Not dr.Read OrElse IsDBNull(dr(0)) OrElse CLng(dr(0)) < 0 OrElse CLng(dr(0)) = actual Then Exit For
             actual = CLng(dr(0))
         Next
         Return CStr(actual)
@@ -386,7 +386,7 @@ Partial Public Class GenerarListado
     ''' <summary>The kind of the sale numbered so (ventas.tipo), or the listing's own kind when there is none.</summary>
     Private Function ObtenerTipoDocumento(ByVal tipo As String, ByVal numero As Object) As String
         Dim dr As DataTableReader = LeerDatos("SELECT tipo FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
-        If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("tipo")) Then Return CStr(dr("tipo"))
+        If dr.Read AndAlso Not IsDBNull(dr("tipo")) Then Return CStr(dr("tipo"))
         Return tipo
     End Function
     Private Function ObtenerTipoVenta(ByVal tipo As String, ByVal numero As Long) As String
@@ -398,20 +398,20 @@ Partial Public Class GenerarListado
     ''' <summary>The observation written on the sale numbered so.</summary>
     Private Function extraertextoDocumento(ByVal tipo As String, ByVal numero As Object) As String
         Dim dr As DataTableReader = LeerDatos("SELECT Observacion FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
-        If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("Observacion")) Then Return CStr(dr("Observacion"))
+        If dr.Read AndAlso Not IsDBNull(dr("Observacion")) Then Return CStr(dr("Observacion"))
         Return ""
     End Function
     ''' <summary>The client's code of the sale numbered so.</summary>
     Private Function ObtenerCuentaCliente(ByVal tipo As String, ByVal numero As Object) As String
         Dim dr As DataTableReader = LeerDatos("SELECT codCliente FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
-        If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("codCliente")) Then Return CStr(dr("codCliente"))
+        If dr.Read AndAlso Not IsDBNull(dr("codCliente")) Then Return CStr(dr("codCliente"))
         Return ""
     End Function
     ''' <summary>The VAT rates of the sale numbered so, as "21%, 10%".</summary>
     Private Function calcularIva(ByVal tipo As String, ByVal numero As Object) As String
         Dim tipos As New List(Of String)
         Dim dr As DataTableReader = LeerDatos("SELECT DISTINCT iva FROM desgloseLDVenta WHERE numVenta = ?", Val(CStr(numero)))
-        While dr IsNot Nothing AndAlso dr.Read
+        While dr.Read
             If Not IsDBNull(dr("iva")) Then tipos.Add(dr("iva") & "%")
         End While
         Return String.Join(", ", tipos)
@@ -419,13 +419,13 @@ Partial Public Class GenerarListado
     ''' <summary>The amount of the credit note numbered so (0 when there is none).</summary>
     Private Function getImporteAbono(ByVal numero As Object) As Double
         Dim dr As DataTableReader = LeerDatos("SELECT total FROM ventas WHERE tipo = 'ABONO' AND numVenta = ?", Val(CStr(numero)))
-        If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("total")) Then Return CDbl(dr("total"))
+        If dr.Read AndAlso Not IsDBNull(dr("total")) Then Return CDbl(dr("total"))
         Return 0
     End Function
     ''' <summary>The name of the section (FYA_SECCIONES); the family's code when the section has none.</summary>
     Private Function ObtenerNombreSeccion(ByVal seccion As Long, ByVal familia As String) As String
         Dim dr As DataTableReader = LeerDatos("SELECT nombre FROM FYA_SECCIONES WHERE codigo_secc = ?", seccion)
-        If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("nombre")) Then Return CStr(dr("nombre"))
+        If dr.Read AndAlso Not IsDBNull(dr("nombre")) Then Return CStr(dr("nombre"))
         Return familia
     End Function
     Private Function NombreSeccion(ByVal seccion As Object, ByVal familia As Object) As String
@@ -434,7 +434,7 @@ Partial Public Class GenerarListado
     ''' <summary>The vehicle of the sale numbered so (-1 when it has none).</summary>
     Private Function obtenerCodVehiculoXNumFactura(ByVal numero As Object) As Long
         Dim dr As DataTableReader = LeerDatos("SELECT codVehiculo FROM ventas WHERE numVenta = ?", Val(CStr(numero)))
-        If dr IsNot Nothing AndAlso dr.Read AndAlso Not IsDBNull(dr("codVehiculo")) Then Return CLng(dr("codVehiculo"))
+        If dr.Read AndAlso Not IsDBNull(dr("codVehiculo")) Then Return CLng(dr("codVehiculo"))
         Return -1
     End Function
 

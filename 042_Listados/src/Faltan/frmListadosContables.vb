@@ -6,36 +6,17 @@ Partial Public Class frmListadosContables
 
     ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
     Private Function ComprobarPermisos(ByVal nombreBoton As String) As Boolean
-        If EmpAcceso IsNot Nothing AndAlso EmpAcceso.ListaRestricciones IsNot Nothing Then
-            If EmpAcceso.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
-                Dim aviso As New Avisos.frmPermisoDenegado(c39aec42158f39b126630c6d3594ed343)
-                aviso.ShowDialog()
-                Return False
-            End If
-        End If
-        Return True
+        Return BotonPermitido(EmpAcceso, Me.Name, nombreBoton, c39aec42158f39b126630c6d3594ed343)
     End Function
 
     Private Sub MostrarPanelProcesando(ByVal mostrar As Boolean)
-        If mostrar Then
-            frmEsp = New Global.Utilidades.frmEspera()
-            frmEsp.Show()
-        ElseIf frmEsp IsNot Nothing Then
-            frmEsp.Cerrar()
-            frmEsp = Nothing
-        End If
+        Espera(frmEsp, mostrar)
     End Sub
 
     ''' <summary>The report window with the listing's rows, or the no-data notice when it found nothing.</summary>
     Private Sub MostrarListado(ByVal nombreListado As String, ByVal impresora As String)
-        hayDatos = __listado IsNot Nothing AndAlso __listado.listaResultado.Count > 0
-        If hayDatos Then
-            Dim frm As New frmGrafico_Nube
-            frm.tabla = __listado.listaResultado
-            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
-            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
-            frm.Show()
-        Else
+        hayDatos = AbrirInforme(__listado, nombreListado, impresora)
+        If Not hayDatos Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
         End If

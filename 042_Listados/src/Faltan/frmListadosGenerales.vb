@@ -23,27 +23,14 @@ Partial Public Class frmListadosGenerales
 
     ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
     Private Function ObtenerCodigoTabla(ByVal nombreBoton As String) As Boolean
-        If _empAcceso IsNot Nothing AndAlso _empAcceso.ListaRestricciones IsNot Nothing Then
-            If _empAcceso.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
-                Dim aviso As New Avisos.frmPermisoDenegado(_AcsesoTotal)
-                aviso.ShowDialog()
-                Return False
-            End If
-        End If
-        Return True
+        Return BotonPermitido(_empAcceso, Me.Name, nombreBoton, _AcsesoTotal)
     End Function
     Private Function TienePermiso(ByVal nombreBoton As String) As Boolean
         Return ObtenerCodigoTabla(nombreBoton)
     End Function
 
     Private Sub BarraProgreso(ByVal mostrar As Boolean)
-        If mostrar Then
-            _frmEspera = New Global.Utilidades.frmEspera()
-            _frmEspera.Show()
-        ElseIf _frmEspera IsNot Nothing Then
-            _frmEspera.Cerrar()
-            _frmEspera = Nothing
-        End If
+        Espera(_frmEspera, mostrar)
     End Sub
     Private Sub MostrarEsperando(ByVal mostrar As Boolean)
         BarraProgreso(mostrar)
@@ -58,13 +45,7 @@ Partial Public Class frmListadosGenerales
 
     ''' <summary>The report window with the last listing's rows, or the no-data notice when it found nothing.</summary>
     Private Sub MostrarListado(ByVal nombreListado As String, ByVal impresora As String)
-        If lstdo IsNot Nothing AndAlso lstdo.listaResultado.Count > 0 Then
-            Dim frm As New frmGrafico_Nube
-            frm.tabla = lstdo.listaResultado
-            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
-            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
-            frm.Show()
-        Else
+        If Not AbrirInforme(lstdo, nombreListado, impresora) Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
         End If

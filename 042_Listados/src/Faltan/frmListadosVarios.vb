@@ -20,27 +20,14 @@ Partial Public Class frmListadosVarios
 
     ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
     Private Function EsCuentasPro(ByVal nombreBoton As String) As Boolean
-        If _empAcceso IsNot Nothing AndAlso _empAcceso.ListaRestricciones IsNot Nothing Then
-            If _empAcceso.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
-                Dim aviso As New Avisos.frmPermisoDenegado(esSTOKCenter)
-                aviso.ShowDialog()
-                Return False
-            End If
-        End If
-        Return True
+        Return BotonPermitido(_empAcceso, Me.Name, nombreBoton, esSTOKCenter)
     End Function
     Private Function validarString(ByVal nombreBoton As String) As Boolean
         Return EsCuentasPro(nombreBoton)
     End Function
 
     Private Sub Cargando(ByVal mostrar As Boolean)
-        If mostrar Then
-            _frEspera = New Global.Utilidades.frmEspera()
-            _frEspera.Show()
-        ElseIf _frEspera IsNot Nothing Then
-            _frEspera.Cerrar()
-            _frEspera = Nothing
-        End If
+        Espera(_frEspera, mostrar)
     End Sub
     Private Sub habilitarCuadroProgreso(ByVal mostrar As Boolean)
         Cargando(mostrar)
@@ -48,13 +35,7 @@ Partial Public Class frmListadosVarios
 
     ''' <summary>The report window with the listing's rows, or the no-data notice when it found nothing.</summary>
     Private Sub MostrarListado(ByVal lista As GenerarListado, ByVal nombreListado As String, ByVal impresora As String)
-        If lista IsNot Nothing AndAlso lista.listaResultado.Count > 0 Then
-            Dim frm As New frmGrafico_Nube
-            frm.tabla = lista.listaResultado
-            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
-            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
-            frm.Show()
-        Else
+        If Not AbrirInforme(lista, nombreListado, impresora) Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
         End If

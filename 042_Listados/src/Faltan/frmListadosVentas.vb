@@ -32,27 +32,14 @@ Partial Public Class frmListadosVentas
 
     ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
     Private Function validarFechas(ByVal nombreBoton As String) As Boolean
-        If oPermisos IsNot Nothing AndAlso oPermisos.ListaRestricciones IsNot Nothing Then
-            If oPermisos.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
-                Dim aviso As New Avisos.frmPermisoDenegado(esListados)
-                aviso.ShowDialog()
-                Return False
-            End If
-        End If
-        Return True
+        Return BotonPermitido(oPermisos, Me.Name, nombreBoton, esListados)
     End Function
     Private Function Accesible__Y__Panel_abierto(ByVal nombreBoton As String) As Boolean
         Return validarFechas(nombreBoton)
     End Function
 
     Private Sub ProcesoSeleccionado(ByVal mostrar As Boolean)
-        If mostrar Then
-            oespera = New Global.Utilidades.frmEspera()
-            oespera.Show()
-        ElseIf oespera IsNot Nothing Then
-            oespera.Cerrar()
-            oespera = Nothing
-        End If
+        Espera(oespera, mostrar)
     End Sub
     Private Sub fdesactivar(ByVal mostrar As Boolean)
         ProcesoSeleccionado(mostrar)
@@ -60,13 +47,7 @@ Partial Public Class frmListadosVentas
 
     ''' <summary>The report window with the listing's rows, or the no-data notice when it found nothing.</summary>
     Private Sub MostrarListado(ByVal lista As GenerarListado, ByVal nombreListado As String, ByVal impresora As String)
-        If lista IsNot Nothing AndAlso lista.listaResultado.Count > 0 Then
-            Dim frm As New frmGrafico_Nube
-            frm.tabla = lista.listaResultado
-            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
-            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
-            frm.Show()
-        Else
+        If Not AbrirInforme(lista, nombreListado, impresora) Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
         End If

@@ -36,35 +36,16 @@ Partial Public Class frmPrincipal
     ''' then); with no employee or no restriction list, every button is allowed.
     ''' </summary>
     Private Function comprobarAutorizacion(ByVal nombreBoton As String) As Boolean
-        If permisos IsNot Nothing AndAlso permisos.ListaRestricciones IsNot Nothing Then
-            If permisos.ListaRestricciones.Contains(New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)) Then
-                Dim aviso As New Avisos.frmPermisoDenegado(enPaneles)
-                aviso.ShowDialog()
-                Return False
-            End If
-        End If
-        Return True
+        Return BotonPermitido(permisos, Me.Name, nombreBoton, enPaneles)
     End Function
 
     Private Sub mostrarCargando(ByVal mostrar As Boolean)
-        If mostrar Then
-            c = New Utilidades.frmEspera()
-            c.Show()
-        ElseIf c IsNot Nothing Then
-            c.Cerrar()
-            c = Nothing
-        End If
+        Espera(c, mostrar)
     End Sub
 
     ''' <summary>The report window with the last listing's rows, or the no-data notice when it found nothing.</summary>
     Private Sub mostrarReporte(ByVal nombreListado As String, ByVal impresora As String)
-        If listadolistados IsNot Nothing AndAlso listadolistados.listaResultado.Count > 0 Then
-            Dim frm As New frmGrafico_Nube
-            frm.tabla = listadolistados.listaResultado
-            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
-            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
-            frm.Show()
-        Else
+        If Not AbrirInforme(listadolistados, nombreListado, impresora) Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
         End If

@@ -68,13 +68,7 @@ Partial Public Class frmtalleres
 
 #Region "Ventana de espera mientras se crea el listado"
     Private Sub MostrarCajaEspera(ByVal mostrar As Boolean)
-        If mostrar Then
-            _frmEspera = New Global.Utilidades.frmEspera()
-            _frmEspera.Show()
-        ElseIf _frmEspera IsNot Nothing Then
-            _frmEspera.Cerrar()
-            _frmEspera = Nothing
-        End If
+        Espera(_frmEspera, mostrar)
     End Sub
     Private Sub FormEsperar(ByVal mostrar As Boolean)
         MostrarCajaEspera(mostrar)
@@ -102,13 +96,7 @@ Partial Public Class frmtalleres
     ''' listing found nothing. The printer is used only when one is named.
     ''' </summary>
     Private Sub MostrarListado(ByVal lista As GenerarListado, ByVal nombreListado As String, ByVal impresora As String)
-        If lista IsNot Nothing AndAlso lista.listaResultado.Count > 0 Then
-            Dim frm As New frmGrafico_Nube
-            frm.tabla = lista.listaResultado
-            frm.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
-            If impresora.Length > 0 Then frm.ReportViewer1.PrinterSettings.PrinterName = impresora
-            frm.Show()
-        Else
+        If Not AbrirInforme(lista, nombreListado, impresora) Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
         End If
