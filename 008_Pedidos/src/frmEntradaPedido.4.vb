@@ -284,10 +284,6 @@ Partial Public Class frmEntradaPedido
         AbrirAyuda(lblTitulo.Text)
     End Sub
 
-    Private Sub Video(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Process.Start("https://www.youtube.com")
-    End Sub
-
     Private Sub OnProductPanelTick(sender As Object, e As EventArgs) Handles tmrBajaDatosProd.Tick
         Dim destino As Integer = Panel1.Height - frDatosProducto.Height - 5
         If frDatosProducto.Top + 10 < destino Then

@@ -263,8 +263,4 @@ Partial Public Class frmPedidos
         AbrirAyuda(lblTitulo.Text)
     End Sub
 
-    Private Sub Video(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Process.Start("https://www.youtube.com")
-    End Sub
-
 End Class

@@ -317,13 +317,7 @@ Public Class frm_Registro
     ''' serial's first part) and the expiry date.
     ''' </summary>
     Private Sub ActualizarTabla(ByVal clave As String, ByVal tipo As String, ByVal fechaCaducidad As String)
-        Try
-            Dim servicio = ServicioAz.Servicio.Abrir()
-            Dim datoTPV As String = ""
-            servicio.GrabarLicencia(clave, Date.Today, CDate(fechaCaducidad), 0, CInt(Val(tipo)), "", "", "", "", "", datoTPV, 0, NumberGenerator.ProcessCode, NumberGenerator.UnitCode, "", 0, 0, "")
-            servicio.Close()
-        Catch ex As Exception
-        End Try
+        ServicioAz.Servicio.GrabarRegistro(clave, tipo, fechaCaducidad, NumberGenerator.ProcessCode, NumberGenerator.UnitCode)
     End Sub
 
     ''' <summary>

@@ -15,13 +15,6 @@ Public Class FrmGrafico
         re.ColorearFormulario(Me)
     End Sub
 
-    ''' <summary>Correos enviados de cada mes (primer día del mes), en orden.</summary>
-    Public ReadOnly Property CorreosPorMes As SortedDictionary(Of Date, Integer)
-        Get
-            Return meses
-        End Get
-    End Property
-
     Private Sub FrmGrafico_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         meses.Clear()
         Dim tabla As DataTable = bd.ConsultaBD_DataTable("SELECT Fecha FROM Correos_Enviados")

@@ -43,14 +43,16 @@ Partial Public Class frm_ConfiguracionGeneral
 
         Dim condicion As String = ""
         If _database.idCliente > 0 Then
-            condicion = " WHERE idCliente = " & _database.idCliente
-            If _database.tienda > 0 Then condicion &= " AND idTienda = " & _database.tienda
+            condicion = " WHERE idCliente = ?"
+            If _database.tienda > 0 Then condicion &= " AND idTienda = ?"
         End If
         Dim cambiadas As Integer
         Using cmd As New OleDbCommand("UPDATE configuracion SET " & String.Join(", ", campos.Select(Function(c) c & " = ?")) & condicion, _database.conexion)
             For i As Integer = 0 To campos.Length - 1
                 cmd.Parameters.AddWithValue(campos(i), valores(i))
             Next
+            If _database.idCliente > 0 Then cmd.Parameters.AddWithValue("idCliente", _database.idCliente)
+            If _database.idCliente > 0 AndAlso _database.tienda > 0 Then cmd.Parameters.AddWithValue("idTienda", _database.tienda)
             cambiadas = cmd.ExecuteNonQuery()
         End Using
         If cambiadas = 0 Then

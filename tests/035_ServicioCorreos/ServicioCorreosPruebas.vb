@@ -87,8 +87,9 @@ Public Class ServicioCorreosPruebas
             Next
             Using grafico As New FrmGrafico(Conexion(bd), Util(bd))
                 grafico.Show()
-                Assert.Equal({2, 1}, grafico.CorreosPorMes.Values.ToArray())
-                Assert.Equal(New Date(2024, 3, 1), grafico.CorreosPorMes.Keys.First())
+                Dim meses = CType(Campo(grafico, "meses"), SortedDictionary(Of Date, Integer))
+                Assert.Equal({2, 1}, meses.Values.ToArray())
+                Assert.Equal(New Date(2024, 3, 1), meses.Keys.First())
             End Using
         End Using
     End Sub

@@ -300,13 +300,7 @@ Public Class frm_Registro
     ''' registration (first letter of the last block) and the expiry date.
     ''' </summary>
     Private Sub InsertarRegAzure(ByVal codigo As String, ByVal tipo As String, ByVal fechaCaducidad As String)
-        Try
-            Dim servicio = prinoTro.ServicioAz.Servicio.Abrir()
-            Dim datoTPV As String = ""
-            servicio.GrabarLicencia(codigo, Date.Today, CDate(fechaCaducidad), 0, 0, "", "", "", "", "", datoTPV, 0, TrialValidator.UserName, TrialValidator.ProductKey, "", 0, 0, "")
-            servicio.Close()
-        Catch ex As Exception
-        End Try
+        prinoTro.ServicioAz.Servicio.GrabarRegistro(codigo, tipo, fechaCaducidad, TrialValidator.UserName, TrialValidator.ProductKey)
     End Sub
 
     Public Sub RegistrarNube(f_caducidad As Date, ByVal tipo_registro As String, ByVal numRegistro As String)
