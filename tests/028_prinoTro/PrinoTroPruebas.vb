@@ -21,6 +21,22 @@ Public Class PrinoTroPruebas
     End Sub
 
     <Fact>
+    Public Sub RecuperarConLicenciaDePagoMuestraLosPasos()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO LICENCIAS (DISCO, PROCESADOR, CLAVE, TIPO_LICENCIA, REGISTRADO, FECHA_CADUCIDAD) VALUES ('D1', 'P1', 'estadoLic', 2, -1, '2099-01-01')")
+            Using hub As New prinoTro.frm_Principal(bd.Conexion, "D1", "P1")
+                hub.Show()
+                CierreDialogos.Durante(Sub() Ctl(Of Button)(hub, "cmdRecuperar").PerformClick(),
+                                       Function(f)
+                                           Assert.False(Ctl(Of Panel)(f, "frAvisoGratuitos").Visible)
+                                           Assert.True(Ctl(Of Panel)(f, "fr_Principal").Visible)
+                                           Return True
+                                       End Function)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SolicitudPideNombreYUnCorreoConArrobaYPunto()
         Using f As New prinoTro.frmSolicitar("ID-12345")
             f.Show()
