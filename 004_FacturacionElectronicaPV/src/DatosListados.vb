@@ -96,11 +96,6 @@ Public Class DatosListados
     Public Property Numerico20 As Double
     Public Property Numerico21 As Double
     Public Property Numerico22 As Double
-    Public Property Numerico23 As Double
-    Public Property Numerico24 As Double
-    Public Property Numerico25 As Double
-    Public Property Numerico26 As Double
-    Public Property Numerico27 As Double
     Public Property Numerico28 As Double
     Public Property Numerico29 As Double
     Public Property Numerico30 As Double

@@ -14,12 +14,11 @@ Public Class IdiomasNet
 
     Public Shared Function TraducirTexto(ByVal con As ConexionNet, ByVal texto As String) As String
         If con Is Nothing OrElse String.IsNullOrEmpty(texto) Then Return texto
-        Dim traduccion As String = texto
-        Dim lector As DataTableReader = con.ConsultaBD_DataTableReader("SELECT TRADUCCION1 FROM TEXTOS_TRADUCIDOS WHERE ESPAÑOL='" & Replace(texto, "'", "''") & "'")
-        If lector IsNot Nothing AndAlso lector.Read() AndAlso Not IsDBNull(lector("TRADUCCION1")) AndAlso CStr(lector("TRADUCCION1")).Length > 0 Then
-            traduccion = CStr(lector("TRADUCCION1"))
-        End If
-        If lector IsNot Nothing Then lector.Close()
-        Return traduccion
+        Using comando As New OleDb.OleDbCommand("SELECT TRADUCCION1 FROM TEXTOS_TRADUCIDOS WHERE ESPAÑOL = ?", con._conexion)
+            comando.Parameters.AddWithValue("@texto", texto)
+            Dim traduccion As Object = comando.ExecuteScalar()
+            If traduccion Is Nothing OrElse IsDBNull(traduccion) OrElse CStr(traduccion).Length = 0 Then Return texto
+            Return CStr(traduccion)
+        End Using
     End Function
 End Class

@@ -321,6 +321,7 @@ Partial Class ImprimirVF_R
     Friend Function cbc20b31c599cc45b04d6e85c7cfbf9f6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
+    ' These two are called with fewer arguments than the members they stand for: they hand on to them.
     Private Function armarLinea(ByVal texto As String, ByVal anchoPapel As Integer) As String
         Return armarLinea(texto, "", "", anchoPapel)
     End Function

@@ -314,6 +314,7 @@ Partial Class ImprimirVF_T
         Return Nothing
     End Function
 
+    ' Called with fewer arguments than the member it stands for: hands on to it.
     Private Function EsPeruChile() As Boolean
         Return Principal.EsPeruChile(Principal.bd)
     End Function

@@ -209,6 +209,7 @@ Partial Class Imprimir_R
     Private Function MID_STRING(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
+    ' The text trimmed (not a placeholder).
     Private Function MiTrimString(ByVal a0) As String
         Return Trim(CStr(If(a0, "")))
     End Function
@@ -305,6 +306,7 @@ Partial Class Imprimir_R
         Return Nothing
     End Function
 
+    ' Called with fewer arguments than the member it stands for: hands on to it.
     Private Function ObtenerNomRepartidor(ByVal codRepartidor As Long) As String
         Return ObtenerNomRepartidor(bd, codRepartidor)
     End Function

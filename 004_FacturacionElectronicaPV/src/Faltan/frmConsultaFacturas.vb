@@ -1,5 +1,7 @@
 Partial Class frmConsultaFacturas
 
+    ' Functions the files call here that no file holds and whose work is not written yet: each
+    ' gives back the empty value.
     Private Function bajarColores(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
