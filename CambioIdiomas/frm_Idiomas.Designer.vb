@@ -2,8 +2,6 @@
 Partial Class frm_Idiomas
     Inherits System.Windows.Forms.Form
 
-    Private components As System.ComponentModel.IContainer
-
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.Panel1 = New System.Windows.Forms.Panel()

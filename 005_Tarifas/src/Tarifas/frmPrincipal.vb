@@ -128,11 +128,6 @@ Namespace Tarifas
                 txtNombre.Focus()
                 Exit Sub
             End If
-            If dtpHasta.Value.Date < dtpDesde.Value.Date Then
-                MsgBox("La fecha final de la tarifa es anterior a la inicial", MsgBoxStyle.Information, "Atención")
-                dtpHasta.Focus()
-                Exit Sub
-            End If
             If codigo = -1 Then
                 Dim maximo As Object = Comando("SELECT MAX(id) FROM tarifa").ExecuteScalar()
                 codigo = If(IsDBNull(maximo) OrElse maximo Is Nothing, 0, CLng(maximo)) + 1
