@@ -1,21 +1,18 @@
 ''' <summary>
-''' Subsections of the catalogue (table Tienda_subsecciones), each in a section of FYA_SECCIONES:
-''' list, search by name, new, save and delete, in the form of the other catalogue screens (Marcas).
+''' Subsections of the catalogue (table Tienda_subsecciones) of this shop, each in a section of FYA_SECCIONES.
+''' The screen is Catalogos.frmCatalogo's.
 ''' </summary>
 Public Class frmPrincipal
-    Dim _BaseDatos As ConexionBD.ConexionBD
-    Dim _ut As Utilidades.Utilidades1
-    Dim _bs As New BindingSource
-    ''' <summary>True once a row has been shown, so typing opens the Save/Cancel panel.</summary>
-    Dim _Cargando As Boolean = False
-    ''' <summary>-1: no subsection shown; saving then inserts a new one.</summary>
-    Public codigo As Long = -1
+    Inherits Catalogos.frmCatalogo
+
+    Private ReadOnly cbSeccion As New ComboBox With {.Name = "cbSeccion"}
 
     Private Shared _Instancia As frmPrincipal
 
-    Public Shared ReadOnly Property Instance(_bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1) As frmPrincipal
+    ''' <summary>One screen at a time; asking again brings the open one to the front.</summary>
+    Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As frmPrincipal
         Get
-            If _Instancia Is Nothing Then
+            If _Instancia Is Nothing OrElse _Instancia.IsDisposed Then
                 _Instancia = New frmPrincipal(_bd, _ut)
             Else
                 _Instancia.Activate()
@@ -24,169 +21,25 @@ Public Class frmPrincipal
         End Get
     End Property
 
-    Public Sub New(_bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1)
-        _BaseDatos = _bd
-        Me._ut = _ut
-        InitializeComponent()
-        Dim _Redimensionar As New Redimensionar.Redimensionar
-        _Redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        Dim _colorear As New Redimensionar.Colorear(_BaseDatos.conexion, _ut.disco_num, _ut.proc)
-        _colorear.ColorearFormulario(Me)
-    End Sub
-
-    Private Sub frmPrincipal_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        _Instancia = Nothing
-    End Sub
-
-    Private Sub frmPrincipal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1)
+        MyBase.New(_bd, _ut, "Subsecciones", "Tienda_subsecciones", "idSubSeccion", "SubSeccion")
+        ComprobarLicencia = True
+        ValorFijo("idCliente", _bd.idCliente)
+        ValorFijo("tienda", _bd.tienda)
         Dim secciones As New DataTable
-        Dim adaptadorSecciones As New OleDb.OleDbDataAdapter(Comando("SELECT codigo_secc, nombre FROM FYA_SECCIONES WHERE idcliente = ? AND IDTIENDA = ? ORDER BY nombre",
-                                                                     _BaseDatos.idCliente, _BaseDatos.tienda))
-        adaptadorSecciones.Fill(secciones)
+        Using da As New OleDb.OleDbDataAdapter("SELECT codigo_secc, nombre FROM FYA_SECCIONES WHERE idcliente = ? AND IDTIENDA = ? ORDER BY nombre", _bd.conexion)
+            da.SelectCommand.Parameters.AddWithValue("?", _bd.idCliente)
+            da.SelectCommand.Parameters.AddWithValue("?", _bd.tienda)
+            da.Fill(secciones)
+        End Using
         cbSeccion.DataSource = secciones
         cbSeccion.DisplayMember = "nombre"
         cbSeccion.ValueMember = "codigo_secc"
-        Limpiar()
-        CargarLista()
-        MostrarFila()
+        FiltrarPor("idSeccion", "Sección", cbSeccion, "Falta la sección de la subsección")
     End Sub
 
-    Private Sub cmdSalir_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click
-        codigo = -1
-        DialogResult = DialogResult.Cancel
-        Close()
+    Private Sub frmPrincipal_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        _Instancia = Nothing
     End Sub
 
-    Private Sub Limpiar()
-        _Cargando = False
-        txtNombre.Text = ""
-        cbSeccion.SelectedIndex = -1
-        txtBuscaNombre.Text = ""
-        codigo = -1
-    End Sub
-
-    Private Function Comando(sql As String, ParamArray valores() As Object) As OleDb.OleDbCommand
-        Dim cmd As New OleDb.OleDbCommand(sql, _BaseDatos.conexion)
-        For i As Integer = 0 To valores.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, valores(i))
-        Next
-        Return cmd
-    End Function
-
-    Private Sub CargarLista()
-        Dim dt As New DataTable
-        Dim adaptador As New OleDb.OleDbDataAdapter(Comando("SELECT s.idSubSeccion, s.SubSeccion, s.idSeccion, f.nombre AS Seccion FROM Tienda_subsecciones AS s LEFT JOIN FYA_SECCIONES AS f ON f.codigo_secc = s.idSeccion WHERE s.idCliente = ? AND s.tienda = ? ORDER BY s.SubSeccion",
-                                                            _BaseDatos.idCliente, _BaseDatos.tienda))
-        adaptador.Fill(dt)
-        gridSubSecciones.DataSource = dt
-        _bs.DataSource = dt
-    End Sub
-
-    Private Sub MostrarFila()
-        _Cargando = False
-        If gridSubSecciones.Rows.Count > 0 Then
-            Dim fila As DataGridViewRow = If(gridSubSecciones.CurrentRow, gridSubSecciones.Rows(0))
-            codigo = fila.Cells("idSubSeccion").Value
-            txtNombre.Text = IIf(IsDBNull(fila.Cells("SubSeccion").Value), "", fila.Cells("SubSeccion").Value)
-            cbSeccion.SelectedValue = IIf(IsDBNull(fila.Cells("idSeccion").Value), -1, fila.Cells("idSeccion").Value)
-        Else
-            Limpiar()
-        End If
-        _Cargando = True
-    End Sub
-
-    Private Sub gridSubSecciones_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridSubSecciones.CellClick
-        If e.RowIndex > -1 And e.RowIndex < gridSubSecciones.Rows.Count Then
-            gridSubSecciones.CurrentCell = gridSubSecciones.Rows(e.RowIndex).Cells("SubSeccion")
-            MostrarFila()
-            OkCancelPanel(False)
-        End If
-    End Sub
-
-    Private Sub txtBuscaNombre_TextChanged(sender As Object, e As EventArgs) Handles txtBuscaNombre.TextChanged
-        If _bs.DataSource Is Nothing Then Exit Sub
-        _bs.Filter = If(txtBuscaNombre.Text.Length > 0, "SubSeccion LIKE '%" & txtBuscaNombre.Text.Replace("'", "''") & "%'", "")
-    End Sub
-
-    Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged, cbSeccion.SelectionChangeCommitted
-        If _Cargando Then OkCancelPanel(True)
-    End Sub
-
-    Private Sub txt_GotFocus(sender As Object, e As EventArgs) Handles txtNombre.GotFocus, txtBuscaNombre.GotFocus
-        sender.BackColor = Color.Yellow
-    End Sub
-
-    Private Sub txt_LostFocus(sender As Object, e As EventArgs) Handles txtNombre.LostFocus, txtBuscaNombre.LostFocus
-        sender.BackColor = Color.White
-    End Sub
-
-    Private Sub OkCancelPanel(visibilidad As Boolean)
-        frOkCancel.Visible = visibilidad
-    End Sub
-
-    Private Sub cmdNuevo_Click(sender As Object, e As EventArgs) Handles cmdNuevo.Click
-        If _ut.ComprobarLimiteItems("Tienda_subsecciones") Then
-            Dim _frm As New Avisos.frmAvisoLimite("Tienda_subsecciones")
-            _frm.ShowDialog()
-        Else
-            Limpiar()
-            _Cargando = True
-            txtNombre.Focus()
-            OkCancelPanel(True)
-        End If
-    End Sub
-
-    Private Sub cmdGuardar_Click(sender As Object, e As EventArgs) Handles cmdGuardar.Click
-        If txtNombre.Text.Trim.Length = 0 Then
-            MsgBox("Falta el nombre de la subsección", MsgBoxStyle.Information, "Atención")
-            txtNombre.Focus()
-            Exit Sub
-        End If
-        If cbSeccion.SelectedIndex = -1 Then
-            MsgBox("Falta la sección de la subsección", MsgBoxStyle.Information, "Atención")
-            cbSeccion.Focus()
-            Exit Sub
-        End If
-        If codigo = -1 Then
-            Dim maximo As Object = Comando("SELECT MAX(idSubSeccion) FROM Tienda_subsecciones").ExecuteScalar()
-            codigo = If(IsDBNull(maximo) OrElse maximo Is Nothing, 0, CLng(maximo)) + 1
-            Comando("INSERT INTO Tienda_subsecciones (idSubSeccion, SubSeccion, idSeccion, idCliente, tienda) VALUES (?, ?, ?, ?, ?)",
-                    codigo, txtNombre.Text, cbSeccion.SelectedValue, _BaseDatos.idCliente, _BaseDatos.tienda).ExecuteNonQuery()
-        Else
-            Comando("UPDATE Tienda_subsecciones SET SubSeccion = ?, idSeccion = ? WHERE idSubSeccion = ?", txtNombre.Text, cbSeccion.SelectedValue, codigo).ExecuteNonQuery()
-        End If
-        CargarLista()
-        OkCancelPanel(False)
-    End Sub
-
-    Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
-        Limpiar()
-        MostrarFila()
-        OkCancelPanel(False)
-    End Sub
-
-    Private Sub cmdEliminar_Click(sender As Object, e As EventArgs) Handles cmdEliminar.Click
-        If _ut.ObtenerTipoLic = 0 Then
-            Dim _frm As New Avisos.frmModCaducado
-            _frm.ShowDialog()
-        ElseIf codigo > -1 Then
-            frEliminar.Location = New Point(0, 0)
-            frEliminar.Size = Panel3.Size
-            frEliminar.Visible = True
-            lblDescripcion.Text = txtNombre.Text
-        End If
-    End Sub
-
-    Private Sub cmdCancelarEliminar_Click(sender As Object, e As EventArgs) Handles cmdCancelarEliminar.Click
-        frEliminar.Visible = False
-    End Sub
-
-    Private Sub cmdEliminarSubSeccion_Click(sender As Object, e As EventArgs) Handles cmdEliminarSubSeccion.Click
-        frEliminar.Visible = False
-        Comando("DELETE FROM Tienda_subsecciones WHERE idSubSeccion = ?", codigo).ExecuteNonQuery()
-        Limpiar()
-        CargarLista()
-        MostrarFila()
-        OkCancelPanel(False)
-    End Sub
 End Class

@@ -12,7 +12,7 @@ Public Class TarifasPruebas
                 Ctl(Of DateTimePicker)(f, "dtpHasta").Value = New Date(2024, 8, 31)
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal(New Date(2024, 8, 31), CDate(bd.Valor("SELECT hasta FROM tarifa WHERE nombre = 'Verano'")))
-                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridTarifas").Rows.Count)
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridCatalogo").Rows.Count)
 
                 ' Saving the price list shown updates it instead of adding another.
                 Ctl(Of TextBox)(f, "txtNombre").Text = "Verano 2024"

@@ -2,17 +2,17 @@
 Public Class RecargoEquivPruebas
 
     <Fact>
-    Public Sub RecargoNecesitaSuPorcentaje()
+    Public Sub RecargoSeGuardaConSuPorcentaje()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             Dim f = ProductosRecargoEquiv.frmPrincipal.Instance(Conexion(bd), Util(bd))
             f.Show()
             Try
                 Nuevo(f, "IVA general")
-                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
-                Assert.Contains("Falta el porcentaje", dialogos.Vistos.Last())
-                Ctl(Of TextBox)(f, "txtPorcentaje").Text = "5.2"
+                Ctl(Of NumericUpDown)(f, "txtPorcentaje").Value = 5.2D
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal(5.2, CDbl(bd.Valor("SELECT porcentaje FROM ProductosRecargoEquiv WHERE nombre = 'IVA general'")))
+                Assert.Equal(1, Ctl(Of DataGridView)(f, "gridCatalogo").Rows.Count)
+                Assert.Empty(dialogos.Vistos)
             Finally
                 f.Close()
             End Try

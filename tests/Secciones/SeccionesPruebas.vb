@@ -14,7 +14,7 @@ Public Class SeccionesPruebas
                 Ctl(Of Button)(f, "cmdGuardar").PerformClick()
                 Assert.Equal("Bollería", bd.Valor("SELECT nombre FROM FYA_SECCIONES WHERE codigo_secc = 2"))
 
-                Dim grid = Ctl(Of DataGridView)(f, "gridSecciones")
+                Dim grid = Ctl(Of DataGridView)(f, "gridCatalogo")
                 Ctl(Of TextBox)(f, "txtBuscaNombre").Text = "boll"
                 Assert.Equal(1, grid.Rows.Count)
                 Ctl(Of TextBox)(f, "txtBuscaNombre").Text = ""
@@ -26,7 +26,7 @@ Public Class SeccionesPruebas
 
                 CierreDialogos.PulsarCelda(grid, 0, 1)
                 Ctl(Of Button)(f, "cmdEliminar").PerformClick()
-                Ctl(Of Button)(f, "cmdEliminarSeccion").PerformClick()
+                Ctl(Of Button)(f, "cmdEliminarConfirmar").PerformClick()
                 Assert.Equal("Refrescos", bd.Valor("SELECT nombre FROM FYA_SECCIONES"))
                 Assert.Empty(dialogos.Vistos)
             Finally
