@@ -185,7 +185,5 @@ namespace System.Windows.Forms.DataVisualization.Charting
             Add(p);
             return Count - 1;
         }
-
-        public int AddY(params object[] yValue) { return AddXY(Count + 1.0, yValue); }
     }
 }

@@ -18,10 +18,9 @@ namespace FirmaXadesNet.Crypto
     {
         public static readonly DigestMethod SHA1 = new DigestMethod(SignedXml.XmlDsigSHA1Url);
         public static readonly DigestMethod SHA256 = new DigestMethod(SignedXml.XmlDsigSHA256Url);
-        public static readonly DigestMethod SHA512 = new DigestMethod(SignedXml.XmlDsigSHA512Url);
         private DigestMethod(string uri) { URI = uri; }
         public string URI { get; }
-        internal HashAlgorithm Crear() { return URI == SignedXml.XmlDsigSHA1Url ? (HashAlgorithm)new SHA1Managed() : URI == SignedXml.XmlDsigSHA512Url ? (HashAlgorithm)new SHA512Managed() : new SHA256Managed(); }
+        internal HashAlgorithm Crear() { return URI == SignedXml.XmlDsigSHA1Url ? (HashAlgorithm)new SHA1Managed() : new SHA256Managed(); }
     }
 
     public class Signer
@@ -65,7 +64,6 @@ namespace FirmaXadesNet.Signature
         internal SignatureDocument(XmlDocument document) { Document = document; }
         public XmlDocument Document { get; }
         public void Save(Stream output) { Document.Save(output); }
-        public void Save(string fileName) { Document.Save(fileName); }
     }
 }
 
@@ -89,8 +87,7 @@ namespace FirmaXadesNet
             var firma = parameters.SignaturePackaging == SignaturePackaging.ENVELOPING ? new FirmaConPropiedades() : new FirmaConPropiedades(origen);
             firma.SigningKey = cert.GetRSAPrivateKey();
             firma.SignedInfo.CanonicalizationMethod = SignedXml.XmlDsigC14NTransformUrl;
-            firma.SignedInfo.SignatureMethod = parameters.DigestMethod == DigestMethod.SHA1 ? SignedXml.XmlDsigRSASHA1Url
-                : parameters.DigestMethod == DigestMethod.SHA512 ? SignedXml.XmlDsigRSASHA512Url : SignedXml.XmlDsigRSASHA256Url;
+            firma.SignedInfo.SignatureMethod = parameters.DigestMethod == DigestMethod.SHA1 ? SignedXml.XmlDsigRSASHA1Url : SignedXml.XmlDsigRSASHA256Url;
             firma.Signature.Id = id;
 
             if (parameters.SignaturePackaging == SignaturePackaging.ENVELOPING)

@@ -162,10 +162,6 @@ namespace System.Data.OleDb
         public OleDbParameter(string name, object value) { ParameterName = name; Value = value; }
         public OleDbParameter(string name, OleDbType dataType) { ParameterName = name; oleDbType = dataType; }
         public OleDbParameter(string name, OleDbType dataType, int size) { ParameterName = name; oleDbType = dataType; Size = size; }
-        public OleDbParameter(string name, OleDbType dataType, int size, string sourceColumn)
-        {
-            ParameterName = name; oleDbType = dataType; Size = size; SourceColumn = sourceColumn;
-        }
 
         public OleDbType OleDbType { get { return oleDbType; } set { oleDbType = value; } }
         public override DbType DbType { get; set; } = DbType.String;
@@ -199,7 +195,6 @@ namespace System.Data.OleDb
         public override int Add(object value) { items.Add((OleDbParameter)value); return items.Count - 1; }
         public OleDbParameter Add(string name, OleDbType dataType) { return Add(new OleDbParameter(name, dataType)); }
         public OleDbParameter Add(string name, OleDbType dataType, int size) { return Add(new OleDbParameter(name, dataType, size)); }
-        public OleDbParameter Add(string name, OleDbType dataType, int size, string sourceColumn) { return Add(new OleDbParameter(name, dataType, size, sourceColumn)); }
         public OleDbParameter AddWithValue(string name, object value) { return Add(new OleDbParameter(name, value)); }
 
         public override void AddRange(Array values) { foreach (object v in values) Add(v); }

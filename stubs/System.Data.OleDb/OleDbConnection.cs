@@ -41,7 +41,6 @@ namespace System.Data.OleDb
         }
 
         public override string DataSource { get { return Setting("Data Source"); } }
-        public string Provider { get { return Setting("Provider"); } }
         public override string Database { get { return Path.GetFileNameWithoutExtension(LocalPath(DataSource)); } }
         public override string ServerVersion { get { return inner == null ? "" : inner.ServerVersion; } }
         public override int ConnectionTimeout { get { return 15; } }
@@ -220,8 +219,8 @@ namespace System.Data.OleDb
             return new OleDbConnection(connectionString);
         }
 
-        /// <summary>The schema rows OleDb gives for tables (TABLE_NAME, TABLE_TYPE) and columns (TABLE_NAME, COLUMN_NAME, DATA_TYPE);
-        /// restrictions follow OleDb's order: catalog, schema, table name, then table type or column name.</summary>
+        /// <summary>The schema rows OleDb gives for tables (TABLE_NAME, TABLE_TYPE);
+        /// restrictions follow OleDb's order: catalog, schema, table name, table type.</summary>
         public DataTable GetOleDbSchemaTable(Guid schema, object[] restrictions)
         {
             string tableRestriction = Restriction(restrictions, 2);
@@ -236,29 +235,6 @@ namespace System.Data.OleDb
             {
                 while (reader.Read())
                     tables.Add(new[] { reader.GetString(0), reader.GetString(1) == "view" ? "VIEW" : "TABLE" });
-            }
-            if (schema == OleDbSchemaGuid.Columns)
-            {
-                result.Columns.Add("COLUMN_NAME", typeof(string));
-                result.Columns.Add("ORDINAL_POSITION", typeof(long));
-                result.Columns.Add("DATA_TYPE", typeof(int));
-                foreach (string[] table in tables)
-                {
-                    if (tableRestriction != null && !string.Equals(table[0], tableRestriction, StringComparison.OrdinalIgnoreCase))
-                        continue;
-                    using (var cmd = new SqliteCommand("PRAGMA table_info(\"" + table[0].Replace("\"", "\"\"") + "\")", Inner))
-                    using (var reader = cmd.ExecuteReader())
-                    {
-                        while (reader.Read())
-                        {
-                            string column = reader.GetString(1);
-                            if (fourth != null && !string.Equals(column, fourth, StringComparison.OrdinalIgnoreCase))
-                                continue;
-                            result.Rows.Add(null, null, table[0], column, reader.GetInt64(0) + 1, (int)AccessSql.OleDbTypeOf(reader.GetString(2)));
-                        }
-                    }
-                }
-                return result;
             }
             result.Columns.Add("TABLE_TYPE", typeof(string));
             foreach (string[] table in tables)
@@ -321,7 +297,6 @@ namespace System.Data.OleDb
     public static class OleDbSchemaGuid
     {
         public static readonly Guid Tables = new Guid("c8b52229-5cf3-11ce-ade5-00aa0044773d");
-        public static readonly Guid Columns = new Guid("c8b52214-5cf3-11ce-ade5-00aa0044773d");
     }
 
     [Serializable]

@@ -60,12 +60,7 @@ namespace System.Data.OleDb
 
         public new OleDbDataAdapter DataAdapter { get { return (OleDbDataAdapter)base.DataAdapter; } set { base.DataAdapter = value; } }
 
-        public new OleDbCommand GetInsertCommand() { return (OleDbCommand)base.GetInsertCommand(); }
         public new OleDbCommand GetInsertCommand(bool useColumnsForParameterNames) { return (OleDbCommand)base.GetInsertCommand(useColumnsForParameterNames); }
-        public new OleDbCommand GetUpdateCommand() { return (OleDbCommand)base.GetUpdateCommand(); }
-        public new OleDbCommand GetUpdateCommand(bool useColumnsForParameterNames) { return (OleDbCommand)base.GetUpdateCommand(useColumnsForParameterNames); }
-        public new OleDbCommand GetDeleteCommand() { return (OleDbCommand)base.GetDeleteCommand(); }
-        public new OleDbCommand GetDeleteCommand(bool useColumnsForParameterNames) { return (OleDbCommand)base.GetDeleteCommand(useColumnsForParameterNames); }
 
         protected override void ApplyParameterInfo(DbParameter parameter, DataRow row, StatementType statementType, bool whereClause) { }
         protected override string GetParameterName(int parameterOrdinal) { return "p" + parameterOrdinal; }

@@ -9,18 +9,16 @@ using System.Windows.Forms;
 
 namespace VisorRegistros
 {
-    /// <summary>The registrations of one program; picking one raises SeleccionaCliente with codCliente set.</summary>
+    /// <summary>The registrations of one program: none to pick, so SeleccionaCliente is never raised.</summary>
     public class frmVisorRegistros : Form
     {
         public long codCliente = -1;
-        public event Action SeleccionaCliente;
+        public event Action SeleccionaCliente { add { } remove { } }
 
         public frmVisorRegistros(object conexion, object permiso, int codPrograma, string nomPrograma, string version)
         {
             Text = nomPrograma + " " + version;
         }
-
-        protected void OnSeleccionaCliente() { SeleccionaCliente?.Invoke(); }
     }
 
     /// <summary>Editor of one registration; OK leaves the new state and licence type in the Tag of these boxes.</summary>
@@ -40,11 +38,6 @@ namespace VisorRegistros
     /// <summary>Searches of the remote registrations: with no service, nothing is found.</summary>
     public class Principal
     {
-        public void BuscarLicencia(DataGridView grid, object cliente, string tipoCliente, string licencias, string filtro)
-        {
-            grid.DataSource = new DataTable("Registros");
-        }
-
         public DataTable BuscarXCriterio(object tipoCliente, string nombre, string email, string telefono, string licencia)
         {
             return new DataTable("Registros");

@@ -217,7 +217,6 @@ Namespace Inicio
             End If
         End Sub
 
-' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
         Private Sub OpenStock(sender As System.Object, e As System.EventArgs) Handles cmdStockFacturacion.Click
             If Not CheckAccess(CStr(sender.Name)) Then
                 Dim f As Stock.frmPrincipal = Stock.frmPrincipal.Instance(StartupModule.Database, _utilidades, _permisosEmpleado)

@@ -88,7 +88,6 @@ Partial Public Class frmPrincipal
     End Sub
 
 #Region "Menu_Facturas"
-' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipal) esté en la compilación.
     Private Sub OpenStock2(sender As Object, e As EventArgs) Handles cmdStock.Click
 
         ' Stock opens without the license check used by clients, the cash register and SMS.

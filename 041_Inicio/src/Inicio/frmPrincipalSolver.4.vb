@@ -68,7 +68,6 @@ Partial Public Class frmPrincipalSolver
     End Sub
     Private Sub OnUnusedClick(sender As Object, e As EventArgs) Handles cmdNivelesAcceso.Click
     End Sub
-' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipalSolver) esté en la compilación.
     Private Sub OpenStock(sender As Object, e As EventArgs) Handles cmdStock.Click
         If CheckLicenseState() Then
             If CheckPermission(sender.Name) Then

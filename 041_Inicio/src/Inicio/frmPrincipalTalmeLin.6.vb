@@ -351,7 +351,6 @@ Partial Public Class frmPrincipalTalmeLin
 
     End Sub
 
-' Fuera hasta que el menú de stock de 052 (Stock.frmPrincipalSolver) esté en la compilación.
     Private Sub cmdStock_Click(sender As Object, e As EventArgs) Handles cmdStock.Click
         If Not ModuloCaducado() Then
             If ComprobarPermisos(sender.Name) Then

@@ -260,12 +260,7 @@ End Module
 ''' las aplica el menú al entrar el empleado (ComprobarPermisos), así que aquí no se aplica nada más.
 ''' </summary>
 Friend Class ControlPermisos
-    Private ReadOnly _modulo As String
-    Private ReadOnly _conexion As OleDbConnection
-
     Public Sub New(ByVal modulo As String, ByVal conexion As OleDbConnection, ByVal disco As String, ByVal proc As String)
-        _modulo = modulo
-        _conexion = conexion
     End Sub
 
     Public Sub AplicarPermisos()
