@@ -86,9 +86,9 @@ Friend Module Comunes
         sender.BackColor = Color.White
     End Sub
 
-    'abre el documento de ayuda de la pantalla (su titulo sin espacios, en minusculas)
+    'abre el documento de ayuda de la pantalla (su titulo sin espacios, en minusculas, junto al programa como el de frmHistoricoRemesas)
     Friend Sub AbrirAyuda(ByVal titulo As String)
-        Dim documento As String = Application.StartupPath & "\ayuda\" & LCase(Replace(titulo, " ", "")) & ".pdf"
+        Dim documento As String = Application.StartupPath & "\" & LCase(Replace(titulo, " ", "")) & ".pdf"
         If IO.File.Exists(documento) Then
             Process.Start(documento)
         Else
