@@ -78,15 +78,6 @@ Friend Class frmEliminarAbono
     End Sub
 End Class
 
-''' <summary>Confirms an action on a distribution work order (OK goes ahead).</summary>
-Friend Class frmConfirmacionDistribucionOT
-    Inherits DialogoVentas
-    Public Sub New(ByVal bd As Object, ByVal ut As Object, ByVal accion As Object, ByVal idTrabajo As Object, ByVal idDistribucion As Object,
-                   ByVal albaran As Object, ByVal baseImponible As Object, ByVal fecha As Object, ByVal fechaOperacion As Object, ByVal usuario As Object)
-        MyBase.New("Orden de trabajo", "¿Confirma la operación sobre la orden " & CStr(idTrabajo) & "?")
-    End Sub
-End Class
-
 ''' <summary>Asks again before rebuilding the delivery notes of the sales (OK rebuilds).</summary>
 Friend Class frmRehacerAlbaranes
     Inherits DialogoVentas
@@ -181,10 +172,14 @@ Public Class frmBuscarVentas
     End Sub
 
     Private Sub Cargar()
-        Dim filtro As String = Replace(txtBuscar.Text.Trim(), "'", "''")
+        Dim filtro As String = txtBuscar.Text.Trim()
         Dim consulta As String = "SELECT numVenta, tipo, fecha, codCliente, nomCliente, total FROM ventas"
-        If filtro <> "" Then consulta &= " WHERE CStr(numVenta) = '" & filtro & "' OR nomCliente LIKE '%" & filtro & "%'"
-        gridVentas.DataSource = bd.ConsultaBD_DataTable(consulta & " ORDER BY fecha DESC, numVenta DESC")
+        Dim valores As Object() = {}
+        If filtro <> "" Then
+            consulta &= " WHERE numVenta = ? OR nomCliente LIKE ?"
+            valores = New Object() {CLng(Val(filtro)), "%" & filtro & "%"}
+        End If
+        gridVentas.DataSource = Principal.ConsultaSQL(bd, consulta & " ORDER BY fecha DESC, numVenta DESC", valores)
     End Sub
 
     Private Sub Aceptar(sender As Object, e As EventArgs)

@@ -111,8 +111,9 @@ Partial Public Module Principal
 
     ''' <summary>The stock of a product (0 when the product is not found).</summary>
     Friend Function ObtenerStock(ByVal bd As ConexionBD.ConexionBD, ByVal codigo As Object) As Double
-        Dim valor As Object = bd.ConsultaBD_Rapida("SELECT Stock FROM Producto WHERE Codigo='" & Replace(CStr(codigo), "'", "''") & "'", 0)
-        Return CDbl(valor)
+        Dim datos As DataTable = ConsultaSQL(bd, "SELECT Stock FROM Producto WHERE Codigo = ?", "" & CStr(codigo))
+        If datos.Rows.Count = 0 OrElse IsDBNull(datos.Rows(0)(0)) Then Return 0
+        Return CDbl(datos.Rows(0)(0))
     End Function
 
     ''' <summary>

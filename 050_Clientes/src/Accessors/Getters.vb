@@ -5,9 +5,6 @@ Namespace Global.Accessors
     ''' and rounding mode alike).
     ''' </summary>
     Public NotInheritable Class ColumnMappings
-        Public Shared Function GetValue(n As Integer) As Integer
-            Return 0
-        End Function
         Public Shared Function c7437ffddddb509a3efbc035bb19185f2(n As Integer) As Double
             Return 0
         End Function
@@ -18,15 +15,6 @@ Namespace Global.Accessors
 
     ''' <summary>Stand-in for the getter of the texts this part keeps encoded: returns "".</summary>
     Public NotInheritable Class ColumnNameResolver
-        Public Shared Function GetName(n As Integer) As String
-            Return ""
-        End Function
-        Public Shared Function GetString(n As Integer) As String
-            Return ""
-        End Function
-        Public Shared Function GetColumnName(n As Integer) As String
-            Return ""
-        End Function
         Public Shared Function c01c3d9aad2bb6ae2a06cfafbb5935243(n As Integer) As String
             Return ""
         End Function
