@@ -1069,6 +1069,14 @@ CREATE TABLE ventas (
     fechaCobro DATETIME
 );
 
+-- 050_Clientes (the deleted delivery notes, frmAlbaranesBorrados: those whose number albaranes no longer holds)
+CREATE TABLE ALBARANES_BORRADOS (
+    num_albaran INTEGER,
+    Total DOUBLE,
+    fechaAlbaran DATETIME,
+    codigo_cliente INTEGER
+);
+
 -- 018_PermisosEmpleado
 CREATE TABLE PERMISOS_EMPLEADOS (
     CODIGO_EMPLEADO INTEGER,
@@ -1762,7 +1770,8 @@ CREATE TABLE MovimientosVentas (
     debe DOUBLE,
     haber DOUBLE
 );
--- A work order saved as a delivery note: its header and its lines (frmOrdenTrabajo).
+-- A work order saved as a delivery note: its header and its lines (frmOrdenTrabajo); numalbaran is the number
+-- that 050's deleted delivery notes look for.
 CREATE TABLE Albaranes (
     nv_id INTEGER,
     nv_fecha DATETIME,
@@ -1771,7 +1780,8 @@ CREATE TABLE Albaranes (
     nv_total DOUBLE,
     nv_tipo TEXT,
     nv_observaciones TEXT,
-    nv_estado TEXT
+    nv_estado TEXT,
+    numalbaran INTEGER
 );
 CREATE TABLE Albaranes_Det (
     nv_det_id INTEGER,

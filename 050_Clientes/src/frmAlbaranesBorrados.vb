@@ -83,10 +83,10 @@ Public Class frmAlbaranesBorrados
                 fila = gridRegistros.Rows.Add()
 
                 gridRegistros.Rows(fila).Cells("total").Value = consulta.Item("total")
-                gridRegistros.Rows(fila).Cells("numero").Value = consulta.Item("numero")
-                gridRegistros.Rows(fila).Cells("Fecha_Albaran").Value = consulta.Item("Fecha_Albaran")
+                gridRegistros.Rows(fila).Cells("numero").Value = consulta.Item("num_albaran")
+                gridRegistros.Rows(fila).Cells("Fecha_Albaran").Value = consulta.Item("fechaAlbaran")
                 gridRegistros.Rows(fila).Cells("num_albaran").Value = num_albaran
-                gridRegistros.Rows(fila).Cells("fecha_albaran").Value = consulta.Item("fecha_albaran")
+                gridRegistros.Rows(fila).Cells("fecha_albaran").Value = consulta.Item("fechaAlbaran")
 
                 ' Only rows shown in the grid add to the total and the count.
                 total += consulta.Item("total")

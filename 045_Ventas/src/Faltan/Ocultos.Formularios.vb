@@ -1,9 +1,13 @@
-' Hidden texts and numbers of the sales screens: names whose value the program keeps with its hidden
-' texts (the same argument, at the same call of a sister screen, comes from Recursos.Cadenas/Enteros,
-' Traduccion or another hidden getter), and whose data is not in the repository. Each holds the empty
-' value of its type ("", 0); none decodes anything.
+' Names of the sales screens that no file declares. Most are hidden texts and numbers: names whose value
+' the program keeps with its hidden texts (the same argument, at the same call of a sister screen, comes
+' from Recursos.Cadenas/Enteros, Traduccion or another hidden getter), and whose data is not in the
+' repository; each holds the empty value of its type ("", 0) and none decodes anything. The others are
+' the program's own names, as each one's comment says: read only by screens that nothing in the program
+' opens, or holding the value their reader takes by default.
 
 Partial Class frmPrincipalTalleres
+    ' Read only by the workshop menu, which nothing in the program opens (041 opens the shop's, Solver and
+    ' TalmeLin menus).
     ' The document type and caption each screen of the workshop menu is opened with; the shop's menu
     ' passes the same arguments as Recursos.Cadenas.Obtener(7096), (5168), (5202), (131126), (19978).
     Private ReadOnly Name_Facturas_Talleres As String = ""
@@ -31,6 +35,7 @@ Partial Class frmPrincipalTalleres
 End Class
 
 Partial Class frmPrincipalSolverTalleres
+    ' Read only by the workshop Solver menu, which nothing in the program opens.
     ' The document type or caption each screen of the workshop Solver menu is opened with (the shop's
     ' menu passes Recursos.Cadenas.Obtener(7096), (5202), (131126) and Recursos.Enteros.Obtener(142260)).
     Private NotInheritable Class ventasTalleres
@@ -47,9 +52,10 @@ Partial Class frmPrincipalSolverTalleres
 End Class
 
 Partial Class frmPrincipalSolver
-    ' What picks the distribution customers ("G") over the plain ones; the shop's menu makes the same
-    ' choice by hidden texts (TamTexto against Recursos.Cadenas.Obtener(130834), (130922)), and no
-    ' file sets it.
+    ' The program's own setting: "G" picks the distribution customers over the plain ones (the shop's
+    ' menu makes the same choice by hidden texts, TamTexto against Recursos.Cadenas.Obtener(130834),
+    ' (130922)). No file sets it, so the quotes open the plain customers, as an installation without
+    ' distribution does.
     Private ReadOnly TipoCiudad As String = ""
 End Class
 
@@ -71,6 +77,7 @@ Partial Module Principal
 End Module
 
 Partial Class frmRecogida
+    ' The pick-up is opened only from the workshop menu, which nothing in the program opens.
     ' The pick-up's messages, titles and grid columns read by text number (MSGnnnn, TITULOnnnn,
     ' COL_nnnn and the totals' columns beside them): texts of the program's hidden table.
     Private ReadOnly COL_0321 As String = ""
@@ -100,18 +107,21 @@ Partial Class frmRecogida
 End Class
 
 Partial Class frmCobroFactura
-    ' The paper the collection's documents print on, and the set clause of a refund's update of the
-    ' collection row: the other set clauses of this code are hidden text (empty in the first commit).
+    ' Nothing in the program opens the collection screen. The paper the collection's documents print on
+    ' ("" is MostrarReport's default paper), and the set clause of a refund's update of the collection
+    ' row: the other set clauses of this code are hidden text (empty in the first commit).
     Private ReadOnly IrA As String = ""
     Private ReadOnly WhereMasUno As String = ""
 End Class
 
 Partial Module Principal
-    ' The paper the sales history prints on (MostrarReport's size), read under this name.
+    ' The paper the sales history prints on (MostrarReport's size), read under this name: "" is
+    ' MostrarReport's default paper, the one the history's other prints use.
     Friend ReadOnly PasswordEmpleado As String = ""
 End Module
 
 Partial Class frmHistoricoTalleres
+    ' The workshop history is opened only from the workshop menus, which nothing in the program opens.
     ' The document groups (tables) whose deletion is checked, the e-invoice cancellation's caption and
     ' the messages of the deletion: the program's hidden texts.
     Private ReadOnly Meta_Group As String = ""

@@ -98,7 +98,8 @@ Friend Class Traduccion
     Public Shared Function GetTränslatiön(ByVal ParamArray valores() As Object) As String
         Return ""
     End Function
-    ' The translated texts that the files read by name (their text is not in the repository).
+    ' The translated texts that the files read by name (their text is not in the repository); only
+    ' frmHistoricoDistribucion, which nothing in the program opens, reads them.
     Public Class traduccion
         Public Shared ReadOnly Facturas As String = ""
         Public Shared ReadOnly num_Documento As String = ""
@@ -123,7 +124,8 @@ End Module
 
 Namespace Global.A
     Friend Class Text
-        ' The program's own amount format is hidden with the rest: the amount is given as it comes.
+        ' The program's own amount format: nothing says which; only the workshop history's
+        ' EliminarVinculoComprobante, which nothing calls, reads it, and the amount is given as it comes.
         Public Shared Function F_FormatoCantidades(ByVal valor As Object) As Object
             Return valor
         End Function

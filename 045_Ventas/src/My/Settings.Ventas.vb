@@ -1,4 +1,5 @@
-' The user settings the sales screens read (My.Settings.X) that the settings file lacked.
+' The user settings the sales screens read (My.Settings.X) that the settings file lacked, with their defaults;
+' only frmHistoricoDistribucion, which nothing in the program opens, reads them.
 
 Namespace My
     Partial Friend NotInheritable Class MySettings
