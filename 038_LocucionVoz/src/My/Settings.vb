@@ -1,6 +1,6 @@
-' The project's settings: the database that holds the recorded help audios that frmConsultas lists,
-' and the table of those audios. The program's .config can change them (section
-' applicationSettings/LocucionVoz.My.MySettings).
+' The project's settings: the database that holds the recorded help audios that frmConsultas lists (the
+' program's own, as 027's AbrirConexion opens it) and the table of those audios. The program's .config
+' can change them (section applicationSettings/LocucionVoz.My.MySettings).
 Namespace My
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
@@ -14,7 +14,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
-         Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=BaseDatos.accdb;Persist Security Info=False")>
+         Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=belmemex_master.accdb;Persist Security Info=False")>
         Public ReadOnly Property CadenaConexion() As String
             Get
                 Return CType(Me("CadenaConexion"), String)
