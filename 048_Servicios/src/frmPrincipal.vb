@@ -142,7 +142,7 @@ Partial Public Class frmPrincipal
         dt = _database.ConsultaBD_DataTable(consulta)
         cbSubSeccion.DataSource = dt
         cbSubSeccion.ValueMember = "idSubSeccion"
-        cbSubSeccion.DisplayMember = "Descripcion"
+        cbSubSeccion.DisplayMember = "SubSeccion"
     End Sub
 
     Private Sub LoadServices()

@@ -24,8 +24,9 @@ Public Class ServiciosPruebas
                 Assert.Equal(40.0, CDbl(bd.Valor("SELECT Precio FROM Tienda_serv WHERE Codigo = 1 AND idTPV = 'S1' AND idSeccion = 7")))
                 Assert.False(Ctl(Of Panel)(f, "frOkCancel").Visible)
 
-                ' The shown service's subsections are those of its section.
+                ' The shown service's subsections are those of its section, by name.
                 Assert.Equal(1, Ctl(Of ComboBox)(f, "cbSubSeccion").Items.Count)
+                Assert.Equal("Motor", Ctl(Of ComboBox)(f, "cbSubSeccion").GetItemText(Ctl(Of ComboBox)(f, "cbSubSeccion").Items(0)))
 
                 ' Clicking the first row shows it.
                 Ctl(Of TextBox)(f, "txtDescripcion").Text = "borrador"
