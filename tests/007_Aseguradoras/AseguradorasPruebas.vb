@@ -106,4 +106,16 @@ Public Class AseguradorasPruebas
             End Try
         End Using
     End Sub
+    <Fact>
+    Public Sub ElDibujoDeMensajeAbreElEnvioDeMensajes()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim f = Abrir(bd)
+            Try
+                CierreDialogos.Pulsar(Ctl(Of PictureBox)(f, "PictureBox3"))
+                Assert.StartsWith("frmMensaje|", dialogos.Vistos.Single())
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
 End Class
