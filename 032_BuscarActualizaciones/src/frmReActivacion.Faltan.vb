@@ -6,23 +6,28 @@ Module ConstantesReActivacion
     Friend Const DESCUENTO_MAYOR As Integer = 50
     Friend Const DESCUENTO_MENOR As Integer = 30
 
-    ' Sustitutos con el valor vacío de textos y valores que el programa oculta: el final de las consultas y
-    ' altas de TICKETS (FacturacionElectronicaPV pone un texto oculto en el mismo sitio de las suyas) y los
-    ' días de licencia que se suman a la fecha de instalación (041 suma valores ocultos del mismo modo).
+    ' El final de la consulta y de la baja de TICKETS por disco: la condición ya termina en el disco y el
+    ' procesador, no lleva nada más.
     Friend Const vb_Cadena As String = ""
+    ' El final de la fila de activación que se da de alta en TICKETS: el texto del primer commit no lleva
+    ' nombres de campo (la forma campo@valor de Insert_BD_Local), así que esa alta no escribe nada sea cual
+    ' sea este valor.
     Friend Const vb_Fecha As String = ""
-    Friend Const FECHA_CADUCIDAD As Integer = 0
+    ' Los días de la licencia que se suman a la fecha de instalación para mostrar su caducidad: los mismos
+    ' que da por defecto el alta de la activación (041, LicenseManager.InsertActivationRecord).
+    Friend Const FECHA_CADUCIDAD As Integer = 120
 End Module
 
 ''' <summary>
-''' Sustituto con valores vacíos: el equipo y la tienda con que la oferta abre su propia conexión (nadie
-''' la abre así) y la consulta del nombre del negocio (LETREROS), textos que el programa no da.
+''' El equipo y la tienda con que la oferta abre su propia conexión (nadie la abre así: sustitutos con el
+''' valor vacío) y la consulta del nombre del negocio que pone por título (la columna LETREROS de los datos
+''' de la empresa; quien la llama le añade el cliente y la tienda).
 ''' </summary>
 Friend NotInheritable Class c_BD
     Friend Const disco_num As String = ""
     Friend Const proc As String = ""
     Friend Const tienda As String = ""
-    Friend Const SerieProg As String = ""
+    Friend Const SerieProg As String = "SELECT LETREROS FROM datosempresa WHERE LETREROS IS NOT NULL"
 End Class
 
 Partial Public Class frmReActivacion

@@ -384,6 +384,18 @@ CREATE TABLE Actualizaciones (
 CREATE TABLE Tit_Costos (
     desc_informacion TEXT
 );
+
+-- The repair request (frmRecuperar): the agency's codes and name, and the activation code of this machine.
+CREATE TABLE datosagencia (
+    coddelegacion TEXT,
+    codsuccentral TEXT,
+    razonsocial TEXT
+);
+
+CREATE TABLE datosGenerales (
+    [key] TEXT,
+    codActivacion TEXT
+);
 -- 013_TipoRevision (the form's SQL names its table nombre_tabla)
 CREATE TABLE nombre_tabla (
     codigo INTEGER,
@@ -1822,4 +1834,38 @@ CREATE TABLE TICKETS (
     TICKET TEXT,
     DISCONUMERO TEXT,
     REFERIDO TEXT
+);
+
+-- The business name that the offer shows as its title (c_BD.SerieProg).
+ALTER TABLE datosempresa ADD COLUMN LETREROS TEXT;
+
+-- 028_prinoTro
+-- The licence request (frmSolicitar) sends the company code of the licence.
+CREATE TABLE licencia (
+    codigoEmpresa TEXT
+);
+
+-- The recovery (frmRecuperar) sends the company's name and phones (datosEmpresa is datosempresa).
+ALTER TABLE datosempresa ADD COLUMN empresa TEXT;
+ALTER TABLE datosempresa ADD COLUMN fijo TEXT;
+ALTER TABLE datosempresa ADD COLUMN local TEXT;
+
+-- The change of machine (frmCambioEquipo) sends the last user of the installation and the customer's lid.
+CREATE TABLE cli_usuarios (
+    cli_usuario INTEGER
+);
+ALTER TABLE Clientes ADD COLUMN lid TEXT;
+ALTER TABLE Clientes ADD COLUMN cli TEXT;
+
+-- The registration (frm_Registro.ValidarLic) reads the number its checks use.
+CREATE TABLE regdor (
+    num_id TEXT
+);
+
+-- The activation (frm_RegistroAZ) waits after a failed attempt: the hours to wait and, in Empresa, the
+-- attempt's time in ticks.
+CREATE TABLE INTENTOSREGISTRO (
+    DATO TEXT,
+    HORAS INTEGER,
+    Empresa INTEGER
 );

@@ -1,4 +1,6 @@
-''' <summary>028: the registration hub, licence recovery and the licence request form.</summary>
+Imports System.Net
+
+''' <summary>028: the registration hub, licence recovery, the licence request form and the change of machine.</summary>
 Public Class PrinoTroPruebas
 
     <Fact>
@@ -47,6 +49,36 @@ Public Class PrinoTroPruebas
             Assert.Single(CierreDialogos.Durante(Sub() Assert.False(f.ValidarCampos())))
             Ctl(Of TextBox)(f, "txtEmail").Text = "bar@correo.example"
             Assert.Empty(CierreDialogos.Durante(Sub() Assert.True(f.ValidarCampos())))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The change of machine (opened from frm_RegistroAZ with its Utilidades1) sends the last user of the
+    ''' installation and the customer's lid to the registration service, which refuses: nothing is repaired or
+    ''' marked for restart.
+    ''' </summary>
+    <Fact>
+    Public Sub CambioDeEquipoLlegaAlServicioDeRegistroQueLoRechaza()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO cli_usuarios (cli_usuario) VALUES (5)")
+            bd.Ejecutar("INSERT INTO Clientes (lid, cli) VALUES ('L9', 'D1AZ')")
+            Using hub As New prinoTro.frm_RegistroAZ(bd.Conexion, "D1", "P1", "AZ", True),
+                  f As New prinoTro.frmCambioEquipo(New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "", ""))
+                f.Show()
+                Ctl(Of TextBox)(f, "txtEmail").Text = "bar@correo.example"
+                Dim servicio As HttpListener = ServicioRegistro.Servidor.Iniciar("http://localhost:8744/")
+                Try
+                    Using dialogos As New CierreDialogos() With {.Respuesta = DialogResult.Yes}
+                        Dim rechazo = Assert.Throws(Of WebException)(Sub() Ctl(Of Button)(f, "cmdEnvio").PerformClick())
+                        Assert.Equal(HttpStatusCode.Forbidden, DirectCast(rechazo.Response, HttpWebResponse).StatusCode)
+                        Assert.Single(dialogos.Vistos)
+                    End Using
+                Finally
+                    servicio.Stop()
+                End Try
+                Assert.True(Ctl(Of Panel)(f, "Panel2").Visible)
+                Assert.False(Ctl(Of Panel)(f, "frEspera").Visible)
+            End Using
         End Using
     End Sub
 End Class

@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.Threading
 
 ''' <summary>
-''' 032: la oferta de reactivación (frmReActivacion, como la abren los menús Solver y TalmeLin): la solicitud
+''' 032: la oferta de reactivación (frmReActivacion, como la abren los menús Solver y TalmeLin): su apertura, la solicitud
 ''' de descuento al servicio de licencias (el sustituto de este equipo no concede nada) y el vale impreso.
 ''' </summary>
 Public Class ReActivacionPruebas
@@ -63,5 +63,22 @@ Public Class ReActivacionPruebas
         Finally
             Thread.CurrentThread.CurrentCulture = cultura
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaOfertaAbreConElNombreDelNegocioYLaCaducidadDeLaLicencia()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO datosempresa (LETREROS) VALUES ('Bar Central')")
+            bd.Ejecutar("INSERT INTO LICENCIAS (DISCO, PROCESADOR, CLAVE, FECHA_INSTALACION) VALUES ('1234', 'P1', 'estadoLic', '2024-03-01')")
+            Using f As New Buscar_Actualizaciones.frmReActivacion(30, New Utilidades.Utilidades1(bd.Conexion, "1234", "P1", "TPV", ""),
+                                                                  New ConexionBD.ConexionBD(bd.Conexion, 0, 0))
+                f.Show()
+                Assert.True(f.Visible)
+                Assert.Equal("Bar Central", Ctl(Of Label)(f, "lblTitulo").Text)
+                ' Los 120 días de la licencia desde la instalación.
+                Assert.Equal(CStr(#6/29/2024#), Ctl(Of Label)(f, "lblFechaCad").Text)
+                Assert.NotEqual("", Ctl(Of Label)(f, "Label13").Text)
+            End Using
+        End Using
     End Sub
 End Class
