@@ -10,8 +10,8 @@ Module ConstantesReActivacion
     ' procesador, no lleva nada más.
     Friend Const vb_Cadena As String = ""
     ' El final de la fila de activación que se da de alta en TICKETS: el texto del primer commit no lleva
-    ' nombres de campo (la forma campo@valor de Insert_BD_Local), así que esa alta no escribe nada sea cual
-    ' sea este valor.
+    ' nombres de campo (la forma campo@valor de Insert_BD_Local), así que esa alta falla sea cual sea este
+    ' valor (la solicitud ya se ha enviado y la baja de TICKETS ya se ha hecho).
     Friend Const vb_Fecha As String = ""
     ' Los días de la licencia que se suman a la fecha de instalación para mostrar su caducidad: los mismos
     ' que da por defecto el alta de la activación (041, LicenseManager.InsertActivationRecord).
