@@ -497,9 +497,9 @@ Public Class frmPlantillas
                 End If
 
                 'Eliminaremos la plantilla antes de continuar, ya que, puede estar desactualizada
-                bdconx.Delete_BD_Local("Plantillas", "where nombre='" & nomSQL & "'")
+                bdconx.Delete_BD_Local("Plantillas", "nombre='" & nomSQL & "'")
                 ' Runs after the delete above, so each name keeps a single record.
-                bdconx.Insert_BD_Local("Plantillas", strSQL, "")
+                bdconx.GrabacionBD(strSQL)
                 lblGuardado.Visible = True
                 tmrGuardado.Enabled = True
             Else

@@ -55,7 +55,7 @@ Public Class frmListaClientesPromos
     Public Sub lanzarPrincipal()
         InitializeComponent()
 
-        COLOREADOR = New Redimensionar.Colorear(BD.cn, UTILIDADES_GENERALES.disco_num, UTILIDADES_GENERALES.proc)
+        COLOREADOR = New Redimensionar.Colorear(BD.conexion, UTILIDADES_GENERALES.disco_num, UTILIDADES_GENERALES.proc)
         COLOREADOR.ColorearFormulario(Me)
 
         frLeyendaColor.BackColor = Color.LightPink
@@ -92,8 +92,8 @@ Public Class frmListaClientesPromos
 #Region "Rejilla con los usuarios"
 
     Private Sub cdrgUsuarios()
-        ' The DataSet must contain a table named "Table".
-        Me.gridClientes.DataSource() = CONSULTA_LISTADO.Tables("Table")
+        ' The list is the DataSet's one table, whatever name its caller gave it.
+        Me.gridClientes.DataSource() = CONSULTA_LISTADO.Tables(0)
         ' Phones are checked before sends are counted, so rows forced to "No" are not included in
         ' txtEnviar.
         comprobarTelefonos()
@@ -101,7 +101,7 @@ Public Class frmListaClientesPromos
     End Sub
     Private Sub obtenerCreditos()
         Dim dr As DataTableReader
-        dr = BD.ExecuteReader("SELECT * FROM sms_telefonos")
+        dr = BD.ConsultaBD_DataTableReader("SELECT * FROM sms_telefonos")
 
         If dr.Read() Then
 

@@ -121,7 +121,7 @@ Partial Public Class frm_ContratoConfi
         ' user edits and show the save buttons; set back to True only at the end.
         caOEntabla = False
         txtContrato.Text = ""
-        dataReader = diBD.ConsultaBD("Select mcontrato,IMPRIMIR_CONTRATO From CLIENTE_CONTRATO")
+        dataReader = diBD.ConsultaBD("Select mcontrato,IMPRIMIR_CONTRATO,NOMBRE,SI From CLIENTE_CONTRATO")
         ' Only the first row is read. With no row the contract box stays empty and the checkbox
         ' keeps its current state.
         If dataReader.Read Then

@@ -814,6 +814,191 @@ CREATE TABLE CLIENTE_CONTRATO (
     SI TEXT
 );
 
+-- The demo data that FrmInfoDatosPrueba empties (rows of a client and shop when the connection names them).
+CREATE TABLE Tareas (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Trabajos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE PedidosTrabajos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasTrabajos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE AyudasTrabajos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasTrabajosCostes (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasTrabajosFacturas (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasAlbaran (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE TrabajosPoblaciones (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasIncidenciasClientes (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE TareasProveedores (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasAlbaranProveedores (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasPresupuestos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE TrabajosProveedores (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasPedidos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE PresupuestosProveedores (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE CajasClientes (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE CajasProveedores (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasPresupuesto (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasAlbaranPresupuesto (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE FacturasEmitidas (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Oficios (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE CentrosTrabajo (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE CentrosGestores (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE DocumentosIncidencias (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE DocumentosIncidenciasClientes (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Clientes_Central (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE CajasCentros (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Averias (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE HistoricoKmMantenimientosVehiculos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Incidencias_Vehiculos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE AveriasVehiculos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasMantenimientosVehiculos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasHorasTrabajadas (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE MantenimientosVehiculos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasAyudas (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE LineasClientesDocumentos (
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Presupuestos (
+    NumPresupuesto INTEGER,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+CREATE TABLE Cajas (
+    id INTEGER,
+    NumSerie TEXT,
+    Caja TEXT,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+-- Fault types: the defaults (Predeterminado) stay when the demo data go.
+CREATE TABLE TipoAveria (
+    Predeterminado BIT,
+    ID_CLIENTE INTEGER,
+    TIENDA INTEGER
+);
+-- The licence registrations (021's RegistroAzure writes them; the demo-data removal empties them).
+CREATE TABLE Registros (
+    Id_cliente TEXT,
+    Buscar TEXT,
+    Fabricante TEXT,
+    Activo TEXT,
+    NumeroRegistro TEXT,
+    Fecha_registro DATETIME,
+    Fecha_caducidad DATETIME,
+    Tipo_licencia TEXT,
+    Licencia TEXT,
+    Observaciones TEXT,
+    Equipo TEXT,
+    Programa TEXT,
+    CodEmpleado TEXT,
+    TIENDA INTEGER
+);
+
 -- Bancos, TipoCliente, Zonas, Paises (catalogues of the maintenance menu; FormasPago is 014's table)
 CREATE TABLE Bancos (
     codBanco INTEGER PRIMARY KEY,
@@ -1213,6 +1398,14 @@ CREATE TABLE Creditos_Correo (
     Credito INTEGER,
     Identificador TEXT
 );
+-- The default text of the mails that send invoices, quotes and delivery notes (frmTextoEnvioFacturas),
+-- one row per document type (Tipo); Access numbers start at 0.
+CREATE TABLE textoPdf (
+    Tipo TEXT,
+    Texto MEMO,
+    IdCliente INTEGER DEFAULT 0,
+    tienda INTEGER DEFAULT 0
+);
 
 -- 037_AgenciaTransportes
 CREATE TABLE AgenciasTransportes (
@@ -1280,6 +1473,47 @@ CREATE TABLE plantillas (
 CREATE TABLE COMUNIDADES (
     IDCOMUNI INTEGER,
     NOMBRE TEXT
+);
+-- The customer lists the SMS menu and its promotions send to (frmListaClientesPromos shows nombre, apellidos,
+-- telefono and codigo), the length of a valid number (cpp) and the credits, and the menu's flag.
+CREATE TABLE sms_deudas (
+    na TEXT,
+    apellido1 TEXT,
+    telef TEXT
+);
+CREATE TABLE sms_generica (
+    codigo INTEGER,
+    nombre TEXT,
+    apellidos TEXT,
+    telefono TEXT
+);
+CREATE TABLE Cliente (
+    Codigo INTEGER,
+    DNI TEXT,
+    Nombre TEXT,
+    Apellidos TEXT,
+    Telefono TEXT,
+    Cod_Postal TEXT,
+    Fecha_Actualizacion DATETIME,
+    Euros DOUBLE
+);
+CREATE TABLE sms_telefonos (
+    cpp INTEGER,
+    creditos TEXT,
+    usercode TEXT,
+    ip TEXT
+);
+CREATE TABLE Tabla_Propiedades (
+    Max_Longitud_Cadenas INTEGER
+);
+CREATE TABLE sms_configuracion (
+    Bandera TEXT
+);
+-- The SMS sender (frmCambioRemitente).
+CREATE TABLE ConfigRemitente (
+    RemitenteCliente TEXT,
+    TamanioRemitente INTEGER,
+    Telefono TEXT
 );
 
 -- 038_LocucionVoz

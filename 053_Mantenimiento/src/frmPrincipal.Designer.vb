@@ -57,20 +57,28 @@ Partial Class frmPrincipal
         Me.Panel1.Controls.Add(Me.Bandera)
         Me.Panel1.Controls.Add(Me.Label1)
         Me.Panel1.Name = "Panel1"
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Size = New System.Drawing.Size(1024, 50)
         '
         'Bandera
         '
         Me.Bandera.Image = CType(resources.GetObject("Bandera.Image"), System.Drawing.Image)
         Me.Bandera.Name = "Bandera"
+        Me.Bandera.Location = New System.Drawing.Point(12, 5)
+        Me.Bandera.Size = New System.Drawing.Size(40, 40)
         '
         'Label1
         '
         Me.Label1.Name = "Label1"
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(60, 12)
         Me.Label1.Text = cifrar.Mantenimiento_S
         '
         'Panel2
         '
         Me.Panel2.Name = "Panel2"
+        Me.Panel2.Location = New System.Drawing.Point(0, 50)
+        Me.Panel2.Size = New System.Drawing.Size(1024, 5)
         '
         'Button15
         '
@@ -79,12 +87,17 @@ Partial Class frmPrincipal
         Me.Button15.ForeColor = System.Drawing.Color.Black
         Me.Button15.Image = CType(resources.GetObject("Button15.Image"), System.Drawing.Image)
         Me.Button15.Name = "Button15"
+        Me.Button15.Location = New System.Drawing.Point(892, 590)
+        Me.Button15.Size = New System.Drawing.Size(120, 45)
+        Me.Button15.Text = "Salir"
         '
         'Panel3
         '
         Me.Panel3.Controls.Add(Me.Panel4)
         Me.Panel3.Controls.Add(Me.Button15)
         Me.Panel3.Name = "Panel3"
+        Me.Panel3.Location = New System.Drawing.Point(0, 55)
+        Me.Panel3.Size = New System.Drawing.Size(1024, 645)
         '
         'Panel4
         '
@@ -105,6 +118,8 @@ Partial Class frmPrincipal
         Me.Panel4.Controls.Add(Me.cmdProveedores)
         Me.Panel4.Controls.Add(Me.cmdProductos)
         Me.Panel4.Name = "Panel4"
+        Me.Panel4.Location = New System.Drawing.Point(12, 12)
+        Me.Panel4.Size = New System.Drawing.Size(1000, 570)
         '
         'PanelGrati
         '
@@ -114,11 +129,16 @@ Partial Class frmPrincipal
         Me.PanelGrati.Controls.Add(Me.Label4)
         Me.PanelGrati.Controls.Add(Me.Label9)
         Me.PanelGrati.Name = "PanelGrati"
+        Me.PanelGrati.Location = New System.Drawing.Point(780, 290)
+        Me.PanelGrati.Size = New System.Drawing.Size(210, 270)
+        Me.PanelGrati.Visible = False
         '
         'Label2
         '
         Me.Label2.ForeColor = System.Drawing.Color.Black
         Me.Label2.Name = "Label2"
+        Me.Label2.Location = New System.Drawing.Point(10, 10)
+        Me.Label2.Size = New System.Drawing.Size(190, 20)
         '
         'PictureBox2
         '
@@ -126,21 +146,29 @@ Partial Class frmPrincipal
         Me.PictureBox2.Image = CType(resources.GetObject("PictureBox2.Image"), System.Drawing.Image)
         Me.PictureBox2.InitialImage = CType(resources.GetObject("PictureBox2.InitialImage"), System.Drawing.Image)
         Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Location = New System.Drawing.Point(55, 35)
+        Me.PictureBox2.Size = New System.Drawing.Size(100, 100)
         '
         'Label3
         '
         Me.Label3.ForeColor = System.Drawing.Color.Black
         Me.Label3.Name = "Label3"
+        Me.Label3.Location = New System.Drawing.Point(10, 145)
+        Me.Label3.Size = New System.Drawing.Size(190, 20)
         '
         'Label4
         '
         Me.Label4.ForeColor = System.Drawing.Color.Black
         Me.Label4.Name = "Label4"
+        Me.Label4.Location = New System.Drawing.Point(10, 170)
+        Me.Label4.Size = New System.Drawing.Size(190, 20)
         '
         'Label9
         '
         Me.Label9.ForeColor = System.Drawing.Color.Black
         Me.Label9.Name = "Label9"
+        Me.Label9.Location = New System.Drawing.Point(10, 200)
+        Me.Label9.Size = New System.Drawing.Size(190, 60)
         '
         'Panel5
         '
@@ -150,32 +178,44 @@ Partial Class frmPrincipal
         Me.Panel5.Controls.Add(Me.Label8)
         Me.Panel5.Controls.Add(Me.Label6)
         Me.Panel5.Name = "Panel5"
+        Me.Panel5.Location = New System.Drawing.Point(780, 10)
+        Me.Panel5.Size = New System.Drawing.Size(210, 270)
         '
         'Label5
         '
         Me.Label5.ForeColor = System.Drawing.Color.Black
         Me.Label5.Name = "Label5"
+        Me.Label5.Location = New System.Drawing.Point(10, 10)
+        Me.Label5.Size = New System.Drawing.Size(190, 20)
         '
         'PictureBox1
         '
         Me.PictureBox1.BackColor = System.Drawing.Color.Transparent
         Me.PictureBox1.Image = CType(resources.GetObject("PictureBox1.Image"), System.Drawing.Image)
         Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Location = New System.Drawing.Point(55, 35)
+        Me.PictureBox1.Size = New System.Drawing.Size(100, 100)
         '
         'Label7
         '
         Me.Label7.ForeColor = System.Drawing.Color.Black
         Me.Label7.Name = "Label7"
+        Me.Label7.Location = New System.Drawing.Point(10, 145)
+        Me.Label7.Size = New System.Drawing.Size(190, 20)
         '
         'Label8
         '
         Me.Label8.ForeColor = System.Drawing.Color.Black
         Me.Label8.Name = "Label8"
+        Me.Label8.Location = New System.Drawing.Point(10, 170)
+        Me.Label8.Size = New System.Drawing.Size(190, 20)
         '
         'Label6
         '
         Me.Label6.ForeColor = System.Drawing.Color.Black
         Me.Label6.Name = "Label6"
+        Me.Label6.Location = New System.Drawing.Point(10, 200)
+        Me.Label6.Size = New System.Drawing.Size(190, 60)
         '
         'cmdSubSecciones
         '
@@ -184,6 +224,9 @@ Partial Class frmPrincipal
         Me.cmdSubSecciones.ForeColor = System.Drawing.Color.Black
         Me.cmdSubSecciones.Image = CType(resources.GetObject("cmdSubSecciones.Image"), System.Drawing.Image)
         Me.cmdSubSecciones.Name = "cmdSubSecciones"
+        Me.cmdSubSecciones.Location = New System.Drawing.Point(390, 80)
+        Me.cmdSubSecciones.Size = New System.Drawing.Size(180, 60)
+        Me.cmdSubSecciones.Text = "SubSecciones"
         '
         'cmdPaises
         '
@@ -192,6 +235,9 @@ Partial Class frmPrincipal
         Me.cmdPaises.ForeColor = System.Drawing.Color.Black
         Me.cmdPaises.Image = CType(resources.GetObject("cmdPaises.Image"), System.Drawing.Image)
         Me.cmdPaises.Name = "cmdPaises"
+        Me.cmdPaises.Location = New System.Drawing.Point(200, 220)
+        Me.cmdPaises.Size = New System.Drawing.Size(180, 60)
+        Me.cmdPaises.Text = "Países"
         '
         'cmdZonas
         '
@@ -200,6 +246,9 @@ Partial Class frmPrincipal
         Me.cmdZonas.ForeColor = System.Drawing.Color.Black
         Me.cmdZonas.Image = CType(resources.GetObject("cmdZonas.Image"), System.Drawing.Image)
         Me.cmdZonas.Name = "cmdZonas"
+        Me.cmdZonas.Location = New System.Drawing.Point(10, 220)
+        Me.cmdZonas.Size = New System.Drawing.Size(180, 60)
+        Me.cmdZonas.Text = "Zonas"
         '
         'cmdTipodeCliente
         '
@@ -208,6 +257,9 @@ Partial Class frmPrincipal
         Me.cmdTipodeCliente.ForeColor = System.Drawing.Color.Black
         Me.cmdTipodeCliente.Image = CType(resources.GetObject("cmdTipodeCliente.Image"), System.Drawing.Image)
         Me.cmdTipodeCliente.Name = "cmdTipodeCliente"
+        Me.cmdTipodeCliente.Location = New System.Drawing.Point(580, 150)
+        Me.cmdTipodeCliente.Size = New System.Drawing.Size(180, 60)
+        Me.cmdTipodeCliente.Text = "Tipos de Clientes"
         '
         'cmdBancos
         '
@@ -216,6 +268,9 @@ Partial Class frmPrincipal
         Me.cmdBancos.ForeColor = System.Drawing.Color.Black
         Me.cmdBancos.Image = CType(resources.GetObject("cmdBancos.Image"), System.Drawing.Image)
         Me.cmdBancos.Name = "cmdBancos"
+        Me.cmdBancos.Location = New System.Drawing.Point(390, 150)
+        Me.cmdBancos.Size = New System.Drawing.Size(180, 60)
+        Me.cmdBancos.Text = "Bancos"
         '
         'cmdTarifas
         '
@@ -224,6 +279,9 @@ Partial Class frmPrincipal
         Me.cmdTarifas.ForeColor = System.Drawing.Color.Black
         Me.cmdTarifas.Image = CType(resources.GetObject("cmdTarifas.Image"), System.Drawing.Image)
         Me.cmdTarifas.Name = "cmdTarifas"
+        Me.cmdTarifas.Location = New System.Drawing.Point(200, 150)
+        Me.cmdTarifas.Size = New System.Drawing.Size(180, 60)
+        Me.cmdTarifas.Text = "Tarifas de Precios"
         '
         'cmdCambioPrecios
         '
@@ -232,6 +290,9 @@ Partial Class frmPrincipal
         Me.cmdCambioPrecios.ForeColor = System.Drawing.Color.Black
         Me.cmdCambioPrecios.Image = CType(resources.GetObject("cmdCambioPrecios.Image"), System.Drawing.Image)
         Me.cmdCambioPrecios.Name = "cmdCambioPrecios"
+        Me.cmdCambioPrecios.Location = New System.Drawing.Point(10, 150)
+        Me.cmdCambioPrecios.Size = New System.Drawing.Size(180, 60)
+        Me.cmdCambioPrecios.Text = "Cambio de Precios de Productos"
         '
         'cmdFPago
         '
@@ -240,6 +301,9 @@ Partial Class frmPrincipal
         Me.cmdFPago.ForeColor = System.Drawing.Color.Black
         Me.cmdFPago.Image = CType(resources.GetObject("cmdFPago.Image"), System.Drawing.Image)
         Me.cmdFPago.Name = "cmdFPago"
+        Me.cmdFPago.Location = New System.Drawing.Point(580, 80)
+        Me.cmdFPago.Size = New System.Drawing.Size(180, 60)
+        Me.cmdFPago.Text = "Formas de Pago"
         '
         'cmdSecciones
         '
@@ -248,6 +312,9 @@ Partial Class frmPrincipal
         Me.cmdSecciones.ForeColor = System.Drawing.Color.Black
         Me.cmdSecciones.Image = CType(resources.GetObject("cmdSecciones.Image"), System.Drawing.Image)
         Me.cmdSecciones.Name = "cmdSecciones"
+        Me.cmdSecciones.Location = New System.Drawing.Point(200, 80)
+        Me.cmdSecciones.Size = New System.Drawing.Size(180, 60)
+        Me.cmdSecciones.Text = "Secciones"
         '
         'cmdEmpleados
         '
@@ -256,6 +323,9 @@ Partial Class frmPrincipal
         Me.cmdEmpleados.ForeColor = System.Drawing.Color.Black
         Me.cmdEmpleados.Image = CType(resources.GetObject("cmdEmpleados.Image"), System.Drawing.Image)
         Me.cmdEmpleados.Name = "cmdEmpleados"
+        Me.cmdEmpleados.Location = New System.Drawing.Point(10, 80)
+        Me.cmdEmpleados.Size = New System.Drawing.Size(180, 60)
+        Me.cmdEmpleados.Text = "Empleados"
         '
         'cmdClientes
         '
@@ -264,6 +334,9 @@ Partial Class frmPrincipal
         Me.cmdClientes.ForeColor = System.Drawing.Color.Black
         Me.cmdClientes.Image = CType(resources.GetObject("cmdClientes.Image"), System.Drawing.Image)
         Me.cmdClientes.Name = "cmdClientes"
+        Me.cmdClientes.Location = New System.Drawing.Point(580, 10)
+        Me.cmdClientes.Size = New System.Drawing.Size(180, 60)
+        Me.cmdClientes.Text = "Clientes"
         '
         'cmdServicios
         '
@@ -272,6 +345,9 @@ Partial Class frmPrincipal
         Me.cmdServicios.ForeColor = System.Drawing.Color.Black
         Me.cmdServicios.Image = CType(resources.GetObject("cmdServicios.Image"), System.Drawing.Image)
         Me.cmdServicios.Name = "cmdServicios"
+        Me.cmdServicios.Location = New System.Drawing.Point(200, 10)
+        Me.cmdServicios.Size = New System.Drawing.Size(180, 60)
+        Me.cmdServicios.Text = "Servicios"
         '
         'cmdProveedores
         '
@@ -280,6 +356,9 @@ Partial Class frmPrincipal
         Me.cmdProveedores.ForeColor = System.Drawing.Color.Black
         Me.cmdProveedores.Image = CType(resources.GetObject("cmdProveedores.Image"), System.Drawing.Image)
         Me.cmdProveedores.Name = "cmdProveedores"
+        Me.cmdProveedores.Location = New System.Drawing.Point(390, 10)
+        Me.cmdProveedores.Size = New System.Drawing.Size(180, 60)
+        Me.cmdProveedores.Text = "Proveedores"
         '
         'cmdProductos
         '
@@ -288,6 +367,9 @@ Partial Class frmPrincipal
         Me.cmdProductos.ForeColor = System.Drawing.Color.Black
         Me.cmdProductos.Image = CType(resources.GetObject("cmdProductos.Image"), System.Drawing.Image)
         Me.cmdProductos.Name = "cmdProductos"
+        Me.cmdProductos.Location = New System.Drawing.Point(10, 10)
+        Me.cmdProductos.Size = New System.Drawing.Size(180, 60)
+        Me.cmdProductos.Text = "Productos"
         '
         'frmPrincipal
         '
@@ -297,6 +379,8 @@ Partial Class frmPrincipal
         Me.Controls.Add(Me.Panel1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPrincipal"
+        Me.ClientSize = New System.Drawing.Size(1024, 700)
+        Me.Text = "Mantenimiento"
         Me.Panel1.ResumeLayout(False)
         Me.Panel1.PerformLayout()
         CType(Me.Bandera, System.ComponentModel.ISupportInitialize).EndInit()

@@ -24,6 +24,7 @@ Public Class AsistenciaPruebas
                 Dim form = Asistencia.frmPrincipal.Instance(bd.Conexion, "DISCO", "PROC")
                 form.Show()
                 Try
+                    Maquetados(form, "txtEmail", "txtConsulta", "cmdEnviar", "dgvConsultasAzure", "txtRespuestaAzure", "cmd_Salir")
                     Escribir(form, "txtEmail", "ana@tienda.example")
                     Escribir(form, "txtTelefono", "600111222")
                     Escribir(form, "txtConsulta", "No imprime el ticket")

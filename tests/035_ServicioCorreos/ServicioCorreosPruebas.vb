@@ -1,3 +1,5 @@
+Imports System.IO
+Imports System.Runtime.InteropServices
 Imports ServicioCorreos
 
 Public Class ServicioCorreosPruebas
@@ -91,6 +93,50 @@ Public Class ServicioCorreosPruebas
                 Assert.Equal({2, 1}, meses.Values.ToArray())
                 Assert.Equal(New Date(2024, 3, 1), meses.Keys.First())
             End Using
+        End Using
+    End Sub
+
+    ' Mono's own call that sets the process's arguments: Application.StartupPath is the folder of the first one.
+    <DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(argc As Integer, argv As String()) As Integer
+    End Function
+
+    <Fact>
+    Public Sub LaPlantillaGuardadaQuedaEnLaCarpetaDelPrograma()
+        ' The program as the build leaves it: Inicio.exe and the Plantillas folder beside the tests.
+        Dim carpeta As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim argumentos As String() = Environment.GetCommandLineArgs()
+        Dim nombre As String = "Ofertas" & Guid.NewGuid().ToString("N")
+        mono_runtime_set_main_args(1, {Path.Combine(carpeta, "Inicio.exe")})
+        Try
+            Using bd As New BaseDatosPrueba(), f As New frmPlantillas(Conexion(bd), Util(bd))
+                f.Show()
+                Ctl(Of TextBox)(f, "txtNomPlantilla").Text = nombre
+                Ctl(Of Button)(f, "btnPlantilla4").PerformClick()
+                Ctl(Of TextBox)(f, "txtPlantilla4").Text = "Hola, {nombre}"
+                Ctl(Of Button)(f, "bt_aceptar").PerformClick()
+                Assert.Equal("Hola, {nombre}", File.ReadAllText(Path.Combine(carpeta, "Plantillas", nombre & ".esq")))
+                Assert.Equal(4L, CLng(bd.Valor("SELECT Tipo FROM plantillas WHERE nombre = '" & nombre & "'")))
+            End Using
+        Finally
+            mono_runtime_set_main_args(argumentos.Length, argumentos)
+            File.Delete(Path.Combine(carpeta, "Plantillas", nombre & ".esq"))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElTextoDeLasFacturasSeGuardaYSeLeeAlVolver()
+        Using bd As New BaseDatosPrueba()
+            Dim f = frmTextoEnvioFacturas.Instance(Conexion(bd), Util(bd))
+            f.Show()
+            Ctl(Of TextBox)(f, "txtTexto").Text = "Adjuntamos su factura."
+            CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "bt_aceptar").PerformClick())
+            Ctl(Of RadioButton)(f, "rbPresu").Checked = True
+            Assert.Equal("", Ctl(Of TextBox)(f, "txtTexto").Text)
+            Ctl(Of RadioButton)(f, "rbFactura").Checked = True
+            Assert.Equal("Adjuntamos su factura.", Ctl(Of TextBox)(f, "txtTexto").Text)
+            f.Close()
+            Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM textoPdf")))
         End Using
     End Sub
 End Class

@@ -71,4 +71,81 @@ Public Class SmsPruebas
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ElMenuAbreMaquetadoYListaSusIdiomas()
+        Using bd As New BaseDatosPrueba()
+            Dim f = SMS.frmPrincipal.Instance(Conexion(bd), Util(bd))
+            f.Show()
+            Try
+                Assert.Equal({"ESPAÑOL", "CATALA", "EUSKARA", "GALEGO", "CASTELLANO", "DEUTSCH", "FRANÇAIS"}, Ctl(Of ListBox)(f, "lbIdiomas").Items.Cast(Of String)())
+                Maquetados(f, "cmdAlta", "cmdEnvioIndividual", "cmdPlantillas", "cmdPromos", "cmdGenericos", "cmdInformes", "cmdComprar", "cmdCumples", "cmdDeudas", "cmd_Salir")
+                Assert.Equal("Cumpleaños", Ctl(Of Button)(f, "cmdCumples").Text)
+                ' Without a registered sender only the sign-up and the exit work.
+                Assert.False(Ctl(Of Button)(f, "cmdEnvioIndividual").Enabled)
+            Finally
+                Ctl(Of Button)(f, "cmd_Salir").PerformClick()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ElCambioDeRemitenteGuardaElNuevo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO ConfigRemitente (RemitenteCliente, TamanioRemitente, Telefono) VALUES ('Tienda', 9, '600111222')")
+            Dim f = SMS.frmCambioRemitente.Instance(Conexion(bd), Util(bd), New Point(0, 0), New Size(700, 650))
+            f.Show()
+            Assert.Equal("Tienda", Ctl(Of TextBox)(f, "txtRemitente").Text)
+            Ctl(Of TextBox)(f, "txtNuevoRemitente").Text = "Tienda Sol"
+            Ctl(Of TextBox)(f, "txtTelefono").Text = "600333444"
+            Ctl(Of Button)(f, "cmdAceptar").PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal("Tienda Sol", bd.Valor("SELECT RemitenteCliente FROM ConfigRemitente"))
+            Assert.Equal("600333444", bd.Valor("SELECT Telefono FROM ConfigRemitente"))
+        End Using
+    End Sub
+
+    ''' <summary>The customers a list screen (frmListaClientesPromos) opened by the action shows: name and number of each row.</summary>
+    Private Shared Function ClientesListados(accion As Action) As List(Of String)
+        Dim filas As New List(Of String)
+        CierreDialogos.Durante(accion, Function(d)
+                                           If TypeOf d Is SMS.frmListaClientesPromos Then
+                                               For Each fila As DataGridViewRow In Ctl(Of DataGridView)(d, "gridClientes").Rows
+                                                   filas.Add(fila.Cells("nombre").Value & " " & fila.Cells("telefono").Value & " " & fila.Cells("enviar").Value)
+                                               Next
+                                           End If
+                                           Return True
+                                       End Function)
+        Return filas
+    End Function
+
+    <Fact>
+    Public Sub LasDeudasListanASusClientesDesdeElMenu()
+        Using bd As New BaseDatosPrueba()
+            ' A registered sender (what the sign-up leaves) and 9-digit numbers.
+            bd.Ejecutar("INSERT INTO CARACTERISTICAS (NOMBRE, DESCRIPCION) VALUES ('LOGO_EMPRESA', 'tA'), ('LEYENDA_EMPRESA', 'nL')")
+            bd.Ejecutar("INSERT INTO sms_telefonos (cpp, creditos) VALUES (9, '100')")
+            bd.Ejecutar("INSERT INTO sms_deudas (na, apellido1, telef) VALUES ('Ana', 'Sol', '600111222'), ('Luis', 'Mar', '6001')")
+            Dim f = SMS.frmPrincipal.Instance(Conexion(bd), Util(bd))
+            f.Show()
+            Try
+                Assert.Equal({"Ana 600111222 ", "Luis 6001 No"}, ClientesListados(Sub() Ctl(Of Button)(f, "cmdDeudas").PerformClick()))
+            Finally
+                Ctl(Of Button)(f, "cmd_Salir").PerformClick()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaPromocionPorCodigoPostalListaSusClientes()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO sms_telefonos (cpp) VALUES (9)")
+            bd.Ejecutar("INSERT INTO Cliente (Codigo, DNI, Nombre, Telefono, Cod_Postal) VALUES (1, '1A', 'Ana', '600111222', '28001'), (2, '2B', 'Luis', '600333444', '08001')")
+            Using f As New SMS.frmPromociones(Conexion(bd), Util(bd))
+                f.Show()
+                Ctl(Of TextBox)(f, "txtCodPostal").Text = "28001"
+                Assert.Equal({"Ana 600111222 "}, ClientesListados(Sub() Ctl(Of Button)(f, "btnOKCodPostal").PerformClick()))
+            End Using
+        End Using
+    End Sub
 End Class

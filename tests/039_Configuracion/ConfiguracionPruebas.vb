@@ -127,6 +127,65 @@ Public Class ConfiguracionPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ElContratoAbreMaquetadoConElTextoPorDefectoYGuardaElEscrito()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO CLIENTE_CONTRATO (IMPRIMIR_CONTRATO, NOMBRE, SI) VALUES (0, 'Tienda Sol', 'calle Mayor 1')")
+            Dim form = Abrir(bd)
+            Dim porDefecto As String = Nothing
+            Dim fuera As New List(Of String)
+            Try
+                Using New CierreDialogos(Function(d)
+                                    For Each nombre In {"txtContrato", "lblPiecontrato", "chImprimir", "lblInfo", "cmd_Salir"}
+                                        If Not DentroDeLaVentana(Ctl(Of Control)(d, nombre)) Then fuera.Add(nombre)
+                                    Next
+                                    porDefecto = Ctl(Of TextBox)(d, "txtContrato").Text
+                                    Escribir(d, "txtContrato", "Contrato de la tienda")
+                                    If Not DentroDeLaVentana(Ctl(Of Control)(d, "cmdAceptar")) Then fuera.Add("cmdAceptar")
+                                    Pulsar(d, "cmdAceptar")
+                                    Return True
+                                End Function)
+                    Pulsar(form, "cmdContratro")
+                End Using
+            Finally
+                Cerrar(form)
+            End Try
+            Assert.Empty(fuera)
+            Assert.Contains("Tienda Sol", porDefecto)
+            Assert.Contains("calle Mayor 1", porDefecto)
+            Assert.Equal("Contrato de la tienda", bd.Valor("SELECT mcontrato FROM CLIENTE_CONTRATO"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuitarLosDatosDePruebaVaciaSusTablas()
+        Using bd As New BaseDatosPrueba()
+            For Each tabla In {"Tareas", "Presupuestos", "LineasAlbaran", "Averias", "LineasFacturas"}
+                bd.Ejecutar("INSERT INTO " & tabla & " DEFAULT VALUES")
+            Next
+            bd.Ejecutar("INSERT INTO TipoAveria (Predeterminado) VALUES (0)")
+            bd.Ejecutar("INSERT INTO TipoAveria (Predeterminado) VALUES (-1)")
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "DISCO", "PROC", "TPV", Path.GetTempPath())
+            Using f As New Configuracion.FrmInfoDatosPrueba(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+                f.Show()
+                Dim avisos As New List(Of String)
+                ' The rows it writes in Registros at the end name no column ("Datos cliente" ...): the job stops there.
+                Dim fallo As Exception = Nothing
+                Using dialogos As New CierreDialogos()
+                    fallo = Record.Exception(Sub() Pulsar(f, "cmdEliminarDatosPrueba"))
+                    avisos = dialogos.Vistos
+                End Using
+                Assert.IsType(Of NullReferenceException)(fallo)
+                ' Each table it empties is in the schema; Facturas and Centros are the invoicing's and the ticket header's.
+                Assert.All(avisos, Sub(aviso) Assert.Matches("DELETE FROM (Facturas|Centros)$", aviso.Split(ChrW(10))(0).TrimEnd()))
+                For Each tabla In {"Tareas", "Presupuestos", "LineasAlbaran", "Averias", "LineasFacturas", "Registros"}
+                    Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM " & tabla)))
+                Next
+                Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM TipoAveria")))
+            End Using
+        End Using
+    End Sub
+
     ''' <summary>A one-sheet workbook (Hoja1) of header and row, written as the .xlsx format lays it out.</summary>
     Private Shared Sub HojaDeCalculo(ruta As String, cabecera As String(), fila As String())
         Dim celdas = Function(valores As String(), n As Integer) String.Concat(valores.Select(Function(v, i) "<c r=""" & ChrW(65 + i) & n & """ t=""inlineStr""><is><t>" & v & "</t></is></c>"))

@@ -18,6 +18,11 @@ Public Class MantenimientoPruebas
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd, New PermisosEmpleado.PermisosEmpleado(1, "Ana"))
             Try
+                Dim botones = {"cmdProductos", "cmdServicios", "cmdProveedores", "cmdClientes", "cmdEmpleados", "cmdSecciones", "cmdSubSecciones",
+                               "cmdFPago", "cmdCambioPrecios", "cmdTarifas", "cmdBancos", "cmdTipodeCliente", "cmdZonas", "cmdPaises", "Button15"}
+                Maquetados(form, botones)
+                Assert.DoesNotContain(botones, Function(b) Ctl(Of Button)(form, b).Text = "")
+                Assert.Equal(botones.Length, botones.Select(Function(b) Ctl(Of Button)(form, b).Text).Distinct().Count())
                 Pulsar(form, "cmdEmpleados")
                 Pulsar(form, "cmdBancos")
                 Pulsar(form, "cmdZonas")
@@ -33,7 +38,7 @@ Public Class MantenimientoPruebas
     <Fact>
     Public Sub UnaRestriccionDelEmpleadoLoImpide()
         Using bd As New BaseDatosPrueba()
-            bd.Ejecutar("INSERT INTO PERMISOS_EMPLEADOS (CODIGO_EMPLEADO, DLL, FORMULARIO, BOTON) VALUES (1, '', 'frmPrincipal', '')")
+            bd.Ejecutar("INSERT INTO PERMISOS_EMPLEADOS (CODIGO_EMPLEADO, DLL, FORMULARIO, BOTON) VALUES (1, '', 'frmPrincipal', 'Bancos')")
             Dim form = Abrir(bd, New PermisosEmpleado.PermisosEmpleado(1, "Ana"))
             Try
                 Dim avisos As New List(Of String)
@@ -42,9 +47,11 @@ Public Class MantenimientoPruebas
                                     Return True
                                 End Function)
                     Pulsar(form, "cmdBancos")
+                    Pulsar(form, "cmdZonas")
                 End Using
                 Assert.Equal({"frmPermisoDenegado"}, avisos)
                 Assert.DoesNotContain(Abiertos(), Function(f) TypeOf f Is Bancos.frmPrincipal)
+                Assert.Contains(Abiertos(), Function(f) TypeOf f Is Zonas.frmPrincipal)
             Finally
                 CerrarVentanas()
             End Try
