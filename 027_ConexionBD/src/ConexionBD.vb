@@ -306,7 +306,10 @@ Partial Public Class ConexionBD
         Dim strComandoUpdate As String
         Dim strComando As String
 
-        If esConectorADO Then
+        If InStr(Campos_Valores, "@") = 0 Then
+            ' A plain SET list (campo=valor, ...) is used as it is.
+            strComandoUpdate = Campos_Valores
+        ElseIf esConectorADO Then
             strComandoUpdate = EsquemaSqlExpressADO(Tabla, arCampos_Valores1, arCampos_Valores2)
         Else
             strComandoUpdate = EsquemaSqlExpress(Tabla, arCampos_Valores1, arCampos_Valores2)
