@@ -380,6 +380,7 @@ Partial Class frmPrincipal
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPrincipal"
         Me.ClientSize = New System.Drawing.Size(1024, 700)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Mantenimiento"
         Me.Panel1.ResumeLayout(False)
         Me.Panel1.PerformLayout()
