@@ -12,7 +12,7 @@ Partial Public Class frmAltaGastos
             cbConceptos.Items.Add(fila(0))
         Next
         CargarProveedores()
-        LlenarPanel(PanelFPago, Tabla(_conexion, "SELECT IdFormaPago, Nombre FROM FormasPago ORDER BY IdFormaPago"), AddressOf SeleccionFPago)
+        LlenarPanel(PanelFPago, Tabla(_conexion, "SELECT IdFormaPago, Nombre FROM FormasPago WHERE numDocumento IS NULL ORDER BY IdFormaPago"), AddressOf SeleccionFPago)
         LimpiarGasto()
         cargando = False
     End Sub

@@ -32,7 +32,7 @@ Partial Public Class frmDevolucionGastos
         For Each g As DataGridView In {gridGastos, gridHistPagos, gridImpuesto, gridPagos}
             g.AutoGenerateColumns = False
         Next
-        LlenarPanel(PanelFPago, Tabla(ConexionPPAL, "SELECT IdFormaPago, Nombre FROM FormasPago ORDER BY IdFormaPago"), AddressOf SeleccionFPago)
+        LlenarPanel(PanelFPago, Tabla(ConexionPPAL, "SELECT IdFormaPago, Nombre FROM FormasPago WHERE numDocumento IS NULL ORDER BY IdFormaPago"), AddressOf SeleccionFPago)
         lblDesde.Text = ""
         lblHasta.Text = ""
         CargarGastos()

@@ -12,7 +12,7 @@ Partial Public Class frmHistoricoGastos
             g.AutoGenerateColumns = False
         Next
         borrar.Visible = True
-        LlenarPanel(PanelFPago, Tabla(bd, "SELECT IdFormaPago, Nombre FROM FormasPago ORDER BY IdFormaPago"), AddressOf SeleccionFPago)
+        LlenarPanel(PanelFPago, Tabla(bd, "SELECT IdFormaPago, Nombre FROM FormasPago WHERE numDocumento IS NULL ORDER BY IdFormaPago"), AddressOf SeleccionFPago)
         cbProveedoresMod.DisplayMember = "nombre"
         cbProveedoresMod.ValueMember = "codigo_prov"
         cbProveedoresMod.DataSource = Tabla(bd, "SELECT codigo_prov, nombre FROM proveedores ORDER BY nombre")

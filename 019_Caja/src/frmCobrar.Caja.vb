@@ -63,6 +63,15 @@ Partial Public Class frmCobrar
         venta.GrabarDetalle_Factura(AppState.Database, numFactura, _saleNumber, False, _customerName, venta.trabajador.codigo, False)
         venta.GrabarCabecera_Factura(AppState.Database, AppState.IdCaja, numFactura, _saleNumber, CStr(lblNomFPago.Tag), tarjeta, False,
                                      _isTicketPending, _saleDate, txtObsVenta.Text, If(_isTicketPending, entrega, _totalAmount), optBoleta.Checked)
+        ' What was handed in, by kind, for the payment lines of the ticket (document type 0, a sale).
+        Dim vales As Double = _changeAmount + _cashReceivedAmount
+        Using cmd As New OleDbCommand("INSERT INTO FormasPago (tipoDocumento, numDocumento, total_efectivo, total_cheques, total_tarjeta, total_otros, total_vale) VALUES (0, ?, ?, 0, ?, 0, ?)", AppState.Database.conexion)
+            cmd.Parameters.AddWithValue("?", numFactura)
+            cmd.Parameters.AddWithValue("?", If(venta.visa, 0, entrega - vales))
+            cmd.Parameters.AddWithValue("?", If(venta.visa, entrega - vales, 0))
+            cmd.Parameters.AddWithValue("?", vales)
+            cmd.ExecuteNonQuery()
+        End Using
         venta.BorrarDetalle_Factura_Temp(AppState.Database, _saleNumber)
         venta.BorrarCabecera_Factura_Temp(AppState.Database, _saleNumber)
         NumFacturaCobrada = numFactura

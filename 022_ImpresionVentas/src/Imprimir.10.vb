@@ -98,8 +98,9 @@ Partial Public Class Imprimir
             End If
         End If
         Dim resultadoObtencionDato As String = ""
-        ' Keys match without regard to case, and an unknown key returns an empty string.
-        Select Case UCase(cadena)
+        ' Keys match without regard to case or the tag's brackets, and an unknown key returns an
+        ' empty string.
+        Select Case UCase(cadena.Trim("["c, "]"c))
             Case UCase("numVenta")
                 resultadoObtencionDato = numVenta
             Case UCase("fecha")

@@ -39,14 +39,14 @@ Partial Public Class Imprimir
                 ' CDbl throws if a row has no quantity or price.
                 Dim cantidadLinea As Double = CDbl(dtrDetallesVenta("cantidad"))
                 Dim precioLinea As Double = CDbl(dtrDetallesVenta("precio"))
-                ' Digit grouping is off so the number has no thousands separators and its width
-                ' stays predictable.
-                Dim aux = FormatNumber(cantidadLinea, numDecimales, , , TriState.False)
+                ' The line's amount, under the IMPORTE caption. Digit grouping is off so the number
+                ' has no thousands separators and its width stays predictable.
+                Dim aux = FormatNumber(CDbl(dtrDetallesVenta("importe")), numDecimales, , , TriState.False)
                 If abono Then
                     aux = "-" & aux
                 End If
-                ' With unit prices, the quantity is right-aligned to the unit-price caption width
-                ' and the price is put straight in front of it. Otherwise the quantity is aligned
+                ' With unit prices, the amount is right-aligned to the unit-price caption width
+                ' and the price is put straight in front of it. Otherwise the amount is aligned
                 ' to the amount caption width and gets one leading space.
                 If PrecioUnit Then
                     While aux.Length < CadenaPrecioUnit.Length
@@ -121,7 +121,7 @@ Partial Public Class Imprimir
                 "FROM " & eGlobal.TablaAsociadosVentas & " v, " & eGlobal.TablaAsociadosProductos & " p " +
                 "WHERE v.cod_tienda=p.cod_tienda AND v.cod_caja=p.cod_caja AND v.num_venta=p.num_venta AND v.cod_tienda='" & eGlobal.Settings.CodigoTienda & "' and v.num_caja='" & eGlobal.Settings.NumCaja & "' AND v.num_venta='" & numVenta & "'")
             While dtrDetallesBoleta.Read
-                Dim aux = FormatNumber(dtrDetallesBoleta("cantidad"), numDecimales, , , TriState.False)
+                Dim aux = FormatNumber(dtrDetallesBoleta("importe"), numDecimales, , , TriState.False)
                 If PrecioUnit Then
                     While aux.Length < CadenaPrecioUnit.Length
                         aux = " " & aux

@@ -117,13 +117,13 @@ Partial Public Class Imprimir
     End Function
     Private Function LineaDesglosesImpuestos(nombre As String, base As String, impuesto As String, numCaracteres As Integer) As String
         Dim texto As String
-        While Len(nombre) < numCaracteres * 4
+        While Len(nombre) < numCaracteres / 4
             nombre = nombre & " "
         End While
-        While Len(base) < numCaracteres * 3
+        While Len(base) < numCaracteres / 3
             base = " " & base
         End While
-        While Len(impuesto) < numCaracteres * 3
+        While Len(impuesto) < numCaracteres / 3
             impuesto = " " & impuesto
         End While
         texto = nombre & base & impuesto

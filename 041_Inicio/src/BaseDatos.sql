@@ -883,13 +883,51 @@ CREATE TABLE sistema (
     sis_nombreparametro TEXT,
     sis_textoparametroadicional TEXT
 );
-CREATE TABLE desgloseLDVenta (
-    numVenta INTEGER,
-    iva DOUBLE,
-    base DOUBLE,
-    cuota DOUBLE,
-    criterio_caja INTEGER,
-    equivalencia BIT
+-- The ticket of a sale reads the sale, its lines and their tax breakdown as the till's payment records
+-- them (FacturasABono, FacturasABono_Det: one numbering for every till of the shop; prices with tax, so
+-- cuota holds base plus tax).
+CREATE VIEW AsociadosVentas AS
+    SELECT IdFactura AS num_venta, '' AS cod_tienda, '' AS cod_caja, '' AS num_caja FROM FacturasABono;
+CREATE VIEW AsociadosProductos AS
+    SELECT IdFactura AS num_venta, '' AS cod_tienda, '' AS cod_caja, Denominacion AS descripcion,
+           Cantidad AS cantidad, Precio AS precio, Importe AS importe, Precio AS abono, Importe AS importeabono,
+           Precio AS preciosinoferta, Importe AS importesinoferta, '' AS oferta
+    FROM FacturasABono_Det;
+CREATE VIEW desgloseLDVenta AS
+    SELECT IdFactura AS numVenta, Impuesto AS iva, SUM(Importe) / (1 + Impuesto / 100.0) AS base,
+           SUM(Importe) AS cuota, 0 AS criterio_caja, 0 AS equivalencia
+    FROM FacturasABono_Det GROUP BY IdFactura, Impuesto;
+CREATE TABLE configImpresion (
+    duplicadoCopiaFrase TEXT,
+    celdasDuplicado BIT,
+    clientesFrase TEXT,
+    celdasclientesFrase BIT,
+    pieFrase TEXT,
+    celdaspieFrase BIT,
+    albaranFrase TEXT,
+    celdasAlbaranFrase BIT,
+    comentariosFrase TEXT,
+    celdasComentariosFrase BIT
+);
+CREATE TABLE Ventas_tb (
+    Num_VentaS INTEGER,
+    FechaHoraVentaS DATETIME,
+    Cod_EmpleadoS INTEGER,
+    Cod_ClienteS TEXT,
+    CodVentaFS TEXT,
+    CodVentaEntregarS TEXT,
+    ImporteTeoricoVentaS DOUBLE,
+    IvaTotalVentaS DOUBLE
+);
+CREATE TABLE Empleados_tb (
+    codigo INTEGER,
+    Nombre TEXT,
+    Apellidos TEXT,
+    codigoCliente INTEGER,
+    Codigo_fTienda INTEGER
+);
+CREATE TABLE Elegir_NombreFiscal_tb (
+    NombreFiscal TEXT
 );
 CREATE TABLE desgloseLDDevolucion (
     numDevolucion INTEGER,

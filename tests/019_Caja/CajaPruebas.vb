@@ -97,6 +97,38 @@ Public Class CajaPruebas
         End Using
     End Sub
 
+    ''' <summary>
+    ''' El ticket de la venta cobrada: las líneas de cabecera del diseño, cada artículo, el total con
+    ''' la base de cada tipo y lo entregado en efectivo. Solo las ventas de número mayor que 1487
+    ''' listan sus artículos, así que ya hay una factura anterior.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketDeLaVentaCobradaLlevaCabeceraArticulosTotalYPago()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            bd.Ejecutar("INSERT INTO FacturasABono (IdFactura) VALUES (1500)")
+            bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '1', 'MODAS ANA')")
+            bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '8', 'TICKET Nº [numVenta]')")
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                Lineas(bd, Lookup.AppState.CurrentUserCode, "84123456789012", "Camisa", 2, 20, "2000001", "Queso", 1, 11)
+                bd.Ejecutar("UPDATE FacturasTemp_Det SET Impuesto = 21 WHERE Linea = 1")
+                bd.Ejecutar("UPDATE FacturasTemp_Det SET Impuesto = 10 WHERE Linea = 2")
+                Assert.Equal(49.0, Cobrar(dialogos, f, "100"))
+                Dim ticket As String = Impreso("TM-T20")
+                Assert.StartsWith("MODAS ANA" & vbCrLf & vbCrLf & "TICKET Nº1501" & vbCrLf, ticket)
+                Assert.Contains("2 x Camisa".PadRight(32) & FormatNumber(40, 2).PadLeft(8) & vbCrLf &
+                                "1 x Queso".PadRight(32) & FormatNumber(11, 2).PadLeft(8) & vbCrLf, ticket)
+                ' El total (la cuota de cada tipo lleva la base) y la base de cada tipo.
+                Assert.Contains("TOTAL IVA:" & Space(26) & "51" & vbCrLf, ticket)
+                Assert.Matches("IVA 21%: +" & Text.RegularExpressions.Regex.Escape(FormatNumber(33.06, 2)), ticket)
+                Assert.Contains("PAGADO EN EFECTIVO:" & FormatNumber(100, 2), ticket)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub VentaCanceladaEnElCobroNoGrabaNadaYSigueAbierta()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()

@@ -50,9 +50,10 @@ Public Class ImpresionVentasPruebas
     End Sub
 
     <Fact>
-    Public Sub PantallaDeTicketRegaloImprimeLasLineasElegidas()
+    Public Sub PantallaDeTicketRegaloImprimeLasLineasElegidasEnLaImpresoraDelTerminal()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '0', 'CABECERA')")
+            bd.Ejecutar("INSERT INTO terminales (id_terminal, impresora) VALUES ('D1P1', 'TM-T20')")
             Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
             Dim frm As New frmTicketRegalo(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut, New Size(800, 600), New Point(0, 0), 1500, False)
             frm.Show()
@@ -60,17 +61,40 @@ Public Class ImpresionVentasPruebas
             Dim fila As Integer = grid.Rows.Add()
             grid.Rows(fila).Cells("NomProducto").Value = "Camisa"
             grid.Rows(fila).Cells("unidades_item").Value = 2
-            ' Este equipo no tiene impresora predeterminada: el ticket se muestra en pantalla.
-            Dim enPantalla As String = Nothing
-            Using dialogos As New CierreDialogos()
-                dialogos.Al(Of frmTicketPantalla)(Sub(ventana)
-                                                      enPantalla = ventana.Controls.OfType(Of TextBox).First().Text
-                                                      ventana.Close()
-                                                  End Sub)
-                Pulsar(frm, "cmdImprimir")
-            End Using
+            Pulsar(frm, "cmdImprimir")
             Assert.Equal({"2 x Camisa"}, frm.listaProductos.ToArray())
-            Assert.Contains("2 x Camisa" & vbCrLf & New String("_"c, 42), enPantalla)
+            Assert.Contains("2 x Camisa" & vbCrLf & New String("_"c, 42), Impreso("TM-T20"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' La reimpresión de un ticket desde su número: la impresora y el ancho salen de la fila del
+    ''' terminal, y el ticket lleva los artículos de la venta (la llamada del programa lo marca como
+    ''' abono: en negativo).
+    ''' </summary>
+    <Fact>
+    Public Sub ReimpresionDeUnTicketLoImprimeConSusArticulos()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '1', 'MODAS ANA')")
+            bd.Ejecutar("INSERT INTO Factura (numero, fecha, total) VALUES (1501, '2026-01-10', 51)")
+            bd.Ejecutar("INSERT INTO FacturasABono (IdFactura, CantidadEntregada) VALUES (1501, 51)")
+            bd.Ejecutar("INSERT INTO FacturasABono_Det (IdFactura, Linea, Denominacion, Cantidad, Precio, Impuesto, Importe) VALUES (1501, 1, 'Camisa', 2, 20, 21, 40)")
+            bd.Ejecutar("INSERT INTO FacturasABono_Det (IdFactura, Linea, Denominacion, Cantidad, Precio, Impuesto, Importe) VALUES (1501, 2, 'Queso', 1, 11, 10, 11)")
+            bd.Ejecutar("INSERT INTO terminales (nombreTerminal, NombreEmpresa, numeroCliente) VALUES ('D1P1', 'TM-T20', 40)")
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            Dim frm As frmReimpresion = frmReimpresion.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut, 0, "D1P1")
+            frm.Show()
+            Try
+                frm.Controls.Find("optTicket", True).Cast(Of RadioButton).First().Checked = True
+                frm.Controls.Find("txtNumero", True).First().Text = "1501"
+                Pulsar(frm, "cmdImprimir")
+                Dim ticket As String = Impreso("TM-T20")
+                Assert.StartsWith("MODAS ANA", ticket)
+                Assert.Contains("-2 x Camisa", ticket)
+                Assert.Contains("-1 x Queso", ticket)
+            Finally
+                frm.Close()
+            End Try
         End Using
     End Sub
 

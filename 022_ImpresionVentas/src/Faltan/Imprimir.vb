@@ -1,8 +1,12 @@
-' Names the ticket printing reads that no file of this copy declares. Most stand for texts, queries,
-' column names and settings whose values are hidden from this copy (as with StringTable and
-' NumericConstants): they hold their type's empty value ("" / 0 / False / Nothing), so a query built
-' from them reads no rows and a text built from them prints nothing. The few whose value the code
-' itself shows (an empty string, a line break, the decimal and thousands separators) hold it.
+' Names the ticket printing reads that no file of this copy declares. Those the sale's ticket reads
+' (CrearCabeceraTicket, CrearDetallesTicket, CrearTotalesTicket) hold the query, column or value their
+' callers need: the header lines of the ticket design (diseno_ticket, one row per line number), the
+' sale and its lines as the till's payment records them (FacturasABono and FacturasABono_Det, seen
+' through the schema's views AsociadosVentas / AsociadosProductos), the tax name of the company data
+' (configuracion) and the sale's payment method. The rest stand for texts, queries, column names and
+' settings of layouts that no job of this program reaches (the graphic ticket, gift cards, vouchers,
+' other countries): they hold their type's empty value ("" / 0 / False / Nothing), so a query built
+' from them reads no rows and a text built from them prints nothing.
 Partial Public Class Imprimir
 
     ' Values the code shows.
@@ -13,25 +17,25 @@ Partial Public Class Imprimir
     Private Const CADENA_COMA_ESPACIO As String = ", "
     Private Const CINCO_LINEAS As Integer = 5
     Private Const PORCENTAJE As String = "%"
-    Private Const Comillas As String = ""
+    Private Const Comillas As String = """"
     Private Shared ReadOnly SEPARADOR_MILES As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator
     Private Shared ReadOnly SEPARADOR_DECIMAL As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
 
-    ' Hidden texts and queries of the ticket layouts.
-    Private Const gLin1CabTick As String = ""
-    Private Const gLin2CabTick As String = ""
-    Private Const gLin3CabTick As String = ""
-    Private Const gLin4CabTick As String = ""
-    Private Const gLin5CabTick As String = ""
-    Private Const gLin8CabTick As String = ""
-    Private Const gLin9CabTick As String = ""
-    Private Const gLin10CabTick As String = ""
-    Private Const gLin11CabTick As String = ""
-    Private Const gLin12CabTick As String = ""
-    Private Const gCampoDescripcion As String = ""
-    Private Const gCadenaNumFactura As String = ""
+    ' Texts, queries and columns of the ticket layouts.
+    Private Const gLin1CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '1'"
+    Private Const gLin2CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '2'"
+    Private Const gLin3CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '3'"
+    Private Const gLin4CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '4'"
+    Private Const gLin5CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '5'"
+    Private Const gLin8CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '8'"
+    Private Const gLin9CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '9'"
+    Private Const gLin10CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '10'"
+    Private Const gLin11CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '11'"
+    Private Const gLin12CabTick As String = "SELECT texto FROM diseno_ticket WHERE linea = '12'"
+    Private Const gCampoDescripcion As String = "texto"
+    Private Const gCadenaNumFactura As String = "[numVenta]"
     Private Const gCadenaNumFacturaOriginal As String = ""
-    Private Const gCadenaFechaFactura As String = ""
+    Private Const gCadenaFechaFactura As String = "[fecha]"
     Private Const SELECT_CABECERAS As String = ""
     Private Const SELECT_FACTURARECTIFICATIVAS As String = ""
     Private Const SELECT_FACTURARECTIFICATIVAS_AND As String = ""
@@ -45,8 +49,8 @@ Partial Public Class Imprimir
     Private Const SQL_TARJETA_REGALO_CABECERA As String = ""
     Private Const SQL_OBTENER_DATOS_EMPRESA As String = ""
     Private Const SQL_OBTENER_DATOS_TARJETA_REGALO As String = ""
-    Private Const SQL_NOMBRE_IVA As String = ""
-    Private Const SQL_FORMAS_PAGO_VENTA_1 As String = ""
+    Private Const SQL_NOMBRE_IVA As String = "SELECT NomImpuesto FROM configuracion"
+    Private Const SQL_FORMAS_PAGO_VENTA_1 As String = "SELECT Forma_Pago AS Nombre FROM FacturasABono WHERE IdFactura = "
     Private Const SQL_FORMAS_PAGO_VENTA_2 As String = ""
     Private Const SQL_OBSERVACIONES_VALES_DESCUENTO As String = ""
     Private Const SQL_OBS_CABECERA_TRegalo As String = ""
@@ -77,7 +81,7 @@ Partial Public Class Imprimir
     Private Const CAMPO_IMPUESTOS As String = ""
     Private Const CAMPO_RECARGO As String = ""
     Private Const CAMPO_SIN_VALOR As Double = 0
-    Private Const CAMPO_NOMBRE As String = ""
+    Private Const CAMPO_NOMBRE As String = "Nombre"
     Private Const CAMPO_NEGRITA As String = ""
     Private Const CAMPO_EMP_CABECERA As String = ""
     Private Const CAMPO_EMP1 As String = ""
@@ -89,7 +93,7 @@ Partial Public Class Imprimir
     Private Const CAMPO_EMP_LINEA_B As String = ""
     Private Const CAMPO_IMPORTE As String = ""
     Private Const CAMPO_FECHA_CADUCIDAD As String = ""
-    Private Const CAMPO_INDICE_IVA_TICKET As String = ""
+    Private Const CAMPO_INDICE_IVA_TICKET As String = "NomImpuesto"
     Private Const CAMPO_VALOR_VARCHAR As String = ""
     Private Const TABLA_FACTURA As String = ""
     Private Const TABLA_FACTURA_COMPLETO As String = ""
@@ -128,8 +132,8 @@ Partial Public Class Imprimir
     Private Const TITULO_MENSAJES As String = ""
     Private Const AlriRoPV As String = ""
     Private Const CadenaImporteTotal As String = ""
-    Private Const CadenaImporteUnit As String = ""
-    Private Const CadenaPrecioUnit As String = ""
+    Private Const CadenaImporteUnit As String = "IMPORTE"
+    Private Const CadenaPrecioUnit As String = "P.Unit"
     Private Const strLinDetalle As String = ""
     Private Const strTitDetalles As String = ""
     Private Const mensajeBaseImponible As String = ""
@@ -259,9 +263,14 @@ Partial Public Class Imprimir
         End Property
     End Class
 
+    ''' <summary>
+    ''' The sales and their lines that the ticket lists, and the shop and till they are read for. The
+    ''' till numbers its invoices in one sequence for every till of the one shop, so the views leave
+    ''' the shop and till codes empty, as these settings do.
+    ''' </summary>
     Private Class eGlobal
-        Public Const TablaAsociadosVentas As String = ""
-        Public Const TablaAsociadosProductos As String = ""
+        Public Const TablaAsociadosVentas As String = "AsociadosVentas"
+        Public Const TablaAsociadosProductos As String = "AsociadosProductos"
         Public Class Settings
             Public Const CodigoTienda As String = ""
             Public Const NumCaja As String = ""
