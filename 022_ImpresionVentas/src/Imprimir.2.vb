@@ -28,7 +28,7 @@ Partial Public Class Imprimir
             sqlstring = sqlstring + "'" & EscaparTextoSql(IIf(IsDBNull(reader.Item("NOMBRE_EMPRESA")), "", reader.Item("NOMBRE_EMPRESA"))) & "'" + ")"
             _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
             sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-            sqlstring = sqlstring + "'" & EscaparTextoSql(IIf(IsDBNull(reader.Item("DIRECCION_EMPRESA")), "", reader.Item("DIRECCION_EMPRESA"))) & "'),'" & EscaparTextoSql(IIf(IsDBNull(reader.Item("TELEFONO_EMPRESA")), "", reader.Item("TELEFONO_EMPRESA"))) & "'" + ")"
+            sqlstring = sqlstring + "'" & EscaparTextoSql(IIf(IsDBNull(reader.Item("DIRECCION_EMPRESA")), "", reader.Item("DIRECCION_EMPRESA"))) & "   " & EscaparTextoSql(IIf(IsDBNull(reader.Item("TELEFONO_EMPRESA")), "", reader.Item("TELEFONO_EMPRESA"))) & "'" + ")"
             Dim resultadoDireccion As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
             sqlstring = "('0','" + CStr(obtNumTicket) + "',"
             sqlstring = sqlstring + "'" + obtenerNomIDFiscal() + ": " & EscaparTextoSql(IIf(IsDBNull(reader.Item("NIF_EMPRESA")), "", reader.Item("NIF_EMPRESA"))) & "'" + ")"
@@ -57,25 +57,25 @@ Partial Public Class Imprimir
         sqlstring = sqlstring + "'#LINEAS_TOTALES#'" + ")"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         Dim resultadoLinea7 As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         Dim resultadoLinea10 As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         Dim resultadoLinea11 As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + ""
+        sqlstring = sqlstring + "'')"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
     End Sub
     Public Function ObtenerModoImpresion() As Integer

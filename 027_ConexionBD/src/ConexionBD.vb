@@ -222,6 +222,9 @@ Partial Public Class ConexionBD
         Dim i As Integer
         Dim Op As Integer = 0
 
+        'Una lista de valores entre paréntesis (sin pares campo@valor) llena las columnas de la tabla en su orden.
+        If Campos_Valores.TrimStart().StartsWith("(") AndAlso InStr(Campos_Valores, "@") = 0 Then Return GrabacionBD("INSERT INTO " & Tabla & " VALUES " & Campos_Valores)
+
         Dim strCondición As String = ""
 
         Dim arCampos_Valores() As String

@@ -158,6 +158,35 @@ Public Class ImpresionVentasPruebas
         End Using
     End Sub
 
+    ''' <summary>Visible y dentro de la zona cliente del formulario.</summary>
+    Private Shared Sub VisibleDentro(f As Form, ParamArray nombres As String())
+        For Each nombre As String In nombres
+            Dim c As Control = f.Controls.Find(nombre, True).First()
+            Assert.True(c.Visible, nombre)
+            Dim zona As Rectangle = f.RectangleToClient(c.RectangleToScreen(c.ClientRectangle))
+            Assert.True(c.Width > 0 AndAlso c.Height > 0 AndAlso f.ClientRectangle.Contains(zona), nombre & " " & zona.ToString())
+        Next
+    End Sub
+
+    ''' <summary>El diseño de ticket y la configuración del cajón se abren colocados, con sus textos.</summary>
+    <Fact>
+    Public Sub DisenoDeTicketYCajonSeAbrenConSuDisposicion()
+        Using bd As New BaseDatosPrueba()
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            Dim diseno As frm_DiseñoTicket = frm_DiseñoTicket.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+            diseno.Show()
+            VisibleDentro(diseno, "ct_datos_0", "ct_datos_9", "ct_datos_16", "lbl_datos_0", "cmdGuardarDiseño", "cmdPredefinido", "cmd_Salir", "txtCaracteres")
+            diseno.Close()
+
+            Dim cajon As frm_ConfCajetin = frm_ConfCajetin.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+            cajon.Show()
+            VisibleDentro(cajon, "opt_Com1", "opt_LPT1", "opt_USB", "TextBox1", "Button1", "TextBox34", "Button11", "cmd_Salir")
+            Assert.Equal("COM1", cajon.Controls.Find("opt_Com1", True).First().Text)
+            Assert.False(cajon.Controls.Find("frCortePapel", True).First().Visible)
+            CType(cajon.Controls.Find("cmd_Salir", True)(0), Button).PerformClick()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CajonGuardaPuertoYSecuenciaYLaEnviaAlPuerto()
         Using bd As New BaseDatosPrueba()
