@@ -929,6 +929,34 @@ CREATE TABLE Empleados_tb (
 CREATE TABLE Elegir_NombreFiscal_tb (
     NombreFiscal TEXT
 );
+-- The reprint screen's options (format and decimals; whether the Peru/Chile breakdown is used), the
+-- ticket design screen's company captions, the free-form invoice number of the documents.
+CREATE TABLE opciones_cobros (
+    id_cliente INTEGER,
+    tienda INTEGER,
+    tamFactura TEXT,
+    num_decimales INTEGER
+);
+CREATE TABLE opciones_cobros2 (
+    id_cliente INTEGER,
+    tienda INTEGER,
+    desglose TEXT
+);
+CREATE TABLE datos_ticket (
+    datos_0 TEXT,
+    datos_1 TEXT,
+    datos_2 TEXT,
+    datos_3 TEXT,
+    datos_4 TEXT,
+    datos_5 TEXT,
+    datos_6 TEXT
+);
+CREATE TABLE presupuestos_v (
+    NumFactura TEXT,
+    esFacturaLibre INTEGER,
+    id_cliente INTEGER,
+    tienda INTEGER
+);
 CREATE TABLE desgloseLDDevolucion (
     numDevolucion INTEGER,
     iva DOUBLE,
@@ -1217,7 +1245,8 @@ CREATE TABLE configuracion (
     Logo TEXT,
     idCliente INTEGER,
     idTienda INTEGER,
-    LogoEmail TEXT
+    LogoEmail TEXT,
+    num_decimales INTEGER
 );
 CREATE TABLE usuarios (
     id_usuario TEXT,

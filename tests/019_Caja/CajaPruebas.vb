@@ -99,7 +99,7 @@ Public Class CajaPruebas
 
     ''' <summary>
     ''' El ticket de la venta cobrada: las líneas de cabecera del diseño, cada artículo, el total con
-    ''' la base de cada tipo y lo entregado en efectivo. Solo las ventas de número mayor que 1487
+    ''' la base de cada tipo, lo entregado en efectivo y la frase del pie. Solo las ventas de número mayor que 1487
     ''' listan sus artículos, así que ya hay una factura anterior.
     ''' </summary>
     <Fact>
@@ -109,6 +109,7 @@ Public Class CajaPruebas
             bd.Ejecutar("INSERT INTO FacturasABono (IdFactura) VALUES (1500)")
             bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '1', 'MODAS ANA')")
             bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '8', 'TICKET Nº [numVenta]')")
+            bd.Ejecutar("INSERT INTO configImpresion (pieFrase, celdaspieFrase) VALUES ('GRACIAS POR SU VISITA', 0)")
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
                 Lineas(bd, Lookup.AppState.CurrentUserCode, "84123456789012", "Camisa", 2, 20, "2000001", "Queso", 1, 11)
@@ -123,6 +124,7 @@ Public Class CajaPruebas
                 Assert.Contains("TOTAL IVA:" & Space(26) & "51" & vbCrLf, ticket)
                 Assert.Matches("IVA 21%: +" & Text.RegularExpressions.Regex.Escape(FormatNumber(33.06, 2)), ticket)
                 Assert.Contains("PAGADO EN EFECTIVO:" & FormatNumber(100, 2), ticket)
+                Assert.Contains("GRACIAS POR SU VISITA", ticket)
             Finally
                 f.Close()
             End Try

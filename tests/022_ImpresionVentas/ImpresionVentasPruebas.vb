@@ -81,6 +81,7 @@ Public Class ImpresionVentasPruebas
             bd.Ejecutar("INSERT INTO FacturasABono_Det (IdFactura, Linea, Denominacion, Cantidad, Precio, Impuesto, Importe) VALUES (1501, 1, 'Camisa', 2, 20, 21, 40)")
             bd.Ejecutar("INSERT INTO FacturasABono_Det (IdFactura, Linea, Denominacion, Cantidad, Precio, Impuesto, Importe) VALUES (1501, 2, 'Queso', 1, 11, 10, 11)")
             bd.Ejecutar("INSERT INTO terminales (nombreTerminal, NombreEmpresa, numeroCliente) VALUES ('D1P1', 'TM-T20', 40)")
+            bd.Ejecutar("INSERT INTO opciones_cobros (id_cliente, tamFactura, num_decimales) VALUES (1, 'A5', 2)")
             Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
             Dim frm As frmReimpresion = frmReimpresion.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut, 0, "D1P1")
             frm.Show()
@@ -92,6 +93,8 @@ Public Class ImpresionVentasPruebas
                 Assert.StartsWith("MODAS ANA", ticket)
                 Assert.Contains("-2 x Camisa", ticket)
                 Assert.Contains("-1 x Queso", ticket)
+                ' Los importes con los decimales de las opciones de la reimpresión.
+                Assert.Contains("-" & FormatNumber(40, 2), ticket)
             Finally
                 frm.Close()
             End Try
@@ -173,8 +176,10 @@ Public Class ImpresionVentasPruebas
     Public Sub DisenoDeTicketYCajonSeAbrenConSuDisposicion()
         Using bd As New BaseDatosPrueba()
             Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            bd.Ejecutar("INSERT INTO datos_ticket (datos_0) VALUES ('Modas Ana')")
             Dim diseno As frm_DiseñoTicket = frm_DiseñoTicket.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
             diseno.Show()
+            Assert.Equal({"Modas Ana", "NIF"}, {diseno.Controls.Find("lbl_datos_0", True).First().Text, diseno.Controls.Find("lbl_datos_1", True).First().Text})
             VisibleDentro(diseno, "ct_datos_0", "ct_datos_9", "ct_datos_16", "lbl_datos_0", "cmdGuardarDiseño", "cmdPredefinido", "cmd_Salir", "txtCaracteres")
             diseno.Close()
 
