@@ -50,9 +50,10 @@ Public Class ImpresionVentasPruebas
     End Sub
 
     <Fact>
-    Public Sub PantallaDeTicketRegaloImprimeLasLineasElegidas()
+    Public Sub PantallaDeTicketRegaloImprimeLasLineasElegidasEnLaImpresoraDelTerminal()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '0', 'CABECERA')")
+            bd.Ejecutar("INSERT INTO terminales (id_terminal, impresora) VALUES ('D1P1', 'TM-T20')")
             Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
             Dim frm As New frmTicketRegalo(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut, New Size(800, 600), New Point(0, 0), 1500, False)
             frm.Show()
@@ -60,17 +61,43 @@ Public Class ImpresionVentasPruebas
             Dim fila As Integer = grid.Rows.Add()
             grid.Rows(fila).Cells("NomProducto").Value = "Camisa"
             grid.Rows(fila).Cells("unidades_item").Value = 2
-            ' Este equipo no tiene impresora predeterminada: el ticket se muestra en pantalla.
-            Dim enPantalla As String = Nothing
-            Using dialogos As New CierreDialogos()
-                dialogos.Al(Of frmTicketPantalla)(Sub(ventana)
-                                                      enPantalla = ventana.Controls.OfType(Of TextBox).First().Text
-                                                      ventana.Close()
-                                                  End Sub)
-                Pulsar(frm, "cmdImprimir")
-            End Using
+            Pulsar(frm, "cmdImprimir")
             Assert.Equal({"2 x Camisa"}, frm.listaProductos.ToArray())
-            Assert.Contains("2 x Camisa" & vbCrLf & New String("_"c, 42), enPantalla)
+            Assert.Contains("2 x Camisa" & vbCrLf & New String("_"c, 42), Impreso("TM-T20"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' La reimpresión de un ticket desde su número: la impresora y el ancho salen de la fila del
+    ''' terminal, y el ticket lleva los artículos de la venta (la llamada del programa lo marca como
+    ''' abono: en negativo).
+    ''' </summary>
+    <Fact>
+    Public Sub ReimpresionDeUnTicketLoImprimeConSusArticulos()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO diseno_ticket (tipo, linea, texto) VALUES ('0', '1', 'MODAS ANA')")
+            bd.Ejecutar("INSERT INTO Factura (numero, fecha, total) VALUES (1501, '2026-01-10', 51)")
+            bd.Ejecutar("INSERT INTO FacturasABono (IdFactura, CantidadEntregada) VALUES (1501, 51)")
+            bd.Ejecutar("INSERT INTO FacturasABono_Det (IdFactura, Linea, Denominacion, Cantidad, Precio, Impuesto, Importe) VALUES (1501, 1, 'Camisa', 2, 20, 21, 40)")
+            bd.Ejecutar("INSERT INTO FacturasABono_Det (IdFactura, Linea, Denominacion, Cantidad, Precio, Impuesto, Importe) VALUES (1501, 2, 'Queso', 1, 11, 10, 11)")
+            bd.Ejecutar("INSERT INTO terminales (nombreTerminal, NombreEmpresa, numeroCliente) VALUES ('D1P1', 'TM-T20', 40)")
+            bd.Ejecutar("INSERT INTO opciones_cobros (id_cliente, tamFactura, num_decimales) VALUES (1, 'A5', 2)")
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            Dim frm As frmReimpresion = frmReimpresion.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut, 0, "D1P1")
+            frm.Show()
+            Try
+                frm.Controls.Find("optTicket", True).Cast(Of RadioButton).First().Checked = True
+                frm.Controls.Find("txtNumero", True).First().Text = "1501"
+                Pulsar(frm, "cmdImprimir")
+                Dim ticket As String = Impreso("TM-T20")
+                Assert.StartsWith("MODAS ANA", ticket)
+                Assert.Contains("-2 x Camisa", ticket)
+                Assert.Contains("-1 x Queso", ticket)
+                ' Los importes con los decimales de las opciones de la reimpresión.
+                Assert.Contains("-" & FormatNumber(40, 2), ticket)
+            Finally
+                frm.Close()
+            End Try
         End Using
     End Sub
 
@@ -131,6 +158,37 @@ Public Class ImpresionVentasPruebas
             Assert.Equal({1}, Numeros(frm))
             pagadas.PerformClick()
             Assert.Equal({2, 1, 3}, Numeros(frm))
+        End Using
+    End Sub
+
+    ''' <summary>Visible y dentro de la zona cliente del formulario.</summary>
+    Private Shared Sub VisibleDentro(f As Form, ParamArray nombres As String())
+        For Each nombre As String In nombres
+            Dim c As Control = f.Controls.Find(nombre, True).First()
+            Assert.True(c.Visible, nombre)
+            Dim zona As Rectangle = f.RectangleToClient(c.RectangleToScreen(c.ClientRectangle))
+            Assert.True(c.Width > 0 AndAlso c.Height > 0 AndAlso f.ClientRectangle.Contains(zona), nombre & " " & zona.ToString())
+        Next
+    End Sub
+
+    ''' <summary>El diseño de ticket y la configuración del cajón se abren colocados, con sus textos.</summary>
+    <Fact>
+    Public Sub DisenoDeTicketYCajonSeAbrenConSuDisposicion()
+        Using bd As New BaseDatosPrueba()
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            bd.Ejecutar("INSERT INTO datos_ticket (datos_0) VALUES ('Modas Ana')")
+            Dim diseno As frm_DiseñoTicket = frm_DiseñoTicket.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+            diseno.Show()
+            Assert.Equal({"Modas Ana", "NIF"}, {diseno.Controls.Find("lbl_datos_0", True).First().Text, diseno.Controls.Find("lbl_datos_1", True).First().Text})
+            VisibleDentro(diseno, "ct_datos_0", "ct_datos_9", "ct_datos_16", "lbl_datos_0", "cmdGuardarDiseño", "cmdPredefinido", "cmd_Salir", "txtCaracteres")
+            diseno.Close()
+
+            Dim cajon As frm_ConfCajetin = frm_ConfCajetin.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+            cajon.Show()
+            VisibleDentro(cajon, "opt_Com1", "opt_LPT1", "opt_USB", "TextBox1", "Button1", "TextBox34", "Button11", "cmd_Salir")
+            Assert.Equal("COM1", cajon.Controls.Find("opt_Com1", True).First().Text)
+            Assert.False(cajon.Controls.Find("frCortePapel", True).First().Visible)
+            CType(cajon.Controls.Find("cmd_Salir", True)(0), Button).PerformClick()
         End Using
     End Sub
 
