@@ -287,6 +287,13 @@ Public Class ConexionNet
     End Function
     Public Sub Insert_BD_Local(ByVal Tabla As String, ByVal Campos_Valores As String, ByVal tienda As String, ByVal Migracion As Boolean, Optional ByVal condicion As String = "")
 
+        ' A SET list (campo='valor',campo2=1,) as most callers write it: its fields and values go in as they are.
+        Dim lista = Text.RegularExpressions.Regex.Match(Campos_Valores, "^(?:\s*(\w+)\s*=\s*('(?:[^']|'')*'|[^,']*?)\s*(?:,|$))+$")
+        If lista.Success Then
+            GrabacionBD("INSERT INTO " & Tabla & " (" & String.Join(",", lista.Groups(1).Captures.Cast(Of Text.RegularExpressions.Capture).Select(Function(c) c.Value)) & ") VALUES (" &
+                        String.Join(",", lista.Groups(2).Captures.Cast(Of Text.RegularExpressions.Capture).Select(Function(c) c.Value)) & ")")
+            Return
+        End If
         If bdGarravio Then
 
             Dim r As Integer = 0

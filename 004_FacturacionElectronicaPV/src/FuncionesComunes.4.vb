@@ -369,7 +369,7 @@ Partial Module FuncionesComunes
 
     Public Function ObtenerUbicacion(ByVal bd As ConexionNet) As String
         Dim Ubicacion As String = "ES"
-        Dim consulta As String = "select Identificador_factura from SFACTCONFIG"
+        Dim consulta As String = "select Ubicacion from SFACTCONFIG"
         Dim miReader As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
         If miReader.Read() Then
             Dim ubi As String = IIf(IsDBNull(miReader("Ubicacion")), "ES", miReader("Ubicacion"))
@@ -386,7 +386,7 @@ Partial Module FuncionesComunes
 
         crearTablaVeriFactu(bd._conexion, bd)
 
-        Dim consulta As String = "select Identificador_factura from SFACTCONFIG"
+        Dim consulta As String = "select ValorSerial, ClaveCertificado, Razon_social, Numero_identificador, Provincia, Poblacion, Telefono, SERIE_LOCAL from SFACTCONFIG"
         Dim miReader As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
         If miReader.Read() Then
             NombrecertificadoVeriFactu = IIf(IsDBNull(miReader("ValorSerial")), "", miReader("ValorSerial"))
@@ -451,7 +451,7 @@ Partial Module FuncionesComunes
         ' This writes the same licenciaActiva flag as TieneLicenciaActiva, so whichever check runs
         ' last decides its value.
         licenciaActiva = False
-        Dim sConsulta As String = "SELECT  ESTADO from SFACTELE_CONFIG Where ID = '" & Replace(idTerminal, "'", "''") & "'"
+        Dim sConsulta As String = "SELECT  VFACTU_ESTADO from SFACTELE_CONFIG Where ID = '" & Replace(idTerminal, "'", "''") & "'"
         Dim miReader As DataTableReader = bd.ConsultaBD_DataTableReader(sConsulta)
         If miReader.Read Then
             Dim contenido As String = IIf(IsDBNull(miReader("VFACTU_ESTADO")), "", miReader("VFACTU_ESTADO"))

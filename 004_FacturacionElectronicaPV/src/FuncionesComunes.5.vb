@@ -20,7 +20,7 @@ Partial Public Module FuncionesComunes
     Function ObtenerFVeriFactu(bd As ConexionNet, disco As String, proc As String) As DateTime
         Dim resultado As DateTime = System.DateTime.Now
 
-        Dim sql As String = "SELECT v from VeriFactu" & disco & proc & " ORDER BY Id_VeriFactu DESC"
+        Dim sql As String = "SELECT Alta from VeriFactu" & disco & proc & " ORDER BY Id_VeriFactu DESC"
         Dim dr = bd.ConsultaBD_DataTableReader(sql)
         ' Only the first row is read, which the ORDER BY DESC makes the highest Id_VeriFactu.
         If dr.Read Then

@@ -101,7 +101,7 @@ Public Class frmComprobarTB
     Public Function ObtenerFTbai(bd As ConexionNet, disco As String, proc As String) As DateTime
         Dim fechaLicens As DateTime = Nothing
         ' Single quotes in disco and proc are doubled so they stay inside the SQL string literal.
-        Dim sSQL = "SELECT * FROM DAT_integraciones WHERE id_modulo='L'As'" & Replace(disco, "'", "''") & Replace(proc, "'", "''") & "'"
+        Dim sSQL = "SELECT * FROM DAT_integraciones WHERE id_modulo='L'&'" & Replace(disco, "'", "''") & Replace(proc, "'", "''") & "'"
         Dim DReadv As DataTableReader = bd.ConsultaBD_DataTableReader(sSQL)
         If DReadv.Read Then
             Dim licenciaTbai As String = IIf(IsDBNull(DReadv("webapitbai")), "", DReadv("webapitbai"))

@@ -70,6 +70,8 @@ Partial Public Class frmDatosPV
         crearTabla()
         LimpiarCajas()
         CargarCombo()
+        Cargar_Empresa()
+        Carga_Datos()
         deshabilitarCajas()
     End Sub
 

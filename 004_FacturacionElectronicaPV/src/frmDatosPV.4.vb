@@ -13,7 +13,7 @@ Partial Public Class frmDatosPV
     Private Sub Carga_Datos()
         Dim dr As DataTableReader
         Dim consulta As String
-        consulta = "select * as datos_tienda"
+        consulta = "select * from vdt_tienda as datos_tienda"
         dr = bd.ConsultaBD_DataTableReader(consulta)
         ' Cleared before filling the controls so that change events routed to
         ' Datos_Modificados do not show the OK/Cancel panel during loading; it is set back

@@ -15,7 +15,7 @@ Partial Public Class frmEnvioFactura
     Dim mEnviar_F As EnviarFacturaPV_F
     Dim mEnviar_T As EnviarFacturaPV_T
     Dim tipoFormulario As Boolean
-    Dim frm_Padre As String
+    Dim frm_Padre As String = "frmOpciones" ' the screen that opens it: the TicketBAI menu
 
 #End Region
 #Region "Metodos Envio automatico"
@@ -147,7 +147,6 @@ Partial Public Class frmEnvioFactura
     Private Sub cmdEnviarEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEnviarEmail.Click
         Dim item As DataGridViewRow
         If TieneConexionAInternet() Then
-            ' With an empty frm_Padre the click does nothing and shows no message.
             If frm_Padre.Length > 0 Then
                 For Each item In grid_Facturas.Rows
                     If item.Cells("Enviar").Value = "Si" Then

@@ -490,7 +490,7 @@ CREATE TABLE SFACTELE_CONFIG (
     ID TEXT,
     ID_GRUPO TEXT,
     ID_ELEMENTO TEXT,
-    ACTIVADO TEXT,
+    ACTIVADO BIT DEFAULT 0,
     ESTADO TEXT,
     VFACTU_ESTADO TEXT,
     ORDEN INTEGER,
@@ -647,7 +647,8 @@ CREATE TABLE tprecios (
 CREATE TABLE tfactu_consentimiento (
     fecha DATETIME
 );
--- Documents waiting to be sent (FrmEnviosPendientesVF) and the VERI*FACTU licence date of the terminal.
+-- Documents waiting to be sent (FrmEnviosPendientesVF); the terminal's VERI*FACTU licence date stands in its own
+-- table VeriFactu<disk><processor> (Id_VeriFactu, Alta), as the licence grants it.
 CREATE TABLE fac_registro (
     serieF TEXT,
     numfactura INTEGER,
@@ -675,10 +676,148 @@ CREATE TABLE VERIFACFACTURAS (
 CREATE TABLE VERIFACTICKETS (
     NumSerie TEXT
 );
-CREATE TABLE VeriFactu (
-    Id_VeriFactu INTEGER,
-    v TEXT,
-    Alta TEXT
+-- The TicketBAI service data of the shop (frmDatosPV) and the terminal's licence dates (frmComprobarTB).
+CREATE TABLE vdt_tienda (
+    Desc_Tienda TEXT,
+    Tipo_Identificacion_Fiscal TEXT,
+    Num_Identificacion_Fiscal TEXT,
+    Provincia TEXT,
+    Ciudad_Origen TEXT,
+    Serie_Facturas TEXT,
+    Telefono TEXT,
+    sv_usuario TEXT,
+    hacienda_credencial_sv TEXT,
+    Epigrafe TEXT,
+    Autofirma_Certificado TEXT,
+    Autofirma_Password TEXT
+);
+CREATE TABLE num_licencias (
+    disco_num TEXT,
+    procedimientoGrabarNum_Licencias INTEGER
+);
+CREATE TABLE DAT_integraciones (
+    id_modulo TEXT,
+    webapitbai TEXT
+);
+-- The VERI*FACTU issuer (frmOpcionesVF, frmDatosVF) and the invoices its check screen lists (frmConsultasFacturaVF).
+CREATE TABLE SFACTCONFIG (
+    Identificador_factura TEXT,
+    Ubicacion TEXT,
+    ValorSerial TEXT,
+    ClaveCertificado TEXT,
+    Razon_social TEXT,
+    Numero_identificador TEXT,
+    Provincia TEXT,
+    Poblacion TEXT,
+    Telefono TEXT,
+    SERIE_LOCAL TEXT
+);
+CREATE TABLE DatosFiscales (
+    numReg INTEGER,
+    nombreEmpresa TEXT,
+    autonomo TEXT,
+    nif TEXT,
+    prefijoFactura TEXT,
+    usuarioHacienda TEXT,
+    CertificadoDigital TEXT,
+    ClaveCertificado TEXT,
+    ZonaFiscal TEXT,
+    FechaConsentimiento DATETIME,
+    modoOffline INTEGER
+);
+CREATE TABLE facturas_param_tipo_amb (
+    OBLIGADO_CONTABILIDAD TEXT
+);
+CREATE TABLE DG_MODFACTURACIONVENTASVF_TBL (
+    idFactura INTEGER,
+    Cod_factura INTEGER,
+    Cod_pos INTEGER,
+    Fecha TEXT,
+    Hora TEXT,
+    DocCliente TEXT,
+    Firmado INTEGER,
+    FirmaFichero TEXT,
+    Sellado INTEGER
+);
+CREATE TABLE DG_TRANSACCIONESVF_TBL (
+    Cod_factura INTEGER,
+    Total DOUBLE,
+    Resp_Fiscal TEXT,
+    Estado TEXT,
+    Impuestos DOUBLE
+);
+CREATE TABLE f_facturasemitidas (
+    Cod_factura INTEGER,
+    Cod_pos INTEGER,
+    n_factura TEXT,
+    Serie TEXT,
+    Total_neto DOUBLE,
+    cod_cliente INTEGER,
+    TipoVENTA TEXT,
+    Cod_Serie TEXT,
+    Cod_tcomprobante TEXT,
+    Cod_tcomprobante2 TEXT,
+    TipoOrigen TEXT,
+    CodTipoOrigen TEXT
+);
+CREATE TABLE FR_TipoComprobanteFactVF_TBL (
+    Cod_Serie TEXT,
+    Cod_TipoDocumento TEXT,
+    Cod_TipoDocumentoCli TEXT,
+    Cod_MERCM TEXT
+);
+CREATE TABLE DG_SERIES_TBL (
+    Cod_pos INTEGER,
+    Serie TEXT
+);
+CREATE TABLE ClientesVarios (
+    Cod_cliente INTEGER,
+    rse TEXT
+);
+-- The tax rates the issuer's taxes are checked against (frmDatosVF).
+CREATE TABLE conf_iva (
+    cuotaSII DOUBLE,
+    recargoEquiv DOUBLE,
+    devuelveImpuesto INTEGER
+);
+-- The TicketBAI check screen (frmConsultaFacturas): double numbering and the issuer.
+CREATE TABLE CJ_NCF_TABLE (
+    CJ_tipo TEXT
+);
+CREATE TABLE CJ_REG_FISCAL_TABLE (
+    CJ_RF_CUSTOMER_ID TEXT,
+    CJ_RF_RAZON_SOCIAL TEXT,
+    CJ_RF_POSTAL_CODE TEXT,
+    CJ_RF_FISCAL_ADDRESS2 TEXT,
+    CJ_RF_FISCAL_ADDRESS3 TEXT
+);
+CREATE TABLE CJ_REG_TAX_COM_TABLE (
+    CJ_RT_CUSTOMER_ID TEXT,
+    CJ_RT_DIREC1 TEXT,
+    CJ_RT_TELEFONO1 TEXT,
+    CJ_RT_EMAIL TEXT,
+    CJ_RT_CITY_ID_DIREC1 TEXT,
+    CJ_RT_PAIS_DIREC1 TEXT
+);
+CREATE TABLE CJ_PUNTO_FACTURACION_PV_TABLE (
+    CJ_PFP_CODIGO_CRM TEXT,
+    CJ_PFP_SERIE_LOCAL TEXT
+);
+CREATE TABLE CJ_REG_PAIS_TABLE (
+    CJ_RP_PAIS TEXT,
+    CJ_RP_NOMBRE_PAIS TEXT
+);
+CREATE TABLE CJ_PAIS_FE_TABLE (
+    CJ_PFE_CODIGO_PAIS TEXT,
+    CJ_PFE_CODIGO_EMISOR TEXT
+);
+-- TicketBAI documents waiting to be sent (frmEnviosPendientes).
+CREATE TABLE dbo_control_envios_ticketbai (
+    operacion_lroe TEXT,
+    operacion_ticketbai TEXT
+);
+CREATE TABLE dbo_cola_envios_tbai (
+    id INTEGER
 );
 CREATE TABLE facturas_electronicas_pvarios (
     id_venta INTEGER,

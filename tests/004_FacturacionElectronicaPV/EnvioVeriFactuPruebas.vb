@@ -75,4 +75,40 @@ Public Class EnvioVeriFactuPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaLicenciaVeriFactuEsLaDeSuColumnaNoLaDeTicketBai()
+        Using bd As New BaseDatosPrueba()
+            Dim con As New ConexionNet(bd.Conexion)
+            Dim vigente As String = Hex(Date.Now.AddDays(30).Ticks) & "P1"
+            ' The terminal holds a TicketBAI licence only: it grants no VERI*FACTU sending.
+            bd.Ejecutar("INSERT INTO SFACTELE_CONFIG (ID, ESTADO) VALUES ('D1P1', '" & vigente & "')")
+            Assert.False(FuncionesComunes.TieneLicenciaActivaVeriFactu(con, "D1P1", False))
+            bd.Ejecutar("UPDATE SFACTELE_CONFIG SET VFACTU_ESTADO = '" & vigente & "'")
+            Assert.True(FuncionesComunes.TieneLicenciaActivaVeriFactu(con, "D1P1", False))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SinActivarDosEnviosSeguidosDejanVeriFactuApagado()
+        Using bd As New BaseDatosPrueba()
+            Dim con As New ConexionNet(bd.Conexion)
+            ' The first send seeds the activation row, the next one reads it.
+            Assert.False(FuncionesComunes.TieneActivadoVeriFactu(con))
+            Assert.False(FuncionesComunes.TieneActivadoVeriFactu(con))
+            Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM SFACTELE_CONFIG WHERE ID_GRUPO = 'VeriFactu'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LosDatosDelEmisorVeriFactuSeCarganDeSuConfiguracion()
+        ' The SQL that makes the table of the last session is hidden (empty here): its error is shown and passed.
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("INSERT INTO SFACTCONFIG (ValorSerial, ClaveCertificado, Razon_social, Numero_identificador, Provincia, Poblacion, Telefono, SERIE_LOCAL) " &
+                        "VALUES ('emisor.pfx', 'clave', 'Empresa de Prueba', 'B12345674', 'Bizkaia', 'Bilbao', '944000000', 'S1')")
+            FuncionesComunes.CargarDatosVeriFactu(New ConexionNet(bd.Conexion))
+            Assert.Equal("emisor.pfx|clave|B12345674|Bilbao|S1", String.Join("|", FuncionesComunes.NombrecertificadoVeriFactu, FuncionesComunes.claveCertificadoVeriFactu,
+                                                                             FuncionesComunes.dniVeriFactu, FuncionesComunes.CiudadVeriFactu, FuncionesComunes.serieLocalVeriFactu))
+        End Using
+    End Sub
+
 End Class

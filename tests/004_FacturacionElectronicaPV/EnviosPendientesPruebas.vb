@@ -12,11 +12,20 @@ Public Class EnviosPendientesPruebas
             bd.Ejecutar("INSERT INTO fac_registro (numfactura, Fecha, enviado, respuesta, tipo, facturado) VALUES (4, '2025-03-02', 'NO', 'ERROR', 'TICKETBAI', 1)")
             bd.Ejecutar("INSERT INTO resumenes_cierres (fecha, futuro, TBai, ANULADA, errorBBDD, errorTbai, tipo_registro) VALUES ('2025-03-02', 'NO', 'NO', 'NO', 'ERROR', '', 'TB')")
 
-            Dim pendientes As New FrmEnviosPendientesVF(bd.Conexion, "", "", "Español", New Point(0, 0), New Size(600, 300))
+            ' The terminal's VERI*FACTU licence dates (the newest one counts).
+            bd.Ejecutar("CREATE TABLE VeriFactuD1P1 (Id_VeriFactu INTEGER, Alta TEXT)")
+            bd.Ejecutar("INSERT INTO VeriFactuD1P1 (Id_VeriFactu, Alta) VALUES (1, '" & Hex(Date.Now.AddDays(30).Ticks) & "P1')")
+            bd.Ejecutar("INSERT INTO VeriFactuD1P1 (Id_VeriFactu, Alta) VALUES (2, '" & Hex(Date.Now.AddDays(-1).Ticks) & "P1')")
+            Dim pendientes As New FrmEnviosPendientesVF(bd.Conexion, "D1", "P1", "Español", New Point(0, 0), New Size(600, 300))
             pendientes.Show()
             Assert.Contains("Existen 3 Facturas pendientes", Ctl(Of Label)(pendientes, "Label1").Text)
             ' The terminal has no VERI*FACTU licence date ahead, so only leaving is offered.
             Assert.False(Ctl(Of Button)(pendientes, "cmdAceptar").Visible)
+            pendientes.Close()
+            bd.Ejecutar("DELETE FROM VeriFactuD1P1 WHERE Id_VeriFactu = 2")
+            pendientes = New FrmEnviosPendientesVF(bd.Conexion, "D1", "P1", "Español", New Point(0, 0), New Size(600, 300))
+            pendientes.Show()
+            Assert.True(Ctl(Of Button)(pendientes, "cmdAceptar").Visible)
             pendientes.Close()
         End Using
     End Sub
