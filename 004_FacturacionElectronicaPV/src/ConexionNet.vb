@@ -400,6 +400,12 @@ Public Class ConexionNet
     End Sub
 
     Public Function Update_BD_Local(ByVal Tabla As String, ByVal Campos_Valores As String, ByVal tienda As String, ByVal Migracion As Boolean, Optional ByVal condicion As String = "", Optional ByVal GeneraIncidencia As Boolean = False, Optional ByVal CodIncidencia As String = "", Optional ByVal DetalleModificacion As String = "", Optional ByVal textolibreincidencia As String = "", Optional ByVal codEmpleado_autor As Long = -1) As Integer
+        ' A SET list as most callers write it ("set" before it and "where" before the condition may be given): used as it is.
+        Dim lista = Text.RegularExpressions.Regex.Match(Campos_Valores, "^\s*(?:set\s+)?((?:\w+\s*=\s*(?:'(?:[^']|'')*'|[^,']*?)\s*(?:,|$))+)$", Text.RegularExpressions.RegexOptions.IgnoreCase)
+        If lista.Success Then
+            Dim donde As String = Text.RegularExpressions.Regex.Replace(condicion, "^\s*where\s+", "", Text.RegularExpressions.RegexOptions.IgnoreCase).Trim()
+            Return GrabacionBD("UPDATE " & Tabla & " SET " & lista.Groups(1).Value.Trim().TrimEnd(","c) & If(donde.Length > 0, " WHERE " & donde, ""))
+        End If
         If bdGarravio Then
             Dim r As Integer = 0
             Dim pos As Integer

@@ -211,7 +211,7 @@ Partial Public Module FuncionesComunes
 
     Public Sub GuardarFacturaElectronica(ByVal bd As ConexionNet, ByVal esBoleta As Boolean, ByVal numeroConsecutivo As Long, ByVal NumeroFacturaReal As Long)
 
-        Dim sql As String = "insert into FacturaElectronica "
+        Dim sql As String = ""
         sql &= "num=" & numeroConsecutivo & ","
         sql &= "serie=" & IIf(esBoleta = False, 1, 2) & ","
         sql &= "numeroFactura=" & NumeroFacturaReal & ","

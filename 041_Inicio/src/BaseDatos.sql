@@ -811,6 +811,40 @@ CREATE TABLE CJ_PAIS_FE_TABLE (
     CJ_PFE_CODIGO_PAIS TEXT,
     CJ_PFE_CODIGO_EMISOR TEXT
 );
+-- The e-invoice number given to each invoice or ticket of a sale (045 registers it before sending) and the
+-- counters it is taken from; the corrections' history; the invoices waiting to be booked.
+CREATE TABLE FacturaElectronica (
+    num INTEGER,
+    serie INTEGER,
+    numeroFactura INTEGER,
+    anulada BIT DEFAULT 0
+);
+CREATE TABLE Factura_Modificaciones (
+    nombre TEXT,
+    ultimo_numero INTEGER
+);
+CREATE TABLE Facturas_Historial (
+    fecha DATETIME,
+    num_factura_rectificativa INTEGER,
+    num_modificacion INTEGER,
+    tipo_factura INTEGER,
+    NumFacturaReal INTEGER
+);
+CREATE TABLE Modificacion_FacturasPV (
+    factura INTEGER,
+    esBoleta BIT DEFAULT 0,
+    tipo INTEGER,
+    num_modificacion INTEGER,
+    Total_Iva DOUBLE,
+    Total DOUBLE
+);
+CREATE TABLE Facturas_Proveedores (
+    Est_contabilizado TEXT
+);
+CREATE TABLE lotes_ticketbai (
+    ID_LOTE INTEGER,
+    estado TEXT
+);
 -- TicketBAI documents waiting to be sent (frmEnviosPendientes).
 CREATE TABLE dbo_control_envios_ticketbai (
     operacion_lroe TEXT,
@@ -1765,7 +1799,8 @@ CREATE TABLE Facturas_Clientes (
     Cliente TEXT,
     Nombre TEXT,
     NIF TEXT,
-    Fecha DATETIME
+    Fecha DATETIME,
+    Est_contabilizado TEXT
 );
 CREATE TABLE hco_operaciones_facturas (
     Identificador TEXT,

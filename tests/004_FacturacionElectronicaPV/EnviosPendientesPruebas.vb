@@ -45,4 +45,18 @@ Public Class EnviosPendientesPruebas
         End Using
     End Sub
 
+    ''' <summary>The e-invoice number a sale gets before sending (045 registers it): consecutive, once per invoice.</summary>
+    <Fact>
+    Public Sub CadaFacturaRegistradaRecibeElSiguienteNumeroElectronico()
+        Using bd As New BaseDatosPrueba()
+            Dim con As New ConexionNet(bd.Conexion)
+            For Each venta In {7L, 8L}
+                Assert.False(FuncionesComunes.ExisteNumfacturaElectronica(con, CStr(venta - 6), False))
+                FuncionesComunes.GuardarFacturaElectronica(con, False, FuncionesModificacionFacturas.ObtenerNumFacConsecutivo(con), venta)
+                Assert.True(FuncionesComunes.ExisteNumfacturaElectronica(con, CStr(venta - 6), False))
+            Next
+            Assert.Equal("1:7|2:8", CStr(bd.Valor("SELECT MIN(num) & ':' & MIN(numeroFactura) & '|' & MAX(num) & ':' & MAX(numeroFactura) FROM FacturaElectronica WHERE serie = 1")))
+        End Using
+    End Sub
+
 End Class
