@@ -154,8 +154,9 @@ Partial Public Class frmClientes
         If codigo <= 0 Then
             Dim max As Object = LeerTabla("SELECT MAX(codigo_cli) FROM " & dbClientes).Rows(0)(0)
             codigo = If(IsDBNull(max), 0, CLng(max)) + 1
-            nombres.AddRange({"codigo_cli", "idCliente", "tienda"})
-            valores.AddRange({codigo, bd.idCliente, bd.tienda})
+            ' The delete and the workshop search read the code as Código and the shop's client as id_cliente.
+            nombres.AddRange({"codigo_cli", "Código", "idCliente", "id_cliente", "tienda"})
+            valores.AddRange({codigo, codigo, bd.idCliente, bd.idCliente, bd.tienda})
             Ejecutar("INSERT INTO " & dbClientes & " (" & String.Join(", ", nombres) & ") VALUES (" & String.Join(", ", nombres.Select(Function(n) "?")) & ")", valores.ToArray)
         Else
             valores.Add(codigo)

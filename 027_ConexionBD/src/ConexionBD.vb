@@ -278,8 +278,10 @@ Partial Public Class ConexionBD
         Dim i As Integer
         Dim Op As Integer = 0
 
+        'Una lista SET sin @ delante de su primer = (campo=valor, campo2='x') se usa tal cual; campo@valor; se traduce.
+        Dim esListaSet As Boolean = InStr(Campos_Valores, "@") = 0 OrElse (InStr(Campos_Valores, "=") > 0 AndAlso InStr(Campos_Valores, "=") < InStr(Campos_Valores, "@"))
         Dim arCampos_Valores() As String
-        arCampos_Valores = Microsoft.VisualBasic.Split(Campos_Valores, ";")
+        arCampos_Valores = Microsoft.VisualBasic.Split(If(esListaSet, "", Campos_Valores), ";")
 
         For i = 0 To UBound(arCampos_Valores) - 1
             If (InStr(arCampos_Valores(i), "@") > 0) Then
@@ -306,7 +308,9 @@ Partial Public Class ConexionBD
         Dim strComandoUpdate As String
         Dim strComando As String
 
-        If esConectorADO Then
+        If esListaSet Then
+            strComandoUpdate = Campos_Valores
+        ElseIf esConectorADO Then
             strComandoUpdate = EsquemaSqlExpressADO(Tabla, arCampos_Valores1, arCampos_Valores2)
         Else
             strComandoUpdate = EsquemaSqlExpress(Tabla, arCampos_Valores1, arCampos_Valores2)
@@ -612,7 +616,7 @@ Partial Public Class ConexionBD
 
             If TomarValores(Tabla, condicion, cadenaValores, PrimaryKey, valorPrimaryKey, CampoC, CampoTratamiento, CampoV, ConsultaC, valorCampoTratamiento, ConsultaV, valorFinal) = True Then
                 sConsultaI = "INSERT INTO INCIDENCIAS (FECHA_INCIDENCIA, HORA_INCIDENCIA,COD_INCIDENCIA, ID_TABLA_AFECTADA, CONDICION_CAMBIO, CAMPO_PRIMARY_KEY, valor_CampoPK, CAMPO_CAMBIADO, VALOR_CAMPO_INICIAL, CAMPO_CAMBIADO2, VALOR_CAMPO_INICIAL2, textolibre, CODIGO_EMPLEADO_AUTOR ) VALUES ('"
-                sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoC & "','" & CampoTratamiento & "','" & CampoV & "','" & ConsultaC & "','" & valorCampoTratamiento & "','" & ConsultaV & "','" & valorFinal & "','" & textolibreincidencia & "'," & codEmpleado_Autor & ");"
+                sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoTratamiento & "','" & CampoV & "','" & valorCampoTratamiento & "','" & ConsultaV & "','" & textolibreincidencia & "'," & codEmpleado_Autor & ");"
                 Dim resultado As Integer = GrabacionBD(sConsultaI)
             End If
         End If

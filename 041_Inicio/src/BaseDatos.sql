@@ -845,6 +845,11 @@ CREATE TABLE factores (
     tienda_factor INTEGER
 );
 
+-- The customer's phones, deleted with the customer.
+CREATE TABLE Tlf_Clientes (
+    Cliente INTEGER
+);
+
 -- 022_ImpresionVentas
 CREATE TABLE terminales (
     id_terminal TEXT,
@@ -1144,6 +1149,10 @@ CREATE TABLE Clientes (
     Apellidos TEXT,
     DNI TEXT,
     extranjero BIT DEFAULT 0,
+    nombre_usuario TEXT,
+    id_cliente INTEGER DEFAULT 0,
+    pers_contacto TEXT,
+    Código INTEGER,
     codPais TEXT
 );
 
@@ -1179,6 +1188,27 @@ CREATE TABLE configuracion (
     Logo TEXT,
     idCliente INTEGER,
     idTienda INTEGER,
+    RazonSocial TEXT,
+    Ejercicio DATETIME,
+    Mensaje1 TEXT,
+    Mensaje2 TEXT,
+    Mensaje3 TEXT,
+    CambioEuro TEXT,
+    Decimales TEXT,
+    ImpuestoInc TEXT,
+    ImpuestoIncluido TEXT,
+    Alias TEXT,
+    ClaveInformes TEXT,
+    ClaveBaseDatos TEXT,
+    Responsable TEXT,
+    XMLAutorizados INTEGER,
+    RestrictivoZeroLite TEXT,
+    ConfigurarSeries TEXT,
+    LimiteProductos INTEGER,
+    ClienteVarios TEXT,
+    LimiteVentasLike TEXT,
+    Agente TEXT,
+    Version TEXT,
     LogoEmail TEXT
 );
 CREATE TABLE usuarios (
@@ -1822,4 +1852,20 @@ CREATE TABLE TICKETS (
     TICKET TEXT,
     DISCONUMERO TEXT,
     REFERIDO TEXT
+);
+
+-- 041_Inicio (la primera ejecución, frm_Presentacion: los países que ofrece y el sitio de descarga de las
+-- actualizaciones; los datos de la empresa que guarda son columnas de configuracion)
+CREATE TABLE EmpresaPais (
+    codPais TEXT,
+    Bandera TEXT,
+    Disponibilidad INTEGER,
+    Codemp INTEGER
+);
+-- The screen starts on the first country of the list, so the list ships with one.
+INSERT INTO EmpresaPais (codPais, Disponibilidad) VALUES ('España', 1);
+CREATE TABLE DESCARGAS (
+    Accion TEXT,
+    Variable TEXT,
+    Valor TEXT
 );

@@ -131,4 +131,28 @@ Public Class ClientesPruebas
             Assert.Contains(vistos, Function(v) v.Contains("No se ha generado el registro del programa"))
         End Using
     End Sub
+
+    ' A customer saved on the card is deleted from it (Eliminar, then Sí) with its phones, and recorded as
+    ' an incident; the card then shows the customer before it.
+    <Fact>
+    Public Sub EliminarElClienteGuardadoLoBorraYMuestraElAnterior()
+        Using bd As New BaseDatosPrueba()
+            DosClientes(bd)
+            Dim f = Clientes.frmClientes.Instance(Conexion(bd), Util(bd), New PermisosEmpleado.PermisosEmpleado(2, "Ana"), False, 0, "")
+            f.Show()
+            Try
+                Ctl(Of TextBox)(f, "txtNombre").Text = "Marta Ruiz"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                bd.Ejecutar("INSERT INTO Tlf_Clientes (Cliente) VALUES (9)")
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminar"))
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdEliminarProducto"))
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM clientes WHERE codigo_cli = 9")))
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM Tlf_Clientes")))
+                Assert.Equal("Eliminar", bd.Valor("SELECT COD_INCIDENCIA FROM INCIDENCIAS"))
+                Assert.Equal(8L, f.codigo)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
 End Class

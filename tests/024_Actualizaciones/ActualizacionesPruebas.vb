@@ -48,4 +48,26 @@ Public Class ActualizacionesPruebas
             Application.DoEvents()
         End Using
     End Sub
+    ' Update: the notice's record of this machine takes the published version (Update_BD_Local with a
+    ' plain SET list), marked downloaded and not installed when the first row is that version; then the
+    ' update page is opened in the browser, which this machine lacks.
+    <Fact>
+    Public Sub ActualizarApuntaLaVersionPublicadaEnElRegistroDelEquipo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO Actualizacion (idEquipo, Numero_Version) VALUES ('D1P1', '12345678901')")
+            bd.Ejecutar("INSERT INTO equipos (actualizacion) VALUES ('1234567890123')")
+            bd.Ejecutar("INSERT INTO Actualizaciones (Actualizacion, Numero_VersionSolver, Descargada, Instalada, fecha_instalada, Proceso) VALUES ('1234.5678.0123', '1234.567.8901', 0, -1, '2024-01-01', 'D1P1')")
+            ' Built as the main menu builds it (not through Instance).
+            Dim f As New Actualizaciones.frmAviso(Conexion(bd), Util(bd), New Point(0, 0), New Size(500, 113))
+            Try
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdActualizar"))
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
+            Assert.Equal("1234.5678.0123", bd.Valor("SELECT Numero_VersionSolver FROM Actualizaciones WHERE Proceso = 'D1P1'"))
+            Assert.NotEqual(0L, CLng(bd.Valor("SELECT Descargada FROM Actualizaciones")))
+            Assert.Equal(0L, CLng(bd.Valor("SELECT Instalada FROM Actualizaciones")))
+            Assert.True(IsDBNull(bd.Valor("SELECT fecha_instalada FROM Actualizaciones")))
+            f.Close()
+        End Using
+    End Sub
 End Class

@@ -130,4 +130,27 @@ Public Class ConexionBDSqlAccessPruebas
             Assert.Equal(2, oBD.GrabacionBD("DELETE * FROM INCIDENCIAS"))
         End Using
     End Sub
+
+    ' GenerarIncidencia with a detail (";clave;campo;campo2", as 019's IncidenciasCaja hands it on): the row
+    ' keeps the key and its value, and each field named with the value it holds before the change.
+    <Fact>
+    Public Sub UnaIncidenciaConDetalleGuardaLaClaveYLosValoresIniciales()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim oBD = Conexion(bd)
+            bd.Ejecutar("INSERT INTO clientes (codigo_cli, nombre, telefono, email) VALUES (3, 'Ana', '600111222', 'ana@correo.es')")
+            oBD.GenerarIncidencia("clientes", "codigo_cli=3", "telefono@699000000#email@otra@correo.es", "MODIFICAR;codigo_cli;telefono;email", "MODIFICACION", 5, "Ficha")
+
+            Dim t As DataTable = oBD.ConsultaBD_DataTable("SELECT * FROM INCIDENCIAS")
+            Assert.Equal(1, t.Rows.Count)
+            Dim fila As DataRow = t.Rows(0)
+            Assert.Equal("codigo_cli", fila("CAMPO_PRIMARY_KEY"))
+            Assert.Equal("3", fila("valor_CampoPK"))
+            Assert.Equal("telefono", fila("CAMPO_CAMBIADO"))
+            Assert.Equal("600111222", fila("VALOR_CAMPO_INICIAL"))
+            Assert.Equal("email", fila("CAMPO_CAMBIADO2"))
+            Assert.Equal("ANA@CORREO.ES", fila("VALOR_CAMPO_INICIAL2"))
+            Assert.Equal("Ficha", fila("textolibre"))
+            Assert.Equal(5, CInt(fila("CODIGO_EMPLEADO_AUTOR")))
+        End Using
+    End Sub
 End Class

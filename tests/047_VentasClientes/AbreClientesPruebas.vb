@@ -69,4 +69,34 @@ Public Class AbreClientesPruebas
             Assert.Equal(0L, codigo) ' closed without saving
         End Using
     End Sub
+
+    ' The workshop's search (frmBuscarClientesTalleres) looks the name up also in the user name, and the
+    ' contact in pers_contacto, within the shop's customers (id_cliente); the one chosen is its Código, as the
+    ' card saves it.
+    <Fact>
+    Public Sub BuscarClienteTalleresPorNombreDeUsuarioYContacto()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO clientes (codigo_cli, Código, nombre, nombre_usuario, pers_contacto, telefono) VALUES (7, 7, 'Bar Central', 'barcen', 'Pedro Gil', '976000000')")
+            bd.Ejecutar("INSERT INTO clientes (codigo_cli, Código, nombre, nombre_usuario, pers_contacto, telefono) VALUES (9, 9, 'Hotel Sol', 'hsol', 'Marta Ruiz', '976111111')")
+            Dim nuevo As Boolean = True
+            Dim hallados As New List(Of Integer)
+            Using dialogos As New CierreDialogos()
+                dialogos.Al(Of Clientes.frmBuscarClientesTalleres)(
+                    Sub(f)
+                        Dim grid = Ctl(Of DataGridView)(f, "gridClientes")
+                        Ctl(Of TextBox)(f, "txtNombre").Text = "barce"
+                        Ctl(Of Button)(f, "cmdBuscar").PerformClick()
+                        hallados.Add(grid.Rows.Count)
+                        Ctl(Of TextBox)(f, "txtNombre").Text = ""
+                        Ctl(Of TextBox)(f, "txtContacto").Text = "marta"
+                        Ctl(Of Button)(f, "cmdBuscar").PerformClick()
+                        hallados.Add(grid.Rows.Count)
+                        CierreDialogos.PulsarCelda(grid, 0, 0)
+                    End Sub)
+                Assert.Equal(9L, New AbreClientes().BuscarClienteTalleres(Conexion(bd), Util(bd), nuevo))
+            End Using
+            Assert.Equal({1, 1}, hallados.ToArray())
+            Assert.False(nuevo)
+        End Using
+    End Sub
 End Class

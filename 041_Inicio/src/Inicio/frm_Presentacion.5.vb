@@ -103,15 +103,16 @@ Partial Public Class frm_Presentacion
         sSQL = sSQL & "" & "'"
         sSQL = sSQL & ",Agente='" & "1" & "'"
         sSQL = sSQL & ",Version='" & versionLocal & "'"
-        _database.Insert_BD_Local("CONFIGURACION", sSQL, "")
+        _database.GrabacionBD(sSQL)
 
         ' This overwrites whatever download site was shown, so the row written below always uses
         ' this text.
         lblSitioDescarga.Text = "Descarga Directa"
 
-        ' The delete runs before the insert, so earlier rows matching 'Update%' are removed first.
+        ' The delete runs before the insert, so earlier rows matching 'Update%' are removed first;
+        ' the row written is the download site (Variable 'Sitio') of the updates.
         Dim actualizardllActualizacionesLocal As Integer = _database.Delete_BD_Local(tblDescargas, "Accion LIKE 'Update%'")
-        Dim actualizardllActualizacionesLocal2 As Integer = _database.Insert_BD_Local(tblDescargas, "Accion Like 'Update%' And Variable = 'Sitio'", lblSitioDescarga.Text)
+        Dim actualizardllActualizacionesLocal2 As Integer = _database.Insert_BD_Local(tblDescargas, "Accion@Update;Variable@Sitio;Valor@" & lblSitioDescarga.Text & ";")
 
     End Sub
 
