@@ -850,6 +850,14 @@ CREATE TABLE Tlf_Clientes (
     Cliente INTEGER
 );
 
+-- The customer's program installations, newest first on the card.
+CREATE TABLE RegInstalaciones (
+    Cod INTEGER,
+    codCliente INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
 -- 022_ImpresionVentas
 CREATE TABLE terminales (
     id_terminal TEXT,

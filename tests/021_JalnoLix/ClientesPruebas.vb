@@ -155,4 +155,24 @@ Public Class ClientesPruebas
             End Try
         End Using
     End Sub
+
+    ' The card's installations button lists the customer's installations, newest first.
+    <Fact>
+    Public Sub LasInstalacionesDelClienteSeListanDeLaMasReciente()
+        Using bd As New BaseDatosPrueba()
+            DosClientes(bd)
+            For Each fila In {"1, 3", "4, 3", "2, 8"}
+                bd.Ejecutar("INSERT INTO RegInstalaciones (Cod, codCliente) VALUES (" & fila & ")")
+            Next
+            Dim f = Ficha(bd, 3)
+            Try
+                Ctl(Of Button)(f, "cmdActualizarRegistrosNuevo").PerformClick()
+                Dim grid = Ctl(Of DataGridView)(f, "gridAzureNuevo")
+                Assert.True(grid.Visible)
+                Assert.Equal({4, 1}, grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("Cod").Value)).ToArray())
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
 End Class

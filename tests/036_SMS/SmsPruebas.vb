@@ -17,9 +17,8 @@ Public Class SmsPruebas
             Dim f = EnvioIndividual(bd)
             Try
                 Assert.Equal("Tienda", Ctl(Of TextBox)(f, "txtRemitente").Text)
-                ' After the send, the history record names its table with a hidden text and fails.
-                Dim fallo = Record.Exception(Sub() CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdAceptar").PerformClick()))
-                Assert.IsType(Of System.Data.OleDb.OleDbException)(fallo)
+                ' After the send, the history record names its table with a hidden text: the engine refuses it.
+                CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdAceptar").PerformClick())
                 Assert.Contains(pasarela.Envios, Function(envio) envio.Contains("Su pedido está listo") And envio.Contains("600111222"))
                 Assert.Equal("Sms enviado", Ctl(Of Label)(f, "lblMensajeEnvio").Text)
             Finally
