@@ -1215,6 +1215,19 @@ CREATE TABLE factores (
     tienda_factor INTEGER
 );
 
+-- The customer's phones, deleted with the customer.
+CREATE TABLE Tlf_Clientes (
+    Cliente INTEGER
+);
+
+-- The customer's program installations, newest first on the card.
+CREATE TABLE RegInstalaciones (
+    Cod INTEGER,
+    codCliente INTEGER,
+    idCliente INTEGER,
+    tienda INTEGER
+);
+
 -- 022_ImpresionVentas
 CREATE TABLE terminales (
     id_terminal TEXT,
@@ -1588,6 +1601,10 @@ CREATE TABLE Clientes (
     Apellidos TEXT,
     DNI TEXT,
     extranjero BIT DEFAULT 0,
+    nombre_usuario TEXT,
+    id_cliente INTEGER DEFAULT 0,
+    pers_contacto TEXT,
+    Código INTEGER,
     codPais TEXT
 );
 
@@ -1623,6 +1640,27 @@ CREATE TABLE configuracion (
     Logo TEXT,
     idCliente INTEGER,
     idTienda INTEGER,
+    RazonSocial TEXT,
+    Ejercicio DATETIME,
+    Mensaje1 TEXT,
+    Mensaje2 TEXT,
+    Mensaje3 TEXT,
+    CambioEuro TEXT,
+    Decimales TEXT,
+    ImpuestoInc TEXT,
+    ImpuestoIncluido TEXT,
+    Alias TEXT,
+    ClaveInformes TEXT,
+    ClaveBaseDatos TEXT,
+    Responsable TEXT,
+    XMLAutorizados INTEGER,
+    RestrictivoZeroLite TEXT,
+    ConfigurarSeries TEXT,
+    LimiteProductos INTEGER,
+    ClienteVarios TEXT,
+    LimiteVentasLike TEXT,
+    Agente TEXT,
+    Version TEXT,
     LogoEmail TEXT,
     num_decimales INTEGER
 );
@@ -2353,4 +2391,20 @@ CREATE TABLE INTENTOSREGISTRO (
     DATO TEXT,
     HORAS INTEGER,
     Empresa INTEGER
+);
+
+-- 041_Inicio (la primera ejecución, frm_Presentacion: los países que ofrece y el sitio de descarga de las
+-- actualizaciones; los datos de la empresa que guarda son columnas de configuracion)
+CREATE TABLE EmpresaPais (
+    codPais TEXT,
+    Bandera TEXT,
+    Disponibilidad INTEGER,
+    Codemp INTEGER
+);
+-- The screen starts on the first country of the list, so the list ships with one.
+INSERT INTO EmpresaPais (codPais, Disponibilidad) VALUES ('España', 1);
+CREATE TABLE DESCARGAS (
+    Accion TEXT,
+    Variable TEXT,
+    Valor TEXT
 );
