@@ -1546,6 +1546,15 @@ CREATE TABLE articulosLin (
     tienda INTEGER,
     preciout DOUBLE
 );
+-- The stock of each product that the movements screen's stock button lists, and the names the shop gives
+-- the article, its name and its reference (the movements' reports print them beside the decimals).
+CREATE VIEW V_Stock_Todas_Tabal_aux AS
+    SELECT Codigo_Cliente AS producto, Nombre AS cProducto, Stock AS stock, Stock_Minimo AS stockMinimo,
+           Precio_Venta AS precio, Por_Unidades AS UDVENTA
+    FROM Producto;
+ALTER TABLE configuracion ADD COLUMN Articulo TEXT;
+ALTER TABLE configuracion ADD COLUMN NomArticulo TEXT;
+ALTER TABLE configuracion ADD COLUMN RefArticulo TEXT;
 
 -- 019_Caja
 CREATE TABLE C_ConfiguracionCampos (

@@ -1,7 +1,9 @@
-' Stand-in for the settings the host program shares with the stock screens (company ids, help paths and
-' buttons, keyboard options, panel offsets, the stock query and its filters, movement kinds and names).
-' The host program is not part of these sources: each value is its type's empty value, but for the
-' panel states, whose use shows them (an open panel is visible, a closed one is not).
+' The settings the stock screens share. The stock query, its search fields, the stock kinds and the
+' configuration query are written over the schema (044's products in Producto, 035's configuracion).
+' The company ids, help paths and buttons, keyboard options and panel offsets are one customer's
+' installation settings that no file sets: each keeps its type's empty value. The movement kinds and
+' their buttons' names only feed frmMovimientos' listing, whose SQL and columns are blank in its own
+' text, so they stay empty too. The panel states follow their use (an open panel is visible).
 Friend Module Globales
     Public gConfigKeyPress As String = ""
     Public gConfigSupressKeyPress As Boolean
@@ -32,27 +34,40 @@ Friend Module Globales
     Public serverERP As String = ""
     Public serverRTE As String = ""
 
-    Public gsqlStock As String = ""
-    Public gsqlGroupBy As String = ""
-    Public gpNombre As String = ""
-    Public gpCodigo As String = ""
-    Public gpCodProveedor As String = ""
-    Public gSqlFechas As String = ""
+    'la lista de stock de frmStockBase: cada producto con su proveedor y su sección, con los nombres que
+    'lee su cuadrícula (Nombre muestra Prod_des; lo que pasa a las cajas, sin nulos) y por los que
+    'filtran sus búsquedas, que se añaden detrás con " and <campo> ..."; gsqlGroupBy la cierra
+    Public gsqlStock As String = "SELECT * FROM (SELECT p.Codigo_Cliente AS Codigo, p.Codigo AS codprod, p.Nombre AS nomprod, " &
+        "p.Nombre AS Prod_des, Nz(p.Stock, 0) AS Stock, Nz(p.Stock, 0) AS Unidades, Nz(p.Precio_Coste, 0) AS PrecioCompra, p.Precio_Coste AS coste, " &
+        "Nz(p.Precio_Venta, 0) AS PrecioTienda, p.Precio_Venta AS precio, p.Id_Proveedor AS codprov, Nz(pr.nombre, '') AS nomprov, " &
+        "p.Id_Seccion AS codsec, s.nombre AS nomsec, p.Fecha_Alta AS alta " &
+        "FROM (Producto AS p LEFT JOIN proveedores AS pr ON pr.idproveedor = p.Id_Proveedor) " &
+        "LEFT JOIN FYA_SECCIONES AS s ON s.codigo_secc = p.Id_Seccion) AS stock WHERE 1=1"
+    'una fila por producto: solo queda ordenarla por nombre
+    Public gsqlGroupBy As String = " ORDER BY nomprod"
+    'los campos de búsqueda (el nombre de la columna por la que filtra cada uno)
+    Public gpNombre As String = "nomprod"
+    Public gpCodigo As String = "codprod"
+    Public gpCodProveedor As String = "codprov"
+    Public gSqlFechas As String = "alta"
     Public gFechabasedatos As Date
-    Public SqlConfiguracion As String = ""
-    Public CONF_NUM_DECIMALES As String = ""
-    Public CONF_NUM_DEC_DEFECTO As Integer
-    Public CONF_ARTICULO As String = ""
-    Public CONF_NOM_ARTICULO As String = ""
-    Public CONF_REF_ARTICULO As String = ""
-    Public TABLA_PRODUCTO As String = ""
+    'los decimales y los nombres que la tienda da al artículo, su nombre y su referencia (en los informes)
+    Public SqlConfiguracion As String = "SELECT * FROM configuracion"
+    Public CONF_NUM_DECIMALES As String = "NumDecimales"
+    Public CONF_NUM_DEC_DEFECTO As Integer = 2
+    Public CONF_ARTICULO As String = "Articulo"
+    Public CONF_NOM_ARTICULO As String = "NomArticulo"
+    Public CONF_REF_ARTICULO As String = "RefArticulo"
+    Public TABLA_PRODUCTO As String = "Producto"
 
     Public NULO As Integer
     Public VALOR_NULO As Integer
     Public VALOR_DOUBLE As Double
     Public INICIAL As Integer
-    Public stockENTRADA As Integer
-    Public stockSALIDA As Integer
+    'los modos con que los menús abren frmStockBase: 1 regularización (salida), 2 inventario (el
+    'siguiente: fija la cantidad), 3 entrada
+    Public stockENTRADA As Integer = 3
+    Public stockSALIDA As Integer = 1
 
     Public Const PanelAbierto As Boolean = True
     Public Const PanelCerrado As Boolean = False

@@ -91,6 +91,8 @@ Partial Public Class frmMovimientos
         cmdTraspasos.BackColor = Color.Pink
         cmdDevConsumo.BackColor = Color.LightGray
         cmdBajaConsumo.BackColor = Color.DarkGray
+        ' No product chosen yet (the designer leaves a style name in the Tag that the filters compare with 0).
+        lblNomProducto.Tag = 0
         CargarDatosIniciales()
         ' The video button sits where the help button is.
         cmdYoutube.Location = cmdAyuda.Location

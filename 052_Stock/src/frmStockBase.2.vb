@@ -85,11 +85,11 @@ Partial Public Class frmStockBase
 
 
     Private Sub OnStockGridCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grid_Stock.CellClick
-        If (e.RowIndex > NULO) Then
+        If (e.RowIndex >= NULO) Then
             Dim row As DataGridViewRow = grid_Stock.Rows(e.RowIndex)
             txtNomProd.Text = CStr(row.Cells("Nombre").Value)
 
-            txtProveedor.Text = CStr(row.Cells("Nombre").Value)
+            txtProveedor.Text = CStr(row.Cells("nomprov").Value)
             txtStocActual.Text = CStr(row.Cells("Unidades").Value)
             lblCosteActual.Text = CStr(row.Cells("PrecioCompra").Value)
             txtCoste.Text = CStr(row.Cells("PrecioCompra").Value)
