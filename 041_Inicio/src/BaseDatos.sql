@@ -1393,6 +1393,81 @@ CREATE TABLE LineasServicios (
     Aux7 DOUBLE
 );
 
+-- The report tables that listings fill (the report files are not in the tree): the workshop credit notes
+-- (CrearListadoAbonos: its lines and its header), the payment methods per terminal
+-- (CrearListadoCuadreXFormasPagoTalleres: its lines and its totals row) and the purchases per section
+-- (CrearListadoFacturasXSecciones: its lines in productosTemp, copied to controlMeldetec with the period).
+CREATE TABLE TTrabajos (
+    N_Trabajo INTEGER,
+    Matricula TEXT,
+    FormaPago TEXT,
+    FechaSalida DATETIME,
+    Concepto TEXT,
+    Efectivo DOUBLE,
+    Cash DOUBLE,
+    Plazo DOUBLE,
+    Orden INTEGER,
+    Abono DOUBLE
+);
+CREATE TABLE RPTTrab (
+    Titulo TEXT,
+    Empresa TEXT,
+    Usuario TEXT,
+    Desde TEXT,
+    Hasta TEXT,
+    Dinero DOUBLE,
+    Tarjeta DOUBLE,
+    Cheque DOUBLE,
+    AbonosIniciales DOUBLE
+);
+CREATE TABLE totalesxterminalporempresa (
+    Fecha DATETIME,
+    idCliente INTEGER,
+    Cliente TEXT,
+    NombreCliente TEXT,
+    modelo TEXT,
+    FormaPago TEXT,
+    IdFormadePago INTEGER,
+    Serie TEXT,
+    NF TEXT,
+    Referencia TEXT,
+    Importe DOUBLE,
+    Pagado DOUBLE,
+    Empresa TEXT,
+    Terminal INTEGER,
+    FechaDesde TEXT,
+    FechaHasta TEXT,
+    Total DOUBLE,
+    Cobrado DOUBLE,
+    DESDOBLEMOV DOUBLE
+);
+CREATE TABLE productosTemp (
+    tipo TEXT,
+    seccion TEXT,
+    codigos TEXT,
+    coste DOUBLE,
+    pvp DOUBLE,
+    margen DOUBLE,
+    margenporc DOUBLE,
+    cliente TEXT
+);
+CREATE TABLE controlMeldetec (
+    tipo TEXT,
+    seccion TEXT,
+    codigos TEXT,
+    coste DOUBLE,
+    pvp DOUBLE,
+    margen DOUBLE,
+    margenporc DOUBLE,
+    codcia TEXT,
+    empresa TEXT,
+    desde TEXT,
+    hasta TEXT,
+    fechageneracion DATETIME,
+    margenrentabilidad DOUBLE,
+    margenriesgo DOUBLE
+);
+
 -- 008_Pedidos
 -- Pedidos a proveedor (tipo PEDIDO) y entradas de mercancía (tipo ENTRADA, con el pedido de origen).
 CREATE TABLE Pedidos (

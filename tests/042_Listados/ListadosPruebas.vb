@@ -168,6 +168,54 @@ Public Class ListadosPruebas
         End Using
     End Sub
 
+    ''' <summary>The listings that fill a report table: each empties it (or adds to it) and leaves its rows for the period.</summary>
+    <Fact>
+    Public Sub MenuVentasPreparaElInformeDeAbonosDelPeriodo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO TTrabajos (N_Trabajo, Concepto) VALUES (9, 'de otro listado')")
+            Dim f As New frmListadosVentas(Conexion(bd), Util(bd), Nothing)
+            Try
+                f.Show()
+                Pulsar(f, "cmdAbonos")
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM TTrabajos")))
+                Assert.Equal(Hoy.ToShortDateString(), CStr(bd.Valor("SELECT Desde FROM RPTTrab")))
+            Finally
+                CerrarVentanas()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuTalleresTotalizaLasFormasDePagoDelTerminal()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO totalesxterminalporempresa (FormaPago, Total) VALUES ('de otro cuadre', 5)")
+            Dim f = frmtalleres.Instance(Conexion(bd), Util(bd), Nothing)
+            Try
+                f.Show()
+                Pulsar(f, "cmdFacturasXFormasPago")
+                Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM totalesxterminalporempresa")))
+                Assert.Equal(Hoy.ToShortDateString(), CStr(bd.Valor("SELECT FechaHasta FROM totalesxterminalporempresa WHERE Total = 0")))
+            Finally
+                CerrarVentanas()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuTalleresPasaLasComprasPorSeccionConSuPeriodo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO productosTemp (tipo, seccion, codigos, coste, pvp) VALUES ('Pr', 'Recambios Sur', '3-1', 10, 12.1)")
+            Dim f = frmtalleres.Instance(Conexion(bd), Util(bd), Nothing)
+            Try
+                f.Show()
+                Pulsar(f, "cmdFacturasXSecciones")
+                Assert.Equal({"Recambios Sur", Hoy.ToShortDateString()}, {CStr(bd.Valor("SELECT seccion FROM controlMeldetec")), CStr(bd.Valor("SELECT desde FROM controlMeldetec"))})
+            Finally
+                CerrarVentanas()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub OrdenDelListadoDeClientesEsLaOpcionElegida()
         Using bd As New BaseDatosPrueba()

@@ -53,17 +53,35 @@ Partial Public Class GenerarListado
         End Get
     End Property
 
-    ''' <summary>
-    ''' The report tables these listings prepare (empty, drop, create, set the decimal format of) are
-    ''' named only in their hidden texts, so there is no table here to act on.
-    ''' </summary>
+    ''' <summary>Empties the credit-note listing's report tables (its lines and its header) before it fills them again.</summary>
     Private Sub DestruirTablaAuxiliar(ByVal cn As OleDbConnection)
+        For Each tabla As String In {"TTrabajos", "RPTTrab"}
+            Dim vaciar As New OleDbCommand("DELETE FROM " & tabla, cn)
+            vaciar.ExecuteNonQuery()
+        Next
     End Sub
+    ''' <summary>Empties the payment-method listing's report table (CADENA_SELECT_FORMAS_PAGO_TALLERES's) before it fills it again.</summary>
+    Private Sub BorrarTemporales(ByVal cn As OleDbConnection)
+        Dim vaciar As New OleDbCommand("DELETE FROM totalesxterminalporempresa", cn)
+        vaciar.ExecuteNonQuery()
+    End Sub
+    ''' <summary>
+    ''' The zone listing's table and the decimal format of the tax listing's are named only in texts
+    ''' that are blank in those listings, so there is no table here to act on.
+    ''' </summary>
     Private Sub VaciarTablaTemporal(ByVal cn As OleDbConnection)
     End Sub
-    Private Sub BorrarTemporales(ByVal cn As OleDbConnection)
-    End Sub
+    ''' <summary>
+    ''' Makes the listing table (sNombreTablaListados) when the database lacks it, with the columns the
+    ''' sales-by-employee listing fills by name: the row's id, its group, the ticket's text (up to 120
+    ''' characters), and the charge, the credit and the balance.
+    ''' </summary>
     Private Sub Comprobar_Crear_Tabla(ByVal cn As OleDbConnection)
+        Dim tablas As DataTable = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, sNombreTablaListados, Nothing})
+        If tablas.Rows.Count = 0 Then
+            Dim crear As New OleDbCommand("CREATE TABLE [" & sNombreTablaListados & "] (id TEXT(50), grupo TEXT(50), descr_tiquet TEXT(120), cargo DOUBLE, abono DOUBLE, saldo DOUBLE)", cn)
+            crear.ExecuteNonQuery()
+        End If
     End Sub
     Private Sub ComprobarFormatosDecimalesPuntoComa(ByVal cn As OleDbConnection)
     End Sub
