@@ -22,6 +22,7 @@ Namespace Lookup
         End Function
     End Class
 
+    ''' <summary>No screen yet: Instance builds one while its copy is this (Nothing).</summary>
     Friend NotInheritable Class VentasDiaFormCache
         Public Shared ReadOnly Property CachedVentasDiaForm As frmVentasDia
             Get

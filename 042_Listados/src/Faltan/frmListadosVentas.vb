@@ -5,7 +5,7 @@
 ''' </summary>
 Partial Public Class frmListadosVentas
 
-    ''' <summary>The captions of the finished listings, hidden texts of the program.</summary>
+    ''' <summary>The report names of the finished listings: neither they nor the report files are in the program, so they stay empty.</summary>
     Private ReadOnly MSGLitAbonos As String = ""
     Private ReadOnly MSGLitMvmtosDia As String = ""
     Private ReadOnly MSGLitCrDia As String = ""
