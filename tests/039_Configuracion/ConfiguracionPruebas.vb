@@ -176,8 +176,8 @@ Public Class ConfiguracionPruebas
                     avisos = dialogos.Vistos
                 End Using
                 Assert.IsType(Of NullReferenceException)(fallo)
-                ' Each table it empties is in the schema; Facturas and Centros are the invoicing's and the ticket header's.
-                Assert.All(avisos, Sub(aviso) Assert.Matches("DELETE FROM (Facturas|Centros)$", aviso.Split(ChrW(10))(0).TrimEnd()))
+                ' Each table it empties is in the schema: no error box.
+                Assert.Empty(avisos)
                 For Each tabla In {"Tareas", "Presupuestos", "LineasAlbaran", "Averias", "LineasFacturas", "Registros"}
                     Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM " & tabla)))
                 Next
