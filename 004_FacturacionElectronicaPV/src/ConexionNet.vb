@@ -285,10 +285,12 @@ Public Class ConexionNet
         strSelect = Mid(strSelect, 1, Len(strSelect) - 2)
         Montar_Select = strSelect
     End Function
+    ''' <summary>One element of a SET list (campo='valor' or campo=1, then a comma or the end): the field, then the value.</summary>
+    Private Const ElementoListaSet As String = "(\w+)\s*=\s*('(?:[^']|'')*'|[^,']*?)\s*(?:,|$)"
     Public Sub Insert_BD_Local(ByVal Tabla As String, ByVal Campos_Valores As String, ByVal tienda As String, ByVal Migracion As Boolean, Optional ByVal condicion As String = "")
 
         ' A SET list (campo='valor',campo2=1,) as most callers write it: its fields and values go in as they are.
-        Dim lista = Text.RegularExpressions.Regex.Match(Campos_Valores, "^(?:\s*(\w+)\s*=\s*('(?:[^']|'')*'|[^,']*?)\s*(?:,|$))+$")
+        Dim lista = Text.RegularExpressions.Regex.Match(Campos_Valores, "^(?:\s*" & ElementoListaSet & ")+$")
         If lista.Success Then
             GrabacionBD("INSERT INTO " & Tabla & " (" & String.Join(",", lista.Groups(1).Captures.Cast(Of Text.RegularExpressions.Capture).Select(Function(c) c.Value)) & ") VALUES (" &
                         String.Join(",", lista.Groups(2).Captures.Cast(Of Text.RegularExpressions.Capture).Select(Function(c) c.Value)) & ")")
@@ -401,7 +403,7 @@ Public Class ConexionNet
 
     Public Function Update_BD_Local(ByVal Tabla As String, ByVal Campos_Valores As String, ByVal tienda As String, ByVal Migracion As Boolean, Optional ByVal condicion As String = "", Optional ByVal GeneraIncidencia As Boolean = False, Optional ByVal CodIncidencia As String = "", Optional ByVal DetalleModificacion As String = "", Optional ByVal textolibreincidencia As String = "", Optional ByVal codEmpleado_autor As Long = -1) As Integer
         ' A SET list as most callers write it ("set" before it and "where" before the condition may be given): used as it is.
-        Dim lista = Text.RegularExpressions.Regex.Match(Campos_Valores, "^\s*(?:set\s+)?((?:\w+\s*=\s*(?:'(?:[^']|'')*'|[^,']*?)\s*(?:,|$))+)$", Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Dim lista = Text.RegularExpressions.Regex.Match(Campos_Valores, "^\s*(?:set\s+)?((?:" & ElementoListaSet & ")+)$", Text.RegularExpressions.RegexOptions.IgnoreCase)
         If lista.Success Then
             Dim donde As String = Text.RegularExpressions.Regex.Replace(condicion, "^\s*where\s+", "", Text.RegularExpressions.RegexOptions.IgnoreCase).Trim()
             Return GrabacionBD("UPDATE " & Tabla & " SET " & lista.Groups(1).Value.Trim().TrimEnd(","c) & If(donde.Length > 0, " WHERE " & donde, ""))
