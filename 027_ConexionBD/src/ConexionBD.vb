@@ -321,6 +321,8 @@ Partial Public Class ConexionBD
 
 
         condicion = Trim(condicion)
+        'Una condición que ya trae su WHERE (" WHERE ID=4") se toma sin él: el WHERE se pone aquí.
+        If UCase(condicion).StartsWith("WHERE ") Then condicion = Trim(condicion.Substring(6))
 
         If esConectorADO Then
             If condicion <> "" Then condicion = " WHERE " + condicion

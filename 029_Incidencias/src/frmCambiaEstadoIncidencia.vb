@@ -127,7 +127,7 @@ Public Class frmCambiaEstadoIncidencia
         End If
     End Sub
     Private Sub ModificaEstado(nuevoEstado As Integer)
-        ' Builds only the SET list. The table name and WHERE clause are added by Update_BD_Local.
+        ' Builds only the SET list. Update_BD_Local adds the table name, and takes the condition below with its WHERE.
         Dim sql As String = "idEstadoIncidencia = " & Utilidades.Textos.Comillas & nuevoEstado & Utilidades.Textos.Comillas
         If (nuevoEstado = EstadoIncidencia.EnProceso) Then
             sql = sql & ", idEmpleado_modificado_estado = " & Utilidades.Textos.Comillas & DatosUsuario.empleadoActual.codigo & Utilidades.Textos.Comillas

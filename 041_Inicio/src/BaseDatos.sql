@@ -1672,6 +1672,12 @@ CREATE TABLE configuracion (
     LogoEmail TEXT,
     num_decimales INTEGER
 );
+-- The one settings row: the first run's UPDATE (it has no WHERE), 039's settings screen and the other parts
+-- write into it. 008's order counter starts at 1; 039 shows 2 decimals, tax not included; tickets print no
+-- barcode (022).
+INSERT INTO configuracion (cod_pedido, NumDecimales, IncluirIVA, ImprimirCodBarrasEnFactura) VALUES (1, '2', 0, 'N');
+-- 004's VERI*FACTU check screen (frmComprobarVF) reads the date of the customer's consent.
+ALTER TABLE configuracion ADD COLUMN fecha_consentimiento_nosolicitado DATETIME;
 CREATE TABLE usuarios (
     id_usuario TEXT,
     nombre TEXT,
@@ -1753,6 +1759,11 @@ CREATE TABLE DocumentosAgencias (
 );
 
 -- 036_SMS
+-- The SMS report (frmInformes) shows the company, sender and credits of the settings row, and updates the credits.
+ALTER TABLE configuracion ADD COLUMN Nombre_empresa TEXT;
+ALTER TABLE configuracion ADD COLUMN Numero_envio TEXT;
+ALTER TABLE configuracion ADD COLUMN Creditos_contratados TEXT;
+ALTER TABLE configuracion ADD COLUMN Creditos_disponibles TEXT;
 CREATE TABLE EmpresaUsuaria (
     Empresa TEXT,
     SaldoCaracteres INTEGER
@@ -2493,8 +2504,9 @@ CREATE TABLE EmpresaPais (
     Disponibilidad INTEGER,
     Codemp INTEGER
 );
--- The screen starts on the first country of the list, so the list ships with one.
-INSERT INTO EmpresaPais (codPais, Disponibilidad) VALUES ('España', 1);
+-- The screen starts on the first country of the list, so the list ships with one. Bandera is the list's
+-- value and the flag panel's image file, beside the program.
+INSERT INTO EmpresaPais (codPais, Bandera, Disponibilidad) VALUES ('España', 'España.png', 1);
 CREATE TABLE DESCARGAS (
     Accion TEXT,
     Variable TEXT,

@@ -113,7 +113,7 @@ Public Class PedidosPruebas
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             Dim con As ConexionBD.ConexionBD = Datos(bd)
             PedidoGrabado(bd, 1, 7, Date.Today)
-            bd.Ejecutar("INSERT INTO configuracion (cod_pedido) VALUES (2)")
+            bd.Ejecutar("UPDATE configuracion SET cod_pedido = 2")
             Dim f As frmEntradaPedido = frmEntradaPedido.Instance(con, Util(bd), Nothing)
             Try
                 f.Show()

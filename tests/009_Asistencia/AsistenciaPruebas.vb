@@ -20,7 +20,7 @@ Public Class AsistenciaPruebas
         Dim servidor As HttpListener = ServicioConsultas.Servidor.Iniciar(Prefijo, fichero)
         Try
             Using bd As New BaseDatosPrueba()
-                bd.Ejecutar("INSERT INTO configuracion (NombreBD) VALUES ('Tienda Sol')")
+                bd.Ejecutar("UPDATE configuracion SET NombreBD = 'Tienda Sol'")
                 Dim form = Asistencia.frmPrincipal.Instance(bd.Conexion, "DISCO", "PROC")
                 form.Show()
                 Try

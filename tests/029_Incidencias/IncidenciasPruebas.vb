@@ -32,4 +32,26 @@ Public Class IncidenciasPruebas
             Assert.Equal("3", bd.Valor("SELECT OPERARIO_EMAIL FROM INCIDENCIAS WHERE ID = 41"))
         End Using
     End Sub
+
+    ' Closing an incident on its state screen (as the incident detail opens it): opening an open incident
+    ' confirms it as in process, ticking Closed confirms the closure; each writes its state, employee and
+    ' date into that incident (the screen gives its condition with its own WHERE).
+    <Fact>
+    Public Sub CerrarUnaIncidenciaEscribeSuEstado()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO t_Incidencia (ID, nombre_cliente, empresa, telefono_cliente, direccion, observaciones, idEstadoIncidencia, Fecha_creacion, Hora_creacion) VALUES (4, '', '', '', '', '', 1, '01/12/2026', '10:00')")
+            Using f As New Incidencias.frmPrincipal(Conexion(bd), Util(bd), New PermisosEmpleado.PermisosEmpleado(0, "frm_menu_principal"), 0, False),
+                  dialogos As New CierreDialogos() With {.Respuesta = DialogResult.Yes}
+                dialogos.Al(Of Incidencias.frmCambiaEstadoIncidencia)(
+                    Sub(c)
+                        Ctl(Of CheckBox)(c, "chkCerrado").Checked = True
+                        Ctl(Of Button)(c, "cmdSi").PerformClick()
+                    End Sub)
+                Assert.Equal(DialogResult.Yes, New Incidencias.frmCambiaEstadoIncidencia(4).ShowDialog())
+            End Using
+            Assert.Equal(3L, CLng(bd.Valor("SELECT idEstadoIncidencia FROM t_Incidencia WHERE ID = 4")))
+            Assert.Equal("0", bd.Valor("SELECT idEmpleado_modificado_estado_cerrada FROM t_Incidencia WHERE ID = 4"))
+            Assert.Equal(Date.Now.ToString("dd/MM/yyyy"), bd.Valor("SELECT Fecha_modificado_estado_cerrada FROM t_Incidencia WHERE ID = 4"))
+        End Using
+    End Sub
 End Class

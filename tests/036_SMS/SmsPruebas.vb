@@ -147,4 +147,21 @@ Public Class SmsPruebas
             End Using
         End Using
     End Sub
+
+    ' The report screen (as the menu's Informes opens it) shows the company data of the one settings row.
+    <Fact>
+    Public Sub ElInformeMuestraLosDatosDeLaConfiguracion()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("UPDATE configuracion SET Nombre_empresa = 'Tienda Sol', Email = 'sol@tienda.example', Creditos_disponibles = '40'")
+            Dim f = SMS.frmInformes.Instance(Conexion(bd), Util(bd), New Point(0, 0), New Size(700, 650))
+            f.Show()
+            Try
+                Assert.Equal("Tienda Sol", Ctl(Of TextBox)(f, "txtEmpresa").Text)
+                Assert.Equal("sol@tienda.example", Ctl(Of TextBox)(f, "txtEmail").Text)
+                Assert.Equal("40", Ctl(Of TextBox)(f, "txtDisponibles").Text)
+            Finally
+                Ctl(Of Button)(f, "cmd_Salir").PerformClick()
+            End Try
+        End Using
+    End Sub
 End Class

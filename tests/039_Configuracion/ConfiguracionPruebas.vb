@@ -124,6 +124,7 @@ Public Class ConfiguracionPruebas
                 Cerrar(form)
             End Try
             Assert.Equal("B12345678", bd.Valor("SELECT CIF FROM configuracion WHERE NombreBD = 'Tienda Sol'"))
+            Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM configuracion")))
         End Using
     End Sub
 

@@ -65,7 +65,7 @@ Public Class StockPruebas
     <Fact>
     Public Sub MovimientosAbreYListaElStockDeCadaProducto()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
-            bd.Ejecutar("INSERT INTO configuracion (NumDecimales, Articulo) VALUES ('1', 'Artículo')")
+            bd.Ejecutar("UPDATE configuracion SET NumDecimales = '1', Articulo = 'Artículo'")
             Producto(bd, 1, "A10", "Aceite de oliva", 7, 0)
             Producto(bd, 2, "B20", "Bujía", 3.5, 0)
             Globals.AppState.Database = Conexion(bd)
