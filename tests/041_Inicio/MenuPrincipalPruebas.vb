@@ -116,6 +116,38 @@ Public Class MenuPrincipalPruebas
     End Sub
 
     <Fact>
+    Public Sub ElAccesoEntraConLaClaveYTresClavesErroneasCierranElMenu()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO Empleado (Nombre, Apellido1, codigo, Login, Contraseña) VALUES ('Hugo', 'Ruiz', '5', 'hugo', 'h00'), ('Eva', 'Sanz', '6', 'eva', 'e11')")
+            ' The login is one window for the whole program: a new one for this database, dropped afterwards.
+            Dim login As FieldInfo = GetType(NivelesAcceso.frmPrincipal).GetField("_instancia_frmPrincipal", BindingFlags.Static Or BindingFlags.NonPublic)
+            login.SetValue(Nothing, Nothing)
+            Using f = Menu(bd)
+                For Each clave In {"h00", "mal"}
+                    Using cierre As New CierreDialogos()
+                        cierre.Al(Of NivelesAcceso.frmPrincipal)(Sub(acceso)
+                                                                    NivelesAccesoPruebas.PulsarEmpleado(acceso, "Hugo")
+                                                                    Ctl(Of TextBox)(acceso, "txtPW").Text = clave
+                                                                    For i = 1 To If(clave = "h00", 1, 3)
+                                                                        Ctl(Of Button)(acceso, "cmd_Aceptar").PerformClick()
+                                                                    Next
+                                                                End Sub)
+                        Ctl(Of Button)(f, "cmdNivelesAcceso").PerformClick()
+                        If clave = "h00" Then
+                            Assert.Equal("Hugo Ruiz", Ctl(Of Label)(f, "lblNomUsuario").Text)
+                        Else
+                            Assert.Equal(2, cierre.Vistos.Count)
+                        End If
+                    End Using
+                Next
+                Assert.False(f.Visible)
+                DirectCast(login.GetValue(Nothing), Form).Dispose()
+                login.SetValue(Nothing, Nothing)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelarLaConexionEnRedAvisaYCierraElMenu()
         Using bd As New BaseDatosPrueba()
             Using f = Menu(bd)

@@ -8,7 +8,7 @@ Public Class NivelesAccesoPruebas
     End Sub
 
     ''' <summary>Clicks the employee's button on the touch panel.</summary>
-    Private Shared Sub PulsarEmpleado(f As Form, nombre As String)
+    Friend Shared Sub PulsarEmpleado(f As Form, nombre As String)
         Dim boton = Descendientes(f).OfType(Of PanelTactil.ObjetoPanel)().Single(Function(p) p.Valor IsNot Nothing AndAlso p.Valor.GetType() Is GetType(NivelesAcceso.Empleado) AndAlso DirectCast(p.Valor, NivelesAcceso.Empleado).nombre = nombre)
         DirectCast(boton.Controls.Find("cmdBoton", True).Single(), Button).PerformClick()
     End Sub

@@ -240,9 +240,10 @@ Namespace Inicio
         Public Sub PedirPassword()
             Dim f As NivelesAcceso.frmPrincipal = NivelesAcceso.frmPrincipal.Instance(StartupModule.Database, _utilidades)
             Dim r As DialogResult = f.ShowDialog()
-            ' Cancelling the login closes the main window and leaves _permisosEmpleado unchanged.
+            ' A login that ends other than OK (cancelled, or Abort on the third wrong password) closes
+            ' the main window and leaves _permisosEmpleado unchanged.
             ' Exit Sub stops before the null result is used.
-            If r = Windows.Forms.DialogResult.Cancel Then Me.Close() : Exit Sub
+            If r <> Windows.Forms.DialogResult.OK Then Me.Close() : Exit Sub
             ' The modules opened from this form receive this object, so it must be set before they
             ' are used.
             _permisosEmpleado = f.permisoEmp

@@ -13,9 +13,9 @@ Partial Public Class frmPrincipalSolver
         Dim frm As NivelesAcceso.frmPrincipal = NivelesAcceso.frmPrincipal.Instance(StartupModule.Database, _utilities)
         Dim respuesta As DialogResult = frm.ShowDialog()
 
-        ' Cancelling the login closes the main menu. Any other result replaces the permissions
-        ' used by every later CheckPermission call.
-        If respuesta = Windows.Forms.DialogResult.Cancel Then
+        ' A login that ends other than OK (cancelled, or Abort on the third wrong password) closes
+        ' the main menu. OK replaces the permissions used by every later CheckPermission call.
+        If respuesta <> Windows.Forms.DialogResult.OK Then
             Me.Close()
         Else
             _employeePermissions = frm.permisoEmp
