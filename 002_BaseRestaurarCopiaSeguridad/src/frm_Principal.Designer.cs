@@ -243,6 +243,7 @@ namespace BaseRestaurarCopiaSeguridad
                 catch (Exception ex)
                 {
                     Interaction.MsgBox("Error al crear el archivo anterior: " + ex.ToString());
+                    return false;
                 }
                 
                 con.Close();
