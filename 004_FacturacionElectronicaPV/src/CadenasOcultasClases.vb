@@ -768,7 +768,7 @@ Partial Class ImprimirVF_T
 End Class
 
 Partial Class Imprimir_F
-    ' imprimir_F.22.vb reads the hidden texts as Textos(n), through an instance.
+    ' imprimir_F.CargarInformacionFactura.vb reads the hidden texts as Textos(n), through an instance.
     Private ReadOnly Textos As New Textos()
     Private Const C_CLEAR_FONT As String = ""
     Private Const Caracter_Centrar As String = ""

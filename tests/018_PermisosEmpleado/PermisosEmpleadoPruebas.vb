@@ -4,7 +4,7 @@ Imports PermisosEmpleado
 Public Class PermisosEmpleadoPruebas
 
     ' 046 frmPrincipal: al entrar, New PermisosEmpleado(codigo, nombre) y ObtenerListaRestricciones(bd);
-    ' 041 frmPrincipal.6 niega el botón si ListaRestricciones.Contains(New Permisos(...)).
+    ' 041 frmPrincipal.PromocionesYBanner niega el botón si ListaRestricciones.Contains(New Permisos(...)).
     <Fact>
     Public Sub ElBotonRestringidoSeNiegaYLosDemasSePermiten()
         Using bd As New BaseDatosPrueba()

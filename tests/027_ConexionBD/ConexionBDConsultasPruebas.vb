@@ -1,7 +1,7 @@
 ''' <summary>Las lecturas de ConexionBD que añade ConexionBD.Consultas.vb, sobre la base de datos de prueba.</summary>
 Public Class ConexionBDConsultasPruebas
 
-    ' 022 Imprimir.7: "SELECT * FROM Sistema_Parametros WHERE ..." leído con ConsultaBD_DataTableReader y Read.
+    ' 022 Imprimir.ValidacionesPaisLetras: "SELECT * FROM Sistema_Parametros WHERE ..." leído con ConsultaBD_DataTableReader y Read.
     <Fact>
     Public Sub ConsultaBD_DataTableReaderLeeLasFilasYUnaConsultaErroneaNoDaNinguna()
         Using bd As New BaseDatosPrueba()
@@ -19,7 +19,7 @@ Public Class ConexionBDConsultasPruebas
         End Using
     End Sub
 
-    ' 045 frmOrdenTrabajo.7: If(ConsultaBD_Rapida(...), 0) - sin fila cuenta el valor por defecto.
+    ' 045 frmOrdenTrabajo.DesbloquearEmpleados: If(ConsultaBD_Rapida(...), 0) - sin fila cuenta el valor por defecto.
     <Fact>
     Public Sub ConsultaBD_RapidaDaElPrimerValorOElValorPorDefecto()
         Using bd As New BaseDatosPrueba()

@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class ConexionBDSqlAccessPruebas
 
-    ' Fechas. GenerarIncidencia writes today as DateTime.Now.ToShortDateString; 041 frmPrincipal.6 filters
+    ' Fechas. GenerarIncidencia writes today as DateTime.Now.ToShortDateString; 041 frmPrincipal.PromocionesYBanner filters
     ' with "Inicio<=#" & Date.Now.ToString("yyyy/MM/dd") & "#".
     <Fact>
     Public Sub LaFechaCortaDeUnaIncidenciaSeLeeComoFechaYCuentaEnElFiltro()
@@ -22,9 +22,9 @@ Public Class ConexionBDSqlAccessPruebas
         End Using
     End Sub
 
-    ' Fechas. Insert_BD_Local quotes a date field's value (campo@valor;); 021 frmClientes.11 reads the new
+    ' Fechas. Insert_BD_Local quotes a date field's value (campo@valor;); 021 frmClientes.SolicitudVales reads the new
     ' key with "SELECT @@identity"; ConsultaBD turns #yyyy-MM-dd# into #yyyy-MM-dd 00:00:00#, and Access
-    ' reads #m/d/yyyy# month first (008 frmPagosPendientes.3 sends "#1/1/1990#").
+    ' reads #m/d/yyyy# month first (008 frmPagosPendientes.PanelPago sends "#1/1/1990#").
     <Fact>
     Public Sub UnaFechaInsertadaSeEncuentraConLosLiteralesDeFechaDeAccess()
         Using bd As New BaseDatosPrueba()
@@ -43,7 +43,7 @@ Public Class ConexionBDSqlAccessPruebas
         End Using
     End Sub
 
-    ' Booleanos. 044 frmPrincipal.6 adds a Yes/No field with "ALTER TABLE IMPRESORAS ADD IMPESP32 BIT DEFAULT(0)";
+    ' Booleanos. 044 frmPrincipal.Instancia adds a Yes/No field with "ALTER TABLE IMPRESORAS ADD IMPESP32 BIT DEFAULT(0)";
     ' Update_BD_Local writes a Boolean field unquoted (campo@True;); 006 frmControl_Horario reads
     ' "where ACTIVO = TRUE" and 028 frmRecuperar "where estado = false".
     <Fact>
@@ -66,9 +66,9 @@ Public Class ConexionBDSqlAccessPruebas
         End Using
     End Sub
 
-    ' Concatenación y funciones. 042 GenerarListado.12: "'TRASPASADO A ' & formaspago.terminal as formapago";
-    ' 021 frmClientes.6: "IIf(NZ(Enviado,0)=0, 0, 1) AS EnviadoSN" and "AND MONTH(Fecha)=... AND YEAR(Fecha)=...";
-    ' 045 frmHacerPrevision.4: "IIF(ISNULL(LA.fechaLiquidacion), NULL, LA.numeroVenta) AS numVenta".
+    ' Concatenación y funciones. 042 GenerarListado.CuadreXFormasPagoTalleres: "'TRASPASADO A ' & formaspago.terminal as formapago";
+    ' 021 frmClientes.EstadisticasYEnvios: "IIf(NZ(Enviado,0)=0, 0, 1) AS EnviadoSN" and "AND MONTH(Fecha)=... AND YEAR(Fecha)=...";
+    ' 045 frmHacerPrevision.MostrarDetallesPrevision: "IIF(ISNULL(LA.fechaLiquidacion), NULL, LA.numeroVenta) AS numVenta".
     <Fact>
     Public Sub ConcatenacionIIfNzIsNullYMesYAñoDeUnaFecha()
         Using bd As New BaseDatosPrueba()
@@ -113,8 +113,8 @@ Public Class ConexionBDSqlAccessPruebas
         End Using
     End Sub
 
-    ' LIKE y borrado. 041 frm_Presentacion.5: Delete_BD_Local(tblDescargas, "Accion LIKE 'Update%'"); 042
-    ' GenerarListado.12: "formaspago1.forma_pago Like " & Chr(39) & "*" & PREFIJO_ABONO_TRASPASADO & "*" & Chr(39);
+    ' LIKE y borrado. 041 frm_Presentacion.OpcionesYEventos: Delete_BD_Local(tblDescargas, "Accion LIKE 'Update%'"); 042
+    ' GenerarListado.CuadreXFormasPagoTalleres: "formaspago1.forma_pago Like " & Chr(39) & "*" & PREFIJO_ABONO_TRASPASADO & "*" & Chr(39);
     ' 028 frm_RegistroAZ empties a table with "DELETE * FROM NUMSERIE".
     <Fact>
     Public Sub LikeConPorcentajeBorraConAsteriscosBuscaYDeleteAsteriscoVacia()

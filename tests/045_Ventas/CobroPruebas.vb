@@ -21,7 +21,7 @@ Public Class CobroPruebas
         End Using
     End Sub
 
-    ' frmCobroFactura.3: the payment of the invoice is recorded, then the collection row is brought up to
+    ' frmCobroFactura.AceptarPago: the payment of the invoice is recorded, then the collection row is brought up to
     ' date with Update_BD_Local and a plain SET list; its set clause is hidden text, so the engine refuses
     ' that statement (an error box), and the screen still closes with the payment taken.
     <Fact>

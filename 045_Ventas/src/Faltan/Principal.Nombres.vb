@@ -55,7 +55,7 @@
 '   build (1 name: _TipoVenta_Pedido).
 ' - nothing in the build calls DatosDocumento (1 name: VERDADERO).
 ' - nothing in the build calls RestaurarIndices (frmHistorico) (1 name: BDatos).
-' - only frmHistoricoDistribucion.5, left out of the build, opens frmCrearOTDistribucion (1 name:
+' - only frmHistoricoDistribucion.GridVentasCellClick, left out of the build, opens frmCrearOTDistribucion (1 name:
 '   usuarioEmpleado).
 ' - nothing in the build calls QuitarPrevision (frmHacerPrevision) (1 name: VolverAtras).
 ' - nothing in the build calls CrearLineaTrabajo_VentasMecanicos (frmHistoricoTalleres) (1 name:

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The collection of an invoice: the names its payment code (frmCobroFactura.3) reads the invoice,
+''' The collection of an invoice: the names its payment code (frmCobroFactura.AceptarPago) reads the invoice,
 ''' the amount and the payment method under, set from the constructor's values when the form loads.
 ''' </summary>
 Partial Public Class frmCobroFactura

@@ -1,6 +1,6 @@
 ' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
 ' that the class compiles. None of them is filled, for the reason their readers give:
-' - only frmHistoricoDistribucion.5, left out of the build, opens frmCrearOTDistribucion (4 names:
+' - only frmHistoricoDistribucion.GridVentasCellClick, left out of the build, opens frmCrearOTDistribucion (4 names:
 '   agregarLineaGrid, CadenaVacia, Cargar_FechasFinPreviastas, Cargar_Tareas).
 
 Partial Class frmCrearOTDistribucion

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The work order's work that its save (frmOrdenTrabajo.5) calls for and no file held: the lists of
+''' The work order's work that its save (frmOrdenTrabajo.GuardarDetalles) calls for and no file held: the lists of
 ''' products and services, the order's customer and lines, its total, and its header, which the save
 ''' writes before the lines.
 ''' </summary>
