@@ -39,7 +39,7 @@ Partial Public Class frmPrincipal
 
         InitializeComponent()
 
-        ' The handlers were written against the control names of frmPrincipal.2.Designer.vb.
+        ' The handlers were written against the control names of frmPrincipal.ControlesFichaVehiculo.Designer.vb.
         cmdSalir = exitButton
         cmdAyuda = helpButton
         cmdYoutube = youtubeButton
