@@ -1,5 +1,5 @@
-' The cancelled-invoices screen the option menus open (frmOpciones, frmOpcionesVF). Its layout is
-' not in the first commit: it shows the cancelled documents of fac_registro in a grid.
+' The cancelled-invoices screen the option menus open (frmOpciones, frmOpcionesVF). It has no
+' designer layout: it shows the cancelled documents of fac_registro in a grid.
 Public Class frmAnuladas
     Inherits Form
 

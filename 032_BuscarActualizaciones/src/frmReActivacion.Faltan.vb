@@ -9,7 +9,7 @@ Module ConstantesReActivacion
     ' El final de la consulta y de la baja de TICKETS por disco: la condición ya termina en el disco y el
     ' procesador, no lleva nada más.
     Friend Const vb_Cadena As String = ""
-    ' El final de la fila de activación que se da de alta en TICKETS: el texto del primer commit no lleva
+    ' El final de la fila de activación que se da de alta en TICKETS: el texto de la consulta no lleva
     ' nombres de campo (la forma campo@valor de Insert_BD_Local), así que esa alta falla sea cual sea este
     ' valor (la solicitud ya se ha enviado y la baja de TICKETS ya se ha hecho).
     Friend Const vb_Fecha As String = ""

@@ -10,7 +10,7 @@ Public Class IncidenciasPruebas
             bd.Ejecutar("INSERT INTO constantes (nextIncidencia) VALUES (41)")
             bd.Ejecutar("INSERT INTO EMPLEADOS (CODIGO, NOMBRE, APELLIDOS, EMAIL, ACTIVO) VALUES (3, 'Luis', 'Gil', '', -1)")
             Dim f = Incidencias.frmPrincipal.Instance(Conexion(bd), Util(bd))
-            ' The screen's Load stops on SQL that is empty in the first commit (RevisarProceso), after its
+            ' The screen's Load stops on SQL that is empty (RevisarProceso), after its
             ' first step: the employees that can be notified. That step is run here as Load runs it.
             Invocar(f, "CargarListaEmpleados")
             Try

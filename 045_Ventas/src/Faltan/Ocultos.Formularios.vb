@@ -109,7 +109,7 @@ End Class
 Partial Class frmCobroFactura
     ' Nothing in the program opens the collection screen. The paper the collection's documents print on
     ' ("" is MostrarReport's default paper), and the set clause of a refund's update of the collection
-    ' row: the other set clauses of this code are hidden text (empty in the first commit).
+    ' row: the other set clauses of this code are hidden text (empty here).
     Private ReadOnly IrA As String = ""
     Private ReadOnly WhereMasUno As String = ""
 End Class
