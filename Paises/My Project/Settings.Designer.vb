@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-' The settings of the countries catalogue (Paises.My.MySettings, as 012_AppHost names them): solver,
+' The settings of the countries catalogue (Paises.My.MySettings, as AppHost names them): solver,
 ' the border the list of countries is drawn with.
 
 

@@ -1,4 +1,4 @@
-// Stand-in for the HTTP mail API the program posts its mails to (035_ServicioCorreos,
+// Stand-in for the HTTP mail API the program posts its mails to (ServicioCorreos,
 // CodeLookup.MailService.SendMail): it listens on this machine, takes the JSON request (sender, recipient,
 // subject, HTML body, optional PDF and inline image, all as the client sends them) and delivers the mail
 // through an SMTP server (by default the one of stubs/ServidorSmtp). It answers 200 when the mail has been

@@ -1,5 +1,5 @@
 // Stand-in for the third-party HTML editor control (LiveSwitch.TextControl.Editor), which can't be had
-// here: a plain multi-line text box holding the HTML, with the members 035_ServicioCorreos calls.
+// here: a plain multi-line text box holding the HTML, with the members ServicioCorreos calls.
 using System.Drawing;
 using System.Text.RegularExpressions;
 using System.Windows.Forms;

@@ -1,4 +1,4 @@
-// Stand-in for the HTTP SMS gateway of 036_SMS (App.WebServiceClient), on this machine. Any request under
+// Stand-in for the HTTP SMS gateway of SMS (App.WebServiceClient), on this machine. Any request under
 // /sms is one send: the gateway keeps it (its query, URL-decoded) and answers as the SMS screens read the
 // reply: a send to one phone gets "OK|1|<id>", a send to a comma-separated list of phones gets
 // "0#<count>#<id>". A request to / answers 200, which the screens' network check needs. The field names of

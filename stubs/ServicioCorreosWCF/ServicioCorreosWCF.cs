@@ -1,4 +1,4 @@
-// Stand-in for the WCF mail-credit service of 035_ServicioCorreos (contract ServicioCorreosWCF.IService1,
+// Stand-in for the WCF mail-credit service of ServicioCorreos (contract ServicioCorreosWCF.IService1,
 // BasicHttpBinding), hosted on this machine. It keeps the clients registered with AltaCliente and the mail
 // credits of each licence. Credits are paid for, so a licence starts with none: only a test's own call
 // (AsignarCreditos) gives it some.

@@ -1,4 +1,4 @@
-// Stand-in for System.Speech.Synthesis (Windows SAPI), which Mono lacks: the members 038_LocucionVoz calls.
+// Stand-in for System.Speech.Synthesis (Windows SAPI), which Mono lacks: the members LocucionVoz calls.
 // Speech is handed on to Debian's espeak-ng, in Spanish (the program asks for Spanish SAPI voices), when it
 // is installed; without it nothing is heard. Every text handed to SpeakAsync is kept in Dichos.
 using System;

@@ -3,7 +3,7 @@ Imports System.IO
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' A fresh database for one test: a file built from the program's schema (041_Inicio/src/BaseDatos.sql),
+''' A fresh database for one test: a file built from the program's schema (Inicio/src/BaseDatos.sql),
 ''' opened through the OleDb stand-in as the program opens its Access file.
 ''' </summary>
 Public NotInheritable Class BaseDatosPrueba
@@ -53,10 +53,10 @@ Public NotInheritable Class BaseDatosPrueba
 
     Public Shared Function RutaEsquema() As String
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        While dir IsNot Nothing AndAlso Not File.Exists(Path.Combine(dir, "041_Inicio", "src", "BaseDatos.sql"))
+        While dir IsNot Nothing AndAlso Not File.Exists(Path.Combine(dir, "Inicio", "src", "BaseDatos.sql"))
             dir = Path.GetDirectoryName(dir)
         End While
-        Return Path.Combine(dir, "041_Inicio", "src", "BaseDatos.sql")
+        Return Path.Combine(dir, "Inicio", "src", "BaseDatos.sql")
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
