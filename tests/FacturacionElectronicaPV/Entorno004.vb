@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography
+Imports System.Security.Cryptography.X509Certificates
 Imports System.Security.Cryptography.Xml
 Imports System.Xml
 
@@ -28,6 +29,13 @@ Friend Module Entorno004
 
     ''' <summary>A self-signed certificate with its key, saved as a PFX (made by the test, never shipped).</summary>
     Public Sub CrearCertificado(ruta As String, clave As String)
+        ' Mono now and then loads a saved key without its private part; such a key is made again.
+        Do
+            CrearCertificadoConClaveNueva(ruta, clave)
+        Loop While New X509Certificate2(ruta, clave).GetRSAPrivateKey() Is Nothing
+    End Sub
+
+    Private Sub CrearCertificadoConClaveNueva(ruta As String, clave As String)
         Dim rsa As New RSACryptoServiceProvider(2048)
         Dim constructor As New Mono.Security.X509.X509CertificateBuilder(3) With {
             .SerialNumber = New Byte() {1, 2, 3, 4},
