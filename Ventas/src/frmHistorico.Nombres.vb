@@ -13,7 +13,7 @@
 ' - nothing in the build calls Insert_BD_Mensajes (1 name: COMPGRUPSERV).
 ' - btnGraficoFacturasProductos_Click: as btnGraficoFacturas_Click (1 name: CrearChartFacturas).
 ' - btnGraficoFacturasPagadas_Click: as btnGraficoFacturas_Click (1 name: CrearChartFacturas).
-' - btnGraficoFacturas_Click: the charts are drawn by frmHistorico.CargarGrafico's CargarGrafico, left out of the
+' - btnGraficoFacturas_Click: the charts are drawn by CargarGrafico (frmHistorico.CargarGrafico.vb), left out of the
 '   build (the chart stand-in lacks its members) (1 name: CrearChartFacturas).
 ' - Graficos: as btnGraficoFacturas_Click (1 name: GraficoFacturas).
 
