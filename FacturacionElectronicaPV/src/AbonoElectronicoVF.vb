@@ -238,12 +238,9 @@ Public Class AbonoElectronicoVF
                 .WriteEndElement()
 
                 .WriteStartElement("iso", "FiscalReversal", Nothing)
-                ' The amount is printed with the machine's culture and then rewritten for XML.
-                ' Every dot is dropped as a group separator and the comma becomes the decimal
-                ' point, so 1234,56 becomes 1234.56. This relies on the culture using a comma as
-                ' the decimal separator.
-                .WriteElementString("iso", "BaseAmount", Nothing, _BaseRetificado.ToString.Replace(".", "").Replace(",", "."))
-                .WriteElementString("iso", "TaxAmount", Nothing, _Cuotaretificada.ToString.Replace(".", "").Replace(",", "."))
+                ' The amount is written with a decimal point whatever the machine's culture.
+                .WriteElementString("iso", "BaseAmount", Nothing, _BaseRetificado.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                .WriteElementString("iso", "TaxAmount", Nothing, _Cuotaretificada.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 .WriteEndElement()
 
                 .WriteElementString("iso", "IsAnticipation", Nothing, "false")
@@ -300,11 +297,11 @@ Public Class AbonoElectronicoVF
                     ' holds.
                     .WriteElementString("iso", "IscRate", Nothing, _RegimenIva)
                     .WriteElementString("iso", "Description", Nothing, "Abono")
-                    .WriteElementString("iso", "BaseAmount", Nothing, drDetalle("BaseImponible").ToString.Replace(".", "").Replace(",", "."))
-                    ' Cantidad goes to TaxableAmount and Precio goes to TaxAmount. The cell text
-                    ' gets the same dot and comma rewriting as the totals.
-                    .WriteElementString("iso", "TaxableAmount", Nothing, drDetalle("Cantidad").ToString.Replace(".", "").Replace(",", "."))
-                    .WriteElementString("iso", "TaxAmount", Nothing, drDetalle("Precio").ToString.Replace(".", "").Replace(",", "."))
+                    .WriteElementString("iso", "BaseAmount", Nothing, CDec(drDetalle("BaseImponible")).ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    ' Cantidad goes to TaxableAmount and Precio goes to TaxAmount, written with a
+                    ' decimal point like the totals.
+                    .WriteElementString("iso", "TaxableAmount", Nothing, CDec(drDetalle("Cantidad")).ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    .WriteElementString("iso", "TaxAmount", Nothing, CDec(drDetalle("Precio")).ToString(System.Globalization.CultureInfo.InvariantCulture))
                     .WriteEndElement()
                 Next
 
@@ -313,8 +310,8 @@ Public Class AbonoElectronicoVF
 
                 ' GrossAmount and NetTotal come from the two totals the constructor does not
                 ' negate, so they keep the sign the caller passed.
-                .WriteElementString("iso", "GrossAmount", Nothing, _TotalImpuesto.ToString.Replace(".", "").Replace(",", "."))
-                .WriteElementString("iso", "NetTotal", Nothing, _TotalVenta.ToString.Replace(".", "").Replace(",", "."))
+                .WriteElementString("iso", "GrossAmount", Nothing, _TotalImpuesto.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                .WriteElementString("iso", "NetTotal", Nothing, _TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture))
 
                 ' cabecera documento fiscal
                 .WriteStartElement("iso", "FiscalDocument", Nothing)
