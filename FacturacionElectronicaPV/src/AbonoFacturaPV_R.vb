@@ -259,7 +259,7 @@ Public Class AbonoFacturaPV_R
     End Function
 
     ''' <summary>
-    ''' Returns the highest numFacConsecutivo minus one, e.g. 57 gives 56. On an empty table MAX is
+    ''' Returns the highest numFacConsecutivo plus one, e.g. 57 gives 58. On an empty table MAX is
     ''' NULL and the assignment throws.
     ''' </summary>
     Function ObtenerNumFacConsecutivo() As Long
@@ -271,7 +271,7 @@ Public Class AbonoFacturaPV_R
             numFra = datos.Item("Ultimo")
         End If
         datos.Close()
-        numFra = numFra - 1
+        numFra = numFra + 1
         Return numFra
     End Function
 
@@ -463,7 +463,7 @@ Public Class AbonoFacturaPV_R
 
         ' Joins the issuer NIF, a timestamp and the first 13 characters of the signature value. A
         ' signature value shorter than 13 characters makes Substring throw.
-        Dim codigoE As String = "T" & NIF_Emisor & "F" & Date.Now.ToString("YYYYMMddHHMMss") & "F" & hash_actual.Substring(0, 13) & "F"
+        Dim codigoE As String = "T" & NIF_Emisor & "F" & Date.Now.ToString("yyyyMMddHHmmss") & "F" & hash_actual.Substring(0, 13) & "F"
 
         Dim web_qr As String = FuncionesComunes.ObtenerWebQr(codigoE, descripcionDato, numFactura, totalBaseFactura, breraSII, servidorPruebas)
 
@@ -545,7 +545,6 @@ Public Class AbonoFacturaPV_R
                 Principal.bd.Update_BD_Local("facturas_abono", actualizacion, "", False, condicion, False, "", "", "", -1)
 
                 Principal.bd.GrabacionBD("INSERT INTO log_ticketbai (fecha, tipo) VALUES (NOW(), 'ABONO')")
-                Principal.bd.GrabacionBD("INSERT INTO log_ticketbai (fecha, tipo) VALUES (NOW(), 'ABONO')")
 
                 ' Any state text without "Recibido" counts as a rejection. The reply is copied to
                 ' Errores, and respuesta is replaced by the state plus the first Descripcion.
@@ -556,10 +555,9 @@ Public Class AbonoFacturaPV_R
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath + "\TicketBAI\Errores")
                     End If
 
-                    ' CopyFile does not overwrite, so it throws if a reply with this name is
-                    ' already in Errores, for example when the same credit number is rejected
-                    ' twice.
-                    My.Computer.FileSystem.CopyFile(rutaFichero & nombreFichero & "_respuesta.xml", Application.StartupPath + "\TicketBAI\Errores\" & nombreFichero & "_respuesta.xml")
+                    ' A reply with this name already in Errores, as when the same credit number is
+                    ' rejected twice, is replaced.
+                    My.Computer.FileSystem.CopyFile(rutaFichero & nombreFichero & "_respuesta.xml", Application.StartupPath + "\TicketBAI\Errores\" & nombreFichero & "_respuesta.xml", True)
 
                     actualizacion = "respuesta='" & descripcionEstado.Replace("'", "''") & " " & mensaje.Replace("'", "''") & "'"
 
@@ -642,9 +640,9 @@ Public Class AbonoFacturaPV_R
         Dim _receptor As ReceptorPV = Nothing
         Dim strDats As String
 
-        ' The client is looked up by numFacConsecutivo, which DatosFactura sets. With no match, a
+        ' The client is looked up by codCliente, which DatosFactura sets. With no match, a
         ' generic "Cliente" receptor with "SI" is built and marked unidentified.
-        strDats = "SELECT * FROM clientes WHERE ID=" & numFacConsecutivo
+        strDats = "SELECT * FROM clientes WHERE ID=" & Val(codCliente)
         Dim dtsCli As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(strDats)
 
         If dtsCli.Read Then
@@ -772,7 +770,7 @@ Public Class AbonoFacturaPV_R
         totalExentaFactura = baseExentaLineasFactura + baseExentaFactura
         totalBaseFactura = totalSujetaFactura + totalExentaFactura
         diferenciaFactura = totalBaseFactura - totalLineasFactura
-        totalImporteFactura = diferenciaFactura + totalCuotaFactura
+        totalImporteFactura = totalBaseFactura + totalCuotaFactura
 
         Return ds
 
@@ -1089,10 +1087,9 @@ Public Class AbonoFacturaPV_R
     End Function
 
     ''' <summary>
-    ''' Pairs every invoice rate row with every credit rate row and adds one row per pair. The
-    ''' result therefore has invoice rows × credit rows entries, and it is empty when the credit
-    ''' breakdown has no rows. A pair with the same rate yields the invoice amount minus the credit
-    ''' amount. A pair with different rates repeats the invoice amount with its own tax.
+    ''' Adds one row per invoice rate row. When the credit breakdown has the same rate, the row
+    ''' holds the invoice amount minus the credit amount. When no credit row has that rate, the
+    ''' row repeats the invoice amount with its own tax.
     ''' </summary>
     Private Function Unir2DataSetsPVAbono(dsFactura As DataSet, dsAbono As DataSet) As DataSet
         Dim ds As New DataSet
@@ -1103,8 +1100,10 @@ Public Class AbonoFacturaPV_R
         DtReporte.Columns.Add("pie")
 
         For Each filaFactura As DataRow In dsFactura.Tables("Desglose").Rows
+            Dim conAbono As Boolean = False
             For Each filaAbono As DataRow In dsAbono.Tables("Desglose").Rows
                 If filaFactura("Cabe") = filaAbono("Cabe") Then
+                    conAbono = True
                     Dim nuevaFila As DataRow = DtReporte.NewRow
 
                     nuevaFila("Cabe") = filaFactura("Cabe")
@@ -1121,22 +1120,24 @@ Public Class AbonoFacturaPV_R
                     nuevaFila("Desgl") = FormatNumber(importe - cuota, 2)
 
                     DtReporte.Rows.Add(nuevaFila)
-                Else
-                    Dim filaSinAbono As DataRow = DtReporte.NewRow
-
-                    filaSinAbono("Cabe") = filaFactura("Cabe")
-
-                    Dim importeFactura As Double = filaFactura("Desgl")
-                    importeFactura = Math.Abs(importeFactura)
-
-                    Dim cuotaFactura As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaFactura("Desgl"), filaFactura("Cabe"))
-
-                    filaSinAbono("pie") = FormatNumber(cuotaFactura, 2)
-                    filaSinAbono("Desgl") = FormatNumber(importeFactura - cuotaFactura, 2)
-
-                    DtReporte.Rows.Add(filaSinAbono)
                 End If
             Next
+
+            If Not conAbono Then
+                Dim filaSinAbono As DataRow = DtReporte.NewRow
+
+                filaSinAbono("Cabe") = filaFactura("Cabe")
+
+                Dim importeFactura As Double = filaFactura("Desgl")
+                importeFactura = Math.Abs(importeFactura)
+
+                Dim cuotaFactura As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaFactura("Desgl"), filaFactura("Cabe"))
+
+                filaSinAbono("pie") = FormatNumber(cuotaFactura, 2)
+                filaSinAbono("Desgl") = FormatNumber(importeFactura - cuotaFactura, 2)
+
+                DtReporte.Rows.Add(filaSinAbono)
+            End If
         Next
 
         Return ds
