@@ -231,12 +231,12 @@ Public Class AbonoFacturaPV_T
     End Sub
 
     ''' <summary>
-    ''' AbonosClientes is searched by NumVenta using numAbono, not cveVenta. Only the first row is
+    ''' AbonosClientes is searched by NumVenta using cveVenta. Only the first row is
     ''' read; no row or a null NumAbono returns -1.
     ''' </summary>
     Public Function obtenerUltimaFactura() As Long
         Dim retorno As Long = -1
-        Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader("select NumAbono from AbonosClientes where NumVenta=" & numAbono)
+        Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader("select NumAbono from AbonosClientes where NumVenta=" & cveVenta)
         If reader.Read Then
             retorno = IIf(IsDBNull(reader.Item("NumAbono")), -1, reader.Item("NumAbono"))
         End If
@@ -521,7 +521,7 @@ Public Class AbonoFacturaPV_T
                     If Not IO.Directory.Exists(Application.StartupPath & "\Errores") Then
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\Errores")
                     End If
-                    My.Computer.FileSystem.CopyFile(rutaFichero & nombreFichero & "Respuesta.xml", Application.StartupPath & "\Errores\" & nombreFichero & "Respuesta.xml")
+                    My.Computer.FileSystem.CopyFile(rutaFichero & nombreFichero & "Respuesta.xml", Application.StartupPath & "\Errores\" & nombreFichero & "Respuesta.xml", True)
                     desEnvio = "CodEnv='" & codRespuesta.Replace("'", "''") & " " & rutaCopiaFichero.Replace("'", "''") & "'"
                     Principal.bd.Update_BD_Local("AbonosClientes", desEnvio, "", False, condicionRespuesta, False, "", "", "", -1)
                 End If
@@ -726,9 +726,9 @@ Public Class AbonoFacturaPV_T
         totalBaseNoSujeta = baseBienesNoSujeta + baseServiciosNoSujeta
         totalBaseImponible = totalBaseSujeta + totalBaseNoSujeta
         ' Example: bases of 100, line amounts of 121 and tax of 21 give diferenciaBase -21 and
-        ' totalFactura 0.
+        ' totalFactura 121.
         diferenciaBase = totalBaseImponible - totalImporteLineas
-        totalFactura = diferenciaBase + totalImpuesto
+        totalFactura = totalBaseImponible + totalImpuesto
         Return factura_T
     End Function
 
@@ -754,15 +754,15 @@ Public Class AbonoFacturaPV_T
         Dim conta As Integer = 1
         Dim consulta As String = "select * from " & tablaFactura & " where CveVenta = " & cveVenta
         consulta = "select " & tablaFactura & ".PorcImpuesto AS Porc, sum(" & tablaFactura & ".Cantidad_V) AS Cantidad_V, sum(" & tablaFactura &
-            ".Cantidad_A) AS CuotaImp from " & tablaCabecera & " inner join " & tablaFactura & "_" & sufijoImpuestos & " on " & tablaCabecera &
-            ".CveVenta = " & tablaFactura & "_" & sufijoImpuestos & ".CveVenta where CveVenta = " & cveVenta & " group by PorcImpuesto"
+            ".Cantidad_A) AS CuotaImp from " & tablaCabecera & " inner join " & tablaFactura & " on " & tablaCabecera &
+            ".CveVenta = " & tablaFactura & ".CveVenta where " & tablaFactura & ".CveVenta = " & cveVenta & " group by " & tablaFactura & ".PorcImpuesto"
         If numModificacionFactura > 0 Then
             tablaFactura = "VentaLinea_M"
             tablaCabecera = "VentaCabecera_M"
             consulta = "select " & tablaFactura & ".PorcImpuesto AS Porc, sum(" & tablaFactura & ".Cantidad_V) AS Cantidad_V, sum(" & tablaFactura &
-                ".Cantidad_A) AS CuotaImp from " & tablaCabecera & " inner join " & tablaFactura & ".NumModif=" & tablaCabecera & ".CveVenta = " &
-                tablaFactura & "_" & sufijoImpuestos & ".CveVenta where CveVenta = " & cveVenta & " and " & tablaFactura & ".NumModif=" &
-                numModificacionFactura & " group by PorcImpuesto"
+                ".Cantidad_A) AS CuotaImp from " & tablaCabecera & " inner join " & tablaFactura & " on " & tablaFactura & ".NumModif=" & tablaCabecera & ".NumModif and " & tablaCabecera & ".CveVenta = " &
+                tablaFactura & ".CveVenta where " & tablaFactura & ".CveVenta = " & cveVenta & " and " & tablaFactura & ".NumModif=" &
+                numModificacionFactura & " group by " & tablaFactura & ".PorcImpuesto"
         End If
         Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(consulta)
         While reader.Read
@@ -966,7 +966,7 @@ Public Class AbonoFacturaPV_T
         Dim conta As Integer = 1
         Dim consulta As String = ""
         consulta = "select " & tablaAbono & ".PorcImpuesto AS Porc, sum(" & tablaAbono & ".Cantidad_V) AS Cantidad_V, sum(" & tablaAbono &
-            ".Cantidad_A) AS CuotaImp from " & tablaAbono & "_" & sufijoImpuestos & ".CveVenta where CveVenta = " & cveVenta & " group by PorcImpuesto"
+            ".Cantidad_A) AS CuotaImp from " & tablaAbono & " where " & tablaAbono & ".CveVenta = " & cveVenta & " group by " & tablaAbono & ".PorcImpuesto"
         Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(consulta)
         While reader.Read
             Dim Nfila As DataRow = tb.NewRow
@@ -983,9 +983,9 @@ Public Class AbonoFacturaPV_T
     End Function
 
     ''' <summary>
-    ''' Every original rate row is paired with every rectifying rate row, so the result has
-    ''' originals × rectifying rows. A matching rate gives a net row, and each non-matching pair
-    ''' repeats the original row on its own. With no rectifying rows the result is empty. Example
+    ''' Every original rate row is compared with every rectifying rate row. A matching rate gives a
+    ''' net row, and an original row with no match is copied once on its own. With no rectifying
+    ''' rows the original rows are copied. Example
     ''' with tax included: original Base 121 at 21 and rectifying Base 60.50 give a net base of
     ''' 60.50, a cuota of 60.50 - 60.50/1.21 = 10.50, and a written Base of 50.00.
     ''' </summary>
@@ -996,10 +996,12 @@ Public Class AbonoFacturaPV_T
         tb.Columns.Add("Base")
         tb.Columns.Add("Cuota")
         For Each filaFactura As DataRow In factura_impuestos.Tables("Impuestos").Rows
+            Dim coincide As Boolean = False
             For Each filaRect As DataRow In rect_impuestos.Tables("Impuestos").Rows
                 ' Porcentaje columns are untyped and hold text, so two rates match only when
                 ' written identically.
                 If filaFactura.Item("Porcentaje") = filaRect.Item("Porcentaje") Then
+                    coincide = True
                     Dim Nfila As DataRow = tb.NewRow
                     Nfila.Item("Porcentaje") = filaFactura.Item("Porcentaje")
                     Dim baseRect As Double = filaRect.Item("Base")
@@ -1011,17 +1013,18 @@ Public Class AbonoFacturaPV_T
                     Nfila.Item("Cuota") = FormatNumber(cuotaimp, 2)
                     Nfila.Item("Base") = FormatNumber(baseNeta - cuotaimp, 2)
                     tb.Rows.Add(Nfila)
-                Else
-                    Dim Nfila As DataRow = tb.NewRow
-                    Nfila.Item("Porcentaje") = filaFactura.Item("Porcentaje")
-                    Dim baseFactura As Double = filaFactura.Item("Base")
-                    baseFactura = Math.Abs(baseFactura)
-                    Dim cuotaimp As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaFactura.Item("Base"), filaFactura.Item("Porcentaje"))
-                    Nfila.Item("Cuota") = FormatNumber(cuotaimp, 2)
-                    Nfila.Item("Base") = FormatNumber(baseFactura - cuotaimp, 2)
-                    tb.Rows.Add(Nfila)
                 End If
             Next
+            If Not coincide Then
+                Dim Nfila As DataRow = tb.NewRow
+                Nfila.Item("Porcentaje") = filaFactura.Item("Porcentaje")
+                Dim baseFactura As Double = filaFactura.Item("Base")
+                baseFactura = Math.Abs(baseFactura)
+                Dim cuotaimp As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaFactura.Item("Base"), filaFactura.Item("Porcentaje"))
+                Nfila.Item("Cuota") = FormatNumber(cuotaimp, 2)
+                Nfila.Item("Base") = FormatNumber(baseFactura - cuotaimp, 2)
+                tb.Rows.Add(Nfila)
+            End If
         Next
         Return impuestos_abono
     End Function
