@@ -68,7 +68,7 @@ Partial Public Class AbonoFacturaVF_F
 
         Dim rs As DataTableReader =
             Principal.bd.ConsultaBD_DataTableReader(
-                "SELECT last(NumFactura) as ultima FROM Facturas WHERE [NumFactura] <>0  AND [Serie]='" & _serie & "' and [TipoFactura]=" &
+                "SELECT max(NumFactura) as ultima FROM Facturas WHERE [NumFactura] <>0  AND [Serie]='" & _serie & "' and [TipoFactura]=" &
                 IIf(Not _isAgencia, 3, 4))
         If rs.Read Then
             resultado = IIf(IsDBNull(rs("ultima")), -1, rs("ultima"))
