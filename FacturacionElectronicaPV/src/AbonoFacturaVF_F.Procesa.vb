@@ -61,7 +61,7 @@ Partial Public Class AbonoFacturaVF_F
         sqlSCE = sqlSCE & ", impuesto_fel_login='" & Replace(loginUsuario_, "'", "''") & "'"
         sqlSCE = sqlSCE & ", impuesto_fel_cFecha='" & Date.Now.ToString("dd/MM/yyyy") & "'"
         sqlSCE = sqlSCE & ", impuesto_fel_mcolecturia='" & Replace(tipoCaja_, "'", "''") & "'"
-        sqlSCE = sqlSCE & ", impuesto_fel_cHora='" & Date.Now.ToString("hh:mm:ss") & "'"
+        sqlSCE = sqlSCE & ", impuesto_fel_cHora='" & Date.Now.ToString("HH:mm:ss") & "'"
 
         ' Only rows not yet holding a consecutive are updated, so already-numbered records are
         ' never overwritten; proformas check consecutivo_proforma instead.
@@ -154,18 +154,15 @@ Partial Public Class AbonoFacturaVF_F
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\respuestas")
                     End If
 
-                    ' CopyFile without the overwrite flag throws if this reply copy already
-                    ' exists, so processing the same number twice fails here after the table was
-                    ' already updated.
-                    My.Computer.FileSystem.CopyFile(PathParaGuardarArchivos & nombreComprobante & ".xml.respuesta.xml", Application.StartupPath & "\respuestas\R" & nombreComprobante & ".xml.respuesta.xml")
+                    ' CopyFile replaces any reply copy already saved for this number.
+                    My.Computer.FileSystem.CopyFile(PathParaGuardarArchivos & nombreComprobante & ".xml.respuesta.xml", Application.StartupPath & "\respuestas\R" & nombreComprobante & ".xml.respuesta.xml", True)
 
                     sql = "estado_hacienda='" & Replace(detMensaje, "'", "''") & "',detalle_mensaje_hacienda='" & Replace(estado, "'", "''") & "'"
 
                     If estado.Length > 0 Then
                         Dim motivo As String = ""
-                        ' CInt throws on a non-numeric ind-estado, so the status update below is
-                        ' skipped for such a reply.
-                        If FuncionesComunes.DebeMarcarPendienteEnvio(CInt(estado), motivo) Then
+                        Dim estadoNumerico As Integer
+                        If Integer.TryParse(estado, estadoNumerico) AndAlso FuncionesComunes.DebeMarcarPendienteEnvio(estadoNumerico, motivo) Then
                             sql &= ", pendiente_envio=1"
                         End If
                     End If
