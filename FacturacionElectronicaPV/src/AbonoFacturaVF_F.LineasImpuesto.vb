@@ -11,7 +11,7 @@ Partial Public Class AbonoFacturaVF_F
 
         Dim dtr As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(consulta)
         While dtr.Read
-            importeImpuesto = dtr("SUM(importe)")
+            If Not IsDBNull(dtr("SUM(importe)")) Then importeImpuesto = dtr("SUM(importe)")
         End While
         dtr.Close()
 
@@ -77,8 +77,14 @@ Partial Public Class AbonoFacturaVF_F
         tabla.Columns.Add("total")
 
         For Each filaOrigen As DataRow In dsOrigen.Tables("lista").Rows
-            For Each filaDestino As DataRow In dsDestino.Tables("lista").Rows
-                If filaOrigen("tipo") = filaDestino("tipo") Then
+            Dim filaDestino As DataRow = Nothing
+            For Each filaBuscada As DataRow In dsDestino.Tables("lista").Rows
+                If filaOrigen("tipo") = filaBuscada("tipo") Then
+                    filaDestino = filaBuscada
+                    Exit For
+                End If
+            Next
+                If filaDestino IsNot Nothing Then
                     Dim fila As DataRow = tabla.NewRow()
                     fila("tipo") = filaOrigen("tipo")
                     ' The row values are strings, so this subtraction depends on implicit numeric
@@ -107,7 +113,6 @@ Partial Public Class AbonoFacturaVF_F
                     End If
                     tabla.Rows.Add(fila)
                 End If
-            Next
         Next
 
         Return ds
