@@ -238,7 +238,7 @@ Partial Public Class AbonoFacturaVF_F
         " ven.codempresa codempresaventa, isnull(ven.observaciones,'') as observa, ven.nivel as ven_nivel, mom.Nivel as mom_nivel, " &
         "ven.matricula as ven_matricula, mom.matricula as mom_matricula, " &
         "ven.Modelo as ven_modelo, mom.modelo as mom_modelo, ven.nombre cliente," & _
-        " FechaPrimeraMatri ven_FechaPrimeraMatri, mom.FechaPrimeraMatri mom_FechaPrimeraMatri, ven.FechaPrimeraMatri, " & _
+        " ven.FechaPrimeraMatri ven_FechaPrimeraMatri, mom.FechaPrimeraMatri mom_FechaPrimeraMatri, ven.FechaPrimeraMatri, " & _
         " ven.CC_numero ven_CC_numero, " & _
         "mom.CC_numero mom_CC_numero From " & nomabono & " abo left join DatosCCC mom on mom.CC_tipdoc = 2 And " & _
         "mom.CC_tipo = 7 and num_serie like 'P%' and abo.numabono = mom.codigo" & _
