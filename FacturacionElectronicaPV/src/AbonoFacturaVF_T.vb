@@ -604,9 +604,8 @@ Public Class AbonoFacturaVF_T
                     If Not IO.Directory.Exists(System.Windows.Forms.Application.StartupPath & "\ErroresVF") Then
                         My.Computer.FileSystem.CreateDirectory(System.Windows.Forms.Application.StartupPath & "\ErroresVF")
                     End If
-                    ' CopyFile does not overwrite, so it fails if a file with this name is already
-                    ' in ErroresVF.
-                    My.Computer.FileSystem.CopyFile(fichero & nombreXmlFirmado & "_TBAI", System.Windows.Forms.Application.StartupPath & "\ErroresVF\" & nombreXmlFirmado & "_TBAI")
+                    ' CopyFile replaces any file with this name that is already in ErroresVF.
+                    My.Computer.FileSystem.CopyFile(fichero & nombreXmlFirmado & "_TBAI", System.Windows.Forms.Application.StartupPath & "\ErroresVF\" & nombreXmlFirmado & "_TBAI", True)
 
                     consultaRespuesta = "mensajeErrorTBAI='" & Replace(codigoVF, "'", "''") & " " & Replace(codigoError, "'", "''") & "'"
                     If codigoError.Length > 0 Then
@@ -851,7 +850,7 @@ Public Class AbonoFacturaVF_T
             tablaLineas = "LINEASABONOSERIERECTIMOD"
             tablaAbono = "ABONOSERIERECTIMOD"
             sql = "SELECT " & tablaLineas & ".TIPO3 AS TIPO, SUM(" & tablaLineas & ".IMPOR3) AS BASE3, SUM(BASE2) AS CUOTA FROM " & tablaLineas &
-                " INNER JOIN " & tablaAbono & " ON " & tablaLineas & ".NUMMODIFICACION=" & tablaAbono & ".NUMFAC WHERE " & tablaLineas & "." & campoUnion &
+                " INNER JOIN " & tablaAbono & " ON " & tablaLineas & "." & campoUnion & "=" & tablaAbono & ".NUMFAC AND " & tablaLineas & ".NUMMODIFICACION=" & tablaAbono & ".NUMMODIFICACION WHERE " & tablaLineas & "." & campoUnion &
                 "=" & numFactura & " AND " & tablaLineas & ".NUMMODIFICACION=" & numUltimaModificacion & " GROUP BY TIPO3"
         End If
 
@@ -1097,8 +1096,11 @@ Public Class AbonoFacturaVF_T
         dt.Columns.Add("CuotaImpuesto")
 
         For Each drImpuesto As DataRow In dsImpuestos.Tables("DiscriminacionImpuestos").Rows
-            For Each drNumeroAbono As DataRow In dsImpuestosNumerosAbono.Tables("DiscriminacionImpuestos").Rows
-                If drImpuesto("TipoImpositivo") = drNumeroAbono("TipoImpositivo") Then
+            Dim drNumeroAbono As DataRow = Nothing
+            For Each drCandidato As DataRow In dsImpuestosNumerosAbono.Tables("DiscriminacionImpuestos").Rows
+                If drImpuesto("TipoImpositivo") = drCandidato("TipoImpositivo") Then drNumeroAbono = drCandidato
+            Next
+                If drNumeroAbono IsNot Nothing Then
                     Dim drNew As DataRow = dt.NewRow
                     drNew("TipoImpositivo") = drImpuesto("TipoImpositivo")
                     Dim baseNumerosAbono As Double = drNumeroAbono("BaseImponibleCoste")
@@ -1122,7 +1124,6 @@ Public Class AbonoFacturaVF_T
                     drNew("BaseImponibleCoste") = FormatNumber(baseImp - cuota, 2)
                     dt.Rows.Add(drNew)
                 End If
-            Next
         Next
 
         Return ds
