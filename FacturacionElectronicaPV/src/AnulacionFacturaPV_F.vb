@@ -127,7 +127,7 @@ Public Class AnulacionFacturaPV_F
     Public Function obtenerNombreBD() As String
         Dim nombreBD As String = ""
         nombreBD = Split(System.IO.Path.GetFileName(Principal.con.DataSource), ".")(0)
-        If LCase(Principal.con.ConnectionString).Contains("initial catalog") Or LCase(Principal.con.ConnectionString).Contains("data source=") Then
+        If LCase(Principal.con.ConnectionString).Contains("initial catalog") Or LCase(Principal.con.ConnectionString).Contains("database=") Then
             nombreBD = Principal.con.Database
         End If
         obtenerNombreBD = UCase(nombreBD)
@@ -412,13 +412,14 @@ Public Class AnulacionFacturaPV_F
                 ' the cancellation.
                 Principal.bd.Update_BD_Local(_BUSCO_FACTURAS, comAnula, "", False, donde, False, "", "", "", -1)
                 Principal.bd.GrabacionBD(_SQL_BEGIN)
+                Principal.bd.GrabacionBD(_SQL_ROLLBACK)
                 ' Rejection is detected only by _RECHAZADO appearing in the description text.
                 ' Accepted replies also need a CSV element, or the next line throws.
                 If Not descripcion.Contains(_RECHAZADO) Then
                     'Copiar Factura Anulada Electronica
                     Dim codigoAutoriza As String = ComunicaAeatpv.xmlRespuesta.GetElementsByTagName("CSV")(0).InnerText
                     If Not System.IO.Directory.Exists(System.Windows.Forms.Application.StartupPath + _CARPETA_COMPROBANTE_ANULADO_ELECTRONICA) Then My.Computer.FileSystem.CreateDirectory(System.Windows.Forms.Application.StartupPath + _CARPETA_COMPROBANTE_ANULADO_ELECTRONICA)
-                    My.Computer.FileSystem.CopyFile(rutaFacturaOrigen + archivo + "-Resp.xml", System.Windows.Forms.Application.StartupPath + _baseANULADO + archivo & "-Resp.xml")
+                    My.Computer.FileSystem.CopyFile(rutaFacturaOrigen + archivo + "-Resp.xml", System.Windows.Forms.Application.StartupPath + _baseANULADO + archivo & "-Resp.xml", True)
                     ' Replaces the description written above with description + separator + CSV
                     ' code.
                     comAnula = _CAMPO_DESCRIPCION + txtdescripcion + _SEPARADOR_CAMPOS + codigoAutoriza.Replace("'", "''") + _FIN_CAMPO
