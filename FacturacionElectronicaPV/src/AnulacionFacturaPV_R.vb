@@ -497,7 +497,7 @@ Public Class AnulacionFacturaPV_R
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath + "\facturas_enviadas")
                     End If
 
-                    My.Computer.FileSystem.CopyFile(rutaServidor + nombreArchivo + "_Respuesta.xml", Application.StartupPath + "\facturas_enviadas\" + nombreArchivo + "_Respuesta.xml")
+                    My.Computer.FileSystem.CopyFile(rutaServidor + nombreArchivo + "_Respuesta.xml", Application.StartupPath + "\facturas_enviadas\" + nombreArchivo + "_Respuesta.xml", True)
 
                     sqlRespuesta = "anid_error_factu='" + Dscr + " " + errorEjecucion.Replace("'", "''") + "'"
 
