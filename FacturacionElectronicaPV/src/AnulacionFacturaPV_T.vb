@@ -179,7 +179,7 @@ Public Class AnulacionFacturaPV_T
         Dim obtenerSerie As String = "MIN"
         Dim datoSerie As DataTableReader = Principal.bd.ConsultaBD_DataTableReader("select " & obtenerSerie & "(id_venta) as serie from secuencia_ventas_pv where PV_actual=0 and repuesta=0")
         If datoSerie.Read Then
-            resultado = datoSerie("serie")
+            If Not IsDBNull(datoSerie("serie")) Then resultado = datoSerie("serie")
         Else
         End If
         datoSerie.Close()
@@ -306,6 +306,7 @@ Public Class AnulacionFacturaPV_T
     Public Sub Procesa(xmlFactura As Xml.XmlDocument)
         Dim dirSalida As String = rutaSalida & "\"
         Dim folderSalida As String = Me.numDocumento & "\"
+        If Not System.IO.Directory.Exists(dirSalida & folderSalida) Then My.Computer.FileSystem.CreateDirectory(dirSalida & folderSalida)
 
         Dim miDoc As Xml.XmlDocument = xmlFactura
         miDoc.Save(dirSalida & folderSalida & "factura_sinFirma.xml")
@@ -386,9 +387,8 @@ Public Class AnulacionFacturaPV_T
                 If Not estado.Contains("RECHAZADO") Then
                     Dim codigoGeneracion As String = com.xmlRespuesta.GetElementsByTagName("codigoGeneracion")(0).InnerText
                     If Not System.IO.Directory.Exists(Application.StartupPath & "\firmados") Then My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\firmados")
-                    ' CopyFile does not overwrite by default, so a second accepted answer for the
-                    ' same document number throws here.
-                    My.Computer.FileSystem.CopyFile(dirSalida & folderSalida & "factura_recepcion_MH.xml", Application.StartupPath & "\firmados\" & folderSalida & "factura_recepcion_MH.xml")
+                    ' A copy already there from an earlier reply is replaced.
+                    My.Computer.FileSystem.CopyFile(dirSalida & folderSalida & "factura_recepcion_MH.xml", Application.StartupPath & "\firmados\" & folderSalida & "factura_recepcion_MH.xml", True)
 
                     observacion = "[CLA.MSG.: " & codigoMsg & "][CODIGO.GEN.: " & codigoGeneracion & "]"
 
