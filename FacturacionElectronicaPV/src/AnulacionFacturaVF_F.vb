@@ -433,7 +433,7 @@ Public Class AnulacionFacturaVF_F
                     mensaje = mensaje & " 'Huella registro': '" & huella & "',"
                     mensaje = mensaje & " 'Errores': '" & faultString & "',"
                     mensaje = mensaje & " 'Fecha de operación': '" & Date.Now.ToString("dd/MM/yyyy HH:mm:ss") & "',"
-                    Dim condicionAnulacion As String = "NumVenta=" & numfra
+                    Dim condicionAnulacion As String = "NumVenta=" & numfra & " AND Serie=" & IIf(esBoleta, 2, 1)
 
                     Principal.bd.Update_BD_Local("CabeceraFacturas", mensaje, "", False, condicionAnulacion, False, "", "", "", -1)
 
