@@ -604,7 +604,7 @@ Public Class AnulacionFacturaVF_R
             row("importe") = dr("PRECIO") * dr("CANTIDAD")
             row("descuento") = dr("REALBDTO")
             row("unidadMedida") = "Unid"
-            row("subtotal") = dr("PRECIO") * dr("CANTIDAD") - dr("REALDTO")
+            row("subtotal") = dr("PRECIO") * dr("CANTIDAD") - dr("REALBDTO")
             row("codigoImpuesto") = 2
             row("aliacuota_Iva") = dr("tasaIva")
             row("montoImpuesto") = FormatNumber(dr("cuotaIva"), 2)
