@@ -83,13 +83,18 @@ Public Class ComunicacionPV
             ' ContentLength must equal the number of bytes written next, and it has to be set
             ' before GetRequestStream is called.
             request.ContentLength = postBytes.Length
-            request.GetRequestStream.Write(postBytes, 0, postBytes.Length)
+            Using requestStream As Stream = request.GetRequestStream
+                requestStream.Write(postBytes, 0, postBytes.Length)
+            End Using
             ' GetResponse throws WebException for error statuses, so such replies land in the
             ' Catch and never reach xmlRespuesta.
-            Dim response As WebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream
-            Dim responseReader As New StreamReader(responseStream)
-            Dim res As String = responseReader.ReadToEnd
+            Dim res As String
+            Using response As WebResponse = request.GetResponse
+                Dim responseStream As Stream = response.GetResponseStream
+                Using responseReader As New StreamReader(responseStream)
+                    res = responseReader.ReadToEnd
+                End Using
+            End Using
 
             ' jsonEnvio is filled only after a reply is read. On failure it keeps its previous
             ' value.
@@ -138,11 +143,16 @@ Public Class ComunicacionPV
             request.Timeout = 10000
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            request.GetRequestStream.Write(postBytes, 0, postBytes.Length)
-            Dim response As WebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream
-            Dim responseReader As New StreamReader(responseStream)
-            Dim res As String = responseReader.ReadToEnd
+            Using requestStream As Stream = request.GetRequestStream
+                requestStream.Write(postBytes, 0, postBytes.Length)
+            End Using
+            Dim res As String
+            Using response As WebResponse = request.GetResponse
+                Dim responseStream As Stream = response.GetResponseStream
+                Using responseReader As New StreamReader(responseStream)
+                    res = responseReader.ReadToEnd
+                End Using
+            End Using
 
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
@@ -187,11 +197,16 @@ Public Class ComunicacionPV
             request.Method = Strings.Encrypt(4932)
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            request.GetRequestStream.Write(postBytes, 0, postBytes.Length)
-            Dim response As WebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream
-            Dim responseReader As New StreamReader(responseStream)
-            Dim res As String = responseReader.ReadToEnd
+            Using requestStream As Stream = request.GetRequestStream
+                requestStream.Write(postBytes, 0, postBytes.Length)
+            End Using
+            Dim res As String
+            Using response As WebResponse = request.GetResponse
+                Dim responseStream As Stream = response.GetResponseStream
+                Using responseReader As New StreamReader(responseStream)
+                    res = responseReader.ReadToEnd
+                End Using
+            End Using
 
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
@@ -233,11 +248,16 @@ Public Class ComunicacionPV
             request.Method = Strings.Encrypt(4932)
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            request.GetRequestStream.Write(postBytes, 0, postBytes.Length)
-            Dim response As WebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream
-            Dim responseReader As New StreamReader(responseStream)
-            Dim res As String = responseReader.ReadToEnd
+            Using requestStream As Stream = request.GetRequestStream
+                requestStream.Write(postBytes, 0, postBytes.Length)
+            End Using
+            Dim res As String
+            Using response As WebResponse = request.GetResponse
+                Dim responseStream As Stream = response.GetResponseStream
+                Using responseReader As New StreamReader(responseStream)
+                    res = responseReader.ReadToEnd
+                End Using
+            End Using
 
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
@@ -283,11 +303,16 @@ Public Class ComunicacionPV
             request.Timeout = 10000
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            request.GetRequestStream.Write(postBytes, 0, postBytes.Length)
-            Dim response As WebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream
-            Dim responseReader As New StreamReader(responseStream)
-            Dim res As String = responseReader.ReadToEnd
+            Using requestStream As Stream = request.GetRequestStream
+                requestStream.Write(postBytes, 0, postBytes.Length)
+            End Using
+            Dim res As String
+            Using response As WebResponse = request.GetResponse
+                Dim responseStream As Stream = response.GetResponseStream
+                Using responseReader As New StreamReader(responseStream)
+                    res = responseReader.ReadToEnd
+                End Using
+            End Using
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
             jsonEnvio = param.ToString
@@ -306,25 +331,27 @@ Public Class ComunicacionPV
     Public Sub ConsultaEstatus(TK As String, claveConsultar As String)
         Try
             Dim UrlServicio As String = Strings.Encrypt(81300)                        'Script para pruebas
-            Dim client As New Net.Http.HttpClient()
-            client.DefaultRequestHeaders.Add(Strings.Encrypt(81430), Strings.Encrypt(81457) & TK)
-            Dim response = client.GetAsync(UrlServicio & Strings.Encrypt(81472) & claveConsultar).Result
-            Dim res As String = response.Content.ReadAsStringAsync().Result
-            Dim codigoHttp = response.StatusCode
-            jsonRespuesta = res.ToString
-            Dim objRespuesta As RespuestaHaciendaPV
-            ' A body of "null" deserializes to Nothing, and the next line then throws.
-            objRespuesta = JsonConvert.DeserializeObject(Of RespuestaHaciendaPV)(res)
-            ' Comparing Nothing with "" is True in Visual Basic, so a missing respuesta_xml skips
-            ' decoding and leaves xmlRespuesta as it was.
-            If objRespuesta.respuesta_xml <> "" Then
-                xmlRespuesta = FuncionesPV.DecodeBase64ToXML(objRespuesta.respuesta_xml)
-            End If
-            estadoFactura = objRespuesta.ind_estado
-            ' StatusCode is stored as its numeric text in a String property.
-            statusCode = response.StatusCode
-            mensajeRespuesta = Strings.Encrypt(81493) & statusCode & Strings.Encrypt(50067)
-            mensajeRespuesta &= Strings.Encrypt(81522) & estadoFactura
+            Using client As New Net.Http.HttpClient()
+                client.DefaultRequestHeaders.Add(Strings.Encrypt(81430), Strings.Encrypt(81457) & TK)
+                Using response = client.GetAsync(UrlServicio & Strings.Encrypt(81472) & claveConsultar).Result
+                    Dim res As String = response.Content.ReadAsStringAsync().Result
+                    Dim codigoHttp = response.StatusCode
+                    jsonRespuesta = res.ToString
+                    Dim objRespuesta As RespuestaHaciendaPV
+                    ' A body of "null" deserializes to Nothing, and the next line then throws.
+                    objRespuesta = JsonConvert.DeserializeObject(Of RespuestaHaciendaPV)(res)
+                    ' Comparing Nothing with "" is True in Visual Basic, so a missing respuesta_xml skips
+                    ' decoding and leaves xmlRespuesta as it was.
+                    If objRespuesta.respuesta_xml <> "" Then
+                        xmlRespuesta = FuncionesPV.DecodeBase64ToXML(objRespuesta.respuesta_xml)
+                    End If
+                    estadoFactura = objRespuesta.ind_estado
+                    ' StatusCode is stored as its numeric text in a String property.
+                    statusCode = response.StatusCode
+                    mensajeRespuesta = Strings.Encrypt(81493) & statusCode & Strings.Encrypt(50067)
+                    mensajeRespuesta &= Strings.Encrypt(81522) & estadoFactura
+                End Using
+            End Using
 
         Catch ex As Exception
             Throw
