@@ -23,6 +23,7 @@ Public Class ComunicacionVF
         ' With no active licence nothing is sent and every property keeps its previous value.
         If Not FuncionesComunes.licenciaActiva Then Exit Sub
         Try
+            errorServ = False
             Dim URLServ As String
 
             ' There is a test and a production host, and each has a separate host for seal
@@ -68,10 +69,12 @@ Public Class ComunicacionVF
             Dim StreamResponse As Stream = WResponse.GetResponseStream()
             Dim StreamReader As StreamReader = New StreamReader(StreamResponse)
             Dim responseFromServer As String = StreamReader.ReadToEnd()
+            StreamReader.Close()
+            WResponse.Close()
 
             xmlRespuesta = FuncionesPV.StringToXML(responseFromServer)
         Catch ex As Exception
-            ' Nothing here resets errorServ, so it stays True on this instance for later sends.
+            ' errorServ is reset at the start of each send, so it reflects only this send.
             errorServ = True
             MsgBox("Error en el envío : " & ex.Message & "", MsgBoxStyle.OkOnly)
         End Try
