@@ -109,8 +109,8 @@ Public Class ConexionNet
             consulta = consulta.Replace("dbo.", "")
             consulta = consulta.Replace("ISNULL", "na_zero")
 
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE()", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE\(\)", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0\.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
         End If
 
         comando = New OleDb.OleDbCommand
@@ -133,8 +133,8 @@ Public Class ConexionNet
             consulta = consulta.Replace("dbo.", "")
             consulta = consulta.Replace("ISNULL", "na_zero")
 
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE()", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE\(\)", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0\.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
         End If
         Try
             Dim adaptador As OleDb.OleDbDataAdapter
@@ -160,8 +160,8 @@ Public Class ConexionNet
             consulta = consulta.Replace("dbo.", "")
             consulta = consulta.Replace("ISNULL", "na_zero")
 
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE()", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE\(\)", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0\.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
         End If
         Try
             Dim adaptador As OleDb.OleDbDataAdapter
@@ -185,8 +185,8 @@ Public Class ConexionNet
         If itrasBD Then
             consulta = consulta.Replace("dbo.", "")
             consulta = consulta.Replace("ISNULL", "na_zero")
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE()", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE\(\)", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0\.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
         End If
         comando = New OleDb.OleDbCommand
         Try
@@ -209,8 +209,8 @@ Public Class ConexionNet
         If itrasBD Then
 
             consulta = consulta.Replace("dbo.", "")
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE()", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
-            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "GETDATE\(\)", "Now()", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            consulta = Text.RegularExpressions.Regex.Replace(consulta, "0\.0000", "0", Text.RegularExpressions.RegexOptions.IgnoreCase)
 
         End If
         comando = New OleDb.OleDbCommand
@@ -275,14 +275,14 @@ Public Class ConexionNet
                     Case "System.Date"
                         strSelect = strSelect + "'" + Valores(pos) + "',"
                     Case "System.String"
-                        strSelect = strSelect + "'" + Valores(pos) + "',"
+                        strSelect = strSelect + "'" + Replace(Valores(pos), "'", "''") + "',"
                     Case Else
 
                         strSelect = strSelect + "'" + Valores(pos) + "',"
                 End Select
             End If
         Next
-        strSelect = Mid(strSelect, 1, Len(strSelect) - 2)
+        strSelect = Mid(strSelect, 1, Len(strSelect) - 1)
         Montar_Select = strSelect
     End Function
     ''' <summary>One element of a SET list (campo='valor' or campo=1, then a comma or the end): the field, then the value.</summary>
@@ -335,7 +335,7 @@ Public Class ConexionNet
             Next
 
             If idCliente > -1 Then
-                Columnas = Columnas + ":CONTROL_ID_CLIENTE"
+                Columnas = Columnas + ",CONTROL_ID_CLIENTE"
             End If
             Dim selectIgualInsertado1 As String = Montar_Select(Tabla, Campos, ValoresSym)
 
@@ -523,7 +523,7 @@ Public Class ConexionNet
             Dim select1 As String
             If itrasBD Then
                 select1 = Montar_Select_Condicionado_Sol(Tabla, Campos, Valores)
-                If tienda.Length > 0 Then select1 = select1 + " AND cod_pv=" + tienda + ""
+                If tienda.Length > 0 Then condicion = IIf(Trim(condicion) = "", "", Trim(condicion) & " AND ") & "cod_pv=" & tienda
                 If bdGarravio Then
 
                     ClausulaSet = "UPDATE " + Tabla + " SET " + select1 + condicion
@@ -538,7 +538,7 @@ Public Class ConexionNet
             Else
 
                 select1 = Montar_Select_Condicionado(Tabla, Campos, Valores)
-                If tienda.Length > 0 Then select1 = select1 + " AND cod_pv=" + tienda + ""
+                If tienda.Length > 0 Then condicion = IIf(Trim(condicion) = "", "", Trim(condicion) & " AND ") & "cod_pv=" & tienda
                 If condicion = "" Then
                     Dim TABLAZ As String = "[" + Tabla + "]"
 
@@ -562,7 +562,7 @@ Public Class ConexionNet
                         Next
                         ClausulaSet = ClausulaSet + " WHERE " + cond
                     Else
-                        ClausulaSet = ClausulaSet + " ORDER BY " + condicion
+                        ClausulaSet = ClausulaSet + " WHERE " + condicion
                     End If
                 End If
             End If
@@ -636,7 +636,7 @@ Public Class ConexionNet
                     Case "System.Date"
                         strSelect = strSelect + "'" + Valores(pos) + "',"
                     Case "System.String"
-                        strSelect = strSelect + "'" + Valores(pos) + "',"
+                        strSelect = strSelect + "'" + Replace(Valores(pos), "'", "''") + "',"
                     Case Else
 
                         strSelect = strSelect + "'" + Valores(pos) + "',"
@@ -692,14 +692,14 @@ Public Class ConexionNet
                     Case "System.Date"
                         strSelect = strSelect + prefijo + "." + Trim(Campos(pos)) + "='" + Trim(Valores(pos)) + "',"
                     Case "System.String"
-                        strSelect = strSelect + prefijo + "." + Trim(Campos(pos)) + "='" + Trim(Valores(pos)) + "',"
+                        strSelect = strSelect + prefijo + "." + Trim(Campos(pos)) + "='" + Replace(Trim(Valores(pos)), "'", "''") + "',"
                     Case Else
                         strSelect = strSelect + prefijo + "." + Trim(Campos(pos)) + "='" + Trim(Valores(pos)) + "',"
 
                 End Select
             End If
         Next
-        strSelect = Mid(strSelect, 1, Len(strSelect) - 2)
+        strSelect = Mid(strSelect, 1, Len(strSelect) - 1)
 
         Montar_Select_Condicionado = strSelect
     End Function
@@ -746,7 +746,7 @@ Public Class ConexionNet
                     Case "System.Date"
                         strSelect = strSelect + Campos(pos) + "='" + Valores(pos) + "',"
                     Case "System.String"
-                        strSelect = strSelect + Campos(pos) + "='" + Valores(pos) + "',"
+                        strSelect = strSelect + Campos(pos) + "='" + Replace(Valores(pos), "'", "''") + "',"
                     Case Else
                         strSelect = strSelect + Campos(pos) + "='" + Valores(pos) + "',"
 
@@ -754,7 +754,7 @@ Public Class ConexionNet
             End If
         Next
 
-        strSelect = Mid(strSelect, 1, Len(strSelect) - 2)
+        strSelect = Mid(strSelect, 1, Len(strSelect) - 1)
 
         Montar_Select_Condicionado_Sol = strSelect
     End Function
@@ -870,14 +870,14 @@ Public Class ConexionNet
         strSqlCondicion = strSqlCondicion + " FROM " & Tabla & " Where " & Condicion
         Dim drCondicion As OleDb.OleDbDataReader = ConsultaBD(strSqlCondicion)
 
-        If drCondicion.Read Then
-            rC1 = Replace(UCase(Str(drCondicion(0))), "°", ",")
+        If drCondicion IsNot Nothing AndAlso drCondicion.Read Then
+            rC1 = Replace(UCase(Convert.ToString(drCondicion(0))), "°", ",")
             rD1 = Split(CamposValores, Campo_de_deltalemod1 + "::")(1)
             If rD1.Contains("°") Then rD1 = rD1.Replace("°", "")
 
             rD1 = rD1.Replace("'", "''")
             If Not Campo_de_deltalemod2 = "" Then
-                rE1 = Replace(UCase(Str(drCondicion(1))), "°", ",")
+                rE1 = Replace(UCase(Convert.ToString(drCondicion(1))), "°", ",")
                 rE2 = Split(CamposValores, Campo_de_deltalemod2 + "::")(1)
                 If rE2.Contains("°") Then rE2 = rE2.Replace("°", "")
 
@@ -885,7 +885,7 @@ Public Class ConexionNet
             End If
             If Not Campo_de_deltalemod3 = "" Then
 
-                rD2 = Replace(UCase(Str(drCondicion(2))), "°", ",")
+                rD2 = Replace(UCase(Convert.ToString(drCondicion(2))), "°", ",")
                 rE3 = Split(CamposValores, Campo_de_deltalemod3 + "::")(1)
                 If rE3.Contains("°") Then rE3 = rE3.Replace("°", "")
 
