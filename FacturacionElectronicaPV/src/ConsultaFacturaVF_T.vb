@@ -42,7 +42,7 @@ Public Class ConsultaFacturaVF_T
             Dim conecPV As New ComunicacionPV()
             Dim Cel = conecPV.ConsultarEC(clave)
             Dim estado As String = "Receptor: " & Cel.Estado
-            Dim xml As String = "Consultado clave: " & clave & " consecutivo "
+            Dim xml As String = "Consultado clave: " & clave & " consecutivo " & consecutivo
 
             ' Records the authority status, prefixed with "Receptor: ", in the
             ' facturas_electronicas table.
