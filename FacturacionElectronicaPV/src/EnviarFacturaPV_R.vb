@@ -5,6 +5,8 @@ Imports FirmaXadesNet.Upgraders
 Imports FirmaXadesNet.Crypto
 Imports System.Xml
 Imports System.Globalization
+Imports System.Collections.Generic
+Imports System.Text.RegularExpressions
 Imports ComprobacionQR
 
 Public Class EnviarFacturaPV_R
@@ -221,7 +223,7 @@ Public Class EnviarFacturaPV_R
         Dim result As Int64 = -1
         ' TDOCUMEN 1 means invoice and 2 means ticket. The updates in Procesa use the same
         ' mapping.
-        Dim tibai As DataTableReader = bd.ConsultaBD_DataTableReader("select max(N_DOCUMENTO) UFACT from internas where condicion like '%" & numeroFactura & "%' and tdocumen = " & IIf(Not esTicket, 1, 2))
+        Dim tibai As DataTableReader = bd.ConsultaBD_DataTableReader("select max(N_DOCUMENTO) UFACT from internas where " & FiltroVenta())
         If tibai.Read() Then
             ' MAX over no rows still returns one row holding null, which maps to -1 here.
             result = IIf(IsDBNull(tibai("UFACT")), -1, tibai("UFACT"))
@@ -422,7 +424,8 @@ Public Class EnviarFacturaPV_R
         cadenaQr = cadenaQr & salidaQr
 
         'Grabacion BD:
-        bd.GrabacionBD("UPDATE INTERNAS SET QRIMPRESO = '" & Replace(strQr, "'", "''") & "' WHERE CONDICION LIKE '%" & numeroFactura & "%' AND TDOCUMEN = " & IIf(Not esTicket, 1, 2))
+        Dim filtroInternas As String = FiltroVenta()
+        bd.GrabacionBD("UPDATE INTERNAS SET QRIMPRESO = '" & Replace(strQr, "'", "''") & "' WHERE " & filtroInternas)
         ' This is a list of "<Tag>value;" pairs handed to Update_BD_Local, not an XML document.
         ' Each value must not contain ";".
         archivoXMlFinal = "<Comprobante>" & cadenaQr & ";"
@@ -435,7 +438,7 @@ Public Class EnviarFacturaPV_R
         archivoXMlFinal = archivoXMlFinal & "<XMLFILE>" & ultimaFactura & ";"
 
 
-        sql_factura = "update internas set enviado = 1 where condicion like '%" & numeroFactura & "%' and tdocumen = " & IIf(Not esTicket, 1, 2)
+        sql_factura = "update internas set enviado = 1 where " & filtroInternas
         ' The record is marked enviado = 1 here, before submission to the server starts.
         bd.Update_BD_Local("INTERNAS", archivoXMlFinal, "", False, sql_factura, False, "", "", "", -1L)
 
@@ -479,7 +482,7 @@ Public Class EnviarFacturaPV_R
                 xmlRespuestaFinal = "<Respuesta>"
                 xmlRespuestaFinal = xmlRespuestaFinal & "<XMLFILE>" & ultimaFactura & ";"
                 xmlRespuestaFinal = xmlRespuestaFinal & "<EnviadoHacienda>" & enviadoH & ";"
-                Dim sqlRespuesta As String = "update internas set enviado = 1 where condicion like '%" & numeroFactura & "%' and tdocumen = " & IIf(Not esTicket, 1, 2)
+                Dim sqlRespuesta As String = "update internas set enviado = 1 where " & filtroInternas
                 bd.Update_BD_Local("INTERNAS", xmlRespuestaFinal, "", False, sqlRespuesta, False, "", "", "", -1L)
                 bd.GrabacionBD("ROLLBACK") 'Reset de transaccion SQL
                 ' Acceptance is decided by the text "Error" being absent from the message, and
@@ -491,9 +494,8 @@ Public Class EnviarFacturaPV_R
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "/FacturasElectronicas")
                     End If
 
-                    ' CopyFile does not overwrite by default. Sending the same document number
-                    ' again throws here once the target file exists.
-                    My.Computer.FileSystem.CopyFile(rutaXml & archivoFac & "-RC.xml", Application.StartupPath & "/FacturasElectronicas/" & archivoFac & "-RC.xml")
+                    ' A copy already there from an earlier reply is replaced.
+                    My.Computer.FileSystem.CopyFile(rutaXml & archivoFac & "-RC.xml", Application.StartupPath & "/FacturasElectronicas/" & archivoFac & "-RC.xml", True)
 
                     ' The second update stores the message followed by the authority's
                     ' consecutive, separated by a space.
@@ -793,6 +795,25 @@ Public Class EnviarFacturaPV_R
         End If
         Return tipoProducto
 
+    End Function
+
+    Private Function DocumentosVenta() As List(Of Int64)
+        Dim docs As New List(Of Int64)
+        Dim patron As New Regex("(?<![0-9])" & Regex.Escape(numeroFactura) & "(?![0-9])")
+        Dim t As DataTableReader = bd.ConsultaBD_DataTableReader("select N_DOCUMENTO, CONDICION from internas where condicion like '%" & numeroFactura & "%' and tdocumen = " & IIf(Not esTicket, 1, 2))
+        While t.Read()
+            If Not IsDBNull(t("N_DOCUMENTO")) AndAlso Not IsDBNull(t("CONDICION")) AndAlso patron.IsMatch(t("CONDICION").ToString()) Then
+                docs.Add(CLng(t("N_DOCUMENTO")))
+            End If
+        End While
+        t.Close()
+        Return docs
+    End Function
+
+    Private Function FiltroVenta() As String
+        Dim docs As List(Of Int64) = DocumentosVenta()
+        If docs.Count = 0 Then Return "1 = 0"
+        Return "N_DOCUMENTO IN (" & String.Join(",", docs.ConvertAll(Function(d) d.ToString(CultureInfo.InvariantCulture)).ToArray()) & ") AND TDOCUMEN = " & IIf(Not esTicket, 1, 2)
     End Function
 
 End Class
