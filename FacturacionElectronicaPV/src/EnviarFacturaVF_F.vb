@@ -302,7 +302,7 @@ Public Class EnviarFacturaVF_F
         ' record for this sale and type, or empty when there is none. The series string and total
         ' must match the ones given to the QR above. Type is F2 when DatosReceptor set
         ' bool_simplificada, otherwise F1.
-        Dim cadenaAlta As String = ghCadenaAlta.GenerarCadenaBaseAlta(emisor.Identificacion_Numero, FE_ruta_xml_factura_firmado_VF & numeroBDFactura, fecha_factura.ToString("dd-MM-yyyy"), IIf(bool_simplificada, "F2", "F1"), cuotaTotalVerifactu, importeTotalVerifactu, huellaAnterior, DateTime.Now.ToString("yyyy-MM-ddThh:mm:ss+02:00"))
+        Dim cadenaAlta As String = ghCadenaAlta.GenerarCadenaBaseAlta(emisor.Identificacion_Numero, FE_ruta_xml_factura_firmado_VF & numeroBDFactura, fecha_factura.ToString("dd-MM-yyyy"), IIf(bool_simplificada, "F2", "F1"), cuotaTotalVerifactu, importeTotalVerifactu, huellaAnterior, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
         huellaFactura = ghCadenaAlta.GenerarHuellaSHA256(cadenaAlta)
 
         ' With a header discount the _RE builder is used. It takes no regime code, regime
@@ -384,7 +384,7 @@ Public Class EnviarFacturaVF_F
             urlQr = gqr.GenerarURL(emisor.Identificacion_Numero, FE_ruta_xml_factura_firmado_VF & numeroBDFactura, fecha_factura.ToString("dd-MM-yyyy"), importeTotalVerifactu, bool_verifactu_online, serv_prueba)
 
             Dim ghCadenaAlta As New GenerarHuella
-            Dim cadenaAlta As String = ghCadenaAlta.GenerarCadenaBaseAlta(emisor.Identificacion_Numero, FE_ruta_xml_factura_firmado_VF & numeroBDFactura, fecha_factura.ToString("dd-MM-yyyy"), IIf(bool_simplificada, "F2", "F1"), cuotaTotalVerifactu, importeTotalVerifactu, huellaAnterior, DateTime.Now.ToString("yyyy-MM-ddThh:mm:ss+02:00"))
+            Dim cadenaAlta As String = ghCadenaAlta.GenerarCadenaBaseAlta(emisor.Identificacion_Numero, FE_ruta_xml_factura_firmado_VF & numeroBDFactura, fecha_factura.ToString("dd-MM-yyyy"), IIf(bool_simplificada, "F2", "F1"), cuotaTotalVerifactu, importeTotalVerifactu, huellaAnterior, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
             huellaFactura = ghCadenaAlta.GenerarHuellaSHA256(cadenaAlta)
 
             Dim fact_elect As New TiqueteElectronicoVF(bool_verifactu_online, numeroBDFactura, huellaFactura, emisor, receptor, cadena_sistema, ds_productos_no_serv, ds_productos_servicio, FE_ruta_xml_factura_firmado_VF, impBaseSujetaConIva, impBaseSujetaSinIva, impBaseNoSujetaConIva, impBaseNoSujetaSinIva, impTotalConIva, impTotalSinIva, importeTotalVerifactu, impSumaImporteTotal, impTotalNeto, cuotaTotalVerifactu, impTotalConImpuestos, licenciaESPro, nombreESPro, bool_simplificada, numFacConsecutivo, numSerieFactura, clave_sesion, huellaAnterior, version_consulta_SII, fecha_factura, nombreCampoFirma, codigoRegimenEmisor, indicadorRegimenEmisor)
@@ -463,7 +463,7 @@ Public Class EnviarFacturaVF_F
         Dim cadena_huella2 As String = "#\= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= HUELLA: " & huellaFactura & "#"
         cadena_huella2 &= " \= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= NUMSERIE: " & FE_ruta_xml_factura_firmado_VF & "#"
         cadena_huella2 &= " \= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= FECHA_HORA_HUSO_GEN_REG: " & DateTime.Now.ToString("dd-MM-yyyy") & "#"
-        cadena_huella2 &= " \= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= HUELLA_ANTERIOR: " & huellaFactura & "#"
+        cadena_huella2 &= " \= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= HUELLA_ANTERIOR: " & huellaAnterior & "#"
         cadena_huella2 &= " \= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= FECHA_HORA_HUSO_ANT_REG: " & DateTime.Now.ToString("yyyy-MM-dd") & "#"
         cadena_huella2 &= " \= VERIFACTU \= ENTRADA HUELLA {AEAT_VERI_FACTU_SERVICIOS} \= SECUENCIA: " & numFacConsecutivo & "#"
 
@@ -588,7 +588,8 @@ Public Class EnviarFacturaVF_F
 
                         If csv_VF.Length > 0 Then
                             Dim motivoPendiente As String = ""
-                            If FuncionesComunes.DebeMarcarPendienteEnvio(CInt(csv_VF), motivoPendiente) Then
+                            Dim csvNumerico As Integer
+                            If Integer.TryParse(csv_VF, csvNumerico) AndAlso FuncionesComunes.DebeMarcarPendienteEnvio(csvNumerico, motivoPendiente) Then
                                 bd_campo_VF &= "Sistema Seguridad Ejemplo VeriFactu:"
                             End If
                         End If
