@@ -289,7 +289,7 @@ Public Class EnviarFacturaVF_R
             Dim hfac As New GenerarHuella()
             Dim cadena = hfac.GenerarCadenaBaseAlta(Emisor.Identificacion_Numero,
                 consecutivoFinal & numeroVenta, fechaEmision.ToString("dd-MM-yyyy"), IIf(consecutivoInterno, My.Resources.TipoDoc_FacturaElectronica, My.Resources.TipoDoc_FacturaElectronicaError),
-                totalImpuestos, totalVenta, decClave, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ss"))
+                totalImpuestos, totalVenta, decClave, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
 
             hash256 = hfac.GenerarHuellaSHA256(cadena)
 
@@ -303,6 +303,7 @@ Public Class EnviarFacturaVF_R
             Procesa(xmlFactura)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -338,7 +339,7 @@ Public Class EnviarFacturaVF_R
             Dim hfac As New GenerarHuella()
             Dim cadena = hfac.GenerarCadenaBaseAlta(Emisor.Identificacion_Numero,
                 consecutivoFinal & numeroVenta, fechaEmision.ToString("dd-MM-yyyy"), IIf(consecutivoInterno, My.Resources.TipoDoc_FacturaElectronica, My.Resources.TipoDoc_FacturaElectronicaError),
-                totalImpuestos, totalVenta, decClave, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ss"))
+                totalImpuestos, totalVenta, decClave, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
             hash256 = hfac.GenerarHuellaSHA256(cadena)
 
             Dim facturaElect As New TiqueteElectronicoPV(numeroVenta, hash256, Emisor, Receptor, Pais_EC, nombreMetodo_EC,
@@ -781,7 +782,7 @@ Public Class EnviarFacturaVF_R
 
     Public Function ObtenerCodigoImpuesto(ByVal cod As Long) As String
         Dim iv As String = My.Resources.COD_Impuesto_Defecto
-        Dim query As String = "select CLAS_TAX_CODE from INV_CLASES where clas_cod=" & cod
+        Dim query As String = "select categ_tax_code from INV_CLASES where clas_cod=" & cod
         Dim reader As DataTableReader = bd.ConsultaBD_DataTableReader(query)
         If reader.Read Then
             iv = IIf(IsDBNull(reader("categ_tax_code")) = True, My.Resources.COD_Impuesto_Defecto, reader("categ_tax_code"))
