@@ -303,25 +303,25 @@ Public Class EnviarFacturaVF_T
 
         'Generar QR
         Dim QR As New GenerarQr
-        ' The invoice QR uses the issue date as dd/MM/yyyy. ImporteTotal is the signed sum of the
+        ' The invoice QR uses the issue date as dd-MM-yyyy. ImporteTotal is the signed sum of the
         ' line buckets, not TotalGeneral.
         UrlQR = QR.GenerarURL(
             DatosEmisor.Identificacion_Numero,
             IdFactura + NumFactura,
-            FechaEmision.ToString("dd/MM/yyyy"),
+            FechaEmision.ToString("dd-MM-yyyy"),
             ImporteTotal, ModoOnline, PruebasServidor
             )
 
         Dim generadorHuella As New GenerarHuella
         ' The "S"/"N" argument is "N" only when the customer was identified. The last argument is
-        ' the generation time in "s" format (yyyy-MM-ddTHH:mm:ss), so two runs for the same sale
-        ' give different fingerprints.
+        ' the generation time with its offset (yyyy-MM-ddTHH:mm:sszzz), so two runs for the same
+        ' sale give different fingerprints.
         Dim BaseAlta As String = generadorHuella.GenerarCadenaBaseAlta(DatosEmisor.Identificacion_Numero,
                                                               IdFactura + NumFactura,
-                                                              FechaEmision.ToString("dd/MM/yyyy"),
+                                                              FechaEmision.ToString("dd-MM-yyyy"),
                                                               IIf(ReceptorIdentificado, "N", "S"),
                                                               CuotaTotal,
-                                                              ImporteTotal, pin_firma, DateTime.Now.ToString("s"))
+                                                              ImporteTotal, pin_firma, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
 
         Huella = generadorHuella.GenerarHuellaSHA256(BaseAlta)
 
@@ -384,11 +384,10 @@ Public Class EnviarFacturaVF_T
             'Generar QR
             Dim QR As New GenerarQr
 
-            ' The ticket QR passes the issue date in "s" format, unlike the dd/MM/yyyy used for
-            ' invoices.
+            ' The ticket QR passes the issue date as dd-MM-yyyy, the same as for invoices.
             UrlQR = QR.GenerarURL(DatosEmisor.Identificacion_Numero,
                                   IdFactura + NumFactura,
-                                  FechaEmision.ToString("s"),
+                                  FechaEmision.ToString("dd-MM-yyyy"),
                                   ImporteTotal, ModoOnline, PruebasServidor)
 
             Dim generadorHuella As New GenerarHuella
@@ -397,7 +396,7 @@ Public Class EnviarFacturaVF_T
             ' time.
             Dim BaseAlta As String = generadorHuella.GenerarCadenaBaseAlta(DatosEmisor.Identificacion_Numero,
                                                                   IdFactura + NumFactura,
-                                                                  FechaEmision,
+                                                                  FechaEmision.ToString("dd-MM-yyyy"),
                                                                   IIf(ReceptorIdentificado, "N", "S"),
                                                                   CuotaTotal,
                                                                   ImporteTotal, pin_firma, FechaEmision.ToString("s"))
