@@ -26,8 +26,8 @@ Public Class EnvioCash
                 stream.Write(data, 0, data.Length)
             End Using
 
-            Dim response As WebResponse
-            response = request.GetResponse()
+            Using response As WebResponse = request.GetResponse()
+            End Using
 
             Return True
         Catch ex As Exception
