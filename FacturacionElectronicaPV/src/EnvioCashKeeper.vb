@@ -21,10 +21,10 @@ Public Class EnvioCashKeeper
                 ' returns False.
                 Conexión(host, port)
             End If
-            Dim total2 As String = CStr(total * 100)
+            Dim total2 As String = CLng(Math.Round(total * 100, MidpointRounding.AwayFromZero)).ToString(Globalization.CultureInfo.InvariantCulture)
             Dim enviarValores As String()
             ' Amount in cents, e.g. a total of 12.5 is sent as 1250.
-            Dim value As String = "STO|1|" & nroTicket & "|211|" & (total * 100)
+            Dim value As String = "STO|1|" & nroTicket & "|211|" & total2
             Dim data As [Byte]() = System.Text.Encoding.ASCII.GetBytes(value)
             s.Send(data) 'Envia la venta
 
@@ -83,6 +83,10 @@ Public Class EnvioCashKeeper
             Dim ipAdress As System.Net.IPAddress = System.Net.IPAddress.Parse(ip)
             Dim localEndPoint As IPEndPoint = New IPEndPoint(ipAdress, Convert.ToInt32(port))  'Debe especificarse la dirección ip y el puerto
             Try
+                If s.Connected = False Then
+                    s.Close()
+                    s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+                End If
                 s.Connect(localEndPoint)
             Catch ex As Exception
             End Try
