@@ -36,12 +36,14 @@ Public Class EnvioPreguntas
 
         ' Any failure, including an unreachable service, is caught and not rethrown, so the caller
         ' cannot tell whether the question was stored.
+        Dim channelFactory As ServiceModel.ChannelFactory(Of ActualizacionesAzure.IService1) = Nothing
+        Dim servicio As ActualizacionesAzure.IService1 = Nothing
         Try
 
             Dim binding As New ServiceModel.BasicHttpBinding()
             Dim endpointAddress As New ServiceModel.EndpointAddress("https://actualizaciones.example/Service1.svc")
-            Dim channelFactory As New ServiceModel.ChannelFactory(Of ActualizacionesAzure.IService1)(binding, endpointAddress)
-            Dim servicio As ActualizacionesAzure.IService1 = channelFactory.CreateChannel()
+            channelFactory = New ServiceModel.ChannelFactory(Of ActualizacionesAzure.IService1)(binding, endpointAddress)
+            servicio = channelFactory.CreateChannel()
 
             ' The question is only sent when the service reports itself active. Otherwise the
             ' channel is just closed.
@@ -51,8 +53,11 @@ Public Class EnvioPreguntas
 
             Dim canal = CType(servicio, ServiceModel.IClientChannel)
             canal.Close()
+            channelFactory.Close()
 
         Catch ex As Exception
+            If servicio IsNot Nothing Then CType(servicio, ServiceModel.IClientChannel).Abort()
+            If channelFactory IsNot Nothing Then channelFactory.Abort()
         End Try
 
     End Sub
