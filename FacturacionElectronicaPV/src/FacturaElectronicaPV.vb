@@ -281,10 +281,10 @@ Public Class FacturaElectronicaPV
             writer.WriteElementString("Serie", Me._serie)
             writer.WriteElementString("NumeroConsecutivo", Me._numeroConsecutivo)
             ' The offset "-06:00" is fixed text; it does not come from the date's Kind or the
-            ' machine's time zone. "ff" puts the hundredths of a second right after the seconds
-            ' with no separator, so seconds 07 with 45 hundredths give "0745". Each ":" in the
+            ' machine's time zone. "ff" puts the hundredths of a second after the seconds
+            ' following a dot, so seconds 07 with 45 hundredths give "07.45". Each ":" in the
             ' pattern, the offset's included, is the culture's time separator.
-            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             writer.WriteElementString("HoraEmision", Me._fechaVenta.ToString("HH:mm:ss"))
             ' Written only in the variants without a customer, which have no Destinatarios block.
             writer.WriteElementString("Receptor", "Factura Proforma")
@@ -295,7 +295,7 @@ Public Class FacturaElectronicaPV
             ' Only the days are compared here. An operation date on the same day as the sale, at
             ' any time, is not written.
             If Me._fechaVenta.Date <> Me._fechaOperacion.Date Then
-                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             End If
 
             writer.WriteElementString("Descripcion", "Venta")
@@ -446,14 +446,14 @@ Public Class FacturaElectronicaPV
             writer.WriteStartElement("Cabecera")
             writer.WriteElementString("Serie", Me._serie)
             writer.WriteElementString("NumeroConsecutivo", Me._numeroConsecutivo)
-            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             writer.WriteElementString("HoraEmision", Me._fechaVenta.ToString("HH:mm:ss"))
             writer.WriteEndElement()
 
             writer.WriteStartElement("DatosFactura")
 
             If Me._fechaVenta.Date <> Me._fechaOperacion.Date Then
-                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             End If
 
             writer.WriteElementString("Descripcion", "Venta")
@@ -587,14 +587,14 @@ Public Class FacturaElectronicaPV
             writer.WriteStartElement("Cabecera")
             writer.WriteElementString("Serie", Me._serie)
             writer.WriteElementString("NumeroConsecutivo", Me._numeroConsecutivo)
-            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             writer.WriteElementString("HoraEmision", Me._fechaVenta.ToString("HH:mm:ss"))
             writer.WriteEndElement()
 
             writer.WriteStartElement("DatosFactura")
 
             If Me._fechaVenta.Date <> Me._fechaOperacion.Date Then
-                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             End If
 
             writer.WriteElementString("Descripcion", "Venta")
@@ -713,7 +713,7 @@ Public Class FacturaElectronicaPV
             writer.WriteStartElement("Cabecera")
             writer.WriteElementString("Serie", Me._serie)
             writer.WriteElementString("NumeroConsecutivo", Me._numeroConsecutivo)
-            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             writer.WriteElementString("HoraEmision", Me._fechaVenta.ToString("HH:mm:ss"))
             writer.WriteElementString("Receptor", "Factura Proforma")
             writer.WriteEndElement()
@@ -721,7 +721,7 @@ Public Class FacturaElectronicaPV
             writer.WriteStartElement("DatosFactura")
 
             If Me._fechaVenta.Date <> Me._fechaOperacion.Date Then
-                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             End If
 
             writer.WriteElementString("Descripcion", "Venta")
@@ -856,14 +856,14 @@ Public Class FacturaElectronicaPV
             writer.WriteStartElement("Cabecera")
             writer.WriteElementString("Serie", Me._serie)
             writer.WriteElementString("NumeroConsecutivo", Me._numeroConsecutivo)
-            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             writer.WriteElementString("HoraEmision", Me._fechaVenta.ToString("HH:mm:ss"))
             writer.WriteEndElement()
 
             writer.WriteStartElement("DatosFactura")
 
             If Me._fechaVenta.Date <> Me._fechaOperacion.Date Then
-                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             End If
 
             writer.WriteElementString("Descripcion", "Venta")
@@ -998,14 +998,14 @@ Public Class FacturaElectronicaPV
             writer.WriteStartElement("Cabecera")
             writer.WriteElementString("Serie", Me._serie)
             writer.WriteElementString("NumeroConsecutivo", Me._numeroConsecutivo)
-            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+            writer.WriteElementString("FechaEmision", Me._fechaVenta.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             writer.WriteElementString("HoraEmision", Me._fechaVenta.ToString("HH:mm:ss"))
             writer.WriteEndElement()
 
             writer.WriteStartElement("DatosFactura")
 
             If Me._fechaVenta.Date <> Me._fechaOperacion.Date Then
-                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ssff-06:00"))
+                writer.WriteElementString("FechaOperacion", Me._fechaOperacion.ToString("yyyy-MM-ddTHH:mm:ss.ff-06:00"))
             End If
 
             writer.WriteElementString("Descripcion", "Venta")
