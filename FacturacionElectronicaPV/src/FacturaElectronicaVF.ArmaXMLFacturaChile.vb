@@ -108,7 +108,7 @@ Partial Public Class FacturaElectronicaVF
                 writer.WriteElementString("dte", "DscItem", Nothing, "Servicio")
                 ' Group commas are removed first, then the decimal point becomes a comma, e.g.
                 ' "1,234.50" gives "1234,50".
-                writer.WriteElementString("dte", "QtyItem", Nothing, dr("Cantidad").ToString.Replace(",", "").Replace(".", ","))
+                writer.WriteElementString("dte", "QtyItem", Nothing, Convert.ToString(dr("Cantidad"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 ' Only the decimal point is changed here, e.g. "12.5" gives "12,5".
                 writer.WriteElementString("dte", "PrcItem", Nothing, dr("PrecioUnitario").ToString.Replace(".", ","))
                 writer.WriteElementString("dte", "VlrCodigo", Nothing, dr("Precio").ToString.Replace(".", ","))
@@ -117,8 +117,8 @@ Partial Public Class FacturaElectronicaVF
             Next
             writer.WriteEndElement()
             'VALORES TOTALES DE LA FACTURA
-            writer.WriteElementString("dte", "MntNeto", Nothing, MontoNeto.ToString.Replace(",", "").Replace(".", ","))
-            writer.WriteElementString("dte", "MntExe", Nothing, MontoExento.ToString.Replace(",", "").Replace(".", ","))
+            writer.WriteElementString("dte", "MntNeto", Nothing, MontoNeto.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+            writer.WriteElementString("dte", "MntExe", Nothing, MontoExento.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             ' Ted is always written. It stays empty unless a signature type is set and the folio
             ' is above zero.
             writer.WriteStartElement("dte", "Ted", Nothing)
