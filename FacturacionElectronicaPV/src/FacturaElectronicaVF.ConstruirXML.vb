@@ -127,7 +127,7 @@ Public Partial Class FacturaElectronicaVF
                 xmlWriter.WriteStartElement("cbc", "ResolucionFacturacionValor", Nothing)
                 xmlWriter.WriteElementString("cbc", "ID", Nothing, Emisor.Identificacion_Numero)
                 xmlWriter.WriteElementString("cbc", "UUID", Nothing, ResolucionFacturacion & "" & TipoOperacion.ToString())
-                xmlWriter.WriteElementString("cbc", "IssueDate", Nothing, Qr)
+                xmlWriter.WriteElementString("cbc", "IssueDate", Nothing, FechaFactura.ToString("yyyy-MM-dd"))
                 If Not String.IsNullOrEmpty(NumPedido) Then xmlWriter.WriteElementString("cbc", "", Nothing, NumPedido)
                 xmlWriter.WriteEndElement()
             End If
