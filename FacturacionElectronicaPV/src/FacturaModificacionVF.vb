@@ -263,6 +263,11 @@ Public Class FacturaModificacionVF
 
             writer.WriteEndElement()
 
+            writer.WriteStartElement(At.XMLElements.PrefijoDatos, At.XMLElements.ImporteRectificacion, Nothing)
+            writer.WriteElementString(At.XMLElements.PrefijoDatos, At.XMLElements.BaseRectificada, Nothing, _baseRetificado.ToString().Replace(At.Base.Spm, "").Replace(At.Base.Spd, At.Base.Spm))
+            writer.WriteElementString(At.XMLElements.PrefijoDatos, At.XMLElements.CuotaRectificada, Nothing, _cuotaRetificada.ToString().Replace(At.Base.Spm, "").Replace(At.Base.Spd, At.Base.Spm))
+            writer.WriteEndElement()
+
             writer.WriteElementString(At.XMLElements.PrefijoDatos, At.XMLElements.TipoFactura, Nothing, At.XMLElements.RefTipoFactura)
 
             'DATOS DEL RECEPTOR (CLIENTE)
