@@ -72,6 +72,8 @@ Public Class ServicioEventosVF
         ' clean root.
         Me.basePathEventos = If(basePathEventos, "").TrimEnd(Path.DirectorySeparatorChar, "/"c)
         If String.IsNullOrEmpty(Me.basePathEventos) Then Me.basePathEventos = RutaEventosPorDefecto()
+        Me.tipoPrograma = Principal.tipo_programa
+        Me.terminal = "00"
         sif = CargarSIF(Principal.bd)
     End Sub
 
@@ -84,6 +86,8 @@ Public Class ServicioEventosVF
         Principal.bd = __bd
         Me.basePathEventos = If(basePathEventos, "").TrimEnd(Path.DirectorySeparatorChar, "/"c)
         If String.IsNullOrEmpty(Me.basePathEventos) Then Me.basePathEventos = RutaEventosPorDefecto()
+        Me.tipoPrograma = Principal.tipo_programa
+        Me.terminal = "00"
         ' CargarSIF runs only when sif is Nothing.
         Me.sif = If(sif, CargarSIF(Principal.bd))
     End Sub
@@ -278,11 +282,11 @@ Public Class ServicioEventosVF
         If xmlFiles IsNot Nothing AndAlso xmlFiles.Length > 0 Then
             Array.Sort(xmlFiles)
             Dim ultimoXml = xmlFiles(xmlFiles.Length - 1)
-            Dim ultimoXsig = Path.ChangeExtension(ultimoXml, ".xml")
+            Dim ultimoXsig = Path.ChangeExtension(ultimoXml, ".huella")
             If File.Exists(ultimoXsig) Then
                 result.TipoAnterior = CalcularTipoEventoDesdeRuta(ultimoXsig)
                 result.FechaAnterior = CalcularFechaEventoDesdeRuta(ultimoXsig)
-                result.HuellaAnterior = LeerHuellaFirma(ultimoXml)
+                result.HuellaAnterior = LeerHuellaFirma(ultimoXsig)
                 result.Existe = True
                 Return result
             End If
@@ -325,7 +329,7 @@ Public Class ServicioEventosVF
         Dim evtFechaHora = ObtenerTextoNodo(doc, "//*[local-name()='EventoFechaHora']")
         Dim evtHash = ObtenerTextoNodo(doc, "//*[local-name()='EventoHashAnterior']")
 
-        Dim idSistema = sif.IdSistemaInformatico
+        Dim idSistema = If(String.IsNullOrWhiteSpace(sif.IdSistemaInformatico), "VF", CalcularIdSistemaInformatico(sif.IdSistemaInformatico))
         If String.IsNullOrWhiteSpace(idSistema) Then idSistema = "VF"
 
         Dim cadenaBase = genHuella.GenerarCadenaBaseEvento(
@@ -374,7 +378,7 @@ Public Class ServicioEventosVF
     End Function
 
     Private Function ObtenerObligadoEmisor() As ObligadoEmisor
-        Dim sql As String = "SELECT NOMBRE, RFC" & " FROM DATOS_EMP"
+        Dim sql As String = "SELECT NOMBRE, RFC, PWD_CERT_EV_VF, CERT_NAME_EV_VF" & " FROM DATOS_EMP"
         Dim datos As New ObligadoEmisor
         Dim dtr As DataTableReader = bd.ConsultaBD_DataTableReader(sql)
         If dtr Is Nothing Then Return Nothing
