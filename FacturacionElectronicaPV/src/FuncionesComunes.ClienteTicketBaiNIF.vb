@@ -90,10 +90,10 @@ Partial Public Module FuncionesComunes
 
         ' Holds the tax number as read, so it can be restored after nif is cleared between checks.
         Dim slashInversa As String = nif
-        ' Any uppercase X, Y or Z anywhere in the identity number clears the tax number before any
-        ' check runs, even for foreign customers. The test is case-sensitive, so a lowercase
-        ' letter does not match.
-        If dni.Contains("X") Or dni.Contains("Y") Or dni.Contains("Z") Then
+        ' Any uppercase X, Y or Z anywhere in the identity number clears the tax number unless the
+        ' identity number is a valid NIE or NIF (a NIF's check letter can be X, Y or Z), even for
+        ' foreign customers. The test is case-sensitive, so a lowercase letter does not match.
+        If (dni.Contains("X") Or dni.Contains("Y") Or dni.Contains("Z")) AndAlso Not Verificar_NIE(dni) AndAlso Not Verificar_NIF(dni) Then
             nif = ""
             Return nif
         End If
