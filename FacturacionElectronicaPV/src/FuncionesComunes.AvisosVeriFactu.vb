@@ -9,11 +9,11 @@ Partial Public Module FuncionesComunes
         Dim consulta As String = "SELECT * FROM timagenparametros"
 
         Dim dr As System.Data.DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
-        ' Only the first row is read. An empty or blank value produces a new number, which is
+        ' Rows are read until one has a value. If none does, a new number is produced, which is
         ' stored so that later calls return it instead of generating another.
-        If dr.Read Then
+        While numeroInstalacion = "" AndAlso dr.Read
             numeroInstalacion = dr("ultimonumeroinstalacion").ToString.Trim
-        End If
+        End While
         dr.Close()
 
         If numeroInstalacion = "" Then
@@ -39,12 +39,14 @@ Partial Public Module FuncionesComunes
     End Function
 
     Public Function ObtenerFechaCaducidadCertificado(certPath As String, clave As String) As Date
-        Dim cert As System.Security.Cryptography.X509Certificates.X509Certificate2
+        Dim cert As System.Security.Cryptography.X509Certificates.X509Certificate2 = Nothing
         Try
             cert = New System.Security.Cryptography.X509Certificates.X509Certificate2(Application.StartupPath & "/" & certPath, clave)
-            Return cert.NotAfter.ToString("dd/MM/yyyy")
+            Return cert.NotAfter
         Catch ex As Exception
             MsgBox("Fallo al revisar la fecha de caducidad del certificado: " & ex.Message, MsgBoxStyle.Critical)
+        Finally
+            If cert IsNot Nothing Then cert.Reset()
         End Try
         ' Any load failure returns the 1900 fallback, so CetificadoVaACaducarEn15Dias also reports
         ' True for an unreadable file or a wrong password.
