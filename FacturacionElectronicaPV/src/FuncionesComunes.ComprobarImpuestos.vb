@@ -219,7 +219,7 @@ Partial Public Module FuncionesComunes
         consultaImpuesto = "(SELECT cuotaSII AS Impuesto FROM conf_iva union SELECT cuotaSII + recargoEquiv as Impuesto FROM conf_iva where devuelveImpuesto = 1 and percepcioncanarias = 0 and percepcionmelilla =0 )"
         dataReader = bd.ConsultaBD_DataTableReader(consultaImpuesto)
         Dim Existeneselementos As Boolean = False
-        While dataReader.Read()
+        While resultado AndAlso dataReader.Read()
             impTmp = dataReader("Impuesto")
             resultado = ComprobarImpuesto(bd, impTmp, esCanarias, esMelilla)
             If resultado = False Then
