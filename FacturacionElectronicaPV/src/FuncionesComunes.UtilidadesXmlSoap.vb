@@ -164,9 +164,9 @@ Partial Public Module FuncionesComunes
 
     Public Function ContieneCodigo2000a2008(mensaje As String) As Boolean
         If String.IsNullOrWhiteSpace(mensaje) Then Return False
-        ' Matches any standalone number from 2000 to 2029; "2005" matches, but the same digits
+        ' Matches any standalone number from 2000 to 2008; "2005" matches, but the same digits
         ' inside "12005" do not.
-        Return System.Text.RegularExpressions.Regex.IsMatch(mensaje, "\b20(?:0\d|1\d|2\d)\b")
+        Return System.Text.RegularExpressions.Regex.IsMatch(mensaje, "\b200[0-8]\b")
     End Function
 
     Public Function TryGetSoapFault(respuestaXml As String,
