@@ -116,7 +116,7 @@ Partial Public Module FuncionesComunes
         ' appended with a leading dash, so "X-01" adds "-01". A matching ID with no dash makes
         ' Split(...)(1) throw.
         If Not TieneActivadoVeriFactu(bd) Then
-            Dim PersonalID As String = ObtenerPersonalIDActivaVeriFactu(bd, ObtenerVersion)
+            Dim PersonalID As String = ObtenerPersonalIDActivaVeriFactu(bd, sql)
             If PersonalID.Length > 0 Then
                 If PersonalID.Contains("Prosegur") Then
                     If PersonalID.ToLower.Contains("comercial") Then
@@ -148,8 +148,8 @@ Partial Public Module FuncionesComunes
         Dim dt As DataTableReader
         dt = bd.ConsultaBD_DataTableReader(sql1)
         If dt.Read Then
-            If Not IsDBNull(dt!TicketBai) Then
-                ObtenerPersonalIDActivaVeriFactu = dt!TicketBai
+            If Not IsDBNull(dt!PersonalID) Then
+                ObtenerPersonalIDActivaVeriFactu = dt!PersonalID
             End If
         End If
         dt.Close()
