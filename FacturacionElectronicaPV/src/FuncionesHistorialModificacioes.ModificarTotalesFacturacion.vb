@@ -20,10 +20,10 @@ Partial Public Module FuncionesHistorialModificacioes
             If Not impuestoIncluido Then baseImp += totalIva
 
             Dim sqlUpdate As String = ""
-            sqlUpdate = "Base1=" & CStr(baseImp) & ","
-            sqlUpdate += "Iva1=" & CStr(totalIva) & ","
+            sqlUpdate = "Base1=" & baseImp.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            sqlUpdate += "Iva1=" & totalIva.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             ' Total is rewritten with its stored value, and a null becomes 0.
-            sqlUpdate = sqlUpdate & "Total=" & IIf(IsDBNull(reader("Total")), 0, reader("Total")) & ","
+            sqlUpdate = sqlUpdate & "Total=" & Convert.ToString(IIf(IsDBNull(reader("Total")), 0, reader("Total")), System.Globalization.CultureInfo.InvariantCulture) & ","
             bd.Update_BD_Local("HIST_CabeceraAbonos", sqlUpdate, "", False, "IdAbono=" & numAbono, False, "", "", "", -1)
         End If
         reader.Close()
