@@ -10,7 +10,7 @@ Partial Public Module FuncionesHistorialModificacioes
 
         '********************INTRODUCIMOS EN  OHTCABEC**************************************************
 
-        sql = "select * FROM OMOVCABE WHERE IDENTIFICADOR='" & NumVenta
+        sql = "select * FROM OMOVCABE WHERE IDENTIFICADOR='" & NumVenta & "'"
 
 
         Dim c_resultado As System.Data.DataTableReader = bd.ConsultaBD_DataTableReader(sql)
@@ -22,27 +22,27 @@ Partial Public Module FuncionesHistorialModificacioes
             strInsert += "COD_EMPRE=" & c_resultado.Item("COD_EMPRE") & ","
             strInsert += "ACEP_FACT=" & IIf(IsDBNull(c_resultado.Item("ACEP_FACT")), 0, c_resultado.Item("ACEP_FACT")) & ","
             strInsert += "ENVIO_FACT=" & IIf(IsDBNull(c_resultado.Item("ENVIO_FACT")), 0, c_resultado.Item("ENVIO_FACT")) & ","
-            strInsert += "NIF_CLIENT='" & c_resultado.Item("NIF_CLIENT") & "',"
+            strInsert += "NIF_CLIENT='" & TextoSql(c_resultado.Item("NIF_CLIENT")) & "',"
             strInsert += "ENV_SORIAN=" & IIf(IsDBNull(c_resultado.Item("ENV_SORIAN")), 0, c_resultado.Item("ENV_SORIAN")) & ","
-            strInsert += "DIRECCION='" & c_resultado.Item("DIRECCION") & "',"
+            strInsert += "DIRECCION='" & TextoSql(c_resultado.Item("DIRECCION")) & "',"
             strInsert += "MARCA=" & IIf(IsDBNull(c_resultado.Item("MARCA")), 0, c_resultado.Item("MARCA")) & ","
             strInsert += "FECHA='" & c_resultado.Item("FECHA") & "',"
-            strInsert += "LOCALIDAD='" & c_resultado.Item("LOCALIDAD") & "',"
-            strInsert += "COD_POSTAL='" & c_resultado.Item("COD_POSTAL") & "',"
+            strInsert += "LOCALIDAD='" & TextoSql(c_resultado.Item("LOCALIDAD")) & "',"
+            strInsert += "COD_POSTAL='" & TextoSql(c_resultado.Item("COD_POSTAL")) & "',"
             strInsert += "HORA_CREAC='" & Format(c_resultado.Item("FECHA"), "HH:mm") & "',"
-            strInsert += "REFERENCIA='" & c_resultado.Item("REFERENCIA") & "',"
-            strInsert += "COD_VENTA ='" & c_resultado.Item("COD_VENTA") & "',"
+            strInsert += "REFERENCIA='" & TextoSql(c_resultado.Item("REFERENCIA")) & "',"
+            strInsert += "COD_VENTA ='" & TextoSql(c_resultado.Item("COD_VENTA")) & "',"
 
             strInsert += "SABADO=" & IIf(c_resultado.Item("SABADO") = -1, -1, 0) & ","
             If esAbono Then
-                strInsert += "OPERACION='" & c_resultado.Item("OPERACION") & "',"
+                strInsert += "OPERACION='" & TextoSql(c_resultado.Item("OPERACION")) & "',"
             Else
-                strInsert += "OPERACION='" & c_resultado.Item("OPERAC_ORI") & "',"
+                strInsert += "OPERACION='" & TextoSql(c_resultado.Item("OPERAC_ORI")) & "',"
             End If
 
-            strInsert += "TERMINAL='" & c_resultado.Item("TERMINAL") & "',"
+            strInsert += "TERMINAL='" & TextoSql(c_resultado.Item("TERMINAL")) & "',"
             strInsert += "CLIENTE=" & IIf(c_resultado.Item("CLIENTE") = -1, -1, 0) & ","
-            strInsert += "ID_CLIENTE='" & c_resultado.Item("ID_CLIENTE") & "',"
+            strInsert += "ID_CLIENTE='" & TextoSql(c_resultado.Item("ID_CLIENTE")) & "',"
             strInsert += "EMPRESA=" & c_resultado.Item("EMPRESA") & ","
             strInsert += "CIF_EMPRES='',"
             strInsert += "PRESUPUEST=0,"
@@ -55,6 +55,7 @@ Partial Public Module FuncionesHistorialModificacioes
         c_resultado.Close()
 
     End Sub
+
 #End Region
 
 #Region "USADAS EN P1"
@@ -77,13 +78,13 @@ Partial Public Module FuncionesHistorialModificacioes
         Sql = Sql & "FECHA='" & System.DateTime.Now.ToShortDateString & "',"
         Sql = Sql & "FEC_VENREA='" & System.DateTime.Now.ToShortDateString & "',"
         Sql = Sql & "COD_CLIENT=" & codCliente & ","
-        Sql = Sql & "NOM_CLIENT='" & empleado & "',"
+        Sql = Sql & "NOM_CLIENT='" & TextoSql(empleado) & "',"
         Sql = Sql & "HORA_CREAC='" & System.DateTime.Now.ToShortTimeString & "',"
         Sql = Sql & "HORA_MODIF='" & System.DateTime.Now.ToShortTimeString & "',"
-        Sql = Sql & "COD_USUARIO='" & codEmpleado & "',"
+        Sql = Sql & "COD_USUARIO='" & TextoSql(codEmpleado) & "',"
 
         Sql = Sql & "TOTALIMPUE=" & ImpuestoIncluido & ","
-        Sql = Sql & "TERMINAL='" & Terminal & "',"
+        Sql = Sql & "TERMINAL='" & TextoSql(Terminal) & "',"
         Sql = Sql & "ES_TEMPORA=0,"
         Sql = Sql & "ENVIO_PRES=0,"
         Sql = Sql & "ENVIO_FACT=0,"
@@ -124,13 +125,13 @@ Partial Public Module FuncionesHistorialModificacioes
         Sql = Sql & "FECHA='" & System.DateTime.Now.ToShortDateString & "',"
         Sql = Sql & "FEC_VENREA='" & System.DateTime.Now.ToShortDateString & "',"
         Sql = Sql & "COD_CLIENT=" & codCliente & ","
-        Sql = Sql & "NOM_CLIENT='" & empleado & "',"
+        Sql = Sql & "NOM_CLIENT='" & TextoSql(empleado) & "',"
         Sql = Sql & "HORA_CREAC='" & System.DateTime.Now.ToShortTimeString & "',"
         Sql = Sql & "HORA_MODIF='" & System.DateTime.Now.ToShortTimeString & "',"
-        Sql = Sql & "COD_USUARIO='" & codEmpleado & "',"
+        Sql = Sql & "COD_USUARIO='" & TextoSql(codEmpleado) & "',"
 
         Sql = Sql & "TOTALIMPUE=" & ImpuestoIncluido & ","
-        Sql = Sql & "TERMINAL='" & Terminal & "',"
+        Sql = Sql & "TERMINAL='" & TextoSql(Terminal) & "',"
         Sql = Sql & "ES_TEMPORA=0,"
         Sql = Sql & "ENVIO_PRES=0,"
         Sql = Sql & "ENVIO_PEDI=0,"
