@@ -42,7 +42,7 @@ Partial Public Module FuncionesHistorialModificacioes
 
         ' With no devolution rows, -1 is returned and precio is left as the caller passed it.
         If dr.Read Then
-            numMod = dr!FPV_CMD_numModif
+            numMod = dr!FPV_DEV_numDevolucion
             precio = dr!FPV_DatosLin_precioTot
         End If
 
@@ -78,7 +78,7 @@ Partial Public Module FuncionesHistorialModificacioes
 
         ' With no rows, -1 is returned.
         If dr.Read Then
-            num = dr.Item("FPV_CMD_numModif")
+            num = dr.Item(0)
         End If
 
         ' Cerramos el DataTable
