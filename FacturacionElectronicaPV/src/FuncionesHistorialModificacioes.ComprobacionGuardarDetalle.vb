@@ -244,7 +244,7 @@ Partial Public Module FuncionesHistorialModificacioes
         End While
         readerl.Close()
         ' Second loop: lines of the new document.
-        sql = "select * from lineafactura where numserie = '" & NumFactura
+        sql = "select * from lineafactura where numserie = '" & NumFactura & "'"
         readerl = bd.ConsultaBD_DataTableReader(sql)
         While readerl.Read()
             Dim sql2 As String
@@ -286,6 +286,7 @@ Partial Public Module FuncionesHistorialModificacioes
 
                 bd.Insert_BD_Local("HistorialModificaciones", sql2, fecha, False, "")
             End If
+            reader2.Close()
         End While
         readerl.Close()
 
