@@ -25,6 +25,7 @@ Partial Public Module FuncionesHistorialModificacioes
                 If borrando Then
                     multiplicador = -1
                 End If
+                Dim multiplicador_cantidad As Integer = multiplicador
                 Dim diferencia_costo As Double = 0
                 Dim diferencia_importe As Double = 0
                 Dim diferencia_cantidad As Double = 0
@@ -43,7 +44,7 @@ Partial Public Module FuncionesHistorialModificacioes
                         diferencia_cantidad = cantidad - cantidad_antiguo
                     Else
                         diferencia_cantidad = cantidad_antiguo - cantidad
-                        multiplicador = -1
+                        multiplicador_cantidad = -1
                     End If
                 Else
                     diferencia_cantidad = cantidad_antiguo
@@ -77,7 +78,7 @@ Partial Public Module FuncionesHistorialModificacioes
                 sql = "insert into lineabono set numabono='" & facturaReal & "'"
                 sql = sql & ", codmaterial='" & dtFacturaRestaurante("Codmaterial") & "'"
                 sql = sql & ", pvp='" & dtFacturaRestaurante("pvp") & "'"
-                sql = sql & ", cantidad='" & diferencia_cantidad * multiplicador & "'"
+                sql = sql & ", cantidad='" & diferencia_cantidad * multiplicador_cantidad & "'"
                 sql = sql & ", importe='" & diferencia_importe * multiplicador & "'"
                 sql = sql & ", costounitario='" & diferencia_costo & "'"
                 sql = sql & ", precio='" & dtFacturaRestaurante("Precio") & "'"
@@ -159,6 +160,7 @@ Partial Public Module FuncionesHistorialModificacioes
                 sql = sql & ", pos='" & numabono & "'"
                 bd.Insert_BD_Local("Historial_Abono", sql, anterior, False, "")
             End If
+            dtFacturaRestaurante.Close()
         End While
         dt.Close()
     End Sub
