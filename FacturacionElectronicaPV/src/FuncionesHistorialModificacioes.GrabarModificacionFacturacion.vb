@@ -27,10 +27,10 @@ Partial Module FuncionesHistorialModificacioes
             End If
 
             Dim csql As String = ""
-            csql = "teVTbase = " & Importe_Vta & ","
-            csql = csql & "teVTimpu = " & importeImp & ","
-            csql = csql & "teVTtotdiv = " & IIf(IsDBNull(Rs_Abono("teVTtotdiv")), 0, Rs_Abono("teVTtotdiv")) & ","
-            csql = csql & "teVTsald = " & IIf(IsDBNull(Rs_Abono("teVTsald")), 0, Rs_Abono("teVTsald")) & ","
+            csql = "teVTbase = " & Convert.ToString(Importe_Vta, System.Globalization.CultureInfo.InvariantCulture) & ","
+            csql = csql & "teVTimpu = " & Convert.ToString(importeImp, System.Globalization.CultureInfo.InvariantCulture) & ","
+            csql = csql & "teVTtotdiv = " & Convert.ToString(IIf(IsDBNull(Rs_Abono("teVTtotdiv")), 0, Rs_Abono("teVTtotdiv")), System.Globalization.CultureInfo.InvariantCulture) & ","
+            csql = csql & "teVTsald = " & Convert.ToString(IIf(IsDBNull(Rs_Abono("teVTsald")), 0, Rs_Abono("teVTsald")), System.Globalization.CultureInfo.InvariantCulture) & ","
 
             bd.Update_BD_Local("dbo.FA_TA_Ventas_Abono_Cab", csql, "", False, "Num_Abono = " & numAbono, False, "", "", "", -1)
         End If
@@ -54,7 +54,7 @@ Partial Module FuncionesHistorialModificacioes
             SQL_Detalle = SQL_Detalle & "teVDcodigo=" & Rs_Det("teVDcodigo") & ","
             SQL_Detalle = SQL_Detalle & "teVDordlin=" & Rs_Det("teVDordlin") & ","
             SQL_Detalle = SQL_Detalle & "teVDartcod=" & Rs_Det("teVDartcod") & ","
-            SQL_Detalle = SQL_Detalle & "teVDartnom=" & Rs_Det("teVDartnom") & ","
+            SQL_Detalle = SQL_Detalle & "teVDartnom='" & TextoSql(Rs_Det("teVDartnom")) & "',"
             SQL_Detalle = SQL_Detalle & "teVDartuni=" & Rs_Det("teVDartuni") & ","
             SQL_Detalle = SQL_Detalle & "teVDnunida=" & Rs_Det("teVDnunida") & ","
             SQL_Detalle = SQL_Detalle & "teVDnucaja=" & Rs_Det("teVDnucaja") & ","
@@ -90,14 +90,14 @@ Partial Module FuncionesHistorialModificacioes
         If Rs_Cab.Read Then
             SQL_CabeceraAbono = "Num_Abono = " & numAbono & ","
             SQL_CabeceraAbono = SQL_CabeceraAbono & "Num_Factura = " & NumFacturaAbono & ","
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "FAcodSer = '" & Rs_Cab("FAcodSer") & ","
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "FAUsuario = '" & Rs_Cab("FAUsuario") & ","
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "FAFecha = '" & Rs_Cab("FAFecha") & ","
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTimpuVTA = " & Rs_Cab("teVTtotdiv") & ","
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTtotdiv = " & Math.Round(Rs_Cab("teVTtotdiv"), 3) & ","
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTsald = " & IIf(IsDBNull(Rs_Cab("teVTsald")), 0, Rs_Cab("teVTsald")) & ","
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "FAcodSer = '" & TextoSql(Rs_Cab("FAcodSer")) & "',"
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "FAUsuario = '" & TextoSql(Rs_Cab("FAUsuario")) & "',"
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "FAFecha = '" & Rs_Cab("FAFecha") & "',"
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTimpuVTA = " & Convert.ToString(Rs_Cab("teVTtotdiv"), System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTtotdiv = " & Convert.ToString(Math.Round(Rs_Cab("teVTtotdiv"), 3), System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTsald = " & Convert.ToString(IIf(IsDBNull(Rs_Cab("teVTsald")), 0, Rs_Cab("teVTsald")), System.Globalization.CultureInfo.InvariantCulture) & ","
 
-            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTtotalimpu = " & Math.Round(Rs_Cab("teVTtotdiv"), 3) & ","
+            SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTtotalimpu = " & Convert.ToString(Math.Round(Rs_Cab("teVTtotdiv"), 3), System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTcodpa = " & IIf(Rs_Cab("teVTcodpa") = -1, -1, 0) & ","
             SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTnumpaso = " & IIf(IsDBNull(Rs_Cab("teVTnumpaso")), 0, Rs_Cab("teVTnumpaso")) & ","
             SQL_CabeceraAbono = SQL_CabeceraAbono & "teVTOperacion = " & IIf(IsDBNull(Rs_Cab("teVTOperacion")), 0, Rs_Cab("teVTOperacion")) & ","
@@ -105,7 +105,7 @@ Partial Module FuncionesHistorialModificacioes
             SQL_CabeceraAbono = SQL_CabeceraAbono & "EsBoleta= " & esBOleta & ","
 
             If esAbono Then
-                SQL_CabeceraAbono = SQL_CabeceraAbono & "identificador = " & identificador & ","
+                SQL_CabeceraAbono = SQL_CabeceraAbono & "identificador = '" & TextoSql(identificador) & "',"
             End If
 
 
