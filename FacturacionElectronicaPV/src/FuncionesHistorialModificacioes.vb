@@ -48,7 +48,7 @@ Partial Public Module FuncionesHistorialModificacioes
         Else
             ' Empty history: the counter is seeded with 2 while 1 is returned, matching the
             ' highest+1 rule above.
-            bd.Insert_BD_Local("IDS_HISTORIAL_MODIFICACIONES", "SELECT * FROM " & donde & " ID=" & _NumModifiacion + 1 & "", "", False, "")
+            bd.Insert_BD_Local("IDS_HISTORIAL_MODIFICACIONES", "ID=" & _NumModifiacion + 1 & "", "", False, "")
         End If
         _ReadNumModi.Close()
         Return _NumModifiacion
@@ -69,7 +69,7 @@ Partial Public Module FuncionesHistorialModificacioes
         While _ReadDetalleFactura.Read
             ' The statement is rebuilt from scratch for each row, so every insert carries only the
             ' current line.
-            _SqlLineas = "DELETE * FROM [DETALLE_FACTURAS] WHERE NUMERO_FACTURA = " & numFacturaReal & ""
+            _SqlLineas = ""
 
             _SqlLineas &= "INSERT INTO [DETALLE_MODIFICACIONES] (NUM_MODIFICACION" _
                         & ",NUM_FACTURA" _
@@ -174,11 +174,11 @@ Partial Public Module FuncionesHistorialModificacioes
             _SqlLineas &= ",'" & TextoSql(_ReadDetalleFactura.Item("IMPUESTO")) & "'" 'impuesto
             _SqlLineas &= ",'" & TextoSql(_ReadDetalleFactura.Item("DTO_PORCENTAJE")) & "'" 'dto porcentaje
             _SqlLineas &= ",'" & TextoSql(_ReadDetalleFactura.Item("P_BRUTO_DTO")) & "'" 'precio bruto con descuento
-            ' ANULADO, ID_FAMILIA and ID_SUBFAMILIA keep only -1. Any other value is written as 0,
-            ' so an ID_FAMILIA of 12 is stored as 0.
+            ' ANULADO keeps only -1. Any other value is written as 0. A null family or subfamily
+            ' id is written as 0.
             _SqlLineas &= "," & IIf(_ReadDetalleFactura.Item("ANULADO") = -1, -1, 0) 'anulado
-            _SqlLineas &= "," & IIf(_ReadDetalleFactura.Item("ID_FAMILIA") = -1, -1, 0) 'id familia
-            _SqlLineas &= "," & IIf(_ReadDetalleFactura.Item("ID_SUBFAMILIA") = -1, -1, 0) 'id subfamilia
+            _SqlLineas &= "," & IIf(IsDBNull(_ReadDetalleFactura.Item("ID_FAMILIA")), 0, _ReadDetalleFactura.Item("ID_FAMILIA")) 'id familia
+            _SqlLineas &= "," & IIf(IsDBNull(_ReadDetalleFactura.Item("ID_SUBFAMILIA")), 0, _ReadDetalleFactura.Item("ID_SUBFAMILIA")) 'id subfamilia
             ' A null seller agent or a null payment method id is written as 0.
             _SqlLineas &= "," & IIf(IsDBNull(_ReadDetalleFactura.Item("AGENTE_VENDEDOR")), "0", _ReadDetalleFactura.Item("AGENTE_VENDEDOR")) 'agente vendedor
             _SqlLineas &= ",'" & TextoSql(_ReadDetalleFactura.Item("DEVUELTO")) & "'" 'devuelto
