@@ -74,11 +74,11 @@ Public Module FuncionesProductosLotes
         ' An empty lot name is stored as a single space, and a missing expiry date as the text '
         ' '.
         campos = campos & " Lote = '" & TextoSql(CStr(IIf(loteFIFO.Lote = "", " ", loteFIFO.Lote))) & "',"
-        ' ToShortDateString and Double concatenation both follow the current culture. Under a
-        ' comma-decimal culture, for example, 2.5 is written as 2,5.
+        ' ToShortDateString follows the current culture. Coste and Precio use the invariant
+        ' culture, so 2.5 is always written as 2.5.
         campos = campos & " FechaCaducidad = '" & If(loteFIFO.FechaCaducidad.HasValue, loteFIFO.FechaCaducidad.Value.ToShortDateString(), " ") & "',"
-        campos = campos & " Coste = " & loteFIFO.Coste & ","
-        campos = campos & " Precio = " & loteFIFO.Precio & ","
+        campos = campos & " Coste = " & loteFIFO.Coste.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+        campos = campos & " Precio = " & loteFIFO.Precio.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
         ' The row is written without a Cantidad value.
         bd.Insert_BD_Local("LoteVentaLis", campos, "", False, "")
         Return loteFIFO
@@ -97,8 +97,8 @@ Public Module FuncionesProductosLotes
         condi = condi & " Idlote = " & idLote & ","
         condi = condi & " Lote = '" & TextoSql(CStr(IIf(lote = "", " ", lote))) & "',"
         condi = condi & " FechaCaducidad = '" & If(fechaCad.HasValue, fechaCad.Value.ToShortDateString(), " ") & "',"
-        condi = condi & " Coste = " & coste & ","
-        condi = condi & " Precio = " & precio & ","
+        condi = condi & " Coste = " & Convert.ToString(coste, System.Globalization.CultureInfo.InvariantCulture) & ","
+        condi = condi & " Precio = " & Convert.ToString(precio, System.Globalization.CultureInfo.InvariantCulture) & ","
 
         If ds.Rows.Count > 0 Then
             bd.Update_BD_Local("LoteVentaLis", condi, "", False, "NumVenta = " & numVentaTemp & " AND IndiceLinea = " & indiceLinea, False, "", "", "", -1)
@@ -132,8 +132,8 @@ Public Module FuncionesProductosLotes
         campos = campos & " Idlote = " & loteFIFO.IdLote & ","
         campos = campos & " Lote = '" & TextoSql(CStr(IIf(loteFIFO.Lote = "", " ", loteFIFO.Lote))) & "',"
         campos = campos & " FechaCaducidad = '" & If(loteFIFO.FechaCaducidad.HasValue, loteFIFO.FechaCaducidad.Value.ToShortDateString(), " ") & "',"
-        campos = campos & " Coste = " & loteFIFO.Coste & ","
-        campos = campos & " Precio = " & loteFIFO.Precio & ","
+        campos = campos & " Coste = " & Convert.ToString(loteFIFO.Coste, System.Globalization.CultureInfo.InvariantCulture) & ","
+        campos = campos & " Precio = " & Convert.ToString(loteFIFO.Precio, System.Globalization.CultureInfo.InvariantCulture) & ","
         bd.Insert_BD_Local("LoteVentaLis", campos, "", False, "")
     End Sub
 
@@ -164,9 +164,9 @@ Public Module FuncionesProductosLotes
         ' Borrar los lotes de la temporal
         bd.GrabacionBD("DELETE FROM LoteVentaLis WHERE NumVenta = " & NumVentaTemp)
         ' Pasar los lotes de la Factura Real a la temporal
-        Dim sql As String = "INSERT INTO LoteVentaLis (NumVenta, IndiceLinea, CodigoProducto, Idlote, Lote, FechaCaducidad, Coste, Precio) " &
+        Dim sql As String = "INSERT INTO LoteVentaLis (NumVenta, IndiceLinea, CodigoProducto, Idlote, Lote, FechaCaducidad, Coste, Precio, Cantidad) " &
                             "SELECT " & NumVentaTemp & ", LoteFacturaRealLis.IndiceLinea, LoteFacturaRealLis.CodigoProducto, LoteFacturaRealLis.Idlote, LoteFacturaRealLis.Lote, " &
-                            "LoteFacturaRealLis.FechaCaducidad, LoteFacturaRealLis.Coste, LoteFacturaRealLis.Precio FROM LoteFacturaRealLis " &
+                            "LoteFacturaRealLis.FechaCaducidad, LoteFacturaRealLis.Coste, LoteFacturaRealLis.Precio, LoteFacturaRealLis.Cantidad FROM LoteFacturaRealLis " &
                             "WHERE LoteFacturaRealLis.NumVenta = " & numFacReal
         bd.GrabacionBD(sql)
     End Sub
@@ -211,7 +211,7 @@ Public Module FuncionesProductosLotes
         ' cantidad 3 is written as 13. An unknown Idlote does nothing.
         Dim stockAnterior As Double = ds.Rows(0)("Stock")
         bd.Update_BD_Local("Lotes",
-            "Stock = " & (stockAnterior + cantidad) & ",",
+            "Stock = " & (stockAnterior + cantidad).ToString(System.Globalization.CultureInfo.InvariantCulture) & ",",
             "",
             False,
             "Idlote = " & idLote,
@@ -226,7 +226,7 @@ Public Module FuncionesProductosLotes
         ' There is no floor here, so the stock can become negative. For example, 2 - 5 gives -3.
         Dim stockActual As Double = ds.Rows(0)("Stock")
         bd.Update_BD_Local("Lotes",
-            "Stock = " & (stockActual - cantidad) & ",",
+            "Stock = " & Convert.ToString((stockActual - cantidad), System.Globalization.CultureInfo.InvariantCulture) & ",",
             "",
             False,
             "Idlote = " & idLote,
@@ -254,6 +254,7 @@ Public Module FuncionesProductosLotes
             Dim prevLoteId As Long = drPrev("Idlote")
             Dim prevIndiceLinea As Long = drPrev("IndiceLinea")
             Dim prevCantidad As Double = drPrev("Cantidad")
+            Dim prevCodigo As Long = drPrev("CodigoProducto")
             Dim sqlModVentaTemp As String = "SELECT * FROM LoteVentaLis WHERE LoteVentaLis.NumVenta = " & NumVentaTemp & " AND LoteVentaLis.Idlote = " & prevLoteId & " AND LoteVentaLis.IndiceLinea = " & prevIndiceLinea
             Dim drVenta = bd.ConsultaBD_DataTableReader(sqlModVentaTemp)
             If drVenta.Read() Then
@@ -268,7 +269,7 @@ Public Module FuncionesProductosLotes
                         ConsumirStockLoteLinea(bd, NumVentaTemp, prevIndiceLinea, prevLoteId, incremento)
                     Else
                         ' Stock que se libera → sumar de nuevo al lote
-                        Dim loteABorrar = FuncionesProductosLotes.LeerLoteFacturaReal(bd, facturaReal, prevIndiceLinea, prevLoteId)
+                        Dim loteABorrar = FuncionesProductosLotes.LeerLoteFacturaReal(bd, facturaReal, prevIndiceLinea, prevCodigo)
                         If loteABorrar IsNot Nothing Then
                             SumarStockLote(bd, loteABorrar.IdLote, Math.Abs(incremento))
                         End If
@@ -279,7 +280,7 @@ Public Module FuncionesProductosLotes
                 ' saved quantity goes back to stock.
                 drVenta.Close()
                 ' No existe en la Lista → el lote queda libre, sumar todo
-                Dim loteABorrar = FuncionesProductosLotes.LeerLoteFacturaReal(bd, facturaReal, prevIndiceLinea, prevLoteId)
+                Dim loteABorrar = FuncionesProductosLotes.LeerLoteFacturaReal(bd, facturaReal, prevIndiceLinea, prevCodigo)
                 If loteABorrar IsNot Nothing Then
                     SumarStockLote(bd, loteABorrar.IdLote, prevCantidad)
                 End If
@@ -380,8 +381,8 @@ Public Module FuncionesProductosLotes
         campos = campos & " Idlote = " & sel.IdLote & ","
         campos = campos & " Lote = '" & TextoSql(CStr(IIf(sel.Lote = "", " ", sel.Lote))) & "',"
         campos = campos & " FechaCaducidad = '" & If(sel.FechaCaducidad.HasValue, sel.FechaCaducidad.Value.ToShortDateString(), " ") & "',"
-        campos = campos & " Coste = " & sel.Coste & ","
-        campos = campos & " Precio = " & sel.Precio & ","
+        campos = campos & " Coste = " & Convert.ToString(sel.Coste, System.Globalization.CultureInfo.InvariantCulture) & ","
+        campos = campos & " Precio = " & Convert.ToString(sel.Precio, System.Globalization.CultureInfo.InvariantCulture) & ","
         bd.Insert_BD_Local("LoteFacturaRealLis", campos, "", False, "")
     End Sub
 
@@ -397,7 +398,7 @@ Public Module FuncionesProductosLotes
         If stockActual < cantidad Then
             Exit Sub
         End If
-        Dim cicond As String = "Stock = " & (stockActual - cantidad) & ","
+        Dim cicond As String = "Stock = " & Convert.ToString((stockActual - cantidad), System.Globalization.CultureInfo.InvariantCulture) & ","
         bd.Update_BD_Local("Lotes", cicond, "", False, "Idlote = " & idLote, False, "", "", "", -1)
     End Sub
 
@@ -408,7 +409,7 @@ Public Module FuncionesProductosLotes
         ' The product code is a String here and is written as a quoted literal.
         campos = campos & " codigoarticulo = '" & TextoSql(codigo) & "',"
         campos = campos & " descripcion = '" & TextoSql(producto) & "',"
-        campos = campos & " unidades = " & unidades & ","
+        campos = campos & " unidades = " & Convert.ToString(unidades, System.Globalization.CultureInfo.InvariantCulture) & ","
         ' Only the current date is recorded, with no time.
         campos = campos & " fecha_stock = '" & Date.Now.ToShortDateString() & "',"
         campos = campos & " numfactura = " & numfacreal & ","
@@ -454,8 +455,8 @@ Public Module FuncionesProductosLotes
         CiCond = CiCond & " Idlote = " & idLote & ","
         CiCond = CiCond & " Lote = '" & TextoSql(CStr(IIf(lote = "", " ", lote))) & "',"
         CiCond = CiCond & " FechaCaducidad = '" & If(fechaCad.HasValue, fechaCad.Value.ToShortDateString(), " ") & "',"
-        CiCond = CiCond & " Coste = " & coste & ","
-        CiCond = CiCond & " Precio = " & precio & ","
+        CiCond = CiCond & " Coste = " & Convert.ToString(coste, System.Globalization.CultureInfo.InvariantCulture) & ","
+        CiCond = CiCond & " Precio = " & Convert.ToString(precio, System.Globalization.CultureInfo.InvariantCulture) & ","
 
         If existente.Rows.Count > 0 Then
             bd.Update_BD_Local("LoteVentaLis", CiCond, "", False,
@@ -497,11 +498,11 @@ Public Module FuncionesProductosLotes
         Return stockDisponible >= unidades + stockYaUsado
     End Function
     Public Sub GuardarLotesFacturaDesdeTemp(bd As ConexionNet, numFacturaReal As Long, numVentaTemp As Long)
-        ' Every saved row of the invoice is removed before the draft rows are copied in. Cantidad
-        ' and NumVersion are not carried over.
+        ' Every saved row of the invoice is removed before the draft rows are copied in.
+        ' NumVersion is not carried over.
         Dim sqlDelete As String = "DELETE FROM LoteFacturaRealLis WHERE NumVenta = " & numFacturaReal
         bd.GrabacionBD(sqlDelete)
-        Dim sqlSel As String = "SELECT Idlote, CodigoProducto, IndiceLinea, Lote, FechaCaducidad, Coste, Precio " &
+        Dim sqlSel As String = "SELECT Idlote, CodigoProducto, IndiceLinea, Lote, FechaCaducidad, Coste, Precio, Cantidad " &
                                "FROM LoteVentaLis WHERE NumVenta = " & numVentaTemp
         Dim drLista = bd.ConsultaBD_DataTableReader(sqlSel)
         While drLista.Read()
@@ -519,8 +520,9 @@ Public Module FuncionesProductosLotes
             Else
                 camposInsert = camposInsert & " FechaCaducidad = '" & CDate(drLista("FechaCaducidad")).ToShortDateString() & "',"
             End If
-            camposInsert = camposInsert & " Coste = " & If(IsDBNull(drLista("Coste")), 0.0, CDbl(drLista("Coste"))) & ","
-            camposInsert = camposInsert & " Precio = " & If(IsDBNull(drLista("Precio")), 0.0, CDbl(drLista("Precio"))) & ","
+            camposInsert = camposInsert & " Coste = " & Convert.ToString(If(IsDBNull(drLista("Coste")), 0.0, CDbl(drLista("Coste"))), System.Globalization.CultureInfo.InvariantCulture) & ","
+            camposInsert = camposInsert & " Precio = " & Convert.ToString(If(IsDBNull(drLista("Precio")), 0.0, CDbl(drLista("Precio"))), System.Globalization.CultureInfo.InvariantCulture) & ","
+            camposInsert = camposInsert & " Cantidad = " & If(IsDBNull(drLista("Cantidad")), 0.0, CDbl(drLista("Cantidad"))).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             bd.Insert_BD_Local("LoteFacturaRealLis", camposInsert, "", False, "")
         End While
         drLista.Close()
