@@ -555,6 +555,7 @@ Public Class GenerarLROE
                     Dim drFactura As DataRow = _dttAnularFacturas.NewRow
                     drFactura(Robotic.CalculaCadena(6932)) = datosXml
                     drFactura(Robotic.CalculaCadena(7799)) = Me.textoValidacionXMLFianza
+                    drFactura(Robotic.CalculaCadena(82606)) = dtr(Robotic.CalculaCadena(85176))
                     _dttAnularFacturas.Rows.Add(drFactura)
                 End If
             End If
