@@ -289,7 +289,7 @@ Partial Public Class GenerarListado
                     CadenaQR = CadenaQR & IIf(IsDBNull(datosDR("texto3")), "", " " & datosDR("texto3"))
                     CadenaQR = CadenaQR & IIf(IsDBNull(datosDR("texto6")), "", " " & datosDR("texto6"))
                     CadenaQR = CadenaQR & " Importe: "
-                    CadenaQR = CadenaQR & IIf(IsDBNull(datosDR("numerico4")), datosDR("fechafactura"), datosDR("numerico4"))
+                    CadenaQR = CadenaQR & IIf(IsDBNull(datosDR("numerico4")), "", datosDR("numerico4"))
                 End If
 
                 If esPresupuesto Then
@@ -337,8 +337,8 @@ Partial Public Class GenerarListado
 
         If Not esPresupuesto Then
             ' Numerico11 holds the header numerico5 copied into every line, so it is read from the
-            ' first line. The sale needs at least one line to reach here.
-            Dim PrecioSinIVA As Double = lista(0).Numerico11
+            ' first line. With no line it is 0.
+            Dim PrecioSinIVA As Double = If(lista.Count > 0, lista(0).Numerico11, 0)
             Dim ModCobrosEncontrado As Boolean = False
 
             ' The factu row with Cuentaventa '000' decides payment state. numerico1 = 0 sends the
