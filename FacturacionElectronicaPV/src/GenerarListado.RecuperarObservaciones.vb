@@ -149,8 +149,9 @@ Partial Public Class GenerarListado
         ' Only the first row of ObservacionesControl is read. With no rows the list stays empty
         ' and no marker row follows.
         If TR.Read Then
-            observacioncontrol = TR("ObservacionLiquidacion")
+            observacioncontrol = TR("ObservacionLiquidacion").ToString
         End If
+        TR.Close()
 
         Dim lenghtLinea As Integer = 255
         Dim numLineas As Integer = 0
