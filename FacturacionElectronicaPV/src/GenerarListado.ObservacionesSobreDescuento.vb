@@ -47,10 +47,10 @@ Partial Public Class GenerarListado
             pl = Len(miObservacion)
             If pl > 0 Then
                 If Len(miObservacion) Mod totLinea <> 0 Then
-                    ' Dividing with / gives a fraction and CInt rounds it to the nearest whole
-                    ' number. For example, 300 characters give 300 / 255 + 1 = 2.18, which becomes
+                    ' Dividing with \ drops the fraction. For example, 300 characters give
+                    ' 300 \ 255 + 1 = 2, which becomes
                     ' 2 lines of 255 and 45 characters.
-                    nlineas = CInt(Val((pl / totLinea) + 1))
+                    nlineas = (pl \ totLinea) + 1
                 Else
                     nlineas = CInt(Val(pl / totLinea))
                 End If
@@ -106,7 +106,7 @@ Partial Public Class GenerarListado
             pl = Len(miObservacion)
             If pl > 0 Then
                 If Len(miObservacion) Mod totLinea <> 0 Then
-                    nlineas = CInt(Val((pl / totLinea) + 1))
+                    nlineas = (pl \ totLinea) + 1
                 Else
                     nlineas = CInt(Val(pl / totLinea))
                 End If
@@ -134,7 +134,7 @@ Partial Public Class GenerarListado
         ' This template logo is kept unless a file named by logo exists under Contenido\Logos.
         Dim pathLogoNuevo = System.Windows.Forms.Application.StartupPath & "\contenido\Plantillas\logo.png"
 
-        If Not IsDBNull(logo) Or logo.Length > 0 Then
+        If Not String.IsNullOrEmpty(logo) Then
             If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\Contenido\Logos\" & logo) Then
                 pathLogoNuevo = System.Windows.Forms.Application.StartupPath & "\Contenido\Logos\" & logo
             End If
@@ -170,7 +170,7 @@ Partial Public Class GenerarListado
         ' The discount is shown unless a matching row says otherwise.
         Dim visualizar As Boolean = True
         ' Single quotes are doubled so the company name stays inside the SQL literal.
-        Dim InstruccionSQL = "Select visualizarDesc From ventas_iva Where empresa <> '" & Replace(empresaDesc, "'", "''") & "' AND numeroVenta = " & numeroFact
+        Dim InstruccionSQL = "Select visualizarDesc From ventas_iva Where empresa = '" & Replace(empresaDesc, "'", "''") & "' AND numeroVenta = " & numeroFact
         Dim Datatable As System.Data.DataTableReader
         Datatable = cn.ConsultaBD_DataTableReader(InstruccionSQL)
         If Datatable.Read = True Then
