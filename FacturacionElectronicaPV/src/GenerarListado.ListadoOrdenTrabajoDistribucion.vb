@@ -82,7 +82,7 @@ Partial Public Class GenerarListado
         datoslinea = ObjEnlace_BD.ConsultaBD_DataTableReader(sql_busdatoslinea)
         ' With no header row, observaciones stays empty and both dates keep the Date default.
         If datoslinea.Read Then
-            observaciones = datoslinea("observaciones")
+            observaciones = IIf(IsDBNull(datoslinea("observaciones")), "", datoslinea("observaciones"))
             fecha_orden = datoslinea("fecha")
             ' A null delivery date falls back to the current time.
             fecha_entrega = IIf(IsDBNull(datoslinea("fecha_entrega")), Date.Now, datoslinea("fecha_entrega"))
@@ -114,7 +114,7 @@ Partial Public Class GenerarListado
             Dim stock_actual As Double = datoslinea("stock")
             ' Writes back the stock read with this row minus the same amount as Numerico4, e.g.
             ' stock 300 - 2 * 50 = 200.
-            ObjEnlace_BD.Update_BD_Local("ORDEN_DISTRIBUCION", "", False, "stock=" & (stock_actual - datoslinea("cantidad") * CargoLinea) & " ", "codigo=" & datoslinea("codigo"), False, "", "", "", -1)
+            ObjEnlace_BD.Update_BD_Local("ORDEN_DISTRIBUCION", "", False, "stock=" & CDbl(stock_actual - datoslinea("cantidad") * CargoLinea).ToString(System.Globalization.CultureInfo.InvariantCulture) & " ", "codigo=" & datoslinea("codigo"), False, "", "", "", -1)
             lista_cabecera.Add(datos_listado)
         End While
 
