@@ -53,7 +53,7 @@ Partial Public Class GenerarListado
                     "SUM(precio_total) as precio_total, " &
                     "SUM(descuento) as descuento, " &
                     "SUM(base_imponible) as base_imponible,SUM(total_iva) as total_iva"
-        If esPresupuesto = False Then sql &= ", SUM(cantidad_factura) as cantidad_factura, traza_iva"
+        If esPresupuesto = False Then sql &= ", SUM(cantidad_factura) as cantidad_factura, traza_iva, MAX(prenda_argumento1) as prenda_argumento1, MAX(prenda_argumento2) as prenda_argumento2, MAX(prenda_argumento3) as prenda_argumento3, MAX(prenda_argumento4) as prenda_argumento4"
         sql &= " From "
         If esPresupuesto = True Then
             sql &= "v_lineas_presupuesto_detalle"
@@ -73,12 +73,12 @@ Partial Public Class GenerarListado
         While DtReader.Read()
             Dim d As New DatosListados
             d.Numerico1 = Me.NumeroVentaImprimir
-            d.Texto18 = DtReader("prenda")
-            d.Texto19 = DtReader("caracteristicas")
+            d.Texto18 = DtReader(0)
+            d.Texto19 = DtReader(1)
             d.Texto40 = obtenerNombreSeccion(DtReader("seccion"), DtReader("obs"))
             ' The match is case-sensitive, and the flag stays set once any line matches.
             If Not hayPromociones Then
-                If DtReader("caracteristicas").ToString.Contains("(PROMOCION)") Then
+                If DtReader(1).ToString.Contains("(PROMOCION)") Then
                     hayPromociones = True
                 End If
             End If
@@ -159,7 +159,7 @@ Partial Public Class GenerarListado
                 d.Numerico7 = PrendasExentasGravadas
                 d.Numerico8 = PrendasExentas
                 d.Numerico9 = IVA
-                d.Numerico10 = DtReader("descuento") '% de descuento general
+                d.Numerico10 = IIf(IsDBNull(DtReader("descuento")), 0, DtReader("descuento")) '% de descuento general
                 d.Numerico11 = DtReader("exento")
 
                 d.Texto21 = TipoDesc
@@ -265,9 +265,8 @@ Partial Public Class GenerarListado
             sql = "" & _
                    "SELECT * FROM " & Me.esPresupuesto.Presupuesto_Factura("t_lineas_presupuesto_iva", "t_lineas_factura_iva") & " " & _
                    "WHERE codigo_presupuesto = " & Me.NumeroVentaImprimir & ""
-            ' Any non-zero CodigoDocumento filters here, while the line query requires a value
-            ' above zero.
-            If Me.CodigoDocumento Then sql = sql & " And documento = " & Me.CodigoDocumento
+            ' As in the line query, only a CodigoDocumento above zero filters here.
+            If Me.CodigoDocumento > 0 Then sql = sql & " And documento = " & Me.CodigoDocumento
 
             DtReader = conn2.ConsultaBD_DataTableReader(sql)
 
@@ -289,9 +288,9 @@ Partial Public Class GenerarListado
         'PERSONALIZADO**********************************************************************************************************
         Dim repetirPago As Boolean = False
         If esPresupuesto = False Then
-            ' Needs at least one line for an invoice, because listado(0) throws on an empty list.
+            ' With no lines for an invoice, the running total starts from zero.
             ' The running total starts from the header's exento value copied into Numerico11.
-            Dim totalFinal As Double = listado(0).Numerico11
+            Dim totalFinal As Double = If(listado.Count > 0, listado(0).Numerico11, 0)
 
             Dim hayDevolucionFinanciera As Boolean = False
             sql = "SELECT * FROM t_facturas_vencimientos WHERE codigo_factura = " & Me.NumeroVentaImprimir
