@@ -435,8 +435,8 @@ Partial Public Class GenerarListado
 
         If Not esPresupuesto Then
 
-            ' This requires at least one detail line; with none, listaDatos(0) throws.
-            Dim importeNegativo As Double = listaDatos(0).Numerico11
+            ' With no detail line the balance starts at 0.
+            Dim importeNegativo As Double = If(listaDatos.Count > 0, listaDatos(0).Numerico11, 0)
             Dim consultarPagos As Boolean = False
             strSQL = "SELECT VENTA_NUMERO Numero FROM VENTAS WHERE venta_situacion = 15 AND venta_numero = " & NumeroVentaImprimir
 
@@ -509,9 +509,9 @@ Partial Public Class GenerarListado
                 listaObservaciones.Add(datosObs)
             Else
 
-                ' This runs for quotes too and also needs at least one detail line. The notice
-                ' appears only when the header Pendiente is non-zero.
-                If Not listaDatos(0).Numerico11 = 0 Then
+                ' This runs for quotes too. The notice appears only when there is a detail line
+                ' and the header Pendiente is non-zero.
+                If listaDatos.Count > 0 AndAlso Not listaDatos(0).Numerico11 = 0 Then
                     datosObs = New DatosListados
                     datosObs.Texto1 = IIf(esPresupuesto, "Presupuesto", "Factura") & " pendiente de pago"
                     listaObservaciones.Add(datosObs)
@@ -569,7 +569,7 @@ Partial Public Class GenerarListado
                     ' If encoding or saving fails, the exception is dropped and Texto33 stays
                     ' unset, so the report prints without the QR image.
                     Try
-                        Dim qrCodeImagev As Image = qrCodecv.Encode(resultadoQR, System.Text.Encoding.UTF8)
+                        Using qrCodeImagev As Image = qrCodecv.Encode(resultadoQR, System.Text.Encoding.UTF8)
 
                         tamQR = qrCodeImagev.Height
                         ' Each print overwrites the same QR_TI.png, and every row points at that
@@ -579,6 +579,7 @@ Partial Public Class GenerarListado
                         For Each dax As DatosListados In listaDatos
                             dax.Texto33 = Application.StartupPath & "\imagenes\QR_TI.png"
                         Next
+                        End Using
 
                     Catch ex As Exception
                     End Try
