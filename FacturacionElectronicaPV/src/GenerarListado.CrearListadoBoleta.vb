@@ -169,8 +169,9 @@ Partial Public Class GenerarListado
             ' with 0 places gives 138. Total is not rounded.
             If esCorrecta = True Then
 
-                Total = Total - Reader.Item("Descuento")
-                Total_Base_Imponible = Math.Round(Total_Base_Imponible - Reader.Item("Descuento"), eliminarDecimalesTotal, MidpointRounding.AwayFromZero)
+                Dim descuentoEuros As Double = CDbl(IIf(IsDBNull(Reader.Item("Descuento")), 0, Reader.Item("Descuento")))
+                Total = Total - descuentoEuros
+                Total_Base_Imponible = Math.Round(Total_Base_Imponible - descuentoEuros, eliminarDecimalesTotal, MidpointRounding.AwayFromZero)
 
             End If
 
@@ -185,8 +186,8 @@ Partial Public Class GenerarListado
                 DatosCliente.Numerico8 = Total_IVA
 
                 DatosCliente.Numerico9 = Total_Base_Imponible
-                DatosCliente.Numerico10 = Reader.Item("Descuento")
-                DatosCliente.Numerico11 = Reader.Item("Descuento_Porcentaje")
+                DatosCliente.Numerico10 = IIf(IsDBNull(Reader.Item("Descuento")), 0, Reader.Item("Descuento"))
+                DatosCliente.Numerico11 = IIf(IsDBNull(Reader.Item("Descuento_Porcentaje")), 0, Reader.Item("Descuento_Porcentaje"))
 
                 DatosCliente.Texto21 = tipoDescuento
                 DatosCliente.Numerico20 = valorDescuento
@@ -320,6 +321,7 @@ Partial Public Class GenerarListado
                     ' produces the deposit observations instead of the discount one.
                     If Reader.Item("aRetener") = (-1) Then
                         TipoDeCliente = constEn_deposito
+                        textoDeposito = CStr(Total)
                     End If
                 End If
 
@@ -506,9 +508,10 @@ Partial Public Class GenerarListado
                         ' goes to a fixed file under the startup path and is overwritten on
                         ' every print.
                         Try
-                            Dim imagenQR As Image = qrEncoder.Encode(datosQR, System.Text.Encoding.UTF8)
-                            alturaQR = imagenQR.Height
-                            imagenQR.Save(System.Windows.Forms.Application.StartupPath & "\QRTicketBAI.png", System.Drawing.Imaging.ImageFormat.Png)
+                            Using imagenQR As Image = qrEncoder.Encode(datosQR, System.Text.Encoding.UTF8)
+                                alturaQR = imagenQR.Height
+                                imagenQR.Save(System.Windows.Forms.Application.StartupPath & "\QRTicketBAI.png", System.Drawing.Imaging.ImageFormat.Png)
+                            End Using
 
                             For Each DatosCliente As DatosListados In listadoDatosCliente
                                 DatosCliente.Texto33 = System.Windows.Forms.Application.StartupPath & "\QRTicketBAI.png"
