@@ -66,10 +66,11 @@ Partial Public Class GenerarListado
 
         Dim sqlCab As String = "SELECT  idCliente, idEntidadContable, idEntidadJuridica, Directorio" +
                         ", Logotipo,  DIRNOM, DIRDIR1, DIRDIR2, DIRDIR3" +
-                        ", DIRZON, DIRPRO, DIRPA1"
-        ' NumFac is selected only for invoices, so quotes must not read that column.
+                        ", DIRZON, DIRPRO, DIRPA1" +
+                        ", NumOpe, ImpParBr, PORIVA, IMPIVA, ImpTotalCIVA, ImpTotCARFA"
+        ' NumFac and the extension columns are selected only for invoices, so quotes must not read them.
         If esPresupuesto = False Then
-            sqlCab += ", NumFac"
+            sqlCab += ", NumFac, peextfac, ceextfac, peextpro, ceextpro"
         End If
         sqlCab += " FROM FA13" + Op_TS_TS13 + "DIR " + Op_TS_TS13 + " WHERE  idEmpresa = " + CStr(numeroVentaImprimir)
         Dim rstDatosCab As DataTableReader = oConsulta.ConsultaBD_DataTableReader(sqlCab)
@@ -114,10 +115,9 @@ Partial Public Class GenerarListado
                     End If
                 End If
 
-                ' When peextpro is present, this assignment replaces the peextfac text built above
-                ' instead of adding to it.
+                ' When peextpro is present, its text is added after the peextfac text built above.
                 If IsDBNull(rstDatosCab.Item("peextpro")) = False Then
-                    objDatos.Texto30 = " " & TitulosListados.Texto50 & rstDatosCab.Item("peextpro")
+                    objDatos.Texto30 = objDatos.Texto30 & " " & TitulosListados.Texto50 & rstDatosCab.Item("peextpro")
                     If IsDBNull(rstDatosCab.Item("ceextpro")) = False Then
                         objDatos.Texto30 = objDatos.Texto30 & " " & rstDatosCab.Item("ceextpro")
                     End If
@@ -453,8 +453,8 @@ Partial Public Class GenerarListado
         Else
             Dim tieneFormaPago As Boolean = False
             If esPresupuesto = False Then
-                ' This needs at least one header row. With none, indexing item 0 throws.
-                Dim importePendiente As Double = listadoPresup(0).Numerico11
+                ' With no row the balance starts at 0.
+                Dim importePendiente As Double = If(listadoPresup.Count > 0, listadoPresup(0).Numerico11, 0)
                 Dim consultarPagos As Boolean = False
                 sqlCab = "" & numeroVentaImprimir
                 rstDatosCab = oConsulta.ConsultaBD_DataTableReader(sqlCab)
@@ -549,9 +549,10 @@ Partial Public Class GenerarListado
                         ' If encoding or saving fails, the error is swallowed. Texto33 then stays
                         ' unset and the report prints without a QR image.
                         Try
-                            Dim imagenQr As Image = qrEncoder.Encode(textoQr, System.Text.Encoding.UTF8)
-                            altoQr = imagenQr.Height
-                            imagenQr.Save(Application.StartupPath & "", System.Drawing.Imaging.ImageFormat.Png)
+                            Using imagenQr As Image = qrEncoder.Encode(textoQr, System.Text.Encoding.UTF8)
+                                altoQr = imagenQr.Height
+                                imagenQr.Save(Application.StartupPath & "", System.Drawing.Imaging.ImageFormat.Png)
+                            End Using
                             For Each objDatos As DatosListados In listadoPresup
                                 objDatos.Texto33 = Application.StartupPath & ""
                             Next
