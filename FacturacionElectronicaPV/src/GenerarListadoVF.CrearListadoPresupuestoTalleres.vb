@@ -398,9 +398,9 @@ Partial Public Class GenerarListadoVF
         Else
             Dim bObservacionesAParte As Boolean = False
             If Not esPresupuesto Then
-                ' Row 0 must exist here; an invoice with no job lines makes this index throw.
+                ' An invoice with no job lines has no row 0, so baseIVA starts from 0 then.
                 ' baseIVA starts from the header value 10968 that was copied onto every row.
-                Dim baseIVA As Double = lstDatosTrabajosGarantia(0).Numerico11
+                Dim baseIVA As Double = If(lstDatosTrabajosGarantia.Count > 0, lstDatosTrabajosGarantia(0).Numerico11, 0)
 
                 Dim bMostrarSaldoAnterior As Boolean = False
                 sSQL = RutinasComunes.ObtenerCadena(27504) & NumeroVentaImprimir
@@ -414,6 +414,7 @@ Partial Public Class GenerarListadoVF
                         bObservacionesAParte = True
                     End If
                 End If
+                dr.Close()
                 If bMostrarSaldoAnterior Then
                     Dim bTieneIVA As Boolean = True
                     ' bTieneIVA follows the table prefix chosen at the top, and it is concatenated
@@ -506,10 +507,11 @@ Partial Public Class GenerarListadoVF
                         ' without the image. The PNG goes to a fixed file under the startup folder
                         ' and is overwritten on each run.
                         Try
-                            Dim Imagen As Image = encoder.Encode(huella, System.Text.Encoding.UTF8)
-                            tamImagen = Imagen.Height
+                            Using Imagen As Image = encoder.Encode(huella, System.Text.Encoding.UTF8)
+                                tamImagen = Imagen.Height
 
-                            Imagen.Save(Application.StartupPath & RutinasComunes.ObtenerCadena(322161), Imaging.ImageFormat.Png)
+                                Imagen.Save(Application.StartupPath & RutinasComunes.ObtenerCadena(322161), Imaging.ImageFormat.Png)
+                            End Using
                             For Each listaC As DatosListados In lstDatosTrabajosGarantia
                                 listaC.Texto33 = Application.StartupPath & RutinasComunes.ObtenerCadena(322161)
                             Next
