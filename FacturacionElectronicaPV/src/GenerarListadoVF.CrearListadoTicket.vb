@@ -312,9 +312,8 @@ Partial Public Class GenerarListadoVF
         Dim cadenaIrpf As String = ""
         Dim HaySaldoVale As Boolean = False
         If Not esPresupuesto Then
-            ' ListaBases(0) throws ArgumentOutOfRangeException when the first query returned no
-            ' lines, so a non-budget sale must have at least one tax line.
-            Dim baseRestante As Double = ListaBases(0).Numerico11
+            ' When the first query returned no lines the balance starts at 0.
+            Dim baseRestante As Double = If(ListaBases.Count > 0, ListaBases(0).Numerico11, 0)
             Dim hayAnticipos As Boolean = False
             sql = LetterToNumber(27504) + CStr(NumeroVentaImprimir)
             dr1 = conexionBD.ConsultaBD_DataTableReader(sql)
@@ -385,7 +384,7 @@ Partial Public Class GenerarListadoVF
                     Dim backColor As Integer = Drawing.Color.FromArgb(255, 255, 255, 255).ToArgb()
                     Dim foreColor As Integer = Drawing.Color.FromArgb(255, 0, 0, 0).ToArgb()
                     Dim codec As QRCodeEncoder
-                    Dim imgener As System.Drawing.Image
+                    Dim imgener As System.Drawing.Image = Nothing
                     codec = New QRCodeEncoder()
                     codec.QRCodeEncodeMode = QRCodeEncoder.ENCODE_MODE.BYTE
                     codec.QRCodeScale = Int32.Parse(3)
@@ -407,6 +406,10 @@ Partial Public Class GenerarListadoVF
                         Next
                     Catch ex As Exception
 
+                    Finally
+                        If imgener IsNot Nothing Then
+                            imgener.Dispose()
+                        End If
                     End Try
                 End If
             End If
