@@ -9,7 +9,7 @@ Partial Public Class GenerarListadoVF
         ' LCase makes this match case-insensitive, so any casing of userpv=sa selects the ACE
         ' provider and the .accdb file.
         If LCase(_conexion._conexion.ConnectionString).Contains("userpv=sa") Then
-            _cadenaConexion = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=\Interno\DatosPV.accdb;Jet OLEDB:DataBase Password=YOUR_PASSWORD;Persist Security Info=False;"
+            _cadenaConexion = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Application.StartupPath & "\Interno\DatosPV.accdb;Jet OLEDB:DataBase Password=YOUR_PASSWORD;Persist Security Info=False;"
         End If
         Dim _conexionLocal As New System.Data.OleDb.OleDbConnection(_cadenaConexion)
         ' The caller receives the open connection and must close it.
