@@ -32,7 +32,7 @@ Partial Public Class GenerarListadoVF
             nombreTablaPrincipal = "VentasCabeceraOperaciones"
         End If
         ' The sale type decides the sign of every amount below.
-        Dim tipoVentasTickets As String = ObtenerTipoVentaTickets(nombreTablaPrincipal, NumeroVentaImprimir)
+        Dim tipoVentasTickets As String = ObtenerTipoVentaTickets(nombreTablaPrincipal, NumeroAbonoImprimir)
 
         ' TotalesPorIvas affects the line totals, the header adjustment, the total label and the
         ' sub-report aggregation.
@@ -299,7 +299,7 @@ Partial Public Class GenerarListadoVF
                     ' If encoding or saving fails, the error is dropped and the invoice is built
                     ' without a QR path.
                     Try
-                        Dim img As System.Drawing.Image = codificadorQR.Encode(URLQR, System.Text.Encoding.UTF8)
+                        Using img As System.Drawing.Image = codificadorQR.Encode(URLQR, System.Text.Encoding.UTF8)
                         qrSize = img.Height
 
                         ' Every invoice writes to the same file name, so each run replaces the
@@ -308,6 +308,7 @@ Partial Public Class GenerarListadoVF
                         For Each obj In listaDataSources
                             obj.Texto33 = Application.StartupPath + "\img\codigo_qr.png"
                         Next
+                        End Using
                     Catch ex As Exception
 
                     End Try
