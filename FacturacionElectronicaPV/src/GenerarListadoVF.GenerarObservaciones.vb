@@ -244,8 +244,10 @@ Partial Public Class GenerarListadoVF
 
         If dtr.Read Then
             ' Only the first row of ObservacionesTemporal is read.
-            Observa = dtr.Item("Observaciones")
+            Observa = dtr.Item("Observaciones").ToString
         End If
+
+        dtr.Close()
 
         NumeroCaracteres = 255
 
