@@ -99,7 +99,7 @@ Partial Public Class GenerarListadoVF
         ' The default logo is kept unless the company's own file exists under the logos folder.
         Dim nombreImagenLogo As String = Application.StartupPath & "\logos\LogoZendaRex.jpg"
 
-        If IsDBNull(empresalogo) = True Or empresalogo.Length > 0 Then
+        If Not String.IsNullOrEmpty(empresalogo) Then
             If (System.IO.File.Exists(Application.StartupPath & "\logos\" & empresalogo)) Then
                 nombreImagenLogo = Application.StartupPath & "\logos\" & empresalogo
             End If
@@ -124,6 +124,7 @@ Partial Public Class GenerarListadoVF
 
             lista.Add(dl)
         End If
+        rs.Close()
 
         listaResultado = lista
     End Sub
