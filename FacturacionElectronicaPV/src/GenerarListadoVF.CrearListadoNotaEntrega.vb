@@ -97,7 +97,7 @@ Partial Public Class GenerarListadoVF
                     End If
                 End If
                 If Not IsDBNull(conjuntoResultado("Texto")) Then
-                    datoListado.Texto30 = " / " & conjuntoResultado("Texto")
+                    datoListado.Texto30 = datoListado.Texto30 & " / " & conjuntoResultado("Texto")
                     If Not IsDBNull(conjuntoResultado("fechaTexto")) Then
                         datoListado.Texto30 = datoListado.Texto30 & "  " & conjuntoResultado("fechaTexto")
                     End If
@@ -210,7 +210,7 @@ Partial Public Class GenerarListadoVF
                     ' The bank lookup runs once for each line row. When it finds no row, the
                     ' customer columns from the header query are used instead.
                     If usarDatosBanco Then
-                        Dim consultaBanco As String = "select DatosSociedades_Banco.DatosSociedades_Banco, DatosSociedades_Banco.iban, sociedades.codigoSociedad As codigoSociedad_SER, sociedades.nombreSociedad As nombreSociedad_SER, DatosSociedades_Banco.swift, DatosSociedades_Banco.DomiciliacionBancaria, DatosSociedades_Banco.nombreSociedad, DatosSociedades_Banco.CP1, DatosSociedades_Banco.InfoBanco from DatosSociedades_Banco inner join sociedades on sociedades.codigoSociedad = DatosSociedades_Banco.codigoSociedad where DatosSociedades_Banco.IdDatosSociedades_Banco = (select IdDatosSociedades_Banco from Ventas where Numero = " & NumeroVentaImprimir & ")"
+                        Dim consultaBanco As String = "select DatosSociedades_Banco.DatosSociedades_Banco, DatosSociedades_Banco.iban, sociedades.codigoSociedad As codigoSociedad_SER, sociedades.nombreSociedad As nombreSociedad_SER, DatosSociedades_Banco.swift, DatosSociedades_Banco.DomiciliacionBancaria, DatosSociedades_Banco.nombreSociedad, DatosSociedades_Banco.CP1, DatosSociedades_Banco.InfoBanco from DatosSociedades_Banco inner join sociedades on sociedades.codigoSociedad = DatosSociedades_Banco.codigoSociedad where DatosSociedades_Banco.IdDatosSociedades_Banco = (select IdDatosSociedades_Banco from " & tablaVentas & " where Numero = " & NumeroVentaImprimir & ")"
                         Dim conjuntoResultado_banco As DataTableReader = conexBDD.ConsultaBD_DataTableReader(consultaBanco)
                         If conjuntoResultado_banco.Read Then
                             DatosSociedades_Banco = IIf(IsDBNull(conjuntoResultado_banco("DatosSociedades_Banco")), "", conjuntoResultado_banco("DatosSociedades_Banco"))
@@ -249,7 +249,7 @@ Partial Public Class GenerarListadoVF
                             dato.Texto13 = IIf(IsDBNull(conjuntoResultado("Poblacion2")), "", conjuntoResultado("Poblacion2"))
                             dato.Texto14 = IIf(IsDBNull(conjuntoResultado("Provincia2")), "", conjuntoResultado("Provincia2"))
                             dato.Texto15 = IIf(IsDBNull(conjuntoResultado("Pais2")), "", conjuntoResultado("Pais2"))
-                            dato.Texto40 = IIf(IsDBNull(conjuntoResultado("TelefonoEnvio")), "", conjuntoResultado("MovilEnvio"))
+                            dato.Texto40 = IIf(IsDBNull(conjuntoResultado("MovilEnvio")), "", conjuntoResultado("MovilEnvio"))
                             dato.Texto41 = IIf(IsDBNull(conjuntoResultado("EmailEnvio")), "", conjuntoResultado("EmailEnvio"))
                             dato.Texto42 = IIf(IsDBNull(conjuntoResultado("FaxEnvio")), "", conjuntoResultado("FaxEnvio"))
                             Dim nombreEnvio As String = IIf(IsDBNull(conjuntoResultado("NombreEnvio")), "", conjuntoResultado("NombreEnvio"))
@@ -266,7 +266,7 @@ Partial Public Class GenerarListadoVF
                             dato.Texto13 = IIf(IsDBNull(conjuntoResultado("Poblacion1")), "", conjuntoResultado("Poblacion1"))
                             dato.Texto14 = IIf(IsDBNull(conjuntoResultado("Provincia1")), "", conjuntoResultado("Provincia1"))
                             dato.Texto15 = IIf(IsDBNull(conjuntoResultado("Pais1")), "", conjuntoResultado("Pais1"))
-                            dato.Texto40 = IIf(IsDBNull(conjuntoResultado("Telefono1")), "", conjuntoResultado("Movil1"))
+                            dato.Texto40 = IIf(IsDBNull(conjuntoResultado("Movil1")), "", conjuntoResultado("Movil1"))
                             dato.Texto41 = IIf(IsDBNull(conjuntoResultado("Email1")), "", conjuntoResultado("Email1"))
                             dato.Texto42 = IIf(IsDBNull(conjuntoResultado("Fax1")), "", conjuntoResultado("Fax1"))
                         End If
