@@ -35,7 +35,7 @@ Partial Public Class GenerarListadoVF
                     " PC_CLIV.OT_DESC11" &
                     " FROM PC_CLI PC_CLIV " &
                     " INNER JOIN PC_CLI PC_CLIC ON (PC_CLIV.CIAQ = PC_CLIC.CIAQ AND PC_CLIV.IDEMPRESA = PC_CLIC.IDEMPRESA AND PC_CLIV.OT_IdPropietario = PC_CLIC.OT_IdCliente)" &
-                    " WHERE PC_CLIV.IDEMPRESA = " & codVehiculo
+                    " WHERE PC_CLIV.OT_IdCliente = " & codVehiculo
 
         dr = conexion.ConsultaBD_DataTableReader(con)
 
@@ -111,7 +111,7 @@ Partial Public Class GenerarListadoVF
 
         Dim tablaCabecera As String = "PC_CABV"
         Dim tablaCuerpo As String = "PC_CUE"
-        If esPresupuesto = False Then
+        If esPresupuesto = True Then
             tablaCabecera = "PC_CABP"
             tablaCuerpo = "PC_CUEP"
         End If
