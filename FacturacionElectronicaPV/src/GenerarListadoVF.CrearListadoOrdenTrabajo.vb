@@ -82,17 +82,17 @@ Partial Public Class GenerarListadoVF
                 End If
             End If
 
-            ' With a bay and an order the text becomes "(4 / 77 - 77". With only the order it is "
+            ' With a bay and an order the text becomes "(4 / 77)". With only the order it is "
             ' - 77".
             If Not esPresupuesto Then
-                If Not IsDBNull(reader2("IDBahia")) Then
-                    datosListado.Texto30 = "(" & reader2("IDBahia")
-                    If Not IsDBNull(reader2("IDPedidoGT")) Then
-                        datosListado.Texto30 &= " / " & reader2("IDPedidoGT")
+                If Not IsDBNull(reader2("alias7")) Then
+                    datosListado.Texto30 = "(" & reader2("alias7")
+                    If Not IsDBNull(reader2("alias6")) Then
+                        datosListado.Texto30 &= " / " & reader2("alias6")
                     End If
-                End If
-                If Not IsDBNull(reader2("IDPedidoGT")) Then
-                    datosListado.Texto30 &= " - " & reader2("IDPedidoGT")
+                    datosListado.Texto30 &= ")"
+                ElseIf Not IsDBNull(reader2("alias6")) Then
+                    datosListado.Texto30 &= " - " & reader2("alias6")
                 End If
             End If
 
@@ -166,14 +166,14 @@ Partial Public Class GenerarListadoVF
                 ' A positive value takes the address block from the record, with nulls turned into
                 ' empty text. Otherwise the entry is labelled a direct sale. Texto45 is not
                 ' cleared in that branch.
-                If reader2("alias20") > 0 Then
-                    lineas.Texto8 = (IIf(IsDBNull(reader2("DireccionPresupuesto")), "", reader2("DireccionPresupuesto")))
-                    lineas.Texto9 = (IIf(IsDBNull(reader2("PoblacionPresupuesto")), "", reader2("PoblacionPresupuesto")))
-                    lineas.Texto10 = (IIf(IsDBNull(reader2("CodPostalPresupuesto")), "", reader2("CodPostalPresupuesto")))
-                    lineas.Texto11 = (IIf(IsDBNull(reader2("ProvinciaPresupuesto")), "", reader2("ProvinciaPresupuesto")))
-                    lineas.Texto12 = (IIf(IsDBNull(reader2("PaisPresupuesto")), "", reader2("PaisPresupuesto")))
-                    lineas.Texto13 = (IIf(IsDBNull(reader2("CIFPresupuesto")), "", reader2("CIFPresupuesto")))
-                    lineas.Texto14 = (IIf(IsDBNull(reader2("EmpresaPresupuesto")), "", reader2("EmpresaPresupuesto")))
+                If reader2("alias12") > 0 Then
+                    lineas.Texto8 = (IIf(IsDBNull(reader2("alias23")), "", reader2("alias23")))
+                    lineas.Texto9 = (IIf(IsDBNull(reader2("alias24")), "", reader2("alias24")))
+                    lineas.Texto10 = (IIf(IsDBNull(reader2("alias27")), "", reader2("alias27")))
+                    lineas.Texto11 = (IIf(IsDBNull(reader2("alias25")), "", reader2("alias25")))
+                    lineas.Texto12 = (IIf(IsDBNull(reader2("alias26")), "", reader2("alias26")))
+                    lineas.Texto13 = (IIf(IsDBNull(reader2("alias22")), "", reader2("alias22")))
+                    lineas.Texto14 = (IIf(IsDBNull(reader2("alias21")), "", reader2("alias21")))
                     lineas.Texto15 = (IIf(IsDBNull(reader2("alias9")), "", reader2("alias9")))
                     lineas.Texto45 = (IIf(IsDBNull(reader2("alias10")), "", reader2("alias10")))
                 Else
@@ -263,7 +263,7 @@ Partial Public Class GenerarListadoVF
         If Not NumeroVenta Then
             Consulta = "SELECT SuFacturaNo prefijofact,sufacturano numfact,sufacturafecha fechafact,factura from " & tablaLineas & " where FacturasAgrupadas=" & NumeroVentaImprimir
         Else
-            Consulta = "SELECT * from " & tablaLineas & " where FacturasAgrupadas=" & NumeroVentaImprimir
+            Consulta = "SELECT SuFacturaNo prefijofact,sufacturano numfact,sufacturafecha fechafact,factura from " & tablaLineas & " where FacturasAgrupadas=" & NumeroVentaImprimir
         End If
         Consulta = Consulta & " ORDER BY numlinea"
 
@@ -284,9 +284,9 @@ Partial Public Class GenerarListadoVF
         ' Busca cabeceras de factura rectificativas
         Dim FacturasRectificativas As Boolean = False
         If Not esPresupuesto Then
-            ' At least one header row is needed. An empty list makes this index throw
-            ' ArgumentOutOfRangeException.
-            Dim SumaFacturasRectificativas As Double = ListadoVF(0).Numerico11
+            ' The starting total comes from the first header row. With no header row it
+            ' starts at 0.
+            Dim SumaFacturasRectificativas As Double = If(ListadoVF.Count > 0, ListadoVF(0).Numerico11, 0)
 
             Consulta = "SELECT  SuFacturaNo prefijofact,sufacturano numfact,sufacturafecha fechafact,factura from F_CABREC17 where SuFacturaSerie  = " & NumeroVentaImprimir
             reader2 = AccesoBD.ConsultaBD_DataTableReader(Consulta)
