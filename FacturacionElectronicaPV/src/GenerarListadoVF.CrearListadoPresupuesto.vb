@@ -404,9 +404,9 @@ Partial Public Class GenerarListadoVF
 
 
         If Not esPresupuesto Then
-            ' Index 0 is read here, so a sale with no line rows raises an exception. BaseIM,
-            ' copied onto every row, is the starting amount for the pending balance.
-            Dim importeApagar As Double = listadatos(0).Numerico11
+            ' Index 0 is read here only when there are line rows, otherwise the balance starts at
+            ' 0. BaseIM, copied onto every row, is the starting amount for the pending balance.
+            Dim importeApagar As Double = If(listadatos.Count > 0, listadatos(0).Numerico11, 0)
             Dim hayNumeroHabitacion As Boolean = False
 
 
@@ -474,7 +474,7 @@ Partial Public Class GenerarListadoVF
             Else
 
                 ' This is also reached for quotes, and it reads index 0 just as above.
-                If listadatos(0).Numerico11 <> 0 Then
+                If listadatos.Count > 0 AndAlso listadatos(0).Numerico11 <> 0 Then
                     Dim datosObs As New DatosListados
                     datosObs.Texto1 = IIf(esPresupuesto, "Presupuesto: ", "Venta a domicilio: ") & "importes con impuestos incluidos"
                     listaObservaciones.Add(datosObs)
@@ -529,6 +529,7 @@ Partial Public Class GenerarListadoVF
                             anchoQr = imagen.Height
                             ' The same file is overwritten on every print.
                             imagen.Save(Application.StartupPath & "\qrFact.png", System.Drawing.Imaging.ImageFormat.Png)
+                            imagen.Dispose()
                             For Each datoLineas As DatosListados In listadatos
                                 datoLineas.Texto33 = Application.StartupPath & "\qrFact.png"
                             Next
