@@ -97,11 +97,11 @@ Partial Public Class GenerarListadoVF
 
             item.Texto30 = ""
 
-            ' Each row holds sale-wide sums, so these accumulators grow by those sums once per
-            ' payment-method row.
-            TotalDtoModalidadIVA = TotalDtoModalidadIVA + ConsultaSQL("importeIgic")
-            PrecioSinDtoModalidad = PrecioSinDtoModalidad + (ConsultaSQL("importeIgic") + ConsultaSQL("baseImponible"))
-            BaseImponibleSinDtoModalidad = BaseImponibleSinDtoModalidad + ConsultaSQL("baseImponible")
+            ' Each row holds sale-wide sums, so these totals take those sums once, whatever the
+            ' number of payment-method rows.
+            TotalDtoModalidadIVA = ConsultaSQL("importeIgic")
+            PrecioSinDtoModalidad = ConsultaSQL("importeIgic") + ConsultaSQL("baseImponible")
+            BaseImponibleSinDtoModalidad = ConsultaSQL("baseImponible")
 
             listaFacturas.Add(item)
 
@@ -149,11 +149,11 @@ Partial Public Class GenerarListadoVF
                 End If
             End If
 
-            ' With tax-inclusive prices the sale base is taken off, leaving only the tax part in
-            ' these totals.
+            ' With tax-inclusive prices the sale base is taken off the price total, leaving only
+            ' its tax part; the tax total already holds only tax and is just rounded.
             If PrecioConIVA = True Then
                 PrecioSinDtoModalidad = PrecioSinDtoModalidad - ConsultaSQL("base")
-                TotalDtoModalidadIVA = Math.Round(TotalDtoModalidadIVA - ConsultaSQL("base"), decimalesTotal, MidpointRounding.AwayFromZero)
+                TotalDtoModalidadIVA = Math.Round(TotalDtoModalidadIVA, decimalesTotal, MidpointRounding.AwayFromZero)
             End If
 
             For Each dato As DatosListados In listaFacturas
@@ -339,9 +339,8 @@ Partial Public Class GenerarListadoVF
         Dim hayObservaciones As Boolean = False
 
         If esPresupuesto = False Then
-            ' Assumes the first query returned at least one payment-method row; an empty
-            ' listaFacturas throws here and again at the pending-payment check below.
-            Dim baseImponible As Double = listaFacturas(0).Numerico11
+            ' With no payment-method row the balance starts at 0.
+            Dim baseImponible As Double = If(listaFacturas.Count > 0, listaFacturas(0).Numerico11, 0)
             Dim esFactura As Boolean = False
 
             msql = "Select num,tipo from GFVF where idVenta =" & NumeroVentaImprimir
@@ -408,7 +407,7 @@ Partial Public Class GenerarListadoVF
                 listaObservaciones.Add(itemObservacion)
             Else
                 ' Any non-zero tax sum is treated as an amount still to be collected.
-                If listaFacturas(0).Numerico11 <> 0 Then
+                If listaFacturas.Count > 0 AndAlso listaFacturas(0).Numerico11 <> 0 Then
                     Dim itemPendiente As New DatosListados
                     itemPendiente.Texto1 = IIf(esPresupuesto, "Precio", "PrecioConIVA") & " pendiente de cobro"
                     listaObservaciones.Add(itemPendiente)
@@ -459,9 +458,10 @@ Partial Public Class GenerarListadoVF
                         ' On any encoding or save error Texto33 stays unset and the report prints
                         ' no QR. The same file is overwritten on every print.
                         Try
-                            Dim imagenQR As Image = codificadorQR.Encode(datosQR, Encoding.UTF8)
-                            altoQR = imagenQR.Height
-                            imagenQR.Save(System.Windows.Forms.Application.StartupPath & "\Configuracion\imagenes\qrVerifactu.png", ImageFormat.Png)
+                            Using imagenQR As Image = codificadorQR.Encode(datosQR, Encoding.UTF8)
+                                altoQR = imagenQR.Height
+                                imagenQR.Save(System.Windows.Forms.Application.StartupPath & "\Configuracion\imagenes\qrVerifactu.png", ImageFormat.Png)
+                            End Using
                             For Each dato1 As DatosListados In listaFacturas
                                 dato1.Texto33 = System.Windows.Forms.Application.StartupPath & "\Configuracion\imagenes\qrVerifactu.png"
                             Next
