@@ -220,7 +220,7 @@ Partial Public Class GenerarListado
                         dato.Texto13 = IIf(IsDBNull(documentos(38)), "", documentos(38))
                         dato.Texto14 = IIf(IsDBNull(documentos(39)), "", documentos(39))
                         dato.Texto15 = IIf(IsDBNull(documentos(40)), "", documentos(40))
-                        dato.Texto40 = IIf(IsDBNull(documentos(91)), "", documentos(92))
+                        dato.Texto40 = IIf(IsDBNull(documentos(92)), "", documentos(92))
                         dato.Texto41 = IIf(IsDBNull(documentos(93)), "", documentos(93))
                         dato.Texto42 = IIf(IsDBNull(documentos(95)), "", documentos(95))
 
@@ -235,7 +235,7 @@ Partial Public Class GenerarListado
                         dato.Texto13 = IIf(IsDBNull(documentos(65)), "", documentos(65))
                         dato.Texto14 = IIf(IsDBNull(documentos(63)), "", documentos(63))
                         dato.Texto15 = IIf(IsDBNull(documentos(64)), "", documentos(64))
-                        dato.Texto40 = IIf(IsDBNull(documentos(101)), "", documentos(102))
+                        dato.Texto40 = IIf(IsDBNull(documentos(102)), "", documentos(102))
                         dato.Texto41 = IIf(IsDBNull(documentos(103)), "", documentos(103))
                         dato.Texto42 = IIf(IsDBNull(documentos(104)), "", documentos(104))
 
@@ -315,9 +315,8 @@ Partial Public Class GenerarListado
 
 
         Dim totalMayor As Boolean = False
-        ' At least one sale line is required. If listadoPrin is empty, indexing it here throws
-        ' ArgumentOutOfRangeException.
-        Dim mayor As Double = listadoPrin(0).Numerico11
+        ' With no sale line this starts at 0.
+        Dim mayor As Double = If(listadoPrin.Count > 0, listadoPrin(0).Numerico11, 0)
         Dim complementoEnNombreDireccionDestinatario As Boolean = False
 
         ' Labels are applied last, so they overwrite Texto31 and Texto40 to Texto42 set earlier in
