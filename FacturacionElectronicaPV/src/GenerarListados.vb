@@ -90,7 +90,7 @@ Partial Public Class GenerarListado
                     End If
                 End If
                 If IsDBNull(dtrC(CampoObs2)) = False Then
-                    d.Texto30 = TxtObs2 & dtrC(CampoObs2)
+                    d.Texto30 = d.Texto30 & TxtObs2 & dtrC(CampoObs2)
                     If IsDBNull(dtrC(CampoObs2Extra)) = False Then
                         d.Texto30 = d.Texto30 & TxtSeparadorObs & dtrC(CampoObs2ExtraTexto)
                     End If
@@ -165,28 +165,28 @@ Partial Public Class GenerarListado
             Dim DesPresClienteCargoBateria As Boolean
             Dim DesPresClienteCargoBateriaTexto As String
 
-            FirmaAsegNecesaria = IIf(IsDBNull(dtrC(CampoFirmaAsegurado)), "", dtrC(CampoFirmaAsegurado))
+            FirmaAsegNecesaria = IIf(IsDBNull(dtrC(CampoFirmaAsegurado)), False, dtrC(CampoFirmaAsegurado))
             If FirmaAsegNecesaria = ValorFirmaNecesaria Then
                 FirmaAsegNecesariaTexto1 = TxtSi
             Else
                 FirmaAsegNecesariaTexto1 = TxtNo
             End If
 
-            AutorizoUsoVehiculoAlt = IIf(IsDBNull(dtrC(CampoAutorizoVehiculoAlt)), "", dtrC(CampoAutorizoVehiculoAlt))
+            AutorizoUsoVehiculoAlt = IIf(IsDBNull(dtrC(CampoAutorizoVehiculoAlt)), False, dtrC(CampoAutorizoVehiculoAlt))
             If AutorizoUsoVehiculoAlt Then
                 AutorizoUsoVehiculoAltTexto = TxtSi
             Else
                 AutorizoUsoVehiculoAltTexto = TxtNo
             End If
 
-            AsaproPromocion = IIf(IsDBNull(dtrC(CampoPromocion)), "", dtrC(CampoPromocion))
+            AsaproPromocion = IIf(IsDBNull(dtrC(CampoPromocion)), False, dtrC(CampoPromocion))
             If AsaproPromocion Then
                 AsaproPromocionTexto = TxtSi
             Else
                 AsaproPromocionTexto = TxtNo
             End If
 
-            DesPresClienteCargoBateria = IIf(IsDBNull(dtrC(CampoPromocion)), "", dtrC(CampoPromocion))
+            DesPresClienteCargoBateria = IIf(IsDBNull(dtrC(CampoPromocion)), False, dtrC(CampoPromocion))
             If DesPresClienteCargoBateria Then
                 DesPresClienteCargoBateriaTexto = TxtSi
             Else
@@ -319,6 +319,7 @@ Partial Public Class GenerarListado
             Next
 
         End If
+        dtrC.Close()
 
 
         Dim listSub As New List(Of DatosListados)
@@ -350,8 +351,8 @@ Partial Public Class GenerarListado
         hayPagos = False
         If esPresupuesto = False Then
             ' Every entry got the header total in Numerico11 in the loop above, so the first entry
-            ' gives that total. For an invoice, listado must hold at least one entry here.
-            Dim importePendiente As Double = listado(0).Numerico11
+            ' gives that total. When listado is empty the balance starts at 0.
+            Dim importePendiente As Double = If(listado.Count > 0, listado(0).Numerico11, 0)
             Dim hayPendiente As Boolean = False
             sql = SqlPagosPendientes & NumeroVentaImprimir
             dtrC = cn2.ConsultaBD_DataTableReader(sql)
@@ -364,6 +365,7 @@ Partial Public Class GenerarListado
                     hayPagos = True
                 End If
             End If
+            dtrC.Close()
             If hayPendiente Then
                 Dim bOtraTabla As Boolean = True
                 Dim tablaPagos As DataTable
