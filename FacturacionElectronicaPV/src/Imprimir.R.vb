@@ -316,6 +316,11 @@ Partial Public Class Imprimir_R
             Next
         End If
         x = 0
+        fuente.Dispose()
+        fuente2.Dispose()
+        fuenteBold.Dispose()
+        fuenteBold2.Dispose()
+        sf.Dispose()
     End Sub
 
     Public Sub AbrirCajetin(ByVal impticket As String, ByVal comando As String)
@@ -334,6 +339,7 @@ Partial Public Class Imprimir_R
 
                 'Modo de impresion raw
                 Dim texto As String
+                concepto2 = Concepto
                 texto = DiseñoEntrada(numCaracteres, impticket, Concepto)
 
                 texto = texto & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47437)
