@@ -253,9 +253,11 @@ Partial Public Class ImprimirFacturaVF_R
                     ' The PNG is written under the startup folder first, so the path stored on the
                     ' next line refers to a file this call has just created.
                     img.Save(Application.StartupPath & My.Resources.Resource.UPDATES_EN_BD_DeNube_LEIDO78, System.Drawing.Imaging.ImageFormat.Png)
+                    img.Dispose()
                     c_BD_Externa.Update_BD_Local(My.Resources.Resource.CABECERAPIEFacREG, My.Resources.Resource.UPDATES_EN_BD_DeNube_LEIDO79 & Application.StartupPath & My.Resources.Resource.UPDATES_EN_BD_DeNube_LEIDO80, "", False, "", False, "", "", "", -1)
 
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
 
                 End Try
             End If
