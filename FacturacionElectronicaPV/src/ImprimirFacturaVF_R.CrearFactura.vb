@@ -262,8 +262,10 @@ Partial Public Class ImprimirFacturaVF_R
                     intAltoCB = imgSimple.Height
 
                     imgSimple.Save(System.Windows.Forms.Application.StartupPath & "\LogoQR.bmp", Imaging.ImageFormat.Png)
-                    xBD_Local.Update_BD_Local("R_Factura_QR", "rutaQR" & System.Windows.Forms.Application.StartupPath & "\LogoQR.bmp", "", False, "", False, "", "", "", -1)
+                    imgSimple.Dispose()
+                    xBD_Local.Update_BD_Local("R_Factura_QR", "rutaQR = '" & System.Windows.Forms.Application.StartupPath & "\LogoQR.bmp'", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
