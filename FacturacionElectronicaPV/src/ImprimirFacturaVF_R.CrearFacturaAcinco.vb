@@ -223,9 +223,9 @@ Partial Public Class ImprimirFacturaVF_R
 
         Dim cadenaDatosFactura As String = ""
         If PaisEsReino Then
-            ' CadenaDatosFactura comes from the first ventatickets row matching the number,
-            ' whatever the centre.
-            rd = oConn.ConsultaBD_DataTableReader("select * from ventatickets where docentrada=" & numero)
+            ' CadenaDatosFactura comes from the ventatickets row matching the number and the
+            ' IdWEB centre.
+            rd = oConn.ConsultaBD_DataTableReader("select * from ventatickets where idcentro='" & IdWEB & "' and docentrada=" & numero)
             If rd.Read Then
                 cadenaDatosFactura = IIf(IsDBNull(rd("CadenaDatosFactura")), "", rd("CadenaDatosFactura"))
             End If
@@ -258,8 +258,10 @@ Partial Public Class ImprimirFacturaVF_R
                     ImagenA5 = QRcode.Encode(cadenaDatosFactura, System.Text.Encoding.UTF8)
                     ' A fixed file name means each invoice overwrites the previous image.
                     ImagenA5.Save(System.Windows.Forms.Application.StartupPath & "\QRFacturacionVF_R.png", System.Drawing.Imaging.ImageFormat.Png)
+                    ImagenA5.Dispose()
                     oConnAux.Update_BD_Local(sqlTicketDer, "rutaQr='" & System.Windows.Forms.Application.StartupPath & "\QRFacturacionVF_R.png' ", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
