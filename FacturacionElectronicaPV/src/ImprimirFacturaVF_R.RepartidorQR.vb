@@ -64,7 +64,8 @@ Partial Public Class ImprimirFacturaVF_R
 
         Dim dtr1 As DataTableReader = bd.ConsultaBD_DataTableReader(select1)
         If (dtr1.Read()) Then
-            res = True
+            Dim valorQR As String = dtr1("VerCodQRFacturaCliente").ToString().Trim()
+            res = (valorQR <> "" AndAlso valorQR <> "0" AndAlso Not String.Equals(valorQR, "False", StringComparison.OrdinalIgnoreCase))
         End If
         dtr1.Close()
 
