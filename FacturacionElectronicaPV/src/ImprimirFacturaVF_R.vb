@@ -132,7 +132,7 @@ Partial Public Class ImprimirFacturaVF_R
         _nombreTicketFactura = ""
         Dim dt5 As System.Data.DataTableReader = Me._conexion.ConsultaBD_DataTableReader("Select * from CONFIGURACION_FACTURAS")
         If dt5.Read() Then
-            Dim nombreInforme As String = dt5("cliente")
+            Dim nombreInforme As String = IIf(IsDBNull(dt5("cliente")), "", dt5("cliente"))
             ' The invoice report path is kept only when that file exists under Tickets; otherwise
             ' it stays empty.
             If IO.File.Exists(Application.StartupPath & "\Tickets\" & nombreInforme) Then
@@ -164,6 +164,7 @@ Partial Public Class ImprimirFacturaVF_R
         Dim dbPasoMes As New frmEspera(Me._conxApp, Me._atrPosEspera, Me._atrTamEspera, Me._atrColEspera, Me._atrReEspera, Me._atrIdidioma)
         ' ShowDialog blocks, so the report viewer opens only after the wait dialog closes.
         dbPasoMes.ShowDialog()
+        dbPasoMes.Dispose()
 
         Dim _imprimir = New frmGrafico_tpv()
         '
@@ -173,5 +174,6 @@ Partial Public Class ImprimirFacturaVF_R
         _imprimir.ReportViewer1.LocalReport.EnableExternalImages = True
 
         _imprimir.ShowDialog()
+        _imprimir.Dispose()
     End Sub
 End Class
