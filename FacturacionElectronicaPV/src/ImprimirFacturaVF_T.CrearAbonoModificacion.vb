@@ -257,11 +257,13 @@ Partial Public Class ImprimirFacturaVF_T
                 ' If encoding or saving throws, the image path is not stored and printing still
                 ' goes ahead.
                 Try
-                    Dim img01 As Image = enc01.Encode(qr1, System.Text.Encoding.UTF8)
-                    altoImagen = img01.Height
-                    img01.Save(Application.StartupPath & LogSCP(322161), Imaging.ImageFormat.Png)
+                    Using img01 As Image = enc01.Encode(qr1, System.Text.Encoding.UTF8)
+                        altoImagen = img01.Height
+                        img01.Save(Application.StartupPath & LogSCP(322161), Imaging.ImageFormat.Png)
+                    End Using
                     BDLocal.Update_BD_Local(LogSCP(95627), LogSCP(95674) + Application.StartupPath + LogSCP(325580), "", False, "", False, "", "", "", -1)
                 Catch err As Exception
+                    MessageBox.Show(err.Message)
                 End Try
             End If
         End If
