@@ -253,7 +253,7 @@ Partial Public Class ImprimirFacturaVF_T
                 qrCodeEncoder.QRCodeVersion = 0
                 qrCodeEncoder.QRCodeBackgroundColor = System.Drawing.Color.FromArgb(MyQR_COLOR_WHITE)
                 qrCodeEncoder.QRCodeForegroundColor = System.Drawing.Color.FromArgb(MyQR_COLOR_BLACK)
-                ' Any failure while encoding, saving or recording the path is ignored. PATH_QR1 is
+                ' Any failure while encoding, saving or recording the path is shown in a message. PATH_QR1 is
                 ' written only after the image has been saved.
                 Try
                     qrCodeImage = qrCodeEncoder.Encode(chain, System.Text.Encoding.UTF8)
@@ -261,11 +261,12 @@ Partial Public Class ImprimirFacturaVF_T
                     ' The image is written in PNG format to a fixed file name, so each call
                     ' replaces the previous invoice's image.
                     qrCodeImage.Save(Application.StartupPath & "/Imagenes/code.jpeg", System.Drawing.Imaging.ImageFormat.Png)
+                    qrCodeImage.Dispose()
                     ' The startup path has its quotes doubled because it goes inside an SQL string
                     ' literal.
                     conexBDHostA.Update_BD_Local("SELLO_FACTURA_CLIENTES", "PATH_QR1='" & Replace(Application.StartupPath, "'", "''") & "/Imagenes/code.jpeg'", "", False, "", False, "", "", "", -1L)
                 Catch ex As Exception
-
+                    MessageBox.Show("No se pudo generar el código QR: " & ex.Message)
                 End Try
 
 
