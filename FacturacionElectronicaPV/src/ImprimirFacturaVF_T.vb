@@ -110,6 +110,7 @@ Partial Public Class ImprimirFacturaVF_T
             ' kept as it is.
             textoObservacionesFac = IIf(IsDBNull(dtReader("textoObservaciones")), "Muchas gracias por su apreciada compra", dtReader("textoObservaciones"))
         End If
+        dtReader.Close()
         ' This is set to "" first, so a missing row or file leaves the header logo empty instead
         ' of Nothing.
         routImagenLogoCabecera = ""
@@ -118,7 +119,7 @@ Partial Public Class ImprimirFacturaVF_T
 
 
         If dtrF.Read Then
-            Dim nombreLogo As String = dtrF("usuario")
+            Dim nombreLogo As String = IIf(IsDBNull(dtrF("usuario")), "", dtrF("usuario"))
             If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath + "\Logos\" + nombreLogo) Then
                 routImagenLogoCabecera = System.Windows.Forms.Application.StartupPath + "\Logos\" + nombreLogo
             End If
@@ -172,6 +173,7 @@ Partial Public Class ImprimirFacturaVF_T
         ' ShowDialog blocks until the wait form closes, so the viewer is built and shown only
         ' after that.
         frmEspera.ShowDialog()
+        frmEspera.Dispose()
 
         Dim f As New frmGrafico_tpv
 
