@@ -56,7 +56,7 @@ Partial Public Class ImprimirFactura_R
         Dim meserosUtilizados As String = "AA"
 
         'SELECCIONAR FACTURA ORIGINAL
-        sql = "SELECT mesa,numusuario FROM folios WHERE folio="
+        sql = "SELECT mesa,numusuario FROM folios WHERE folio=" & numero
         dtrTmp = cBD.ConsultaBD_DataTableReader(sql)
         Dim observacionComanda, observacionMesa, comandaAbono, mesaAbono, eventoAbono, cajeroAbono, recibidoAbono, tiempoEsperaAbono, rfcAbono, clienteAbono, relleno As String
         Dim numMeseroAbono As Long
@@ -86,6 +86,7 @@ Partial Public Class ImprimirFactura_R
         ' it when mostrarRFC is set.
         numMeseroAbono = -1
 
+        dtrTmp.Close()
         sql = "SELECT fecha FROM folios WHERE folio=" & numero
         dtrTmp = cBD.ConsultaBD_DataTableReader(sql)
         If dtrTmp.Read Then
@@ -100,6 +101,7 @@ Partial Public Class ImprimirFactura_R
             ' keeps the empty default set above.
             If dtrTmp.Item("") > 0 Then
                 sql = "" & dtrTmp.Item("")
+                dtrTmp.Close()
                 ' dtrTmp is replaced here, so the folio reader is not read again after this point.
                 dtrTmp = cBD.ConsultaBD_DataTableReader(sql)
                 If dtrTmp.Read Then
@@ -121,6 +123,7 @@ Partial Public Class ImprimirFactura_R
         End If
 
         totales = New Dictionary(Of Double, Double)
+        dtrTmp.Close()
         sql = "" & numero
         dtrTmp = cBD.ConsultaBD_DataTableReader(sql)
         Dim rwAbono As DataRow
@@ -216,14 +219,16 @@ Partial Public Class ImprimirFactura_R
                 codificadorQR.QRCodeVersion = 0
                 codificadorQR.QRCodeBackgroundColor = Color.FromArgb(colorFondo)
                 codificadorQR.QRCodeForegroundColor = Color.FromArgb(colorFrente)
-                ' Any failure while encoding, saving or recording the path is swallowed, and
+                ' Any failure while encoding, saving or recording the path is shown in a message, and
                 ' printing still goes ahead.
                 Try
-                    Dim imagenQR As Image = codificadorQR.Encode(cadenaQR, Encoding.UTF8)
-                    altoQR = imagenQR.Height
-                    imagenQR.Save(Application.StartupPath & "", Imaging.ImageFormat.Png)
+                    Using imagenQR As Image = codificadorQR.Encode(cadenaQR, Encoding.UTF8)
+                        altoQR = imagenQR.Height
+                        imagenQR.Save(Application.StartupPath & "", Imaging.ImageFormat.Png)
+                    End Using
                     cBDLocal.Update_BD_Local("", "" & Application.StartupPath & "", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
