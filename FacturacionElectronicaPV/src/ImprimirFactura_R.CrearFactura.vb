@@ -226,16 +226,18 @@ Partial Public Class ImprimirFactura_R
                 newBarcodeEncoder.QRCodeVersion = 0
                 newBarcodeEncoder.QRCodeBackgroundColor = Color.FromArgb(backgroundColor)
                 newBarcodeEncoder.QRCodeForegroundColor = Color.FromArgb(foregroundColor)
-                ' Failures are swallowed. No image is saved, RESPUESTA is not set to the QR path,
+                ' Failures are shown in a message. No image is saved, RESPUESTA is not set to the QR path,
                 ' and the report is still filled.
                 Try
-                    Dim encodingImage As Image = newBarcodeEncoder.Encode(contenido_qr, System.Text.Encoding.UTF8)
-                    ancho_qr_argentina = encodingImage.Height
-                    ' The file name is fixed, so each invoice overwrites the previous image in the
-                    ' startup folder.
-                    encodingImage.Save(Application.StartupPath & "\facturaArgentina.png", System.Drawing.Imaging.ImageFormat.Png)
+                    Using encodingImage As Image = newBarcodeEncoder.Encode(contenido_qr, System.Text.Encoding.UTF8)
+                        ancho_qr_argentina = encodingImage.Height
+                        ' The file name is fixed, so each invoice overwrites the previous image in the
+                        ' startup folder.
+                        encodingImage.Save(Application.StartupPath & "\facturaArgentina.png", System.Drawing.Imaging.ImageFormat.Png)
+                    End Using
                     BDLocal.Update_BD_Local("LOCAL_LOCAL", "UPDATE CONTROL_FE SET RESPUESTA = 'QR:" & Replace(Application.StartupPath, "'", "''") & "\facturaArgentina.png' WHERE FACTURA = ", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
