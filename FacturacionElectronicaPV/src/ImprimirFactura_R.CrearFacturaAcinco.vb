@@ -295,13 +295,13 @@ Partial Public Class ImprimirFactura_R
 
                 Try
                     'Creacion de la imagen del codigo QR
-                    Dim imagenQR As Image
-                    imagenQR = encoder.Encode(imgQR, Encoding.UTF8)
-                    width = imagenQR.Height
-                    imagenQR.Save(Application.StartupPath & "\codigoQR.png", ImageFormat.Png)
+                    Using imagenQR As Image = encoder.Encode(imgQR, Encoding.UTF8)
+                        width = imagenQR.Height
+                        imagenQR.Save(Application.StartupPath & "\codigoQR.png", ImageFormat.Png)
+                    End Using
                     BD_Extra.Update_BD_Local("", "" & Application.StartupPath & "\codigoQR.png" & "' where venta_id = ", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
-                    Dim mierror = ex
+                    MessageBox.Show("No se pudo generar el codigo QR de la factura " & numero & ": " & ex.Message, "Codigo QR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
             End If
 
