@@ -246,15 +246,17 @@ Partial Public Class ImprimirFactura_R
                 ' Change background and foreground color
                 qrCodeEncoder.QRCodeBackgroundColor = System.Drawing.Color.FromArgb(fontColor)
                 qrCodeEncoder.QRCodeForegroundColor = System.Drawing.Color.FromArgb(fillColor)
-                ' Encoding or saving errors are swallowed. The report then prints without the
+                ' Encoding or saving errors are shown in a message. The report then prints without the
                 ' image path being set.
                 Try
-                    Dim bmp As Image = qrCodeEncoder.Encode(sTextoQR, System.Text.Encoding.UTF8)
+                    Using bmp As Image = qrCodeEncoder.Encode(sTextoQR, System.Text.Encoding.UTF8)
                     altoimagen_QR = bmp.Height
                     ' The same file name is overwritten on every call.
                     bmp.Save(System.Windows.Forms.Application.StartupPath & "\imagen_qr.png", System.Drawing.Imaging.ImageFormat.Png)
+                    End Using
                     Me.cnConsulta90.Update_BD_Local("DTE Sii", "Update DTE_Base_Energiza SET Imagen_Codigo_Qr='" & Replace(System.Windows.Forms.Application.StartupPath, "'", "''") & "\imagen_qr.png';", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
