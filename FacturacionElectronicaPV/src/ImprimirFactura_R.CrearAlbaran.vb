@@ -35,6 +35,7 @@ Partial Public Class ImprimirFactura_R
 
         'Cierre del ticket cobrabnse
         BD_Alvatec.GrabacionBD("Begin tran")
+        Try
         Dim dtrAlbaran As DataTableReader
 
         Dim DtAlbaran As New DataTable
@@ -146,6 +147,10 @@ Partial Public Class ImprimirFactura_R
         DaAlbaran.Update(DtAlbaran)
 
         GrabacionBD("commit tran")
+        Catch
+            BD_Alvatec.GrabacionBD("rollback tran")
+            Throw
+        End Try
 
 
     End Sub
