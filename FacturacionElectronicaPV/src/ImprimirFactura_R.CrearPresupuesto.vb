@@ -172,7 +172,7 @@ Partial Public Class ImprimirFactura_R
 
         Dim sql As String = ""
         ' Single quotes in the invoice key are doubled so the key stays inside the SQL literal.
-        sql = "select DOCUMENTO as COMPROBANTE from FACTURA_RD where CVE_FACT='" & Replace(numFactura, "'", "''")
+        sql = "select DOCUMENTO as COMPROBANTE from FACTURA_RD where CVE_FACT='" & Replace(numFactura, "'", "''") & "'"
 
         dtr = bd.ConsultaBD_DataTableReader(sql)
         If dtr.Read Then
