@@ -55,6 +55,7 @@ Partial Public Class ImprimirFactura_R
         If vSqlEmplDesp.Read Then
             urlQR = IIf(IsDBNull(vSqlEmplDesp(c2116125bdef47f9f4bdc5304693b00c1(457))), "", vSqlEmplDesp(c2116125bdef47f9f4bdc5304693b00c1(457)))
         End If
+        vSqlEmplDesp.Close()
         Return urlQR
     End Function
 
