@@ -147,6 +147,7 @@ Partial Public Class ImprimirFactura_R
         Dim _espera As New frmEspera(_conexionPDA, _posicionEspera, _tamañoEspera, _colorEspera, _tamEspera, _idiomaTrad)
         ' ShowDialog blocks, so the viewer opens only after the wait form closes.
         _espera.ShowDialog()
+        _espera.Dispose()
 
         Dim FrmInf As New frmGrafico_tpv
         FrmInf.ReportViewer1.LocalReport.ReportEmbeddedResource = _reporte
@@ -154,6 +155,7 @@ Partial Public Class ImprimirFactura_R
         ' back-page image.
         FrmInf.ReportViewer1.LocalReport.EnableExternalImages = True
         FrmInf.ShowDialog()
+        FrmInf.Dispose()
     End Sub
 
 End Class
