@@ -24,8 +24,9 @@ Partial Public Class ImprimirFactura_T
         Dim rsCom As System.Data.DataTableReader = cDatos.ConsultaBD_DataTableReader(rqSQL)
         If rsCom.Read() Then
             ' Only the first matching row is read; the returned value is b_num.
-            If Not IsDBNull(rsCom(0)) Then cargarNotaCredito = rsCom(1)
+            If Not IsDBNull(rsCom(1)) Then cargarNotaCredito = rsCom(1)
         End If
+        rsCom.Close()
 
 
 
