@@ -32,7 +32,7 @@ Partial Public Class ImprimirFactura_T
 
         ' Keeps the last non-null RefNumero read; stays a single space when none is found.
         Dim CabFiscalComprobanteFiscal As String = " "
-        sc = "SELECT * FROM DocumentosPV WHERE numeroDocumento="
+        sc = "SELECT * FROM DocumentosPV WHERE numeroDocumento=" & numero
         Dr = sCn.ConsultaBD_DataTableReader(sc)
         While Dr.Read
             Dim abonoDR As DataRow = dtImprimir.NewRow
@@ -80,7 +80,7 @@ Partial Public Class ImprimirFactura_T
             ' they print empty. Dr is reassigned here, so every sale column must be read before
             ' this point.
             If Dr("Condición de pago") > 0 Then
-                sc = "SELECT * FROM Personas INNER JOIN (Personas_Empresas INNER JOIN Empresas ON Personas_Empresas.idEmpresa = Empresas.ID) ON Personas.ID = Personas_Empresas.idPersona " & Dr("ID2")
+                sc = "SELECT * FROM Personas INNER JOIN (Personas_Empresas INNER JOIN Empresas ON Personas_Empresas.idEmpresa = Empresas.ID) ON Personas.ID = Personas_Empresas.idPersona WHERE Personas.ID=" & Dr("ID2")
                 Dr = sCn.ConsultaBD_DataTableReader(sc)
                 If Dr.Read Then
                     ClienteNombre = Dr("Nombre") & " " & Dr("ApellidoPaterno")
@@ -112,7 +112,7 @@ Partial Public Class ImprimirFactura_T
         End If
         ' Sums returned quantity per article ID, so repeated articles give one entry.
         Dim dk_HT As New Dictionary(Of Double, Double)
-        sc = "SELECT idArticulo, sum(Monto) as MontoSuma FROM MovimientosContablesPV WHERE numComprobante=" & numero
+        sc = "SELECT idArticulo, sum(Monto) as MontoSuma FROM MovimientosContablesPV WHERE numComprobante=" & numero & " GROUP BY idArticulo"
         Dr = sCn.ConsultaBD_DataTableReader(sc)
         While Dr.Read
             Dim abonoDR As DataRow = dtImprimir.NewRow
@@ -265,7 +265,7 @@ Partial Public Class ImprimirFactura_T
                 qr.QRCodeBackgroundColor = Color.FromArgb(backGroundColor)
                 qr.QRCodeForegroundColor = Color.FromArgb(foreGroundColor)
 
-                ' Any encoding or save failure is swallowed; maxw then keeps 30 and no path is
+                ' Any encoding or save failure is shown in a message; maxw then keeps 30 and no path is
                 ' recorded.
                 Try
                     ' se crea la imagen QR
@@ -273,10 +273,11 @@ Partial Public Class ImprimirFactura_T
                     maxw = qrCodeImage.Height
                     ' se guarda la imagen en una carpeta
                     qrCodeImage.Save(Application.StartupPath & "\qrCodeFac.png", ImageFormat.Png)
+                    qrCodeImage.Dispose()
                     sLog.Update_BD_Local("DocumentosPV", "Operador='" & Application.StartupPath.Replace("'", "''") & "\qrCodeFac.png'", "", False, "", False, "", "", "", -1)
 
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
