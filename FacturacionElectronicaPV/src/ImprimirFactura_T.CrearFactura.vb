@@ -227,7 +227,7 @@ Partial Public Class ImprimirFactura_T
                 _enc.QRCodeForegroundColor = Color.FromArgb(_Fore)
 
                 Try
-                    Dim bm As Image = _enc.Encode(imgQREPath, System.Text.Encoding.UTF8)
+                    Using bm As Image = _enc.Encode(imgQREPath, System.Text.Encoding.UTF8)
                     ' This replaces the default of 30 with the real image height.
                     lineaQRE = bm.Height
                     ' The file at this fixed path is overwritten for each invoice. ProcessNumber
@@ -235,8 +235,9 @@ Partial Public Class ImprimirFactura_T
                     ' saving leaves it unchanged and the invoice goes on.
                     bm.Save(Application.StartupPath & "\imagenQRE.png", ImageFormat.Png)
                     AccesoBD.Update_BD_Local("Facturas_Complemento", "ProcessNumber='" & Replace(Application.StartupPath, "'", "''") & "\imagenQRE.png'", "", False, "", False, "", "", "", -1L)
+                    End Using
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
