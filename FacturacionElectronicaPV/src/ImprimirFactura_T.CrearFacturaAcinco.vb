@@ -182,14 +182,16 @@ Partial Public Class ImprimirFactura_T
                 codificador.QRCodeVersion = 0
                 codificador.QRCodeBackgroundColor = Color.FromArgb(colorFondo)
                 codificador.QRCodeForegroundColor = Color.FromArgb(colorFrente)
-                ' Any encoding or save failure is swallowed. The image path is then not written to
+                ' Any encoding or save failure is shown in a message. The image path is then not written to
                 ' the table, and the report prints without a QR.
                 Try
-                    Dim imagen As Image = codificador.Encode(textoQR, Encoding.UTF8)
-                    altoQR = imagen.Height
-                    imagen.Save(Application.StartupPath & Cadenas.Texto(34711), ImageFormat.Png)
+                    Using imagen As Image = codificador.Encode(textoQR, Encoding.UTF8)
+                        altoQR = imagen.Height
+                        imagen.Save(Application.StartupPath & Cadenas.Texto(34711), ImageFormat.Png)
+                    End Using
                     BDLocal.Update_BD_Local("Facturas_Clientes", Cadenas.Texto(95674) & Application.StartupPath & Cadenas.Texto(95691), "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
