@@ -231,9 +231,8 @@ Partial Public Class ImprimirFactura_T
                 encoder.QRCodeBackgroundColor = System.Drawing.Color.FromArgb(colorqr)
                 encoder.QRCodeForegroundColor = System.Drawing.Color.FromArgb(colorqr2)
                 Try
-                    Dim QR As System.Drawing.Image
                     ' The payload is encoded as UTF-8 bytes.
-                    QR = encoder.Encode(Codigo, System.Text.Encoding.UTF8)
+                    Using QR As System.Drawing.Image = encoder.Encode(Codigo, System.Text.Encoding.UTF8)
 
                     ALTURA = QR.Height
 
@@ -241,8 +240,9 @@ Partial Public Class ImprimirFactura_T
                     ' saving throws, nothing is recorded and printing still goes ahead.
                     QR.Save(System.Windows.Forms.Application.StartupPath & Cadenas.Texto(34711), System.Drawing.Imaging.ImageFormat.Png)
                     baseLocal.Update_BD_Local(Cadenas.Texto(95627), Cadenas.Texto(95674) & System.Windows.Forms.Application.StartupPath & Cadenas.Texto(95691), "", False, "", False, "", "", "", -1)
+                    End Using
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
 
             End If
