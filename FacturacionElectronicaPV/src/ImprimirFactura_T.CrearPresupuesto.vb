@@ -52,7 +52,7 @@ Partial Public Class ImprimirFactura_T
         Dim Tx_NumAlb As String = ""
         Dim DB_Poblacion As String = ""
 
-        consulta = "Select Fecha, ImporteTrans from Presupuesto_B where Numero = " & numero
+        consulta = "Select Fecha, ImporteTrans, CP from Presupuesto_B where Numero = " & numero
         DR = BD.ConsultaBD_DataTableReader(consulta)
 
         ' If the quote has no header row, DT_Fecha keeps the default Date value and the shipping
@@ -68,8 +68,8 @@ Partial Public Class ImprimirFactura_T
 
             ' The customer's tax and address data is read only when there is a shipping cost.
             ' Otherwise those fields stay empty strings.
-            If DR("ImporteTrans") > 0 Then
-                consulta = "Select TipoIVA, IVA from Cliente where CodigoCliente = " & DR("CP")
+            If DB_ImporteEnvio > 0 Then
+                consulta = "Select TipoIVA, IVA, Provincia, CodPostal, porcentaje_re, ReEnvio, Poblacion from Cliente where CodigoCliente = " & DR("CP")
                 DR = BD.ConsultaBD_DataTableReader(consulta)
                 If DR.Read() Then
                     ' For example, TipoIVA 21 gives "21% " followed by the IVA value.
@@ -146,24 +146,24 @@ Partial Public Class ImprimirFactura_T
 
         ' These UPDATEs have no WHERE clause, so the labels are written to every row in
         ' presupuestos. They must run after DA.Update so the new rows get them too.
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Entidad = '" & Principal.traducirTexto(BD, "Entidad Bancaria") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_PorceRe = '" & Principal.traducirTexto(BD, "Porce Re") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_PorceIva = '" & Principal.traducirTexto(BD, "Porce IVA") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Nombre = '" & Principal.traducirTexto(BD, "Nombre") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Direccion = '" & Principal.traducirTexto(BD, "Dirección") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_CP = '" & Principal.traducirTexto(BD, "CP") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Poblacion = '" & Principal.traducirTexto(BD, "Poblacion") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Provincia = '" & Principal.traducirTexto(BD, "Provincia") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Comercial = '" & Principal.traducirTexto(BD, "Comercial") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_TipoIva = '" & Principal.traducirTexto(BD, "TipoIva") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_CpEnt = '" & Principal.traducirTexto(BD, "Cp_ent") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_ProvinciaEnt = '" & Principal.traducirTexto(BD, "Provincia_ent") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_CodigoBox = '" & Principal.traducirTexto(BD, "Codigo_box") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Modalidad = '" & Principal.traducirTexto(BD, "Modalidad") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Cantidad = '" & Principal.traducirTexto(BD, "Cantidad") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Cobrado = '" & Principal.traducirTexto(BD, "Cobrado el ") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Concepto = '" & Principal.traducirTexto(BD, "Concepto") & "'")
-        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Total = '" & Principal.traducirTexto(BD, "Total") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Entidad = '" & Replace(Principal.traducirTexto(BD, "Entidad Bancaria"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_PorceRe = '" & Replace(Principal.traducirTexto(BD, "Porce Re"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_PorceIva = '" & Replace(Principal.traducirTexto(BD, "Porce IVA"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Nombre = '" & Replace(Principal.traducirTexto(BD, "Nombre"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Direccion = '" & Replace(Principal.traducirTexto(BD, "Dirección"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_CP = '" & Replace(Principal.traducirTexto(BD, "CP"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Poblacion = '" & Replace(Principal.traducirTexto(BD, "Poblacion"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Provincia = '" & Replace(Principal.traducirTexto(BD, "Provincia"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Comercial = '" & Replace(Principal.traducirTexto(BD, "Comercial"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_TipoIva = '" & Replace(Principal.traducirTexto(BD, "TipoIva"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_CpEnt = '" & Replace(Principal.traducirTexto(BD, "Cp_ent"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_ProvinciaEnt = '" & Replace(Principal.traducirTexto(BD, "Provincia_ent"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_CodigoBox = '" & Replace(Principal.traducirTexto(BD, "Codigo_box"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Modalidad = '" & Replace(Principal.traducirTexto(BD, "Modalidad"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Cantidad = '" & Replace(Principal.traducirTexto(BD, "Cantidad"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Cobrado = '" & Replace(Principal.traducirTexto(BD, "Cobrado el "), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Concepto = '" & Replace(Principal.traducirTexto(BD, "Concepto"), "'", "''") & "'")
+        BDG.GrabacionBD("UPDATE presupuestos SET Etiqueta_Total = '" & Replace(Principal.traducirTexto(BD, "Total"), "'", "''") & "'")
 
         ' The report opens only after the rows and labels have been written.
         ImprimirInforme("Presupuesto")
