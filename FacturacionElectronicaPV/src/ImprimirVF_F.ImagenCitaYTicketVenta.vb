@@ -78,6 +78,7 @@ Partial Public Class ImprimirVF_F
         Catch ex As Exception
         End Try
         e.Graphics.DrawString(Me.ticket, PrintFont, Brushes.Black, 0, y)
+        PrintFont.Dispose()
     End Sub
 
     Private Function crearCadenaCantidadDadaDelCaracterEspecificado(textoACrear As String) As String
