@@ -224,7 +224,7 @@ Partial Public Class ImprimirVF_F
     Private Function GenerarTicketConFecha(ByVal aLargoMaxLinea As Integer, ByVal aIdVenta As Long, ByVal aFecha As DateTime, ByVal aTexto1 As String, ByVal aTexto2 As String) As String
         Dim str_HTML As String
 
-        str_HTML = CP_CreaLinea(My.Resources.lbl_TituloTicketFecha, aLargoMaxLinea)
+        str_HTML = CP_CreaLinea(My.Resources.lbl_TituloTicketFecha, aLargoMaxLinea) + Environment.NewLine
 
         Dim lDataTableReader As System.Data.DataTableReader
         Dim lLinea As String = ""
