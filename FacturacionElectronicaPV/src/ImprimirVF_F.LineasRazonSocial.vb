@@ -26,16 +26,16 @@ Partial Public Class ImprimirVF_F
         ' A name no longer than anchoLinea goes out on a single line without wrapping.
         If razonSocial.Length > anchoLinea Then
             linea = linea & Mid(razonSocial, posicion, anchoLinea) & ObtenerTexto(50067)
-            posicion = anchoLinea + 1 'Realiza un salto después del Mid anterior. Cuando el bucle continue se realizara un salto mas con el step 8-1=7
-            Do While posicion < razonSocial.Length
-                If razonSocial.Substring(posicion).Length > anchoLinea Then
+            posicion = anchoLinea + 1 'Realiza un salto después del Mid anterior. Cuando el bucle continue se realizara un salto mas con el step 8
+            Do While posicion <= razonSocial.Length
+                If razonSocial.Substring(posicion - 1).Length > anchoLinea Then
                     linea = linea & Mid(razonSocial, posicion, anchoLinea) & ObtenerTexto(50067)
-                    posicion += anchoLinea - 1
+                    posicion += anchoLinea
                 Else
                     ' Mid counts from 1 and Substring from 0, so posicion - 1 starts at the same
-                    ' character; setting posicion to Length ends the loop.
+                    ' character; setting posicion past Length ends the loop.
                     linea = linea & razonSocial.Substring(posicion - 1) & ObtenerTexto(50067)
-                    posicion = razonSocial.Length
+                    posicion = razonSocial.Length + 1
                 End If
             Loop
         Else
