@@ -190,10 +190,10 @@ Partial Public Class ImprimirVF_F
     Private Function RellenaEspaciosPorLineas(ByVal cantLineas As Integer) As String
         'introducimos saltos de linea hasta completar las que hayamos indicado como limite
         Dim saltosLinea As String = ""
-        ' Each pass adds three characters (a space, CR and LF), yet the loop compares total length
-        ' with cantLineas, so the line count is cantLineas divided by three, rounded up. For
-        ' example, 6 gives 2 lines and 7 gives 3; zero or less gives an empty string.
-        While saltosLinea.Length < cantLineas
+        ' Each pass adds three characters (a space, CR and LF), so the loop compares total length
+        ' with three characters per requested line and produces exactly cantLineas lines. For
+        ' example, 6 gives 6 lines and 7 gives 7; zero or less gives an empty string.
+        While saltosLinea.Length < cantLineas * 3
             saltosLinea = saltosLinea & " " & vbCrLf
         End While
         Return saltosLinea
