@@ -58,6 +58,7 @@ Partial Public Class ImprimirVF_F
                 CFE = CStr(drConsulta(Cadenas.Obtener(457)))
             End If
         End If
+        drConsulta.Close()
 
         Return CFE
     End Function
