@@ -57,6 +57,7 @@ Partial Public Class ImprimirVF_F
                         StrPeriodoC = IIf(IsDBNull(DTR_Fechas("PeriodoC")), "", DTR_Fechas("PeriodoC"))
                     End If
                 End If
+                DTR_Fechas.Close()
             End If
 
             Dim strCOMOR As String = IIf(IsDBNull(DTR("CodigoComerciante")), "", DTR("CodigoComerciante"))
