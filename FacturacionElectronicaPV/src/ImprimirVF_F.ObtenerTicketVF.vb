@@ -212,7 +212,7 @@ Partial Public Class ImprimirVF_F
             cad += Chr(10)
             cad += Chr(10)
             cad += Chr(10)
-            cad += "FIRMA: ______________________"
+            cad += "FIRMA: ______________________" & Chr(10)
             cad += ProcesarSeparador(maxCaracteres) & Chr(10)
             Dim fecha As String = DateTime.Now.ToShortDateString()
             Dim hora As String = Format(DateTime.Now, "HH:mm:ss")
