@@ -43,7 +43,7 @@ Partial Public Class ImprimirVF_F
             If bMostrarCodigo Then
 
                 Dim padNeeded As Integer = Width - Len(PadChar)
-                Dim arreglotexto As String() = PonerEnRenglones(padNeeded, texto).Split(vbCrLf)
+                Dim arreglotexto As String() = PonerEnRenglones(padNeeded, texto).Split(New String() {vbCrLf}, StringSplitOptions.None)
 
                 For X = 0 To arreglotexto.Length - 1
 
@@ -184,7 +184,7 @@ Partial Public Class ImprimirVF_F
             Else
 
                 Dim padNeeded As Integer = Width - Len(PadChar)
-                Dim arreglotexto As String() = PonerEnRenglones(padNeeded, texto).Split(vbCrLf)
+                Dim arreglotexto As String() = PonerEnRenglones(padNeeded, texto).Split(New String() {vbCrLf}, StringSplitOptions.None)
 
                 For X = 0 To arreglotexto.Length - 1
 
