@@ -245,14 +245,15 @@ Partial Public Class ImprimirVF_F
                                     Num_letra = Num_letra & "NUEVE"
                                 End If
                         End Select
+                        flag = "FALSE"
                 End Select
 
                 If (i = 4) Then 'si son miles incluye la palabra mil
                     ' MIL is always added when enteros has six digits or fewer. With more
-                    ' digits it is left out only when characters 4 to 6 are all "0", so
+                    ' digits it is left out only when the thousands digits are all "0", so
                     ' "200000000" reads "DOSCIENTOS MILLONES".
-                    If (Mid(enteros, 6, 1) <> "0" Or Mid(enteros, 5, 1) <> "0" Or Mid(enteros, 4, 1) <> "0") Or (Mid(enteros, 6, 1) = "0" And Mid(enteros, 5, 1) = "0" And Mid(enteros, 4, 1) = "0" And Len(enteros) <= 6) Then
-                        Num_letra = Num_letra & "MIL "
+                    If (Val(Mid(enteros, Math.Max(1, bloque - 2), Math.Min(3, bloque))) <> 0 Or Len(enteros) <= 6) Then
+                        Num_letra = LTrim(RTrim(Num_letra) & " MIL ")
                     End If
                 End If
                 If (i = 7) Then 'si son millones incluye la palabra millones
@@ -273,13 +274,13 @@ Partial Public Class ImprimirVF_F
             ' when digits followed the dot.
             If (decimales <> "") Then
                 'Si solo es un decimal
-                If (Mid(enteros, 1, 1) = ".") Then
+                If (Len(Num_letra) = 0) Then
                     Num_letra = "CERO " & Num_letra & " CON " & decimales
                 Else
                     Num_letra = Num_letra & " CON " & decimales
                 End If
             Else
-                If (Mid(enteros, 1, 1) = ".") Then
+                If (Len(Num_letra) = 0) Then
                     Num_letra = "CERO " & Num_letra
                 Else
                 End If
