@@ -69,6 +69,7 @@ Partial Public Class ImprimirVF_F
             paramConexionNet.Insert_BD_Local(My.Resources.FE_Tickets, ParamString2, "", False, "")
 
         End If
+        miDataTableReader.Close()
 
         ' { LINEA 5: }
         ParamString2 = My.Resources.FE_Etiquetas_Tickets_Tag & 5 & My.Resources.FE_Tabulador
