@@ -62,7 +62,7 @@ Partial Public Class ImprimirVF_F
             Dim dr2 As DataTableReader
             dr2 = Conexion.ConsultaBD_DataTableReader(Consulta)
             If dr2.Read() Then
-                cadena = dr2(Obtener_Text_Documento_Formateado(65813))
+                cadena = IIf(IsDBNull(dr2(Obtener_Text_Documento_Formateado(65813))), "", dr2(Obtener_Text_Documento_Formateado(65813)))
             End If
 
         End If
