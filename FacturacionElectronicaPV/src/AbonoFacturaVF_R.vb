@@ -716,7 +716,7 @@ Public Class AbonoFacturaVF_R
                         My.Computer.FileSystem.CreateDirectory(System.Windows.Forms.Application.StartupPath + "\Facturas\Respuestas")
                     End If
 
-                    My.Computer.FileSystem.CopyFile(rutaOrigen + nomArchivoOrigen + "_resp.xml", System.Windows.Forms.Application.StartupPath + "\Facturas\Respuestas\" + nomArchivoOrigen + "_resp.xml")
+                    My.Computer.FileSystem.CopyFile(rutaOrigen + nomArchivoOrigen + "_resp.xml", System.Windows.Forms.Application.StartupPath + "\Facturas\Respuestas\" + nomArchivoOrigen + "_resp.xml", True)
 
                     comp_query = "respuesta_envio = '" + desc_error.Replace("'", "''") + "-" + cod_seg.Replace("'", "''") + "'"
 
@@ -1259,8 +1259,10 @@ Public Class AbonoFacturaVF_R
 
 
         For Each row1 As DataRow In ds1.Tables("DesgloseIVA").Rows
+            Dim coincide As Boolean = False
             For Each row2 As DataRow In ds2.Tables("DesgloseIVA").Rows
                 If row1.Item("TipoImpositivo") = row2.Item("TipoImpositivo") Then
+                    coincide = True
 
                     Dim rowAux As DataRow = tablaAux.NewRow()
                     rowAux.Item("TipoImpositivo") = row1.Item("TipoImpositivo")
@@ -1273,20 +1275,22 @@ Public Class AbonoFacturaVF_R
                     rowAux.Item("BaseImponible") = FormatNumber(precio - iva, 2)
 
                     tablaAux.Rows.Add(rowAux)
-                Else
-
-                    Dim rowAux As DataRow = tablaAux.NewRow()
-                    rowAux.Item("TipoImpositivo") = row1.Item("TipoImpositivo")
-                    Dim mont_ex As Double = row1.Item("BaseImponible")
-                    mont_ex = Math.Abs(mont_ex)
-                    Dim iva As Double = ObtenerValorImpuesto(ImpuestoIncluido, row1.Item("BaseImponible"), row1.Item("TipoImpositivo"))
-                    rowAux.Item("CuotaRepercutida") = FormatNumber(iva, 2)
-                    rowAux.Item("BaseImponible") = FormatNumber(mont_ex - iva, 2)
-                    tablaAux.Rows.Add(rowAux)
-
                 End If
 
             Next
+
+            If Not coincide Then
+
+                Dim rowAux As DataRow = tablaAux.NewRow()
+                rowAux.Item("TipoImpositivo") = row1.Item("TipoImpositivo")
+                Dim mont_ex As Double = row1.Item("BaseImponible")
+                mont_ex = Math.Abs(mont_ex)
+                Dim iva As Double = ObtenerValorImpuesto(ImpuestoIncluido, row1.Item("BaseImponible"), row1.Item("TipoImpositivo"))
+                rowAux.Item("CuotaRepercutida") = FormatNumber(iva, 2)
+                rowAux.Item("BaseImponible") = FormatNumber(mont_ex - iva, 2)
+                tablaAux.Rows.Add(rowAux)
+
+            End If
         Next
 
         Return dsMix
