@@ -632,7 +632,7 @@ Public Class AbonoFacturaPV_F
 
                     If Not IO.Directory.Exists(Application.StartupPath & "$DEFAULT") Then My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "$DEFAULT")
                     'Copia del documento
-                    My.Computer.FileSystem.CopyFile(pathEnvioFactura & nomRectificar & "_EnvioAEAT.xml", Application.StartupPath & "$DEFAULT" & nomRectificar & "_EnvioAEAT.xml")
+                    My.Computer.FileSystem.CopyFile(pathEnvioFactura & nomRectificar & "_EnvioAEAT.xml", Application.StartupPath & "$DEFAULT" & nomRectificar & "_EnvioAEAT.xml", True)
 
                     update_estado = "[estado_envio_factura] = '" & estado_sin_unescape.Replace("'", "''") & " , " & xmlError.Replace("'", "''") & "'"
                     bd.Update_BD_Local("Historial_abonoVenta", update_estado, "", False, condicionEstado, False, "", "", "", -1)
@@ -1280,10 +1280,8 @@ Public Class AbonoFacturaPV_F
     End Function
 
     ''' <summary>
-    ''' Builds the final tax breakdown by pairing every sale row with every fee row. Three sale rows
-    ''' and two fee rows give six output rows, and an empty fee table gives an empty result. A pair
-    ''' whose first columns match has the fee base subtracted. Any other pair keeps the sale base as
-    ''' it is.
+    ''' Builds the final tax breakdown: one row per sale row. When a fee row has the same first
+    ''' column its base is subtracted; otherwise the sale base is kept as it is.
     ''' </summary>
     Private Function restarDesgloseImpuestos(desgloseVenta As DataSet, desgloseTasa As DataSet) As DataSet
         Dim db As New DataSet
@@ -1294,9 +1292,11 @@ Public Class AbonoFacturaPV_F
         dt.Columns.Add("$DEFAULT3")
 
         For Each filaVenta As DataRow In desgloseVenta.Tables("$DEFAULT").Rows
+            Dim conTasa As Boolean = False
             For Each filaTasa As DataRow In desgloseTasa.Tables("$DEFAULT").Rows
 
                 If filaVenta("$DEFAULT") = filaTasa("$DEFAULT") Then
+                    conTasa = True
 
                     Dim dr As DataRow = dt.NewRow()
                     dr("$DEFAULT") = filaVenta("$DEFAULT")
@@ -1320,26 +1320,28 @@ Public Class AbonoFacturaPV_F
                     End If
 
                     dt.Rows.Add(dr)
-                Else
-
-                    Dim dr As DataRow = dt.NewRow()
-                    dr("$DEFAULT") = filaVenta("$DEFAULT")
-
-                    Dim baseVenta As Double = filaVenta("$DEFAULT2")
-                    Dim cuotaVenta As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaVenta("$DEFAULT2"), filaVenta("$DEFAULT"))
-
-                    dr("$DEFAULT3") = FormatNumber(cuotaVenta, 2)
-
-                    If ImpuestoIncluido Then
-                        dr("$DEFAULT2") = FormatNumber(baseVenta - cuotaVenta, 2)
-                    Else
-                        dr("$DEFAULT2") = FormatNumber(baseVenta, 2)
-                    End If
-
-                    dt.Rows.Add(dr)
                 End If
 
             Next
+
+            If Not conTasa Then
+
+                Dim dr As DataRow = dt.NewRow()
+                dr("$DEFAULT") = filaVenta("$DEFAULT")
+
+                Dim baseVenta As Double = filaVenta("$DEFAULT2")
+                Dim cuotaVenta As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaVenta("$DEFAULT2"), filaVenta("$DEFAULT"))
+
+                dr("$DEFAULT3") = FormatNumber(cuotaVenta, 2)
+
+                If ImpuestoIncluido Then
+                    dr("$DEFAULT2") = FormatNumber(baseVenta - cuotaVenta, 2)
+                Else
+                    dr("$DEFAULT2") = FormatNumber(baseVenta, 2)
+                End If
+
+                dt.Rows.Add(dr)
+            End If
         Next
 
         Return db
