@@ -500,9 +500,8 @@ Public Class EnviarFacturaPV_F
                         If Not Directory.Exists(Application.StartupPath & "\PDF") Then
                             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\PDF")
                         End If
-                        ' CopyFile without the overwrite flag throws IOException when the copy
-                        ' already exists, so processing the same number twice stops here.
-                        My.Computer.FileSystem.CopyFile(rutaGuardarFacturaFirmada & nombreFichero & "-R.xml", Application.StartupPath & "\pdf\" & nombreFichero & "-R.xml")
+                        ' A copy already there from an earlier reply is replaced.
+                        My.Computer.FileSystem.CopyFile(rutaGuardarFacturaFirmada & nombreFichero & "-R.xml", Application.StartupPath & "\pdf\" & nombreFichero & "-R.xml", True)
 
                         consultaxml = "CVS_ENVIADO='" & ValorSql(codigoTBAI) & "', emitido='" & ValorSql(codigoSerieTBAI) & "', "
                         Principal.bd.Update_BD_Local("CABECERA_VENTAS", consultaxml, "", False, consultaxml_validado, False, "", "", "", -1)
