@@ -528,10 +528,8 @@ Public Class EnviarFacturaPV_T
                     If Not IO.Directory.Exists(Application.StartupPath & "\TicketBai_acuse") Then
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\TicketBai_acuse")
                     End If
-                    ' CopyFile without the overwrite argument throws if a file with the same name
-                    ' is already in TicketBai_acuse, for example when the same document is
-                    ' processed again.
-                    My.Computer.FileSystem.CopyFile(rutaXMLsinFirmar & nombreXML & "_Respuesta.xml", Application.StartupPath & "\TicketBai_acuse\" & nombreXML & "_Respuesta.xml")
+                    ' A copy already there from an earlier reply is replaced.
+                    My.Computer.FileSystem.CopyFile(rutaXMLsinFirmar & nombreXML & "_Respuesta.xml", Application.StartupPath & "\TicketBai_acuse\" & nombreXML & "_Respuesta.xml", True)
 
                     consultaXml_ = "OBSERVACIONES='" & signaturevalue_.Replace("'", "''") & " " & UUID.Replace("'", "''") & "', "
 
