@@ -549,9 +549,8 @@ Public Class ModificacionFacturaPV_F
                     If Not IO.Directory.Exists(System.Windows.Forms.Application.StartupPath + "\Comprobante_xml") Then
                         My.Computer.FileSystem.CreateDirectory(System.Windows.Forms.Application.StartupPath + "\Comprobante_xml")
                     End If
-                    ' CopyFile without the overwrite flag throws if this response file already
-                    ' exists in Comprobante_xml.
-                    My.Computer.FileSystem.CopyFile(dirfichgeneradoticket + nombre_archFich + "_respuesta.xml", System.Windows.Forms.Application.StartupPath + "\Comprobante_xml\" + nombre_archFich + "_respuesta.xml")
+                    ' A copy already there from an earlier reply is replaced.
+                    My.Computer.FileSystem.CopyFile(dirfichgeneradoticket + nombre_archFich + "_respuesta.xml", System.Windows.Forms.Application.StartupPath + "\Comprobante_xml\" + nombre_archFich + "_respuesta.xml", True)
                     ar_linea = "cadena = '" + Replace(estadocorrecto, "'", "''") + "' ubicacion_xml = '" + Replace(fic_comprobante_xml, "'", "''") + "'"
                     Principal.bd.Update_BD_Local("albcli", ar_linea, "", False, condicionRespuesta, False, "", "", "", -1)
                 End If
