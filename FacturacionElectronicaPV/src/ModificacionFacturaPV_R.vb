@@ -477,7 +477,7 @@ Public Class ModificacionFacturaPV_R
                     End If
 
 
-                    My.Computer.FileSystem.CopyFile(rutaFacturas & nombreFicheroFactura & "_RES.xml", Application.StartupPath & "\ENVIOSERRONEOS\" & nombreFicheroFactura & "_RES.xml")
+                    My.Computer.FileSystem.CopyFile(rutaFacturas & nombreFicheroFactura & "_RES.xml", Application.StartupPath & "\ENVIOSERRONEOS\" & nombreFicheroFactura & "_RES.xml", True)
 
                     datosAct = "DATOSENVIO='" & codRespuesta & " " & descRes & "',"
                     Principal.bd.Update_BD_Local("FAC_RECTIFICATIVAS", datosAct, "", False, where2, False, "", "", "", -1)
