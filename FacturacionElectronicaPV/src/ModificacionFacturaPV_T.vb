@@ -610,10 +610,8 @@ Public Class ModificacionFacturaPV_T
                     If Not IO.Directory.Exists(Application.StartupPath + "\RespuestasIncidencia") Then
                         My.Computer.FileSystem.CreateDirectory(Application.StartupPath + "\RespuestasIncidencia")
                     End If
-                    ' CopyFile is called without overwrite. If a response file with the same
-                    ' document number is already in RespuestasIncidencia, it raises an IOException
-                    ' and the receipt number is not stored.
-                    My.Computer.FileSystem.CopyFile(rutaBase + nombreFich + "_respuesta_XML.xml", Application.StartupPath + "\RespuestasIncidencia\" + nombreFich + "_respuesta_XML.xml")
+                    ' A copy already there from an earlier reply is replaced.
+                    My.Computer.FileSystem.CopyFile(rutaBase + nombreFich + "_respuesta_XML.xml", Application.StartupPath + "\RespuestasIncidencia\" + nombreFich + "_respuesta_XML.xml", True)
                     cadena = "Madifi_tbai_subsanable='" + TextoRespuesta + " " + textoFirma.Replace("'", "''") + "'"
                     Principal.bd.Update_BD_Local("FACTURA_ModificacionFactura", cadena, "", False, cadenaWhere, False, "", "", "", -1)
 
