@@ -479,9 +479,8 @@ Public Class SubsanacionAnulacionVF_T
 
                     'Copy file XML into FacRect
                     If Not System.IO.Directory.Exists(Application.StartupPath & "\FacRect") Then My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\FacRect")
-                    ' CopyFile without the overwrite flag throws if the file already exists in
-                    ' FacRect, so resending the same sale fails at this point.
-                    My.Computer.FileSystem.CopyFile(carpetaFacturas & nombreFichero & "_response.xml", Application.StartupPath & "\FacRect\" & nombreFichero & "_response.xml")
+                    ' A copy already there from an earlier reply is replaced.
+                    My.Computer.FileSystem.CopyFile(carpetaFacturas & nombreFichero & "_response.xml", Application.StartupPath & "\FacRect\" & nombreFichero & "_response.xml", True)
 
                     ' This replaces EnlaceWebRes with the code, a space, then EstadoRegistro, e.g.
                     ' "3000 X". When the code is empty the value begins with a space.
