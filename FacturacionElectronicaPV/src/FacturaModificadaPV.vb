@@ -224,10 +224,10 @@ Public Class FacturaModificadaPV
                 ' "1234.50" and then "1234,50". Doing the two replacements in the other order
                 ' would also remove the decimal separator, giving "123450". This expects the
                 ' current culture to format decimals with a point.
-                xmlW.WriteElementString("MontoDes2", fila("MONTODES2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", fila("VALOR3").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", fila("VALOR4").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", fila("VALOR5").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteEndElement()
             Next
 
@@ -235,11 +235,11 @@ Public Class FacturaModificadaPV
             ' Detalle.
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString.Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             ' A zero withholding leaves the element out entirely rather than writing a zero
             ' amount.
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -262,9 +262,9 @@ Public Class FacturaModificadaPV
             ' must exist, and an empty table writes an empty LineasImpuesto element.
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", filaDesglose("IMPORTE1").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", filaDesglose("IMPORTE2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", filaDesglose("IMPORTE3").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 ' Every tax line carries the same regimen value, taken from the constructor
                 ' rather than from the row.
                 xmlW.WriteElementString("Regimen", regimenSimEq)
@@ -359,18 +359,18 @@ Public Class FacturaModificadaPV
             For Each fila As DataRow In dsDetalle.Tables("DATOS").Rows
                 xmlW.WriteStartElement("Linea")
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
-                xmlW.WriteElementString("MontoDes2", fila("MONTODES2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", fila("VALOR3").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", fila("VALOR4").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", fila("VALOR5").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteEndElement()
             Next
 
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString.Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -390,9 +390,9 @@ Public Class FacturaModificadaPV
             xmlW.WriteStartElement("LineasImpuesto")
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", filaDesglose("IMPORTE1").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", filaDesglose("IMPORTE2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", filaDesglose("IMPORTE3").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteElementString("Regimen", regimenSimEq)
                 xmlW.WriteEndElement()
             Next
@@ -498,18 +498,18 @@ Public Class FacturaModificadaPV
             For Each fila As DataRow In dsDetalle.Tables("DATOS").Rows
                 xmlW.WriteStartElement("Linea")
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
-                xmlW.WriteElementString("MontoDes2", fila("MONTODES2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", fila("VALOR3").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", fila("VALOR4").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", fila("VALOR5").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteEndElement()
             Next
 
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString.Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -529,9 +529,9 @@ Public Class FacturaModificadaPV
             xmlW.WriteStartElement("LineasImpuesto")
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", filaDesglose("IMPORTE1").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", filaDesglose("IMPORTE2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", filaDesglose("IMPORTE3").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteElementString("Regimen", regimenSimEq)
                 xmlW.WriteEndElement()
             Next
@@ -634,18 +634,18 @@ Public Class FacturaModificadaPV
             For Each fila As DataRow In dsDetalle.Tables("DATOS").Rows
                 xmlW.WriteStartElement("Linea")
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
-                xmlW.WriteElementString("MontoDes2", fila("MONTODES2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", fila("VALOR3").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", fila("VALOR4").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", fila("VALOR5").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteEndElement()
             Next
 
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString.Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -665,9 +665,9 @@ Public Class FacturaModificadaPV
             xmlW.WriteStartElement("LineasImpuesto")
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", filaDesglose("IMPORTE1").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", filaDesglose("IMPORTE2").ToString.Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", filaDesglose("IMPORTE3").ToString.Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
                 xmlW.WriteElementString("Regimen", regimenSimEq)
                 xmlW.WriteEndElement()
             Next
