@@ -257,8 +257,8 @@ Partial Public Class GenerarListado
         ComprobarIRPF()
         Dim aquimp As Boolean = False
         ' This starts from suma_recargo, which was copied onto every line earlier. Payments found
-        ' below are subtracted from it.
-        Dim importeAplicar As Double = ListadoDatos(0).Numerico11
+        ' below are subtracted from it. With no line it starts at 0.
+        Dim importeAplicar As Double = If(ListadoDatos.Count > 0, ListadoDatos(0).Numerico11, 0)
         Dim suplido As Boolean = False
 
         Sql = ModuloIdiomas.DevuelveTextoTraducido(285, idiomaUsuario) & NumeroVentaImprimir
