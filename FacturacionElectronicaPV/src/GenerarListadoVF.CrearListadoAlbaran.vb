@@ -314,9 +314,9 @@ Partial Public Class GenerarListadoVF
 
         Call AnadirIrpfLista()
         Dim imprimioIrpfPosAlb As Boolean = False
-        ' This needs at least one row from the first query, because an empty listaPrincipal throws
-        ' here. The balance starts from the first line's Numerico11.
-        Dim BaseImponibleBase As Double = listaPrincipal(0).Numerico11
+        ' The balance starts from the first line's Numerico11, or 0 when the first query returned
+        ' no row.
+        Dim BaseImponibleBase As Double = If(listaPrincipal.Count > 0, listaPrincipal(0).Numerico11, 0)
         Dim AbonoPagado As Boolean = False
 
         SQL = I18N.tTicket(41243) & NumeroVentaImprimir
