@@ -302,9 +302,8 @@ Partial Public Class GenerarListadoVF
 
         leer_fpago_Texto()
         Dim IVAIncluido As Boolean = False
-        ' If the sale row was missing, this gives 0. It raises ArgumentOutOfRangeException if the
-        ' first query returned no rows.
-        Dim TotalAcumulado As Double = ListaDatosListado(0).Numerico11
+        ' If the sale row was missing, or the first query returned no rows, this gives 0.
+        Dim TotalAcumulado As Double = If(ListaDatosListado.Count > 0, ListaDatosListado(0).Numerico11, 0)
 
         'Variables Para el Calculo del iva incluido Sobre ganancia
         Dim PreciosConsultados As Boolean = False
