@@ -318,6 +318,7 @@ Partial Public Class GenerarListado
                         ' call overwrites the previous one. The report has to load it before
                         ' another document is generated.
                         img.Save(System.Windows.Forms.Application.StartupPath & "\imgPreviewTicket.png", System.Drawing.Imaging.ImageFormat.Png)
+                        img.Dispose()
                         For Each DatosListadosFacturaCabecera As DatosListados In lista
                             DatosListadosFacturaCabecera.Texto33 = System.Windows.Forms.Application.StartupPath & "\imgPreviewTicket.png"
                         Next 'de linea
