@@ -85,7 +85,7 @@ Partial Public Class GenerarListadoVF
         ' Only the first header row is read. With none, observations stay empty and both dates
         ' keep their default value.
         If dtrPedidosCli.Read Then
-            observaciones = dtrPedidosCli("OBSERVACIONES")
+            observaciones = IIf(IsDBNull(dtrPedidosCli("OBSERVACIONES")), "", dtrPedidosCli("OBSERVACIONES"))
             FechaEntrega = dtrPedidosCli("FECHA_ENTREGA")
             ' A missing ready-to-prepare date falls back to the current time.
             Fecha_Listo_Prep = IIf(IsDBNull(dtrPedidosCli("FECHALISTOPREP")), DateTime.Now, dtrPedidosCli("FECHALISTOPREP"))
