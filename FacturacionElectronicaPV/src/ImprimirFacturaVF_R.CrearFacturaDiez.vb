@@ -251,15 +251,17 @@ Partial Public Class ImprimirFacturaVF_R
                 codificador.QRCodeVersion = 0
                 codificador.QRCodeBackgroundColor = Color.FromArgb(colorDeFondo)
                 codificador.QRCodeForegroundColor = Color.FromArgb(colorFQR)
-                ' Any encoding or save error is swallowed, so printing still goes ahead without a
+                ' Any encoding or save error is shown in a message, and printing still goes ahead without a
                 ' QR. In that case tamanoQR keeps its default of 30.
                 Try
                     Dim img As Image = codificador.Encode(contenidoQR, System.Text.Encoding.UTF8)
                     tamanoQR = img.Height
                     img.Save(Application.StartupPath & QR_Image, ImageFormat.Png)
+                    img.Dispose()
                     ' This stored path must name the same file that QR_Image saves to.
                     ComunicacionSQLite.Update_BD_Local(TablaFacturas, "QR = '" & Application.StartupPath & "\QR.png'", "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 
