@@ -211,19 +211,20 @@ Partial Public Class ImprimirFacturaVF_T
                 imgQR.QRCodeBackgroundColor = System.Drawing.Color.FromArgb(backcolor)
                 imgQR.QRCodeForegroundColor = System.Drawing.Color.FromArgb(foreColor)
 
-                ' Any encoding or saving error is swallowed. The invoice still prints, just
+                ' Any encoding or saving error is shown in a message. The invoice still prints, just
                 ' without a QR image.
                 Try
                     Dim _image As Image = imgQR.Encode(qrFactActivo, System.Text.Encoding.UTF8)
                     heightQR = _image.Height
 
                     _image.Save(Application.StartupPath & Cadenas.Obtener(322161), System.Drawing.Imaging.ImageFormat.Png)
+                    _image.Dispose()
 
                     ' The path is stored only after Save has succeeded, so the stored path always
                     ' names a file that was written.
                     Grabacion.Update_BD_Local(Cadenas.Obtener(95627), Cadenas.Obtener(95674) & Application.StartupPath & Cadenas.Obtener(325580), "", False, "", False, "", "", "", -1)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
