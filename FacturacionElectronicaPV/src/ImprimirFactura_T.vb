@@ -131,6 +131,7 @@ Partial Public Class ImprimirFactura_T
 
         ' ShowDialog blocks, so the report opens only after the wait dialog closes.
         eEspera.ShowDialog()
+        eEspera.Dispose()
 
         Dim Report As frmGrafico_tpv = New frmGrafico_tpv
         Report.ReportViewer1.LocalReport.ReportEmbeddedResource = PathDelReportEmbebido
