@@ -353,6 +353,7 @@ Partial Public Class ImprimirVF_R
 
         If disenoEcuador = False Then
             If ModoImpresion = 1 Then
+                zz_Concepto = Concepto
                 Dim tt As String = ImprimirRecibo_Cuerpo(numCaracteres, impticket, Concepto)
                 ' A final carriage return is appended before the text goes to the printer.
                 tt = tt + Chr(13)
