@@ -219,13 +219,14 @@ Partial Public Class Imprimir_R
                             Case "9"
                                 If flag = "1" Then cifras = cifras & "NUEVE "
                         End Select
+                        flag = "1"
 
                 End Select
 
                 If pos = 4 Then
-                    ' This tests characters 4–6 counted from the left, plus the total length. For
-                    ' example, "5000" gets MIL but "1000000" does not.
-                    If (Mid(entero, 6, 1) <> "0" Or Mid(entero, 5, 1) <> "0" Or Mid(entero, 4, 1) <> "0") Or (Mid(entero, 6, 1) = "0" And Mid(entero, 5, 1) = "0" And Mid(entero, 4, 1) = "0" And Len(entero) <= 6) Then cifras = cifras & "MIL "
+                    ' This tests the thousands digits, plus the total length. For example, "5000"
+                    ' gets MIL but "1000000" does not.
+                    If Val(Mid(entero, Math.Max(1, tres - 2), Math.Min(3, tres))) <> 0 Or Len(entero) <= 6 Then cifras = cifras & "MIL "
                 End If
 
                 If pos = 7 Then
@@ -245,13 +246,13 @@ Partial Public Class Imprimir_R
             Next
             If decimales <> "" Then
                 If Mid(entero, 1, 1) = "0" Then
-                    EnLetras = " CON " + cifras + " CON " + decimales
+                    EnLetras = "CERO " + cifras + " CON " + decimales
                 Else
                     EnLetras = cifras + " CON " + decimales
                 End If
             Else
                 If Mid(entero, 1, 1) = "0" Then
-                    EnLetras = " CON " + cifras
+                    EnLetras = "CERO " + cifras
                 Else
                     EnLetras = cifras
                 End If
