@@ -247,17 +247,9 @@ Partial Public Class Imprimir_F
 
                 If iContador = 4 Then
 
-                    ' VB And binds tighter than Or, so the last three tests form one group. Mid
-                    ' past the end of the text gives "", which is not "0", so for up to six digits
-                    ' MIL is always appended. For nine digits, positions 4 to 6 are the thousands
-                    ' group, so 5000000 reads without MIL.
-                    If Mid(Entero, 6, 1) <> "0" Or _
-                       Mid(Entero, 5, 1) <> "0" Or _
-                       Mid(Entero, 4, 1) <> "0" Or _
-                       Mid(Entero, 6, 1) = "0" And _
-                       Mid(Entero, 5, 1) = "0" And _
-                       Mid(Entero, 4, 1) = "0" And _
-                       Len(Entero) <= 6 Then
+                    ' MIL is appended when the thousands digits are not all 0, and always for up
+                    ' to six digits, so 5000000 reads without MIL.
+                    If Val(Mid(Entero, Math.Max(1, x - 2), Math.Min(3, x))) <> 0 Or Len(Entero) <= 6 Then
 
                         Cadena = Cadena & " MIL "
 
@@ -296,7 +288,7 @@ Partial Public Class Imprimir_F
             If Centimos <> "" Then
 
                 If Mid(Entero, 1, 1) = "0" Then
-                    Cadena = "CON " & Cadena & "CON " & Centimos
+                    Cadena = "CERO " & Cadena & "CON " & Centimos
                 Else
                     ' Worked example: "12.5" gives DOCE from the tens step and nothing from the
                     ' units, then "DOCE CON CINCUENTA ".
@@ -306,7 +298,7 @@ Partial Public Class Imprimir_F
             Else
 
                 If Mid(Entero, 1, 1) = "0" Then
-                    Cadena = "CON " & Cadena
+                    Cadena = "CERO " & Cadena
                 Else
 
                 End If
