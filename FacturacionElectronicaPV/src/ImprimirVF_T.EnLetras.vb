@@ -228,11 +228,8 @@ Partial Public Class ImprimirVF_T
                 End Select
                 If i = 4 Then
                     ' When Len(entero) <= 6, MIL is always appended at i = 4. For longer amounts
-                    ' it is left out when characters 4 to 6 counted from the left are all "0", as
-                    ' in "123000456".
-                    If Mid$(entero, 6, 1) <> "0" Or Mid$(entero, 5, 1) <> "0" Or Mid$(entero, 4, 1) <> "0" Or
-                      (Mid$(entero, 6, 1) = "0" And Mid$(entero, 5, 1) = "0" And Mid$(entero, 4, 1) = "0" And
-                       Len(entero) <= 6) Then
+                    ' it is left out when the thousands digits are all "0", as in "123000456".
+                    If Val(Mid$(entero, Math.Max(1, posicion - 2), Math.Min(3, posicion))) <> 0 Or Len(entero) <= 6 Then
                         EnLetras = EnLetras & "MIL"
                     End If
                 End If
