@@ -44,13 +44,13 @@ Partial Public Class ImprimirVF_R
             ' posicion is 1-based for Mid, so with ancho 32 the second line starts at character
             ' 33.
             posicion = ancho + 1
-            While posicion < contenido.Length
-                If contenido.Substring(posicion).Length > ancho Then
+            While posicion <= contenido.Length
+                If contenido.Substring(posicion - 1).Length > ancho Then
                     texto = texto & Mid(contenido, posicion, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
                     posicion = posicion + ancho
                 Else
                     texto = texto & contenido.Substring(posicion - 1) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-                    posicion = contenido.Length
+                    posicion = contenido.Length + 1
                 End If
             End While
         Else
