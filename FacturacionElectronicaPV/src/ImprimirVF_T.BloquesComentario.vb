@@ -270,16 +270,16 @@ Partial Public Class ImprimirVF_T
             If texto.Length > numCaracteres Then
                 resultado = resultado & Mid(texto, posicion, numCaracteres) & Cadenas.GTS(50067)
                 posicion = numCaracteres + 1
-                While posicion < texto.Length
+                While posicion <= texto.Length
                     ' posicion is 1-based for Mid, while Substring is 0-based. Substring(posicion
                     ' - 1) at 247 therefore starts at the same character Mid would. With width 40
                     ' and length 100: chars 1-40, then 41-80, then 81-100.
-                    If texto.Substring(posicion).Length > numCaracteres Then
+                    If texto.Substring(posicion - 1).Length > numCaracteres Then
                         resultado = resultado & Mid(texto, posicion, numCaracteres) & Cadenas.GTS(50067)
                         posicion = posicion + numCaracteres
                     Else
                         resultado = resultado & texto.Substring(posicion - 1) & Cadenas.GTS(50067)
-                        posicion = texto.Length
+                        posicion = texto.Length + 1
                     End If
                 End While
             Else
