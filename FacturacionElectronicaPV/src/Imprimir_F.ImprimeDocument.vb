@@ -280,11 +280,10 @@ Partial Public Class Imprimir_F
                 e.Graphics.DrawString(cadena, fuenteLineas, Brushes.Black, pageY, lines, alinearDerecha)
                 posicion = numCaracteresPorLinea + 1
 
-                While posicion < leyenda.Length
-                    ' Substring is 0-based, so Substring(posicion) is the text after the 1-based
-                    ' character at posicion. The last chunk uses posicion - 1 to start at that
-                    ' character.
-                    If leyenda.Substring(posicion).Length > numCaracteresPorLinea Then
+                While posicion <= leyenda.Length
+                    ' Substring is 0-based, so Substring(posicion - 1) starts at the 1-based
+                    ' character at posicion.
+                    If leyenda.Substring(posicion - 1).Length > numCaracteresPorLinea Then
                         cadena = Mid(leyenda, posicion, numCaracteresPorLinea)
                         lines += lineas
                         e.Graphics.DrawString(cadena, fuenteLineas, Brushes.Black, pageY, lines, alinearDerecha)
@@ -293,8 +292,8 @@ Partial Public Class Imprimir_F
                         cadena = leyenda.Substring(posicion - 1)
                         lines += lineas
                         e.Graphics.DrawString(cadena, fuenteLineas, Brushes.Black, pageY, lines, alinearDerecha)
-                        ' Setting posicion to the length ends the loop after the last chunk.
-                        posicion = leyenda.Length
+                        ' Setting posicion past the length ends the loop after the last chunk.
+                        posicion = leyenda.Length + 1
                     End If
                 End While
             Else
