@@ -236,8 +236,8 @@ Partial Public Class Imprimir_T
                 e.Graphics.DrawString(textoACentrar, drawFontPequeña, Brushes.Black, XConener, YConener, formatoCentrado)
                 posicion = numCaracteresLinea + 1
 
-                While posicion < mensajeGeneral.Length
-                    If mensajeGeneral.Substring(posicion).Length > numCaracteresLinea Then
+                While posicion <= mensajeGeneral.Length
+                    If mensajeGeneral.Substring(posicion - 1).Length > numCaracteresLinea Then
                         textoACentrar = Mid(mensajeGeneral, posicion, numCaracteresLinea)
                         YConener += altoLineaTextoPequeño
                         e.Graphics.DrawString(textoACentrar, drawFontPequeña, Brushes.Black, XConener, YConener, formatoCentrado)
@@ -246,7 +246,7 @@ Partial Public Class Imprimir_T
                         textoACentrar = mensajeGeneral.Substring(posicion - 1)
                         YConener += altoLineaTextoPequeño
                         e.Graphics.DrawString(textoACentrar, drawFontPequeña, Brushes.Black, XConener, YConener, formatoCentrado)
-                        posicion = mensajeGeneral.Length
+                        posicion = mensajeGeneral.Length + 1
                     End If
                 End While
             Else
