@@ -102,6 +102,7 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         End Try
 
         e.Graphics.DrawString(_texto, Con, Brushes.Black, 0, limit)
+        Con.Dispose()
     End Sub
 
     Private Function rellenarZeros(ByVal numExped As String) As String
