@@ -1,9 +1,11 @@
 Imports System.Globalization
 Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.Serialization
 Imports System.Threading
 Imports FacturacionElectronicaPV
 
-''' <summary>TicketBAI: the QR address with its check codes, the signature, and the licence that gates sending.</summary>
+''' <summary>TicketBAI: the QR address with its check codes, the signature, the licence that gates sending, and credit notes.</summary>
 Public Class TicketBaiPruebas
 
     <Fact>
@@ -47,6 +49,49 @@ Public Class TicketBaiPruebas
                     Assert.Null(envio.xmlRespuesta)
                     Assert.False(envio.errorServ)
                 End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>A tax breakdown table as the credit-note sender reads it: "rate|base|tax" rows, in the machine's culture.</summary>
+    Private Shared Function Impuestos(ParamArray filas As String()) As DataSet
+        Dim ds As New DataSet
+        Dim tabla = ds.Tables.Add("Impuestos")
+        For Each columna In {"Porcentaje", "Base", "Cuota"}
+            tabla.Columns.Add(columna)
+        Next
+        For Each fila In filas
+            tabla.Rows.Add(fila.Split("|"c))
+        Next
+        Return ds
+    End Function
+
+    <Fact>
+    Public Sub ElAbonoDeUnaVentaConDosTiposDaUnaFilaPorTipo()
+        Dim anterior = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Try
+            ' The sender's breakdown step, with the prices of the sale including tax.
+            Dim abono = DirectCast(FormatterServices.GetUninitializedObject(GetType(AbonoFacturaPV_T)), AbonoFacturaPV_T)
+            abono.ImpuestoIncluido = True
+            Dim paso = GetType(AbonoFacturaPV_T).GetMethod("ObtenerImpuestosAbono", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim resultado = DirectCast(paso.Invoke(abono, {Impuestos("21|121,00|21,00", "10|110,00|10,00"), Impuestos("21|60,50|10,50", "10|55,00|5,00")}), DataSet)
+            Assert.Equal({"21|50,00|10,50", "10|50,00|5,00"},
+                         resultado.Tables("Impuestos").Rows.Cast(Of DataRow).Select(Function(f) f("Porcentaje") & "|" & f("Base") & "|" & f("Cuota")).ToArray())
+        Finally
+            Thread.CurrentThread.CurrentCulture = anterior
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElAbonoRectificativoSeBuscaPorFacturaYTipo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("CREATE TABLE FPV_DatosLin_Devolucion (FPV_DEV_numDevolucion INTEGER, FPV_DatosLin_precioTot DOUBLE, FPV_CMD_numFactura INTEGER, FPV_CMD_esBoleta BIT, FPV_CMD_numModif INTEGER)")
+            bd.Ejecutar("INSERT INTO FPV_DatosLin_Devolucion VALUES (55, 12.5, 7, False, 1)")
+            bd.Ejecutar("INSERT INTO FPV_DatosLin_Devolucion VALUES (66, 8, 9, True, 1)")
+            Dim con As New ConexionNet(bd.Conexion)
+            Assert.Equal(55L, FuncionesHistorialModificacioes.ObtenerNumAbonoRectificativo(con, 7, False))
+            Assert.Equal(66L, FuncionesHistorialModificacioes.ObtenerNumAbonoRectificativo(con, 9, True))
+            Assert.Equal(-1L, FuncionesHistorialModificacioes.ObtenerNumAbonoRectificativo(con, 9, False))
         End Using
     End Sub
 

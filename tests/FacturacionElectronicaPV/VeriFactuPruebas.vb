@@ -1,8 +1,9 @@
 Imports System.Globalization
+Imports System.Runtime.Serialization
 Imports System.Threading
 Imports FacturacionElectronicaPV
 
-''' <summary>The VERI*FACTU record chain, its QR address, through 004's own code.</summary>
+''' <summary>The VERI*FACTU record chain, its QR address, credit note and printed amount, through 004's own code.</summary>
 Public Class VeriFactuPruebas
 
     ''' <summary>The amounts are hashed with a decimal point whatever the culture; a decimal-point culture gives the same chain.</summary>
@@ -33,6 +34,45 @@ Public Class VeriFactuPruebas
         Dim url = New GenerarQr().GenerarURL("89890001K", "12345678 G33", "01-01-2024", 241.4D, True, False)
         Assert.Equal("https://prewww2.aeat.es/wlpl/TIKE-CONT/ValidarQR?nif=89890001K&numserie=12345678+G33&fecha=01-01-2024&importe=241.4", url)
         Assert.StartsWith("https://www2.agenciatributaria.gob.es/wlpl/TIKE-CONT/verifactu/qr?", New GenerarQr().GenerarURL("A", "B", "C", 1D, False, True))
+    End Sub
+
+    <Fact>
+    Public Sub ElAbonoEscribeSusImportesConPuntoDecimal()
+        Dim emisor As New EmisorPV("Empresa de Prueba", "", "B12345674", "", "", "", "", "", "", "")
+        Dim receptor As New ReceptorPV("CLIENTES VARIOS", "07", "00000000T", "ES", "NIF", "sin email", "", "", False, "")
+        Dim desglose As New DataSet
+        Dim lineas = desglose.Tables.Add("Desglose")
+        For Each columna In {"BaseImponible", "Cantidad", "Precio"}
+            lineas.Columns.Add(columna)
+        Next
+        ' The breakdown holds FormatNumber text in the machine's culture, as the senders fill it.
+        lineas.Rows.Add("100.00", "1.00", "21.00")
+        Dim xml = EnCulturaInglesa(Function() New AbonoElectronicoVF("7", "", emisor, receptor, "Empresa de Prueba", New DataSet, desglose, "A",
+                                                                   0D, 0D, 0D, 0D, 0D, 0D, 100D, 0D, 0D, 21D, 121D).CreaXMLFacturaElectronica())
+        Dim Texto = Function(ruta As String) xml.SelectSingleNode("//*[local-name()='" & ruta.Replace("/", "']/*[local-name()='") & "']").InnerText
+        Assert.Equal("21.00", Texto("GrossAmount"))
+        Assert.Equal("100.00", Texto("NetTotal"))
+        Assert.Equal("100.00", Texto("LineItem/BaseAmount"))
+    End Sub
+
+    <Fact>
+    Public Sub ElImporteEnLetrasLeeCadaGrupoDeCifras()
+        ' The ticket printer's own words for an amount; its constructor reads the printer set-up, not needed here.
+        Dim impresora = DirectCast(FormatterServices.GetUninitializedObject(GetType(ImprimirVF_F)), ImprimirVF_F)
+        Assert.Equal("VEINTE MIL CINCO", impresora.EnLetras("20005", "").Trim())
+        Assert.Equal("UNO MILLON QUINIENTOS MIL", impresora.EnLetras("1500000", "").Trim())
+        Assert.Equal("DOS MIL QUINIENTOS", impresora.EnLetras("2500", "").Trim())
+        Assert.StartsWith("CERO", impresora.EnLetras("0.50", ""))
+    End Sub
+
+    <Fact>
+    Public Sub LaVersionLlevaElSufijoDelPersonalActivo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO PROSEG_Clientes (PR_IdCliente, Version_FactuaPV, Nombre_Comercial) VALUES (7, '250101', 'Tienda')")
+            bd.Ejecutar("INSERT INTO personal (PersonalID, TicketBai, version_FactuaPV) VALUES ('Prosegur-05', 'True', '25-01-01')")
+            ' VERI*FACTU is not activated, so the version gets the active staff suffix.
+            Assert.Equal("25-01-01-05", FuncionesComunes.ObtenerVersion(New ConexionNet(bd.Conexion), "7"))
+        End Using
     End Sub
 
 End Class
