@@ -55,7 +55,6 @@ Partial Public Module FuncionesHistorialModificacioes
         c_resultado.Close()
 
     End Sub
-
 #End Region
 
 #Region "USADAS EN P1"
