@@ -83,18 +83,9 @@ Public Class ComunicacionPV
             ' ContentLength must equal the number of bytes written next, and it has to be set
             ' before GetRequestStream is called.
             request.ContentLength = postBytes.Length
-            Using requestStream As Stream = request.GetRequestStream
-                requestStream.Write(postBytes, 0, postBytes.Length)
-            End Using
             ' GetResponse throws WebException for error statuses, so such replies land in the
             ' Catch and never reach xmlRespuesta.
-            Dim res As String
-            Using response As WebResponse = request.GetResponse
-                Dim responseStream As Stream = response.GetResponseStream
-                Using responseReader As New StreamReader(responseStream)
-                    res = responseReader.ReadToEnd
-                End Using
-            End Using
+            Dim res As String = EnviarYLeer(request, postBytes)
 
             ' jsonEnvio is filled only after a reply is read. On failure it keeps its previous
             ' value.
@@ -143,16 +134,7 @@ Public Class ComunicacionPV
             request.Timeout = 10000
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            Using requestStream As Stream = request.GetRequestStream
-                requestStream.Write(postBytes, 0, postBytes.Length)
-            End Using
-            Dim res As String
-            Using response As WebResponse = request.GetResponse
-                Dim responseStream As Stream = response.GetResponseStream
-                Using responseReader As New StreamReader(responseStream)
-                    res = responseReader.ReadToEnd
-                End Using
-            End Using
+            Dim res As String = EnviarYLeer(request, postBytes)
 
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
@@ -197,16 +179,7 @@ Public Class ComunicacionPV
             request.Method = Strings.Encrypt(4932)
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            Using requestStream As Stream = request.GetRequestStream
-                requestStream.Write(postBytes, 0, postBytes.Length)
-            End Using
-            Dim res As String
-            Using response As WebResponse = request.GetResponse
-                Dim responseStream As Stream = response.GetResponseStream
-                Using responseReader As New StreamReader(responseStream)
-                    res = responseReader.ReadToEnd
-                End Using
-            End Using
+            Dim res As String = EnviarYLeer(request, postBytes)
 
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
@@ -248,16 +221,7 @@ Public Class ComunicacionPV
             request.Method = Strings.Encrypt(4932)
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            Using requestStream As Stream = request.GetRequestStream
-                requestStream.Write(postBytes, 0, postBytes.Length)
-            End Using
-            Dim res As String
-            Using response As WebResponse = request.GetResponse
-                Dim responseStream As Stream = response.GetResponseStream
-                Using responseReader As New StreamReader(responseStream)
-                    res = responseReader.ReadToEnd
-                End Using
-            End Using
+            Dim res As String = EnviarYLeer(request, postBytes)
 
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
@@ -303,16 +267,7 @@ Public Class ComunicacionPV
             request.Timeout = 10000
             request.ContentType = Strings.Encrypt(80803)
             request.ContentLength = postBytes.Length
-            Using requestStream As Stream = request.GetRequestStream
-                requestStream.Write(postBytes, 0, postBytes.Length)
-            End Using
-            Dim res As String
-            Using response As WebResponse = request.GetResponse
-                Dim responseStream As Stream = response.GetResponseStream
-                Using responseReader As New StreamReader(responseStream)
-                    res = responseReader.ReadToEnd
-                End Using
-            End Using
+            Dim res As String = EnviarYLeer(request, postBytes)
             Dim param As New JObject
             param.Add(New JProperty(Strings.Encrypt(78805), objRecepcion.comprobanteXml))
             jsonEnvio = param.ToString
@@ -440,4 +395,17 @@ Public Class ComunicacionPV
         Public FechaAutorizacion As String
         Public Estado As String
     End Class
+
+    ''' <summary>Writes the body, reads the whole reply as text, and closes the request and reply streams.</summary>
+    Private Function EnviarYLeer(request As HttpWebRequest, postBytes As Byte()) As String
+        Using requestStream As Stream = request.GetRequestStream
+            requestStream.Write(postBytes, 0, postBytes.Length)
+        End Using
+        Using response As WebResponse = request.GetResponse
+            Using responseReader As New StreamReader(response.GetResponseStream)
+                Return responseReader.ReadToEnd
+            End Using
+        End Using
+    End Function
+
 End Class
