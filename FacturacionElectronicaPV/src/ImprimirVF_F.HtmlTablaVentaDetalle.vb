@@ -125,7 +125,7 @@ Partial Public Class ImprimirVF_F
                 sTotal = FormatNumber(rsTotales(""), gnDecimales)
                 ' The subtotal is the difference of two total columns, not a stored value.
                 sSubTotal = FormatNumber(rsTotales("") - rsTotales(""), gnDecimales)
-                If LCase(tCtoCliente) = "IVA" Then
+                If LCase(tCtoCliente) = "iva" Then
                     sSubTotal = FormatNumber(rsTotales("") + rsTotales(""), gnDecimales)
                     sTotal = -CDbl(sTotal)
                 End If
@@ -178,7 +178,7 @@ Partial Public Class ImprimirVF_F
             ' The amount in words expects a comma decimal with no grouping. For example "1,234.50"
             ' becomes "1234.50" and then "1234,50". Commas must be removed before the dot is
             ' swapped, or the new decimal comma would be stripped too.
-            Dim sNumero As String = FormatNumber(sTotal, gnDecimales)
+            Dim sNumero As String = FormatNumber(If(sTotal = "", "0", sTotal), gnDecimales)
             sNumero = Replace(sNumero, ",", "")             'QUITA COMAS
             sNumero = Replace(sNumero, ".", ",")            'CAMBIA EL PUNTO DECIMAL POR LA COMA DECIMAL
             sLinea = EnLetras(sNumero, gsMonedaLetras)
@@ -220,7 +220,7 @@ Partial Public Class ImprimirVF_F
         End If
         tabla_html += ""
 
-        If LCase(gTpoCs) = "MARKETING" Then
+        If LCase(gTpoCs) = "marketing" Then
             tabla_html += ""
             tabla_html += ""
             tabla_html += ""
