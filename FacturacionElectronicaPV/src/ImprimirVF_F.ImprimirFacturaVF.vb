@@ -118,16 +118,17 @@ Partial Public Class ImprimirVF_F
             Try
 
                 Dim img = qrEncoder.Encode(textoQR, UTF8Encoding.UTF8)
-                ' alturaQR receives the image height, but the advance after the image below is a
-                ' fixed 120 units whatever that height is.
+                ' alturaQR receives the image height, and the advance after the image below is
+                ' 120 units or that height, whichever is larger.
                 alturaQR = img.Height
 
                 xcentro = ImpresionTicket.PageSettings.PrintableArea.Width / 2
                 ycentro = ycentro + yKitLinea
                 ' The QR image is drawn at a fixed x of 60, not centred like the surrounding text.
                 ImpresionTicket.Graphics.DrawImage(img, 60, ycentro, img.Width, img.Height)
+                img.Dispose()
 
-                ycentro = ycentro + 120
+                ycentro = ycentro + Math.Max(alturaQR, 120)
                 ycentro = ycentro + yKitLinea
                 ' The verification caption is printed only when the online verification mode is
                 ' active.
@@ -772,7 +773,7 @@ Partial Public Class ImprimirVF_F
                     ' Long observations are printed in chunks of row width using 1-based Mid. 70
                     ' characters at width 32 start at positions 1, 33 and 65.
                     If strCriterioLinea.Length > numeroLineasFactura Then
-                        For posicion As Integer = 1 To strCriterioLinea.Length - 1 Step numeroLineasFactura
+                        For posicion As Integer = 1 To strCriterioLinea.Length Step numeroLineasFactura
                             strCriterio = Mid(strCriterioLinea, posicion, numeroLineasFactura)
                             xcentro = 0
                             ycentro = ycentro + yKitLinea
@@ -813,6 +814,7 @@ Partial Public Class ImprimirVF_F
                     ycentro = ycentro + yKitLinea
                 Next
             End If
+            fuenteProteccion.Dispose()
         End If
 
         ' numeroLineasAbono from config sets how many trailing rows are printed. With 0 the loop
@@ -841,6 +843,11 @@ Partial Public Class ImprimirVF_F
                 ImpresionTicket.Graphics.DrawString(strCriterio, fuenteCabecera, Brushes.Black, xcentro, ycentro)
             Next
         End If
+
+        fuentedetalle.Dispose()
+        fuenteCabecera.Dispose()
+        fuentedetalleNegrita.Dispose()
+        fuenteCabeceraNegrita.Dispose()
 
     End Sub
 
