@@ -23,7 +23,7 @@ Partial Public Class ImprimirVF_F
 
         Try
             ' Single quotes in ncf are doubled so the value stays inside its SQL string literal.
-            Dim sql As String = "select sum(valor) as valor,Indice from For_Adicional where" & _
+            Dim sql As String = "select sum(valor) as valor from For_Adicional where" & _
                                 " ncf='" & Replace(ncf, "'", "''") & "'" & _
                                 " AND Cod_Comprobante=" & cod_comprobante
 
