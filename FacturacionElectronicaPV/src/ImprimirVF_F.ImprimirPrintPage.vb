@@ -688,8 +688,8 @@ Partial Public Class ImprimirVF_F
 
             strCadena2 = ""
             PosicionX = 0
-            ' Notes are always read from facturas, whatever the document type.
-            Dim sqlObservaciones As String = "SELECT Observaciones FROM facturas WHERE Id=" & CLng(Numerador)
+            ' Notes are read from the table of the document being printed.
+            Dim sqlObservaciones As String = "SELECT Observaciones FROM " & tablaDocumento & " WHERE Id=" & CLng(Numerador)
             Dim DataObservaciones As System.Data.DataTableReader = conexionBD.ConsultaBD_DataTableReader(sqlObservaciones)
             If DataObservaciones.Read Then
                 strCadena = IIf(IsDBNull(DataObservaciones("Observaciones")), "", DataObservaciones("Observaciones"))
@@ -775,6 +775,7 @@ Partial Public Class ImprimirVF_F
                     ' reserve its height, because DrawImage does not move PosicionY. For example,
                     ' with saltoFila 12 they reserve 144 units under the image top.
                     e.Graphics.DrawImage(qrImage, 75, PosicionY)
+                    qrImage.Dispose()
 
                     ' The fourth spacing row carries the same fixed string used at the end of the
                     ' other blocks.
@@ -810,6 +811,8 @@ Partial Public Class ImprimirVF_F
             numeroRecibi = Numerotext(Numerador)
 
             e.Graphics.DrawString("<<   RECIBI   >>" & numeroRecibi & "<<   RECIBI   >>", fuente3, Brushes.Black, PosicionX, PosicionY, xformat)
+            fuente3.Dispose()
+            coleccionFuentes.Dispose()
             For i As Integer = 1 To 6 Step 1
                 If i = 6 Then
                     strCadena2 = "áâáâáâáâáâáâáâáâáâáâáâáâáâ"
@@ -850,6 +853,12 @@ Partial Public Class ImprimirVF_F
                 e.Graphics.DrawString(strCadena2, fuenteDetalle, Brushes.Black, PosicionX, PosicionY)
             Next
         End If
+
+        fuente.Dispose()
+        fuenteDetalle.Dispose()
+        fuenteNegrita.Dispose()
+        fuenteNegritaDetalle.Dispose()
+        pf.Dispose()
 
     End Sub
 
