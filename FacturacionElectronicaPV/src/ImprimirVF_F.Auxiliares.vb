@@ -161,8 +161,11 @@ Partial Public Class ImprimirVF_F
         ' Only the first row counts, and "NO" in Vacio means a printer is configured. An empty
         ' table gives False.
         If dtrConsulta.Read Then
-            Return IIf(dtrConsulta.GetValue(dtrConsulta.GetOrdinal("Vacio")) = "NO", True, False)
+            Dim existe As Boolean = IIf(dtrConsulta.GetValue(dtrConsulta.GetOrdinal("Vacio")) = "NO", True, False)
+            dtrConsulta.Close()
+            Return existe
         End If
+        dtrConsulta.Close()
         Return False
     End Function
 
