@@ -25,6 +25,7 @@ Partial Public Class ImprimirVF_F
         Dim ClienteCP As String = ""
         Dim ClienteLocalidad As String = ""
         Dim ClientedireccionFiscal As String = ""
+        Dim ClienteDireccion As String = ""
         Dim RetentaFiscal As String = ""
         Dim IvaFiscal As String = ""
         Dim TotalVenta As String = ""
@@ -60,6 +61,7 @@ Partial Public Class ImprimirVF_F
                 End If
                 ClienteNombre = ObtenerNombreCompletoCliente(drConsulta.Item("ClienteVenta"))
                 ClienteCP = IIf(IsDBNull(drConsulta.Item("ClientedireccionFiscal")), "", drConsulta.Item("ClientedireccionFiscal"))
+                ClienteDireccion = IIf(IsDBNull(drConsulta.Item("ClientedireccionFiscal")), "", drConsulta.Item("ClientedireccionFiscal"))
                 ClienteLocalidad = IIf(IsDBNull(drConsulta.Item("clienteLocalidadNombre")), "", drConsulta.Item("clienteLocalidadNombre"))
                 ClientedireccionFiscal = IIf(IsDBNull(drConsulta.Item("ClienteProvincia")), "", drConsulta.Item("ClienteProvincia"))
                 ' cbc is the number of decimals. For example, 12.5 with cbc = 2 prints two
@@ -77,7 +79,7 @@ Partial Public Class ImprimirVF_F
             Case UCase("CODIGOCAJA")
                 TextoImprimir = numVenta
             Case UCase("DIRECCIONFISCAL")
-                TextoImprimir = "" + fechaTicket
+                TextoImprimir = ClienteDireccion
             Case UCase("NOMBRE")
                 TextoImprimir = ClienteNombre
             Case UCase("CP")
