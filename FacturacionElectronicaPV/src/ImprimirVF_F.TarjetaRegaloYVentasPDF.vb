@@ -293,7 +293,7 @@ Partial Public Class ImprimirVF_F
             Dim dtCond As DataTableReader = ConexF_TR.ConsultaBD_DataTableReader("SELECT CondicionesTarjetaRegalo FROM CabFacCli")
 
             If dtCond.Read Then
-                condiciones = dtCond!CondicionesTarjetaRegalo
+                condiciones = IIf(IsDBNull(dtCond!CondicionesTarjetaRegalo), "", dtCond!CondicionesTarjetaRegalo)
             End If
             dtCond.Close()
 
@@ -430,5 +430,11 @@ Partial Public Class ImprimirVF_F
             Next
         End If
 
+        f_marcaagua.Dispose()
+        pfc.Dispose()
+        f.Dispose()
+        f_md.Dispose()
+        fBold.Dispose()
+        fBold_md.Dispose()
     End Sub
 End Class
