@@ -56,12 +56,13 @@ Partial Public Class ImprimirVF_F
             EspacioLinea = 15
         End If
 
-        ' This lowers the field itself, not a local copy, so every call of PrintPage takes another
-        ' 1 or 3 characters off the width used to wrap the rules.
+        ' This lowers a local copy of the field, so each call of PrintPage takes 1 or 3 characters
+        ' off the width used to wrap the rules.
+        Dim NumCaracteresPagina As Integer = _NumCaracteres
         If NombreFuente = "Arial Narrow" Then
-            _NumCaracteres = _NumCaracteres - 1
+            NumCaracteresPagina = NumCaracteresPagina - 1
         Else
-            _NumCaracteres = _NumCaracteres - 3
+            NumCaracteresPagina = NumCaracteresPagina - 3
         End If
 
         Dim NombreFuenteVar As String = ""
@@ -185,6 +186,7 @@ left join impresoras imp on imp.impresora=en.nombre_impresora")
 
         strLinea = CorrigarTexto(NumAlbaran)
         xMitad = e.PageSettings.PrintableArea.Width / 2
+        y = y + EspacioLinea
         e.Graphics.DrawString(strLinea, FuenteNormal, Brushes.Black, xMitad, y, alineaCentro)
 
         xMitad = e.PageSettings.PrintableArea.Width / 2
@@ -228,7 +230,7 @@ left join impresoras imp on imp.impresora=en.nombre_impresora")
         Else
             ' The wrapped rules are drawn as one multi-line string. y then moves one line per
             ' piece of the split, so the next line lands below the block.
-            Dim ReglasAjustadas As String = DividirTextoEnLineas(_NumCaracteres, ReglasOperativas)
+            Dim ReglasAjustadas As String = DividirTextoEnLineas(NumCaracteresPagina, ReglasOperativas)
             strLinea = CorrigarTexto(ReglasAjustadas)
 
             If strLinea.Length > 0 Then
@@ -311,6 +313,13 @@ left join impresoras imp on imp.impresora=en.nombre_impresora")
             Next
 
         End If
+
+        FuenteCodigo.Dispose()
+        pfc.Dispose()
+        FuenteArea.Dispose()
+        FuenteNormal.Dispose()
+        FuenteAreaBold.Dispose()
+        FuenteNormalBold.Dispose()
     End Sub
 
 #End Region
