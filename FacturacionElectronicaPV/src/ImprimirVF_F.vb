@@ -57,9 +57,10 @@ Partial Public Class ImprimirVF_F
 
     Private Function CargarLogoTicket() As Boolean
         Dim resultado As Boolean = True
+        Dim lector As DataTableReader = Nothing
         Try
             resultado = True
-            Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader("")
+            lector = bd.ConsultaBD_DataTableReader("")
             If lector.Read() Then
                 Dim ruta As String = Application.StartupPath & ""
                 LogoTicket = New PictureBox()
@@ -67,8 +68,8 @@ Partial Public Class ImprimirVF_F
                 LogoTicket.Width = 90
                 LogoTicket.Height = 80
                 LogoTicket.Load(CStr(ruta & lector("")))
-                lector.Close()
             End If
+            lector.Close()
             lector = bd.ConsultaBD_DataTableReader("")
             If lector.Read() Then
                 ' Stored sizes apply only when the first query produced a logo.
@@ -86,6 +87,8 @@ Partial Public Class ImprimirVF_F
             lector.Close()
         Catch ex As Exception
             resultado = True
+        Finally
+            If lector IsNot Nothing Then lector.Close()
         End Try
         Return resultado
     End Function
@@ -105,6 +108,7 @@ Partial Public Class ImprimirVF_F
         Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader("")
         ' Returns an empty string when there is no row or the value is null.
         If lector.Read() Then url = CStr(IIf(IsDBNull(lector("")), "", lector("")))
+        lector.Close()
         Return url
     End Function
 
@@ -135,6 +139,7 @@ Partial Public Class ImprimirVF_F
         Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader("")
         ' Any returned row means a custom layout is stored.
         If lector.Read() Then usar = False
+        lector.Close()
         Return usar
     End Function
 
