@@ -38,11 +38,9 @@ Partial Public Class ImprimirVF_R
         If codigo > -1 Then
             If Not borratodo Then
                 sql = sql & " and Codigo = " & codigo & " and Linea = " & linea
-                ' This delete runs only when a code is passed and borratodo is False. It matches
-                ' NumFactura and Codigo, so every line with that code goes.
-                bd.GrabacionBD("DELETE FROM [detalle_Factura_temp]  WHERE numFactura = " & numVenta & " and codigo = " & codigo)
             End If
         End If
+        bd.GrabacionBD(sql)
 
     End Sub
     Public Sub AnularDetalle_Factura_Temp(bd As ConexionNet, NumFactura As Long, Optional codigo As Long = -1, Optional linea As Integer = -1)
@@ -198,7 +196,7 @@ Partial Public Class ImprimirVF_R
             Else
                 ' A printer whose name contains "pdf" in any letter case gets no job and no cut.
                 If Not LCase(par_impresoraTicket).Contains("pdf") Then
-                    Dim pd As New PrintDocument()
+                    Using pd As New PrintDocument()
                     pd.PrinterSettings.PrinterName = par_impresoraTicket
                     ' StandardPrintController prints without showing the progress dialog.
                     pd.PrintController = New StandardPrintController()
@@ -212,6 +210,7 @@ Partial Public Class ImprimirVF_R
                     If par_secTicketCorte.Length > 0 Then
                         CortarTicket(par_impresoraTicket, par_secTicketCorte, "")
                     End If
+                    End Using
                 End If
             End If
         Else
