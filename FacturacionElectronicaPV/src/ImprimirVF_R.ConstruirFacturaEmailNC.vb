@@ -23,7 +23,7 @@ Partial Public Class ImprimirVF_R
 
             Dim FECHA_ACTUAL As String = Date.Now.ToString("")
             Dim DATE_TEXTO As String = "Fecha Trans.: "
-            FormatoFactura &= CentrarEncabezado(DATE_TEXTO & ID_FACTURA) & "" & CentrarEncabezado(FECHA_ACTUAL) & vbCrLf
+            FormatoFactura &= CentrarEncabezado(ID_FACTURA) & "" & CentrarEncabezado(DATE_TEXTO & FECHA_ACTUAL) & vbCrLf
 
             FormatoFactura &= "FACTURA: " & drFacturas("ID_FACTURA") & vbCrLf
             FormatoFactura &= "NOTA CREDITO: " & drFacturas("Id_NotaCredito") & " -  ESTACION: " & NOM_ESTACION & vbCrLf
