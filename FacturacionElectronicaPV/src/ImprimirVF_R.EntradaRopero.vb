@@ -151,6 +151,11 @@ Partial Public Class ImprimirVF_R
 
         End If
         alturaPos = 0
+        fuente.Dispose()
+        fuenteNormal.Dispose()
+        fuenteBold.Dispose()
+        fuenteTitulo.Dispose()
+        formato.Dispose()
 
     End Sub
     Public Sub ImpresionRopero(ByVal numCaracteres As Integer, impticket As String, Concepto As String)
@@ -314,6 +319,11 @@ Partial Public Class ImprimirVF_R
 
         End If
         alturaPos = 0
+        fuente.Dispose()
+        fuenteNormal.Dispose()
+        fuenteBold.Dispose()
+        fuenteTitulo.Dispose()
+        formato.Dispose()
 
 
     End Sub
