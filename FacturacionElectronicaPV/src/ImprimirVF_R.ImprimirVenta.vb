@@ -140,6 +140,7 @@ Partial Public Class ImprimirVF_R
 
 
         x = 0
+        fn.Dispose() : fn1.Dispose() : fn2.Dispose() : fn3.Dispose()
     End Sub
 
     ''' <summary>
@@ -388,7 +389,7 @@ Partial Public Class ImprimirVF_R
         If c58a7cbacdbedd0a85a67fdf0c4b1d658 Then
             ' The two zeros stand in for the cash amounts, which the delivery-note path does not
             ' use.
-            c52d866fd4b0dd5eaf80ec54a04fb9a18(impresora, numCaracteres, secuenciaCorte, numVenta, "Albaran", 0, 0, ccbcda077360d3ec160628e90560c7bf2.Image)
+            c52d866fd4b0dd5eaf80ec54a04fb9a18(impresora, numCaracteres, secuenciaCorte, numVenta, "Albaran", 0, 0, If(ccbcda077360d3ec160628e90560c7bf2 Is Nothing, Nothing, ccbcda077360d3ec160628e90560c7bf2.Image))
             Exit Sub
         End If
 
@@ -429,8 +430,11 @@ Partial Public Class ImprimirVF_R
                 prnDoc.PrinterSettings.PrinterName = GlobalImpresora
                 ' StandardPrintController prints without the WinForms progress dialog.
                 prnDoc.PrintController = New StandardPrintController()
-                prnDoc.Print()
-                prnDoc.Dispose()
+                Try
+                    prnDoc.Print()
+                Finally
+                    prnDoc.Dispose()
+                End Try
             End If
 
         Else
