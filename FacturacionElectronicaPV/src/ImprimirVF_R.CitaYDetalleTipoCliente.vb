@@ -43,6 +43,8 @@ Partial Public Class ImprimirVF_R
         ' The number is drawn between asterisks in the barcode font; changing these characters
         ' changes the printed barcode.
         e.Graphics.DrawString("*" & SoftControlNumero & "*", fontFont, Brushes.Black, pageSize, 0, printFormat)
+        fontFont.Dispose()
+        fontCollection.Dispose()
     End Sub
 
     Private Sub imprimir_imagen_REGraphics(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
