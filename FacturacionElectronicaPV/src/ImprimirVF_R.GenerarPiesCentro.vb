@@ -114,9 +114,8 @@ Partial Public Class ImprimirVF_R
         End If
         ret = ret & vbCrLf
 
-        ' Padding never goes below these 34 spaces, so the notice line is at least 34 + 50 = 84
-        ' characters long, whatever the paper width.
-        Dim espacios As String = "                                  "
+        ' Padding starts empty and grows only as far as the paper width needs.
+        Dim espacios As String = ""
         Dim esp As String
         ' The two notices differ only by a leading asterisk (50 vs 51 characters). Both are padded
         ' so they end at column anchoPapel. The extra asterisk moves the start one column left.
@@ -203,7 +202,7 @@ Partial Public Class ImprimirVF_R
     ''' type and number are printed below the footers, one per line, with no labels.
     ''' </summary>
     Private Function GenerarCentroConReferencia(anchoPapel As Integer, serie As Long, fechaReferencia As Date, tipoReferencia As String, numeroReferencia As String) As String
-        Dim ret As String = GenerarTextoCentrado("", anchoPapel)
+        Dim ret As String = GenerarTextoCentrado("", anchoPapel) & vbCrLf
 
         Dim drr As DataTableReader = DBM.ConsultaBD_DataTableReader("")
         While drr.Read
