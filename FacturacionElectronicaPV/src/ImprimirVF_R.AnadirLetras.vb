@@ -192,8 +192,8 @@ Partial Public Class ImprimirVF_R
                 ' never runs.
                 If Total_Factura > CDbl(Importe_Entregado) Then
                     ' Paid less than the total prints the shortfall: total 20 and paid 15 prints
-                    ' 5. CStr gives no fixed decimal count.
-                    Cambio = CStr(Total_Factura - CDbl(Importe_Entregado))
+                    ' 5, formatted with Decimales decimal places.
+                    Cambio = FormatNumber(Total_Factura - CDbl(Importe_Entregado), Decimales)
                     While Cambio.Length < Ancho / 2 - Cadenas.Leer(60119).Length
                         Cambio = Cadenas.Leer(12931) & Cambio
                     End While
