@@ -60,6 +60,7 @@ Partial Public Class ImprimirVF_R
             ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
 
         End If
+        dr.Close()
 
         ' From here on the rows are fixed text and do not depend on the company settings read
         ' above.
@@ -244,8 +245,11 @@ Partial Public Class ImprimirVF_R
                 ' The handler is attached to this PrintDocument only, so disposing it afterwards
                 ' leaves no handler behind for the next ticket.
                 AddHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
-                printDoc.Print()
-                printDoc.Dispose()
+                Try
+                    printDoc.Print()
+                Finally
+                    printDoc.Dispose()
+                End Try
             End If
         Else
             MsgBox("Error al obtener datos Impresora! (VF 4986)", vbInformation)
