@@ -30,7 +30,7 @@ Partial Public Class ImprimirVF_R
                 CadComprobantes = CadComprobantes & RellenaString(Sangria() & Cad(17) & dTReader("RazonSocial") & " ", "", FormatNumber(DescMonto, PuntoVenta), iMaximoCaracter) & lRs
             End While
             sCadenaON = sCadenaON & CadComprobantes
-            Dim SQLCliente = "select Cliente from LoteDeComprobantes where Numero=" & nroPlanilla
+            Dim SQLCliente = "select Cliente, TotalComp, Descuento, PorcentajeDescuento, Recargo, PorcentajeRecargo, Redondeo from LoteDeComprobantes where Numero=" & nroPlanilla
             Dim dTReader1 As DataTableReader = oConexion.ConsultaBD_DataTableReader(SQLCliente)
             If dTReader1.Read Then
                 TotalPlanilla = dTReader1("TotalComp")
