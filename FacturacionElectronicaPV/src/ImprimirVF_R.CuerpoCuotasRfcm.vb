@@ -123,7 +123,7 @@ Partial Public Class ImprimirVF_R
         vXCuerpoFac = vXCuerpoFac & vbNewLine
         vXCuerpoFac = vXCuerpoFac & vbNewLine
         vXCuerpoFac = vXCuerpoFac & vbNewLine
-        vXCuerpoFac = vXCuerpoFac & "Gracias por su compra"
+        vXCuerpoFac = vXCuerpoFac & "Gracias por su compra" & vbNewLine
         vXCuerpoFac = vXCuerpoFac & pintaLineaFactR_Rfcm(Lns_MaxFilImprimi) & vbNewLine
 
         vXFecha = Now.ToShortDateString()
