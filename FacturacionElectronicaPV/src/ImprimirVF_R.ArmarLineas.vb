@@ -285,7 +285,7 @@ Partial Public Class ImprimirVF_R
                 _t &= Mid(texto, pos, ancho) & vbCrLf
                 pos = ancho + 1
                 Do While pos <= texto.Length
-                    If texto.Substring(pos).Length > ancho Then
+                    If texto.Substring(pos - 1).Length > ancho Then
                         _t &= Mid(texto, pos, ancho) & vbCrLf
                         pos += ancho
                     Else
