@@ -143,6 +143,7 @@ Partial Public Class ImprimirVF_R
                     End If
 
                 End If
+                lectorVenta.Close()
             End If
 
             Dim tituloDocumento As String = IIf(IsDBNull(lectorConfig(Cadenas.Obtener(48910))), "", lectorConfig(Cadenas.Obtener(48910)))
@@ -346,6 +347,7 @@ Partial Public Class ImprimirVF_R
                     End If
                 End If
             Loop
+            lectorConfig.Close()
 
             Dim lectorTotales As DataTableReader = conexionBD.ConsultaBD_DataTableReader(Cadenas.Obtener(10713) & sufijoTabla & Cadenas.Obtener(36289) & idVenta)
             If lectorTotales.Read Then
@@ -376,6 +378,7 @@ Partial Public Class ImprimirVF_R
                     recargo = FormatNumber(lectorTotales(Cadenas.Obtener(61697)), decimales)
                 End If
             End If
+            lectorTotales.Close()
         Else
             Dim descripcionVacia As String = Cadenas.Obtener(50075)
             If mostrarClave Then
@@ -411,8 +414,8 @@ Partial Public Class ImprimirVF_R
         If propinaRegistrada > 0 Then
             conceptoPropina = Cadenas.Obtener(93221)
             If CargarSugerenciasPropina() Then
+                total = FormatNumber((propinaRegistrada - montoPropina + CDbl(total)), decimales)
                 montoPropina = propinaRegistrada
-                total = FormatNumber((montoPropina + CDbl(total)), decimales)
                 mostrarSubtotal = True
                 desglosarImpuestos = False
             End If
@@ -560,6 +563,7 @@ Partial Public Class ImprimirVF_R
                         desgloseImpuestos &= FormatearRenglonImpuesto(anchoLinea, lectorImpuestos(Cadenas.Obtener(14896)) & Cadenas.Obtener(50885), FormatNumber(baseImpuesto, decimales), FormatNumber(montoImpuesto, decimales)) & Cadenas.Obtener(50067)
                     End If
                 Loop
+                lectorImpuestos.Close()
             End If
 
             ticket &= desgloseImpuestos
