@@ -54,7 +54,7 @@ Partial Public Class ImprimirVF_R
                 If drRenglon.Read Then
                     FechaComprobante = Format(IIf(IsDBNull(drRenglon.Item("fechaComprobante")), "", drRenglon.Item("fechaComprobante")), SC_VF_Formato_Fecha_NET)
 
-                    serieLetra = IIf(drRenglon.Item("Tiene_Letra") > 0, drRenglon.Item("Letra"), SC_NO_DEFINIDO)
+                    serieLetra = IIf(drRenglon.Item("Tiene_Letra") > 0 AndAlso Not IsDBNull(drRenglon.Item("Letra")), drRenglon.Item("Letra"), SC_NO_DEFINIDO)
                     ' Null becomes -1, so a missing or non-positive number leaves serieNumero
                     ' empty and its line is skipped.
                     Dim n As Integer = IIf(IsDBNull(drRenglon.Item("Numero")) = True, -1, drRenglon.Item("Numero"))
@@ -78,6 +78,7 @@ Partial Public Class ImprimirVF_R
 
                     End If
                 End If
+                drRenglon.Close()
             End If
 
             Dim Documento_Presupuesto_o_Factura As String = IIf(IsDBNull(drEncabezado.Item("Equivalente")), " ", drEncabezado.Item("Equivalente"))
@@ -121,8 +122,8 @@ Partial Public Class ImprimirVF_R
                 End If
             End If
 
-            drEncabezado.Close()
         End If
+        drEncabezado.Close()
         ' Printed even when the configuration query returns no row, so the header always ends with
         ' a separator.
         Cadena += Generar_Linea_Separacion_2(p_AnchoLetra)
