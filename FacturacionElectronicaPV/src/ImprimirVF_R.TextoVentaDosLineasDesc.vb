@@ -144,7 +144,7 @@ Partial Public Class ImprimirVF_R
                 If dtrTotales(Textos.Obtener(14081)) <> 0 Then
                     hayDescuento = True
                     importeDescuento = FormatNumber(dtrTotales(Textos.Obtener(14081)), decimales)
-                    totalSinDescuento = FormatNumber(dtrTotales(Textos.Obtener(10968)) + dtrTotales(Textos.Obtener(14081)), decimales)
+                    totalSinDescuento = FormatNumber(CDbl(total) + dtrTotales(Textos.Obtener(14081)), decimales)
                 End If
                 ' A surcharge shows its own line but leaves the subtotal unchanged.
                 If dtrTotales(Textos.Obtener(61697)) <> 0 Then
