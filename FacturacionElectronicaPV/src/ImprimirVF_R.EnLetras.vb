@@ -87,6 +87,8 @@ Partial Public Class ImprimirVF_R
                         'Asigna decena
                         montStr = Mid(s1, trio, 1)
                         Select Case montStr
+                            Case "0"
+                                sec = 10496
                             ' Units 0 to 5 after a tens 1 set 8426, so the units position adds
                             ' nothing. Above 5, sec stays 10496 and the units word follows.
                             Case "1"
@@ -185,8 +187,8 @@ Partial Public Class ImprimirVF_R
                                     sec = 10496
                                 End If
                         End Select
-                    ' A units digit adds a word only while sec is 10496. A tens digit of 0 has no
-                    ' case and leaves sec as it was.
+                    ' A units digit adds a word only while sec is 10496. A tens digit of 0 sets
+                    ' sec to 10496.
                     Case 1, 4, 7
                         montStr = Mid(s1, trio, 1)
                         Select Case montStr
@@ -223,7 +225,7 @@ Partial Public Class ImprimirVF_R
                         End Select
                 End Select
                 If i = 4 Then
-                    If Mid(s1, 6, 1) <> "0" Or Mid(s1, 5, 1) <> "0" Or Mid(s1, 4, 1) <> "0" Or (Mid(s1, 6, 1) = "0" And Mid(s1, 5, 1) = "0" And Mid(s1, 4, 1) = "0" And Len(s1) <= 6) Then
+                    If Len(s1) <= 6 OrElse Mid(s1, trio - 2, 3) <> "000" Then
                         s0 = s0 + ""
                     End If
                 End If
