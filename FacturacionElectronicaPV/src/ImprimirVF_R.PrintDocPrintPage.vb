@@ -141,9 +141,10 @@ Partial Public Class ImprimirVF_R
                 VariableEncabPos = e.PageSettings.PrintableArea.Width / 2
                 PosicionY += tamLineas
                 ' The QR is drawn at a fixed x of 60 rather than centred. The space reserved below
-                ' it is a fixed 120 plus one line, whatever img.Height turns out to be.
+                ' it is at least 120, or img.Height when taller, plus one line.
                 e.Graphics.DrawImage(img, 60, PosicionY, img.Width, img.Height)
-                PosicionY += 120
+                img.Dispose()
+                PosicionY += Math.Max(120.0F, HeightQR)
                 PosicionY += tamLineas
 
                 If FuncionesComunes.VeriFactuModoOnline(cabecera) Then
@@ -703,8 +704,8 @@ Partial Public Class ImprimirVF_R
         If Propina > 0 Then
             TextoPropinaPie = AString(93221)
             If CargarSugerenciasPropina() Then
+                ImporteBase = FormatNumber(Propina - ImportePropina + ImporteBase, MaxCaracterDecimales)
                 ImportePropina = Propina
-                ImporteBase = FormatNumber(ImportePropina + ImporteBase, MaxCaracterDecimales)
                 descuento = True
                 desc = False
             End If
@@ -1255,5 +1256,10 @@ Partial Public Class ImprimirVF_R
 
 
         VariableEncabPos = 0
+        FuentePV.Dispose()
+        FuenteVF.Dispose()
+        NegritaPV.Dispose()
+        NegritaVF.Dispose()
+        formatoPV.Dispose()
     End Sub
 End Class
