@@ -45,6 +45,7 @@ Partial Public Class ImprimirVF_R
         If dt.Read Then
             res = IIf(IsDBNull(dt("valor")), "", dt("valor"))
         End If
+        dt.Close()
         Return res
     End Function
 
@@ -137,6 +138,7 @@ Partial Public Class ImprimirVF_R
         If dt.Read Then
             res = IIf(IsDBNull(dt("valor")), "", dt("valor"))
         End If
+        dt.Close()
         Return res
     End Function
 
