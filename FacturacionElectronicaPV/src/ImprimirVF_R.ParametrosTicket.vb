@@ -51,7 +51,7 @@ Partial Public Class ImprimirVF_R
                 End If
             End If
         Else
-            bd.GrabacionBD("INSERT INTO genconfig VALUES (104490," & 1 & ",'SI',-1)")
+            bd.GrabacionBD("INSERT INTO genconfig VALUES (104365," & 1 & ",'SI',-1)")
         End If
         reader.Close()
         Return resu
@@ -72,7 +72,7 @@ Partial Public Class ImprimirVF_R
                 End If
             End If
         Else
-            bd.GrabacionBD("INSERT INTO genconfig VALUES (104759," & 1 & ",'SI',-1)")
+            bd.GrabacionBD("INSERT INTO genconfig VALUES (104636," & 1 & ",'SI',-1)")
         End If
         reader.Close()
         Return resu
@@ -106,7 +106,7 @@ Partial Public Class ImprimirVF_R
             End If
         Else
             ' A missing table is created and the check then reports it as existing.
-            BD.GrabacionBD("CREATE TABLE GEN_FAC_CONSECUTIVO ( CODIGO_PV INT ) ")
+            BD.GrabacionBD("CREATE TABLE GEN_FAC_CONSECUTIVO ( CODIGO_PV INT, CON_TIPO_DOCUMENTO VARCHAR(MAX), COD_EMPRESA INT, CON_VALOR_CONSECUTIVO_ULTIMO INT ) ")
             resultado = True
         End If
         drEventos.Close()
@@ -355,11 +355,11 @@ Partial Public Class ImprimirVF_R
     ' Letras de control de impresora.
     Public Sub ImprimirCaracteresImpresoraGenerica(impresora As String, secuenciaCorte As String, puerto As String, Optional nomFuente As String = "Consolas", Optional tamLetra As String = "72")
         If impresora.Length > 0 Then
-            Dim strCadena As String = "\x1B!x"
+            Dim strCadena As String = Chr(&H1B) & "!x"
             ' The match is a case-insensitive substring test, so any printer name containing "p70"
             ' gets the extra sequence.
             If LCase(impresora).Contains("p70") Then
-                strCadena += "\226x"
+                strCadena += Chr(&O226) & "x"
             End If
             RawPrinterHelper.SendStringToPrinter(impresora, strCadena)
             ' The cut is sent only when both the cut sequence and the port are given.
@@ -412,5 +412,6 @@ Partial Public Class ImprimirVF_R
         ' HasMorePages is never set, so each print job is a single page with the string drawn at
         ' the top-left corner.
         ev.Graphics.DrawString(impEstandarP, fuente, Brushes.Black, 0, 0)
+        fuente.Dispose()
     End Sub
 End Class
