@@ -12,16 +12,16 @@ Partial Public Class ImprimirVF_R
         CarImp(2) = ""
         CarImp(3) = ""
         CarImp(4) = ""
-        If UBound(Split(secuencia, "-")) > 0 Then
+        If UBound(Split(secuencia, "-")) >= 0 Then
             CarImp(0) = Split(secuencia, "-")(0)
         End If
-        If UBound(Split(secuencia, "-")) > 1 Then
+        If UBound(Split(secuencia, "-")) >= 1 Then
             CarImp(1) = Split(secuencia, "-")(1)
         End If
-        If UBound(Split(secuencia, "-")) > 2 Then
+        If UBound(Split(secuencia, "-")) >= 2 Then
             CarImp(2) = Split(secuencia, "-")(2)
         End If
-        If UBound(Split(secuencia, "-")) > 3 Then
+        If UBound(Split(secuencia, "-")) >= 3 Then
             CarImp(3) = Split(secuencia, "-")(3)
         End If
         If UBound(Split(secuencia, "-")) >= 4 Then
@@ -108,7 +108,7 @@ Partial Public Class ImprimirVF_R
         For i As Integer = 0 To UBound(Splinea)
             If EsCodigoFormato(Splinea(i)) Then
                 cambiaDobleBlanco = True
-                LineaAux = Splinea(i)
+                LineaAux = Splinea(i).Replace("<", "").Replace(">", "")
                 If esCodigoDeCentrar(Splinea(i)) Then
                     Dim lineaAcumulado As String = PonLineaFormateada(LineaAux, NumFactura, Decimales, esTituloDetalle, cambiaBlancosPor_, TieneFormatoNuevo, "0,00", "0,00", enblanco)
                     acumulado += lineaAcumulado
@@ -121,7 +121,7 @@ Partial Public Class ImprimirVF_R
                 End If
             Else
                 If cambiaDobleBlanco Then
-                    LineaAux += " " + Splinea(i)
+                    LineaAux += " " + Splinea(i).Replace("<", "").Replace(">", "")
                     If esCodigoDeCentrar(Splinea(i)) Then
                         Dim lineaAcumulado As String = PonLineaFormateada(LineaAux, NumFactura, Decimales, esTituloDetalle, cambiaBlancosPor_, TieneFormatoNuevo, "0,00", "0,00", enblanco)
                         acumulado += lineaAcumulado
