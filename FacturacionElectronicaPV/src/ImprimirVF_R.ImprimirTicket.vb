@@ -17,6 +17,7 @@ Partial Public Class ImprimirVF_R
         If drTienda.Read() Then
             ObtenerNumeroTienda = IIf(IsDBNull(drTienda.Item("NumTienda")), C16, drTienda.Item("NumTienda"))
         End If
+        drTienda.Close()
 
     End Function
 
@@ -62,6 +63,7 @@ Partial Public Class ImprimirVF_R
                 ObtenerMostrarPs = IIf(drMostrarEmpresa.Item("MostrarEmpresaPs") = "False", False, True)
             End If
         End If
+        drMostrarEmpresa.Close()
 
     End Function
 
