@@ -242,7 +242,7 @@ Partial Public Class ImprimirVF_R
 
                                 Dim sComentario As String = IIf(IsDBNull(dtrComplementos("sComentario")), "", dtrComplementos("sComentario"))
                                 Dim sComplemento As String = IIf(IsDBNull(dtrComplementos("sComplemento")), "", dtrComplementos("sComplemento"))
-                                Dim iCantidadComplemento As Integer = IIf(IsDBNull(dtrComplementos("iCantidad")), 1, dtrComplementos("iCantidadComplemento"))
+                                Dim iCantidadComplemento As Integer = IIf(IsDBNull(dtrComplementos("iCantidad")), 1, dtrComplementos("iCantidad"))
 
                                 strCodigoCocina = "  * " + sComentario + gCadenaSaltoLinea
 
@@ -254,7 +254,7 @@ Partial Public Class ImprimirVF_R
                                     ' characters.
                                     If strCodigoCocina.Length > longitudLineaDetalleImpresionLocalCocina Then
                                         Dim iPosicion As Integer = 1
-                                        While iPosicion < strCodigoCocina.Length
+                                        While iPosicion <= strCodigoCocina.Length
                                             strTextoComanda += Mid(strCodigoCocina, iPosicion, longitudLineaDetalleImpresionLocalCocina) + gCadenaSaltoLinea
                                             iPosicion += longitudLineaDetalleImpresionLocalCocina
                                         End While
@@ -266,7 +266,7 @@ Partial Public Class ImprimirVF_R
                                     ' unprinted complements of this line and order with the
                                     ' current dispatch id.
                                     conn.Update_BD_Local("tbComplementosLinea", "iID_Envio_Cocina = " + CStr(idEnvio) + ", ", "", False,
-                                                         "iNumeroTransaccion = " & gNumeroTransaccion & " AND iNumeroLineaDetalle = " & dtrGrupo("iNumeroLinea") &
+                                                         "iNumeroTransaccion = " & gNumeroTransaccion & " AND iNumeroLinea = " & dtrGrupo("iNumeroLinea") &
                                                          " AND iNumeroCaja = " & gNumeroCaja & " AND bImpreso = 0" & " AND iNumeroOrden = " & iNumeroOrden, False, "", "", "", -1)
                                 End If
 
