@@ -96,9 +96,9 @@ Partial Public Class ImprimirVF_R
                 Dim fechaHora As String = System.DateTime.Now.ToString(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(12645))
                 Dim etiqueta As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(107908)
                 cadena = Me.c257f0848397b5422b97f3c383fa7914d(etiqueta & Me.c04afefdc47bb9e6b124b77c86c7f3850)
-                ' posY is set here, not advanced. The following rows start one large-font height
-                ' plus one row height from the top, e.g. 16 + 14 = 30 at a medium size of 8.5.
-                posY = Me.c8bfa438ad6265d85f87fd3e652a2796d + altoLinea
+                ' posY is advanced here by one large-font height plus one row height, e.g.
+                ' 16 + 14 = 30 at a medium size of 8.5.
+                posY += Me.c8bfa438ad6265d85f87fd3e652a2796d + altoLinea
                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                 cadena = Me.c257f0848397b5422b97f3c383fa7914d(fechaHora)
                 posY += altoLinea
@@ -321,7 +321,7 @@ Partial Public Class ImprimirVF_R
                                             IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151))), "",
                                                 lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151)))
                                     Dim idComentario As Integer =
-                                            IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))), 1,
+                                            IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))) OrElse IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183))), 1,
                                                 lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183)))
                                     listaComentarios.Add(comentario)
                                 End While
@@ -403,7 +403,7 @@ Partial Public Class ImprimirVF_R
                                                         ' above zero, or the position never advances.
                                                         If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
                                                             Dim posicion As Integer = 1
-                                                            While posicion < textoLinea.Length
+                                                            While posicion <= textoLinea.Length
                                                                 cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
                                                                 posY += altoLinea
                                                                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
@@ -432,7 +432,7 @@ Partial Public Class ImprimirVF_R
                                             If textoLinea.Length > 0 Then
                                                 If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
                                                     Dim posicion As Integer = 1
-                                                    While posicion < textoLinea.Length
+                                                    While posicion <= textoLinea.Length
                                                         cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
                                                         posY += altoLinea
                                                         e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
@@ -501,7 +501,7 @@ Partial Public Class ImprimirVF_R
                                                 IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151))), "",
                                                     lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151)))
                                         Dim idComentario As Integer =
-                                                IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))), 1,
+                                                IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))) OrElse IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183))), 1,
                                                     lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183)))
                                         If comentario.Contains(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109591)) Then  ' se ha encontrado la barra
                                             Dim partes() As String = comentario.Split("/"c)
@@ -513,7 +513,7 @@ Partial Public Class ImprimirVF_R
                                                     If textoLinea.Length > 0 Then
                                                         If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
                                                             Dim posicion As Integer = 1
-                                                            While posicion < textoLinea.Length
+                                                            While posicion <= textoLinea.Length
                                                                 cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
                                                                 posY += altoLinea
                                                                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
@@ -543,7 +543,7 @@ Partial Public Class ImprimirVF_R
                                             If textoLinea.Length > 0 Then
                                                 If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
                                                     Dim posicion As Integer = 1
-                                                    While posicion < textoLinea.Length
+                                                    While posicion <= textoLinea.Length
                                                         cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
                                                         posY += altoLinea
                                                         e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
@@ -679,6 +679,11 @@ Partial Public Class ImprimirVF_R
                     Next
                 End If
                 posX = 0 'reseteamos margen
+                fuente.Dispose()
+                fuenteMedia.Dispose()
+                fuenteNegrita.Dispose()
+                fuenteMediaNegrita.Dispose()
+                centrado.Dispose()
 
             End If
         End If
