@@ -124,7 +124,6 @@ Partial Public Class ImprimirVF_R
         End If
 
         mostrarLogoTA = CargarLogoTA()
-        mostrarLogoTA = True
 
         ' tickEstablecido returns True only when its query finds no row, so the predefined ticket
         ' layout is built only when no row was found.
@@ -193,9 +192,9 @@ Partial Public Class ImprimirVF_R
 
 
     Private Function ImprTelVend() As Boolean
-        ' Any error in the query or the reads is skipped, and the function then returns False, its
+        ' Any error in the query or the reads ends the function, and it then returns False, its
         ' default value.
-        On Error Resume Next
+        On Error GoTo ErrorLectura
         Dim strSql As String = ""
         Dim Datos_Rdr As DataTableReader = bd.ConsultaBD_DataTableReader(strSql)
         If Datos_Rdr.Read Then
@@ -208,6 +207,9 @@ Partial Public Class ImprimirVF_R
             End If
         End If
         On Error GoTo 0
+        Exit Function
+ErrorLectura:
+        ImprTelVend = False
     End Function
 
 
