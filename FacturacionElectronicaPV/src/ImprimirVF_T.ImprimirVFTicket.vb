@@ -330,6 +330,15 @@ Partial Public Class ImprimirVF_T
                 e.Graphics.DrawString(texto, fFequeñoL, Brushes.Black, x, y)
             Next
         End If
+
+        codebarsFont.Dispose()
+        formato2.Dispose()
+        pfc.Dispose()
+        fFequeño.Dispose()
+        fFequeñoL.Dispose()
+        fBFequeño.Dispose()
+        fBFequeñoL.Dispose()
+        formato.Dispose()
     End Sub
 
     Public Sub imprimirResguardoArreglo(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal fechaRecogida As DateTime, ByVal cliente As String, ByVal telefono As String, ByVal num_arreglo As Long, ByVal secuenciaCorte As String, puerto As String)
@@ -465,6 +474,10 @@ Partial Public Class ImprimirVF_T
 
         ' Only the code is drawn, centred at the top of a single page.
         e.Graphics.DrawString(rbConsultaBD(51692) & Me.codigoQr & rbConsultaBD(51692), codebarsFont, Brushes.Black, x, 0, formato2)
+
+        codebarsFont.Dispose()
+        formato2.Dispose()
+        pfc.Dispose()
     End Sub
 
 End Class
