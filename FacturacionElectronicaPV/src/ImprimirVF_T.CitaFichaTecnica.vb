@@ -45,6 +45,7 @@ Partial Public Class ImprimirVF_T
         Else
             Dim FormImprTicket As New frmTicketPantalla(contenidoTicket)
             FormImprTicket.ShowDialog()
+            FormImprTicket.Dispose()
         End If
     End Sub
 
@@ -67,6 +68,7 @@ Partial Public Class ImprimirVF_T
         Else
             Dim FormImprTicket As New frmTicketPantalla(contenidoTicket)
             FormImprTicket.ShowDialog()
+            FormImprTicket.Dispose()
         End If
     End Sub
 
@@ -78,6 +80,7 @@ Partial Public Class ImprimirVF_T
         Dim yPos As Single = 0.0F
         myFont = New Font(FontFamily.GenericMonospace, 10)
         e.Graphics.DrawString("", myFont, System.Drawing.Brushes.Black, xPos, yPos)
+        myFont.Dispose()
     End Sub
 
     ''' <summary>
@@ -213,7 +216,7 @@ Partial Public Class ImprimirVF_T
         'Separador
         ticket += tls.HtmlTagRegleta
 
-        ticket += "PRESUPUESTO"
+        ticket += "PRESUPUESTO" & tls.HtmlTagRetornoCarro
         ticket = ticket & ImprimirLineaTextoExtra(numCaracteres) & tls.HtmlTagRetornoCarro
         Return ticket
     End Function
@@ -227,7 +230,7 @@ Partial Public Class ImprimirVF_T
         Dim cabeceras As System.Data.DataTableReader
         Dim texto As String
         'Titulo
-        ticket = AlinearTexto("RESGUARDO CITA", numCaracteres)
+        ticket = AlinearTexto("RESGUARDO CITA", numCaracteres) & tls.HtmlTagRetornoCarro
 
         'Pintar cabecera
         cabeceras = ObjSQL.ConsultaBD_DataTableReader("SELECT TextoCabecera_VF as ticket from Configuracion;")
