@@ -225,13 +225,13 @@ Partial Public Class ImprimirVF_T
         If _Cadena.Length > _CantidadCaracteresPorColumnaReporteVentas Then
             _CadenaRetorno += Mid(_Cadena, _Tamaño, _CantidadCaracteresPorColumnaReporteVentas) + ConstanteSaltoDeLinea
             _Tamaño = _CantidadCaracteresPorColumnaReporteVentas + 1
-            While _Tamaño < _Cadena.Length
-                If (_Cadena.Substring(_Tamaño).Length > _CantidadCaracteresPorColumnaReporteVentas) Then
+            While _Tamaño <= _Cadena.Length
+                If (_Cadena.Substring(_Tamaño - 1).Length > _CantidadCaracteresPorColumnaReporteVentas) Then
                     _CadenaRetorno += Mid(_Cadena, _Tamaño, _CantidadCaracteresPorColumnaReporteVentas) + ConstanteSaltoDeLinea
                     _Tamaño = _Tamaño + _CantidadCaracteresPorColumnaReporteVentas
                 Else
                     _CadenaRetorno += _Cadena.Substring(_Tamaño - 1) + ConstanteSaltoDeLinea
-                    _Tamaño = _Cadena.Length
+                    _Tamaño = _Cadena.Length + 1
                 End If
             End While
         Else
@@ -261,13 +261,13 @@ Partial Public Class ImprimirVF_T
         If Texto.Length > _CantidadCaracteresPorColumnaReporteVentas Then
             _CadenaRetorno += Mid(Texto, Tamaño, _CantidadCaracteresPorColumnaReporteVentas) + ConstanteSaltoDeLinea
             Tamaño = _CantidadCaracteresPorColumnaReporteVentas + 1
-            While Tamaño < Texto.Length
-                If (Texto.Substring(Tamaño).Length > _CantidadCaracteresPorColumnaReporteVentas) Then
+            While Tamaño <= Texto.Length
+                If (Texto.Substring(Tamaño - 1).Length > _CantidadCaracteresPorColumnaReporteVentas) Then
                     _CadenaRetorno += Mid(Texto, Tamaño, _CantidadCaracteresPorColumnaReporteVentas) + ConstanteSaltoDeLinea
                     Tamaño = Tamaño + _CantidadCaracteresPorColumnaReporteVentas
                 Else
                     _CadenaRetorno += Texto.Substring(Tamaño - 1) + ConstanteSaltoDeLinea
-                    Tamaño = Texto.Length
+                    Tamaño = Texto.Length + 1
                 End If
             End While
         Else
