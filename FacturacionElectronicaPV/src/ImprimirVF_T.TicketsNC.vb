@@ -29,7 +29,7 @@ Partial Public Class ImprimirVF_T
             End If
             ' Rectifying invoices read cuentaDevolucion and all others read cuentaDomiciliada. Id
             ' is an Integer, so only digits are concatenated into the query.
-            Dim Tazz = ComunicacionBD.ConsultaBD_DataTableReader("SELECT top 1 " & tipocuentaBancaria & ",numCompra,sumFactura from Facturas where Facturas.Id=" & CStr(Id))
+            Dim Tazz = ComunicacionBD.ConsultaBD_DataTableReader("SELECT top 1 " & tipocuentaBancaria & ",numCompra,sumFactura,claveTipoRectificativa from Facturas where Facturas.Id=" & CStr(Id))
             If Tazz.Read Then
                 TotalFact = CType(Tazz("sumFactura"), Double)
                 ' Read by position because the column name varies. That column must stay first in
@@ -256,6 +256,7 @@ Partial Public Class ImprimirVF_T
                     End If
                 End If
             End While
+            Tre.Close()
             ' An empty LineasOtras still adds one line break.
             resp = resp & LineasOtras & Chr(27) + Chr(77) + Chr(1)
 
@@ -270,6 +271,7 @@ Partial Public Class ImprimirVF_T
                 TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
+        Tre.Close()
         ' Wrapping is applied even when no footer text was found. Each footer block still adds its
         ' line break.
         TextoPie = AjustarTexto(TextoPie, longitud)
@@ -282,6 +284,7 @@ Partial Public Class ImprimirVF_T
                 TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
+        Tre.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
@@ -292,6 +295,7 @@ Partial Public Class ImprimirVF_T
                 TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
+        Tre.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
@@ -302,6 +306,7 @@ Partial Public Class ImprimirVF_T
                 TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
+        Tre.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
@@ -312,6 +317,7 @@ Partial Public Class ImprimirVF_T
                 TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
+        Tre.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
@@ -324,6 +330,7 @@ Partial Public Class ImprimirVF_T
                     TextoPie += ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
                 End If
             End While
+            Tre.Close()
             resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
         End If
 
