@@ -53,9 +53,9 @@ Partial Public Class ImprimirVF_T
 
             If Not IsDBNull(leLeeArrNota.Item("Cantidad")) Then
                 If leLeeArrNota.Item("Cantidad") > 0 Then
-                    ' The terminal argument is passed to FormatNumber as the number of digits
+                    ' FormatNumber uses the regional settings for the number of digits
                     ' after the decimal point.
-                    Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("Cantidad"), terminal)
+                    Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("Cantidad"))
                     Dim relleno As String = "             "
                     ' The padding starts at 13 spaces and only grows, so the line is never shorter
                     ' than 13 plus the amount's length. With a width of 40 and an 8-character
@@ -70,7 +70,7 @@ Partial Public Class ImprimirVF_T
             If Not IsDBNull(leLeeArrNota.Item("Precio")) Then
                 If leLeeArrNota.Item("Precio") > 0 Then
                     Dim precio As String = ""
-                    precio = FormatNumber(leLeeArrNota.Item("Precio"), terminal)
+                    precio = FormatNumber(leLeeArrNota.Item("Precio"))
                     Dim relleno As String = "             "
                     While relleno.Length < (btAnchoTotal - precio.Length)
                         relleno = relleno & " "
@@ -78,7 +78,7 @@ Partial Public Class ImprimirVF_T
                     resultado = resultado & relleno & precio & vbCrLf
                 End If
             End If
-            Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("divisor"), terminal)
+            Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("divisor"))
 
             ' "/" is floating division, so the label plus number fill half the width, and the next
             ' loop pushes that block into the right half. With a width of 40, "Divisor: " (9
@@ -94,7 +94,7 @@ Partial Public Class ImprimirVF_T
 
             ' Subtotal3 and Total3 are printed only when the Total column equals 3.
             If leLeeArrNota.Item("Total") = 3 Then
-                Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("Subtotal3"), terminal)
+                Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("Subtotal3"))
                 While Cantidad_A_Imprimir.Length < btAnchoTotal / 2 - lblSubtotal.Length
                     Cantidad_A_Imprimir = " " & Cantidad_A_Imprimir
                 End While
@@ -103,7 +103,7 @@ Partial Public Class ImprimirVF_T
                     Cantidad_A_Imprimir = " " & Cantidad_A_Imprimir
                 End While
                 resultado = resultado & Cantidad_A_Imprimir & vbCrLf
-                Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("Total3"), terminal)
+                Cantidad_A_Imprimir = FormatNumber(leLeeArrNota.Item("Total3"))
                 While Cantidad_A_Imprimir.Length < btAnchoTotal / 2 - lblTotal.Length
                     Cantidad_A_Imprimir = " " & Cantidad_A_Imprimir
                 End While
