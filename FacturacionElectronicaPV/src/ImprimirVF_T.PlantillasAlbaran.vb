@@ -135,10 +135,9 @@ Partial Public Class ImprimirVF_T
         b &= LineaSeparadora(ancho) & vbCrLf
 
         Dim FF As String = DateTime.Now.ToShortDateString
-        Dim HH As String = Format(DateTime.Now, "hh:mm")
+        Dim HH As String = Format(DateTime.Now, "HH:mm")
 
-        ' The time is right-aligned in the space left after the date. "hh" is a 12-hour clock with
-        ' no AM/PM marker.
+        ' The time is right-aligned in the space left after the date. "HH" is a 24-hour clock.
         While HH.Length < (ancho - FF.Length)
             HH = " " & HH
         End While
