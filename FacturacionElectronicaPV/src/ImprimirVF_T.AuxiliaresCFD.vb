@@ -54,7 +54,7 @@ Partial Public Class ImprimirVF_T
         cfdSeccionImpuestos += cen(My.Resources.LiteralRuptura, _LineaImprimir) + My.Resources.CadenaSaltoLinea
 
         Dim _ResultadoFormateado As String
-        _ResultadoFormateado = FormatNumber(subTotalNeto, _AnchoPapel)
+        _ResultadoFormateado = FormatNumber(subTotalNeto)
         ' Centred two characters narrower than _vto1, so once the separators are added the amount
         ' lines up with _vto1 when each separator is one character wide.
         _ResultadoFormateado = cen(_ResultadoFormateado, _vto1.Length - 2)
