@@ -49,7 +49,7 @@ Partial Public Class ImprimirVF_T
                 ' Wrapping uses the full width after the prefix, so the first wrapped line carries
                 ' no amount columns.
                 Dim lngTexto As Integer = Longitud - (Len(TextoInicial))
-                Dim Datos() As String = cFormatearCadena(lngTexto, TextoOriginal).Split(vbCrLf)
+                Dim Datos() As String = cFormatearCadena(lngTexto, TextoOriginal).Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For i As Integer = 0 To Datos.Length - 1
                     Dim strTextoImprimir As String = Datos(i).Replace(ChrW(160), "")
 
@@ -288,7 +288,7 @@ Partial Public Class ImprimirVF_T
         If Not (Len(TextoOriginal) < lngTextoLineas) Then
             If Izquierda Then
                 Dim lngTexto As Integer = Longitud - (Len(TextoInicial))
-                Dim Datos() As String = cFormatearCadena(lngTexto, TextoOriginal).Split(vbCrLf)
+                Dim Datos() As String = cFormatearCadena(lngTexto, TextoOriginal).Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For i As Integer = 0 To Datos.Length - 1
                     Dim strTextoImprimir As String = Datos(i).Replace(ChrW(160), "")
 
