@@ -366,7 +366,7 @@ Partial Public Class ImprimirVF_T
                     ' Truncates toward zero to two decimals, whatever nDecimales is. For example,
                     ' 12.349 becomes 12.34 and -12.349 becomes -12.34. A base under 0.01, such as
                     ' 0.004, becomes 0, and that row is then skipped.
-                    dBase = Math.Truncate(100 * dBase) / 100
+                    dBase = CDbl(Math.Truncate(100 * CDec(dBase)) / 100)
 
                     If Not dBase = 0 Then sDesgloseImpuestos = sDesgloseImpuestos & LineaImpuesto(ancho_linea, CStr(RowImpuestos(A.Textos.Obtener(14896)) & A.Textos.Obtener(50885)), FormatNumber(dBase, nDecimales), FormatNumber(dImpuesto, nDecimales)) & A.Textos.Obtener(50067)
                 End While
