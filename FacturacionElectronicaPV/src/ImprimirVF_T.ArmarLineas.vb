@@ -41,8 +41,9 @@ Partial Public Class ImprimirVF_T
             cantidad = ""
         Else
             While Len(cantidad) < 9
-                cantidad = "0" + cantidad + ".000"
+                cantidad = "0" + cantidad
             End While
+            cantidad += ".000"
         End If
         ' Uses the lengths after padding, so an over-long amount or code shrinks the description.
         ' With ancho 40, a 16-digit amount, a 3-character code and no quantity, this leaves 21.
