@@ -138,7 +138,7 @@ Partial Public Class ImprimirVF_T
         'Codigo QR
         Dim colorFondo, colorTexto As Integer
         Dim codificadorQR As QRCodeEncoder
-        Dim imagenQR As Image
+        Dim imagenQR As Image = Nothing
         If textoQR.Length > 0 Then
             ' White background and black modules as ARGB integers.
             colorFondo = Color.FromArgb(255, 255, 255, 255).ToArgb()
@@ -162,11 +162,10 @@ Partial Public Class ImprimirVF_T
                 altoQR = imagenQR.Height
                 paCol = e.PageSettings.PrintableArea.Width / 2
                 paFil += TamCodFacturaQR
-                ' The image is placed at a fixed x of 60, not centred. The cursor then moves a
-                ' fixed 120 regardless of imagenQR.Height, so this gap must stay at least as tall
-                ' as the code produced by scale 3 and the largest expected version.
+                ' The image is placed at a fixed x of 60, not centred. The cursor then moves at
+                ' least 120, or imagenQR.Height when the code is taller.
                 e.Graphics.DrawImage(imagenQR, 60, paFil, imagenQR.Width, imagenQR.Height)
-                paFil += 120
+                paFil += Math.Max(120, imagenQR.Height)
                 paFil += TamCodFacturaQR
                 ' The extra caption under the code appears only in online mode.
                 If FuncionesComunes.VeriFactuModoOnline(bd) Then
@@ -585,11 +584,10 @@ Partial Public Class ImprimirVF_T
                         If drTotales(Cadenas.Obtener(10968)) < 0 Then baseTotal = FormatNumber(drTotales(Cadenas.Obtener(10968)) - drTotales(Cadenas.Obtener(10979)), cuantos_decimales)
                     Else
                         ' Other credit types use total plus tax and then flip the sign of both
-                        ' total and base. CStr of the negated Double drops the fixed decimals, so
-                        ' 121.50 prints as -121.5.
+                        ' total and base, keeping their fixed decimals: 121.50 prints as -121.50.
                         baseTotal = FormatNumber(drTotales(Cadenas.Obtener(10968)) + drTotales(Cadenas.Obtener(10979)), cuantos_decimales)
-                        totalDocumento = CStr(-CDbl(totalDocumento))
-                        baseTotal = CStr(-CDbl(baseTotal))
+                        totalDocumento = FormatNumber(-CDbl(totalDocumento), cuantos_decimales)
+                        baseTotal = FormatNumber(-CDbl(baseTotal), cuantos_decimales)
                     End If
                 End If
                 cuotaTotal = FormatNumber(drTotales(Cadenas.Obtener(10979)), cuantos_decimales)
@@ -794,7 +792,7 @@ Partial Public Class ImprimirVF_T
         Dim numFacturaAbonada As Long
         Dim observacionesServ As String
         If LCase(tipoDocumento) = Cadenas.Obtener(37925) Then
-            linea &= Cadenas.Obtener(50067)
+            linea = Cadenas.Obtener(50067)
             linea &= Cadenas.Obtener(50067)
             linea &= Cadenas.Obtener(50067)
             linea &= Cadenas.Obtener(50888)
@@ -808,6 +806,12 @@ Partial Public Class ImprimirVF_T
                 hora = Cadenas.Obtener(12931) & hora
             Loop
             linea = linea & fecha & hora & Cadenas.Obtener(50067)
+            paCol = 0
+            paFil += TamCodFacturaQR
+            e.Graphics.DrawString(linea, ft2, Brushes.Black, paCol, paFil)
+            For Each parteFinal As String In linea.Split(ControlChars.Cr)
+                paFil += TamCodFacturaQR
+            Next
         Else
             paCol = e.PageSettings.PrintableArea.Width / 2
             If tipoDocumento = Cadenas.Obtener(11540) Then
@@ -985,6 +989,7 @@ Partial Public Class ImprimirVF_T
             linea = FormatearLinea(cadena)
             ' Nothing prints for empty protection text.
             If linea.Length > 0 Then
+                paCol = e.PageSettings.PrintableArea.Width / 2
                 paFil += TamCodFacturaQR
                 e.Graphics.DrawString(linea, ft2, Brushes.Black, paCol, paFil, strFormato)
                 ' Reserves one row per wrapped line of the data-protection text.
@@ -996,8 +1001,9 @@ Partial Public Class ImprimirVF_T
 
         'Lineas finales
         totalLineasFinales = lineasFinales
-        ' Every pass except the last reassigns the filler text. On the last pass linea is left as
-        ' it is, so with exactly one final line it reprints whatever linea last held.
+        ' Every pass except the last reassigns the filler text. linea is set to the filler before
+        ' the loop, so the last pass, which leaves linea as it is, also prints the filler.
+        linea = Cadenas.Obtener(49211)
         For iw As Integer = 1 To totalLineasFinales
             If iw <> totalLineasFinales Then
                 linea = Cadenas.Obtener(49211)
@@ -1026,6 +1032,13 @@ Partial Public Class ImprimirVF_T
                 e.Graphics.DrawString(linea, ft2, Brushes.Black, paCol, paFil)
             Next
         End If
+
+        ft1.Dispose()
+        ft2.Dispose()
+        ft1b.Dispose()
+        ft2b.Dispose()
+        strFormato.Dispose()
+        If imagenQR IsNot Nothing Then imagenQR.Dispose()
 
     End Sub
 
