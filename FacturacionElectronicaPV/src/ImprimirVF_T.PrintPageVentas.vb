@@ -484,18 +484,18 @@ Partial Public Class ImprimirVF_T
                     e.Graphics.DrawString(linea, fuenteDatos, Brushes.Black, ColumnaLetras, ESPLogo)
                 End If
             End While
+            Datos.Close()
 
             DatosTotales = BD.ConsultaBD_DataTableReader("" & tablaEnc & "" & Folio)
             If DatosTotales.Read() Then
                 total = FormatNumber(DatosTotales(""), NumDecimales)
                 ' For this table the subtotal is recomputed as a sum and both values are negated.
-                ' CStr of the negation drops the NumDecimales formatting, so "120.50" becomes
-                ' "-120.5".
+                ' The negated values keep the NumDecimales formatting.
                 subtotal = FormatNumber(DatosTotales("") - DatosTotales(""), NumDecimales)
                 If LCase(tablaEnc) = "" Then
                     subtotal = FormatNumber(DatosTotales("") + DatosTotales(""), NumDecimales)
-                    total = CStr(-CDbl(total))
-                    subtotal = CStr(-CDbl(subtotal))
+                    total = FormatNumber(-CDbl(total), NumDecimales)
+                    subtotal = FormatNumber(-CDbl(subtotal), NumDecimales)
                 End If
                 iva = FormatNumber(DatosTotales(""), NumDecimales)
                 ' descuento stays empty when the value is zero, and that empty string suppresses
@@ -676,7 +676,7 @@ Partial Public Class ImprimirVF_T
         Dim renglones() As String
         Dim renglonesLeyenda() As String
         If LCase(TipoDocumento) = "" Then
-            linea += ""
+            linea = ""
             linea += ""
             linea += ""
             linea += ""
@@ -689,6 +689,12 @@ Partial Public Class ImprimirVF_T
                 horaCorta = " " + horaCorta
             Loop
             linea = linea + fechaCorta + horaCorta + ""
+            ColumnaLetras = 0
+            ESPLogo += Pixeles
+            e.Graphics.DrawString(linea, fuenteDatos, Brushes.Black, ColumnaLetras, ESPLogo)
+            For Each parteFinal As String In linea.Split(ControlChars.Cr)
+                ESPLogo += Pixeles
+            Next
         Else
             ' The fiscal folio and the footers are centred again.
             ColumnaLetras = e.PageSettings.PrintableArea.Width / 2
@@ -859,13 +865,14 @@ Partial Public Class ImprimirVF_T
 
         Dim textoProteccion As String
         Dim renglonesProteccion() As String
-        ' The privacy text centres on whatever ColumnaLetras holds after the preceding block. Y
+        ' The privacy text is centred on half the printable width. Y
         ' advances once per wrapped row, as with the observations.
         If MostarTextoProteccionDatos() Then
             textoProteccion = ObtenerTextoProteccionDatos()
             coma = AjustarTexto(columnasMaximoLineas, textoProteccion)
             linea = TextoLinea(coma)
             If linea.Length > 0 Then
+                ColumnaLetras = e.PageSettings.PrintableArea.Width / 2
                 ESPLogo += Pixeles
                 e.Graphics.DrawString(linea, fuenteDatos, Brushes.Black, ColumnaLetras, ESPLogo, sfCentrado)
                 renglonesProteccion = coma.Split(ControlChars.Cr)
@@ -950,6 +957,9 @@ Partial Public Class ImprimirVF_T
                 ESPLogo += Pixeles
                 e.Graphics.DrawString(linea, fuenteDatos, Brushes.Black, ColumnaLetras, ESPLogo)
             Next
+            fuenteBarras.Dispose()
+            sfBarras.Dispose()
+            coleccionFuentes.Dispose()
         End If
 
         ' lineasFinales adds blank feed rows at the end; zero or a negative value adds none.
@@ -976,6 +986,12 @@ Partial Public Class ImprimirVF_T
                 e.Graphics.DrawString(linea, fuenteDatos, Brushes.Black, ColumnaLetras, ESPLogo)
             Next
         End If
+
+        fuenteCab.Dispose()
+        fuenteDatos.Dispose()
+        fuenteCabBold.Dispose()
+        fuenteDatosBold.Dispose()
+        sfCentrado.Dispose()
 
     End Sub
 
