@@ -53,7 +53,7 @@ Partial Public Class ImprimirVF_T
                 TotalPredecessor = dtr1.Item("total")
                 ' Truncates to two decimals rather than rounding, e.g. 12.349 gives 12.34 and
                 ' -1.239 gives -1.23.
-                TotalPredecessor = Math.Truncate(100 * TotalPredecessor) / 100
+                TotalPredecessor = Math.Truncate(Math.Round(100 * TotalPredecessor, 6)) / 100
                 PagadoPredecessor = dtr1.Item("pagado") - TotalPredecessor
                 PagadoPredecessor = Math.Truncate(100 * PagadoPredecessor) / 100
 
@@ -62,9 +62,9 @@ Partial Public Class ImprimirVF_T
             dtr1.Close()
             Tickets = Tickets & Tickets_Predentante
 
-            ' Only the first row is read (If, not a loop), so with several unsettled debts the
-            ' Paid and total lines show just one of them.
-            dtr2 = conn.ConsultaBD_DataTableReader("Select * from ClientesDeudas where Estado = 0 AND total <>  Pagado AND IdCliente = " & _idcliente)
+            ' The unsettled debts are summed into a single row, so the Paid and total lines
+            ' cover all of them.
+            dtr2 = conn.ConsultaBD_DataTableReader("Select SUM(Total) AS Total, SUM(Pagado) AS Pagado from ClientesDeudas where Estado = 0 AND total <>  Pagado AND IdCliente = " & _idcliente & " HAVING COUNT(*) > 0")
             If dtr2.Read Then
 
                 saldoAnterior = dtr2.Item("Total")
