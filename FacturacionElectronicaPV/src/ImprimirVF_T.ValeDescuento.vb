@@ -194,7 +194,7 @@ Partial Public Class ImprimirVF_T
         dtsTRD = conexionUser.ConsultaBD_DataTableReader(My.Resources.Resources.dtsspiedpagina)
 
         ' If there is no row, the footer stays empty and the block below is skipped.
-        If dtsTRD.Read Then Gaurdar = dtsTRD.Item(My.Resources.Resources.dtsspiedpaginac)
+        If dtsTRD.Read Then Gaurdar = IIf(IsDBNull(dtsTRD.Item(My.Resources.Resources.dtsspiedpaginac)) = True, "", dtsTRD.Item(My.Resources.Resources.dtsspiedpaginac))
         dtsTRD.Close()
 
         Dim Manda As String
@@ -226,7 +226,7 @@ Partial Public Class ImprimirVF_T
         ' The same query as the header is run again, this time for the closing text.
         dtsTRDF = conexionUser.ConsultaBD_DataTableReader(My.Resources.Resources.dtsTR)
 
-        If dtsTRDF.Read Then GaurdarEn = dtsTRDF.Item(My.Resources.Resources.dtsTRDPieEncabezado)
+        If dtsTRDF.Read Then GaurdarEn = IIf(IsDBNull(dtsTRDF.Item(My.Resources.Resources.dtsTRDPieEncabezado)) = True, "", dtsTRDF.Item(My.Resources.Resources.dtsTRDPieEncabezado))
         dtsTRDF.Close()
 
         strAuxiliar = formatostring(GaurdarEn)
@@ -268,6 +268,11 @@ Partial Public Class ImprimirVF_T
             Next
         End If
 
+        stringFontNegrita1.Dispose()
+        stringFont.Dispose()
+        stringFontNegrita1B.Dispose()
+        stringFontB.Dispose()
+        stringAlignCenter.Dispose()
 
     End Sub
 
