@@ -200,7 +200,7 @@ Partial Public Class ImprimirVF_T
         If textoPie.Length = 0 Then
             Dim textoConsulta As String = ""
             Dim readerPie As DataTableReader = conn.ConsultaBD_DataTableReader("SELECT vc_TextoPie FROM tbConfiguracionTicket")
-            If readerPie.Read Then
+            If readerPie.Read AndAlso Not IsDBNull(readerPie("vc_TextoPie")) Then
                 textoConsulta = CStr(readerPie("vc_TextoPie"))
             End If
             readerPie.Close()
@@ -217,7 +217,7 @@ Partial Public Class ImprimirVF_T
                 ' The width check stops the loop when the width is zero or negative, because
                 ' posicion would never advance.
                 While posicion <= textoConsulta.Length AndAlso numCaracteresTicket > 0
-                    If textoConsulta.Substring(posicion).Length > numCaracteresTicket Then
+                    If textoConsulta.Substring(posicion - 1).Length > numCaracteresTicket Then
                         AuxTexto = Mid(textoConsulta, posicion, numCaracteresTicket)
                         posY += Alto
                         e.Graphics.DrawString(AuxTexto, bajarLinea, Brushes.Black, posX, posY, objetoFormatoTexto)
@@ -292,6 +292,8 @@ Partial Public Class ImprimirVF_T
         ' The encoded card number is drawn in the private font at 35 points, between two literal
         ' "L" characters.
         e.Graphics.DrawString("L" & textoFrontal & "L", objPrintFontFrontal, Brushes.Black, posX, posY, objStringFormatFrontal)
+        objPrintFontFrontal.Dispose()
+        privateFonts.Dispose()
 
         For i = 1 To 4
             If i = 4 Then
@@ -323,6 +325,10 @@ Partial Public Class ImprimirVF_T
                 e.Graphics.DrawString(AuxTexto, bajarLinea, Brushes.Black, posX, posY)
             Next
         End If
+        LetraNormal.Dispose()
+        bajarLinea.Dispose()
+        LetraNegrita.Dispose()
+        bajarLineaNegrita.Dispose()
     End Sub
 
     ''' <summary>
