@@ -69,15 +69,19 @@ Partial Public Class ImprimirVF_T
             If dTr.Read Then
                 Dim RutaCarasLogo As String = Application.StartupPath + "\Img_Car\"
                 logoEspecialGlobal = New PictureBox
-                ' A missing or unreadable file throws, and the Catch then also skips the size and
-                ' separator reads below.
-                logoEspecialGlobal.Load(RutaCarasLogo & dTr.Item("val"))
+                ' A missing or unreadable file leaves no logo; the size and separator reads below
+                ' still run.
+                Try
+                    logoEspecialGlobal.Load(RutaCarasLogo & dTr.Item("val"))
+                Catch exLogo As Exception
+                    logoEspecialGlobal = Nothing
+                End Try
             End If
             dTr.Close()
             dTr = bd.ConsultaBD_DataTableReader("Select * from constantesSTPV where var='CLI_DIMENSLOGOPDV'")
             If dTr.Read Then
-                ' The size settings only apply when a logo was loaded.
-                If Not IsNothing(logoEspecialGlobal) Then
+                ' The size settings only apply when a logo was loaded and both sizes are set.
+                If Not IsNothing(logoEspecialGlobal) AndAlso Not IsDBNull(dTr.Item("val")) AndAlso Not IsDBNull(dTr.Item("valNumerico")) Then
 
                     ' Sizes below the minimums are raised to them: a "val" of 1200 becomes 2500
                     ' and a "valNumerico" of 800 becomes 1950.
@@ -173,9 +177,8 @@ Partial Public Class ImprimirVF_T
                     Dim lineaAñadir As String = reemplazarVariable(valor, cod, fact, imprimirDcAriCHK, chkP3o9, "ε", "ε")
                     textoRet = textoRet + lineaAñadir
                     If (valor = ("&P10") Or valor = ("&P11")) And lineaAñadir.Trim().Length = 0 Then
-                        ' This clears everything built so far. Words after this variable are still
-                        ' appended.
-                        textoRet = "" 'Si es Cantidad un vacío, no añadir nada al detalle -2
+                        ' The whole line is skipped, including words after this variable.
+                        Return "" 'Si es Cantidad un vacío, no añadir nada al detalle -2
                     End If
                     marcarEliminacionDetLn = False
                 End If
@@ -196,9 +199,9 @@ Partial Public Class ImprimirVF_T
                 End If
             End If
         Next
-        ' Drops the first character, which is the leading space of a literal word. If the message
-        ' starts with a variable, the first character of its value is lost instead.
-        textoRet = Mid(textoRet, 2)
+        ' Drops the first character, which is the leading space of a literal word, only when the
+        ' message starts with a literal word.
+        If Not EsVariable(cad(0)) Then textoRet = Mid(textoRet, 2)
         If imprimirDcAriCHK And textoRet.Contains(vbCrLf + ("&P25")) Then
             ' Everything before the "&P25" line is dropped. The kept text starts with that line
             ' break.
@@ -241,7 +244,7 @@ Partial Public Class ImprimirVF_T
                 Dim textoFactura_ImprimirFacturaGenerico As String = obtenerTEXTO_CABECERAGenericoValoresDesc(codigoTPVImpr, numFactura, decimalesValor, nombreImpresora) + obtenerLineasTicketGenerico_ValoresDesc(codigoTPVImpr, numFactura, decimalesValor, nombreImpresora, tipoMovimientoDeudasCobros, numCopias)
                 If Not isPromociones Then
                     textoFactura_ImprimirFacturaGenerico = textoFactura_ImprimirFacturaGenerico + vbCrLf + Chr(27) + Chr(100) + Chr(3)
-                    If LCase(nombreImpresora) = "Generic / Text Only" Then
+                    If LCase(nombreImpresora) = "generic / text only" Then
                         textoFactura_ImprimirFacturaGenerico = textoFactura_ImprimirFacturaGenerico + vbCrLf + Chr(27) + Chr(100) + Chr(3)
                     End If
                 End If
