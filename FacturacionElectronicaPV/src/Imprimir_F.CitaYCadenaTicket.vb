@@ -163,8 +163,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT CABECERA_CITA_ONLINE_L2 FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L2")) Then
+                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L2"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -174,8 +174,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT CABECERA_CITA_ONLINE_L3 FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L3")) Then
+                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L3"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -185,8 +185,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT CABECERA_CITA_ONLINE_L4 FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L4")) Then
+                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L4"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -196,8 +196,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT CABECERA_CITA_ONLINE_L5 FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L5")) Then
+                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L5"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -211,8 +211,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT TITULO_CITA_ONLINE FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = _comando.Item("CABECERA_CITA_ONLINE_L1")
+            If Not IsDBNull(_comando.Item("TITULO_CITA_ONLINE")) Then
+                _valor = _comando.Item("TITULO_CITA_ONLINE")
                 ' The QR substitution applies only with a non-empty ImagenQR, a single-person
                 ' ticket, UsarEspaniol off, and a line break in the title.
                 If Me.ImagenQR IsNot Nothing And Not ImprimirVariasPersonas And Not UsarEspaniol And InStr(_valor, vbNewLine) Then
@@ -236,7 +236,7 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
                         End If
                     End If
                 Else
-                    Dim valortitulo As String = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+                    Dim valortitulo As String = VisualizarTicket(_comando.Item("TITULO_CITA_ONLINE"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                     If valortitulo.Trim.Length > 0 Then
                         Resultado = Resultado & valortitulo & vbNewLine
                     End If
@@ -249,8 +249,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT TIENDA_CITA_ONLINE FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("TIENDA_CITA_ONLINE")) Then
+                _valor = VisualizarTicket(_comando.Item("TIENDA_CITA_ONLINE"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -261,8 +261,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT OFICINA_CITA_ONLINE FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("OFICINA_CITA_ONLINE")) Then
+                _valor = VisualizarTicket(_comando.Item("OFICINA_CITA_ONLINE"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -273,8 +273,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT FECHA_CITA_ONLINE FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("FECHA_CITA_ONLINE")) Then
+                _valor = VisualizarTicket(_comando.Item("FECHA_CITA_ONLINE"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
@@ -285,8 +285,8 @@ ELEMENTO DE CONTROL", font1, Brushes.Black, anchop, 0, format1)
         _consulta = "SELECT NUMERO_CITA_ONLINE FROM MYOB_TERMINAL"
         _comando = Con.ConsultaBD_DataTableReader(_consulta)
         If _comando.Read Then
-            If Not IsDBNull(_comando.Item("CABECERA_CITA_ONLINE_L1")) Then
-                _valor = VisualizarTicket(_comando.Item("CABECERA_CITA_ONLINE_L1"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
+            If Not IsDBNull(_comando.Item("NUMERO_CITA_ONLINE")) Then
+                _valor = VisualizarTicket(_comando.Item("NUMERO_CITA_ONLINE"), _numTicket, CaracteresLinea, ImprimirVariasPersonas, UsarEspaniol, False, False)
                 If _valor.Trim.Length > 0 Then
                     Resultado = Resultado & _valor & vbNewLine
                 End If
