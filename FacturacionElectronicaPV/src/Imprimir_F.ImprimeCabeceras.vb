@@ -152,8 +152,10 @@ Partial Public Class Imprimir_F
         ' Every row returned is printed, not just the first. Each row becomes its own centred
         ' line, and rows that centre to blank are dropped.
         While lePt_leer.Read
-            strCadLeida = CentraTexto(CStr(lePt_leer.Item(CadenasProtegidas.Leer(55819))), lngTamanioLinea)
-            If Trim(strCadLeida).Length > 0 Then strCabecera = strCabecera & strCadLeida & CadenasProtegidas.Leer(50067)
+            If Not IsDBNull(lePt_leer.Item(CadenasProtegidas.Leer(55819))) Then
+                strCadLeida = CentraTexto(CStr(lePt_leer.Item(CadenasProtegidas.Leer(55819))), lngTamanioLinea)
+                If Trim(strCadLeida).Length > 0 Then strCabecera = strCabecera & strCadLeida & CadenasProtegidas.Leer(50067)
+            End If
         End While
 
         strCabecera = strCabecera & CadenasProtegidas.Leer(50067)
@@ -216,8 +218,10 @@ Partial Public Class Imprimir_F
 
         lePt_leer = conConnectionString_.ConsultaBD_DataTableReader(CadenasProtegidas.Leer(56884))
         While lePt_leer.Read
-            strCadLeida = CentraTexto(CStr(lePt_leer.Item(CadenasProtegidas.Leer(55819))), lngTamanioLinea)
-            If Trim(strCadLeida).Length > 0 Then strCabecera = strCabecera & strCadLeida & CadenasProtegidas.Leer(50067)
+            If Not IsDBNull(lePt_leer.Item(CadenasProtegidas.Leer(55819))) Then
+                strCadLeida = CentraTexto(CStr(lePt_leer.Item(CadenasProtegidas.Leer(55819))), lngTamanioLinea)
+                If Trim(strCadLeida).Length > 0 Then strCabecera = strCabecera & strCadLeida & CadenasProtegidas.Leer(50067)
+            End If
         End While
 
         strCabecera = strCabecera & CadenasProtegidas.Leer(50067)
