@@ -173,7 +173,7 @@ Partial Public Class Imprimir_F
 
         If lectorGenerico.Read = True Then
 
-            lectorArticulos = oConexionNet.ConsultaBD_DataTableReader("SELECT * FROM F_Venta_Cuerpo_VIEW")
+            lectorArticulos = oConexionNet.ConsultaBD_DataTableReader("SELECT * FROM F_Venta_Cuerpo_VIEW WHERE Numero_Factura = " & Factura)
 
             While lectorArticulos.Read
 
