@@ -53,6 +53,7 @@ Partial Public Class Imprimir_F
                 RETORNO = CStr(DR.Item(CD_TIPOTRIBUTO_DESCRIPCION))
             End If
         End If
+        DR.Close()
         Return RETORNO
     End Function
 
