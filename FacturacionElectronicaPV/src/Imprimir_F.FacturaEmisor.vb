@@ -51,6 +51,7 @@ Partial Public Class Imprimir_F
                         Condicion = IIf(IsDBNull(rDatos("CondicionVenta")), "", rDatos("CondicionVenta"))
                     End If
                 End If
+                rDatos.Close()
             End If
             Dim TipoComprobanteImpresion As String = IIf(IsDBNull(dr("TipoComprob")), "", dr("TipoComprob"))
             ' The type is lowercased before it is compared, so these constants only match if they
