@@ -62,7 +62,7 @@ Partial Public Class Imprimir_F
             rdText = cConn.ConsultaBD_DataTableReader(cQuery)
 
             If rdText.Read Then
-                cRetorno = rdText("DN_PMT")
+                cRetorno = IIf(IsDBNull(rdText("DN_PST")) = True, "", rdText("DN_PST"))
             End If
         End If
 
