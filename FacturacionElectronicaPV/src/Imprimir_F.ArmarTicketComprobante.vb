@@ -122,7 +122,7 @@ Partial Public Class Imprimir_F
                 ' and the total prints as 119.
                 If LCase(TipoTabla) = Textos.Obtener(11540) Then
                     Subtotal = FormatNumber(DrTotales(Textos.Obtener(10968)) + DrTotales(Textos.Obtener(10979)), Decimales)
-                    Total = CStr(-CDbl(Total))
+                    Total = FormatNumber(-CDbl(DrTotales(Textos.Obtener(10968))), Decimales)
                 End If
                 ImpIva = FormatNumber(DrTotales(Textos.Obtener(10979)), Decimales)
                 ' Rounding stays empty when it is zero, which later suppresses its line.
@@ -243,7 +243,7 @@ Partial Public Class Imprimir_F
                         Dim Pos As Integer = 1
                         ' Long observations are cut into width-sized pieces with 1-based Mid. For
                         ' example, 70 characters at width 32 are cut at positions 1, 33 and 65.
-                        Do While Pos < Linea.Length
+                        Do While Pos <= Linea.Length
                             Texto = Texto & Textos.Obtener(66440) & Mid(Linea, Pos, CantCarac) & Textos.Obtener(66449)
                             Pos += CantCarac
                         Loop
