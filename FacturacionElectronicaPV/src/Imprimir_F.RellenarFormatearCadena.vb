@@ -55,7 +55,10 @@ Partial Public Class Imprimir_F
         If pClavePRefijoIngresado = False Then
             Palabra2 = ""
         Else
-            Do While Len(Palabra2) < 9 : Palabra2 = Letras_Cero() & Palabra2 & Letras_Espacio() : Loop
+            Do While Len(Palabra2) < 9
+                Palabra2 = Letras_Cero() & Palabra2
+                If Len(Palabra2) < 9 Then Palabra2 = Palabra2 & Letras_Espacio()
+            Loop
         End If
 
         ' Pipes are not counted here, so the row is longer than Cant. With Cant 48 and fields of
