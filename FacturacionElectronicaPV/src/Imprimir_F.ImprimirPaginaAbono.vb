@@ -447,7 +447,7 @@ Partial Public Class Imprimir_F
 
                 If LCase(sIVA) = Cadenas.Texto(11540) Or LCase(sIVA) = Cadenas.Texto(36417) Then
                     sImporteTotal = FormatNumber(reader2(Cadenas.Texto(10968)) - reader2(Cadenas.Texto(10979)), sFormatoNumero)
-                    sTextoTotal = CStr(-CDbl(sTextoTotal))
+                    sTextoTotal = FormatNumber(-CDbl(sTextoTotal), sFormatoNumero)
                 End If
                 sImporteTotalBaseImponible = FormatNumber(reader2(Cadenas.Texto(10979)), sFormatoNumero)
                 ' sTextoDesc stays empty when the discount is 0. That hides both discount rows
@@ -541,7 +541,7 @@ Partial Public Class Imprimir_F
             Dim iAux2 As Double = CDbl(sTextoTotal)
             If iAux1 < iAux2 Then
                 Dim iAux As Double = iAux2 - iAux1
-                sTextoTmp = FilaImpresionFormateadaF(CStr(iAux), Cadenas.Texto(50415))
+                sTextoTmp = FilaImpresionFormateadaF(FormatNumber(iAux, sFormatoNumero), Cadenas.Texto(50415))
                 sTexto = alinearRigthTextoxLineaImpresionF(sTextoTmp, iCaracteresLinea1)
                 posY = posY + separacion
                 oEvent.Graphics.DrawString(sTexto, fuentePie, System.Drawing.Brushes.Black, posX, posY)
@@ -617,7 +617,7 @@ Partial Public Class Imprimir_F
 
                     ' Math.Truncate cuts to two decimals instead of rounding. For example, 12.349
                     ' becomes 12.34 and -0.004 becomes 0. Rows that end up at 0 are not printed.
-                    lImpuesto2 = Math.Truncate(100 * lImpuesto2) / 100
+                    lImpuesto2 = Math.Truncate(Math.Round(100 * lImpuesto2, 6)) / 100
                     If lImpuesto2 <> 0 Then
                         sTextoDetalleImpuesto = LineasImpuestoIncluidoF(iCaracteresLinea1, readerImporteRetenidoFPor(Cadenas.Texto(14896)) & Cadenas.Texto(50885), FormatNumber(lImpuesto2, sFormatoNumero), FormatNumber(lImpuesto, sFormatoNumero))
                         posY = posY + separacion
@@ -766,6 +766,7 @@ Partial Public Class Imprimir_F
                     posY = posY + separacion
                 Next
             End If
+            fuenteProteccionDatos.Dispose()
         End If
         Dim infoAdicionalCabecera, infoAdicionalCuerpo, sTipoPago, sTextoOrigenCF As String
         infoAdicionalCabecera = ""
@@ -835,6 +836,7 @@ Partial Public Class Imprimir_F
                 posY = posY + 30
                 ' The image is drawn at a fixed x of 60, not at the centre posX set above.
                 oEvent.Graphics.DrawImage(imagen, 60, posY, imagen.Width, imagen.Height)
+                imagen.Dispose()
 
                 Dim iLineaQR As Integer
                 ' Twelve rows move posY down past the QR image. Only row 8 carries the
@@ -877,6 +879,10 @@ Partial Public Class Imprimir_F
                 oEvent.Graphics.DrawString(sTexto, fuentePie, System.Drawing.Brushes.Black, posX, posY)
             Next
         End If
+        fuente.Dispose()
+        fuentePie.Dispose()
+        fuenteNegrita.Dispose()
+        fuenteNegritaPie.Dispose()
     End Sub
 
 End Class
