@@ -497,12 +497,12 @@ Partial Public Class Imprimir_F
                 If LCase(Tabla) = Alvatec.Genesis.Funciones.CodigoPrograma(11540) Then
                     If Devolucion Then
                         ImprimirValoresFebrero = FormatNumber((drTotal.Item(Alvatec.Genesis.Funciones.CodigoPrograma(10968)) - drTotal.Item(Alvatec.Genesis.Funciones.CodigoPrograma(10979))), _numDecimales)
-                        ' Unary minus on a String converts it to Double and back, which drops the
-                        ' FormatNumber grouping and trailing zeros. For example, "1,500.00"
-                        ' becomes "-1500". It is negated in both branches.
-                        ImprimirValoresEnero = -ImprimirValoresEnero
+                        ' The total is converted to Double, negated and formatted again to
+                        ' _numDecimales. For example, "1,500.00" becomes "-1,500.00". It is
+                        ' negated in both branches.
+                        ImprimirValoresEnero = FormatNumber(-CDbl(ImprimirValoresEnero), _numDecimales)
                     Else
-                        ImprimirValoresEnero = -ImprimirValoresEnero
+                        ImprimirValoresEnero = FormatNumber(-CDbl(ImprimirValoresEnero), _numDecimales)
                     End If
                 End If
                 ImprimirValoresMarzo = FormatNumber(drTotal.Item(Alvatec.Genesis.Funciones.CodigoPrograma(10979)), _numDecimales)
@@ -818,6 +818,7 @@ Partial Public Class Imprimir_F
                     Clm += IncY
                 Next
             End If
+            TamFont6.Dispose()
         End If
 
         'CODIGO QR
@@ -857,6 +858,7 @@ Partial Public Class Imprimir_F
                         ' rather than being centered on it.
                         e.Graphics.DrawString(StrTextoCliente, FontDat, Brushes.Black, Ln, Clm)
                     Next
+                    img_qr.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -890,6 +892,9 @@ Partial Public Class Imprimir_F
                 Clm = Clm + IncY
                 e.Graphics.DrawString(StrTextoCliente, FontDat, Brushes.Black, Ln, Clm)
             Next
+            FontReg35.Dispose()
+            modeloImpr.Dispose()
+            pfc.Dispose()
 
         End If
 
@@ -920,6 +925,11 @@ Partial Public Class Imprimir_F
             Next
 
         End If
+        FontReg.Dispose()
+        FontDat.Dispose()
+        FontRegB.Dispose()
+        FontDatB.Dispose()
+        modeloImpresora.Dispose()
     End Sub
 
 End Class
