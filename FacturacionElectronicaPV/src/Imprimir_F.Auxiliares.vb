@@ -179,8 +179,11 @@ Partial Public Class Imprimir_F
         Dim W_dr As DataTableReader
         W_dr = W_Conexion.ConsultaBD_DataTableReader(W_sql)
         If W_dr.Read Then
-            Return IIf(W_dr("valor") = "N", True, False)
+            Dim W_valor As Boolean = IIf(W_dr("valor") = "N", True, False)
+            W_dr.Close()
+            Return W_valor
         Else
+            W_dr.Close()
             Return False
         End If
     End Function
@@ -255,7 +258,11 @@ Partial Public Class Imprimir_F
         ' ESPECIALES: ||^X^".
         If xCondicionesEspeciales And InStr(xDetalle, "||") Then 'Cambio por modificación ley 1480: eliminación de la garantía legal
             Dim res As String = Mid(xDetalle, 1, xDetalle.IndexOf("||"))
-            xDetalle = xDetalle.Replace(res, "CONDICIONES ESPECIALES: ")
+            If res.Length > 0 Then
+                xDetalle = xDetalle.Replace(res, "CONDICIONES ESPECIALES: ")
+            Else
+                xDetalle = "CONDICIONES ESPECIALES: " & xDetalle
+            End If
 
         End If
 
