@@ -37,6 +37,7 @@ Partial Public Class Imprimir_F
         Dim ttelefono As String = S.R._TELEFONO
         Dim TWebCliente As String = S.R._WEBCLIENTE
         Dim tcp As String = S.R._CP
+        Dim tclienteID As String = ""
 
         Dim sqlconsventa As String
         Dim rv As DataTableReader
@@ -79,11 +80,11 @@ Partial Public Class Imprimir_F
                 tcliente = IIf(IsDBNull(rv("empresa")), S.TXT._ClienteGeneral, rv("empresa"))
                 tdireccion = IIf(IsDBNull(rv("direccion")), "", rv("direccion"))
                 tpoblacion = IIf(IsDBNull(rv("ciudad")), "", rv("ciudad"))
+                tclienteID = IIf(IsDBNull(rv("idcliente")), "", rv("idcliente").ToString())
 
-                ' Both phone columns go through FormatNumber with cabecerapersonal digits after
-                ' the decimal point and the culture's default grouping.
-                ttelefono = FormatNumber(rv("telefono1"), cabecerapersonal, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
-                TWebCliente = FormatNumber(rv("telefono2"), cabecerapersonal, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+                ' Both phone columns print as stored. A null phone prints nothing on that line.
+                ttelefono = IIf(IsDBNull(rv("telefono1")), "", rv("telefono1").ToString())
+                TWebCliente = IIf(IsDBNull(rv("telefono2")), "", rv("telefono2").ToString())
 
                 ' tcp is filled from obtenerRecepcionVenta, and this is the value the
                 ' RecepcionadaPor line prints.
@@ -106,7 +107,7 @@ Partial Public Class Imprimir_F
         ElseIf unidad = UCase(S.TXT._Cliente) Then
             textocabecera = tcliente
         ElseIf unidad = UCase("clienteID") Then
-            textocabecera = S.TXT._Fecha & fechaactual
+            textocabecera = tclienteID
         ElseIf unidad = UCase(S.TXT._Telefono) Then
             textocabecera = ttelefono
         ElseIf unidad = UCase("Abono") Then
