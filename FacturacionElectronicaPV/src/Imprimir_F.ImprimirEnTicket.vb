@@ -178,13 +178,14 @@ Partial Public Class Imprimir_F
         ' 12.50, with locale grouping.
         Dim totalTexto As String = FormatNumber(totalPedido, intDigitos)
         totalTexto = limpiarTexto(totalTexto)
-        ' cabY is advanced only once here, so the label and the total are drawn at the same
-        ' height.
+        ' cabY is advanced before the label and again before the total, so each is drawn on its
+        ' own line.
         cabY += cmr
         textoLinea = limpiarTexto("")
         e.Graphics.DrawString(textoLinea, drawFont2, Brushes.Black, cabX, cabY, alineacion)
 
         textoLinea = limpiarTexto(totalTexto)
+        cabY += cmr
         cabX = e.PageSettings.PrintableArea.Width / 2
         e.Graphics.DrawString(textoLinea, drawFont2, Brushes.Black, cabX, cabY, alineacion)
 
@@ -317,6 +318,15 @@ Partial Public Class Imprimir_F
                 e.Graphics.DrawString(textoLinea, drawFont2, Brushes.Black, cabX, cabY)
             Next
         End If
+
+        fuente.Dispose()
+        formatoString.Dispose()
+        pfc.Dispose()
+        drawFont.Dispose()
+        drawFont2.Dispose()
+        drawFontN.Dispose()
+        drawFont2N.Dispose()
+        alineacion.Dispose()
     End Sub
 #End Region
 
