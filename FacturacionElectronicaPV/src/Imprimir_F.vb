@@ -89,6 +89,7 @@ Partial Public Class Imprimir_F
             ' A null value becomes an empty string, as does a missing row.
             dato = IIf(IsDBNull(ODbr("Valor_Conf")), "", ODbr("Valor_Conf"))
         End If
+        ODbr.Close()
         Return dato
     End Function
 
@@ -146,10 +147,13 @@ Partial Public Class Imprimir_F
                 PicLogoTicket.Height = 80
                 ' The file name comes from Item_L_t and is resolved two folders above the startup
                 ' path, inside Images.
-                PicLogoTicket.Load(path & ODbr.Item("Item_L_t"))
+                Dim archivo = path & ODbr.Item("Item_L_t")
+                ODbr.Close()
+                PicLogoTicket.Load(archivo)
+            Else
                 ODbr.Close()
             End If
-            ODbr = bd.ConsultaBD_DataTableReader("Select Width_I_t, Height_I_t from Imagenes_Ticket")
+            ODbr = bd.ConsultaBD_DataTableReader("Select Width_I_t, Height_I_t, c_p_X_Pos_Imp_TC from Imagenes_Ticket")
             If ODbr.Read Then
                 ' Sizes are applied only if a logo was loaded by the first query.
                 If Not IsNothing(PicLogoTicket) Then
@@ -167,7 +171,7 @@ Partial Public Class Imprimir_F
 
             ODbr.Close()
         Catch excepcion As Exception
-            ImgEx = True
+            ImgEx = False
         End Try
         Return ImgEx
     End Function
@@ -183,6 +187,7 @@ Partial Public Class Imprimir_F
         If ODbr.Read Then
             falta = False
         End If
+        ODbr.Close()
         Return falta
     End Function
 
