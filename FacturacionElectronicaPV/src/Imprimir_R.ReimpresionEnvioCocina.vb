@@ -34,6 +34,7 @@ Partial Public Class Imprimir_R
                 bd.GrabacionBD("delete from FacturasTemp_imp where NumFactura=" & numVenta & " and Codigo=" & codigo)
             End If
         End If
+        bd.GrabacionBD(sql)
 
     End Sub
 
