@@ -33,8 +33,11 @@ Partial Public Class Imprimir_R
 
                 ' Print returns only after the page handler has run, so the caller's cut is sent
                 ' after this job.
-                pd.Print()
-                pd.Dispose()
+                Try
+                    pd.Print()
+                Finally
+                    pd.Dispose()
+                End Try
             End If
         Else
             MsgBox("Se necesita obtener el nombre de la impresora, revise su configuración.", MsgBoxStyle.Information)
@@ -153,6 +156,11 @@ Partial Public Class Imprimir_R
         '----------------------------------------------------------FIN ENTRADA SALIDA PRENDAS-----------------------------------------------------------------------
 
         x = 0
+        fuente.Dispose()
+        fuente8.Dispose()
+        fuenteN.Dispose()
+        fuente8N.Dispose()
+        formato.Dispose()
     End Sub
 
     Public Sub ImpresionRopero(ByVal numCaracteres As Integer, ByVal impticket As String, ByVal Concepto As String)
@@ -323,6 +331,10 @@ Partial Public Class Imprimir_R
         '----------------------------------------------------------FIN ENTRADA SALIDA PRENDAS-----------------------------------------------------------------------
 
         x = 0
+        fuente.Dispose()
+        fuente8.Dispose()
+        fuenteN.Dispose()
+        fuente8N.Dispose()
     End Sub
 
     Private Function EstablecerLineaticketRopero(ByVal numCaracteres As Integer, ByVal impticket As String, ByVal Concepto As String) As String
