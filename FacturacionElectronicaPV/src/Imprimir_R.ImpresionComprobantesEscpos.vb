@@ -133,6 +133,10 @@ Partial Public Class Imprimir_R
         End If
 
         xIzq = 0
+        font_Normal.Dispose()
+        font_Grande.Dispose()
+        font_Bold.Dispose()
+        font_Bold_Grande.Dispose()
 
     End Sub
 
@@ -401,7 +405,9 @@ Partial Public Class Imprimir_R
         If _EsFacturaBoleta Then
             ' The summary branch passes the fixed text "Factura" and zero amounts instead of sale
             ' lines, entrega and cambio.
-            ImprimirTicketResumen(impresora, numCaracteres, secuenciaCorte, numVenta, "Factura", 0, 0, PictureBoxLogo.Image)
+            Dim logo As Image = Nothing
+            If Not IsNothing(PictureBoxLogo) Then logo = PictureBoxLogo.Image
+            ImprimirTicketResumen(impresora, numCaracteres, secuenciaCorte, numVenta, "Factura", 0, 0, logo)
         Else
             Dim imprOK As Boolean = ComprobarImpresora()
             Dim msg As String = CabeceraVenta(numCaracteres, numVenta, _con_AutoCab, False, True) +
