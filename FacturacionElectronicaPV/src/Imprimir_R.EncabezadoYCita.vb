@@ -29,6 +29,8 @@ Partial Public Class Imprimir_R
         ' Chr(42) is '*' and frames the user code on both sides. The Ancho value and centre
         ' alignment centre the text on that x position.
         e.Graphics.DrawString(Chr(42) & cod_usuario & Chr(42), fnt, Brushes.Black, Ancho, 0, sf)
+        fnt.Dispose()
+        privateFonts.Dispose()
 
     End Sub
 
