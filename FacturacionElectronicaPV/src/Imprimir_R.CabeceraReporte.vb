@@ -177,7 +177,7 @@ Partial Public Class Imprimir_R
                                                   ByVal _Fe_Referencia As Date, ByVal _Tx_Referencia1 As String, _
                                                   ByVal _Tx_Referencia2 As String) As String
 
-        Dim _Tx_DatosReporte As String = Tx_CentrarTexto("", _MaxLen)
+        Dim _Tx_DatosReporte As String = Tx_CentrarTexto("", _MaxLen) & vbCrLf
         Dim _Tabladoc As DataTableReader = CnxBD.ConsultaBD_DataTableReader("")
 
         While _Tabladoc.Read
