@@ -180,10 +180,10 @@ Partial Public Class Imprimir_R
                 Dim textoCambio As String = "0.00"
                 ' pagaCon is converted to Double for the comparison and subtraction. Non-numeric
                 ' text throws InvalidCastException.
-                If totalDocumento > pagaCon Then
+                If pagaCon > totalDocumento Then
                     ' The difference is converted with default formatting, so 12.5 prints as
                     ' "12.5", not "12.50".
-                    textoCambio = totalDocumento - pagaCon
+                    textoCambio = pagaCon - totalDocumento
                     While textoCambio.Length < (anchoTicket / 2 - "   Su Cambio: $ ".Length)
                         textoCambio = " " & textoCambio
                     End While
