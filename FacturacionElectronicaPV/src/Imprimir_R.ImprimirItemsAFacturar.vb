@@ -29,7 +29,7 @@ Partial Public Class Imprimir_R
                 ' The price is cut to two decimals, not rounded. For example, 12.349 becomes
                 ' 1234.9, then 1234, then 12.34. Truncation goes toward zero, so -12.349 becomes
                 ' -12.34.
-                lCantidadParaFacturar = 100 * lCantidadParaFacturar
+                lCantidadParaFacturar = 100 * CDec(lCantidadParaFacturar)
 
 
                 lCantidadParaFacturar = Math.Truncate(lCantidadParaFacturar) / 100
