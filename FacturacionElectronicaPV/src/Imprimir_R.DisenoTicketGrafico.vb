@@ -40,31 +40,33 @@ Partial Public Class Imprimir_R
 
 
             consulta = "INSERT INTO " & cTablaTempTicket & " VALUES (" & 0 & "," & cCampoValor
-            consulta = consulta & cIntroducidoPor & dtr(cCampoNombreEmpresa) & cFinCampo
+            consulta = consulta & cIntroducidoPor & Replace(dtr(cCampoNombreEmpresa) & "", "'", "''") & cFinCampo
             conexion.Insert_BD_Local(cTablaTempTicket, consulta, "", False, "")
 
             consulta = "INSERT INTO " & cTablaTempTicket & " VALUES (" & 1 & "," & cCampoValor
             ' A null address or phone becomes cCampoNulo, while a null phone pair or NIF becomes
             ' an empty string.
-            consulta = consulta & cIntroducidoPor & IIf(IsDBNull(dtr(cCampoDireccion)), cCampoNulo, dtr(cCampoDireccion)) & cFinCampo
+            consulta = consulta & cIntroducidoPor & IIf(IsDBNull(dtr(cCampoDireccion)), cCampoNulo, Replace(dtr(cCampoDireccion) & "", "'", "''")) & cFinCampo
             conexion.Insert_BD_Local(cTablaTempTicket, consulta, "", False, "")
 
             consulta = "INSERT INTO " & cTablaTempTicket & " VALUES (" & 2 & "," & cCampoValor
             ' Mobile and landline are joined with cPuntoYComa even when one side is empty, so the
             ' separator is always present.
-            consulta = consulta & cIntroducidoPor & IIf(IsDBNull(dtr(cCampoMovilesAtencionCliente)), "", dtr(cCampoMovilesAtencionCliente)) & cPuntoYComa & IIf(IsDBNull(dtr(cCampoFijo)), "", dtr(cCampoFijo)) & cFinCampo
+            consulta = consulta & cIntroducidoPor & Replace(IIf(IsDBNull(dtr(cCampoMovilesAtencionCliente)), "", dtr(cCampoMovilesAtencionCliente)) & "", "'", "''") & cPuntoYComa & Replace(IIf(IsDBNull(dtr(cCampoFijo)), "", dtr(cCampoFijo)) & "", "'", "''") & cFinCampo
             conexion.Insert_BD_Local(cTablaTempTicket, consulta, "", False, "")
 
             consulta = "INSERT INTO " & cTablaTempTicket & " VALUES (" & 3 & "," & cCampoValor
-            consulta = consulta & cIntroducidoPor & concatenarEspacios() & "N.I.F: " & IIf(IsDBNull(dtr(cCampoNIF)), "", dtr(cCampoNIF)) & cFinCampo
+            consulta = consulta & cIntroducidoPor & concatenarEspacios() & "N.I.F: " & Replace(IIf(IsDBNull(dtr(cCampoNIF)), "", dtr(cCampoNIF)) & "", "'", "''") & cFinCampo
             conexion.Insert_BD_Local(cTablaTempTicket, consulta, "", False, "")
 
             consulta = "INSERT INTO " & cTablaTempTicket & " VALUES (" & 4 & "," & cCampoValor
-            consulta = consulta & cIntroducidoPor & "Telef.: " & IIf(IsDBNull(dtr(cCampoTelefono)), cCampoNulo, dtr(cCampoTelefono)) & cFinCampo
+            consulta = consulta & cIntroducidoPor & "Telef.: " & IIf(IsDBNull(dtr(cCampoTelefono)), cCampoNulo, Replace(dtr(cCampoTelefono) & "", "'", "''")) & cFinCampo
             conexion.Insert_BD_Local(cTablaTempTicket, consulta, "", False, "")
 
 
         End If
+
+        dtr.Close()
 
         ' Row 5 has no text and prints as a blank line between the header and the notices.
         consulta = "INSERT INTO " & cTablaTempTicket & " VALUES (" & 5 & "," & cCampoValor
