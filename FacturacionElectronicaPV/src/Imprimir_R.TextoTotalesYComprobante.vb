@@ -27,7 +27,7 @@ Partial Public Class Imprimir_R
             Dim importe As Double = CDbl(lector.Item(A.Cadenas.Texto(14838)))
             ' Truncates toward zero rather than rounding, so 12.349 prints as 12.34 and -1.239 as
             ' -1.23.
-            importe = Math.Truncate(importe * 100) / 100
+            importe = Math.Truncate(Math.Round(importe * 100, 6)) / 100
             Dim diferencia As Double = lector.Item(A.Cadenas.Texto(10968)) - importe
             diferencia = Math.Truncate(diferencia * 100) / 100
             lineasDetalle = lineasDetalle _
