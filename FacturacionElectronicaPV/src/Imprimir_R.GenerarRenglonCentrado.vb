@@ -8,9 +8,9 @@ Partial Public Class Imprimir_R
         End If
 
         ' The marker overrides the passed alignment and is removed so it never prints.
-        If prRenglon.Contains(Chr(61695)) Then
+        If prRenglon.Contains(ChrW(61695)) Then
             prHorizontalAlignmentOrig = HorizontalAlignment.Center
-            prRenglon = prRenglon.Replace(Chr(61695), "")
+            prRenglon = prRenglon.Replace(ChrW(61695), "")
         End If
 
         ' Empty text, even text holding only the marker, returns "" with no line break.
