@@ -355,7 +355,7 @@ Partial Public Class Imprimir_R
         If propinaSugerida > 0 Or esDomicilio Then
             conceptoPropina = ""
             conceptoPropina = ObtenerConceptoPropina(porcentajePropina, conceptoPropinaBase)
-            If Len(conceptoPropina) > 0 And porcentajePropina > 0 Then
+            If Len(conceptoPropina) > 0 And porcentajePropina > 0 And subtotal.Length > 0 Then
                 ' subtotal must hold a number here, because CDbl needs one; it is only filled when
                 ' the totals row was read. Example: subtotal 50.00 at 10% gives a tip of 5.00,
                 ' which is added to total.
@@ -372,8 +372,8 @@ Partial Public Class Imprimir_R
         If propinaSugerida > 0 Then
             conceptoPropina = ""
             If CargarSugerenciasPropina() Then
+                total = FormatNumber(propinaSugerida - propina + CDbl(total), decimales)
                 propina = propinaSugerida
-                total = FormatNumber(propina + CDbl(total), decimales)
                 mostrarSubtotal = True
                 desglosarImpuestos = False
             End If
@@ -388,6 +388,7 @@ Partial Public Class Imprimir_R
                 ' The surcharge percentage applies to the discounted subtotal and, separately, to
                 ' the tax. Example: subtotal 100.00, discount 10.00, 5% gives a surcharge of 4.50;
                 ' tax 16.00 gives 0.80 more tax.
+                If impuesto.Length = 0 Then impuesto = "0"
                 Dim recargoImpuesto As Double = CDbl(impuesto) * (porcentajeRecargo / 100)
                 If descuento.Length > 0 Then
                     recargoCalculado = (CDbl(subtotal) - CDbl(descuento)) * (porcentajeRecargo / 100)
