@@ -203,12 +203,9 @@ Partial Public Class Imprimir_R
         End If
 
         ' total holds the formatted text here, so CDbl parses it back with the current
-        ' culture. CStr then drops the fixed decimals: "100.00" minus "10.00" plus "2.00"
-        ' gives "92", not "92.00".
-        If dcto_bs.Length > 0 Then total = CStr(CDbl(total) - CDbl(dcto_bs))
-        ' The second amount is added to the total, not subtracted, even though it is printed
-        ' with the same label and prefix as the discount.
-        If dcto_bs_adic.Length > 0 Then total = CStr(CDbl(total) + CDbl(dcto_bs_adic))
+        ' culture. The stored total already excludes the discount and, as in the sibling
+        ' tickets, holds the second amount, so it is only kept at cant_dec places.
+        If dcto_bs.Length > 0 Or dcto_bs_adic.Length > 0 Then total = FormatNumber(CDbl(total), cant_dec)
 
         linea = CStr(LineaTotal(total, etiqueta_total))
         ' -1 is none of HorizontalAlignment's named values (Left 0, Right 1, Center 2), so the
@@ -219,8 +216,7 @@ Partial Public Class Imprimir_R
         Dim son As String
         If mostrar_literal Then
             result += Cadenas.c2116125bdef47f9f4bdc5304693b00c1(66733)
-            ' total may have lost its decimals through the discount steps, so it is formatted
-            ' again to cant_dec before being spelled out.
+            ' total is formatted again to cant_dec before being spelled out.
             son = FormatNumber(total, cant_dec)
             ' Order matters. Every occurrence of the first string is stripped before the
             ' second string is turned into it, so afterwards only the converted occurrences
@@ -240,7 +236,7 @@ Partial Public Class Imprimir_R
             result += Cadenas.c2116125bdef47f9f4bdc5304693b00c1(66464)
             result += Cadenas.c2116125bdef47f9f4bdc5304693b00c1(66440) + FilaTresColumnas(ancho, titulo_impuesto_1, titulo_impuesto_2, etiqueta_descuento) + Cadenas.c2116125bdef47f9f4bdc5304693b00c1(66449)
             ' The preview shows a single sample tax row instead of querying.
-            If num_venta = -1 Then
+            If num_venta < 0 Then
                 tabla_impuestos = FilaTresColumnas(ancho, Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50454), Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50463), Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50480)) + Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50067)
             Else
                 consulta_impuestos = Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50491) & tabla_detalle & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50542) & tabla_detalle & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(103041) & tabla_detalle & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(114659) & tabla_detalle & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(14537) & tabla_venta & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(15352) & tabla_detalle & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(2222) & campo_id & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(14571) & tabla_venta & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(14574) & tabla_detalle & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(2222) & campo_id & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(14603) & num_venta & Cadenas.c2116125bdef47f9f4bdc5304693b00c1(50762)
