@@ -354,7 +354,11 @@ Partial Public Class Imprimir_R
                                 ItemMultilinea += " "
                             End While
 
-                            resultado = (resultado & ChrW(27) & ChrW(71) & ItemMultilinea & precioUnitario & importe)
+                            If (i = lineas.Length() - 1) Then 'La ULTIMA
+                                resultado = (resultado & ChrW(27) & ChrW(71) & ItemMultilinea & precioUnitario & importe)
+                            Else
+                                resultado = (resultado & ChrW(27) & ChrW(71) & ItemMultilinea & vbCrLf)
+                            End If
                         End If
                     End If
                 Next
