@@ -281,7 +281,7 @@ Partial Public Class Imprimir_R
                     If Serie.ToLower = A.Z(10649) Or Serie.ToLower = A.Z(10682) Then
                         Dim query2 = A.Z(102450) & Serie & A.Z(10742) & FacturaOriginal
                         Dim ds3 = ConexionBDLocal.ConsultaBD_DataTableReader(query2)
-                        If ds3.Read Then NomRepartidor = IIf(IsDBNull(ds3.Item(A.Z(102503))), "", ds3.Item(A.Z(102530)))
+                        If ds3.Read Then NomRepartidor = IIf(IsDBNull(ds3.Item(A.Z(102503))) OrElse IsDBNull(ds3.Item(A.Z(102530))), "", ds3.Item(A.Z(102530)))
                         ds3.Close()
                     End If
                 End If
@@ -1257,5 +1257,10 @@ Partial Public Class Imprimir_R
         End If
         ' Leaves the shared x position at 0 for the next use.
         Larguraservicios = 0
+        FuenteTitulo.Dispose()
+        Fuente.Dispose()
+        FuenteGrande.Dispose()
+        FuenteGrandeNegrita.Dispose()
+        stringFormat.Dispose()
     End Sub
 End Class
