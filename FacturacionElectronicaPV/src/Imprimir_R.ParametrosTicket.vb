@@ -46,7 +46,7 @@ Partial Public Class Imprimir_R
                 End If
             End If
         Else
-            Call bd.GrabacionBD("insert into ParamVenta(Codigo,Texto,Valor) values (104490,'Centrar bloque Imp',1)")
+            Call bd.GrabacionBD("insert into ParamVenta(Codigo,Texto,Valor) values (104365,'Centrar bloque Imp',1)")
         End If
         dr0.Close()
         Return centrado
@@ -68,7 +68,7 @@ Partial Public Class Imprimir_R
                 End If
             End If
         Else
-            Call bd.GrabacionBD("insert into ParamVenta(Codigo,Texto,Valor) values (104759,'Centrar bloque Gracias',1)")
+            Call bd.GrabacionBD("insert into ParamVenta(Codigo,Texto,Valor) values (104636,'Centrar bloque Gracias',1)")
         End If
         dr0.Close()
         Return centrado
@@ -431,6 +431,7 @@ Partial Public Class Imprimir_R
         ' HasMorePages is never set, so exactly one page is printed, with the text drawn at the
         ' top-left corner.
         e.Graphics.DrawString(texto, font, Brushes.Black, 0, 0)
+        font.Dispose()
     End Sub
 
 End Class
