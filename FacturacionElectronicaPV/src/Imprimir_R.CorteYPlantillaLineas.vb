@@ -235,7 +235,7 @@ Partial Public Class Imprimir_R
             Case UCase(linea_empleado)
                 strDescripcion = strEmpleado
             Case UCase(linea_hora)
-                strDescripcion = " " & Fecha
+                strDescripcion = " " & Hora
             Case UCase(linea_pvp)
                 strDescripcion = strPrecio
             Case UCase(linea_pvp_sin_iva)
@@ -269,7 +269,7 @@ Partial Public Class Imprimir_R
             Dim consulta As String
             Dim respuestaConsulta As DataTableReader
             Dim respuesta As String
-            consulta = "select tiempo from tmp_tratamientos where secuencia = " & secuencia
+            consulta = "select tiempo, tiempo_inicio from tmp_tratamientos where secuencia = " & secuencia
             respuestaConsulta = Conexion.ConsultaBD_DataTableReader(consulta)
             If respuestaConsulta.Read Then
                 respuesta = IIf(IsDBNull(respuestaConsulta("tiempo")), "", respuestaConsulta("tiempo"))
