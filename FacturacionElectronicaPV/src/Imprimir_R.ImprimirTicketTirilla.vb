@@ -14,6 +14,7 @@ Partial Public Class Imprimir_R
             ' A null column or a missing row both fall back to the default text.
             valor = IIf(IsDBNull(tabla("CAMPO_VALOR")), "VALOR_POR_DEFECTO", tabla("CAMPO_VALOR"))
         End If
+        tabla.Close()
         Return valor
     End Function
 
@@ -62,6 +63,7 @@ Partial Public Class Imprimir_R
             ' row leaves it True.
             If Not IsDBNull(Tabla("FACTELECTRPV")) Then devolver = IIf(Tabla("FACTELECTRPV") = "False", False, True)
         End If
+        Tabla.Close()
         Return devolver
     End Function
 
