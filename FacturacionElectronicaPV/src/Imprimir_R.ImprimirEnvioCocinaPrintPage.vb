@@ -180,7 +180,7 @@ Partial Public Class Imprimir_R
 
                 vm_Verificar_2DO_Print_DatosCliente = False
 
-                Dim Entraaa As DataTableReader = BD.ConsultaBD_DataTableReader("SELECT * FROM tb_Ventas_WWWS")
+                Dim Entraaa As DataTableReader = BD.ConsultaBD_DataTableReader("SELECT * FROM tb_Ventas_WWWS WHERE id=" & vm_IDEnMESA)
                 If Entraaa.Read Then
 
                     _5_GRD_GO = Entraaa.Item("GRD_GO")
@@ -253,7 +253,7 @@ Partial Public Class Imprimir_R
 
                                 Dim ConsultaDetallexDividido As New List(Of String)
 
-                                Dim vm_ConsultaCantidadCoctel As String = "SELECT * FROM tb_Ventas_Detalles_WWWS WHERE id=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND tiquet=" & Tiquet_Selecionado & " AND pres_intem_id=" & vm_CantNum & ""
+                                Dim vm_ConsultaCantidadCoctel As String = "SELECT * FROM tb_Ventas_Detalles_WWWS WHERE ID_WWWS=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND tiquet=" & Tiquet_Selecionado & " AND pres_intem_id=" & vm_CantNum & ""
 
                                 Dim Tabla_VentasDetalleCocteles As DataTableReader = BD.ConsultaBD_DataTableReader(vm_ConsultaCantidadCoctel)
 
@@ -266,7 +266,7 @@ Partial Public Class Imprimir_R
 
                                 Tabla_VentasDetalleCocteles.Close()
 
-                                BD.GrabacionBD("INSERT INTO tb_Envio_Cocina_Detalle VALUES (" & vm_Envio_Cocina & ", '" & vm_Descri_Pro & "', '" & ls_cn_mysql_Atendido & "', '" & vm_Cantidad_P & "', '" & ls_cn_mysql & "', '" & Tabla_VentasDetalle.Item("pres_presentacion") & "', '" & Tiquet_Selecionado & "', '" & vm_CantNum & "');")
+                                BD.GrabacionBD("INSERT INTO tb_Envio_Cocina_Detalle VALUES (" & vm_Envio_Cocina & ", '" & vm_Descri_Pro.Replace("'", "''") & "', '" & CStr(ls_cn_mysql_Atendido).Replace("'", "''") & "', '" & vm_Cantidad_P & "', '" & ls_cn_mysql & "', '" & Tabla_VentasDetalle.Item("pres_presentacion") & "', '" & Tiquet_Selecionado & "', '" & vm_CantNum & "');")
 
 
                                 For v As Integer = 0 To Math.Abs(vm_Cantidad_P) - 1
@@ -358,7 +358,7 @@ Partial Public Class Imprimir_R
                                 Next
                             Else
                                 BD.Update_BD_Local("tb_Ventas_WWWS", "Total_Partidos='" & vm_Cantidad_P & "'", "", False, "ID_WWWS=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND pres_intem_id=" & vm_CantNum, False, "", "", "", -1)
-                                BD.GrabacionBD("INSERT INTO tb_Envio_Cocina_Detalle VALUES (" & vm_Envio_Cocina & ", '" & vm_Descri_Pro & "', '" & ls_cn_mysql_Atendido & "', '" & vm_Cantidad_P & "', '" & ls_cn_mysql & "', '" & Tabla_VentasDetalle.Item("pres_presentacion") & "', '" & Tiquet_Selecionado & "', '" & vm_CantNum & "');")
+                                BD.GrabacionBD("INSERT INTO tb_Envio_Cocina_Detalle VALUES (" & vm_Envio_Cocina & ", '" & vm_Descri_Pro.Replace("'", "''") & "', '" & CStr(ls_cn_mysql_Atendido).Replace("'", "''") & "', '" & vm_Cantidad_P & "', '" & ls_cn_mysql & "', '" & Tabla_VentasDetalle.Item("pres_presentacion") & "', '" & Tiquet_Selecionado & "', '" & vm_CantNum & "');")
 
 
                                 texto = lineaProductoPresentaCtoCo(EntraeliminarB, MAX_CARACT_X_LINEA, vm_Cantidad_P, vm_Descri_Pro)
@@ -372,7 +372,7 @@ Partial Public Class Imprimir_R
                                     SaltoLinea = False
                                 End If
                                 If vm_Cantidad_P > 0 Then
-                                    Dim Q_Sql As String = "SELECT * FROM tb_Ventas_Detalles_WWWS WHERE id=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND tiquet=" & Tiquet_Selecionado & " AND pres_intem_id=" & vm_CantNum & ""
+                                    Dim Q_Sql As String = "SELECT * FROM tb_Ventas_Detalles_WWWS WHERE ID_WWWS=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND tiquet=" & Tiquet_Selecionado & " AND pres_intem_id=" & vm_CantNum & ""
 
                                     Dim Tabla_VentasDet = BD.ConsultaBD_DataTableReader(Q_Sql)
 
@@ -522,6 +522,10 @@ Partial Public Class Imprimir_R
                 End If
 
                 Xi_s = 0
+                IDC_Font.Dispose()
+                pequeno_Font.Dispose()
+                grande_Font.Dispose()
+                pequeno_Font_Bold.Dispose()
             End If
 
         End If
