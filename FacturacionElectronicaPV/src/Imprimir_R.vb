@@ -197,9 +197,9 @@ Partial Public Class Imprimir_R
     Private Function VerLugFecMon() As Boolean
         ' Any failure here, such as the query or a missing column, falls through to return False,
         ' because pudo becomes True only after the comparison succeeds.
-        On Error Resume Next
         Dim resp As Boolean
         Dim pudo As Boolean = False
+        Try
 
         Dim sql As String = Cadenas.Obtener(99159)
         Dim dataReader As DataTableReader
@@ -214,7 +214,9 @@ Partial Public Class Imprimir_R
                 End If
             End If
         End If
-        On Error GoTo 0
+        Catch
+            pudo = False
+        End Try
         Return pudo
 
     End Function
