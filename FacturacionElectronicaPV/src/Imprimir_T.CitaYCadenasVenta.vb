@@ -239,7 +239,7 @@ Partial Public Class Imprimir_T
 
     Private Function CadenaTicketReserva(ancho As Integer, numCaja As Long, fecha As Date, hora As String, cliente As String) As String
 
-        Dim cadena As String = centrarEnCaracteres("TICKET", ancho)
+        Dim cadena As String = centrarEnCaracteres("TICKET", ancho) & vbCrLf
 
         Dim dt As DataTableReader
 
