@@ -17,12 +17,14 @@ Partial Public Class Imprimir_T
 
         While (dataReaderEmpresa.Read)
 
-            ' Agrego el nombre de la empresa al TextFinal
-            Dim pu2 As String = zNombreLineas(CStr(dataReaderEmpresa("NOMBRE")), intCaracteres)
-            ' Rows that come back blank from zNombreLineas are dropped so the header has no empty
-            ' lines.
-            If Trim(pu2).Length > 0 Then
-                textFinal = textFinal & pu2 & vbCrLf
+            If Not IsDBNull(dataReaderEmpresa("NOMBRE")) Then
+                ' Agrego el nombre de la empresa al TextFinal
+                Dim pu2 As String = zNombreLineas(CStr(dataReaderEmpresa("NOMBRE")), intCaracteres)
+                ' Rows that come back blank from zNombreLineas are dropped so the header has no empty
+                ' lines.
+                If Trim(pu2).Length > 0 Then
+                    textFinal = textFinal & pu2 & vbCrLf
+                End If
             End If
 
         End While
