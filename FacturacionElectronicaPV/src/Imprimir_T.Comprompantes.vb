@@ -30,7 +30,7 @@ Partial Public Class Imprimir_T
             If paraCorte Then tipoComprobante = "VentasCorteCaja"
             ' Only two fixed table names are possible, and IdVenta is an Integer, so the query
             ' text holds no free input.
-            Tabla = oBD.ConsultaBD_DataTableReader("Select Dto, RestaDto,Cortesia,DtoEC from " & tipoComprobante & " where IdVenta=" & CStr(IdVenta))
+            Tabla = oBD.ConsultaBD_DataTableReader("Select Dto, RestaDto,Cortesia,DtoEC,Estado from " & tipoComprobante & " where IdVenta=" & CStr(IdVenta))
             ' With no matching row, Dto stays 0 and RestaDto stays True for the breakdown below.
             If Tabla.Read Then
                 Dto = CDbl(Tabla("Dto"))
@@ -217,56 +217,62 @@ Partial Public Class Imprimir_T
                     End If
                 End If
             End While
+            Tabla.Close()
             Resultado += ssplOutputDescuentos + Chr(27) + Chr(74) + Chr(140)
             Resultado += line80(Numero_Columnas) + Chr(27) + Chr(74) + Chr(140)
         End If
         '------------------------------Datos agregados.
         Dim strPieDescuentos As String = ""
-        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE 'Cadena' ='DTOS01'")
+        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE Cadena ='DTOS01'")
         If Tabla.Read Then
             If Not IsDBNull(Tabla("Cadena")) Then
                 strPieDescuentos = Traduccirtextambcirftc_idioma(CStr(Tabla("Cadena")), IdVenta, intDP, paraCorte, boquitas, False)
             End If
         End If
+        Tabla.Close()
         ' An empty or null Cadena still prints a centred blank line, so this section always adds
         ' the same number of lines.
         strPieDescuentos = CentrarTexto(strPieDescuentos, Numero_Columnas)
         Resultado += strPieDescuentos + Chr(27) + Chr(74) + Chr(140)
         ' Reset so a missing row for the next code does not reprint the previous text.
         strPieDescuentos = ""
-        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE 'Cadena' ='PTOS01'")
+        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE Cadena ='PTOS01'")
         If Tabla.Read Then
             If Not IsDBNull(Tabla("Cadena")) Then
                 strPieDescuentos = Traduccirtextambcirftc_idioma(CStr(Tabla("Cadena")), IdVenta, intDP, paraCorte, boquitas, False)
             End If
         End If
+        Tabla.Close()
         strPieDescuentos = CentrarTexto(strPieDescuentos, Numero_Columnas)
         Resultado += strPieDescuentos + Chr(27) + Chr(74) + Chr(140)
         strPieDescuentos = ""
-        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE 'Cadena' ='PROMO01'")
+        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE Cadena ='PROMO01'")
         If Tabla.Read Then
             If Not IsDBNull(Tabla("Cadena")) Then
                 strPieDescuentos = Traduccirtextambcirftc_idioma(CStr(Tabla("Cadena")), IdVenta, intDP, paraCorte, boquitas, False)
             End If
         End If
+        Tabla.Close()
         strPieDescuentos = CentrarTexto(strPieDescuentos, Numero_Columnas)
         Resultado += strPieDescuentos + Chr(27) + Chr(74) + Chr(140)
         strPieDescuentos = ""
-        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE 'Cadena' ='TDDTC00'")
+        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE Cadena ='TDDTC00'")
         If Tabla.Read Then
             If Not IsDBNull(Tabla("Cadena")) Then
                 strPieDescuentos = Traduccirtextambcirftc_idioma(CStr(Tabla("Cadena")), IdVenta, intDP, paraCorte, boquitas, False)
             End If
         End If
+        Tabla.Close()
         strPieDescuentos = CentrarTexto(strPieDescuentos, Numero_Columnas)
         Resultado += strPieDescuentos + Chr(27) + Chr(74) + Chr(140)
         strPieDescuentos = ""
-        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE 'Cadena' ='MDPAI00'")
+        Tabla = oBD.ConsultaBD_DataTableReader("SELECT Cadena FROM FacturacionElectronicaPV.dbo.Comprobantes_LineasDatosAdicionales WHERE Cadena ='MDPAI00'")
         If Tabla.Read Then
             If Not IsDBNull(Tabla("Cadena")) Then
                 strPieDescuentos = Traduccirtextambcirftc_idioma(CStr(Tabla("Cadena")), IdVenta, intDP, paraCorte, boquitas, False)
             End If
         End If
+        Tabla.Close()
         strPieDescuentos = CentrarTexto(strPieDescuentos, Numero_Columnas)
         Resultado += strPieDescuentos + Chr(27) + Chr(74) + Chr(140)
         ' These lines are joined with no separator between them and end with one shared
@@ -277,6 +283,7 @@ Partial Public Class Imprimir_T
             While Tabla.Read
                 If Not IsDBNull(Tabla("Cadena")) Then strPieDescuentos += Traduccirtextambcirftc_idioma(CStr(Tabla("Cadena")), IdVenta, intDP, paraCorte, boquitas, False)
             End While
+            Tabla.Close()
             Resultado += strPieDescuentos + Chr(27) + Chr(74) + Chr(140)
         End If
         '--------------------------------------------------
