@@ -71,7 +71,7 @@ Partial Public Class Imprimir_T
                         ' this gives lines of 32, 32 and 6.
                         If reader(Funciones.rc_leerIni(58654)).ToString.Length > num_ancho Then
                             q = 1
-                            While q < reader(Funciones.rc_leerIni(58654)).ToString.Length
+                            While q <= reader(Funciones.rc_leerIni(58654)).ToString.Length
                                 textoImprimir += Mid(reader(Funciones.rc_leerIni(58654)), q, num_ancho) & vbCrLf
                                 q += num_ancho
                             End While
@@ -166,7 +166,7 @@ Partial Public Class Imprimir_T
                 While x < textoComentario.Length
                     If textoComentario.Substring(x).Length > num_ancho Then
                         textoImprimir += Mid(textoComentario, x, num_ancho) & vbCrLf
-                        x += num_ancho - 1
+                        x += num_ancho
                     Else
                         ' Mid is 1-based while Substring is 0-based, so Substring(x - 1) starts at
                         ' the same character Mid(textoComentario, x, ...) would.
@@ -230,7 +230,7 @@ Partial Public Class Imprimir_T
             While x < comentarios.Length
                 If comentarios.Substring(x).Length > numCaracteres Then
                     textoImprimir += Mid(comentarios, x, numCaracteres) & vbCrLf
-                    x += numCaracteres - 1
+                    x += numCaracteres
                 Else
                     textoImprimir += comentarios.Substring(x - 1) & vbCrLf
                     x = comentarios.Length
@@ -265,13 +265,13 @@ Partial Public Class Imprimir_T
                 i = num + 1
                 ' Width 10, 25 characters: characters 1-10, then 11-20, then the tail 21-25 goes
                 ' out whole.
-                While i < texto.Length
+                While i <= texto.Length
                     If texto.Substring(i).Length > num Then
                         coment += Mid(texto, i, num) & vbCrLf
                         i += num
                     Else
                         coment += texto.Substring(i - 1) & vbCrLf
-                        i = texto.Length
+                        i = texto.Length + 1
                     End If
                 End While
             Else
