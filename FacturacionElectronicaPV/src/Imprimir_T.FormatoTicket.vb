@@ -70,7 +70,7 @@ Partial Public Class Imprimir_T
 
 
         '*********************
-        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT m_Total FROM Maestro WHERE Maestro_tipo like 'FT%'  And m_Numero=" & numero)
+        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT m_Total, m_Fec_cancelacion FROM Maestro WHERE Maestro_tipo like 'FT%'  And m_Numero=" & numero)
         ' Total and the cancellation date keep these defaults when no row matches numero.
         Dim total As Double = 0
         ' 1900-01-01 means not cancelled: only a later stored date adds the cancellation mark
@@ -217,7 +217,7 @@ Partial Public Class Imprimir_T
         ' se verifica que si tiene integrigy_checksum se imprime, verificacion de cadena
         Dim drChecksum As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select m_factura_recibo_integrity_checksum from maestro where m_numero=" & numero)
         If drChecksum.Read Then
-            If (drChecksum.Item("m_factura_recibo_integrity_checksum") > 0) Then tieneChecksum = True
+            If Not IsDBNull(drChecksum.Item("m_factura_recibo_integrity_checksum")) AndAlso (drChecksum.Item("m_factura_recibo_integrity_checksum") > 0) Then tieneChecksum = True
         End If
         drChecksum.Close()
         Return tieneChecksum
@@ -250,8 +250,8 @@ Partial Public Class Imprimir_T
         Dim consulta As String = "SELECT Config_Facturacion_encabezado_2 FROM Configuraciones"
         Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
         If drConfig.Read Then
-            If Not IsDBNull(drConfig("Config_Facturacion_pie_factura_1")) Then
-                texto = drConfig("Config_Facturacion_pie_factura_1")
+            If Not IsDBNull(drConfig("Config_Facturacion_encabezado_2")) Then
+                texto = drConfig("Config_Facturacion_encabezado_2")
             End If
         End If
         drConfig.Close()
