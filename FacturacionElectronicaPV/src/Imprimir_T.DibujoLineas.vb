@@ -266,7 +266,7 @@ Partial Public Class Imprimir_T
 
         ' Only the first row is read. With no row, the result is an empty string.
         If dt1.Read Then
-            res1 = dt1("CAMPO_DOCUMENTO")
+            res1 = If(IsDBNull(dt1("CAMPO_DOCUMENTO")), "", dt1("CAMPO_DOCUMENTO"))
 
             If LCase(res1).Contains("TEXTO_BUSCADO") Then
                 res1 = "TEXTO_REEMPLAZO"
