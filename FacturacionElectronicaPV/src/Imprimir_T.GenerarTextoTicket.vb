@@ -381,7 +381,7 @@ Partial Public Class Imprimir_T
                     ' This truncates toward zero at two places whatever decimales says, e.g.
                     ' 12.349 becomes 12.34 and -12.349 becomes -12.34. It runs before the zero
                     ' test, so a base smaller than 0.01 in size is left out of the breakdown.
-                    importeBase = Math.Truncate(100 * importeBase) / 100
+                    importeBase = CDbl(Math.Truncate(100D * CDec(importeBase)) / 100D)
 
                     If Not (importeBase = 0) Then
                         detalleIva = detalleIva & FormatearLineaTresColumnas(anchoTicket, CStr(dtIva.Item(Cadena(14896)) & Cadena(50885)), FormatNumber(importeBase, decimales), FormatNumber(importeIva, decimales)) & Cadena(50067)
