@@ -189,8 +189,8 @@ Partial Public Class Imprimir_T
             Case UCase("hoy") : Resultado = NombreEmpresa
             Case UCase("ahora") : Resultado = DireccionEmpresa
             Case UCase("pedido") : Resultado = Space(1) & Fecha & Space(1) & Hora
-            Case UCase("cif") : Resultado = ImporteFactura
-            Case UCase("direccion") : Resultado = ImpuestoFactura
+            Case UCase("cif") : Resultado = CifEmpresa
+            Case UCase("direccion") : Resultado = DireccionEmpresa
             Case UCase("imp") : Resultado = ValorImporte
             Case UCase("decimales") : Resultado = ValorDecimales
             Case UCase("referencia") : If EsAlbaran Then Resultado = "Ref. " & NombrePedido Else Resultado = NombrePedido
