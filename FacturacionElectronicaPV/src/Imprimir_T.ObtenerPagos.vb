@@ -131,7 +131,7 @@ Partial Public Class Imprimir_T
                 numRecibo = IIf(IsDBNull(reader.Item(CadenasCifradas.Obtener(65813))), "", reader.Item(CadenasCifradas.Obtener(65813)))
 
                 'en ocasiones el recibo lo capturan ene fecha_cobro
-                If numRecibo.Length = 0 Then numRecibo = reader.Item(CadenasCifradas.Obtener(97800))
+                If numRecibo.Length = 0 AndAlso Not IsDBNull(reader.Item(CadenasCifradas.Obtener(97800))) Then numRecibo = reader.Item(CadenasCifradas.Obtener(97800))
             End If
             reader.Close()
 
