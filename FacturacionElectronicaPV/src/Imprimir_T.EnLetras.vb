@@ -113,6 +113,7 @@ Partial Public Class Imprimir_T
                                 grupos = grupos & ObtenerCadena(65115)
                         End Select
                     Case 2, 5, 8
+                        E = ObtenerCadena(10496)
                         Select Case Mid(literal, Factor, 1)
                             Case "1"
 
@@ -284,10 +285,10 @@ Partial Public Class Imprimir_T
                 End Select
                 'Si k=4 indica que los siguientes 3 digitos son los que determinan si se agrega la expresion de miles, Ejm. (1,750.00/1,500,630,000.00)
                 If k = 4 Then
-                    ' And binds tighter than Or, so the last three tests form one group. Positions
-                    ' 4 to 6 are counted from the left, and they coincide with the thousands group
-                    ' only when literal has nine characters.
-                    If Mid(literal, 6, 1) <> ObtenerCadena(26591) Or Mid(literal, 5, 1) <> ObtenerCadena(26591) Or Mid(literal, 4, 1) <> ObtenerCadena(26591) Or Mid(literal, 6, 1) = ObtenerCadena(26591) And Mid(literal, 5, 1) = ObtenerCadena(26591) And Mid(literal, 4, 1) = ObtenerCadena(26591) And Len(literal) <= 6 Then
+                    ' Up to six characters always get the thousands word. Longer literals get it
+                    ' only when a digit of the thousands group, at Factor - 2 to Factor, is not
+                    ' ObtenerCadena(26591).
+                    If Len(literal) <= 6 OrElse (Mid(literal, Factor - 2, 1) <> ObtenerCadena(26591) Or Mid(literal, Factor - 1, 1) <> ObtenerCadena(26591) Or Mid(literal, Factor, 1) <> ObtenerCadena(26591)) Then
                         grupos = grupos & ObtenerCadena(65647)
                     End If
                 End If
