@@ -73,10 +73,10 @@ Partial Public Class Imprimir_T
                 Dim dataAux As DataTableReader
                 ' The left join keeps the sale even if no user matches cod_vendedor. CliVendedor
                 ' is then DBNull and prints as empty.
-                Dim sql As String = "select  V.*, num_factura, letra, num_disp_emp, num_disp_fac, num_serie, U.des_vendedor as CliVendedor" & titulo _
-                    & " from [dbo].[LC_YFVTE]  V" & titulo _
-                    & " left join [dbo].[PVT_USUSS] U on U.cod_vendedor = V.cod_vendedor" & titulo _
-                    & titulo & titulo & titulo & titulo _
+                Dim sql As String = "select  V.*, num_factura, letra, num_disp_emp, num_disp_fac, num_serie, U.des_vendedor as CliVendedor" _
+                    & " from [dbo].[LC_YFVTE]  V" _
+                    & " left join [dbo].[PVT_USUSS] U on U.cod_vendedor = V.cod_vendedor" _
+                    & " " _
                     & " where id_venta=" & CStr(id_venta)
 
                 dataAux = objConexionAux.ConsultaBD_DataTableReader(sql)
@@ -84,7 +84,7 @@ Partial Public Class Imprimir_T
                     fecha = Format(IIf(IsDBNull(dataAux("fecha")), "", dataAux("fecha")), "dd/MM/yyyy HH:mm")
                     ' The time, employee, seller, address and seller-name lines print only when
                     ' num_disp_fac is above zero.
-                    If dataAux("num_disp_fac") > 0 Then
+                    If Not IsDBNull(dataAux("num_disp_fac")) AndAlso dataAux("num_disp_fac") > 0 Then
                         HayVendedor = True
                         hora = IIf(IsDBNull(dataAux("num_disp_fac")), "", dataAux("num_disp_fac"))
                         empleado = IIf(IsDBNull(dataAux("num_disp_emp")), "", dataAux("num_disp_emp"))
