@@ -58,6 +58,7 @@ Partial Public Class Imprimir_T
 
         Dim StringFormatAux As New StringFormat
         StringFormatAux.Alignment = StringAlignment.Center
+        Try
 
         ' The line step follows the detail font size. Up to 7 gives 10, above 7 up to 8 gives 12,
         ' above 8 up to 9 gives 14, and above 9 gives 15. For example, a setting of 75 becomes 7.5
@@ -489,8 +490,8 @@ Partial Public Class Imprimir_T
                         If DtsTotales.Item("") < 0 Then TotalSinImpuesto = FormatNumber(DtsTotales.Item("") - DtsTotales.Item(""), NumDecimales)
                     Else
                         TotalSinImpuesto = FormatNumber(DtsTotales.Item("") + DtsTotales.Item(""), NumDecimales)
-                        TotalFactura = -TotalFactura
-                        TotalSinImpuesto = -TotalSinImpuesto
+                        TotalFactura = FormatNumber(-CDbl(TotalFactura), NumDecimales)
+                        TotalSinImpuesto = FormatNumber(-CDbl(TotalSinImpuesto), NumDecimales)
                     End If
                 End If
                 TotalImpuesto = FormatNumber(DtsTotales.Item(""), NumDecimales)
@@ -606,7 +607,7 @@ Partial Public Class Imprimir_T
             End If
         End If
 
-        If ImprimirTotalLetras Then
+        If ImprimirTotalLetras And TotalFactura.Length > 0 Then
             ' The total is formatted to NumDecimales before it is turned into words. The words are
             ' wrapped to the line width and left-aligned.
             Dim TotalLetras As String = FormatNumber(TotalFactura, NumDecimales)
@@ -690,7 +691,7 @@ Partial Public Class Imprimir_T
         End If
 
         If LCase(TipoFactura) = "" Then
-            StringImprimir += ""
+            StringImprimir = ""
             StringImprimir += ""
             StringImprimir += ""
             StringImprimir += ""
@@ -703,6 +704,12 @@ Partial Public Class Imprimir_T
                 HoraCorta = "Cliente" & HoraCorta
             Loop
             StringImprimir = StringImprimir & FechaCorta & HoraCorta & ""
+            PosYAux += ClrFontAux
+            e.Graphics.DrawString(StringImprimir, FontAuxiliar, Brushes.Black, PosXAux, PosYAux)
+            For Each LineaPie As String In StringImprimir.Split(ControlChars.Cr)
+                PosYAux += ClrFontAux
+            Next
+            StringImprimir = ""
         Else
             ' Footer lines from here on are centred.
             PosXAux = e.PageSettings.PrintableArea.Width / 2
@@ -928,15 +935,16 @@ Partial Public Class Imprimir_T
             ' Any failure while encoding or drawing is swallowed and the code is left off. If
             ' encoding fails, PosYAux is unchanged.
             Try
-                Dim ImagenQR As Image = CodificadorQR.Encode(TextoQR, System.Text.Encoding.UTF8)
+                Using ImagenQR As Image = CodificadorQR.Encode(TextoQR, System.Text.Encoding.UTF8)
                 AltoQR = ImagenQR.Height
                 PosXAux = e.PageSettings.PrintableArea.Width / 2
                 PosYAux += 30
-                ' The code is drawn at a fixed x of 60. The space after it is a fixed 90 plus one
-                ' line step, independent of ImagenQR.Height.
+                ' The code is drawn at a fixed x of 60. The space after it is at least 90, or the
+                ' image height when taller, plus one line step.
                 e.Graphics.DrawImage(ImagenQR, 60, PosYAux, ImagenQR.Width, ImagenQR.Height)
-                PosYAux += 90
+                PosYAux += Math.Max(90, AltoQR)
                 PosYAux += ClrFontAux
+                End Using
             Catch ex As Exception
             End Try
         End If
@@ -966,6 +974,13 @@ Partial Public Class Imprimir_T
                 e.Graphics.DrawString(StringImprimir, FontAuxiliar, Brushes.Black, PosXAux, PosYAux)
             Next
         End If
+        Finally
+            FontTitulo.Dispose()
+            FontAuxiliar.Dispose()
+            FontTituloNegrita.Dispose()
+            FontAuxiliarNegrita.Dispose()
+            StringFormatAux.Dispose()
+        End Try
     End Sub
 
 
