@@ -129,10 +129,10 @@ Partial Public Class Imprimir_T
           idTipoID = IIf(IsDBNull(dtLectorPed("TipoPV")), -1, dtLectorPed("TipoPV"))
           strDesCupon = IIf(IsDBNull(dtLectorPed("")), "", dtLectorPed(""))
           fecha = Format(IIf(IsDBNull(dtLectorPed("Fecha")), "", dtLectorPed("Fecha")), "dd/MM/yyyy H:mm")
-          ' The creation time is appended only when at least 32 columns are available. "H:m" does
-          ' not pad minutes, so 9:05 prints as 9:5.
+          ' The creation time is appended only when at least 32 columns are available. "H:mm"
+          ' pads minutes, so 9:05 prints as 9:05.
           If Not IsDBNull(dtLectorPed("FchAlta")) And numMaxCaracPrinter >= 32 Then
-            fecha = fecha & " " & Format(dtLectorPed("FchAlta"), "H:m")
+            fecha = fecha & " " & Format(dtLectorPed("FchAlta"), "H:mm")
           End If
           tmp = IIf(dtLectorPed("").ToString.Length > 0, dtLectorPed(""), "")
           ' Customer mode and delivery mode exclude each other, and customer mode is checked
@@ -399,8 +399,8 @@ Partial Public Class Imprimir_T
         If LCase(tablaCab) = "" Then
           strBase = FormatNumber(dtLectorTot("") + dtLectorTot(""), NumDecimales)
           ' For this table both amounts are negated before printing.
-          strTotal = -CDbl(strTotal)
-          strBase = -CDbl(strBase)
+          strTotal = FormatNumber(-CDbl(strTotal), NumDecimales)
+          strBase = FormatNumber(-CDbl(strBase), NumDecimales)
         End If
         strIva = FormatNumber(dtLectorTot(""), NumDecimales)
         ' strRecargo stays empty when the surcharge is zero, and the empty value suppresses the
@@ -555,19 +555,24 @@ Partial Public Class Imprimir_T
       YY += salto
     End If
     If LCase(TablaDocumento) = "" Then
-      strAux &= ""
+      strAux = ""
       strAux &= ""
       strAux &= ""
       strAux &= ""
       strAux = strAux & LineaSeparadora(numMaxCaracPrinter) & ""
       Dim fechaCorta As String = Date.Now.ToShortDateString
-      Dim hora As String = Format(Date.Now, "H:m")
+      Dim hora As String = Format(Date.Now, "H:mm")
       ' Left-pads the time so date and time together fill the width. Example: a 32-column width
       ' and a 10-character date give a 22-character time field.
       Do While hora.Length < numMaxCaracPrinter - fechaCorta.Length
         hora = " " & hora
       Loop
       strAux = strAux & fechaCorta & hora & ""
+      YY += salto
+      ev.Graphics.DrawString(strAux, fuenteTexto, Brushes.Black, XX, YY)
+      For Each lineaPie As String In strAux.Split(ControlChars.Cr)
+        YY += salto
+      Next
     Else
       XX = ev.PageSettings.PrintableArea.Width / 2
       strAux = NoCadenas(tituloPie & numFactura)
@@ -758,6 +763,7 @@ Partial Public Class Imprimir_T
             YY += salto
             ev.Graphics.DrawString(strAux, fuenteTexto, Brushes.Black, XX, YY)
           Next
+          qrImage.Dispose()
         Catch ex As Exception
         End Try
       End If
@@ -787,6 +793,9 @@ Partial Public Class Imprimir_T
         YY += salto
         ev.Graphics.DrawString(strAux, fuenteTexto, Brushes.Black, XX, YY)
       Next
+      fuenteCodeBar.Dispose()
+      drawformat.Dispose()
+      privateFonts.Dispose()
     End If
     ' The configured count of trailing rows. Zero or a negative value adds none.
     Dim numLineasFin As Integer = lineasFinales
@@ -811,6 +820,11 @@ Partial Public Class Imprimir_T
         ev.Graphics.DrawString(strAux, fuenteTexto, Brushes.Black, XX, YY)
       Next
     End If
+    fuente.Dispose()
+    fuenteTexto.Dispose()
+    fuenteBold.Dispose()
+    fuenteBoldTexto.Dispose()
+    sf.Dispose()
   End Sub
 
 End Class
