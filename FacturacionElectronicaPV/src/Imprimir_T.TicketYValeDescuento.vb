@@ -156,7 +156,7 @@ Partial Public Class Imprimir_T
         DataReader.Close()
 
         'MOSTRAR FECHA ACTUAL
-        Texto = normalizarString("Fecha: " & numvale) & " Hora: " & normalizarString(DateTime.Now.ToShortDateString)
+        Texto = normalizarString("Fecha: " & DateTime.Now.ToShortDateString) & " Hora: " & normalizarString(DateTime.Now.ToShortTimeString)
         ancho = 0
         y = y + 20
         e.Graphics.DrawString(Texto, FuenteNormal2, Brushes.Black, ancho, y)
@@ -260,6 +260,10 @@ Partial Public Class Imprimir_T
 
         End If
 
+        FuenteImporte.Dispose()
+        FuenteNormal2.Dispose()
+        FuenteNegrita.Dispose()
+        FuenteNegrita2.Dispose()
 
     End Sub
 
