@@ -76,18 +76,18 @@ Partial Public Class Imprimir_T
         Dim texto As String = ""
 
         Dim lector As DataTableReader
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select cliente_venta from ventas where id_venta_r=")
+        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select cliente_venta from ventas where id_venta_r=" & c04afefdc47bb9e6b124b77c86c7f3850)
 
         If lector.Read Then
             clienteVenta = IIf(IsDBNull(lector.Item("cliente_venta")), "", lector.Item("cliente_venta"))
         End If
         lector.Close()
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select nombre, cif, direccion, localidad, provincia, codpostal, telefono, email from clientes where id_cliente=")
+        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select nombre, cif, direccion, localidad, provincia, codpostal, telefono, email from clientes where id_cliente=" & Val(clienteVenta))
 
 
         If lector.Read Then
-            Dim factura_simplificada As Boolean = lector.Item("cif")
+            Dim factura_simplificada As Boolean = IsDBNull(lector.Item("cif")) OrElse lector.Item("cif").ToString().Length = 0
             ' With formatoCentro, posX is the centre of each line rather than its left edge.
             posX = e.PageSettings.PrintableArea.Width / 2
 
@@ -149,6 +149,7 @@ Partial Public Class Imprimir_T
         Dim totalFactura As Double = 0
         ' Marker date. The certificate lines below are printed only when a later date is read.
         Dim fechaCertificado As DateTime = #1/1/1900#
+        Dim numeroFactura As String = ""
 
 
         Dim lectorFactura As DataTableReader
@@ -160,10 +161,11 @@ Partial Public Class Imprimir_T
         If lectorFactura.Read Then
             totalFactura = CDbl(lectorFactura("TotalAmount"))
             fechaCertificado = lectorFactura("FirstIssueDateTime")
+            numeroFactura = lectorFactura("InvoiceNumber").ToString()
         End If
         lectorFactura.Close()
 
-        texto = c257f0848397b5422b97f3c383fa7914d("Fra. Simplificada  - " & "Núm. ")
+        texto = c257f0848397b5422b97f3c383fa7914d("Fra. Simplificada  - " & "Núm. " & numeroFactura)
         posY += interlineado
         e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY, formatoCentro)
 
@@ -323,6 +325,15 @@ Partial Public Class Imprimir_T
                 e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY)
             Next
         End If
+
+        fuenteNormal.Dispose()
+        fuentePequena.Dispose()
+        fuenteTitulo.Dispose()
+        fuenteSubtitulo.Dispose()
+        formatoCentro.Dispose()
+        ZebraTLP2844_8_66.Dispose()
+        formatoCentrado.Dispose()
+        coleccionFuentes.Dispose()
     End Sub
 
     ''' <summary>
@@ -449,11 +460,13 @@ Partial Public Class Imprimir_T
 
                 pdToPrint.PrintController = ppc
 
-                'Mandamos imprimir
-                pdToPrint.Print()
-
-                'Y liberamos el recurso
-                pdToPrint.Dispose()
+                Try
+                    'Mandamos imprimir
+                    pdToPrint.Print()
+                Finally
+                    'Y liberamos el recurso
+                    pdToPrint.Dispose()
+                End Try
 
             End If
         End If
@@ -479,6 +492,10 @@ Partial Public Class Imprimir_T
         Dim posX As Single = e.PageSettings.PrintableArea.Width / 2
 
         e.Graphics.DrawString("|" & cd81fa5a26c06b6a3144aad18345091b6 & "|", ZebraTLP2844_8_66, System.Drawing.Brushes.Black, posX, 0, formatoCentrado)
+
+        ZebraTLP2844_8_66.Dispose()
+        formatoCentrado.Dispose()
+        coleccionFuentes.Dispose()
 
 
     End Sub
