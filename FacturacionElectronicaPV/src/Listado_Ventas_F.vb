@@ -60,7 +60,7 @@ Public Class Listado_Ventas_F
             Poblacion = IIf(IsDBNull(dtrDatos(g.traducirFrase(18114))) = True, "", dtrDatos(g.traducirFrase(18114)))
             impuestoincluido = IIf(IsDBNull(dtrDatos(g.traducirFrase(14863))) = True, g.traducirFrase(77135), dtrDatos(g.traducirFrase(14863)))
         End If
-        espacio = Poblacion & g.traducirFrase(77144) & CPTienda
+        espacio = Replace(Poblacion, "'", "''") & g.traducirFrase(77144) & Replace(CPTienda, "'", "''")
 
         Dim disco As String = ""
         Dim Procesador As String = ""
@@ -342,10 +342,10 @@ Public Class Listado_Ventas_F
 
         daFacturas.Update(dtFacturas)
 
-        cnInf.GrabacionBD(g.traducirFrase(76647) & NombreTienda & g.traducirFrase(76708) & espacio & g.traducirFrase(76775) & FechaD.ToShortDateString & g.traducirFrase(76842) & FechaH.ToShortDateString & g.traducirFrase(76909))
+        cnInf.GrabacionBD(g.traducirFrase(76647) & Replace(NombreTienda, "'", "''") & g.traducirFrase(76708) & espacio & g.traducirFrase(76775) & FechaD.ToShortDateString & g.traducirFrase(76842) & FechaH.ToShortDateString & g.traducirFrase(76909))
 
         If migracion = True Then
-            cnInf.GrabacionBD(g.traducirFrase(76912) & Tienda & g.traducirFrase(886))
+            cnInf.GrabacionBD(g.traducirFrase(76912) & Replace(Tienda, "'", "''") & g.traducirFrase(886))
         End If
     End Sub
 
