@@ -79,7 +79,7 @@ Public Class Listado_Ventas_R
             direc_direccion = IIf(IsDBNull(enl(NuestroSql("DIREC_DIRECCION"))), "", enl(NuestroSql("DIREC_DIRECCION")))
             impuestoincluido = IIf(IsDBNull(enl(NuestroSql("IMPNOINCLUIDO"))), NuestroSql("TRUE"), enl(NuestroSql("IMPNOINCLUIDO")))
         End If
-        espacio = direc_direccion & NuestroSql("SEPARADOR_DIRECCION") & direc_localidad
+        espacio = direc_direccion.Replace("'", "''") & NuestroSql("SEPARADOR_DIRECCION") & direc_localidad.Replace("'", "''")
 
         Dim disco As String = ""
         Dim procesador As String = ""
@@ -342,7 +342,7 @@ Public Class Listado_Ventas_R
         End If
 
         _adaptador.Update(_tablaInfo)
-        enlaceInfo.GrabacionBD(NuestroSql("Borrar_temp_modulo") & emp_Nombre & NuestroSql("Borrar_temp_esp") & espacio & NuestroSql("Borrar_temp_used") & _Desde.ToShortDateString & NuestroSql("Borrar_temp_paraf") & _Hasta.ToShortDateString & NuestroSql("Borrar_temp_parafo"))
+        enlaceInfo.GrabacionBD(NuestroSql("Borrar_temp_modulo") & emp_Nombre.Replace("'", "''") & NuestroSql("Borrar_temp_esp") & espacio & NuestroSql("Borrar_temp_used") & _Desde.ToShortDateString & NuestroSql("Borrar_temp_paraf") & _Hasta.ToShortDateString & NuestroSql("Borrar_temp_parafo"))
 
         If migracion = True Then
             enlaceInfo.GrabacionBD(NuestroSql("Borrar_temp_tienda") & _tiendasSel & NuestroSql("CIERRE_FILTRO"))
