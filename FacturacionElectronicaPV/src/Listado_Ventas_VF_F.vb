@@ -111,7 +111,7 @@ Public Class Listado_Ventas_VF_F
             ruta_base = TradNet.Traduccion.TraduccionNet.obtenerTraduccion(68523) & tipo_programa & TradNet.Traduccion.TraduccionNet.obtenerTraduccion(68479)
         End If
 
-        Dim conex As New System.Data.OleDb.OleDbConnection(ruta_base)
+        Using conex As New System.Data.OleDb.OleDbConnection(ruta_base)
         conex.Open()
         Dim con As New ConexionNet(conex)
         Dim readerD As DataTableReader = con.ConsultaBD_DataTableReader(TradNet.Traduccion.TraduccionNet.obtenerTraduccion(68636))
@@ -119,7 +119,7 @@ Public Class Listado_Ventas_VF_F
             disco = readerD.Item(TradNet.Traduccion.TraduccionNet.obtenerTraduccion(68697))
             procesador = readerD.Item(TradNet.Traduccion.TraduccionNet.obtenerTraduccion(68708))
         End If
-        conex.Close()
+        End Using
     End Sub
 
     Private Sub MostrarGrafico(ByVal ruta_informe As String, Optional ByVal impresora As String = "")
