@@ -310,7 +310,7 @@ Public Class Listado_Ventas_VF_R
 
         da.Update(dtListadoVentas)
 
-        conInformes.GrabacionBD(A5300("k_los_aSqKus58_i", 76647) & _Nombre_Empresa & A5300("k_los_aSqKus58_i", 76708) & espacio & A5300("k_los_aSqKus58_i", 76775) & _desde.ToShortDateString & A5300("k_los_aSqKus58_i", 76842) & _hasta.ToShortDateString & A5300("k_los_aSqKus58_i", 76909))
+        conInformes.GrabacionBD(A5300("k_los_aSqKus58_i", 76647) & _Nombre_Empresa.Replace("'", "''") & A5300("k_los_aSqKus58_i", 76708) & espacio & A5300("k_los_aSqKus58_i", 76775) & _desde.ToShortDateString & A5300("k_los_aSqKus58_i", 76842) & _hasta.ToShortDateString & A5300("k_los_aSqKus58_i", 76909))
         If _migracion Then conInformes.GrabacionBD(A5300("k_los_aSqKus58_i", 76912) & _Tienda & A5300("k_los_aSqKus58_i", 886))
     End Sub
 
@@ -467,7 +467,7 @@ Public Class Listado_Ventas_VF_R
 
         da.Update(dtListadoVentas)
 
-        conInformes.GrabacionBD(A5300("k_los_aSqKus58_i", 76647) & _Nombre_Empresa & A5300("k_los_aSqKus58_i", 76708) & espacio & A5300("k_los_aSqKus58_i", 76775) & _desde.ToShortDateString & A5300("k_los_aSqKus58_i", 76842) & _hasta.ToShortDateString & A5300("k_los_aSqKus58_i", 76909))
+        conInformes.GrabacionBD(A5300("k_los_aSqKus58_i", 76647) & _Nombre_Empresa.Replace("'", "''") & A5300("k_los_aSqKus58_i", 76708) & espacio & A5300("k_los_aSqKus58_i", 76775) & _desde.ToShortDateString & A5300("k_los_aSqKus58_i", 76842) & _hasta.ToShortDateString & A5300("k_los_aSqKus58_i", 76909))
         If _migracion Then conInformes.GrabacionBD(A5300("k_los_aSqKus58_i", 76912) & _Tienda & A5300("k_los_aSqKus58_i", 886))
     End Sub
 
