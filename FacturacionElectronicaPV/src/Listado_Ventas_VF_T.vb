@@ -62,7 +62,7 @@ Public Class Listado_Ventas_VF_T
 
         End If
 
-        espacio = ci_nifcif + A.B(77144) + cl_calle
+        espacio = ci_nifcif.Replace("'", "''") + A.B(77144) + cl_calle.Replace("'", "''")
 
         Dim Discoduro As String = ""
         Dim Procesador As String = ""
@@ -281,7 +281,7 @@ Public Class Listado_Ventas_VF_T
 
         adaptadorauditoria.Update(dsauditoria)
 
-        c_inf.GrabacionBD(A.B(76647) + cabecera + A.B(76708) + espacio + A.B(76775) + fecha_desde.ToShortDateString + A.B(76842) + fecha_hasta.ToShortDateString + A.B(76909))
+        c_inf.GrabacionBD(A.B(76647) + cabecera.Replace("'", "''") + A.B(76708) + espacio + A.B(76775) + fecha_desde.ToShortDateString + A.B(76842) + fecha_hasta.ToShortDateString + A.B(76909))
         If migracion Then c_inf.GrabacionBD(A.B(76912) + t_sel + A.B(886))
     End Sub
 
@@ -415,7 +415,7 @@ Public Class Listado_Ventas_VF_T
 
         adaptadorauditoria.Update(dsauditoria)
 
-        c_inf.GrabacionBD(A.B(76647) + cabecera + A.B(76708) + espacio + A.B(323887) + fecha_desde.ToString(A.B(101821)) + A.B(323954) + fecha_hasta.ToString(A.B(101821)) + A.B(886))
+        c_inf.GrabacionBD(A.B(76647) + cabecera.Replace("'", "''") + A.B(76708) + espacio + A.B(323887) + fecha_desde.ToString(A.B(101821)) + A.B(323954) + fecha_hasta.ToString(A.B(101821)) + A.B(886))
         If migracion Then c_inf.GrabacionBD(A.B(76912) + t_sel + A.B(886))
     End Sub
 End Class
