@@ -318,6 +318,10 @@ Public Class ModificacionFacturaPV_R
             Dim datosResumen As DataSet = getDatosResumen()
             Dim ppagos As DataSet = getDatosPagos()
 
+            FechaEmision = "F" & Date.Now.ToString("yyyy-MM-ddTHH:mm:ss") & "T"
+            If TBaiId.Length > 0 Then FechaEmision = FechaEmision & "P" & TBaiId
+            FechaEmision += "Z"
+
             NumFactura = CStr(ObtenerNumFacConsecutivo())
 
 
@@ -910,7 +914,7 @@ Public Class ModificacionFacturaPV_R
         While readerLineas.Read()
             Dim fila As DataRow = tablaDetalles.NewRow
             Dim cuota, base As Double
-            Dim descuento As Double = readerLineas("DESCUENTOABONO")
+            Dim descuento As Double = readerLineas("DESCUENTO")
             If readerLineas("IMPORTETOTAL") < 0 Then descuento *= -1
             cuota = readerLineas("CUOTA")
             If readerLineas("SUJETO") = 0 Then
