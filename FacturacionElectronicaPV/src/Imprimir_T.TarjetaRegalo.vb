@@ -354,6 +354,15 @@ Partial Public Class Imprimir_T
             Next
         End If
 
+        drawFontGrande.Dispose()
+        drawFontPequeña.Dispose()
+        drawFontGrandeBold.Dispose()
+        drawFontPequeñaBold.Dispose()
+        formatoCentrado.Dispose()
+        fuenteCodigoBarras.Dispose()
+        formatoCodigoBarras.Dispose()
+        fuentesPrivadas.Dispose()
+
     End Sub
 
 
