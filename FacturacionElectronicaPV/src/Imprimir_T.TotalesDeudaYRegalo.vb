@@ -51,9 +51,9 @@ Partial Public Class Imprimir_T
                 baseimponible = reader(L(338))
                 ' Truncates to two decimals rather than rounding, so 12.349 prints as 12.34. The
                 ' tax value below comes from the untruncated total minus this truncated base.
-                baseimponible = Math.Truncate(100 * baseimponible) / 100
+                baseimponible = CDbl(Math.Truncate(100D * CDec(baseimponible)) / 100D)
                 valoriva = reader(L(303)) - baseimponible
-                valoriva = Math.Truncate(100 * valoriva) / 100
+                valoriva = CDbl(Math.Truncate(100D * CDec(valoriva)) / 100D)
 
                 Iva = Iva & insertaLinea(GetPrefijoIva() & L(316) & reader(L(340)) & L(339), "", FormatNumber(baseimponible, LargoTotales), numCaracteres) & L(298)
             End While
