@@ -513,7 +513,7 @@ Partial Public Class Imprimir
                     ' The base is cut, not rounded, to two decimals whatever numdecimales is.
                     ' 12.349 becomes 12.34, and -12.349 becomes -12.34, because truncation moves
                     ' toward zero.
-                    importeBase = Math.Truncate(100 * importeBase) / 100
+                    importeBase = CDbl(Math.Truncate(100D * CDec(importeBase)) / 100D)
 
                     If importeBase = CAMPO_SIN_VALOR Then
                         textoDesglose = textoDesglose & LineaDesglose(numCaracteres, reader6("TIpo") & PORCENTAJE, FormatNumber(importeBase, numdecimales, False, False, False), FormatNumber(importecuota, numdecimales, False, False, False)) & LINEA_VACIA
