@@ -109,7 +109,7 @@ Public Class Listado_Ventas_T
             c = tratarmensaje.Textos(68523) & tipo_programa & tratarmensaje.Textos(68479)
         End If
 
-        Dim conex_actualizaciones As New OleDb.OleDbConnection(c)
+        Using conex_actualizaciones As New OleDb.OleDbConnection(c)
         conex_actualizaciones.Open()
         Dim conexGrab = New ConexionNet(conex_actualizaciones)
         Dim rd As DataTableReader = conexGrab.ConsultaBD_DataTableReader(tratarmensaje.Textos(68636))
@@ -117,7 +117,7 @@ Public Class Listado_Ventas_T
             disco = rd.Item(tratarmensaje.Textos(68697))
             procesador = rd.Item(tratarmensaje.Textos(68708))
         End If
-        conex_actualizaciones.Close()
+        End Using
     End Sub
 
     Private Sub Mostrar_Informe(rdlcFileName As String, Optional impresora As String = "")
@@ -303,7 +303,7 @@ Public Class Listado_Ventas_T
         da1.Update(data1)
 
 
-        conexInformes.GrabacionBD(tratarmensaje.Textos(76647) & empresa & tratarmensaje.Textos(76708) & espacio & tratarmensaje.Textos(76775) & _fechaDesde.ToShortDateString & tratarmensaje.Textos(76842) & _fechaHasta.ToShortDateString & tratarmensaje.Textos(76909))
+        conexInformes.GrabacionBD(tratarmensaje.Textos(76647) & Replace(empresa, "'", "''") & tratarmensaje.Textos(76708) & espacio & tratarmensaje.Textos(76775) & _fechaDesde.ToShortDateString & tratarmensaje.Textos(76842) & _fechaHasta.ToShortDateString & tratarmensaje.Textos(76909))
 
         If _migracion Then
             conexInformes.GrabacionBD(tratarmensaje.Textos(76912) & _tiendas & tratarmensaje.Textos(886))
