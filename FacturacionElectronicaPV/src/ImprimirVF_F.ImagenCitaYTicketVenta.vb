@@ -57,6 +57,9 @@ Partial Public Class ImprimirVF_F
         Dim cx As Single = e.PageSettings.PrintableArea.Width / 2
 
         e.Graphics.DrawString(Constantes.literalAstericos & Me.Exp & Constantes.literalAstericos, fuente_tit, Brushes.Black, cx, 0, sf)
+        fuente_tit.Dispose()
+        sf.Dispose()
+        PFC.Dispose()
     End Sub
 
     Private Sub PrintImage(sender As Object, e As PrintPageEventArgs)
@@ -108,6 +111,7 @@ Partial Public Class ImprimirVF_F
             ' An empty printer name shows the ticket in a modal window instead of printing.
             Dim f As New frmTicketPantalla(ticketToPrint)
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 
