@@ -56,7 +56,7 @@ Partial Public Class Imprimir_F
 
         Dim _LineasCortarArray() As String
         Dim linea As String
-        _LineasCortarArray = CortarTexto(_TamanioMaximoEncambio, p_texto).Split(vbCrLf)
+        _LineasCortarArray = CortarTexto(_TamanioMaximoEncambio, p_texto).Split(New String() {vbCrLf}, StringSplitOptions.None)
 
         For i As Integer = 0 To _LineasCortarArray.Length - 1
           linea = _LineasCortarArray(i).Replace(vbCrLf, "")
@@ -149,7 +149,7 @@ Partial Public Class Imprimir_F
 
         Dim _LineasCortarArray() As String
         Dim linea As String
-        _LineasCortarArray = CortarTexto(_TamanioMaximoEncambio, p_texto).Split(vbCrLf)
+        _LineasCortarArray = CortarTexto(_TamanioMaximoEncambio, p_texto).Split(New String() {vbCrLf}, StringSplitOptions.None)
 
         For i As Integer = 0 To _LineasCortarArray.Length - 1
           linea = _LineasCortarArray(i).Replace(vbCrLf, "")
