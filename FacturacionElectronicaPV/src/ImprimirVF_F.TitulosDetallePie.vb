@@ -24,9 +24,9 @@ Partial Public Class ImprimirVF_F
             dTotalFPag = oDr(comando.TotalDenominacionFmT)
             ' Truncates toward zero to two decimals rather than rounding, so 12.349 becomes 12.34
             ' and -1.239 becomes -1.23.
-            dTotalFPag = Math.Truncate(100 * dTotalFPag) / 100
+            dTotalFPag = CDbl(Math.Truncate(100 * CDec(dTotalFPag)) / 100)
             dResto = oDr(comando.Campo_Total) - dTotalFPag
-            dResto = Math.Truncate(100 * dResto) / 100
+            dResto = CDbl(Math.Truncate(100 * CDec(dResto)) / 100)
 
             sCadenaFmT = sCadenaFmT & _
                         AlineadoSize(FormasDePago() & " " & _
