@@ -71,6 +71,7 @@ Partial Public Class ImprimirVF_T
 
             Crearbloqueemail = Crearbloqueemail & Crearlineaguiones(numCaracteres) & Cadenas.GTS(50067)
 
+            RDOconsulta.Close()
             cadenaconsulta = Cadenas.GTS(63405)
             RDOconsulta = Conexion.ConsultaBD_DataTableReader(cadenaconsulta)
             If RDOconsulta.Read Then
@@ -81,7 +82,7 @@ Partial Public Class ImprimirVF_T
                             ' 1-based: with length 100 and width 40, the pieces start at 1, 41 and
                             ' 81, and the last holds 20 characters.
                             iRecibodelocal = 1
-                            While iRecibodelocal < RDOconsulta.Item(Cadenas.GTS(58654)).ToString.Length
+                            While iRecibodelocal <= RDOconsulta.Item(Cadenas.GTS(58654)).ToString.Length
                                 Crearbloqueemail = Crearbloqueemail & Mid(RDOconsulta.Item(Cadenas.GTS(58654)), iRecibodelocal, numCaracteres) & Cadenas.GTS(50067)
                                 iRecibodelocal = iRecibodelocal + numCaracteres
                             End While
@@ -178,13 +179,13 @@ Partial Public Class ImprimirVF_T
             If nombreCaja.Length > numCaracteres Then
                 cliente = cliente & Mid(nombreCaja, iRecibodelocal, numCaracteres) & Cadenas.GTS(50067)
                 iRecibodelocal = numCaracteres + 1
-                While iRecibodelocal < nombreCaja.Length
-                    If nombreCaja.Substring(iRecibodelocal).Length > numCaracteres Then
+                While iRecibodelocal <= nombreCaja.Length
+                    If nombreCaja.Substring(iRecibodelocal - 1).Length > numCaracteres Then
                         cliente = cliente & Mid(nombreCaja, iRecibodelocal, numCaracteres) & Cadenas.GTS(50067)
-                        iRecibodelocal = iRecibodelocal + numCaracteres - 1
+                        iRecibodelocal = iRecibodelocal + numCaracteres
                     Else
                         cliente = cliente & nombreCaja.Substring(iRecibodelocal - 1) & Cadenas.GTS(50067)
-                        iRecibodelocal = nombreCaja.Length
+                        iRecibodelocal = nombreCaja.Length + 1
                     End If
                 End While
             Else
@@ -238,13 +239,13 @@ Partial Public Class ImprimirVF_T
         If stuComentarioDescuentos.Length > numCaracteres Then
             cliente = cliente & Mid(stuComentarioDescuentos, iRecibodelocal, numCaracteres) & Cadenas.GTS(50067)
             iRecibodelocal = numCaracteres + 1
-            While iRecibodelocal < stuComentarioDescuentos.Length
-                If stuComentarioDescuentos.Substring(iRecibodelocal).Length > numCaracteres Then
+            While iRecibodelocal <= stuComentarioDescuentos.Length
+                If stuComentarioDescuentos.Substring(iRecibodelocal - 1).Length > numCaracteres Then
                     cliente = cliente & Mid(stuComentarioDescuentos, iRecibodelocal, numCaracteres) & Cadenas.GTS(50067)
-                    iRecibodelocal = iRecibodelocal + numCaracteres - 1
+                    iRecibodelocal = iRecibodelocal + numCaracteres
                 Else
                     cliente = cliente & stuComentarioDescuentos.Substring(iRecibodelocal - 1) & Cadenas.GTS(50067)
-                    iRecibodelocal = stuComentarioDescuentos.Length
+                    iRecibodelocal = stuComentarioDescuentos.Length + 1
                 End If
             End While
         Else
