@@ -139,7 +139,7 @@ Partial Public Class Imprimir_R
                     While CabDataReader.Read() = True
                         txtComentario = IIf(IsDBNull(CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109128))), "", CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109128)))
                         CadenaLinea = IIf(IsDBNull(CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151))), "", CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151)))
-                        banderaComentario = IIf(IsDBNull(CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))), 1, CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183)))
+                        banderaComentario = IIf(IsDBNull(CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))) OrElse IsDBNull(CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183))), 1, CabDataReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183)))
 
                         textoLargoExacto.Add(txtComentario)
                     End While
@@ -240,7 +240,7 @@ Partial Public Class Imprimir_R
 
                             Dim txtComentario As String = IIf(IsDBNull(dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109128))), "", dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109128)))
                             Dim txtConceptos As String = IIf(IsDBNull(dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151))), "", dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109151)))
-                            Dim banderaComentario As Integer = IIf(IsDBNull(dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))), 1, dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183)))
+                            Dim banderaComentario As Integer = IIf(IsDBNull(dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109166))) OrElse IsDBNull(dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183))), 1, dtReader2(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109183)))
 
                             If txtComentario.Contains(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109591)) Then
 
