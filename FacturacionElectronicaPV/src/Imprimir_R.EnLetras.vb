@@ -251,7 +251,7 @@ Partial Public Class Imprimir_R
                     EnLetras = cifras + " CON " + decimales
                 End If
             Else
-                If Mid(entero, 1, 1) = "0" Then
+                If Mid(entero, 1, 1) = "0" And cifras = "" Then
                     EnLetras = "CERO " + cifras
                 Else
                     EnLetras = cifras
