@@ -297,7 +297,7 @@ Partial Public Class Imprimir_F
 
             Else
 
-                If Mid(Entero, 1, 1) = "0" Then
+                If Mid(Entero, 1, 1) = "0" And Cadena = "" Then
                     Cadena = "CERO " & Cadena
                 Else
 
