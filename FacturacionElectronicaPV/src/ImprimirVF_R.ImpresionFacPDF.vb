@@ -91,8 +91,8 @@ Partial Public Class ImprimirVF_R
             y += 20
             e.Graphics.DrawString(textLine, boldFont, System.Drawing.Brushes.Black, x, y)
 
-            ' The hh format gives a 12-hour clock with no AM/PM marker.
-            Dim fechaSistema As String = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
+            ' The HH format gives a 24-hour clock.
+            Dim fechaSistema As String = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
             Dim cliente = "CLIENTE: "
             ' Below size 12 the date shares the client line. At 12 or above it moves to the
             ' company line.
@@ -155,7 +155,7 @@ Partial Public Class ImprimirVF_R
                     Dim consultasql_detalles_item As String = "SELECT DET_ABREVIATURA,ITM_NOMBRE,DET_VALOR,FAC_DET_PRODUCTO_DETALLE.CDE_IDPRODUCTO_DETALLE FROM FAC_DET_PRODUCTO_DETALLE
                                                              INNER JOIN FAC_DETALLE_PRODUCTO ON FAC_DET_PRODUCTO_DETALLE.CDE_IDPRODUCTO_DETALLE =FAC_DETALLE_PRODUCTO.CDE_IDPRODUCTO_DETALLE
                                                              INNER JOIN FAC_ITEMS_DETALLE ON FAC_DET_PRODUCTO_DETALLE.CDE_IDITEMS_DETALLE = FAC_ITEMS_DETALLE.CDE_IDITEMS_DETALLE
-                                                             WHERE CDE_IDEMPRESA = '" & Replace(zz_login, "'", "''") & "' AND NOMBREARTICULO='" & tbl_cabecera(0) & "' AND ID_FACTURA_CABECERA = " & zz_num_factura & " AND CDE_CANTIDAD = " & cant_item & " AND TIPO_VALOR = 'V' ORDER BY CDE_IDDETFACTURA DESC"
+                                                             WHERE CDE_IDEMPRESA = '" & Replace(zz_login, "'", "''") & "' AND NOMBREARTICULO='" & Replace(tbl_cabecera(0).ToString(), "'", "''") & "' AND ID_FACTURA_CABECERA = " & zz_num_factura & " AND CDE_CANTIDAD = " & cant_item & " AND TIPO_VALOR = 'V' ORDER BY CDE_IDDETFACTURA DESC"
                     Dim tabla_detalles_item As DataTableReader = zz_con.ConsultaBD_DataTableReader(consultasql_detalles_item)
                     While (tabla_detalles_item.Read())
                         Dim nombre_detalleitem As String = CStr(IIf(IsDBNull(tabla_detalles_item(1)), "", tabla_detalles_item(1)))
@@ -257,7 +257,7 @@ Partial Public Class ImprimirVF_R
                         Dim consultasql_detalles_item As String = "SELECT DET_ABREVIATURA,ITM_NOMBRE,DET_VALOR,FAC_DET_PRODUCTO_DETALLE.CDE_IDPRODUCTO_DETALLE FROM FAC_DET_PRODUCTO_DETALLE
                                                                     INNER JOIN FAC_DETALLE_PRODUCTO ON FAC_DET_PRODUCTO_DETALLE.CDE_IDPRODUCTO_DETALLE =FAC_DETALLE_PRODUCTO.CDE_IDPRODUCTO_DETALLE
                                                                     INNER JOIN FAC_ITEMS_DETALLE ON FAC_DET_PRODUCTO_DETALLE.CDE_IDITEMS_DETALLE = FAC_ITEMS_DETALLE.CDE_IDITEMS_DETALLE
-                                                                    WHERE CDE_IDEMPRESA = '" & Replace(zz_login, "'", "''") & "' AND NOMBREARTICULO='" & tbl_cabecera(0) & "' AND ID_FACTURA_CABECERA = " & zz_num_factura & " AND CDE_CANTIDAD = " & cant_item & " AND TIPO_VALOR = 'V' ORDER BY CDE_IDDETFACTURA DESC"
+                                                                    WHERE CDE_IDEMPRESA = '" & Replace(zz_login, "'", "''") & "' AND NOMBREARTICULO='" & Replace(tbl_cabecera(0).ToString(), "'", "''") & "' AND ID_FACTURA_CABECERA = " & zz_num_factura & " AND CDE_CANTIDAD = " & cant_item & " AND TIPO_VALOR = 'V' ORDER BY CDE_IDDETFACTURA DESC"
                         Dim tabla_detalles_item As DataTableReader = zz_con.ConsultaBD_DataTableReader(consultasql_detalles_item)
                         While (tabla_detalles_item.Read())
                             Dim nombre_detalleitem As String = CStr(IIf(IsDBNull(tabla_detalles_item(1)), "", tabla_detalles_item(1)))
@@ -329,6 +329,11 @@ Partial Public Class ImprimirVF_R
             Next
         End If
 
+        sf.Dispose()
+        boldFont2.Dispose()
+        boldFont.Dispose()
+        ff2.Dispose()
+        ff.Dispose()
         x = 0
     End Sub
 
