@@ -218,13 +218,13 @@ Partial Public Class Imprimir
                 pos = numCaracteres + 1
                 ' Mid is 1-based and Substring is 0-based. With width 10 and 25 characters, the
                 ' pieces are characters 1-10, 11-20 and then 21-25.
-                While pos < texto.Length
-                    If texto.Substring(pos).Length > numCaracteres Then
+                While pos <= texto.Length
+                    If texto.Substring(pos - 1).Length > numCaracteres Then
                         textoPartido &= Mid(texto, pos, numCaracteres) & Chr(10)
                         pos += numCaracteres
                     Else
                         textoPartido &= texto.Substring(pos - 1) & Chr(10)
-                        pos = texto.Length
+                        pos = texto.Length + 1
                     End If
                 End While
             Else
