@@ -205,13 +205,13 @@ Partial Public Class Imprimir
         If aux.Length > numCaracteres Then
             cadena += Mid(aux, iniLinea, numCaracteres) & vbNewLine
             iniLinea = numCaracteres + 1
-            While iniLinea < aux.Length()
-                If aux.Substring(iniLinea).Length > numCaracteres Then
+            While iniLinea <= aux.Length()
+                If aux.Substring(iniLinea - 1).Length > numCaracteres Then
                     cadena += Mid(aux, iniLinea, numCaracteres) & vbNewLine
                     iniLinea = iniLinea + numCaracteres
                 Else
                     cadena += aux.Substring(iniLinea - 1) & vbNewLine
-                    iniLinea = aux.Length()
+                    iniLinea = aux.Length() + 1
                 End If
             End While
         Else
