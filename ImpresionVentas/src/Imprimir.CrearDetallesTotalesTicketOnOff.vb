@@ -146,7 +146,7 @@ Partial Public Class Imprimir
                 ' sign, e.g. Total -121 and Iva 21 give subtotal -100 and total 121.
                 If LCase(tablaVentas) = "clientes" Then
                     subTotal = FormatNumber(readerTotales.Item("Total") + readerTotales.Item("Iva"), numDecimales, False, TriState.False, TriState.False)
-                    totalVentaTabla = CStr(-CDbl(totalVentaTabla))
+                    totalVentaTabla = FormatNumber(-CDbl(totalVentaTabla), numDecimales, False, TriState.False, TriState.False)
                 End If
 
                 impImpuestos = FormatNumber(readerTotales.Item("Iva"), numDecimales, False, TriState.False, TriState.False)
