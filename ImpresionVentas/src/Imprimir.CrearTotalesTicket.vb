@@ -72,7 +72,7 @@ Partial Public Class Imprimir
                     End If
                     ' The tax amount is truncated to two decimals, not rounded, and always to two
                     ' whatever numDecimales is: 2.349 prints as 2.34.
-                    cuota = Math.Truncate(100 * cuota) / 100
+                    cuota = Math.Truncate(Math.Round(100 * cuota, 6)) / 100
                     ' Only this value feeds the TOTAL IVA line. It is the raw cuota, or cuota
                     ' minus base when equivalencia is true. It is not the truncated cuota printed
                     ' per rate.
