@@ -140,6 +140,7 @@ Partial Public Class Imprimir_F
         dr.Close()
 
         'REM obtiene datos de la empresa
+        pageY = e.PageSettings.PrintableArea.Width / 2
         dr = c.ConsultaBD_DataTableReader("SELECT * FROM tbEmpresas;")
         If dr.Read Then
 
@@ -262,7 +263,7 @@ Partial Public Class Imprimir_F
             Dim drLeyenda As DataTableReader
             drLeyenda = c.ConsultaBD_DataTableReader("SELECT LeyendaTarjetaRegalo FROM tbConfiguracion;")
             If drLeyenda.Read Then
-                leyenda = drLeyenda.Item("LeyendaTarjetaRegalo")
+                leyenda = IIf(IsDBNull(drLeyenda.Item("LeyendaTarjetaRegalo")), "", drLeyenda.Item("LeyendaTarjetaRegalo"))
             End If
             drLeyenda.Close()
 
@@ -436,6 +437,14 @@ Partial Public Class Imprimir_F
             Next
         End If
 
+        fuente.Dispose()
+        fuenteLineas.Dispose()
+        fuenteNegrita.Dispose()
+        fuenteLineasNegrita.Dispose()
+        fontMarcaDeAgua.Dispose()
+        alinearDerecha.Dispose()
+        formatoAlineado.Dispose()
+        pfc.Dispose()
 
     End Sub
 
