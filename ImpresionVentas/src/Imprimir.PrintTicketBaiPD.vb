@@ -439,9 +439,9 @@ Partial Public Class Imprimir
                 If LCase(tablaCabecera) = StringTable.GetString(44751) Then
                     baseImponible = FormatNumber(lectorTotales(StringTable.GetString(37441)) - lectorTotales(StringTable.GetString(12632)), numDecimales, CType(NumericConstants.GetInt32(25540), TriState), CType(NumericConstants.GetInt32(25544), TriState), CType(NumericConstants.GetInt32(25548), TriState))
                     ' For this document type only the total changes sign; baseImponible and
-                    ' cuota keep the stored sign. CStr of the negated Double replaces the
-                    ' FormatNumber layout of total.
-                    total = CStr(-CDbl(total))
+                    ' cuota keep the stored sign. The negated total keeps the FormatNumber
+                    ' layout it was read with.
+                    total = FormatNumber(-CDbl(total), numDecimales, CType(NumericConstants.GetInt32(25508), TriState), CType(NumericConstants.GetInt32(25512), TriState), CType(NumericConstants.GetInt32(25516), TriState))
                 End If
                 cuota = FormatNumber(lectorTotales(StringTable.GetString(12632)), numDecimales, CType(NumericConstants.GetInt32(25552), TriState), CType(NumericConstants.GetInt32(25556), TriState), CType(NumericConstants.GetInt32(25560), TriState))
                 ' descuento stays empty unless this column differs from the constant. Its
