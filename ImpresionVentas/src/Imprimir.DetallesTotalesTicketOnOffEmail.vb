@@ -170,10 +170,8 @@ Partial Public Class Imprimir
                 If StrComp(LCase(almacen), StringTable.GetString(44751), If(NumericConstants.GetInt32(35936) <> 0, CompareMethod.Text, CompareMethod.Binary)) = NumericConstants.GetInt32(35940) Then
                     baseImponible = FormatNumber(readerVenta(StringTable.GetString(37441)) + readerVenta(StringTable.GetString(12632)), numDecimales, CType(NumericConstants.GetInt32(35944), TriState), CType(NumericConstants.GetInt32(35948), TriState), CType(NumericConstants.GetInt32(35952), TriState))
                     ' The total is negated by parsing the already formatted text back with
-                    ' CDbl and converting it with CStr, so the fixed decimals from
-                    ' FormatNumber are lost: 12.50 becomes -12.5, written with the current
-                    ' culture's separator.
-                    totalVenta = CStr(-CDbl(totalVenta))
+                    ' CDbl, and formatted again as it was read: 12.50 becomes -12.50.
+                    totalVenta = FormatNumber(-CDbl(totalVenta), numDecimales, CType(NumericConstants.GetInt32(35912), TriState), CType(NumericConstants.GetInt32(35916), TriState), CType(NumericConstants.GetInt32(35920), TriState))
                 End If
                 importeIva = FormatNumber(readerVenta(StringTable.GetString(12632)), numDecimales, CType(NumericConstants.GetInt32(35956), TriState), CType(NumericConstants.GetInt32(35960), TriState), CType(NumericConstants.GetInt32(35964), TriState))
                 ' Only a value that differs from the constant is formatted; otherwise ajuste
