@@ -230,7 +230,7 @@ Partial Public Class ImprimirVF_T
                     ' When Len(entero) <= 6, MIL is always appended at i = 4. For longer amounts
                     ' it is left out when the thousands digits are all "0", as in "123000456".
                     If Val(Mid$(entero, Math.Max(1, posicion - 2), Math.Min(3, posicion))) <> 0 Or Len(entero) <= 6 Then
-                        EnLetras = EnLetras & "MIL"
+                        EnLetras = ConEspacio(EnLetras) & "MIL"
                     End If
                 End If
                 If i = 7 Then
@@ -238,27 +238,29 @@ Partial Public Class ImprimirVF_T
                     ' restored here because the units step blanked it.
                     If Len(entero) = 7 And Mid$(entero, 1, 1) = "1" Then
                         If Len(EnLetras) = 0 Then EnLetras = "UN"
-                        EnLetras = EnLetras & "MILLON"
+                        EnLetras = ConEspacio(EnLetras) & "MILLON"
                     Else
-                        EnLetras = EnLetras & "MILLONES"
+                        EnLetras = ConEspacio(EnLetras) & "MILLONES"
                     End If
                 End If
+                EnLetras = ConEspacio(EnLetras)
             Next i
 
             If resto <> "" Then
                 ' A leading "0" in the integer text puts CERO in front, so "0.50" starts with CERO
                 ' before CON.
                 If Mid$(entero, 1, 1) = "0" Then
-                    EnLetras = "CERO" + EnLetras + "CON " + resto
+                    EnLetras = "CERO " + EnLetras + "CON " + resto
                 Else
                     EnLetras = EnLetras + "CON " + resto
                 End If
             Else
-                If Mid$(entero, 1, 1) = "0" Then
+                If Mid$(entero, 1, 1) = "0" And Len(EnLetras) = 0 Then
                     EnLetras = "CERO" + EnLetras
                 Else
                 End If
             End If
+            EnLetras = Trim(EnLetras)
             ' The currency name is added after one space only when it is given. The recursive
             ' decimal call passes "", so the name appears once.
             If Len(moneda) > 0 Then
@@ -269,5 +271,12 @@ Partial Public Class ImprimirVF_T
             EnLetras = ""
             Exit Function
         End If
+    End Function
+
+    Private Function ConEspacio(ByVal texto As String) As String
+        If Len(texto) > 0 AndAlso Right$(texto, 1) <> " " AndAlso Right$(texto, 5) <> "DIECI" AndAlso Right$(texto, 6) <> "VEINTI" Then
+            Return texto & " "
+        End If
+        Return texto
     End Function
 End Class
