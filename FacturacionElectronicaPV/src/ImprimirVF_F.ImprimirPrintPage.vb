@@ -620,7 +620,7 @@ Partial Public Class ImprimirVF_F
                     End If
                     ' The base is cut to two decimals, not rounded: 10.339 becomes 10.33 and
                     ' -10.339 becomes -10.33. Groups whose cut base is exactly 0 print no row.
-                    baseIva = Math.Truncate(100 * baseIva) / 100
+                    baseIva = Math.Truncate(Math.Round(100 * baseIva, 6)) / 100
                     If Not baseIva = 0 Then
                         lineaIva = ObtenerCadenaTresColumnas(limiteCaracteresPorLineaProducto, DataIva("TipoIva") & "%", FormatNumber(baseIva, numdecimales, , , ), FormatNumber(cuotaIva, numdecimales, , , ))
                         PosicionY += saltoFila

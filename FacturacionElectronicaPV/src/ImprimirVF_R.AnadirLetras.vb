@@ -67,7 +67,7 @@ Partial Public Class ImprimirVF_R
                 End If
                 ' Truncates to two decimals whatever Decimales is, so 12.349 prints as 12.34 and
                 ' is never rounded up.
-                Base = Math.Truncate(100 * Base) / 100
+                Base = Math.Truncate(Math.Round(100 * Base, 6)) / 100
 
                 Importe_Linea = CDbl(Res(Cadenas.Leer(10968)))
                 ' Subtracts the unrounded tax column, so Total can differ from the sum of the

@@ -31,11 +31,11 @@ Partial Public Class ImprimirVF_R
             xBrutoRF = CDbl(vXReaderRs("BrutoRF"))
             ' Truncates toward zero instead of rounding, so 12.349 becomes 12.34 and -3.456
             ' becomes -3.45.
-            xBrutoRF = Math.Truncate(100 * xBrutoRF) / 100
+            xBrutoRF = Math.Truncate(Math.Round(100 * xBrutoRF, 6)) / 100
             ' The VAT is worked from the already truncated gross, then truncated again. For
             ' example, 15.00 - 12.34 gives 2.66.
             xIVARF = CDbl(vXReaderRs("NetoRF") - xBrutoRF)
-            xIVARF = Math.Truncate(100 * xIVARF) / 100
+            xIVARF = Math.Truncate(Math.Round(100 * xIVARF, 6)) / 100
             '
             vXTextDetalle = vXTextDetalle & linea_Resumen01_Rfcm(CStr(linea_Resumen_eanCod() & " " & vXReaderRs("ArtCodigo") & ")"), "", FormatNumber(xBrutoRF, decimales), Lns_MaxFilImprimi) & vbNewLine
             '

@@ -24,9 +24,9 @@ Partial Public Class ImprimirVF_R
                 DescMonto = dTReader("TotalComp")
                 ' Fix truncates toward zero to two decimals, so 12.349 prints as 12.34 and -12.349
                 ' as -12.34.
-                DescMonto = Fix(100 * DescMonto) / 100
+                DescMonto = Fix(Math.Round(100 * DescMonto, 6)) / 100
                 TotalConDesc = dTReader("TotalComp") - DescMonto
-                TotalConDesc = Fix(100 * TotalConDesc) / 100
+                TotalConDesc = Fix(Math.Round(100 * TotalConDesc, 6)) / 100
                 CadComprobantes = CadComprobantes & RellenaString(Sangria() & Cad(17) & dTReader("RazonSocial") & " ", "", FormatNumber(DescMonto, PuntoVenta), iMaximoCaracter) & lRs
             End While
             sCadenaON = sCadenaON & CadComprobantes

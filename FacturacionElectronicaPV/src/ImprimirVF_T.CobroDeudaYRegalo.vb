@@ -55,7 +55,7 @@ Partial Public Class ImprimirVF_T
                 ' -1.239 gives -1.23.
                 TotalPredecessor = Math.Truncate(Math.Round(100 * TotalPredecessor, 6)) / 100
                 PagadoPredecessor = dtr1.Item("pagado") - TotalPredecessor
-                PagadoPredecessor = Math.Truncate(100 * PagadoPredecessor) / 100
+                PagadoPredecessor = Math.Truncate(Math.Round(100 * PagadoPredecessor, 6)) / 100
 
                 Tickets_Predentante = Tickets_Predentante & CabeceraResumen(GeneraLineasCentrado() & "Ticket:" & dtr1.Item("Numventa") & "    Total: ", "", FormatNumber(TotalPredecessor, Decimales), _numCaracteres) & vbCrLf
             Loop

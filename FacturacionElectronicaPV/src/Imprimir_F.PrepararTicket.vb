@@ -31,11 +31,11 @@ Partial Public Class Imprimir_F
             Importe_Impuesto = CDbl(lectorCliente("Importe_Impuesto"))
             ' Tax is truncated to two decimals, not rounded. For example, 12.349 becomes 1234.9,
             ' then 1234, then 12.34.
-            Importe_Impuesto = Math.Truncate(100 * Importe_Impuesto) / 100
+            Importe_Impuesto = Math.Truncate(Math.Round(100 * Importe_Impuesto, 6)) / 100
             Base_Impuesto = CDbl(lectorCliente("Total_Importe") - Importe_Impuesto)
             ' The base is the total minus the already truncated tax, and is then truncated the
             ' same way.
-            Base_Impuesto = Math.Truncate(100 * Base_Impuesto) / 100
+            Base_Impuesto = Math.Truncate(Math.Round(100 * Base_Impuesto, 6)) / 100
             Texto_Impuestos = Texto_Impuestos & Me.Alinea_Columnas(CStr(Me.Sangria() & " " & lectorCliente("Nombre_Impuesto") & ":"), "", FormatNumber(Importe_Impuesto, Decimales_Importes), Ancho) & vbCrLf
         End While
 

@@ -685,7 +685,7 @@ Partial Public Class Imprimir_F
                     ' Truncates to two decimals regardless of _numDecimales, toward zero. For
                     ' example, 1234.567 becomes 1234.56 and -12.349 becomes -12.34. A tax row
                     ' whose base truncates to 0 (for example, 0.004) is not printed.
-                    DblVentas = Math.Truncate(100 * DblVentas) / 100
+                    DblVentas = Math.Truncate(Math.Round(100 * DblVentas, 6)) / 100
                     If Not DblVentas = 0 Then
                         StrLineaImpuesto = CNCI(ColumnasPorLinea, dr_DetalleFac.Item(Alvatec.Genesis.Funciones.CodigoPrograma(14896)) & Alvatec.Genesis.Funciones.CodigoPrograma(50885), FormatNumber(DblVentas, _numDecimales), FormatNumber(DblImpuesto, _numDecimales))
                         Clm = Clm + IncY

@@ -39,9 +39,9 @@ Partial Public Class Imprimir
             totalNetoMasImputestoAplicado = dataReaderFP("TotalNetoMasImpuestoAplicado")
             ' Fix truncates toward zero rather than rounding, so 12.349 prints as 12.34 and
             ' -12.349 as -12.34.
-            totalNetoMasImputestoAplicado = Fix(100 * totalNetoMasImputestoAplicado) / 100
+            totalNetoMasImputestoAplicado = Fix(Math.Round(100 * totalNetoMasImputestoAplicado, 6)) / 100
             totalImpuesto = dataReaderFP("total") - totalNetoMasImputestoAplicado
-            totalImpuesto = Fix(100 * totalImpuesto) / 100
+            totalImpuesto = Fix(Math.Round(100 * totalImpuesto, 6)) / 100
             ' One line per joined tax row: tax name, description and "%", with the net amount
             ' right-aligned and digits grouped.
             formasPago = formasPago & LineaDesglosesImpuestos(ObtenerNombreImpuesto() & " " & dataReaderFP.Item("Decripcion") & " % ", "", FormatNumber(totalNetoMasImputestoAplicado, numDecimales, , , Microsoft.VisualBasic.TriState.True), numCaracteres) & vbCrLf
