@@ -63,6 +63,13 @@ Public Class VeriFactuPruebas
         Assert.Equal("UNO MILLON QUINIENTOS MIL", impresora.EnLetras("1500000", "").Trim())
         Assert.Equal("DOS MIL QUINIENTOS", impresora.EnLetras("2500", "").Trim())
         Assert.StartsWith("CERO", impresora.EnLetras("0.50", ""))
+        ' The ticket printer's twin spaces its words, and reads cents below ten without CERO.
+        Dim ticket = DirectCast(FormatterServices.GetUninitializedObject(GetType(ImprimirVF_T)), ImprimirVF_T)
+        Assert.Equal("DOSCIENTOS TREINTA Y CINCO CON VEINTICINCO", ticket.EnLetras("235.25", ""))
+        Assert.Equal("DOCE CON CINCO", ticket.EnLetras("12.05", ""))
+        For Each otra As Object In {FormatterServices.GetUninitializedObject(GetType(Imprimir_R)), FormatterServices.GetUninitializedObject(GetType(Imprimir_F))}
+            Assert.DoesNotContain("CERO", CStr(otra.EnLetras("10.05", "")))
+        Next
     End Sub
 
     <Fact>
