@@ -222,12 +222,12 @@ Public Class FacturaModificadaPV
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
                 ' Commas are dropped first, then the point becomes a comma: "1,234.50" becomes
                 ' "1234.50" and then "1234,50". Doing the two replacements in the other order
-                ' would also remove the decimal separator, giving "123450". This expects the
-                ' current culture to format decimals with a point.
-                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                ' would also remove the decimal separator, giving "123450". ImporteXml writes a
+                ' number with a point whatever the machine's culture.
+                xmlW.WriteElementString("MontoDes2", ImporteXml(fila("MONTODES2")))
+                xmlW.WriteElementString("Valor3", ImporteXml(fila("VALOR3")))
+                xmlW.WriteElementString("Valor4", ImporteXml(fila("VALOR4")))
+                xmlW.WriteElementString("Valor5", ImporteXml(fila("VALOR5")))
                 xmlW.WriteEndElement()
             Next
 
@@ -235,11 +235,11 @@ Public Class FacturaModificadaPV
             ' Detalle.
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", ImporteXml(TotalVenta))
             ' A zero withholding leaves the element out entirely rather than writing a zero
             ' amount.
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", ImporteXml(totalIRPF))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -262,9 +262,9 @@ Public Class FacturaModificadaPV
             ' must exist, and an empty table writes an empty LineasImpuesto element.
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", ImporteXml(filaDesglose("IMPORTE1")))
+                xmlW.WriteElementString("Importe2", ImporteXml(filaDesglose("IMPORTE2")))
+                xmlW.WriteElementString("Importe3", ImporteXml(filaDesglose("IMPORTE3")))
                 ' Every tax line carries the same regimen value, taken from the constructor
                 ' rather than from the row.
                 xmlW.WriteElementString("Regimen", regimenSimEq)
@@ -359,18 +359,18 @@ Public Class FacturaModificadaPV
             For Each fila As DataRow In dsDetalle.Tables("DATOS").Rows
                 xmlW.WriteStartElement("Linea")
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
-                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", ImporteXml(fila("MONTODES2")))
+                xmlW.WriteElementString("Valor3", ImporteXml(fila("VALOR3")))
+                xmlW.WriteElementString("Valor4", ImporteXml(fila("VALOR4")))
+                xmlW.WriteElementString("Valor5", ImporteXml(fila("VALOR5")))
                 xmlW.WriteEndElement()
             Next
 
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", ImporteXml(TotalVenta))
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", ImporteXml(totalIRPF))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -390,9 +390,9 @@ Public Class FacturaModificadaPV
             xmlW.WriteStartElement("LineasImpuesto")
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", ImporteXml(filaDesglose("IMPORTE1")))
+                xmlW.WriteElementString("Importe2", ImporteXml(filaDesglose("IMPORTE2")))
+                xmlW.WriteElementString("Importe3", ImporteXml(filaDesglose("IMPORTE3")))
                 xmlW.WriteElementString("Regimen", regimenSimEq)
                 xmlW.WriteEndElement()
             Next
@@ -498,18 +498,18 @@ Public Class FacturaModificadaPV
             For Each fila As DataRow In dsDetalle.Tables("DATOS").Rows
                 xmlW.WriteStartElement("Linea")
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
-                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", ImporteXml(fila("MONTODES2")))
+                xmlW.WriteElementString("Valor3", ImporteXml(fila("VALOR3")))
+                xmlW.WriteElementString("Valor4", ImporteXml(fila("VALOR4")))
+                xmlW.WriteElementString("Valor5", ImporteXml(fila("VALOR5")))
                 xmlW.WriteEndElement()
             Next
 
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", ImporteXml(TotalVenta))
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", ImporteXml(totalIRPF))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -529,9 +529,9 @@ Public Class FacturaModificadaPV
             xmlW.WriteStartElement("LineasImpuesto")
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", ImporteXml(filaDesglose("IMPORTE1")))
+                xmlW.WriteElementString("Importe2", ImporteXml(filaDesglose("IMPORTE2")))
+                xmlW.WriteElementString("Importe3", ImporteXml(filaDesglose("IMPORTE3")))
                 xmlW.WriteElementString("Regimen", regimenSimEq)
                 xmlW.WriteEndElement()
             Next
@@ -634,18 +634,18 @@ Public Class FacturaModificadaPV
             For Each fila As DataRow In dsDetalle.Tables("DATOS").Rows
                 xmlW.WriteStartElement("Linea")
                 xmlW.WriteElementString("PorcDes2", fila("PORCDES2").ToString)
-                xmlW.WriteElementString("MontoDes2", Convert.ToString(fila("MONTODES2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor3", Convert.ToString(fila("VALOR3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor4", Convert.ToString(fila("VALOR4"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Valor5", Convert.ToString(fila("VALOR5"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("MontoDes2", ImporteXml(fila("MONTODES2")))
+                xmlW.WriteElementString("Valor3", ImporteXml(fila("VALOR3")))
+                xmlW.WriteElementString("Valor4", ImporteXml(fila("VALOR4")))
+                xmlW.WriteElementString("Valor5", ImporteXml(fila("VALOR5")))
                 xmlW.WriteEndElement()
             Next
 
             xmlW.WriteEndElement() 'detalle factura
 
-            xmlW.WriteElementString("TotalVenta", TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+            xmlW.WriteElementString("TotalVenta", ImporteXml(TotalVenta))
             If totalIRPF <> 0 Then
-                xmlW.WriteElementString("TotalIRPF", totalIRPF.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("TotalIRPF", ImporteXml(totalIRPF))
             End If
 
             xmlW.WriteStartElement("Regimenes")
@@ -665,9 +665,9 @@ Public Class FacturaModificadaPV
             xmlW.WriteStartElement("LineasImpuesto")
             For Each filaDesglose As DataRow In dsDesglose.Tables("DESGLOSE").Rows
                 xmlW.WriteStartElement("LineaImpuesto")
-                xmlW.WriteElementString("Importe1", Convert.ToString(filaDesglose("IMPORTE1"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe2", Convert.ToString(filaDesglose("IMPORTE2"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
-                xmlW.WriteElementString("Importe3", Convert.ToString(filaDesglose("IMPORTE3"), System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+                xmlW.WriteElementString("Importe1", ImporteXml(filaDesglose("IMPORTE1")))
+                xmlW.WriteElementString("Importe2", ImporteXml(filaDesglose("IMPORTE2")))
+                xmlW.WriteElementString("Importe3", ImporteXml(filaDesglose("IMPORTE3")))
                 xmlW.WriteElementString("Regimen", regimenSimEq)
                 xmlW.WriteEndElement()
             Next
@@ -697,4 +697,9 @@ Public Class FacturaModificadaPV
             Throw ex
         End Try
     End Sub
+
+    ''' <summary>An amount as the XML expects it; see the comment on MontoDes2.</summary>
+    Private Shared Function ImporteXml(valor As Object) As String
+        Return Convert.ToString(valor, System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ",")
+    End Function
 End Class
