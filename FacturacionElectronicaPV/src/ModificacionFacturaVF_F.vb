@@ -109,6 +109,7 @@ Public Class ModificacionFacturaVF_F
     Dim calificacion As String = "0"
     Dim qrURL As String = ""
     Dim huella As String = ""
+    Dim fechaHoraHusoGen As String = ""
     Dim modo As Boolean = True
     Dim baseImporteBoniPV As Double = 0
 
@@ -370,8 +371,9 @@ Public Class ModificacionFacturaVF_F
         Dim generardadoshuella As GenerarHuella = New GenerarHuella
         ' The chain value huella_anterior comes from the last record found in DatosFactura. It is
         ' empty when none exists, and then this hash starts a new chain.
+        fechaHoraHusoGen = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")
         Dim cadenaHuella = generardadoshuella.GenerarCadenaBaseAlta(emisor.Identificacion_Numero, serieFactura & numeroFactura, fechaExpedición.ToString("dd-MM-yyyy"), tipoFactura,
-                                                                    cuotaTotal, importeTotal, huella_anterior, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
+                                                                    cuotaTotal, importeTotal, huella_anterior, fechaHoraHusoGen)
         huella = generardadoshuella.GenerarHuellaSHA256(cadenaHuella)
 
         ' With a bonus the record uses the _RE class and claveImpuesto "05", which overrides the
@@ -454,8 +456,9 @@ Public Class ModificacionFacturaVF_F
             qrURL = qr.GenerarURL(emisor.Identificacion_Numero, serieFactura & numeroFactura, fechaExpedición.ToString("dd-MM-yyyy"), importeTotal, modo, servidor_pruebasVeriFactu)
 
             Dim generardadoshuella As GenerarHuella = New GenerarHuella
+            fechaHoraHusoGen = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")
             Dim cadenaHuella = generardadoshuella.GenerarCadenaBaseAlta(emisor.Identificacion_Numero, serieFactura & numeroFactura, fechaExpedición.ToString("dd-MM-yyyy"), tipoFactura,
-                                                                        cuotaTotal, importeTotal, huella_anterior, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
+                                                                        cuotaTotal, importeTotal, huella_anterior, fechaHoraHusoGen)
             huella = generardadoshuella.GenerarHuellaSHA256(cadenaHuella)
 
             Dim facturaVF As FacturaModificacionVF
@@ -519,7 +522,7 @@ Public Class ModificacionFacturaVF_F
         ' the send fails or the mode is offline.
         Dim sqlNumFat As String = "huella='" + huella + "'"
         sqlNumFat = sqlNumFat + ",Id_VeriFactu='" + serieFactura + "'"
-        sqlNumFat = sqlNumFat + ",fecha_hora_huso_gen_alta_registro='" + DateTime.Now.ToString("dd-MM-yyyy") + "'"
+        sqlNumFat = sqlNumFat + ",fecha_hora_huso_gen_alta_registro='" + fechaHoraHusoGen + "'"
         sqlNumFat = sqlNumFat + ",huella_registro='" + huella + "'"
         sqlNumFat = sqlNumFat + ",fecha_envio='" + DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + "'"
         ' Every update in this method uses this key: the refund number plus tipo_factura 3 for
@@ -603,9 +606,9 @@ Public Class ModificacionFacturaVF_F
                 Dim nameSpaceManager As New XmlNamespaceManager(xmlDoc.NameTable)
                 nameSpaceManager.AddNamespace("soap", "http://schemas.xmlsoap.org/soap/envelope/")
 
-                ' The path is relative to the document element, so "soap:Body" is its child. The
+                ' The path starts at the document node, so it goes through "soap:Envelope" to "soap:Body". The
                 ' unprefixed ConfirmarResponse only matches an element in no namespace.
-                Dim rootNode As XmlNode = xmlDoc.SelectSingleNode("soap:Body/ConfirmarResponse", nameSpaceManager)
+                Dim rootNode As XmlNode = xmlDoc.SelectSingleNode("soap:Envelope/soap:Body/ConfirmarResponse", nameSpaceManager)
                 Dim msgTxt As String = ""
 
                 If rootNode IsNot Nothing Then
@@ -628,7 +631,7 @@ Public Class ModificacionFacturaVF_F
                 ' An empty confirmation or "server has invalid state" makes the code read the
                 ' registry error code and copy the response to the error folder.
                 If msgTxt = "" OrElse msgTxt.ToLower.Contains("server has invalid state") Then
-                    Dim rootRespuesta As XmlNode = xmlDoc.SelectSingleNode("soap:Body/AltaResponse/RespuestaLinea/CodigoErrorRegistro", nameSpaceManager)
+                    Dim rootRespuesta As XmlNode = xmlDoc.SelectSingleNode("soap:Envelope/soap:Body/AltaResponse/RespuestaLinea/CodigoErrorRegistro", nameSpaceManager)
                     Dim FicheroError As String = ""
                     If rootRespuesta IsNot Nothing Then
                         Dim FER As String = rootRespuesta.InnerText
@@ -640,10 +643,10 @@ Public Class ModificacionFacturaVF_F
                     End If
                     My.Computer.FileSystem.CopyFile(rutaXml + nombreFichero + "_Respuesta.xml", Application.StartupPath + "\VF_F_Fichero_Error\" + nombreFichero + "_Respuesta.xml", True)
 
-                    sqlFact = ",VF_Detalle_Error='" + Replace(msgTxt, "'", "''") + "</DescripcionErrorVF><DescripcionErrorVF>" + Replace(FicheroError, "'", "''") + "'"
+                    sqlFact = "VF_Detalle_Error='" + Replace(msgTxt, "'", "''") + "</DescripcionErrorVF><DescripcionErrorVF>" + Replace(FicheroError, "'", "''") + "'"
                     If FicheroError.Length > 0 Then
                         Dim descripcionPendiente As String = ""
-                        If FuncionesComunes.DebeMarcarPendienteEnvio(CInt(FicheroError), descripcionPendiente) Then sqlFact &= "Pendiente'"
+                        If FuncionesComunes.DebeMarcarPendienteEnvio(CInt(FicheroError), descripcionPendiente) Then sqlFact &= ",estadoVeriFactu='Pendiente'"
                     End If
 
                     bd.Update_BD_Local("FacturasVF", sqlFact, "", False, sqlWhereRespuesta, False, "", "", "", -1)
@@ -900,7 +903,18 @@ Public Class ModificacionFacturaVF_F
         Dim dr As DataTableReader
         dr = bd.ConsultaBD_DataTableReader(sql)
         If dr.Read Then
-            porcentaje = IIf(IsDBNull(dr("porcentaje_bonificacion")), 0, dr("porcentaje"))
+            porcentaje = IIf(IsDBNull(dr("porcentaje_bonificacion")), 0, dr("porcentaje_bonificacion"))
+        End If
+        dr.Close()
+        Return porcentaje
+    End Function
+
+    Private Function ObtenerPorcentajeBonificacionPorTipo(tipo As Double) As Double
+        Dim porcentaje As Double = 0
+        Dim dr As DataTableReader
+        dr = bd.ConsultaBD_DataTableReader("select * from impuestos where porcentaje=" + CStr(tipo).Replace(",", "."))
+        If dr.Read Then
+            porcentaje = IIf(IsDBNull(dr("porcentaje_bonificacion")), 0, dr("porcentaje_bonificacion"))
         End If
         dr.Close()
         Return porcentaje
@@ -931,7 +945,7 @@ Public Class ModificacionFacturaVF_F
         Dim nLinea As Integer = 1
         ' Groups by tax rate over every header whose id belongs to a FacturasVF row of this
         ' refund.
-        Dim sqlDesgloseImpuestosTicketRectificado As String = "select " + tcuerpoRe + ".tipo_iva as tipo_imp, sum(" + tcuerpoRe + ".importe) as DESCUENTO, sum(" + tcuerpoRe + ".importe_impuesto) as cuota, max(iva_incluido) as iva_incluido from " + tcabeceraRe + " inner join " + tcuerpoRe + "." + campoCabecera + " = " + tcabeceraRe + ".id where " + tcuerpoRe + "." + campoCabecera + " in (select id from FacturasVF where num_abono=" + numeroAbono + ") group by tipo_iva"
+        Dim sqlDesgloseImpuestosTicketRectificado As String = "select " + tcuerpoRe + ".tipo_iva as tipo_imp, sum(" + tcuerpoRe + ".importe) as DESCUENTO, sum(" + tcuerpoRe + ".importe_impuesto) as cuota, max(iva_incluido) as iva_incluido from " + tcabeceraRe + " inner join " + tcuerpoRe + " on " + tcuerpoRe + "." + campoCabecera + " = " + tcabeceraRe + ".id where " + tcuerpoRe + "." + campoCabecera + " in (select id from FacturasVF where num_abono=" + numeroAbono + ") group by tipo_iva"
 
         Dim drDesgloseImpuestosTicketRectificado As DataTableReader
         drDesgloseImpuestosTicketRectificado = bd.ConsultaBD_DataTableReader(sqlDesgloseImpuestosTicketRectificado)
@@ -951,7 +965,7 @@ Public Class ModificacionFacturaVF_F
             row("BaseImponible") = FormatNumber(baseImponible, 2)
             row("Cuota") = FormatNumber(cuota, 2)
             If baseImporteBoniPV <> 0 Then
-                Dim porcentaje As Double = ObtenerPorcentajeBonificacion(drDesgloseImpuestosTicketRectificado("tipo_imp"))
+                Dim porcentaje As Double = ObtenerPorcentajeBonificacionPorTipo(CDbl(drDesgloseImpuestosTicketRectificado("tipo_imp")))
                 row("PorcentajeBonificacion") = FormatNumber(porcentaje, 2)
                 row("CuotaBonificacion") = FormatNumber(baseImponible * (porcentaje / 100), 2)
             End If
@@ -1111,7 +1125,7 @@ Public Class ModificacionFacturaVF_F
                 row("PrecioTotalSinIva") = FormatNumber(drDetalleTicketOriginal("precio_original") * drDetalleTicketOriginal("cantidad") - drDetalleTicketOriginal("descuento_linea"), 8)
             Else
                 row("PrecioUnitarioSinIva") = FormatNumber(drDetalleTicketOriginal("precio_original"), 8)
-                row("PrecioTotalSinIva") = FormatNumber(drDetalleTicketOriginal("precio_original") * drDetalleTicketOriginal("cantidad") - drDetalleTicketOriginal("descuento_linea") + drDetalleTicketOriginal("tipo_iva"), 8)
+                row("PrecioTotalSinIva") = FormatNumber(drDetalleTicketOriginal("precio_original") * drDetalleTicketOriginal("cantidad") - drDetalleTicketOriginal("descuento_linea") + drDetalleTicketOriginal("importe_impuesto"), 8)
             End If
             row("DescuentoImporte") = FormatNumber(drDetalleTicketOriginal("descuento_linea") - impuestoDescuento, 8)
             row("DescuentoMotivo") = "Descuento"
@@ -1199,7 +1213,7 @@ Public Class ModificacionFacturaVF_F
 
         Dim nLinea As Integer = 1
         Dim sqlDesgloseImpuestos As String = ""
-        sqlDesgloseImpuestos = "select " + tcuerpoRe + ".tipo_iva as tipo_imp, sum(" + tcuerpoRe + ".importe) as DESCUENTO, sum(" + tcuerpoRe + ".importe_impuesto) as cuota, max(iva_incluido) as iva_incluido from " + tcabeceraRe + " inner join " + tcuerpoRe + "." + campoCabecera + " = " + tcabeceraRe + ".id where " + tcuerpoRe + "." + campoCabecera + " in (select id from FacturasVF where num_abono=" + numeroAbono + ") group by tipo_iva"
+        sqlDesgloseImpuestos = "select " + tcuerpoRe + ".tipo_iva as tipo_imp, sum(" + tcuerpoRe + ".importe) as DESCUENTO, sum(" + tcuerpoRe + ".importe_impuesto) as cuota, max(iva_incluido) as iva_incluido from " + tcabeceraRe + " inner join " + tcuerpoRe + " on " + tcuerpoRe + "." + campoCabecera + " = " + tcabeceraRe + ".id where " + tcuerpoRe + "." + campoCabecera + " in (select id from FacturasVF where num_abono=" + numeroAbono + ") group by tipo_iva"
 
         Dim drDesgloseImpuestos As DataTableReader
         drDesgloseImpuestos = bd.ConsultaBD_DataTableReader(sqlDesgloseImpuestos)
