@@ -1337,7 +1337,7 @@ Public Class ModificacionFacturaVF_F_Melsarex
             Else
 
                 nuevafila(Cadenas.Leer(8769)) = FormatNumber(dR1(Cadenas.Leer(15198)), 8)
-                nuevafila(Cadenas.Leer(8875)) = FormatNumber((dR1(Cadenas.Leer(15198)) * dR1(Cadenas.Leer(3664))) - (dR1(Cadenas.Leer(14081)) - dR1(Cadenas.Leer(14056))), 8)
+                nuevafila(Cadenas.Leer(8875)) = FormatNumber((dR1(Cadenas.Leer(15198)) * dR1(Cadenas.Leer(3664))) - (dR1(Cadenas.Leer(14081)) - dR1(Cadenas.Leer(10979))), 8)
             End If
 
 
@@ -1347,7 +1347,7 @@ Public Class ModificacionFacturaVF_F_Melsarex
             nuevafila(Cadenas.Leer(13775)) = 2
             nuevafila(Cadenas.Leer(13806)) = dR1(Cadenas.Leer(14056))
             nuevafila(Cadenas.Leer(13837)) = FormatNumber(dR1(Cadenas.Leer(10979)), 2)
-            nuevafila(Cadenas.Leer(13866)) = IIf(ImpuestoIncluido, dR1(Cadenas.Leer(15198)) * dR1(Cadenas.Leer(3664)), (dR1(Cadenas.Leer(15198)) * dR1(Cadenas.Leer(3664))) + dR1(Cadenas.Leer(14056)))
+            nuevafila(Cadenas.Leer(13866)) = IIf(ImpuestoIncluido, dR1(Cadenas.Leer(15198)) * dR1(Cadenas.Leer(3664)), (dR1(Cadenas.Leer(15198)) * dR1(Cadenas.Leer(3664))) + dR1(Cadenas.Leer(10979)))
             If ImpuestoIncluido Then
 
                 If dR1(Cadenas.Leer(14188)) = Cadenas.Leer(8426) Then  ' Es un modelo y no un cambio 
