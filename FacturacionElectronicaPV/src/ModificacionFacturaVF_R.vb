@@ -112,6 +112,7 @@ Public Class ModificacionFacturaVF_R
     Dim calificacionOperacion As String = "S"
     Dim urlQR As String = ""
     Dim huellaFactura As String = ""
+    Dim fechaHoraGenRegistro As String = ""
 
     Dim modeloVF As Boolean = True
 
@@ -244,9 +245,9 @@ Public Class ModificacionFacturaVF_R
             tipoFactura = "R1"
         End If
 
-        ' This returns numeroAbono_ant when a tVentasVFCab row already exists for this return, and
-        ' -1 otherwise, so it acts as an existence check. Only in the first case are the previous
-        ' serial, date and hash loaded for chaining.
+        ' This returns the highest Numero_abono in tVentasVFCab other than this return, and -1
+        ' when there is none. Only in the first case are the previous serial, date and hash loaded
+        ' for chaining.
         numero_abono = obtenerUltimaFactura()
 
         If numero_abono > 0 Then
@@ -294,9 +295,8 @@ Public Class ModificacionFacturaVF_R
     Function obtenerUltimaFactura() As Long
 
         Dim resultado As Long = -1
-        ' A max over a filter on a single value yields that value or NULL, and isnull turns NULL
-        ' into -1.
-        Dim consul As String = "select isnull(max(Numero_abono), -1) as numFactura from tVentasVFCab where Numero_abono = " & numeroAbono_ant
+        ' The max skips this return's own row, and isnull turns NULL into -1.
+        Dim consul As String = "select isnull(max(Numero_abono), -1) as numFactura from tVentasVFCab where Numero_abono <> " & numeroAbono_ant
         Dim dtsfactura As DataTableReader = bd.ConsultaBD_DataTableReader(consul)
 
         If dtsfactura.Read Then
@@ -373,7 +373,8 @@ Public Class ModificacionFacturaVF_R
         ' record's hash and current time with offset. huellaAnterior is empty when no earlier
         ' record was found. The SHA-256 of this string is the hash later written to both HuellaVF
         ' and Huella.
-        Dim cadenaHuella As String = huella.GenerarCadenaBaseAlta(MomFactura.Identificacion_Numero, lastNum & numeroAbono_rect, fechaFactura.ToString("dd-MM-yyyy"), tipoFactura, TotalImporteiva_rect, subtotal_rect, huellaAnterior, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
+        fechaHoraGenRegistro = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")
+        Dim cadenaHuella As String = huella.GenerarCadenaBaseAlta(MomFactura.Identificacion_Numero, lastNum & numeroAbono_rect, fechaFactura.ToString("dd-MM-yyyy"), tipoFactura, TotalImporteiva_rect, subtotal_rect, huellaAnterior, fechaHoraGenRegistro)
         huellaFactura = huella.GenerarHuellaSHA256(cadenaHuella)
 
         ' The arguments are positional, so keep their order in step with the FacturaModificacionVF
@@ -426,7 +427,8 @@ Public Class ModificacionFacturaVF_R
             Dim qr As New GenerarQr
             urlQR = qr.GenerarURL(MomFactura.Identificacion_Numero, lastNum & numeroAbono_rect, fechaFactura.ToString("dd-MM-yyyy"), subtotal, modeloVF, UsoPruebas)
             Dim huella As New GenerarHuella
-            Dim cadenaHuella As String = huella.GenerarCadenaBaseAlta(MomFactura.Identificacion_Numero, lastNum & numeroAbono_rect, fechaFactura.ToString("dd-MM-yyyy"), tipoFactura, TotalImporteiva, subtotal, huellaAnterior, DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))
+            fechaHoraGenRegistro = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")
+            Dim cadenaHuella As String = huella.GenerarCadenaBaseAlta(MomFactura.Identificacion_Numero, lastNum & numeroAbono_rect, fechaFactura.ToString("dd-MM-yyyy"), tipoFactura, TotalImporteiva, subtotal, huellaAnterior, fechaHoraGenRegistro)
             huellaFactura = huella.GenerarHuellaSHA256(cadenaHuella)
 
             Dim FacturaElect As New FacturaModificacionVF(modeloVF, numeroAbono_rect, huellaFactura, MomFactura, ClienteFactura, descripcionOperacion, itemsFact, impuestos, lastNum,
@@ -480,9 +482,9 @@ Public Class ModificacionFacturaVF_R
         Dim conEmail As Boolean = True
         Dim strUpate As String = "HuellaVF = '" & huellaFactura & "'"
         strUpate = strUpate & ", NumSerieFactura = '" & lastNum & "'"
-        strUpate = strUpate & ", FechaExpedicion = '" & DateTime.Now.ToString("dd-MM-yyyy") & "'"
+        strUpate = strUpate & ", FechaExpedicion = '" & fechaFactura.ToString("dd-MM-yyyy") & "'"
         strUpate = strUpate & ", Huella = '" & huellaFactura & "'"
-        strUpate = strUpate & ", FechaHoraHusoGenRegistro = '" & DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'"
+        strUpate = strUpate & ", FechaHoraHusoGenRegistro = '" & fechaHoraGenRegistro & "'"
         ' Every status update targets the return's row (numeroAbono_ant), not the rectifying
         ' number.
         Dim strDocumento As String = "Numero_abono = " & numeroAbono_ant
@@ -573,10 +575,10 @@ Public Class ModificacionFacturaVF_R
                 Dim strWhere As String = "Numero_abono = " & numeroAbono_ant
                 bd.Update_BD_Local("tVentasVFCab", message1, "", False, strWhere, False, "", "", "", -1)
                 bd.GrabacionBD("update Empresas set VFPendientesEnvio = 1")
-                ' This branch runs when there is no error description or when it contains
+                ' This branch runs when there is an error description that does not contain
                 ' "probando". The response is archived and the stored message is rebuilt to
                 ' include the error code.
-                If retError = "" OrElse retError.ToLower.Contains("probando") Then
+                If retError <> "" AndAlso Not retError.ToLower.Contains("probando") Then
 
                     'Ahora creamos un nodo que va a leer el elemento tema de la lista
                     Dim nodo As XmlNode = respuesta.SelectSingleNode("//tikR:CodigoErrorRegistro", nsMgr)
@@ -596,7 +598,7 @@ Public Class ModificacionFacturaVF_R
                         Dim mensajeEnvio As String = ""
                         ' CInt needs the code to be numeric; a non-numeric code throws here.
                         If FuncionesComunes.DebeMarcarPendienteEnvio(CInt(retValue), mensajeEnvio) Then
-                            message1 &= "VFPendienteEnvio = 1, "
+                            message1 &= ", VFPendienteEnvio = 1"
                         End If
                     End If
                     bd.Update_BD_Local("tVentasVFCab", message1, "", False, strWhere, False, "", "", "", -1)
@@ -745,7 +747,7 @@ Public Class ModificacionFacturaVF_R
 
             ' With tax included, a price of 121 at 21% splits off 121 - 121/1.21 = 21.000, giving
             ' a unit price of 100.
-            Dim IVaDesg As Double = ObtenerValorImpuesto(True, qryItems("Precio"), qryItems("iva"))
+            Dim IVaDesg As Double = IIf(ImpuestoIncluido, ObtenerValorImpuesto(True, qryItems("Precio"), qryItems("iva")), 0)
             Dim IVaDesg_Desc As Double = ObtenerValorImpuesto(True, qryItems("DescuentoImporte"), qryItems("iva"))
 
             Dim row_tablaDet As DataRow = tabladetalle.NewRow
@@ -825,8 +827,8 @@ Public Class ModificacionFacturaVF_R
         ' ConIva and DescuentoTotal are constant 0 in the query, so the base is the summed mPrecio
         ' for each rate.
         Dim consul As String = "select " & vtaDetalleTablaSQL & ".iva as Tasa, sum(" & vtaDetalleTablaSQL & ".mPrecio) as Total, sum(" & vtaDetalleTablaSQL &
-            ".Iva_Desglosado) as Cuota, 0 as ConIva, 0 as DescuentoTotal from " & vtaTablaSQL & " where " & vtaDetalleTablaSQL & "." & campoRelacion & " = " &
-            vtaTablaSQL & ".Numero and " & vtaDetalleTablaSQL & "." & campoRelacion & " = " & numFactura_ & " group by iva"
+            ".Iva_Desglosado) as Cuota, 0 as ConIva, 0 as DescuentoTotal from " & vtaTablaSQL & ", " & vtaDetalleTablaSQL & " where " & vtaDetalleTablaSQL & "." & campoRelacion & " = " &
+            vtaTablaSQL & ".Numero and " & vtaDetalleTablaSQL & "." & campoRelacion & " = " & numFactura_ & " group by " & vtaDetalleTablaSQL & ".iva"
 
         Dim qryItems As DataTableReader = bd.ConsultaBD_DataTableReader(consul)
 
@@ -1015,8 +1017,8 @@ Public Class ModificacionFacturaVF_R
         Dim numRow As Integer = 1
         Dim consulta As String = ""
         consulta = "select " & vtaDetalleTablaSQL & ".iva as Tasa, sum(" & vtaDetalleTablaSQL & ".mPrecio) as Total, sum(" & vtaDetalleTablaSQL &
-            ".Iva_Desglosado) as Cuota, 0 as ConIva, 0 as DescuentoTotal from " & vtaTablaSQL & " where " & vtaDetalleTablaSQL & "." & campoRelacion & " = " &
-            vtaTablaSQL & ".Numero and " & vtaDetalleTablaSQL & "." & campoRelacion & " = " & numeroAbono_ant & " group by iva"
+            ".Iva_Desglosado) as Cuota, 0 as ConIva, 0 as DescuentoTotal from " & vtaTablaSQL & ", " & vtaDetalleTablaSQL & " where " & vtaDetalleTablaSQL & "." & campoRelacion & " = " &
+            vtaTablaSQL & "." & campoRelacion & " and " & vtaDetalleTablaSQL & "." & campoRelacion & " = " & numeroAbono_ant & " group by " & vtaDetalleTablaSQL & ".iva"
 
         Dim qrydetafact As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
 
