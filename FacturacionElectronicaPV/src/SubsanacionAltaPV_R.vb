@@ -197,7 +197,7 @@ Public Class SubsanacionAltaPV_R
 
         Dim dataFac As DataTableReader = Principal.bd.ConsultaBD_DataTableReader("SELECT Max(Identificador) as Total FROM " & tabla & " WHERE Identificador > 0")
         If dataFac.Read Then
-            num = dataFac("Total")
+            num = IIf(IsDBNull(dataFac("Total")), 1, dataFac("Total"))
         Else
 
         End If
@@ -255,7 +255,7 @@ Public Class SubsanacionAltaPV_R
             Dim dsLineas As DataSet = Nothing
             dsLineas = lineas_FE()
 
-            clave = "PM-" & Date.Now.ToString("yyyyMMddhhssmm") & "FAC"
+            clave = "PM-" & Date.Now.ToString("yyyyMMddHHssmm") & "FAC"
 
 
             ' The Directorio value from EMISOR is appended after a slash only when it is not
@@ -295,6 +295,8 @@ Public Class SubsanacionAltaPV_R
             Procesa(xmlFacturaReenvio)
 
         Catch ex As Exception
+            ErrorServidor = True
+            MsgBox(ex.Message)
         End Try
 
 
@@ -319,7 +321,7 @@ Public Class SubsanacionAltaPV_R
             dsLineas = lineas_FE()
             '************
 
-            clave = "PM-" & Date.Now.ToString("yyyyMMddhhssmm") & "TOTativos"
+            clave = "PM-" & Date.Now.ToString("yyyyMMddHHssmm") & "TOTativos"
 
             numFactura = num_FE
 
@@ -350,6 +352,7 @@ Public Class SubsanacionAltaPV_R
 
             Procesa(xmlFacturaReenvio)
         Catch ex As Exception
+            ErrorServidor = True
             MsgBox(ex.Message)
         End Try
 
@@ -683,7 +686,7 @@ Public Class SubsanacionAltaPV_R
         ' passed to it.
         totalBaseImponible = baseImponibleIni + baseImponible
         totalBaseCero = baseCero + baseCeroIni
-        totImponible = totalBaseImponible + totalBaseCero - totalLineas
+        totImponible = totalBaseImponible + totalBaseCero
         subtotal = totImponible
         totalFactura = subtotal + totImpuestos
 
