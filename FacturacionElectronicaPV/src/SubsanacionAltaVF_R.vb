@@ -255,7 +255,8 @@ Public Class SubsanacionAltaVF_R
             Dim xmlFactura As XmlDocument = objRVLFactura.CreaXMLFacturaElectronica
             Procesa(xmlFactura)
         Catch ex As Exception
-
+            ErrorServidor = True
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -292,6 +293,7 @@ Public Class SubsanacionAltaVF_R
 
 
         Catch ex As Exception
+            ErrorServidor = True
             MsgBox(ex.Message)
         End Try
 
@@ -362,7 +364,7 @@ Public Class SubsanacionAltaVF_R
 
                 Principal.bd.GrabacionBD("begin tran")
 
-                If Not descRespuesta.Contains(UtilidadesFacElectronica.LITERAL_VALOR_TBAI_VALIDO) Then
+                If descRespuesta.Contains(UtilidadesFacElectronica.LITERAL_VALOR_TBAI_VALIDO) Then
                     Dim vCodTBai As String = objCFR.xmlRespuesta.GetElementsByTagName("CodTbai")(0).InnerText.Replace("'", "''")
                     If Not System.IO.Directory.Exists(System.Windows.Forms.Application.StartupPath & UtilidadesFacElectronica.DIRECTORIO_TBAI) Then
                         My.Computer.FileSystem.CreateDirectory(System.Windows.Forms.Application.StartupPath & UtilidadesFacElectronica.DIRECTORIO_TBAI)
@@ -374,6 +376,7 @@ Public Class SubsanacionAltaVF_R
                     Principal.bd.Update_BD_Local(UtilidadesFacElectronica.TABLA_VENTA, tbaiXML, "", False, clave, False, "", "", "", -1)
 
                 End If
+                Principal.bd.GrabacionBD("commit tran")
 
             Else
 
@@ -522,8 +525,7 @@ Public Class SubsanacionAltaVF_R
             objDts.Item("TotalImporteLinea") = IIf(ImpuestoIncluido, lectorVD.Item("Precio") * lectorVD.Item("Cantidad"), (lectorVD.Item("Precio") * lectorVD.Item("Cantidad")) + lectorVD.Item("CuotaRepercutida"))
             If lectorVD.Item("PorRec") > 0 Then
                 RE_BASE = RE_BASE + lectorVD.Item("BaseRec")
-            Else
-                RE_CUOTA = RE_CUOTA + lectorVD.Item("BaseRec")
+                RE_CUOTA = RE_CUOTA + lectorVD.Item("BaseRec") * lectorVD.Item("PorRec") / 100
             End If
 
             Select Case CDbl(lectorVD.Item("PorIva"))
@@ -537,6 +539,8 @@ Public Class SubsanacionAltaVF_R
 
             TOTAL_BASE_RE = TOTAL_BASE_RE + lectorVD.Item("BaseImponible")
             TotalImpuesto = TotalImpuesto + lectorVD.Item("CuotaRepercutida")
+            IVA_BASE = IVA_BASE + lectorVD.Item("BaseImponible")
+            IVA_CUOTA = IVA_CUOTA + lectorVD.Item("CuotaRepercutida")
 
             dt.Rows.Add(objDts)
 
@@ -548,7 +552,7 @@ Public Class SubsanacionAltaVF_R
 
         TOTAL_BASE = IVA_BASE + RE_BASE
         TOTAL_CUOTA = RE_CUOTA + IVA_CUOTA
-        TOTAL_RE_CUOTA = TOTAL_BASE + TOTAL_CUOTA - TOTAL_BASE_RE
+        TOTAL_RE_CUOTA = TOTAL_BASE + TOTAL_CUOTA - RE_BASE
         TOTAL_FACTURA = TOTAL_RE_CUOTA
         TotalFactura = TOTAL_FACTURA + TotalImpuesto
 
@@ -573,7 +577,7 @@ Public Class SubsanacionAltaVF_R
 
 
         Dim Texto As String = "select * from " & tabla & " where Venta = " & txtNumFactura
-        Texto = "Select " & tabla & " as Codigo, FechaVenta as FechaVenta, PorIva as PorIva, sum(Precio * Cantidad) as BaseImponible, sum(((Precio * Cantidad)/ (PorIva/100))) as CuotaRepercutida from " & tabla & " Where " & tabla & " = " & txtNumFactura & " group by " & tabla & ", FechaVenta, PorIva order by PorIva asc"
+        Texto = "Select " & tabla & " as Codigo, FechaVenta as FechaVenta, PorIva as PorIva, sum(Precio * Cantidad) as BaseImponible, sum(((Precio * Cantidad) * (PorIva/100.0))) as CuotaRepercutida, sum(IVA) as IVA from " & tabla & " Where " & tabla & " = " & txtNumFactura & " group by " & tabla & ", FechaVenta, PorIva order by PorIva asc"
         Dim lectorD As System.Data.DataTableReader
 
 
@@ -591,8 +595,8 @@ Public Class SubsanacionAltaVF_R
             End If
 
             objDts.Item("Codigo") = lectorD.Item("Codigo")
-            objDts.Item("PorIva") = FormatNumber(cCuotaRepercutida, 2)
-            objDts.Item("BaseImponible") = FormatNumber(cPorIva, 2)
+            objDts.Item("PorIva") = FormatNumber(cPorIva, 2)
+            objDts.Item("BaseImponible") = FormatNumber(lectorD.Item("BaseImponible"), 2)
             dt.Rows.Add(objDts)
 
             fila = fila + 1
