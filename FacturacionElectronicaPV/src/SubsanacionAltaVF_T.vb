@@ -183,7 +183,7 @@ Public Class SubsanacionAltaVF_T
                                                      " WHERE tipo = '" & filtro_tipo & "'")
 
         If dr.Read Then
-            NumFac = dr("NumFactura")
+            NumFac = IIf(IsDBNull(dr("NumFactura")), 1, dr("NumFactura"))
         Else
 
         End If
@@ -286,8 +286,8 @@ Public Class SubsanacionAltaVF_T
 
     End Sub
     Sub CrearTicket()
-        ' Any exception here is shown in a message box and swallowed. The caller gets no exception
-        ' and ErrorServidor stays False. CrearFactura has no such handler, so its exceptions
+        ' Any exception here is shown in a message box and then rethrown, so the caller still
+        ' sees the failure. CrearFactura has no such handler, so its exceptions
         ' propagate.
         Try
             Dim dempresa As EmisorPV = ObtenerEmisor()
@@ -334,6 +334,7 @@ Public Class SubsanacionAltaVF_T
             Procesa(xmlFactura)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Throw
         End Try
 
     End Sub
@@ -757,10 +758,10 @@ Public Class SubsanacionAltaVF_T
         Me.TotalExento = Me.TotalMercExentas + Me.TotalServExentos
         ' Worked example with tax not included: a taxed line with neto 100 and iva 21, an exempt
         ' line with neto 50, and discounts of 10. TotalGravado is 121, TotalExento 50, TotalVenta
-        ' 171, TotalBase 161 and TotalFactura 161 + 21 = 182.
+        ' 171, TotalBase 161 and TotalFactura 161, since the tax is already in the totals.
         Me.TotalVenta = Me.TotalGravado + Me.TotalExento
         Me.TotalBase = Me.TotalVenta - Me.TotalDescuentos
-        Me.TotalFactura = Me.TotalBase + Me.CuotaFactura
+        Me.TotalFactura = Me.TotalBase
 
 #End Region
 
