@@ -178,8 +178,8 @@ Public Class SubsanacionAnulacionPV_F
     End Function
 
     Public Sub Enviar()
-        ' CrearFactura lets exceptions reach the caller, while CrearTicket catches them and only
-        ' shows the message.
+        ' CrearFactura lets exceptions reach the caller, while CrearTicket shows the message first
+        ' and then lets the exception reach the caller.
         If Me.esTicketBai = False Then
             CrearFactura()
         Else
@@ -277,6 +277,7 @@ Public Class SubsanacionAnulacionPV_F
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            Throw
         End Try
     End Sub
 
