@@ -242,7 +242,7 @@ Public Class SubsanacionAnulacionPV_R
             Dim objEmisor As EmisorPV = obtenerEmisor()
 
 
-            numFactura = ObtenerNumFacConsecutivo()
+            numFactura = numFac
 
             Dim licenciaNombre As String = ""
             Dim licenciaToken As String = ""
