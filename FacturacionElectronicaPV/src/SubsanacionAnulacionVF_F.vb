@@ -179,7 +179,9 @@ Public Class SubsanacionAnulacionVF_F
         Dim aliastotales = "TOTALES"
         Dim dt As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT CAST(MAX(fa_numerador)+1 as decimal(15,0)) as numeroActual FROM " & aliastotales & " WHERE fa_numerador is not null")
         If dt.Read Then
-            valor = dt.Item("numeroActual")
+            If Not IsDBNull(dt.Item("numeroActual")) Then
+                valor = dt.Item("numeroActual")
+            End If
         Else
 
         End If
@@ -427,7 +429,7 @@ Public Class SubsanacionAnulacionVF_F
 
             Else
                 bd.GrabacionBD("UPDATE TRANSACCION set T_estado='E' where T_estado is null")
-                bd.GrabacionBD("INSERT INTO LOG_ERRORES_FA (le_iderror,le_idfactura,le_fecha_hora,le_descripcion) VALUES ('-7777','',getdate(),'Certificado Electrónico no encontrado.')")
+                bd.GrabacionBD("INSERT INTO LOG_ERRORES_FA (le_iderror,le_idfactura,le_fecha_hora,le_descripcion) VALUES ('-7777','',getdate(),'No se ha recibido respuesta del envío.')")
             End If
         End If
     End Sub
