@@ -185,7 +185,7 @@ Public Class SubsanacionAnulacionVF_R
 
         ' The key owner is looked up with idEmpresa 1 for invoices and 2 for receipts. With no
         ' match, the receiver email stays empty.
-        consulta = "select * from clientes,usuariosLlaves where clientes.id_cliente = usuariosLlaves.idUsuario and num_cliente= (select num_cliente from facturas where num_factura=" & numeroFactura & ") and idEmpresa=" & IIf(Not esBoleta, 1, 2)
+        consulta = "select * from clientes,usuariosLlaves where clientes.id_cliente = usuariosLlaves.idUsuario and num_cliente= (select num_cliente from " & db & " where num_factura=" & numeroFactura & ") and idEmpresa=" & IIf(Not esBoleta, 1, 2)
         dr = bd.ConsultaBD_DataTableReader(consulta)
         If dr.Read Then
             emailReceptor = IIf(IsDBNull(dr("Email")), "", dr("Email"))
@@ -267,13 +267,14 @@ Public Class SubsanacionAnulacionVF_R
         versionVeriFactu = FuncionesComunes.ObtenerVersion(bd, versionQR)
         FuncionesComunes.ObtenerLicenciaProgramaVeriFactu(tipo_programa, password, usuario, ksoftware, versionVeriFactu)
 
+        LineasFactura()
         Dim generadorQR As New GenerarQr
         urlQR = generadorQR.GenerarURL(Emisor.Identificacion_Numero, Identificador & numFactura, fechaExpedicion.ToString("dd-MM-yyyy"), Importe, False, esServidorPruebas)
 
         ' Generamos la huella
         Dim generadorHuella As New GenerarHuella
         Dim cadenaBaseAlta As String = generadorHuella.GenerarCadenaBaseAlta(Emisor.Identificacion_Numero, Identificador & numFactura,
-                                                                        fechaExpedicion.ToString("dd-MM-yyyy"), "F1",
+                                                                        fechaExpedicion.ToString("dd-MM-yyyy"), tipoFactura,
                                                                         cuotaTotal, Importe, huellaAnterior, System.DateTime.Now.ToString("dd-MM-yyyy'T'HH:mm:ss"))
         huella = generadorHuella.GenerarHuellaSHA256(cadenaBaseAlta)
         Dim factura As New FacturaAnulacionReenvioVF(numFactura, huella, Emisor, Identificador, usuario, password, receptorIdentificado, versionVeriFactu, ksoftware, CLng(numeroFactura), idProforma, idEntidad, emailReceptor)
@@ -288,7 +289,7 @@ Public Class SubsanacionAnulacionVF_R
         Try
 
             Dim Emisor As EmisorPV = ObtenerEmisor()
-            numFactura = ObtenerNumFacConsecutivo()
+            numFactura = numeroFactura
 
             Dim usuario As String = ""
             Dim password As String = ""
@@ -356,9 +357,10 @@ Public Class SubsanacionAnulacionVF_R
             If Not IsNothing(com.xmlRespuesta) Then
 
                 com.xmlRespuesta.Save(pathFacturas & nombre & ".respuesta.xml")
-                ' If the response lacks a Csv or EstadoRegistro element, indexing the empty node
+                ' If the response lacks an EstadoRegistro element, indexing the empty node
                 ' list gives Nothing and this line throws NullReferenceException.
-                Dim csv As String = com.xmlRespuesta.GetElementsByTagName("Csv")(0).InnerText
+                Dim nodoCsv As XmlNode = com.xmlRespuesta.GetElementsByTagName("Csv")(0)
+                Dim csv As String = If(nodoCsv Is Nothing, "", nodoCsv.InnerText)
                 Dim estado As String = com.xmlRespuesta.GetElementsByTagName("EstadoRegistro")(0).InnerText
 
                 ' Quotes are doubled because the state is embedded in a SQL string literal.
