@@ -275,8 +275,8 @@ Public Class TiqueteElectronicoVF
 
             ' Decimal.ToString keeps the two-decimal scale set in the constructor, so a tax of 12
             ' prints as "12.00" and is written as "12,00".
-            xmlWriter.WriteElementString("", "", Nothing, TotalImpuesto.ToString.Replace(",", "").Replace(".", ","))
-            xmlWriter.WriteElementString("", "", Nothing, TotalVenta.ToString.Replace(",", "").Replace(".", ","))
+            xmlWriter.WriteElementString("", "", Nothing, TotalImpuesto.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
+            xmlWriter.WriteElementString("", "", Nothing, TotalVenta.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", "").Replace(".", ","))
 
             ' Registro anterior
             xmlWriter.WriteStartElement("", "", Nothing)
