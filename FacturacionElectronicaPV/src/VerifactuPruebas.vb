@@ -196,7 +196,7 @@ Public Module VerifactuPruebas
         tablaIgic.Columns.Add("IGIC_Porcentaje", GetType(Decimal))
         tablaIgic.Columns.Add("IGIC_Importe", GetType(Decimal))
 
-        tablaIgic.Rows.Add(21D, 100D, 21D)
+        tablaIgic.Rows.Add(100D, 21D, 21D)
         igic.Tables.Add(tablaIgic)
 
         ' The second table is a copy with the same single row, under the name DetalleIGICRateFact.
@@ -265,9 +265,9 @@ Public Module VerifactuPruebas
         ' base name. The counter number is appended after it.
         Dim numSerieStr As String = String.Format("PRUEBA-{0:yyyyMMdd-HHmmss}_", fecha) &
                                     If(String.IsNullOrWhiteSpace(local), "", local & "_")
-        ' The counter is read from carpetaSalida as passed, not from the temp default. When it is
-        ' Nothing, Path.Combine throws and the counter returns its limit, 1.
-        Dim numFacturaInt As Integer = ObtenerSiguienteNumeroPrueba(carpetaSalida, 1)
+        ' The counter is read from the same output folder the files go to, which is the temp
+        ' default when no folder is given.
+        Dim numFacturaInt As Integer = ObtenerSiguienteNumeroPrueba(CarpetaSalidaVF(carpetaSalida), 1)
         Dim numFacturaStr As String = numFacturaInt.ToString()
 
         Dim emisor As EmisorPV = EmisorPruebas(razonSocial, domicilioPruebas, numeroId, local)
@@ -366,7 +366,7 @@ Public Module VerifactuPruebas
         Dim domicilioPruebas As String = "Calle Ejemplo 1"
         Dim numSerieStr As String = String.Format("TICKET-{0:yyyyMMdd-HHmmss}_", fecha) &
                                     If(String.IsNullOrWhiteSpace(local), "", local & "_")
-        Dim numFacturaInt As Integer = ObtenerSiguienteNumeroPrueba(carpetaSalida, 2)
+        Dim numFacturaInt As Integer = ObtenerSiguienteNumeroPrueba(CarpetaSalidaVF(carpetaSalida), 2)
         Dim numFacturaStr As String = numFacturaInt.ToString()
 
         Dim emisor As EmisorPV = EmisorPruebas(razonSocial, domicilioPruebas, numeroId, local)
@@ -450,9 +450,9 @@ Public Module VerifactuPruebas
         End If
 
         Dim respuestaVF As String = ExtraerNsVF(comunicacion.xmlRespuesta)
-        ' Only a CSV value equal to "correcto", ignoring case, counts as accepted. A missing
-        ' response or element shows "Revisar Datos".
-        If respuestaVF.ToLower() = "correcto" Then
+        ' Any non-empty CSV value counts as accepted. A missing response or element shows
+        ' "Revisar Datos".
+        If Not String.IsNullOrEmpty(respuestaVF) Then
             Dim datosCert As String = "Correcto" & vbCrLf & vbCrLf &
                                       "Nombre Empresa: " & razonSocial & vbCrLf &
                                       "NIF: " & numeroId & vbCrLf &
