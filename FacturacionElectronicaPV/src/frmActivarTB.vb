@@ -132,7 +132,7 @@ Public Class frmActivarTB
             ValidaImpuestos(impuesto("tipo"))
         End While
 
-        sql = "select * from impuestos"
+        sql = "select i.*, i.impuesto as tipo from impuestos i"
         impuesto = Principal.bd.ConsultaBD_DataTableReader(sql)
         Dim existe As Boolean = False
 
@@ -176,7 +176,7 @@ Public Class frmActivarTB
         ' The extra sources are read only for the names listed here. The grid always starts with
         ' the definicionImportesTicketBai rates.
         If NombreDB.Contains(claves.PVCliente) Or NombreDB.Contains(claves.PVMivolio) Or NombreDB.Contains(claves.PVAST) Or NombreDB.Contains(claves.PVALVATEC) Then
-            consulta = "select * from impuestos i"
+            consulta = "select i.*, i.impuesto as tipo from impuestos i"
             impuesto = Principal.bd.ConsultaBD_DataTableReader(consulta)
             Dim yaExiste As Boolean = False
             While impuesto.Read()
@@ -480,9 +480,9 @@ Public Class frmActivarTB
             Dim reg As Integer = Principal.bd.Update_BD_Local(claves.definicionImportesTicketBai, "tipo=" & valorNuevo & claves.Correspondencia, "", False, "tipo=" & valorAnt, False, "", "", "", -1)
             rellenarDatosTicketbai_PVCliente()
         ElseIf NombreDB.ToLower.Contains(claves.LocalMivolio) Or NombreDB.ToLower.Contains(claves.HistoricoMivolio) Or NombreDB.ToLower.Contains(claves.LocalMivolio) Then
-            ' In this branch the rate column is named impuesto in both tables. The other branches
-            ' match on tipo.
-            Dim reg As Integer = Principal.bd.Update_BD_Local(claves.definicionImportesTicketBai, "impuesto=" & valorNuevo & claves.Correspondencia, "", False, "impuesto=" & valorAnt, False, "", "", "", -1)
+            ' In this branch the definition table matches on tipo and the impuestos table on
+            ' impuesto.
+            Dim reg As Integer = Principal.bd.Update_BD_Local(claves.definicionImportesTicketBai, "tipo=" & valorNuevo & claves.Correspondencia, "", False, "tipo=" & valorAnt, False, "", "", "", -1)
             Principal.bd.Update_BD_Local(claves.impuestos, "impuesto=" & valorNuevo & claves.Correspondencia, "", False, "impuesto=" & valorAnt, False, "", "", "", -1)
             rellenarDatosTicketbai_PVMivolio()
         Else
@@ -498,7 +498,7 @@ Public Class frmActivarTB
             ElseIf NombreDB.Contains(claves.HistoricoAST) Or NombreDB.Contains(claves.HistoricoCliente) Then
                 ' The historical tables keep the rate in tipoImpuesto.
                 reg += Principal.bd.GrabacionBD("update ventasLineasTikFecha set tipoImpuesto=" & valorNuevo & " where tipoImpuesto=" & valorAnt)
-                reg += Principal.bd.GrabacionBD("update lineasDeFacturaAST  set impuesto=" & valorNuevo & " where tipoImpuesto=" & valorAnt)
+                reg += Principal.bd.GrabacionBD("update lineasDeFacturaAST  set tipoImpuesto=" & valorNuevo & " where tipoImpuesto=" & valorAnt)
             End If
             rellenar_gridTKBAI_PVALVATEC()
         End If
