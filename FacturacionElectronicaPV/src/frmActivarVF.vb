@@ -161,7 +161,7 @@ Public Class frmActivarVF
 
         If esMelilla Then
             ' This runs after the Canarias block, so if both flags are set, the Melilla list and
-            ' text win. The activation check in activar_impuesto still uses only esCanarias.
+            ' text win. The activation check in activar_impuesto tests esCanarias first.
             txt_Nuevoimpuesto.Items.Clear()
             txt_Nuevoimpuesto.Items.Add(0.5)
             txt_Nuevoimpuesto.Items.Add(1)
@@ -248,7 +248,7 @@ Public Class frmActivarVF
         Loop
 
         'si no aparecen otros porcentajes en las tablas los sumamos por separado
-        If nombreBD.ToUpper.Contains("TEUTORANDO") Or nombreBD.ToUpper.Contains("PEDRERA") Or nombreBD.ToUpper.Contains("PENDIENTE00") Or nombreBD.ToUpper.Contains("BONOSTOSSA") Then
+        If nombreBD.ToUpper.Contains("TEUTORANDO") Or nombreBD.ToUpper.Contains("PEDRERA") Then
             SQL = "Select distinct tipo as impuestos,count(*) as cantidad from fac_contadosR where tipo not in (select impuestos from impuestos) group by tipo"
             reader = Principal.bd.ConsultaBD_DataTableReader(SQL)
 
@@ -328,7 +328,7 @@ Public Class frmActivarVF
     End Sub
     ''' <summary>
     ''' Any rate outside the allowed set clears ActivarVerifactu. The Canarias set is 0, 3, 7, 9.5,
-    ''' 15 and 20; every other case uses 0, 4, 10 and 21. Nothing in this form sets the flag back to
+    ''' 15 and 20; the Melilla set is 0.5, 1, 2, 4, 8 and 10; every other case uses 0, 4, 10 and 21. Nothing in this form sets the flag back to
     ''' True, so one bad row keeps it False for the life of the form. The argument is converted to
     ''' Double at the call, so a null or non-numeric rate raises an exception.
     ''' </summary>
@@ -342,6 +342,18 @@ Public Class frmActivarVF
                 Case 9.5
                 Case 15
                 Case 20
+                Case Else
+                    ActivarVerifactu = False
+            End Select
+        ElseIf esMelilla Then
+            Select Case cantidad
+
+                Case 0.5
+                Case 1
+                Case 2
+                Case 4
+                Case 8
+                Case 10
                 Case Else
                     ActivarVerifactu = False
             End Select
@@ -555,8 +567,11 @@ Public Class frmActivarVF
         If DecimalSeparator = "," Then
             valorAnt = valorAnt.Replace(".", "")
             valorAnt = valorAnt.Replace(",", ".")
+            valorNuevo = valorNuevo.Replace(".", "")
+            valorNuevo = valorNuevo.Replace(",", ".")
         Else
             valorAnt = valorAnt.Replace(",", "")
+            valorNuevo = valorNuevo.Replace(",", "")
         End If
 
         ' These name checks must match the ones in frmActivarVF_Load, so the grid reloaded after
@@ -575,7 +590,7 @@ Public Class frmActivarVF
         Else
             Dim resultado As Integer
             resultado = Principal.bd.Update_BD_Local("impuestos", "impuestos='" & valorNuevo & "'", "", False, "impuestos='" & valorAnt, False, "", "", "", -1L)
-            If nombreBD.ToUpper.Contains("TEUTORANDO") Or nombreBD.ToUpper.Contains("PEDRERA") Or nombreBD.ToUpper.Contains("PENDIENTE00") Or nombreBD.ToUpper.Contains("BONOSTOSSA") Then
+            If nombreBD.ToUpper.Contains("TEUTORANDO") Or nombreBD.ToUpper.Contains("PEDRERA") Then
                 resultado += Principal.bd.Update_BD_Local("productos", "tipo='" & valorNuevo & "'", "", False, "tipo='" & valorAnt, False, "", "", "", -1L)
                 resultado += Principal.bd.Update_BD_Local("productos_no_usados", "tipo='" & valorNuevo & "'", "", False, "tipo='" & valorAnt, False, "", "", "", -1L)
             ElseIf nombreBD.Contains("PENDIENTE00") Or nombreBD.Contains("BONOSTOSSA") Then
