@@ -62,6 +62,7 @@ Public Class frmAvisoCertificado
             ' This runs on Load, after the constructor has translated the texts. A translated text
             ' that no longer contains "TicketBAI" or "TBAI" is left unchanged.
             lblTitulo.Text = lblTitulo.Text.Replace("TicketBAI", "VeriFactu")
+            Me.Text = lblTitulo.Text
             Label1.Text = Label1.Text.Replace("TBAI", "VeriFactu")
             Label4.Text = Label4.Text.Replace("TicketBAI", "VeriFactu")
             CargarDatosVeriFactu(bd)
