@@ -91,6 +91,7 @@ Public Class frmAvisoPruebaVF
         ' not this form's connection.
         Dim _frmAyuda = New frmAyudaVF(Principal.bd)
         _frmAyuda.ShowDialog()
+        _frmAyuda.Dispose()
     End Sub
 
 End Class
