@@ -40,10 +40,10 @@ Public Class frmAvisoTicketbai
 
     Public Function obtenerNombreBD() As String
         Dim Db As String = ""
-        ' Keeps the file name up to its first dot, e.g. "caja.sdf" gives "caja"; Access
-        ' connections use Database instead.
+        ' Keeps the file name up to its first dot, e.g. "caja.sdf" gives "caja"; server
+        ' connections, whose data source is not a file, use Database instead.
         Db = Split(IO.Path.GetFileName(BD.DataSource), ".")(0)
-        If LCase(BD.ConnectionString).Contains("mdb") = True Or LCase(BD.ConnectionString).Contains("accdb") = True Then
+        If Not IO.File.Exists(BD.DataSource) Then
             Db = BD.Database
         End If
         Return UCase(Db)
