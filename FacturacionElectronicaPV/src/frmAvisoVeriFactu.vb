@@ -42,7 +42,7 @@ Public Class frmAvisoVeriFactu
         ' "TIENDA".
         nombre_bd = Split(System.IO.Path.GetFileName(_con.DataSource), ".")(0)
 
-        If LCase(_con.ConnectionString).Contains("provider=microsoft.") Or LCase(_con.ConnectionString).Contains("driver=microsoft access driver") Then
+        If Not (LCase(_con.ConnectionString).Contains("provider=microsoft.") Or LCase(_con.ConnectionString).Contains("driver=microsoft access driver")) Then
             nombre_bd = _con.Database
         End If
 
