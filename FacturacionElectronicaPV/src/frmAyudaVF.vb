@@ -135,10 +135,10 @@ Public Class frmAyudaVF
             Dim archivo As String = "DocumentosAnexos\TpvVf\Manual_Usuario.pdf"
             Process.Start(archivo)
         ElseIf tipo_programa.ToUpper.Contains("MONA_") Then
-            Dim archivo As String = "DocumentosAnexos\TpvVf\Manual_Usuario.pdf"
+            Dim archivo As String = "DocumentosAnexos\Mona_\Manual_Usuario.pdf"
             Process.Start(archivo)
         Else
-            Dim archivo As String = "DocumentosAnexos\TpvVf\Manual_Usuario.pdf"
+            Dim archivo As String = "DocumentosAnexos\SOL\Manual_Usuario.pdf"
             Process.Start(archivo)
         End If
     End Sub
