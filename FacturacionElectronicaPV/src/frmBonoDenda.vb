@@ -55,7 +55,7 @@ Public Class frmBonoDenda
         ' "C:\datos\Tienda.mdb" gives "TIENDA".
         cdbd = Split(IO.Path.GetFileName(Me.oConexion.DataSource), ".")(0)
 
-        If (LCase(oConexion.ConnectionString).Contains("provider")) Or (LCase(oConexion.ConnectionString).Contains("microsoft.ace.oledb.12.0")) Then
+        If (LCase(oConexion.ConnectionString).Contains("extended properties")) Then
             '' es uan conexion excel o extendida
             cdbd = oConexion.Database
         End If
@@ -77,9 +77,10 @@ Public Class frmBonoDenda
     Private Sub cmdAplicaTRegalo_Click(sender As Object, e As EventArgs) Handles cmdAplicaTRegalo.Click
 
 
-        If txtImporte.Text.Length > 0 Then
+        Dim importe As Double
+        If txtImporte.Text.Length > 0 AndAlso Double.TryParse(txtImporte.Text, importe) Then
             ' Empty text keeps the dialog open, and importeBonoDenda stays 0.
-            Me.importeBonoDenda = CDbl(txtImporte.Text)
+            Me.importeBonoDenda = importe
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Else
