@@ -58,7 +58,7 @@ Public Class frmComprobarTB
     End Sub
     Public Function obtenerNombreBD() As String
         Dim nombreBD As String = ""
-        nombreBD = (Split(IO.Path.GetFileName(c20021111comun.DataSource), "\"))(0)
+        nombreBD = (Split(IO.Path.GetFileNameWithoutExtension(c20021111comun.DataSource), "\"))(0)
         ' With integrated security the catalog name is used. Otherwise the file name of the data
         ' source is used.
         If (LCase(c20021111comun.ConnectionString).Contains("integrated security=sspi;") Or LCase(c20021111comun.ConnectionString).Contains("integrated security=true;")) Then
