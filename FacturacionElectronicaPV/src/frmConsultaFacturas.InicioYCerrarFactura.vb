@@ -234,7 +234,7 @@ Partial Public Class frmConsultaFacturas
             codigoEmisor = IIf(IsDBNull(lista("CODIGOEMISOR")) = True, "", lista("CODIGOEMISOR"))
             ' serieLocal is shared state read later when the query filter is built in
             ' btnCerrarFactura, so this function must run before any invoice is queried.
-            FuncionesComunes.serieLocal = IIf(IsDBNull(lista("CODIGOPOSTAL")) = True, "", lista("CODIGOPOSTAL"))
+            FuncionesComunes.serieLocal = IIf(IsDBNull(lista("SERIECP")) = True, "", lista("SERIECP"))
         End If
         lista.Close()
         Return emi
