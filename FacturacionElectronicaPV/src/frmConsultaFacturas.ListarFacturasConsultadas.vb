@@ -55,7 +55,7 @@ Partial Public Class frmConsultaFacturas
             ' unchanged for that row.
             Dim totalFactura As Double = IIf(IsDBNull(drFacturas("Total")), 0, drFacturas("Total"))
 
-            grid_Facturas.Rows(lastIndex).Cells("Factura Nº").Value = drFacturas("Bill_ID_Number")
+            grid_Facturas.Rows(lastIndex).Cells("Factura Nº").Value = drFacturas("Factura Nº")
             grid_Facturas.Rows(lastIndex).Cells("Fecha creacion").Value = IIf(IsDBNull(drFacturas("Fecha creacion")), "", drFacturas("Fecha creacion"))
             grid_Facturas.Rows(lastIndex).Cells("Tipo Comprobante").Value = IIf(IsDBNull(drFacturas("Tipo Comprobante")), "", drFacturas("Tipo Comprobante"))
             grid_Facturas.Rows(lastIndex).Cells("Tipo Identificacion").Value = IIf(IsDBNull(drFacturas("Tipo Identificacion")), "", drFacturas("Tipo Identificacion"))
