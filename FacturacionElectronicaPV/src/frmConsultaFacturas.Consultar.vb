@@ -9,14 +9,14 @@ Partial Public Class frmConsultaFacturas
 
 
     Private Sub consultar()
-        sSQL = "SELECT SUM(Facturas.Total) as Total, Facturas.nombre_cliente, Facturas.TipoDocumento, Facturas.Cedula, Facturas.Email, Facturas.Estado, Facturas.Mensaje_Hacienda, Facturas.Fecha, Facturas.Importe, Facturas.Ticket" & _
+        sSQL = "SELECT SUM(Facturas.Total) as Total, Facturas.nombre_cliente, Facturas.TipoDocumento, Facturas.Cedula, Facturas.Email, Facturas.Estado, Facturas.Mensaje_Hacienda, Facturas.Fecha, Facturas.Importe, Facturas.Vuelto, Facturas.Ticket" & _
         " FROM Facturas WHERE Facturas.Fecha BETWEEN #" & Format(dpDesde.Value, fechaFormato) & "# and #" & Format(dpHasta.Value, fechaFormato) & "# "
 
         If sSQLAux.Length > 0 Then
             sSQL = sSQL & " AND " & sSQLAux & ""
         End If
 
-        sSQL = sSQL & " GROUP BY Facturas.Clave, Facturas.Ticket, Facturas.Transaccion, Facturas.nombre_cliente, Facturas.TipoDocumento, Facturas.Cedula, Facturas.Email, Facturas.Mensaje_Hacienda, Facturas.Estado, Facturas.Fecha, Facturas.Importe, Facturas.Ticket ORDER BY Facturas.Fecha DESC"
+        sSQL = sSQL & " GROUP BY Facturas.Clave, Facturas.Ticket, Facturas.Transaccion, Facturas.nombre_cliente, Facturas.TipoDocumento, Facturas.Cedula, Facturas.Email, Facturas.Mensaje_Hacienda, Facturas.Estado, Facturas.Fecha, Facturas.Importe, Facturas.Vuelto, Facturas.Ticket ORDER BY Facturas.Fecha DESC"
 
         Dim drConsulta As DataTableReader
         drConsulta = bd.ConsultaBD_DataTableReader(sSQL)
