@@ -14,7 +14,7 @@ Partial Public Class frmConsultaFacturas
 
     Private Sub cargar_grid()
         sql = "SELECT ID_Factura,Año,Serie, Serie_Guion,Num, FECHA, HORA, [Importe base], [Importe Impuesto], " +
-              "[Importe Recargo],[IMPORTE TOTAL], [ANULADA], [Nombre Empleado] from Facturas where FECHA between #" & Format(dpDesde.Value, ruta_carga_archivos) & "# And #" & Format(dpHasta.Value, ruta_carga_archivos) & "#"
+              "[Importe Recargo],[IMPORTE TOTAL], [ANULADA], [Nombre Empleado] from Facturas where FECHA between #" & Format(dpDesde.Value, "yyyy-MM-dd") & "# And #" & Format(dpHasta.Value, "yyyy-MM-dd") & "#"
         ' Apostrophes are doubled so a business name containing one stays inside the SQL string
         ' literal. RazonSocial must not be Nothing here.
         If RazonSocial.Length > 0 Then
@@ -194,7 +194,7 @@ Partial Public Class frmConsultaFacturas
                 End If
             Else
                 'COPIAR RESPUESTA
-                Dim respuesta As String = grid_Facturas.Rows(e.RowIndex).Cells("RESPUESTA").Value
+                Dim respuesta As String = Convert.ToString(grid_Facturas.Rows(e.RowIndex).Cells("RESPUESTA").Value)
                 If respuesta.Length > 0 Then
                     g_TBAI = grid_Facturas.Rows(e.RowIndex).Cells("Num").Value
                     ' A response ending in ";" is still missing its check value, so the CRC8 of
@@ -250,10 +250,9 @@ Partial Public Class frmConsultaFacturas
                 xmlDocument.XmlResolver = Nothing
                 xmlDocument.Load(archivo)
 
-                ' The file must contain at least one element named exactly "motivoerror"; only the
-                ' first one is read. If there is none, the indexer returns Nothing and reading
-                ' InnerText throws.
-                Dim motivoError As String = xmlDocument.GetElementsByTagName("motivoerror")(0).InnerText
+                ' Only the first element named exactly "motivoerror" is read. If there is none,
+                ' the error code is taken as empty.
+                Dim motivoError As String = If(xmlDocument.GetElementsByTagName("motivoerror")(0)?.InnerText, "")
                 If motivoError.Length > 0 Then
                     respuesta = ObtenerDescripcionError(motivoError)
                 End If
