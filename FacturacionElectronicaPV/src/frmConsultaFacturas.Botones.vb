@@ -20,6 +20,7 @@ Partial Public Class frmConsultaFacturas
     Private Sub cmdEnviarEmail_Click(sender As Object, e As EventArgs) Handles cmdEnviarEmail.Click
         'Annadido para obtener el path de la carpeta Temp y Backup
         AbroConexionInformes()
+        Try
 
         ' Half the difference between outer and client width is the border on each side. For
         ' example, Width 816 and ClientSize.Width 800 give 8. pto2 is then the screen position of
@@ -55,7 +56,9 @@ Partial Public Class frmConsultaFacturas
         End If
         ' Closes the connection that AbroConexionInformes opened above. The report object uses it,
         ' so it must stay open until the report call returns.
+        Finally
         fichero_cobros.Close()
+        End Try
 
     End Sub
     Public Sub AbroConexionInformes()
