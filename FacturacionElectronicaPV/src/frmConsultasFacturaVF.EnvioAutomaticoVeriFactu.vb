@@ -38,7 +38,14 @@ Partial Public Class frmConsultasFacturaVF
                 ' "Facturar" from this button.
                 EnvioAutomaticoVeriFactu(-1, tipo, c_marcar)
             ElseIf Principal.tipo_programa.ToLower.Contains("facturación lite") Or Principal.tipo_programa.ToLower.Contains("facturación pro") Or Principal.tipo_programa.ToLower.Contains("facturación fx") Then
-                EnvioAutomaticoVeriFactu_Facturacion(-1, tipo, c_marcar)
+                For Each dataGridRow As DataGridViewRow In grid_Facturas.Rows
+                    If Not c_marcar Then
+                        numero = dataGridRow.Cells("id_Factura").Value
+                    Else
+                        numero = dataGridRow.Cells("colId").Value
+                    End If
+                    EnvioAutomaticoVeriFactu_Facturacion(numero, tipo, c_marcar)
+                Next
             Else
                 EnvioAutomaticoVeriFactu_tpv(-1, tipo, c_marcar, False)
             End If
