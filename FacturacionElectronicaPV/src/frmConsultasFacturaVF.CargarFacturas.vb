@@ -34,6 +34,7 @@ Partial Public Class frmConsultasFacturaVF
         ' shown.
         While myRdr.Read
             Dim row As Integer = grid_Facturas.Rows.Add()
+            tipo_cliente_factura = False
 
             Dim valor As Double = IIf(IsDBNull(myRdr("NumeroFactura")), 0, myRdr("NumeroFactura"))
             grid_Facturas.Rows(row).Cells(TextosSistema.NombreSistema(133)).Value = myRdr(TextosSistema.NombreSistema(133))
@@ -66,9 +67,8 @@ Partial Public Class frmConsultasFacturaVF
                 ' The comparison lowercases only the stored value, so texts 648 and 1105 must be
                 ' lowercase.
                 If Impresa.ToLower = TextosSistema.NombreSistema(648) Then
-                    ' tipo_cliente_factura is a form field that is never reset per row. If this
-                    ' row's customer-type cell was empty, it still holds the previous row's
-                    ' result, or the one left by an earlier load.
+                    ' tipo_cliente_factura is a form field that is reset to False at the start of
+                    ' each row. If this row's customer-type cell was empty, it stays False.
                     If tipo_cliente_factura = False Then
                         Impresa = TextosSistema.NombreSistema(1104)
                     Else
