@@ -18,7 +18,7 @@ Partial Public Class frmConsultasFacturaVF
            tipo_programa.ToUpper.Contains("PLUSCONTABLE") Or
            bdGarravio Then
 
-            strSQL = "SELECT idFactura, DG_MODFACTURACIONVENTASVF_TBL.Fecha, Hora, DocCliente, rse as Nombre, f.Cod_pos, f.n_factura as Referencia, f.Serie as Serie, f.Total_neto, FR_TipoComprobanteFactVF_TBL.Cod_MERCM as Tipo, DG_TRANSACCIONESVF_TBL.Total, DG_TRANSACCIONESVF_TBL.Resp_Fiscal, DG_TRANSACCIONESVF_TBL.Estado, DG_TRANSACCIONESVF_TBL.Impuestos, DG_MODFACTURACIONVENTASVF_TBL.Firmado, DG_MODFACTURACIONVENTASVF_TBL.FirmaFichero"
+            strSQL = "SELECT idFactura, DG_MODFACTURACIONVENTASVF_TBL.Fecha, Hora, DocCliente, rse as Nombre, f.Cod_pos, f.n_factura as Referencia, f.Serie as Serie, f.Total_neto, FR_TipoComprobanteFactVF_TBL.Cod_MERCM as Tipo, DG_TRANSACCIONESVF_TBL.Total, DG_TRANSACCIONESVF_TBL.Resp_Fiscal, DG_TRANSACCIONESVF_TBL.Estado, DG_TRANSACCIONESVF_TBL.Substatus, DG_TRANSACCIONESVF_TBL.Impuestos, DG_MODFACTURACIONVENTASVF_TBL.Firmado, DG_MODFACTURACIONVENTASVF_TBL.FirmaFichero"
             If bdGarravio Then
                 ' formatoFecha is a field, so this yyyyMMdd value stays in place for later calls.
                 ' The other branches use whatever value formatoFecha already holds.
@@ -41,7 +41,7 @@ Partial Public Class frmConsultasFacturaVF
                    & "WHERE DG_MODFACTURACIONVENTASVF_TBL.Fecha between '" & Format(dpDesde.Value, formatoFecha) & "' AND '" & Format(dpHasta.Value, formatoFecha) & "'"
             End If
         Else
-            strSQL = "SELECT idFactura, DG_MODFACTURACIONVENTASVF_TBL.Fecha, Hora, DocCliente, rse as Nombre, f.Cod_pos, f.n_factura as Referencia, f.Serie as Serie, f.Total_neto, TipoVENTA as Tipo, DG_TRANSACCIONESVF_TBL.Total, DG_TRANSACCIONESVF_TBL.Resp_Fiscal, DG_TRANSACCIONESVF_TBL.Estado, DG_TRANSACCIONESVF_TBL.Impuestos, DG_MODFACTURACIONVENTASVF_TBL.Firmado, DG_MODFACTURACIONVENTASVF_TBL.FirmaFichero, 0 as Sellado " _
+            strSQL = "SELECT idFactura, DG_MODFACTURACIONVENTASVF_TBL.Fecha, Hora, DocCliente, rse as Nombre, f.Cod_pos, f.n_factura as Referencia, f.Serie as Serie, f.Total_neto, TipoVENTA as Tipo, DG_TRANSACCIONESVF_TBL.Total, DG_TRANSACCIONESVF_TBL.Resp_Fiscal, DG_TRANSACCIONESVF_TBL.Estado, DG_TRANSACCIONESVF_TBL.Substatus, DG_TRANSACCIONESVF_TBL.Impuestos, DG_MODFACTURACIONVENTASVF_TBL.Firmado, DG_MODFACTURACIONVENTASVF_TBL.FirmaFichero, 0 as Sellado " _
                    & " FROM DG_MODFACTURACIONVENTASVF_TBL INNER JOIN DG_TRANSACCIONESVF_TBL ON DG_MODFACTURACIONVENTASVF_TBL.Cod_factura = DG_TRANSACCIONESVF_TBL.Cod_factura " _
                    & " INNER JOIN f_facturasemitidas as f On DG_MODFACTURACIONVENTASVF_TBL.Cod_factura = f.Cod_factura AND DG_MODFACTURACIONVENTASVF_TBL.Cod_pos = f.Cod_pos " _
                    & " INNER JOIN DG_SERIES_TBL On f.Cod_pos = DG_SERIES_TBL.Cod_pos AND f.Serie = DG_SERIES_TBL.Serie" _
@@ -67,12 +67,13 @@ Partial Public Class frmConsultasFacturaVF
             indiceLinea = grid_Facturas.Rows.Add()
             ' A null tax amount counts as 0 in the total calculations below.
             impuestos = IIf(IsDBNull(dtReader("Impuestos")), 0, dtReader("Impuestos"))
-            grid_Facturas.Rows(indiceLinea).Cells("Factura").Value = dtReader("Factura")
+            grid_Facturas.Rows(indiceLinea).Cells("Factura").Value = dtReader("idFactura")
             grid_Facturas.Rows(indiceLinea).Cells("Fecha").Value = IIf(IsDBNull(dtReader("Fecha")), "", dtReader("Fecha"))
             grid_Facturas.Rows(indiceLinea).Cells("DocCliente").Value = IIf(IsDBNull(dtReader("DocCliente")), "", dtReader("DocCliente"))
             grid_Facturas.Rows(indiceLinea).Cells("Serie").Value = IIf(IsDBNull(dtReader("Serie")), "", dtReader("Serie"))
             ' ES_RECTIFICATIVA and the flag are set only when Serie has text. A series counts as
             ' rectifying when its name contains "recti" in any case.
+            bNoRectificativa = False
             If Not IsNothing(grid_Facturas.Rows(indiceLinea).Cells("Serie").Value) AndAlso grid_Facturas.Rows(indiceLinea).Cells("Serie").Value.ToString.Length > 0 Then
                 If grid_Facturas.Rows(indiceLinea).Cells("Serie").Value.ToString.ToLower.Contains("recti") Then
                     grid_Facturas.Rows(indiceLinea).Cells("ES_RECTIFICATIVA").Value = "Sí"
