@@ -24,11 +24,11 @@ Partial Public Class frmConsultasFacturaVF
         ' from RECIBOS.
         If tipo_programa.ToLower.Contains("gimnasio") Or tipo_programa.ToLower.Contains("golf&") Or tipo_programa.ToLower.Contains("spa&") Or tipo_programa.ToUpper().Contains("PRILANO") Or tipo_programa.ToUpper().Contains("LQ NEGOCIOS") Or bdGarravio Then
             consulta = "SELECT ID, FECHA_RECIBO, MONTO_RECIBO, NCF, NOMBRE, RNC, IMPUESTO ,ESTADO, TIPO_VENTA, FECHAVENCIMIENTONCF, ID_TIPO_NCF," _
-             & " IIF((SELECT SUM(Y.MONTO_TOTAL)  FROM VENTAS_ALMACEN_E_NUEVAS Y WHERE Y.ID_RECIBO=RE.ID AND Y.ID_TIPO_NCF<>NULL) =NULL ,(RE.MONTO_RECIBO - RE.IMPUESTO), (SELECT SUM(Y.MONTO_TOTAL)  FROM VENTAS_ALMACEN_E_NUEVAS Y WHERE Y.ID_RECIBO=RE.ID AND Y.ID_TIPO_NCF NOT like Null) )SUBTOTAL" _
-             & ", ID_ESTACION, TIPO_COMPROBANTE, RECIBOS_SALON.id_mesero, RECIBOS_SALON.EsReserva, RECIBOS_SALON.IDAREA  FROM RECIBOS_SALON RE"
+             & " IIF((SELECT SUM(Y.MONTO_TOTAL)  FROM VENTAS_ALMACEN_E_NUEVAS Y WHERE Y.ID_RECIBO=RE.ID AND Y.ID_TIPO_NCF IS NOT NULL) IS NULL ,(RE.MONTO_RECIBO - RE.IMPUESTO), (SELECT SUM(Y.MONTO_TOTAL)  FROM VENTAS_ALMACEN_E_NUEVAS Y WHERE Y.ID_RECIBO=RE.ID AND Y.ID_TIPO_NCF IS NOT NULL) )SUBTOTAL" _
+             & ", ID_ESTACION, TIPO_COMPROBANTE, RE.id_mesero, RE.EsReserva, RE.IDAREA  FROM RECIBOS_SALON RE"
             If bdGarravio Then
-                frmFechaCorta = "AND RE.ID_TIPO_NCF IS NOT NULL "
-                consulta = consulta & " WHERE RE.fecha_recibo BETWEEN #" & Format(dpDesde.Value, frmFechaCorta) & "' AND '" & Format(dpHasta.Value, frmFechaCorta) & "' "
+                frmFechaCorta = "yyyyMMdd"
+                consulta = consulta & " WHERE RE.fecha_recibo BETWEEN '" & Format(dpDesde.Value, frmFechaCorta) & "' AND '" & Format(dpHasta.Value, frmFechaCorta) & "' AND RE.ID_TIPO_NCF IS NOT NULL "
             Else
                 consulta = consulta & " WHERE RE.fecha_recibo BETWEEN '" & Format(dpDesde.Value, frmFechaCorta) & "' AND '" & Format(dpHasta.Value, frmFechaCorta) & "' "
             End If
@@ -43,7 +43,7 @@ Partial Public Class frmConsultasFacturaVF
         ' An empty codigoArea means no area filter. It must not be Nothing, because .Length would
         ' throw. Single quotes are doubled so the value cannot end the SQL string literal early.
         If codigoArea.Length > 0 Then
-            consulta = consulta & " AND RECIBOS_SALON.IDAREA='" & codigoArea.Replace("'", "''") & "'"
+            consulta = consulta & " AND RE.IDAREA='" & codigoArea.Replace("'", "''") & "'"
         End If
 
         ' ORDER BY is appended after every WHERE and AND clause, so the rows arrive in date order.
@@ -73,11 +73,13 @@ Partial Public Class frmConsultasFacturaVF
             ' COLOR DE LA FILA Y DISPONIBILIDAD
             '---------------------------------------------------------------------------------------
 
+            disponibleFull = False
+
             If Not IsNothing(grid_Facturas.Rows(filaGrid).Cells("NCF").Value) AndAlso grid_Facturas.Rows(filaGrid).Cells("NCF").Value.ToString.Length > 0 Then
                 If grid_Facturas.Rows(filaGrid).Cells("NCF").Value.ToString.ToLower.Contains("consumidor") Then
                     grid_Facturas.Rows(filaGrid).Cells("Disponible").Value = "N/A"
-                    ' disponibleFull is a form field that is not reset for each row. When a row's
-                    ' NCF is empty, the value left by an earlier row is used.
+                    ' disponibleFull is a form field that is reset for each row. When a row's
+                    ' NCF is empty, it stays False.
                     disponibleFull = False
                 Else
                     grid_Facturas.Rows(filaGrid).Cells("Disponible").Value = "SI"
