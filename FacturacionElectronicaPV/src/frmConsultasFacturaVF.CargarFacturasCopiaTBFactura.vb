@@ -25,9 +25,9 @@ Partial Public Class frmConsultasFacturaVF
         ' ends.
         If Principal.bdGarravio Then
             ctasql = "CONVERT(Datetime,CONVERT(varchar(10),fecha,111))"
-            sql = sql & " CONVERT(Datetime,CONVERT(varchar(10),fecha,111)) BETWEEN '" & Format(dpDesde.Value, ctasql) & "' AND '" & Format(dpHasta.Value, ctasql) & "'"
+            sql = sql & " CONVERT(Datetime,CONVERT(varchar(10),fecha,111)) BETWEEN '" & Format(dpDesde.Value, "yyyyMMdd") & "' AND '" & Format(dpHasta.Value, "yyyyMMdd") & "'"
         Else
-            sql = sql & " convert(date,fecha) BETWEEN '" & Format(dpDesde.Value, ctasql) & "' AND '" & Format(dpHasta.Value, ctasql) & "'"
+            sql = sql & " convert(date,fecha) BETWEEN '" & Format(dpDesde.Value, "yyyyMMdd") & "' AND '" & Format(dpHasta.Value, "yyyyMMdd") & "'"
         End If
 
         ' An empty gCondiciones filters by the date range alone.
