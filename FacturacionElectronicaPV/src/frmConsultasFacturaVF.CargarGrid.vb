@@ -57,7 +57,8 @@ Partial Public Class frmConsultasFacturaVF
             grid_Facturas.Rows(cantidad_fila).Cells(cadena26).Value = IIf(IsDBNull(Consulta_Prosegur_DATA(cadena26)), "", Consulta_Prosegur_DATA(cadena26))
             grid_Facturas.Rows(cantidad_fila).Cells(pin).Value = IIf(IsDBNull(Consulta_Prosegur_DATA(pin)), "", Consulta_Prosegur_DATA(pin))
 
-            ' The return/ticket mark and esNormal are set only when this column is non-empty.
+            ' The return/ticket mark is set only when this column is non-empty; otherwise esNormal stays False.
+            esNormal = False
             If Not IsNothing(grid_Facturas.Rows(cantidad_fila).Cells(pin).Value) AndAlso grid_Facturas.Rows(cantidad_fila).Cells(pin).Value.ToString.Length > 0 Then
 
                 ' Only the cell value is lower-cased, so pgc must be lower case to match.
