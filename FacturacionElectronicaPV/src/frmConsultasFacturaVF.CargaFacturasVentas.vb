@@ -18,7 +18,7 @@ Partial Public Class frmConsultasFacturaVF
         End If
 
         If Codigo_Factura.Length > 0 Then
-            Query = Query + vbNewLine + "AND facturas.FACTURA_NUM like '+" + Codigo_Factura.Replace("'", "''") + "%'"
+            Query = Query + vbNewLine + "AND facturas.FACTURA_NUM like '" + Codigo_Factura.Replace("'", "''") + "%'"
         End If
 
         Query = Query + vbNewLine + "ORDER BY facturas.FACTURA_NUM"
@@ -40,6 +40,7 @@ Partial Public Class frmConsultasFacturaVF
             grid_Facturas.Rows(RowIdx).Cells("FACTURA_NUM").Value = IIf(IsDBNull(data("FACTURA_NUM")), "", data("FACTURA_NUM"))
             grid_Facturas.Rows(RowIdx).Cells("SERIE").Value = IIf(IsDBNull(data("SERIE")), "", data("SERIE"))
 
+            ConsultaComprobarWeb = False
             If Not IsNothing(grid_Facturas.Rows(RowIdx).Cells("SERIE").Value) Then
                 If grid_Facturas.Rows(RowIdx).Cells("SERIE").Value.ToString.Length > 0 Then
                     If grid_Facturas.Rows(RowIdx).Cells("SERIE").Value.ToString.ToLower.Contains("rectificativa") Then
