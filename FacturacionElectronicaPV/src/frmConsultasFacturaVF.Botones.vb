@@ -48,7 +48,11 @@ Partial Public Class frmConsultasFacturaVF
                 Dim documentoXML As XmlDocument = New XmlDocument()
                 documentoXML.Load(rutaArchivoCompleta)
                 ' Only the first error-code element is read; any later ones are ignored.
-                Dim idError As String = documentoXML.GetElementsByTagName(Constantes.Xml.CodigoError)(0).InnerText
+                Dim nodoError As XmlNode = documentoXML.GetElementsByTagName(Constantes.Xml.CodigoError)(0)
+                Dim idError As String = ""
+                If nodoError IsNot Nothing Then
+                    idError = nodoError.InnerText
+                End If
                 If (idError.Length > 0) Then
                     strMotivoError = ObtenerDescripcionError(idError)
                 End If
@@ -381,6 +385,9 @@ Partial Public Class frmConsultasFacturaVF
     Private Sub btnComprobar_Click(sender As Object, e As EventArgs) Handles btnComprobar.Click
         ' Only rows whose Estado contains the batch text take this branch. The text is lowercased
         ' first, so TextoRemesa must be lowercase to ever match.
+        If grid_Facturas.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         If (grid_Facturas.CurrentRow().Cells.Item("Estado").Value.ToString.ToLower.Contains(Constantes.ResumenLote.TextoRemesa)) Then
             ' Tickets are keyed by Referencia and invoices by Serie. The value is read as Long, so
             ' leading zeros are dropped from the file name: "00123" looks for "123" plus the
