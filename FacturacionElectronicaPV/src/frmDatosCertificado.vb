@@ -113,7 +113,7 @@ Public Class frmDatosCertificado
 
         ' Accepted shapes: three characters, dash, three characters; eight characters, dash, one
         ' (e.g. 12345678-Z); or M or T, seven digits and an optional letter.
-        Dim rxAnyId As String = "[A-Z0-9ÁÉÍÓÚÜÑ]{3}-[A-Z0-9ÁÉÍÓÚÜÑ]{3}|[A-Z0-9ÁÉÍÓÚÜÑ]{8}-[A-Z0-9ÁÉÍÓÚÜÑ]|[MT][0-9]{7}[A-Z]?"
+        Dim rxAnyId As String = "([A-Z0-9ÁÉÍÓÚÜÑ]{3}-[A-Z0-9ÁÉÍÓÚÜÑ]{3}|[A-Z0-9ÁÉÍÓÚÜÑ]{8}-[A-Z0-9ÁÉÍÓÚÜÑ]|[MT][0-9]{7}[A-Z]?)"
 
         Dim patterns As String() = {
         "(?:DNI|NIF)[A-Z0-9ÁÉÍÓÚÜÑ.'\-\s/]*?" & rxAnyId,
@@ -128,8 +128,8 @@ Public Class frmDatosCertificado
         For Each p In patterns
             Dim m = Regex.Match(s, p, RegexOptions.IgnoreCase)
             If m.Success Then
-                ' None of the patterns has a capturing group, so this loop finds nothing and the
-                ' whole match is returned, including any DNI or NIF prefix.
+                ' Every pattern captures the ID in a group, so this loop returns it without any
+                ' DNI or NIF prefix.
                 For i As Integer = m.Groups.Count - 1 To 1 Step -1
                     If m.Groups(i).Success Then
                         Return m.Groups(i).Value.ToUpperInvariant()
