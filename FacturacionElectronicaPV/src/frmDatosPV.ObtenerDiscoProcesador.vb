@@ -13,7 +13,7 @@ Partial Public Class frmDatosPV
 
         Dim conexion As String = c2116125bdef47f9f4bdc5304693b00c1(35792) & Application.StartupPath + c2116125bdef47f9f4bdc5304693b00c1(68479)
         Try
-            Dim conn As New OleDbConnection(conexion)
+            Using conn As New OleDbConnection(conexion)
             conn.Open()
 
             Dim SQLConection As New ConexionNet(conn)
@@ -26,6 +26,7 @@ Partial Public Class frmDatosPV
             End If
 
             conn.Close()
+            End Using
         Catch ex As Exception
             ' Any exception while opening or reading the database ends here and starts the helper
             ' program from the application folder.
