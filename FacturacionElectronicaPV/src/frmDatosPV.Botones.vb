@@ -74,7 +74,7 @@ Partial Public Class frmDatosPV
 
         ruta = InputBox("Indique la ruta de la base de datos SQL(ejemplo: server\instancia ). Si no tienes instalado el SQL indique el aliasName introducido en la configuración del SQL-Alias. Puede encontrar más información en " + COMUNICACION_SERVIDOR + ".", "", "", -1, -1)
 
-        If ruta = "" Then
+        If ruta <> "" Then
             bd.Delete_BD_Local("RutaBD", "", False, "DRANERO")
 
             bd.Insert_BD_Local("RutaBD", ruta, "", False, "")
@@ -134,6 +134,7 @@ Partial Public Class frmDatosPV
     Private Sub Button28_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim frm As New frmInfoRE(bd)
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -151,7 +152,7 @@ Partial Public Class frmDatosPV
                 Else
                     txtPassHacienda.Text = ""
                     GroupBox7.Visible = False
-                    txtPassHacienda.Enabled = False
+                    txtPassHacienda.Enabled = True
                 End If
 
             End If
@@ -254,6 +255,7 @@ Partial Public Class frmDatosPV
     Private Sub Button31_Click(sender As Object, e As EventArgs) Handles cmdIva.Click
         Dim frm As New frmInfoIva(bd, False)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub Button33_Click(sender As Object, e As EventArgs) Handles cmdNomCert.Click
@@ -301,6 +303,7 @@ Partial Public Class frmDatosPV
         ' validated.
         Dim f As New frmDatosCertificado(con, disco_num, procesador, "Datos del Certificado", pointTest, sizeframm, nombrecerti, txtClaveCert.Text, True)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
 End Class
