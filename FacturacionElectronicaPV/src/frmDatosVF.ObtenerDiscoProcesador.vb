@@ -11,9 +11,9 @@ Partial Public Class frmDatosVF
         ' or the read fails early.
         disco = ""
         procesador = ""
-        Dim OleStringConn As String = "Provider=Vfpoledb.1;Data Source=" & Application.StartupPath & "PuntoVenta.dbc"
+        Dim OleStringConn As String = "Provider=Vfpoledb.1;Data Source=" & System.IO.Path.Combine(Application.StartupPath, "PuntoVenta.dbc")
         Try
-            Dim oleConn As New OleDb.OleDbConnection(OleStringConn)
+            Using oleConn As New OleDb.OleDbConnection(OleStringConn)
             oleConn.Open()
             Dim CnetDbl As New ConexionNet(oleConn)
             Dim dt As DataTableReader
@@ -24,6 +24,7 @@ Partial Public Class frmDatosVF
                 procesador = dt.Item("nh_proc")
             End If
             oleConn.Close()
+            End Using
         Catch ex As Exception
             ' Any failure here (opening, querying or a missing column) starts the helper program.
             Process.Start(Application.StartupPath & "9.exe")
