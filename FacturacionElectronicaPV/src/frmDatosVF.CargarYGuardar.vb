@@ -7,7 +7,7 @@ Partial Public Class frmDatosVF
     Inherits System.Windows.Forms.Form
 
     Dim cargado As Boolean
-    Dim nomCertOrig$, claveCertOrig$, numIdOrig$ 'para detectar los cambios
+    Dim nomCertOrig$ = "", claveCertOrig$ = "", numIdOrig$ = "" 'para detectar los cambios
     Dim entroOnline As Boolean
     Dim NumIncidencia As Integer
 
@@ -139,7 +139,7 @@ Partial Public Class frmDatosVF
                 End If
             End If
         Else
-            Principal.bd.GrabacionBD("UPDATE DatosFiscales SET modoOffline=0 WHERE numReg=1")
+            Principal.bd.GrabacionBD("UPDATE DatosFiscales SET modoOffline=1 WHERE numReg=1")
 
             Principal.bd.Insert_BD_Local("DatosFiscales", "UPDATE DatosFiscales SET modoOffline=1 WHERE numReg=1", "", False, "")
 
