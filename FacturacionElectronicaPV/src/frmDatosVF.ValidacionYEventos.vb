@@ -7,14 +7,16 @@ Partial Public Class frmDatosVF
     Dim primera_carga As Boolean
     Private num_series As Integer
     Private verifactu_activado As Boolean
+    Private fin_no_verifactu_pendiente As Boolean
 
 
     ''' <summary>
     ''' Checks run in order and the first failure shows its message and returns False. The consent
-    ''' prompt and its event come last, so they only happen once every field check has passed.
+    ''' prompt comes last, so it only happens once every field check has passed.
     ''' </summary>
     Private Function Validar() As Boolean
         Dim hay_datos As Boolean = False
+        fin_no_verifactu_pendiente = False
 
 
         If txtNombre.Text.Length > 0 Then
@@ -81,8 +83,8 @@ Partial Public Class frmDatosVF
         End If
 
         ' Consent is asked only when online mode is chosen and VERI*FACTU is not already active.
-        ' Answering No aborts the save, and answering Yes records the end-of-non-VERI*FACTU event
-        ' before the save goes on.
+        ' Answering No aborts the save, and answering Yes leaves the end-of-non-VERI*FACTU event
+        ' pending until the save completes.
         If rbOnline.Checked And Not verifactu_activado Then
             Dim resp As MsgBoxResult = MsgBox("¿Da su consentimiento para remitir los registros de facturación a la Agencia Tributaria (VERI*FACTU)?", MsgBoxStyle.YesNo Or MsgBoxStyle.Information, "Consentimiento VERI*FACTU")
             If resp = MsgBoxResult.No Then
@@ -91,9 +93,7 @@ Partial Public Class frmDatosVF
             End If
             If resp = MsgBoxResult.Yes Then
                 Validar = True
-                Dim terminal = ObtenerTerminal()
-                Dim se = New ServicioEventosVF(bd, Principal.tipo_programa, terminal)
-                Dim res As ServicioEventosVF.ResultadoEvento = se.Evento_FinNoVerifactu()
+                fin_no_verifactu_pendiente = True
 
             End If
 
@@ -189,6 +189,12 @@ Partial Public Class frmDatosVF
             ' If the check fails, cancelling reloads the stored data and discards the edits on
             ' screen.
             If HacerComprobacion() Then
+                If fin_no_verifactu_pendiente Then
+                    fin_no_verifactu_pendiente = False
+                    Dim terminal = ObtenerTerminal()
+                    Dim se = New ServicioEventosVF(bd, Principal.tipo_programa, terminal)
+                    Dim res As ServicioEventosVF.ResultadoEvento = se.Evento_FinNoVerifactu()
+                End If
                 'Esta parte hay que hacerla solo si se podido hacer las comprobaciones sin problemas
                 If CheckBox1.Checked AndAlso Not FuncionesComunes.ExisteConsentimientoVeriFactu(bd) Then
                     ' Each commit makes the rows inserted so far permanent, so if a later event
@@ -231,6 +237,7 @@ Partial Public Class frmDatosVF
             Else
 
                 cmdCancelar_Click(sender, Nothing)  'Cancelamos porque ha habido algún error en guardadr certificado o en el firmado.
+                Exit Sub
 
             End If
             ObtenerNumSerie()
@@ -280,6 +287,7 @@ Partial Public Class frmDatosVF
 
         Dim ayuda As frmAyudaVF = New frmAyudaVF(bd)
         ayuda.ShowDialog()
+        ayuda.Dispose()
     End Sub
 
     Private Sub btnSelCertificado_Click(sender As Object, e As EventArgs) Handles btnSelCertificado.Click
@@ -300,7 +308,10 @@ Partial Public Class frmDatosVF
                 'Retener el nombre de archivo
                 txtNomCertificado.Text = Path.GetFileName(openFileDialog.FileName)
                 ' Obtener una ruta completa de archivo
-                FileIO.FileSystem.CopyFile(openFileDialog.FileName, Application.StartupPath & "\certificados\" & Path.GetFileName(openFileDialog.FileName), True)
+                Dim destino As String = Application.StartupPath & "\certificados\" & Path.GetFileName(openFileDialog.FileName)
+                If Not String.Equals(Path.GetFullPath(openFileDialog.FileName), Path.GetFullPath(destino), StringComparison.OrdinalIgnoreCase) Then
+                    FileIO.FileSystem.CopyFile(openFileDialog.FileName, destino, True)
+                End If
 
             End If
         End If
@@ -392,6 +403,7 @@ Partial Public Class frmDatosVF
         ' The tax information shown depends on whether Canarias is selected.
         f_iva = New frmInfoIva(bd, rbCanarias.Checked)
         f_iva.ShowDialog()
+        f_iva.Dispose()
     End Sub
 
     Private Sub cmdNombre_Click(sender As Object, e As EventArgs) Handles cmdNombre.Click
