@@ -102,6 +102,7 @@ Partial Public Class frmDatosVF
 
 
         ventana.ShowDialog()
+        ventana.Dispose()
         resultadoComprobacionImpuestos()
     End Sub
 
@@ -172,11 +173,11 @@ Partial Public Class frmDatosVF
 
     Private Sub cmdAyudaConfigurar_Click(sender As Object, e As EventArgs) Handles cmdAyudaConfigurar.Click
         ' Matching uses ToUpper here and ToLower in ComprobarImpuestos. The Facturación branch
-        ' below only matches the unaccented spelling, so an accented name opens the general page.
+        ' below matches both the accented and unaccented spellings.
         If Principal.tipo_programa.ToUpper.Contains("HOSTELERIA") Or Principal.tipo_programa.ToUpper.Contains("HOSTELERÍA") Or Principal.tipo_programa.ToUpper.Contains("HOSTELERIAPLUS") Then
             Dim link As String = "https://facturacion.alvatec.es/wiki/index.php/Verifactu#Configurar_el_sistema_Hostelr.C3.ADa_VeriFactu"
             Process.Start(link)
-        ElseIf Principal.tipo_programa.ToUpper.Contains("FACTURACION") Then
+        ElseIf Principal.tipo_programa.ToUpper.Contains("FACTURACION") Or Principal.tipo_programa.ToUpper.Contains("FACTURACIÓN") Then
             Dim link As String = "https://facturacion.alvatec.es/wiki/index.php/Verifactu#Configurar_el_sistema_Facturaci.C3.B3n_Plus_VeriFactu"
             Process.Start(link)
         Else
@@ -214,6 +215,7 @@ Partial Public Class frmDatosVF
         Dim ventana = New frmDatosCertificado(Principal.con, Principal.disco_num, Principal.procesador, Principal.cadenaautenthisdll, Location, Size, nom_certificado, txtClaveCert.Text, False)
 
         ventana.ShowDialog()
+        ventana.Dispose()
 
 
     End Sub
