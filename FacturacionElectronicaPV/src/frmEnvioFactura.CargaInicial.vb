@@ -74,7 +74,7 @@ Partial Public Class frmEnvioFactura
 
         Dim dtrDatos As DataTableReader = bd.ConsultaBD_DataTableReader(sConsulta)
 
-        If dtrDatos.Read Then
+        If dtrDatos.Read AndAlso Not IsDBNull(dtrDatos("DoblePase")) AndAlso CBool(dtrDatos("DoblePase")) Then
             blnDobleNumeracion = True
 
         End If
