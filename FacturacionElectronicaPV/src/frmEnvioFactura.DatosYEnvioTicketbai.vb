@@ -42,12 +42,12 @@ Partial Public Class frmEnvioFactura
             ' Rows are appended; this method does not clear the grid first.
             i = grid_Facturas.Rows.Add()
             grid_Facturas.Rows(i).Cells("FACF_ID").Value = reader.Item("FACF_ID")
-            grid_Facturas.Rows(i).Cells("DOCUMENTO").Value = reader.Item("FACF_ID")
+            grid_Facturas.Rows(i).Cells("DOCUMENTO").Value = IIf(IsDBNull(reader.Item("DOCUMENTO")), "", reader.Item("DOCUMENTO"))
             ' DBNull becomes "" so the cells never hold DBNull; IIf evaluates both branches, which
             ' is harmless here because reading the item has no side effect.
             grid_Facturas.Rows(i).Cells("MODELO").Value = IIf(IsDBNull(reader.Item("MODELO")), "", reader.Item("MODELO"))
             grid_Facturas.Rows(i).Cells("PROVEEDOR").Value = IIf(IsDBNull(reader.Item("PROVEEDOR")), "", reader.Item("PROVEEDOR"))
-            grid_Facturas.Rows(i).Cells("CLIENTE").Value = IIf(IsDBNull(reader.Item("CLIENTE")), "", reader.Item("CLIENTE"))
+            grid_Facturas.Rows(i).Cells("CLIENTE").Value = IIf(IsDBNull(reader.Item("CLI_RSOCIAL")), "", reader.Item("CLI_RSOCIAL"))
             Dim EMAIL As String = IIf(IsDBNull(reader.Item("EMAIL")), "", reader.Item("EMAIL"))
             grid_Facturas.Rows(i).Cells("EMAIL").Value = EMAIL
             grid_Facturas.Rows(i).Cells("OBSERVACIONES").Value = IIf(IsDBNull(reader.Item("OBSERVACIONES")), "", reader.Item("OBSERVACIONES")) 'observaciones 
@@ -55,7 +55,7 @@ Partial Public Class frmEnvioFactura
             grid_Facturas.Rows(i).Cells("COLOR").Value = IIf(IsDBNull(reader.Item("COLOR")), "", reader.Item("COLOR"))
             grid_Facturas.Rows(i).Cells("TOTALBRUTO").Value = IIf(IsDBNull(reader.Item("TOTALBRUTO")), 0, reader.Item("TOTALBRUTO"))
             grid_Facturas.Rows(i).Cells("FORMAS_PAGO").Value = IIf(IsDBNull(reader.Item("FORMAS_PAGO")), 0, reader.Item("FORMAS_PAGO"))
-            grid_Facturas.Rows(i).Cells("Total").Value = "0.00"
+            grid_Facturas.Rows(i).Cells("Total").Value = IIf(IsDBNull(reader.Item("Total")), 0, reader.Item("Total"))
         End While
         reader.Close()
         ' Column order is set after the rows are filled.
