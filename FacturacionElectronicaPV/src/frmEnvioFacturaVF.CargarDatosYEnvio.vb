@@ -23,7 +23,7 @@ Partial Public Class frmEnvioFacturaVF
             formatFechaSql = ""
             sql = sql & vbCrLf & "And F.fincontable Between '" & Format(dpDesde.Value, formatFechaSql) & "' And '" & Format(dpHasta.Value, formatFechaSql) & "' "
         Else
-            sql = sql & "" & Format(dpDesde.Value, formatFechaSql) & "' And '" & Format(dpHasta.Value, formatFechaSql) & "' "
+            sql = sql & vbCrLf & "And F.fincontable Between '" & Format(dpDesde.Value, formatFechaSql) & "' And '" & Format(dpHasta.Value, formatFechaSql) & "' "
         End If
         ' Column 1 is idTrabajo, so rows come in job order.
         sql = sql & vbCrLf & "order by 1"
