@@ -295,11 +295,11 @@ Partial Public Class frmEnvioFacturaVF
                     Else
                         EnvioAutomaticoVeriFactu_tpv()
                     End If
+                    lblEnviado.Visible = True
                 Else
                     MsgBox("No se cuenta con acceso a Internet, vuelva a intentarlo.", MsgBoxStyle.Information, "Sin conexión a internet")
-
+                    lblEnviado.Visible = False
                 End If
-                lblEnviado.Visible = True
                 tmrEspera.Enabled = False
                 frEspera.Visible = False
 
