@@ -42,6 +42,7 @@ Partial Public Class frmEnvioFacturaVF
                 Dim envioF As New EnviarFacturaVF_F(bd, grid_Facturas.Rows(e.RowIndex).Cells(NumeroFactura).Value, False)
                 envioF.Enviar()
             End If
+            frmSiguienteProceso.Dispose()
         Else
             'Si no tiene "ticket" en el nombre directamente significa que no hay XML y por tanto sale del proceso
             If Not grid_Facturas.Rows(e.RowIndex).Cells(TipoFacturaFormato).Value.ToString.ToLower.Contains("ticket") Then
@@ -72,6 +73,7 @@ Partial Public Class frmEnvioFacturaVF
 
             Dim nsmgr As New XmlNamespaceManager(xd.NameTable)
             nsmgr.AddNamespace("x", "http://www.aeat.es/LROE/Registro_facturacion/v1.0")
+            nsmgr.AddNamespace("soap", xd.DocumentElement.NamespaceURI)
             Dim estado As XmlNode = xd.SelectSingleNode("/soap:Envelope/soap:Body/x:RespuestaLRFacturasEmitidas/x:RespuestaLinea/x:EstadoRegistro", nsmgr)
 
             Dim msg As String = ""
