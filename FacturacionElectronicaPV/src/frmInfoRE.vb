@@ -27,7 +27,7 @@ Public Class frmInfoRE
         direc = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\inicio\emanager.mdb"
         Try
 
-            Dim bd As OleDbConnection = New OleDbConnection(direc)
+            Using bd As OleDbConnection = New OleDbConnection(direc)
             bd.Open()
             Dim cn As New ConexionNet(bd)
             Dim dr As DataTableReader
@@ -38,6 +38,7 @@ Public Class frmInfoRE
                 procesador = dr("pc")
             End If
             bd.Close()
+            End Using
         Catch ex As Exception
             ' Any failure opens emanager.txt with its associated program, and both outputs stay
             ' empty.
