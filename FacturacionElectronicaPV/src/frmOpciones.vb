@@ -183,10 +183,13 @@ Public Class frmOpciones
 
                     If nombreFichero.Length > 0 Then
                         strConn = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=" & nombreFichero
+                        Dim conAnterior As OleDbConnection = Principal.con
                         Principal.con = New OleDbConnection(strConn)
                         Try
                             Principal.con.Open()
                         Catch ex As Exception
+                            Principal.con = conAnterior
+                            MessageBox.Show("No se pudo abrir la base de datos : " & ex.Message)
                         End Try
 
                     End If
@@ -278,7 +281,6 @@ Public Class frmOpciones
         ElseIf System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\Tolimpo_venta.exe") Then
             nombre = "AGROSISTEMAS"
         End If
-        nombre = "EASEHOTELES"
         Return nombre
     End Function
 
@@ -343,7 +345,7 @@ Public Class frmOpciones
     Sub CargarPaisOpc()
         Dim consulta = "select pais From DatosTienda"
         If Principal.tipo_programa.Contains("EASEHOTELES") Or Principal.tipo_programa.Contains("ORCHIDEAS") Then
-            consulta = "select pais From DatosTienda"
+            consulta = "select loc From DatosTienda"
         End If
         Dim dtr1 = Principal.bd.ConsultaBD_DataTableReader(consulta)
         If dtr1.Read Then
