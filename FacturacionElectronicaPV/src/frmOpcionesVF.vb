@@ -42,7 +42,7 @@ Public Class frmOpcionesVF
     Public Shared ReadOnly Property Instance(ByVal conexion As OleDb.OleDbConnection, ByVal disco As String, ByVal proc As String, ByVal tamaño As RedimensionarNet, ByVal idiomaTrad As String) As frmOpcionesVF
         Get
             ' Later calls ignore their arguments and just bring the existing form to the front.
-            If (controllerInstance Is Nothing) Then
+            If (controllerInstance Is Nothing) OrElse controllerInstance.IsDisposed Then
                 controllerInstance = New frmOpcionesVF(conexion, disco, proc, tamaño, idiomaTrad)
             Else
                 controllerInstance.Activate()
@@ -66,7 +66,7 @@ Public Class frmOpcionesVF
         Dim direccion As String = cadenaConexionActions & Application.StartupPath & cadenaConexionArchivoAccdbDatosActions
         Try
             'LECTURA DE LA BASE DE DATOS (Acces)
-            Dim con As New OleDb.OleDbConnection(direccion)
+            Using con As New OleDb.OleDbConnection(direccion)
             Dim bd As ConexionNet
             con.Open()
             'Creación del Objeto de manejo de la base de datos
@@ -80,6 +80,7 @@ Public Class frmOpcionesVF
             End If
             'Despues de usar la BBDD se cierra
             con.Close()
+            End Using
             ' Aquí puede capturar tipos específicos de excepciones
         Catch ex As Exception
             ' Bloque que se ejecutará si se produce una excepción
@@ -412,6 +413,7 @@ Public Class frmOpcionesVF
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim mAyuda As New frmAyudaVF(Principal.bd)
         mAyuda.ShowDialog()
+        mAyuda.Dispose()
     End Sub
 
     Function ComprobarDatos(ByVal bd As ConexionNet, ByVal disco As String, ByVal proc As String, ByRef mensaje As String) As Boolean
