@@ -94,7 +94,7 @@ Public Class frmSeleccionPais
 
 
         'BORRAR TABLA PAISES FACTURACION ELECTRONICA
-        If nomPais.ToLower = "espa?a" Then
+        If nomPais.ToLower = "españa" Or nomPais.ToLower = "espa?a" Then
             bd.GrabacionBD("UPDATE PARAMETROS SET PAIS = '01'")
             bd.GrabacionBD("delete from PAISES_FACTURACION")
         Else
@@ -128,9 +128,10 @@ Public Class frmSeleccionPais
         dr = New OleDbDataAdapter(query, cn)
         dt2.Reset()
         dr.Fill(dt2)
-        ' Merge appends the active rows after the inactive ones and nothing sorts on ORDEN, so
-        ' inactive countries are listed first.
+        ' Merge appends the active rows after the inactive ones, so the view is sorted on ORDEN
+        ' to list active countries first.
         dt2.Merge(dt)
+        dt2.DefaultView.Sort = "ORDEN"
 
         ' The bound table replaces the designer's fixed item list.
         txt_Pais.DataSource = dt2
