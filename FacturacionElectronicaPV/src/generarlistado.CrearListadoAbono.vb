@@ -309,7 +309,7 @@ Partial Public Class GenerarListado
                     codificadorQR.QRCodeBackgroundColor = Color.FromArgb(c1)
                     codificadorQR.QRCodeForegroundColor = Color.FromArgb(c2)
 
-                    ' If encoding or saving fails, the error is ignored and the rows keep no image
+                    ' If encoding or saving fails, the error is shown and the rows keep no image
                     ' path, so the report prints without a QR code.
                     Try
                         Dim img As Image = codificadorQR.Encode(CadenaQR_KU11_BAIPDF, System.Text.Encoding.UTF8)
@@ -323,6 +323,7 @@ Partial Public Class GenerarListado
                             DatosListadosFacturaCabecera.Texto33 = System.Windows.Forms.Application.StartupPath & "\imgPreviewTicket.png"
                         Next 'de linea
                     Catch ex As Exception
+                        System.Windows.Forms.MessageBox.Show(ex.Message)
                     End Try
                 End If
 
