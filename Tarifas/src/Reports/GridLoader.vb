@@ -81,6 +81,7 @@ Module GridLoader
             End With
         End If
 
+        DataReader1.Close()
         Consulta1 = "SELECT * FROM ProductosPreciosCP WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         If DataReader1.Read = True Then
@@ -105,6 +106,7 @@ Module GridLoader
             End With
         End If
 
+        DataReader1.Close()
         Consulta1 = "SELECT * FROM ProductosPreciosTurismo WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
@@ -129,6 +131,7 @@ Module GridLoader
             End With
         End While
 
+        DataReader1.Close()
         Consulta1 = "SELECT * FROM ProductosPreciosTurismoCP WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
@@ -153,6 +156,7 @@ Module GridLoader
             End With
         End While
 
+        DataReader1.Close()
         Consulta1 = "SELECT * FROM ProductosPreciosComercial WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
@@ -177,6 +181,7 @@ Module GridLoader
             End With
         End While
 
+        DataReader1.Close()
         Consulta1 = "SELECT * FROM ProductosPreciosComercialCP WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
@@ -200,6 +205,8 @@ Module GridLoader
                 .Cells("ClmPorcProducto").Value = DataReader1("PorcProducto")
             End With
         End While
+
+        DataReader1.Close()
 
         ' ColPrecio is shared by all six tables, so the header follows the last row read that had
         ' a positive price. For example, a standard row with PrecioPVP 0 and PrecioDescon1 12.5
