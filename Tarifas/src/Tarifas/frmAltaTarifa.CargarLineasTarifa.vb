@@ -23,11 +23,11 @@ Partial Public Class frmAltaTarifa
         gridSeleccionados.Rows.Clear()
         ' Customer-type lines are ordered by customer type id. The later sections order by the
         ' linked item's base price.
-        Dim Con As String = "SELECT tarifalocal.id, tarifalocal.id_tipocliente, nombre, precio_especacional FROM tarifalocal, cliente WHERE tarifalocal.id_tipocliente=cliente.id AND tarifalocal.id_tarifa=" & _tariffId & " ORDER BY id_tipocliente"
+        Dim Con As String = "SELECT tarifalocal.id, tarifalocal.id_tipocliente, nombre, precio_especacional, precio_especseguros, precio_especorganismos, coste, coste_iva, ganancia_real, margen FROM tarifalocal, cliente WHERE tarifalocal.id_tipocliente=cliente.id AND tarifalocal.id_tarifa=" & _tariffId & " ORDER BY id_tipocliente"
         DatosTarifa = GridLoader.Database.ConsultaBD(Con)
-        ' This is an If, not a loop, so at most one customer-type line is added. The same holds
+        ' This is a loop, so every customer-type line gets its own grid row. The same holds
         ' for the article section below.
-        If DatosTarifa.Read Then
+        While DatosTarifa.Read
 
 
             gridSeleccionados.Rows.Add()
@@ -60,12 +60,12 @@ Partial Public Class frmAltaTarifa
             fila.Cells("DgCosteIVA").Value = DatosTarifa("coste_iva")
             fila.Cells("DgGananciaUnit").Value = DatosTarifa("ganancia_real")
             fila.Cells("DgMargen").Value = DatosTarifa("margen")
-        End If
+        End While
         ' Article lines are joined to articulo by id_articulo.
-        Dim Con2 As String = "SELECT tarifalocalarticulo.id, tarifalocalarticulo.id_articulo, articulo.nombre, precio_especacional FROM tarifalocalarticulo, articulo WHERE tarifalocalarticulo.id_articulo=articulo.id AND tarifalocalarticulo.id_tarifa=" & _tariffId & " ORDER BY articulo.precio"
+        Dim Con2 As String = "SELECT tarifalocalarticulo.id, tarifalocalarticulo.id_articulo, articulo.nombre, precio_especacional, precio_especseguros, precio_especorganismos, coste, coste_iva, ganancia_real, margen FROM tarifalocalarticulo, articulo WHERE tarifalocalarticulo.id_articulo=articulo.id AND tarifalocalarticulo.id_tarifa=" & _tariffId & " ORDER BY articulo.precio"
         Dim DatosTarifa2 As OleDb.OleDbDataReader
         DatosTarifa2 = GridLoader.Database.ConsultaBD(Con2)
-        If DatosTarifa2.Read Then
+        While DatosTarifa2.Read
 
             gridSeleccionados.Rows.Add()
 
@@ -87,9 +87,9 @@ Partial Public Class frmAltaTarifa
             fila2.Cells("DgCosteIVA").Value = DatosTarifa2("coste_iva")
             fila2.Cells("DgGananciaUnit").Value = DatosTarifa2("ganancia_real")
             fila2.Cells("DgMargen").Value = DatosTarifa2("margen")
-        End If
+        End While
 
-        Dim Con3 As String = "SELECT tarifalocalpack.id, tarifalocalpack.id_pack, pack.nombre, precio_especacional FROM tarifalocalpack, pack WHERE tarifalocalpack.id_pack=pack.id AND tarifalocalpack.id_tarifa=" & _tariffId & " ORDER BY pack.precio"
+        Dim Con3 As String = "SELECT tarifalocalpack.id, tarifalocalpack.id_pack, pack.nombre, precio_especacional, precio_especseguros, precio_especorganismos, coste, coste_iva, ganancia_real, margen FROM tarifalocalpack, pack WHERE tarifalocalpack.id_pack=pack.id AND tarifalocalpack.id_tarifa=" & _tariffId & " ORDER BY pack.precio"
         Dim DatosTarifa3 As OleDb.OleDbDataReader
         DatosTarifa3 = GridLoader.Database.ConsultaBD(Con3)
         ' Packs, services, vision lines and other items use While loops, so every matching line
@@ -119,7 +119,7 @@ Partial Public Class frmAltaTarifa
             fila3.Cells("DgMargen").Value = DatosTarifa3("margen")
         End While
 
-        Dim Con4 As String = "SELECT tarifalocalservicio.id, tarifalocalservicio.id_servicio, servicio.nombre, precio_especacional FROM tarifalocalservicio, servicio WHERE tarifalocalservicio.id_servicio=servicio.id AND tarifalocalservicio.id_tarifa=" & _tariffId & " ORDER BY servicio.precio"
+        Dim Con4 As String = "SELECT tarifalocalservicio.id, tarifalocalservicio.id_servicio, servicio.nombre, precio_especacional, precio_especseguros, precio_especorganismos, coste, coste_iva, ganancia_real, margen FROM tarifalocalservicio, servicio WHERE tarifalocalservicio.id_servicio=servicio.id AND tarifalocalservicio.id_tarifa=" & _tariffId & " ORDER BY servicio.precio"
         Dim DatosTarifa4 As OleDb.OleDbDataReader
         DatosTarifa4 = GridLoader.Database.ConsultaBD(Con4)
         While DatosTarifa4.Read
@@ -148,7 +148,7 @@ Partial Public Class frmAltaTarifa
 
         ' Vision lines also take their name and sort price from the articulo table, joined by
         ' id_vision.
-        Dim Con5 As String = "SELECT tarifalocalvision.id, tarifalocalvision.id_vision, articulo.nombre, precio_especacional FROM tarifalocalvision, articulo WHERE tarifalocalvision.id_vision=articulo.id AND tarifalocalvision.id_tarifa=" & _tariffId & " ORDER BY articulo.precio"
+        Dim Con5 As String = "SELECT tarifalocalvision.id, tarifalocalvision.id_vision, articulo.nombre, precio_especacional, precio_especseguros, precio_especorganismos, coste, coste_iva, ganancia_real, margen FROM tarifalocalvision, articulo WHERE tarifalocalvision.id_vision=articulo.id AND tarifalocalvision.id_tarifa=" & _tariffId & " ORDER BY articulo.precio"
         Dim DatosTarifa5 As OleDb.OleDbDataReader
         DatosTarifa5 = GridLoader.Database.ConsultaBD(Con5)
         While DatosTarifa5.Read
@@ -175,7 +175,7 @@ Partial Public Class frmAltaTarifa
             fila5.Cells("DgMargen").Value = DatosTarifa5("margen")
         End While
 
-        Dim Con6 As String = "SELECT tarifalocalotro.id, tarifalocalotro.id_otro, otro.nombre, precio_especacional FROM tarifalocalotro, otro WHERE tarifalocalotro.id_otro=otro.id AND tarifalocalotro.id_tarifa=" & _tariffId & " ORDER BY otro.precio"
+        Dim Con6 As String = "SELECT tarifalocalotro.id, tarifalocalotro.id_otro, otro.nombre, precio_especacional, precio_especseguros, precio_especorganismos, coste, coste_iva, ganancia_real, margen FROM tarifalocalotro, otro WHERE tarifalocalotro.id_otro=otro.id AND tarifalocalotro.id_tarifa=" & _tariffId & " ORDER BY otro.precio"
         Dim DatosTarifa6 As OleDb.OleDbDataReader
         DatosTarifa6 = GridLoader.Database.ConsultaBD(Con6)
         While DatosTarifa6.Read
