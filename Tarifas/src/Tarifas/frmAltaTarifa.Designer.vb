@@ -1336,7 +1336,7 @@ Partial Class frmAltaTarifa
         '
         'frmAltaTarifa
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(77.0!, 192.0!)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(1024, 758)
