@@ -96,6 +96,7 @@ Public Class frmControl_Horario
             ' Only the first config row is read, and a null value gives 0.
             iColumnasPanelEmpleados = IIf(IsDBNull(reader("ContadorContraseñasErroneas")), 0, reader("ContadorContraseñasErroneas"))
         End If
+        reader.Close()
 
 
         ' These sizes are read after resizing and before any click. The entry and exit buttons
@@ -158,6 +159,7 @@ Public Class frmControl_Horario
             lista.Add(objpanel_Empleado)
             con += 1
         End While
+        reader.Close()
         panelEmpleados.MostrarLista(lista)
     End Sub
 
@@ -184,8 +186,8 @@ Public Class frmControl_Horario
         Dim obj As New ObjetoPanel
         obj = e0
         Dim v As Empleado = obj.Valor
-        ' Needs a non-empty surname, because Substring(0, 1) throws on an empty one.
-        lblEmpSeleccionado.Text = v.nombre & " " & v.apellidos.Substring(0, 1) & "."
+        ' Shows the first letter of the surname; with no surname the first name stands alone.
+        lblEmpSeleccionado.Text = If(String.IsNullOrEmpty(v.apellidos), v.nombre, v.nombre & " " & v.apellidos.Substring(0, 1) & ".")
         ' The tags and the hidden Label2 carry the selection. Button3_Click reads the password
         ' from txtClaveEmpleado.Tag and the code from Label2, and TieneFechaSalida also reads the
         ' code from Label2.
