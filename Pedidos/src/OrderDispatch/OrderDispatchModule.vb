@@ -36,6 +36,7 @@ Module OrderDispatchModule
             ' Boolean.
             EmailEnabled = dr(TextResourceReader.ReadString(41554))
         End If
+        dr.Close()
 
     End Sub
 
@@ -205,6 +206,8 @@ Module OrderDispatchModule
             nomContacto = IIf(IsDBNull(dr(TextResourceReader.ReadString(42129))), "", dr(TextResourceReader.ReadString(42129)))
         End If
 
+        dr.Close()
+
         ' Empty string when no row matched or the column is null.
         Return servidor
 
@@ -223,6 +226,7 @@ Module OrderDispatchModule
                 devolver = IIf(IsDBNull(dr(TextResourceReader.ReadString(42249))), "", dr(TextResourceReader.ReadString(42249)))
 
             End If
+            dr.Close()
         End If
 
         Return devolver
