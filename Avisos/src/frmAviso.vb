@@ -196,6 +196,7 @@ Partial Public Class frmAviso
         New Point(intAnchoIzq, intAlto + intDistAlto), colorSup, colorInf)
 
 		e.Graphics.FillRectangle(degradado, intAnchoIzq, intAlto, intAncho, intDistAlto)
+		degradado.Dispose()
 
 		intAlto = intAlto + intDistAlto + 1
 
@@ -204,10 +205,11 @@ Partial Public Class frmAviso
 
     Private Sub tmrCerrar_Tick(sender As System.Object, e As System.EventArgs) Handles tmrCerrar.Tick
 
+        Dim altoAnterior As Integer = Me.Height
         Me.Height = Me.Height - 2
         Me.Top = Me.Top + 2
 
-        If Me.Height <= 0 Then
+        If Me.Height <= 0 OrElse Me.Height >= altoAnterior Then
             Me.tmrCerrar.Enabled = False
             Me.Close()
         End If
