@@ -183,6 +183,7 @@ Public Class frmAvisoCaducidadTPV
             New Point(x, y), New Point(x, y + alto), InicioColor, FinColor)
 
         e.Graphics.FillRectangle(myBrush, x, y, ancho, alto)
+        myBrush.Dispose()
         y = y + (alto + Utilidades.Constantes.CERO)
     End Sub
 
@@ -208,6 +209,7 @@ Public Class frmAvisoCaducidadTPV
             New Point(x, y), New Point(x, y + alto), InicioColor, FinColor)
 
         e.Graphics.FillRectangle(myBrush, x, y, ancho, alto)
+        myBrush.Dispose()
         y = y + (alto + Utilidades.Constantes.CERO)
     End Sub
 End Class
