@@ -163,6 +163,8 @@ Public Class frmAvisoError
             gradientBrush, X, y, _
             Wid, Hi)
 
+        gradientBrush.Dispose()
+
         y = y + Hi + 1   ' Big enough to leave a 1 pixel line and then start with more gradient
 
     End Sub
@@ -189,6 +191,8 @@ Public Class frmAvisoError
         paint_event_ex.Graphics.FillRectangle( _
             gradientBrush, X, y, _
             Wid, Hi)
+
+        gradientBrush.Dispose()
 
         y = y + Hi + 1   ' Big enough to leave a 1 pixel line and then start with more gradient
 
