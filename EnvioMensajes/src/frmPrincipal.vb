@@ -112,6 +112,7 @@ Public Class frmPrincipal
                 Me.Bandera.Visible = True
             End If
         End If
+        datos.Close()
         On Error GoTo 0
 
     End Sub
