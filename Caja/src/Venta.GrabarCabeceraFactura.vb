@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Globalization
 Imports Comprobaciones
 
 Partial Public Class Venta
@@ -24,6 +25,7 @@ Partial Public Class Venta
         End If
 
         Dim reader As OleDbDataReader = bd.ConsultaBD("select clientes, * from VentasCabecera where NumPedido = " & NumVentaTemporal)
+        Try
 
         If reader.Read Then
             sql = "insert into FacturasABono ( TipoIdentificador,Identificador,FechaFactura,IdFactura, "
@@ -44,10 +46,10 @@ Partial Public Class Venta
             ' inserted. It is stored both as a number and as text.
             sql = sql & Long.Parse(FormaPago) & ", "
             sql = sql & "'" & Replace(Me.trabajador.Nombre, "'", "''") & "',"
-            sql = sql & "" & reader("total") & "," & pagaTarjeta & ","
+            sql = sql & "" & Convert.ToString(reader("total"), CultureInfo.InvariantCulture) & "," & pagaTarjeta.ToString(CultureInfo.InvariantCulture) & ","
             sql = sql & "'" & Replace(FormaPago, "'", "''") & "','" & Replace(Me.Forma_Pago, "'", "''") & "',"
-            sql = sql & Me.visa & "," & AbonoVenta & ","
-            sql = sql & ImportePagado & ",'" & Replace(reader("codigobarras").ToString, "'", "''") & "','" & Replace(reader("obs_factura").ToString, "'", "''") & "','" & Replace(reader("deudor").ToString, "'", "''") & "')"
+            sql = sql & Convert.ToString(Me.visa, CultureInfo.InvariantCulture) & "," & AbonoVenta & ","
+            sql = sql & ImportePagado.ToString(CultureInfo.InvariantCulture) & ",'" & Replace(reader("codigobarras").ToString, "'", "''") & "','" & Replace(reader("obs_factura").ToString, "'", "''") & "','" & Replace(reader("deudor").ToString, "'", "''") & "')"
 
             bd.GrabacionBD(sql)
 
@@ -72,7 +74,9 @@ Partial Public Class Venta
                 End If
             End If
         End If
-        reader.Close()
+        Finally
+            reader.Close()
+        End Try
     End Sub
 
 End Class
