@@ -25,7 +25,7 @@ Partial Public Class Venta
         Dim dr_result As OleDbDataReader = LocalDatabase.ConsultaBD(consulta)
         If dr_result.Read Then
             ' When no row matches, MAX is null and the result stays at 1.
-            If Not IsDBNull(dr_result("maximo")) Then result = dr_result("maximo") + 1
+            If Not IsDBNull(dr_result("maximo")) Then result = dr_result("maximo")
         End If
         dr_result.Close()
         Return result
