@@ -41,9 +41,9 @@ Partial Public Class Venta
 
             Next
 
-            ' Drops the first and last character of the joined text. With an empty employee list
-            ' the length is -2 and Mid raises an ArgumentException.
-            textoEmpleados = Mid(textoEmpleados, 2, textoEmpleados.Length - 2)
+            ' Drops the first and last character of the joined text. A text shorter than two
+            ' characters, as with an empty employee list, is left as it is.
+            If textoEmpleados.Length >= 2 Then textoEmpleados = Mid(textoEmpleados, 2, textoEmpleados.Length - 2)
 
             ' An employee code is set only when exactly one employee takes part; otherwise the
             ' default is kept.
@@ -181,7 +181,7 @@ Partial Public Class Venta
 
             If IncludesTax Then
                 subtotalNetoPrimeraTarifa -= impuestoTotalPrimeraTarifa
-                ImporteNeto = ImporteNeto - impuestoPrimeraTarifa
+                ImporteNeto = ImporteNeto - impuestoPrimeraTarifa * unidadesPrimeraTarifa
             End If
             'Refrescamos los datos del grid
 
@@ -243,7 +243,7 @@ Partial Public Class Venta
             End If
 
             ' Read before UpdateLocalSaleTotals, so this tax total does not yet include the
-            ' current line, both when it is passed on and when it is shown.
+            ' current line when it is passed on.
             Dim totalImpuesto As Double = GetTotalTax(bd, CurrentUserCode)
 
             ' Every branch adds only the units from this call, so the stored totals grow step by
@@ -276,6 +276,7 @@ Partial Public Class Venta
             End If
 
             ' Read after the update, so the total shown includes this line.
+            totalImpuesto = GetTotalTax(bd, CurrentUserCode)
             Dim montantePSV As Double = GetTotal(bd, CurrentUserCode)
             cajaTotal.Text = FormatNumber(montantePSV, NumberFormat, TriState.True, TriState.False, TriState.True)
             cajaTotalImpuesto.Text = FormatNumber(totalImpuesto, NumberFormat, TriState.True, TriState.False, TriState.True)
