@@ -17,8 +17,10 @@ Partial Public Class frmCobrar
         If FacturaEnPapelExiste And DefaultSaleType = "Fac" And _saleNumber < 1 Then
             finalizar = False
             Dim resp As MsgBoxResult = MsgBox("Ste ventie realizeazã o datorie legatã de unul sau mai mulþi clienþi existenþi. O datorie legatã de clienþi poate fi modificatã ulterior doar acediend la înregistrarea acelei datorii lagate de respectivul client." & vbNewLine & vbNewLine & "Ești sigur de vrei realiza vânzarea ?", MsgBoxStyle.OkCancel, "Datorie legatã de clienþi")
-            DialogResult = Windows.Forms.DialogResult.Ignore
-            Me.Close()
+            If resp = MsgBoxResult.Ok Then
+                DialogResult = Windows.Forms.DialogResult.Ignore
+                Me.Close()
+            End If
         End If
 
         If finalizar Then
@@ -31,11 +33,12 @@ Partial Public Class frmCobrar
 
     Private Sub MostrarInfoDeuda(sender As System.Object, e As System.EventArgs) Handles cmdDeuda.Click
         Dim locCoord As New Point(Me.Left + fr_SeparacionV.Left + fr_SeparacionV.Width, Me.Top + fr_SeparacionH1.Height)
-        Dim tamanyo As New Drawing.Size(Me.Width - locCoord.X, Me.Height - fr_SeparacionH1.Height)
+        Dim tamanyo As New Drawing.Size(Me.Left + Me.Width - locCoord.X, Me.Height - fr_SeparacionH1.Height)
         Dim Deuda As Double = CalcularCambio()
 
         Dim frInfoDeuda As New frmInfoDeuda(locCoord, tamanyo, _saleNumber, _customerName, Deuda)
         Dim resp As DialogResult = frInfoDeuda.ShowDialog()
+        frInfoDeuda.Dispose()
 
         ' Only a Yes answer finishes the sale as debt. Any other answer leaves the payment screen
         ' open.
@@ -160,13 +163,14 @@ Partial Public Class frmCobrar
         ' reopen.
         If _salesTicket Is Nothing OrElse _salesTicket.Codigo = 0 Then
             Dim locCoord As New Point(Me.Left + fr_SeparacionV.Left + fr_SeparacionV.Width, Me.Top + fr_SeparacionH1.Height)
-            Dim tamanyo As New Drawing.Size(Me.Width - locCoord.X, Me.Height - fr_SeparacionH1.Height)
+            Dim tamanyo As New Drawing.Size(Me.Left + Me.Width - locCoord.X, Me.Height - fr_SeparacionH1.Height)
             Dim frSelCliente As New frmSelClienteFactura(locCoord, tamanyo, _customerAccount)
             If frSelCliente.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 _salesTicket = frSelCliente._salesTicket
             Else
                 sender.Checked = False
             End If
+            frSelCliente.Dispose()
         End If
     End Sub
     Private Sub GuardarOpcionTicket(sender As System.Object, e As System.EventArgs) Handles chkImprimirTicket.CheckedChanged
@@ -174,8 +178,7 @@ Partial Public Class frmCobrar
             Dim Tick As String
             Tick = IIf(chkImprimirTicket.Checked, "Si", "No")
             ImprimirTicket = chkImprimirTicket.Checked
-            Dim resp As Integer = Database.GrabacionBD("UPDATE Usuario SET ImprimirTicket='" & TextoSql(NombreDepencienta) & TextoSql(ContraseñaDepencienta) & "'")
-            Database.GrabacionBD("UPDATE Usuario SET ImprimirTicket='" & TextoSql(NombreDepencienta) & TextoSql(ContraseñaDepencienta) & "','" & Tick & "'")
+            Dim resp As Integer = Database.GrabacionBD("UPDATE Usuario SET ImprimirTicket='" & Tick & "'")
         End If
     End Sub
     ''' <summary>
@@ -192,8 +195,7 @@ Partial Public Class frmCobrar
         Dim ACtivar As String
         ACtivar = IIf(chk_Cajetin.Checked, "Si", "No")
         TableroElectronico = chk_Cajetin.Checked
-        Dim resp As Integer = Database.GrabacionBD("UPDATE Usuario SET cajetin='" & TextoSql(NombreDepencienta) & TextoSql(ContraseñaDepencienta) & "'")
-        Dim resp2 As Integer = Database.GrabacionBD("UPDATE Usuario SET cajetin='" & TextoSql(NombreDepencienta) & TextoSql(ContraseñaDepencienta) & "','" & ACtivar & "'")
+        Dim resp As Integer = Database.GrabacionBD("UPDATE Usuario SET cajetin='" & ACtivar & "'")
     End Sub
 
 
