@@ -9,7 +9,7 @@ Partial Public Class frmCobrar
             ' Its origin is in screen coordinates, built from the form's Left and Top.
             Dim p As New Point(Me.Left + fr_SeparacionV.Left + fr_SeparacionV.Width, Me.Top + fr_SeparacionH1.Height)
             ' The size is whatever remains of the form from that origin.
-            Dim s As New Size(Me.Width - p.X, Me.Height - fr_SeparacionH1.Height)
+            Dim s As New Size(Me.Left + Me.Width - p.X, Me.Height - fr_SeparacionH1.Height)
             Dim f As New frmSelClienteFactura(p, s, _customerAccount)
             If CInt(f.ShowDialog()) = Constants.GetInt(9820) Then
                 ' Once a customer is kept here, later changes skip the picker unless its Codigo
@@ -21,6 +21,7 @@ Partial Public Class frmCobrar
                 ' A cancelled picker reverts the checkbox that raised the event.
                 sender.Checked = Constants.GetInt(9852) <> 0
             End If
+            f.Dispose()
         End If
     End Sub
 
