@@ -17,13 +17,14 @@ Partial Public Class frmOpcionesCaja
             where = My.Resources.IdCliente_VentasLineas
             idClientestr = My.Resources.TablasIdClientes
         End If
+        Dim r As OleDbDataReader = Nothing
         Try
             Dim Correcto2 As Boolean = True
             where = My.Resources.IdCliente
 
             RefreshStockLocal(idcliente)
 
-            Dim r As OleDbDataReader = Lookup.AppState.Database.ConsultaBD(My.Resources.SELECTFROMWHEREIdClienteIgual + idcliente.ToString)
+            r = Lookup.AppState.Database.ConsultaBD(My.Resources.SELECTFROMWHEREIdClienteIgual + idcliente.ToString)
             Dim sql As String
             Do While r.Read
                 sql = My.Resources.INSERT_INTO_VALUES + idcliente.ToString + My.Resources.InsertAmbClientes
@@ -46,6 +47,8 @@ Partial Public Class frmOpcionesCaja
                 correcto = True
             End If
         Catch ex As Exception
+        Finally
+            If r IsNot Nothing Then r.Close()
         End Try
 
         Return correcto
@@ -65,10 +68,13 @@ Partial Public Class frmOpcionesCaja
             End If
         End If
         r = Lookup.AppState.Database.ConsultaBD(sql)
-        Do While r.Read
-            Lookup.AppState.Database.Update_BD_Local(My.Resources.TablasStockLocal, My.Resources.SET_Stock_actual & (ObtenerStock(Lookup.AppState.Database, CLng(r(My.Resources.CodigoInterno))) + r(My.Resources.Cantidad)) & My.Resources.InsertAmbClientes, My.Resources.WHERECIGual & r(My.Resources.CodigoInterno))
-        Loop
-        r.Close()
+        Try
+            Do While r.Read
+                Lookup.AppState.Database.Update_BD_Local(My.Resources.TablasStockLocal, My.Resources.SET_Stock_actual & (ObtenerStock(Lookup.AppState.Database, CLng(r(My.Resources.CodigoInterno))) + r(My.Resources.Cantidad)) & My.Resources.InsertAmbClientes, My.Resources.WHERECIGual & r(My.Resources.CodigoInterno))
+            Loop
+        Finally
+            r.Close()
+        End Try
     End Sub
 
     Public Function ObtenerStock(ByVal bd As ConexionBD.ConexionBD, ByVal codinterno As Long) As Double
