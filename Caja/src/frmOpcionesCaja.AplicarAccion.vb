@@ -22,6 +22,7 @@ Partial Public Class frmOpcionesCaja
         Try
             If Tabla_Hija = EncodedStringTable.DecodeString(13074) Then
                 Dim dr = AppState.Database.ConsultaBD(EncodedStringTable.DecodeString(22010) & id)
+                Try
                 If dr.Read Then
                     Dim texto = EncodedStringTable.DecodeString(22103) & id & EncodedStringTable.DecodeString(3434)
                     texto = texto & EncodedStringTable.DecodeString(12805) & dr(EncodedStringTable.DecodeString(22118)) & EncodedStringTable.DecodeString(3434)
@@ -44,7 +45,9 @@ Partial Public Class frmOpcionesCaja
                     AppState.Database.Insert_BD_Local(EncodedStringTable.DecodeString(22770), texto, "")
                     AppState.Database.GenerarIncidencia(EncodedStringTable.DecodeString(22827), EncodedStringTable.DecodeString(22868) & _cajaInfo.codigo, "", "", CajaHelpers.Constants.GetInt(17764), _cajaInfo.codigo, EncodedStringTable.DecodeString(22897) & id & EncodedStringTable.DecodeString(22926) & dr(EncodedStringTable.DecodeString(8819)))
                 End If
+                Finally
                 dr.Close()
+                End Try
             End If
             If AppState.Database.Delete_BD_Local(Tabla_Hija, EncodedStringTable.DecodeString(22961) & id) > CajaHelpers.Constants.GetInt(17768) Then
                 If tabla = EncodedStringTable.DecodeString(11960) Then
