@@ -54,6 +54,12 @@ Public Class frmPedirClave
         panelEmpleados.MostrarLista(AppState.listEmpleados)
     End Sub
 
+    Private Sub frmPedirClave_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        For Each regObjeto In AppState.listEmpleados
+            RemoveHandler CType(regObjeto, ObjetoPanel).ClickBoton, AddressOf addhandler_click
+        Next
+    End Sub
+
     Private Sub FormShow(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         txtClave.Focus()
     End Sub
@@ -103,6 +109,7 @@ Public Class frmPedirClave
                 correcta = True
             End If
         End If
+        DatosDirector.Close()
         Return correcta
     End Function
 
@@ -110,7 +117,7 @@ Public Class frmPedirClave
         Dim objeto As New ObjetoPanel
         objeto = obj
         Dim empleado As AppState.CajaInfo = objeto.Valor
-        lblEmpSeleccionado.Text = empleado.Nombre & " " & empleado.Apellidos.Substring(0, 1) & "."
+        lblEmpSeleccionado.Text = If(String.IsNullOrEmpty(empleado.Apellidos), empleado.Nombre, empleado.Nombre & " " & empleado.Apellidos.Substring(0, 1) & ".")
         lblEmpSeleccionado.Tag = empleado
         txtClaveEmpleado.Tag = empleado.Clave
         Dim resultado As Boolean = txtClaveEmpleado.Focus()
