@@ -84,6 +84,7 @@ Public Class frmVentasActivas
             lista.Add(objPanel_Venta)
             i += 1
         End While
+        leer.Close()
 
         panelVentasActivas.MostrarLista(lista)
 
