@@ -49,7 +49,7 @@ Partial Public Class frm_Caja
                     frCodBarras.Visible = VisibilidadSeccionesYProductos
                     fr_ItemsClasica.Visible = VisibilidadSeccionesYProductos
                     fr_ItemsTactil.Visible = VisibilidadSeccionesYProductos
-                    gridInfoTactil.VirtualMode = VisibilidadSeccionesYProductos
+                    gridInfoTactil.Visible = VisibilidadSeccionesYProductos
                 Else
                     cmdCBarras.BackColor = Color.White
                     cmdLista.BackColor = AppState.ActiveButtonColor
@@ -73,9 +73,9 @@ Partial Public Class frm_Caja
         panelProveedores.Location = panelSecciones.Location
         If AppState.ModoProveedores Then
             panelProveedores.Visible = VisibilidadSeccionesYProductos
-            panelSecciones.Visible = VisibilidadSeccionesYProductos
+            panelSecciones.Visible = False
         Else
-            panelProveedores.Visible = VisibilidadSeccionesYProductos
+            panelProveedores.Visible = False
             panelSecciones.Visible = VisibilidadSeccionesYProductos
         End If
 
@@ -135,6 +135,7 @@ Partial Public Class frm_Caja
             listaboton.Add(objpanel_Prov)
             c += 1
         End While
+        query.Close()
 
         ' After the list is shown, the first entry becomes the current selection and its name
         ' fills lblInfoSeccion. If no rows come back, the previous selection and label are left
@@ -194,6 +195,7 @@ Partial Public Class frm_Caja
             listaboton.Add(objpanel_Secc)
             c += 1
         End While
+        query.Close()
 
         panelSecciones.MostrarLista(listaboton)
         If listaboton.Count > 0 Then
