@@ -153,6 +153,7 @@ Partial Class frm_Caja
                     End If
                 End If
             End If
+            rs5.Close()
         End If
         If AppState.PriceMode = "SERVICIOS" Then
             Sql = "select Stock from Servicio where idProd = " & CStr(id)
@@ -165,6 +166,7 @@ Partial Class frm_Caja
                     End If
                 End If
             End If
+            rs5.Close()
         End If
     End Function
     Private Sub OnItemPanelClick(ByVal sender As Object, ByVal e As PanelTactil.ObjetoPanel)
