@@ -40,9 +40,10 @@ Partial Public Class frm_Caja
                 Dim sum As Double = Math.Round(importe * (porcentaje / 100), AppState.NumberFormat, MidpointRounding.ToEven)
                 If tipo = "recargo" Then sum = -sum
                 lblValRecargo.Text = sum
-                Dim sql3 As String = "recargo=" & sum & ", "
-                sql3 = sql3 & campoRecargo & "=" & campoRecargo & ", valRecargo=" & sum & ", "
-                sql3 = sql3 & campoTransferencia & "=" & porcentaje & ", "
+                Dim sumSql As String = sum.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                Dim sql3 As String = "recargo=" & sumSql & ", "
+                sql3 = sql3 & campoRecargo & "=" & sumSql & ", valRecargo=" & sumSql & ", "
+                sql3 = sql3 & campoTransferencia & "=" & porcentaje.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", "
                 localDatabase.Update_BD_Local("Ventas", sql3, "Codigo=" & AppState.CashierId)
                 ' Reads the row back so the pending total and surcharge shown come from the stored
                 ' sale rather than the local sum.
@@ -53,6 +54,7 @@ Partial Public Class frm_Caja
                     CajaText_Pago.Text = FormatNumber(resultado.Item("ptePago"), AppState.NumberFormat, TriState.False, TriState.False, TriState.False)
                     lblValRecargo.Text = FormatNumber(resultado.Item(campoRecargo), AppState.NumberFormat, TriState.False, TriState.False, TriState.False)
                 End If
+                resultado.Close()
             End If
         End If
     End Sub
@@ -119,6 +121,7 @@ Partial Public Class frm_Caja
                 If formOpciones.esBoleta = True Then tipo = "Boleta"
                 Dim formAbono As Object = FormularioVentas("frmAbono", AppState.Database, AppState.ID_CAJA, idv, AppState.ItemLookup.obtenerCodClienteVentaCerrada(AppState.Database, idv, formOpciones.esBoleta), tipo, AppState.LatinCodPais)
                 Dim resul As DialogResult = formAbono.ShowDialog()
+                formAbono.Dispose()
                 ' The screen is cleared whatever the part-payment dialog returns.
                 LimpiarPantalla()
             ElseIf formOpciones.Accion = "cambiarCliente" Then
@@ -140,6 +143,7 @@ Partial Public Class frm_Caja
                 gridInfoTactil.Visible = False
             End If
         End If
+        formOpciones.Dispose()
         ' Returns keyboard input to the entry box after every path.
         _inputBox.Focus()
     End Sub
