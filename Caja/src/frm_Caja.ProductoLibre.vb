@@ -199,6 +199,7 @@ Partial Public Class frm_Caja
                 End If
             End If
         End If
+        dr.Close()
         Return existen
     End Function
 
