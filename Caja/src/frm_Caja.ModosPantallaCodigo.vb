@@ -61,8 +61,8 @@ Partial Public Class frm_Caja
         cmdLista.BackColor = AppState.ActiveButtonColor
         cmdTactil.BackColor = Color.White
         frCodBarras.Visible = True
-        fr_ItemsTactil.Visible = True
-        fr_ItemsClasica.Visible = False
+        fr_ItemsTactil.Visible = False
+        fr_ItemsClasica.Visible = True
         gridInfoTactil.Visible = False
 
         ' List mode reuses the classic panel at the touch panel's position and size, with the grid
@@ -88,7 +88,7 @@ Partial Public Class frm_Caja
         fr_ItemsClasica.Visible = False
         fr_ItemsTactil.Visible = False
 
-        gridInfoTactil.VirtualMode = True
+        gridInfoTactil.Visible = False
         cmdCargarMas.Visible = False
 
         AppState.CargarItemsTactil(AppState.CurrentMode)
@@ -179,9 +179,9 @@ Partial Public Class frm_Caja
         lblCodNoExistente.Visible = False
         Dim filtrado As Integer
         Dim strCodigo As String
-        If txtCod.Text.Length > 13 Then
-            ' Only Enter (char 13) starts a lookup, and only when the text is longer than 13
-            ' characters.
+        If txtCod.Text.Length > 13 OrElse IsNumeric(txtCod.Text) Then
+            ' Only Enter (char 13) starts a lookup: for a numeric code of any length, or for
+            ' text longer than 13 characters.
             If e.KeyChar = Convert.ToChar(13) Then
                 strCodigo = txtCod.Text.Trim()
                 If AppState.DecimalMode = True Then
