@@ -110,6 +110,7 @@ Partial Public Class frm_Caja
                 Venta(txtCantidad.Tag, False, CDbl(txtCantidad.Text))
                 txtCod.Text = ""
                 Me.lblCant.Visible = True : txtCantidad.Visible = True
+                txtCantidad.Tag = Nothing
                 Me.lblNomProd.Text = "" : Dim b = Me.txtCod.Focus()
             End If
         Else
@@ -175,6 +176,11 @@ Partial Public Class frm_Caja
                 ' Per-kilo mode expects txtPeso.Tag to already hold the weighed product.
                 Dim producto As SaleLine = Me.txtPeso.Tag
                 Me.txtPrecio.Text = FormatNumber(producto.dPrecio, NumberFormat)
+                If _rateSettings.tarifa > 0 Then
+                    Dim precioP As Double
+                    ItemLookup.CalcularPrecioEnTarifa(Database, _rateSettings.tarifa, producto.iID_C_Productos, PriceMode, 0, 0, precioP)
+                    Me.txtPrecio.Text = precioP
+                End If
             Else
                 AskTotalPrice = True
                 Me.txtPrecio.Text = FormatNumber("0", NumberFormat)
@@ -188,9 +194,9 @@ Partial Public Class frm_Caja
 
         Dim valor As String = ""
 
-        ' Deleting before inserting keeps a single row for this key. The key name itself records
+        ' Deleting both mode keys before inserting keeps a single row. The key name itself records
         ' the chosen mode.
-        Dim iAfectados = Database.Delete_BD_Local("C_ConfiguracionCampos", "sTabla = '" & sTipo & "'")
+        Dim iAfectados = Database.Delete_BD_Local("C_ConfiguracionCampos", "sTabla IN ('PedirPrecioKilo', 'PedirPrecioTotal')")
         Dim iCreados = Database.Insert_BD_Local("C_ConfiguracionCampos", "(sTabla, sNombreCampo, sValorCampo) VALUES ('" & sTipo & "', '" & sTipo & "', '" & valor & "')", "")
 
 
