@@ -6,7 +6,7 @@ Partial Public Class frmClientesDistribucion
         ' Stays False while the controls are filled and becomes True only at the end, on both the
         ' found and default paths.
         cliente_en_visualizacion = False
-        Dim consulta As String = "select tlfEmpresa3, datosFacturacionEmpresa " & vbCrLf & _
+        Dim consulta As String = "select complementos.* " & vbCrLf & _
                             "from clientes as complementos" & vbCrLf
 
         ' -1 means no customer chosen; the filter uses -99999 instead, and when no row comes back
@@ -108,18 +108,18 @@ Partial Public Class frmClientesDistribucion
             ' Neither surcharge set, or both zero, means no surcharge; only arepeNacional_erasmus
             ' gives the IRPF option; only recargoEquivalencia gives equivalence surcharge. If both
             ' are non-zero no branch runs and the option buttons keep their earlier state.
-            If (IsDBNull(fila.Item("recargoEquivalencia")) And IsDBNull(fila.Item("arepeNacional_erasmus"))) Or (fila.Item("recargoEquivalencia") = 0 And fila.Item("arepeNacional_erasmus") = 0) Then
+            If (IsDBNull(fila.Item("recargoEquivalencia")) OrElse fila.Item("recargoEquivalencia") = 0) AndAlso (IsDBNull(fila.Item("arepeNacional_erasmus")) OrElse fila.Item("arepeNacional_erasmus") = 0) Then
                 optNingunRecargo.Checked = True
                 txtRecargo.Text = ""
                 ' Tag holds the applied surcharge value, 0 when none; lblRecargo.Tag names the
                 ' source column.
                 txtRecargo.Tag = 0
-            ElseIf IsDBNull(fila.Item("recargoEquivalencia")) Or fila.Item("recargoEquivalencia") = 0 Then
+            ElseIf IsDBNull(fila.Item("recargoEquivalencia")) OrElse fila.Item("recargoEquivalencia") = 0 Then
                 optIRPF.Checked = True
                 txtRecargo.Text = fila.Item("arepeNacional_erasmus")
                 lblRecargo.Tag = "arepeNacional_erasmus"
                 txtRecargo.Tag = fila.Item("arepeNacional_erasmus")
-            ElseIf IsDBNull(fila.Item("arepeNacional_erasmus")) Or fila.Item("arepeNacional_erasmus") = 0 Then
+            ElseIf IsDBNull(fila.Item("arepeNacional_erasmus")) OrElse fila.Item("arepeNacional_erasmus") = 0 Then
                 optREquiv.Checked = True
                 txtRecargo.Text = fila.Item("recargoEquivalencia")
                 lblRecargo.Tag = "recargoEquivalencia"
@@ -232,7 +232,7 @@ Partial Public Class frmClientesDistribucion
             ' text.
             lblInfoCliente.Text = txtNombre.Text &
                                    IIf(cbTipoCliente.Text.Length > 0, vbCrLf & "TIPO: " & cbTipoCliente.Text, "") &
-                                   IIf(cbPais_Fact.Text.Length > 0, vbCrLf & "TIPO: " & cbPais_Fact.Text, "")
+                                   IIf(cbPais_Fact.Text.Length > 0, vbCrLf & "PAIS: " & cbPais_Fact.Text, "")
 
         Else
             ' cliente inventado en la forma 
