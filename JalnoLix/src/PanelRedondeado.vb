@@ -19,6 +19,7 @@ Public Class PanelRedondeado
         Set(ByVal value As Color)
             BorderColorField = value
             ' A Pen's colour is fixed once it is created, so a new pen is built on each change.
+            penBorder.Dispose()
             penBorder = New Pen(BorderColorField, WidthBorder)
             Invalidate()
         End Set
@@ -38,7 +39,7 @@ Public Class PanelRedondeado
         Set(ByVal value As Integer)
             ' Values larger than Width or Height make the corner squares bigger than the panel
             ' itself.
-            EdgeSize = value
+            EdgeSize = Math.Max(1, value)
             Invalidate()
         End Set
     End Property
@@ -81,6 +82,7 @@ Public Class PanelRedondeado
         path.CloseFigure()
         ' The region clips both painting and mouse hits outside the rounded shape.
         Region = New Region(path)
+        path.Dispose()
 
     End Sub
     Private Sub On_Paint(ByVal g As System.Drawing.Graphics)
@@ -90,7 +92,7 @@ Public Class PanelRedondeado
         g.DrawArc(penBorder, New Rectangle(0, 0, Edge, Edge), 180, 90)
         ' The -1 offsets keep the right and bottom arcs on the last pixel. With Width 200 and Edge
         ' 50, x is 149 and the arc ends at 199.
-        g.DrawArc(penBorder, New Rectangle(Width - Edge - 1, -1, Edge, Edge), 270, 90)
+        g.DrawArc(penBorder, New Rectangle(Width - Edge - 1, 0, Edge, Edge), 270, 90)
         g.DrawArc(penBorder, New Rectangle(Width - Edge - 1, Height - Edge - 1, Edge, Edge), 0, 90)
         g.DrawArc(penBorder, New Rectangle(0, Height - Edge - 1, Edge, Edge), 90, 90)
         ' The rectangle's square corners fall outside the region and are clipped away, leaving
