@@ -49,6 +49,7 @@ Public Class frmAvisoDeuda
                                          color2)
 
     e.Graphics.FillRectangle(brush, startX, startY, ancho, alto)
+    brush.Dispose()
     startY = startY + (alto + 10)
 
   End Sub
