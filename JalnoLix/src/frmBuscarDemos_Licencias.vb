@@ -173,7 +173,7 @@ Public Class frmBuscarDemos_Licencias
                 ' Takes the text between the first and second hyphen as the log_clientes id.
                 Dim codigo As String = txtSerie.Text.Split("-")(1)
                 ' The message appears only when at least one row was deleted.
-                If bd.Delete_BD_Local("log_clientes", "id='" & codigo.Replace("'", "''")) > 0 Then
+                If bd.Delete_BD_Local("log_clientes", "id='" & codigo.Replace("'", "''") & "'") > 0 Then
                     MsgBox("Cliente Demo eliminado del histórico.")
                 End If
             End If
