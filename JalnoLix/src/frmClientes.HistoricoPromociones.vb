@@ -32,7 +32,7 @@ Partial Public Class frmClientes
         Dim filtroCliente As String = ""
         If conn.idCliente > -1 Then
             filtroCliente = filtroCliente & "" & conn.idCliente
-            If conn.idCliente > -1 Then filtroCliente = filtroCliente & "" & conn.tienda
+            If conn.tienda > -1 Then filtroCliente = filtroCliente & "" & conn.tienda
         End If
         Dim camposSelect As String = tablaOri & "" & campoCodigo & "" & tablaOri & ""
         If esAltaCliente Then camposSelect = "" & tablaOri & "" & campoCodigo & "" & tablaOri & ""
@@ -166,16 +166,18 @@ Partial Public Class frmClientes
     End Sub
 
     ''' <summary>
-    ''' Returns the highest EMCodHisto stored and writes that value plus one to MaxCodigo in
-    ''' controles, e.g. a maximum of 41 returns 41 and stores 42.
+    ''' Returns the highest EMCodHisto stored plus one and writes that value to MaxCodigo in
+    ''' controles, e.g. a maximum of 41 returns 42 and stores 42.
     ''' </summary>
     Private Function ultimoCodigoHistoricoEnvios() As Long
         Dim resultado As Long = 1
         Dim sConn = "select MAX(EMCodHisto) as Maximo from clihistoricoenvios"
         Dim lector As OleDb.OleDbDataReader = conn.ConsultaBD(sConn)
-        If lector.Read() Then
-            resultado = lector("Maximo")
-            Dim Afectadas = conn.Update_BD_Local("controles", "MaxCodigo=" & resultado + 1 & "", "TipoControl='clihistoricoenvios'")
+        Dim leido As Boolean = lector.Read()
+        If leido AndAlso Not IsDBNull(lector("Maximo")) Then resultado = CLng(lector("Maximo")) + 1
+        lector.Close()
+        If leido Then
+            Dim Afectadas = conn.Update_BD_Local("controles", "MaxCodigo=" & resultado & "", "TipoControl='clihistoricoenvios'")
         End If
         Return resultado
     End Function
