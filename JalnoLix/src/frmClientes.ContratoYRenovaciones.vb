@@ -79,7 +79,7 @@ Partial Public Class frmClientes
                 Dim telefono As String = IIf(IsDBNull(TbDatos("telefono")), "", TbDatos("telefono"))
                 Dim nombre As String = IIf(IsDBNull(TbDatos("nombre")), "", TbDatos("nombre"))
                 Dim codTipoCliente As Long = IIf(IsDBNull(TbDatos("codTipoCliente")), -1, TbDatos("codTipoCliente"))
-                Dim tipoCliente As String = ObtenerTipoCliente(codTipoCliente)
+                Dim tipoCliente As String = ObtenerTipoCliente(codCliente)
                 Dim programaLic As String = ""
                 Dim programaAct As String = ""
                 obtenerProgramaLic(tipoCliente, programaLic, programaAct)
@@ -136,6 +136,7 @@ Partial Public Class frmClientes
         If TbDatos.Read Then
             tipoCliente = IIf(IsDBNull(TbDatos("desTipoCliente")), "", TbDatos("desTipoCliente"))
         End If
+        TbDatos.Close()
         Return tipoCliente
 
     End Function
@@ -214,7 +215,7 @@ Partial Public Class frmClientes
         Dim numLlamadas = ObtenerNumLlamadas()
         numLlamadas += 1
         Dim sentencia As String = "numLlamadas='" & numLlamadas & "'"
-        Dim res = _conexionBd.Update_BD_Local("Whastapp_local", sentencia, "codCliente=" & codigo)
+        Dim res = _conexionBd.Update_BD_Local("Whatsapp_Local", sentencia, "codCliente=" & codigo)
 
         If res > 0 Then
             lblNumLlamadas.Text = numLlamadas
