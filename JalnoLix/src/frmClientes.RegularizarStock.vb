@@ -28,7 +28,7 @@ Partial Public Class frmClientes
             movimiento = "PEDIDO TIENDA"
         End If
 
-        Dim query As String = "SELECT * FROM DATOS_ORIGINAL_ARTICULO_ENTRADAS_SALIDAS " & movimiento &
+        Dim query As String = "SELECT * FROM DATOS_ORIGINAL_ARTICULO_ENTRADAS_SALIDAS " & movimiento.Replace(" ", "_") &
             " WHERE CODIGO_ARTICULO_MOVIMIENTO=" & codigo_movimiento
 
         Dim consulta As OleDbDataReader = conBD.ConsultaBD(query)
@@ -70,7 +70,7 @@ Partial Public Class frmClientes
 
                 If actualizar_stock = True Then
                     'ARTÍCULOS
-                    If cod_cliente_comprobar = "VENTAS" Then
+                    If tipo_movimiento = "TICKET" OrElse tipo_movimiento = "PEDIDO TIENDA" Then
                         Dim stock_articulo As Double = ObtenerStock(conBD, codigo_articulo_movimiento)
 
                         Dim res_act As Integer = conBD.Update_BD_Local("ARTICULOS",
@@ -98,6 +98,7 @@ Partial Public Class frmClientes
                     End If
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End While
         consulta.Close()
