@@ -81,7 +81,7 @@ Partial Public Class frmClientes
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
         Return ret
@@ -106,7 +106,7 @@ Partial Public Class frmClientes
     End Sub
 
     Private Sub cmdGuardarMensaje_Click(sender As Object, e As EventArgs) Handles cmdGuardarMensaje.Click
-        Dim Mensaje As String = traduccion.getTraduccion(47955) & txtMensaje.Text & traduccion.getTraduccion(8220)
+        Dim Mensaje As String = traduccion.getTraduccion(47955) & txtMensaje.Text.Replace("'", "''") & traduccion.getTraduccion(8220)
 
         Dim n As Integer = conBD.Update_BD_Local(traduccion.getTraduccion(10974), Mensaje, traduccion.getTraduccion(47972) & codigo)
 
