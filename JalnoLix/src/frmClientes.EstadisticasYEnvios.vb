@@ -48,6 +48,7 @@ Partial Public Class frmClientes
                 ' Each figure starts at 0 and stays 0 when the query returns no row.
                 Dim Compras1 As Integer = 0, Ticket1 As Double = 0, Fact1 As Double = 0, Albaranado1 As Double = 0, Pend1 As Double = 0
 
+                Try
                 If dr.Read Then
                     ' SUM over no matching invoices gives null, so each null value falls back to
                     ' 0.
@@ -55,11 +56,12 @@ Partial Public Class frmClientes
                     Ticket1 = IIf(IsDBNull(dr("Ticket")), 0, dr("Ticket"))
                     Fact1 = IIf(IsDBNull(dr("Facturado")), 0, dr("Facturado"))
                     Albaranado1 = IIf(IsDBNull(dr("Albaranado")), 0, dr("Albaranado"))
-                    Pend1 = IIf(IsDBNull(dr("Pendiente")), 0, dr("Pendiente"))
+                    Pend1 = IIf(IsDBNull(dr("Pend")), 0, dr("Pend"))
                 End If
-
+                Finally
                 ' Each month opens a new reader, so this one is closed before the next query.
                 dr.Close()
+                End Try
 
                 'A continuación agregamos los datos del cliente en la tabla
                 Dim row As DataRow = dataTable.Rows.Add()
@@ -247,12 +249,12 @@ Partial Public Class frmClientes
             If ClientesUnificados Then
                 SQL = SQL & "AND Fichero.Empresa=" & frmppal.idCliente
             Else
-                SQL = SQL & "AND Fichero.Empresa=" & frmppal.idCliente & " OR Fichero.Empresa=" & frmppal.idCliente
+                SQL = SQL & "AND (Fichero.Empresa=" & frmppal.idCliente & " OR Fichero.Empresa=" & frmppal.idCliente & ")"
             End If
-            If frmppal.tienda > -1 Then SQL = SQL & " AND Fichero.Tienda=" & frmppal.tienda & " OR Fichero.Tienda=" & frmppal.tienda
+            If frmppal.tienda > -1 Then SQL = SQL & " AND (Fichero.Tienda=" & frmppal.tienda & " OR Fichero.Tienda=" & frmppal.tienda & ")"
         End If
 
-        SQL = SQL & " ORDER BY Fichero.C_aux r"
+        SQL = SQL & " ORDER BY Fichero.C_aux"
 
         Dim dt As System.Data.DataTable = frmppal.ConsultaBD_DataTable(SQL)
         gridHistEnvios.DataSource = dt
