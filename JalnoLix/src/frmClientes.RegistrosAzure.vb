@@ -272,7 +272,7 @@ Partial Public Class frmClientes
                 If codReg.Contains("NU-") Then
                     codReg = codReg.Split("-"c)(1)
 
-                    If LCase(ligea.Cells("Código").Value.ToString).Contains("nu-") = False Then
+                    If LCase(ligea.Cells("Código").Value.ToString).Contains("nu-") = True Then
                         nReg = True
                     End If
                 End If
