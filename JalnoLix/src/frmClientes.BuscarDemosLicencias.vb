@@ -158,7 +158,7 @@ Partial Public Class frmClientes
                         End If
                         Dim IdAlbaran As Long = Me.gridPagos.Rows(e.RowIndex).Cells("Id_Pago").Value
 
-                        Me.BD.Delete_BD_Local(Tabla, "Num_Factura=" & IdAlbaran & " and " & cIDAlbaran & "=" & Me.lblNumFacturaCobro.Text)
+                        Me.BD.Delete_BD_Local(Tabla, "Num_Factura=" & Me.lblNumFacturaCobro.Text & " and " & cIDAlbaran & "=" & IdAlbaran)
 
                         If Me.OrigenTablaRegistros = "FacturasClientes" Then
                             ' After its payment is removed, the invoice is marked as pending
