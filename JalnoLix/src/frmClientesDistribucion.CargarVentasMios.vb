@@ -92,19 +92,19 @@ Partial Public Class frmClientesDistribucion
             End If
 
             Dim observacionesVenta = txtNombre.Text
-            observacionesVenta = observacionesVenta.Replace("'", "''")
+            observacionesVenta = observacionesVenta.Replace("\", "\\").Replace("'", "''")
             Dim consultaSql As String
             consultaSql = "select idTarjeta,archivoAdjunta, fechaDatosTarjeta, agencia, formapago.formapago as nombrepago, clientes.fechabaja as clientefechabaja, clientes.nombre as nombrecliente, ventas.codigo as codigoventa, concat(left(descripcionVenta,50),'') as descripcionVenta,ventas.fechaHora as fechahoraventaformateada, " &
             "ventas.fechahora as fechahoraventa, ventas.codigoCliente as codigoCliente, bloqueada, empleados.nombre as nombreEmpleado, npedido, codigoContrato, observaciones, ventas.completada," &
-            " ventas.codigoAlmacenFallo as idAlmacenFallo, ventas.codigoAlmacenpedido as idAlmacenPedido, ventas.codigoalmacenpedido as codigoAlmacenPedido, ventas.suministroCompleto, ventas.estadoFactura " &
+            " ventas.codigoAlmacenFallo as idAlmacenFallo, ventas.codigoAlmacenFallo as codigoAlmacenFallo, ventas.codigoAlmacenpedido as idAlmacenPedido, ventas.codigoalmacenpedido as codigoAlmacenPedido, ventas.suministroCompleto, ventas.estadoFactura " &
             "from Ventas left join formapago on ventas.idFormaPago=formapago.idFormaPago inner join empleados on empleados.idEmpleado=ventas.empleado left join clientes on ventas.codigoCliente=clientes.codigo " &
             "where observaciones like '" & observacionesVenta & "' AND " & desde & desdeBD & "=" & codigo
 
             If varGeneral.idCliente > -1 Then ' EN CUALQUIER CASO MOSTRARÁ LAS VENTAS
-                consultaSql += " and " & desde & desdeBD & "=" & varGeneral.idCliente
+                consultaSql += " and clientes.codigo=" & varGeneral.idCliente
 
                 If varGeneral.tienda > -1 Then ' EN CUALQUIER CASO MOSTRARÁ LAS VENTAS
-                    consultaSql += " and " & desde & desdeBD & "=" & varGeneral.tienda
+                    consultaSql += " and clientes.idtienda=" & varGeneral.tienda
                 End If
             End If
 
@@ -116,13 +116,13 @@ Partial Public Class frmClientesDistribucion
                 Dim numUnidadesPendientes As Long = 0
                 Dim descripcionArticulos As String = ""
 
-                consultaSql = "SELECT caja," & campoMostrarDescripcion & "," & campoMostrar & " FROM " & tablastock & " INNER JOIN cajascompo ON CajasCompo." & campoMostrar & "=" & tablastock & ".codigoStock WHERE(cajascompo.idVentas =" & row("codigoventa") & ")"
-                Dim dtr As OleDbDataReader = varGeneral.ConsultaBD(consultaSql)
+                consultaSql = "SELECT caja," & campoMostrarDescripcion & "," & campoMostrar & " FROM " & tablastock & " AS stockTabla INNER JOIN cajascompo ON CajasCompo." & campoMostrar & "=stockTabla.codigoStock WHERE(cajascompo.idVentas =" & row("codigoventa") & ")"
+                Using dtr As OleDbDataReader = varGeneral.ConsultaBD(consultaSql)
 
 
                 While dtr.Read
 
-                    descripcionArticulos += dtr("caja") & "*" & dtr("descripcion") & "*"
+                    descripcionArticulos += dtr("caja") & "*" & dtr(campoMostrarDescripcion) & "*"
 
                     If tipoVentana = "VENTAS BRATAVEX" Or tipoVentana = "VENTAS MINETIX" Or tipoVentana = "MIS VENTAS" Then
 
@@ -136,6 +136,7 @@ Partial Public Class frmClientesDistribucion
 
                 End While
                 dtr.Close()
+                End Using
 
                 If tipoVentana = "VENTAS BRATAVEX" Or tipoVentana = "VENTAS MINETIX" Or tipoVentana = "MIS VENTAS" Then
 
@@ -159,7 +160,7 @@ Partial Public Class frmClientesDistribucion
                 End If
 
                 If descripcionArticulos.Length > 3 Then
-                    row("observaciones") = descripcionArticulos.Substring(0, descripcionArticulos.Length - 3)
+                    row("observaciones") = descripcionArticulos.Substring(0, descripcionArticulos.Length - 1)
                 End If
 
                 If tipoVentana = "VENTAS BRATAVEX" Or tipoVentana = "MIS VENTAS" Then
@@ -174,7 +175,7 @@ Partial Public Class frmClientesDistribucion
 
                     descripcionArticulos = ""
                     consultaSql = "select cajas.caja from cajas where cajas.idVentas=" & row("codigoventa") & " limit 0,1"
-                    dtr = varGeneral.ConsultaBD(consultaSql)
+                    Dim dtr As OleDbDataReader = varGeneral.ConsultaBD(consultaSql)
 
                     If dtr.Read Then
                         descripcionArticulos = IIf(IsDBNull(dtr("caja")), "", dtr("caja"))
@@ -204,7 +205,7 @@ Partial Public Class frmClientesDistribucion
                 End If
             Next
 
-            consultaSql = "select observaciones ,'" & campoMostrar & "' as codigoStock, " & campoMostrarDescripcion & " as descripcionArticulo,concat(tiposalidas.tiposalida,' ', anotacionesordenes.descripcion) as descripcion, numordenpreparacion as numOrden, file as fichero, anotacionesordenes.fechaHora,empleados.nombre as nombreEmpleado " &
+            consultaSql = "select observaciones ," & campoMostrar & " as codigoStock, " & campoMostrarDescripcion & " as descripcionArticulo,concat(tiposalidas.tiposalida,' ', anotacionesordenes.descripcion) as descripcion, numordenpreparacion as numOrden, file as fichero, anotacionesordenes.fechaHora,empleados.nombre as nombreEmpleado " &
             "from  (((((anotacionesordenes left join ventas on anotacionesordenes.ventas=ventas.codigo) left join clientes on ventas.codigocliente=clientes.codigo)inner join empleados on empleados.idEmpleado=anotacionesordenes.idEmpleado)  left join tiposalidas on anotacionesordenes.codigo=tiposalidas.codigo)) " &
             "where ventas.observaciones like '" & observacionesVenta & "'and observaciones like '" & observacionesVenta & "'"
             If varGeneral.idCliente > -1 Then
@@ -235,7 +236,7 @@ Partial Public Class frmClientesDistribucion
                 dtr.Close()
 
                 If nombresProveedor.Length > 3 Then
-                    row("descripcion") = nombresProveedor.Substring(0, nombresProveedor.Length - 3)
+                    row("descripcion") = nombresProveedor.Substring(0, nombresProveedor.Length - 2)
                 End If
 
             Next
