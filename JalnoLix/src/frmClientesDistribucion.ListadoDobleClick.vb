@@ -105,9 +105,7 @@ Partial Public Class frmClientesDistribucion
                                     ' follow-up steps run only if the conversion reports success.
                                     Dim numOrden As Long = Ventas.Principal.ObtenerNumVenta(objCliente, "prv", False)
                                     If Ventas.Principal.convertirPresupuesto_OrdenTrabajo(objCliente, numVenta, numOrden, tipoVenta, Nothing, #1/1/1900#) Then
-                                        ' Assigning to Long rounds any fraction half to even, so
-                                        ' 12.5 becomes 12 and 13.5 becomes 14.
-                                        Dim importe As Long = gridVentas.Rows(e.RowIndex).Cells("").Value
+                                        Dim importe As Double = gridVentas.Rows(e.RowIndex).Cells("").Value
                                         Dim acciones As New Ventas.frmAccionesGuardar(objCliente, idEmpleado, "prv", numOrden, codigo, importe, txtEmail.Text, nombreEmpleado, False, False, -1, 0, False)
                                         acciones.ShowDialog()
                                         ' A form shown with ShowDialog is not disposed when it
@@ -126,7 +124,7 @@ Partial Public Class frmClientesDistribucion
                                 Dim posicion As Point
                                 posicion.X = Me.Left
                                 posicion.Y = Me.Top
-                                Dim importe As Long = gridVentas.Rows(e.RowIndex).Cells("").Value
+                                Dim importe As Double = gridVentas.Rows(e.RowIndex).Cells("").Value
                                 Dim pasarAFactura As New Ventas.frPasarAFactura(objCliente, idEmpleado, txtNombre.Text, numVenta, CStr(importe), False)
                                 ' Nothing is converted unless the dialog returns OK. The invoice
                                 ' date comes from the dialog's date picker.
@@ -206,7 +204,7 @@ Partial Public Class frmClientesDistribucion
                                 ' The distribution variant of the quote-to-work-order conversion
                                 ' is used here. The source is marked with its own type.
                                 If Ventas.Principal.convertirPresupuesto_OrdenTrabajo_Distribucion(objCliente, numVenta, numOrden, tipoVenta, Nothing, #1/1/1900#) Then
-                                    Dim importe As Long = gridVentas.Rows(e.RowIndex).Cells("").Value
+                                    Dim importe As Double = gridVentas.Rows(e.RowIndex).Cells("").Value
                                     Dim acciones As New Ventas.frmAccionesGuardar(objCliente, idEmpleado, "prv", numOrden, codigo, importe, txtEmail.Text, nombreEmpleado, False, False, -1, 0, False)
                                     acciones.ShowDialog()
                                     acciones.Dispose()
