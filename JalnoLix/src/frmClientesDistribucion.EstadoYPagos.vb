@@ -28,6 +28,7 @@ Partial Class frmClientesDistribucion
             tabla = Recursos.Cadenas.Obtener(76763)
             valores = Recursos.Cadenas.Obtener(76806)
         End If
+        If tipo = Recursos.Cadenas.Obtener(37640) Then tabla = Recursos.Cadenas.Obtener(40481)
         Dim resultado As Integer = mConexion.Update_BD_Local(tabla, valores, Recursos.Cadenas.Obtener(8351) & idDocumento)
     End Sub
 
