@@ -129,9 +129,11 @@ Partial Public Class frmClientesDistribucion
             If miConexion.tienda > -1 Then
                 sql &= " or idCliente=" & miConexion.tienda & " and idTienda=" & miConexion.tienda
             End If
+        Else
+            sql &= "(1=1"
         End If
 
-        ' This closes the parenthesis opened in the idCliente branch.
+        ' This closes the parenthesis opened in the idCliente branch or in its Else.
         sql &= ") order by fecha_hora desc"
 
         Dim dtbHist As DataTable = miConexion.ConsultaBD_DataTable(sql)
