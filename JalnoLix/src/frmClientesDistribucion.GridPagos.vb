@@ -165,7 +165,7 @@ Partial Public Class frmClientesDistribucion
                         ' The label text is joined into the filter unquoted and later passed to
                         ' CLng, so it must hold a plain invoice number.
                         Dim resD As Integer = conexion.Delete_BD_Local(tabla1, "codpago=" & id_pago_dist & " And codcliente In (Select codigo From " & tabla2 & ") And numfactura=" & lblNumFacturaCobro.Text)
-                        If (tipobusqueda_cliente = "GLOBAL") Then
+                        If (tipobusqueda_cliente = "Global") Then
                             ' This clears the invoice link on every delivery note of that invoice
                             ' but keeps the notes themselves.
                             Dim res3 As Integer = conexion.Update_BD_Local("Clientes_Albaranes", "NumFactura=null", "NumFactura=" & lblNumFacturaCobro.Text)
