@@ -119,7 +119,7 @@ Public Class frmClientesRenovacion
         If idRegistro > 0 Then
             If chequearEmail(txtEmail.Text) = True Then
                 ' Single quotes are doubled so the address stays inside the SQL literal.
-                Dim liResp As Integer = cBD.Update_BD_Local("clientes_renovacion", "email='" & txtEmail.Text.Replace("'", "''"), "codCli=" & idRegistro)
+                Dim liResp As Integer = cBD.Update_BD_Local("clientes_renovacion", "email='" & txtEmail.Text.Replace("'", "''") & "'", "codCli=" & idRegistro)
                 If liResp <> 0 Then
                     Dim salida As MsgBoxResult
                     salida = MsgBox("Datos actualizados.")
