@@ -60,9 +60,9 @@ Partial Public Class frmClientes
             Dim drA As DataRow = DT.NewRow
 
             ' Rounds to DL decimals with halves away from zero, so 0.125 with DL = 2 becomes 0.13.
-            drA("Total") = Math.Round(dr("suma"), DL, MidpointRounding.AwayFromZero)
+            If Not IsDBNull(dr("suma")) Then drA("Total") = Math.Round(dr("suma"), DL, MidpointRounding.AwayFromZero)
             drA("idControversia") = dr("idFacturaVenta")
-            drA("fecha1") = Format(dr("fecha1"), "dd/MM/yyyy")
+            If Not IsDBNull(dr("fecha1")) Then drA("fecha1") = Format(dr("fecha1"), "dd/MM/yyyy")
             drA("Importe") = Math.Round(0, DL, MidpointRounding.AwayFromZero)
             ' This summary row gets -1 as its invoice number and receipt id, and its pending
             ' column stays empty.
