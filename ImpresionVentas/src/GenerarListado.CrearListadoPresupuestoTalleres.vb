@@ -454,9 +454,8 @@ Partial Public Class GenerarListado
         Else
             Dim pagosMostrados As Boolean = False
             If Not esPresupuesto And MostrarObsPago <> 0 Then
-                ' Every line row carries the same header value, so row 0 is used. This requires at
-                ' least one sale line; with none, the indexing throws.
-                Dim pendiente As Double = listaDatos(0).Numerico11
+                ' Every line row carries the same header value, so row 0 is used; with none, 0.
+                Dim pendiente As Double = If(listaDatos.Count > 0, listaDatos(0).Numerico11, 0)
                 Dim mostrarPagos As Boolean = False
                 SQL = StringTable.GetString(102305) & NumeroVentaImprimir
                 If _connection.idCliente > 0 Then
@@ -581,10 +580,11 @@ Partial Public Class GenerarListado
                         qrEncoder.QRCodeBackgroundColor = Color.FromArgb(argbFondo)
                         qrEncoder.QRCodeForegroundColor = Color.FromArgb(argbFrente)
                         Try
-                            Dim imagenQR As Image = qrEncoder.Encode(cadenaQR, System.Text.Encoding.UTF8)
-                            ' Every invoice writes to the same file under the startup folder,
-                            ' overwriting the previous image.
-                            imagenQR.Save(Application.StartupPath & StringTable.GetString(111138), ImageFormat.Png)
+                            Using imagenQR As Image = qrEncoder.Encode(cadenaQR, System.Text.Encoding.UTF8)
+                                ' Every invoice writes to the same file under the startup folder,
+                                ' overwriting the previous image.
+                                imagenQR.Save(Application.StartupPath & StringTable.GetString(111138), ImageFormat.Png)
+                            End Using
                             For Each dlQR As DatosListados In listaDatos
                                 ' Any encode or save error is swallowed. Texto33 is then not set,
                                 ' so the rows carry no QR image path.
