@@ -175,7 +175,7 @@ Partial Public Class GenerarListado
             "det.Medida, " &
             "det.Colores" &
             " FROM " & tablaVentas &
-            " LEFT JOIN vtaCobros cob ON cob.NumVenta = " & tablaVentas & ".NumVenta LEFT JOIN vtaDetalleVenta det ON det.NumVenta = cob.NumVenta" &
+            " LEFT JOIN vtaCobros cob ON cob.NumVenta = " & tablaVentas & ".NumVenta LEFT JOIN vtaDetalleVenta det ON det.NumVenta = " & tablaVentas & ".NumVenta" &
             " WHERE " & tablaVentas & ".NumVenta = " & NumeroVentaImprimir
 
         If _connection.idCliente > 0 Then
@@ -309,7 +309,7 @@ Partial Public Class GenerarListado
                 fila.Texto1 = IIf(nombreEmpresa.Length = 0, "Sin Nombre", nombreEmpresa)
                 fila.Texto2 = IIf(DirEmpresa.Length = 0, "Sin Dirección", DirEmpresa)
                 fila.Texto7 = IIf(PobEmpresa.Length = 0, "Sin Població", PobEmpresa)
-                fila.Texto3 = IIf(ProvEmpresa.Length = 0, "Sin Id. Fiscal", ProvEmpresa)
+                fila.Texto3 = IIf(ProvEmpresa.Length = 0, "Sin Provincia", ProvEmpresa)
                 fila.Texto6 = IIf(CifEmpresa.Length = 0, "Sin C.I.F.", CifEmpresa)
                 fila.Texto4 = IIf(cpEmpresa.Length = 0, "", cpEmpresa)
                 fila.Texto5 = IIf(telefono_emp.Length = 0, "Sin Telèfon", telefono_emp)
@@ -418,9 +418,8 @@ Partial Public Class GenerarListado
         mostrarObservaciones = True
 
         If esPresupuesto = False Then
-            ' Requires at least one sale line, because an empty listaVenta throws here. Starts
-            ' from the header ImporteTotal copied into every row.
-            Dim valorPendiente As Double = listaVenta(0).Numerico11
+            ' Starts from the header ImporteTotal copied into every row, or 0 with no sale line.
+            Dim valorPendiente As Double = If(listaVenta.Count > 0, listaVenta(0).Numerico11, 0)
             Dim Conjunto As Boolean = True
 
             sqlVenta = "SELECT MostrarPagos FROM vtaCobrosConfig WHERE NumVenta = " & NumeroVentaImprimir
