@@ -58,8 +58,8 @@ Partial Public Class GenerarListado
             detalleCliente.Texto18 = IIf(IsDBNull(readerCP(StringTable.GetString(96603))) = True, "", readerCP(StringTable.GetString(96603)))
             detalleCliente.Texto19 = readerCP(StringTable.GetString(37399))
             If todosConfIrpf Then
-                If readerCP(StringTable.GetString(37399)).ToString.Contains(StringTable.GetString(98992)) Then
-                    todosConfIrpf = True
+                If Not readerCP(StringTable.GetString(37399)).ToString.Contains(StringTable.GetString(98992)) Then
+                    todosConfIrpf = False
                 End If
             End If
             ' When tipoVenta equals the string 113449, amounts are printed negated. Numerico2 and
@@ -406,12 +406,13 @@ Partial Public Class GenerarListado
                         ' Every credit note writes the same file under the startup folder,
                         ' overwriting the last one. Any exception leaves Texto33 unset and the
                         ' note is still produced without a QR.
-                        Dim imagen As System.Drawing.Image = qrcodeEncoder.Encode(stringQr, System.Text.Encoding.UTF8)
-                        tamanoQr = imagen.Height
-                        imagen.Save(Application.StartupPath & StringTable.GetString(111138), System.Drawing.Imaging.ImageFormat.Png)
-                        For Each detalleCliente In listaRes
-                            detalleCliente.Texto33 = Application.StartupPath & StringTable.GetString(111138)
-                        Next
+                        Using imagen As System.Drawing.Image = qrcodeEncoder.Encode(stringQr, System.Text.Encoding.UTF8)
+                            tamanoQr = imagen.Height
+                            imagen.Save(Application.StartupPath & StringTable.GetString(111138), System.Drawing.Imaging.ImageFormat.Png)
+                            For Each detalleCliente In listaRes
+                                detalleCliente.Texto33 = Application.StartupPath & StringTable.GetString(111138)
+                            Next
+                        End Using
                     Catch ex As Exception
 
                     End Try
