@@ -86,7 +86,7 @@ Partial Public Class GenerarListado
 
 
         Dim rutaLogo As String = Application.StartupPath & "\logos\LogoEmpresa.jpg"
-        If IsDBNull(logo_emp) AndAlso logo_emp.Length > 1 Then
+        If Not IsDBNull(logo_emp) AndAlso Len(logo_emp) > 1 Then
             If IO.File.Exists(Application.StartupPath & "\Logos\" & logo_emp) Then
                 rutaLogo = Application.StartupPath & "\Logos\" & logo_emp
             End If
@@ -468,7 +468,7 @@ Partial Public Class GenerarListado
         listaResultado = lineasAlbaran
         listaSubInforme = lineasDesglose
 
-        If importeRetencion = 0 Then
+        If importeRetencion <> 0 Then
             TieneIRPF = True
         End If
 
