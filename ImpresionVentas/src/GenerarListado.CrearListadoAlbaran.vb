@@ -57,7 +57,7 @@ Partial Public Class GenerarListado
                 End If
             End If
             If esAlbaran2 = True Then
-                If UCase(CursorVentas("Comentarios")).ToString.Contains("Nodesglosado") Then
+                If UCase(CursorVentas("Comentarios")).ToString.Contains("NODESGLOSADO") Then
                     esAlbaran2 = False
                 End If
             End If
@@ -324,10 +324,9 @@ Partial Public Class GenerarListado
         CargarObsAlbaranInforme()
 
         Dim esAlbaran3 As Boolean = True
-        ' Precondition: the first query returned at least one sale row, or Item(0) throws. Despite
-        ' its name, this starts as the sale total (Numerico11, taken from TotalVenta) and becomes
-        ' the running pending balance.
-        Dim TipoIva As Double = LIResGeneral.Item(0).Numerico11
+        ' Despite its name, this starts as the sale total (Numerico11, taken from TotalVenta), or 0
+        ' with no sale row, and becomes the running pending balance.
+        Dim TipoIva As Double = If(LIResGeneral.Count > 0, LIResGeneral.Item(0).Numerico11, 0)
         Dim esAlbaran4 As Boolean = False
         ConsultaSQL = "SELECT configfact.TipoImpresionAlb FROM configfact, ventas WHERE configfact.idCliente = ventas.idCliente AND configfact.tienda = ventas.Tienda AND ventas.NumVenta = " & NumeroVentaImprimir
         If _connection.idCliente > 0 Then
