@@ -154,7 +154,7 @@ Partial Public Class GenerarListado
         readerResultado.Close()
 
         RutaLogo = Application.StartupPath & StringTable.GetString(104034)
-        If IsDBNull(logo_emp) AndAlso logo_emp.Length > NumericConstants.GetInt32(60972) Then
+        If Not IsDBNull(logo_emp) AndAlso Len(logo_emp) > NumericConstants.GetInt32(60972) Then
             If System.IO.File.Exists(Application.StartupPath & StringTable.GetString(34518) & logo_emp) Then
                 RutaLogo = Application.StartupPath & StringTable.GetString(34518) & logo_emp
             End If
