@@ -223,7 +223,7 @@ Partial Public Class GenerarListado
                 d.Texto20 = nomIdFiscal
 
 
-                If reader.Item("idFacturaRectificativa") > 0 Then
+                If idFortunaRectificativa > 0 Then
                     Dim NombreUsuario = ""
                     Dim DireccionUsuario = ""
                     Dim PobUsuario = ""
