@@ -59,7 +59,9 @@ Partial Class GenerarListado
             Dim sql = "SELECT mesa from cabfactura where numserie='" & Replace(CStr(numserie), "'", "''") & "' and numfactura='" & Replace(CStr(numfactura), "'", "''") & "' and ano='" & Replace(CStr(ano), "'", "''") & "'"
             Dim tr = _connection.ConsultaBD_DataTableReader(sql)
             If tr.Read Then
-                mesa = tr("mesa")
+                If IsDBNull(tr("mesa")) = False Then
+                    mesa = tr("mesa")
+                End If
             End If
             tr.Close()
 
@@ -88,7 +90,7 @@ Partial Class GenerarListado
 
                 'de de cuantos grupos de 62 se compone el texto
                 If Strings.Len(lineasObcFinales) Mod maximoLineasPorTexto <> 0 Then
-                    contadorLineas = Val(Strings.Len(lineasObcFinales) / maximoLineasPorTexto + 1)
+                    contadorLineas = Val(Strings.Len(lineasObcFinales) \ maximoLineasPorTexto + 1)
                 Else
                     contadorLineas = Val(Strings.Len(lineasObcFinales) / maximoLineasPorTexto)
                 End If
