@@ -50,7 +50,7 @@ Partial Public Class GenerarListado
             tablaLineas & ".Cantidad <> 0 AND " &
             tablaLineas & ".Codigo > 0 AND " &
             tablaLineas & ".id_Empresa > 0"
-        If (esPresupuesto) Then SQL += " and tiendas_historial_Ventas.presupuesto=1 "
+        If (esPresupuesto) Then SQL += " and " & tablaLineas & ".presupuesto=1 "
         SQL = SQL & " AND (" & tablaLineas & ".Anulado = 0) AND " & tablaLineas & ".venta_numero=" & NumeroVentaImprimir
         ' The store filter applies only when a client filter is also applied.
         If _connection.idCliente > 0 Then
@@ -110,7 +110,7 @@ Partial Public Class GenerarListado
 
             ' Only the cheapest supplier cost counts toward the total. For example, costs of 3 and
             ' 2 with quantity 5 add 10, although both rows are listed.
-            TotalCompra_Coste = TotalCompra_Coste + (precioCosteMenor * Cantidad)
+            If dictCosteProvVenta.Count > 0 Then TotalCompra_Coste = TotalCompra_Coste + (precioCosteMenor * Cantidad)
         End While
 
         consultaLineas2.Close()
