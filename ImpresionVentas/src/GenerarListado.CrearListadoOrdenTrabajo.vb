@@ -356,7 +356,7 @@ Partial Public Class GenerarListado
         If esPresupuesto = CBool(NumericConstants.GetInt32(52816)) Then
             ' Every line holds the same Numerico11 from the header row, so any element gives the
             ' same starting balance.
-            Dim saldoPendiente As Double = datosListado(NumericConstants.GetInt32(52820)).Numerico11
+            Dim saldoPendiente As Double = If(datosListado.Count > NumericConstants.GetInt32(52820), datosListado(NumericConstants.GetInt32(52820)).Numerico11, 0)
             Dim mostrarEntregas As Boolean = CBool(NumericConstants.GetInt32(52824))
 
             sql = StringTable.GetString(102305) & NumeroVentaImprimir
