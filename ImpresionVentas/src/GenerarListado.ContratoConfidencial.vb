@@ -65,7 +65,7 @@ Partial Public Class GenerarListado
         Dim rs As DataTableReader = bd.ConsultaBD_DataTableReader(sql_)
         If rs.Read Then
 
-            Dim nombre As String = IIf(IsDBNull(rs("NOMBRECLIENTE")) = True, "", rs("NOMBRECLIENTE"))
+            Dim nombre As String = IIf(IsDBNull(rs("NOMBREEMPLEADO")) = True, "", rs("NOMBREEMPLEADO"))
             Dim apellidos As String = IIf(IsDBNull(rs("APELLIDOSEMPLEADO")) = True, "", rs("APELLIDOSEMPLEADO"))
             resultado = nombre
             ' Only the first letter of the surname is kept, e.g. "Ana" with "Lopez Ruiz" gives
