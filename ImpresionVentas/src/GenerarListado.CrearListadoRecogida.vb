@@ -151,28 +151,28 @@ Partial Public Class GenerarListado
             ' A null insurer id is replaced by a constant before CLng, so the lookup always gets a
             ' number.
             Dim aseguradora As String = obtnerNombreAseguradora(CLng(IIf(IsDBNull(dtr(StringTable.GetString(100808))), NumericConstants.GetInt32(53624), dtr(StringTable.GetString(100808)))))
-            Dim ProcedeRE As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106340))), "", dtr(StringTable.GetString(106340)))
+            Dim ProcedeRE As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106340))), False, dtr(StringTable.GetString(106340)))
             Dim t1 As String
             If ProcedeRE = CBool(StringTable.GetString(106349)) Then
                 t1 = StringTable.GetString(25329)
             Else
                 t1 = StringTable.GetString(27075)
             End If
-            Dim Soporta_Spe As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106358))), "", dtr(StringTable.GetString(106358)))
+            Dim Soporta_Spe As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106358))), False, dtr(StringTable.GetString(106358)))
             Dim t2 As String
             If Soporta_Spe Then
                 t2 = StringTable.GetString(25329)
             Else
                 t2 = StringTable.GetString(27075)
             End If
-            Dim Procede_CER As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106393))), "", dtr(StringTable.GetString(106393)))
+            Dim Procede_CER As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106393))), False, dtr(StringTable.GetString(106393)))
             Dim t3 As String
             If Procede_CER Then
                 t3 = StringTable.GetString(25329)
             Else
                 t3 = StringTable.GetString(27075)
             End If
-            Dim procedeTp As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106393))), "", dtr(StringTable.GetString(106393)))
+            Dim procedeTp As Boolean = IIf(IsDBNull(dtr(StringTable.GetString(106393))), False, dtr(StringTable.GetString(106393)))
             Dim tp As String
             If procedeTp Then
                 tp = StringTable.GetString(25329)
