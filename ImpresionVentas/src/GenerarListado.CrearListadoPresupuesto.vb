@@ -145,7 +145,7 @@ Partial Public Class GenerarListado
         readerBusqueda.Close()
         Dim Logo As String = Application.StartupPath & StringTable.GetString(104034)
         Dim usarLogoEmpresa As Integer
-        If IsDBNull(logo_emp) Then
+        If Not IsDBNull(logo_emp) AndAlso logo_emp IsNot Nothing Then
             usarLogoEmpresa = If(logo_emp.Length > NumericConstants.GetInt32(54420), 1, 0)
         Else
             usarLogoEmpresa = NumericConstants.GetInt32(54424)
@@ -291,7 +291,7 @@ Partial Public Class GenerarListado
                             DatosT.Texto14 = IIf(IsDBNull(readerBusqueda(StringTable.GetString(100944))), "", readerBusqueda(StringTable.GetString(100944)))
                             DatosT.Texto15 = IIf(IsDBNull(readerBusqueda(StringTable.GetString(100973))), "", readerBusqueda(StringTable.GetString(100973)))
                         End If
-                        DatosT.Texto45 = IIf(IsDBNull(readerBusqueda(StringTable.GetString(101002))), "", readerBusqueda(StringTable.GetString(101002)))
+                        DatosT.Texto55 = IIf(IsDBNull(readerBusqueda(StringTable.GetString(101002))), "", readerBusqueda(StringTable.GetString(101002)))
                     End If
                 Else
                     DatosT.Texto8 = StringTable.GetString(51195)
@@ -442,9 +442,8 @@ Partial Public Class GenerarListado
         Dim mostrarIRPF As Boolean = NumericConstants.GetInt32(54880) <> 0
         Dim importeConvertido As Double
         If If(esPresupuesto, 1, 0) = NumericConstants.GetInt32(54884) Then
-            ' This takes one row of the line list by index. If the line query returned no rows,
-            ' the index throws.
-            importeConvertido = listaResultado(NumericConstants.GetInt32(54888)).Numerico11
+            ' This takes one row of the line list by index, or 0 if the line query returned no rows.
+            importeConvertido = If(listaResultado.Count > NumericConstants.GetInt32(54888), listaResultado(NumericConstants.GetInt32(54888)).Numerico11, 0)
             ' FormatNumber returns text, which is converted back into the Double.
             importeConvertido = FormatNumber(importeConvertido, NumericConstants.GetInt32(54892), CType(NumericConstants.GetInt32(54896), TriState), CType(NumericConstants.GetInt32(54900), TriState), CType(NumericConstants.GetInt32(54904), TriState))
             Dim IrpfCapturaImporte As Boolean = NumericConstants.GetInt32(54908) <> 0
@@ -532,7 +531,7 @@ Partial Public Class GenerarListado
                 DatosP = New DatosListados
                 DatosP.Texto1 = StringTable.GetString(111074) & Observacion2
                 listaObservaciones.Add(DatosP)
-            ElseIf If(listaResultado(NumericConstants.GetInt32(55132)).Numerico11 = NumericConstants.GetDouble(55136), 1, 0) = NumericConstants.GetInt32(55144) Then
+            ElseIf listaResultado.Count > NumericConstants.GetInt32(55132) AndAlso If(listaResultado(NumericConstants.GetInt32(55132)).Numerico11 = NumericConstants.GetDouble(55136), 1, 0) = NumericConstants.GetInt32(55144) Then
                 Dim DatosP As New DatosListados
                 DatosP.Texto1 = IIf(esPresupuesto, StringTable.GetString(13527), StringTable.GetString(109821)) & StringTable.GetString(111101)
                 listaObservaciones.Add(DatosP)
@@ -603,7 +602,7 @@ Partial Public Class GenerarListado
 
 
         ' The translation pass runs last, so the labels set earlier are translated. It also
-        ' replaces the Texto31 and Texto45 values written earlier in this method.
+        ' replaces the Texto31 value written earlier in this method.
         For Each datos As DatosListados In listaResultado
             datos.Texto16 = traducirTexto(_connection, datos.Texto16)
             datos.Texto48 = traducirTexto(_connection, StringTable.GetString(111171))
