@@ -95,8 +95,8 @@ Partial Public Class GenerarListado
 
             ' Si el impuesto está incluido en el precio, se aplicará el Iva de la linea sobre el precio total
             If impuestoIncluido = True Then
-                ' When tax is included, the shown line amount adds IMPORTE_IVA to BASE_LINEA.
-                oResultadoListado.Numerico6 = dtrDatos.Item("BASE_LINEA") + dtrDatos.Item("IMPORTE_IVA")
+                ' When tax is included, BASE_LINEA already carries the tax and is shown as is.
+                oResultadoListado.Numerico6 = dtrDatos.Item("BASE_LINEA")
             End If
 
             oResultadoListado.Texto30 = ""
@@ -234,11 +234,17 @@ Partial Public Class GenerarListado
                     Dim datosClienteAzure As Boolean = False
 
                     ' On Azure, customer fields come from a separate query, run once per line row.
-                    ' That query always joins BOLETAS, whatever tabla holds.
+                    ' That query joins the same table as the header query.
                     If bdAzure Then
                         'si la base de datos es azure el select se realiza de una manera u otra
                         Dim consultaSelectCliente As String
-                        consultaSelectCliente = "SELECT CLIENTE.* FROM BOLETAS INNER JOIN CLIENTE ON CLIENTE.ID_CLIENTE = BOLETAS.ID_CLIENTE WHERE BOLETAS.NUM_FACTURA = " & NumeroVentaImprimir & " AND CLIENTE.ID_CLIENTE > 0"
+                        consultaSelectCliente = "SELECT CLIENTE.* FROM " & tabla & " INNER JOIN CLIENTE ON CLIENTE.ID_CLIENTE = " & tabla & ".ID_CLIENTE WHERE " & tabla & ".NUM_FACTURA = " & NumeroVentaImprimir & " AND CLIENTE.ID_CLIENTE > 0"
+                        If _connection.idCliente > 0 Then
+                            consultaSelectCliente &= " AND " & tabla & ".ID_CLIENTE = " & _connection.idCliente
+                            If _connection.tienda > 0 Then
+                                consultaSelectCliente &= " AND " & tabla & ".TIENDA = " & _connection.tienda & " AND CLIENTE.TIENDA = " & _connection.tienda
+                            End If
+                        End If
 
                         Dim dtrDatosCliente As DataTableReader
                         dtrDatosCliente = _connection.ConsultaBD_DataTableReader(consultaSelectCliente)
@@ -403,7 +409,7 @@ Partial Public Class GenerarListado
         Dim mostrarObservaciones As Boolean = True
         If esPresupuesto = True Then
             'Total presupuesto con decimales
-            Dim TotalPresupuesto As Double = listadoResultado(0).Numerico11
+            Dim TotalPresupuesto As Double = If(listadoResultado.Count > 0, listadoResultado(0).Numerico11, 0)
             Dim hayPagos As Boolean = False
             Query = "SELECT * FROM PRESUPUESTOS_CLIENTE WHERE NUM_FACTURA = " & NumeroVentaImprimir
             If _connection.idCliente > 0 Then
@@ -432,7 +438,7 @@ Partial Public Class GenerarListado
                 End If
 
                 'Buscamos pagos
-                Query = "SELECT * FROM PAGOS_REALIZADOS WHERE (NUM_DOCUMENTO = " & NumeroVentaImprimir & " AND ES_PROVEEDOR = " & esProveedor & ")"
+                Query = "SELECT * FROM PAGOS_REALIZADOS WHERE (NUM_DOCUMENTO = " & NumeroVentaImprimir & " AND ES_PROVEEDOR = " & IIf(esProveedor, 1, 0) & ")"
                 If _connection.idCliente > 0 Then
                     Query = Query & " AND ID_CLIENTE = " & _connection.idCliente & " AND ID_CLIENTE_DOCUMENTO = " & _connection.idCliente
                     If _connection.tienda > 0 Then
@@ -484,7 +490,7 @@ Partial Public Class GenerarListado
             Else
                 ' A zero total adds a "sin importe" note, but only when there is no other
                 ' observation.
-                If listadoResultado(0).Numerico11 = 0 Then
+                If listadoResultado.Count > 0 AndAlso listadoResultado(0).Numerico11 = 0 Then
                     Dim listadoObservacionesAux = New DatosListados
                     listadoObservacionesAux.Texto1 = IIf(esPresupuesto, "PRESUPUESTO", "FACTURA") & " sin importe"
                     listaObservaciones.Add(listadoObservacionesAux)
@@ -535,7 +541,7 @@ Partial Public Class GenerarListado
                         .QRCodeForegroundColor = Color.FromArgb(ColorPrimer)
                         }
                         Try
-                            Dim QR As Image = EncQR.Encode(textoQR, System.Text.Encoding.UTF8)
+                            Using QR As Image = EncQR.Encode(textoQR, System.Text.Encoding.UTF8)
                             AltoImagen = QR.Height
                             ' Every print overwrites the same file under imagenes, and Texto33
                             ' points the report to it.
@@ -544,6 +550,7 @@ Partial Public Class GenerarListado
                             For Each oResultadoListado In listadoResultado
                                 oResultadoListado.Texto33 = Application.StartupPath & "\imagenes\QR.jpg"
                             Next
+                            End Using
                         Catch ex As Exception
 
                         End Try
