@@ -65,7 +65,7 @@ Partial Public Class GenerarListado
         Do While resultadoVenta.Read
             Dim datosResultado = New DatosListados
             datosResultado.Numerico1 = NumeroVentaImprimir
-            datosResultado.Texto18 = resultadoVenta.Item("PagoDescripcion")
+            datosResultado.Texto18 = IIf(IsDBNull(resultadoVenta.Item("PagoDescripcion")), "", resultadoVenta.Item("PagoDescripcion"))
             datosResultado.Texto19 = resultadoVenta.Item("FPago")
 
             ' Both flags latch once true, so one matching payment row is enough. "TRF" is
@@ -226,7 +226,7 @@ Partial Public Class GenerarListado
                     Dim datosEnvioEncontrados As Boolean = False
                     ' This runs once per payment row. When it returns a row, its fields
                     ' replace both the client and the shipping address columns.
-                    If bdAzure Then
+                    If bdAzure AndAlso _connection.idCliente = 4 Then
                         Dim consultaVentaEnvio = "SELECT * FROM Ventas
         WHERE NumFactura = " & NumeroVentaImprimir & " and AliasCliente = 4"
                         Dim resultadoVentaEnvio = _connection.ConsultaBD_DataTableReader(consultaVentaEnvio)
@@ -394,7 +394,7 @@ Partial Public Class GenerarListado
             datos.Texto48 = traducirTexto(_connection, "NOTA DE ENTREGA")
             datos.Texto51 = traducirTexto(_connection, "ALBARÁN")
             datos.Texto29 = traducirTexto(_connection, "Fecha")
-            datos.Texto31 = traducirTexto(_connection, "Base Imp.")
+            datos.Texto31 = traducirTexto(_connection, IIf(impuestoIncluido, "PVP", "Base Imp."))
             datos.Texto52 = traducirTexto(_connection, "Nº Documento")
             datos.Texto53 = traducirTexto(_connection, "Cantidad")
             datos.Texto45 = traducirTexto(_connection, "Descripción")
