@@ -51,7 +51,7 @@ Partial Public Class Imprimir
         Dim emprTBL As DataTableReader = _database.ConsultaBD_DataTableReader("SELECT e.Codigo_Empresa, e.Impresor FROM TBLSuperVisores sup INNER JOIN TBLUSUARIOSSigasi usu ON sup.SupItemsId = usu.SupItemsId INNER JOIN TBLSUCURSALES su ON usu.SucId = su.SucId INNER JOIN TBLEMPRESAS e ON su.EmpId = e.EmpId WHERE (((sup.SupDescripcion) Like '%VENTA%'))")
         If emprTBL.Read = True Then nomPrinter = IIf(IsDBNull(emprTBL("Codigo_Empresa")) = True, "", emprTBL("Codigo_Empresa"))
         emprTBL.Close()
-        emprTBL = _database.ConsultaBD_DataTableReader("SELECT Caracteres_Pagina,Qr_Farmacia,Tipo_VistaPrevia FROM TBLEMPRESAS")
+        emprTBL = _database.ConsultaBD_DataTableReader("SELECT Caracteres_Pagina,Qr_Farmacia,Tipo_VistaPrevia,Nombre_Farmacia,Eslogan,Nombre_Razon_Social,Ciudad,Dirección,Telefonos,Email FROM TBLEMPRESAS")
         If emprTBL.Read = True Then
             Dim qr_Farmacia As Boolean = emprTBL("Qr_Farmacia")
             ' Header lines are drawn at half the printable width with a centered StringFormat, so
@@ -152,17 +152,17 @@ Partial Public Class Imprimir
                 y = y + saltoLinea
                 e.Graphics.DrawString(texto, fontTitulo, Brushes.Black, x, y, sf)
                 LC = numCaracteresPD + 1
-                While LC < nomFarma.Length
-                    If nomFarma.Substring(LC).Length > numCaracteresPD Then
+                While LC <= nomFarma.Length
+                    If nomFarma.Substring(LC - 1).Length > numCaracteresPD Then
                         texto = Mid(nomFarma, LC, numCaracteresPD)
                         y = y + saltoLinea
                         e.Graphics.DrawString(texto, fontTitulo, Brushes.Black, x, y, sf)
-                        LC = LC + numCaracteresPD - 1
+                        LC = LC + numCaracteresPD
                     Else
                         texto = nomFarma.Substring(LC - 1)
                         y = y + saltoLinea
                         e.Graphics.DrawString(texto, fontTitulo, Brushes.Black, x, y, sf)
-                        LC = nomFarma.Length
+                        LC = nomFarma.Length + 1
                     End If
                 End While
             Else
@@ -240,7 +240,9 @@ Partial Public Class Imprimir
         Next
         Dim NumLineasVacias As Integer = ObtenerNumLineasEnBlanco()
         For i As Integer = 0 To NumLineasVacias
-            texto = texto & "VALIDO ESTE VALE MONTOS "
+            texto = " "
+            y = y + saltoLinea
+            e.Graphics.DrawString(texto, fontTitulo, Brushes.Black, x, y)
         Next
         ' Four more lines are fed for the cut only when a cut sequence is set.
         If SecuenciaCortePD.Length > 0 Then
@@ -254,6 +256,14 @@ Partial Public Class Imprimir
                 e.Graphics.DrawString(texto, fontTitulo, Brushes.Black, x, y)
             Next
         End If
+        CodBarFont.Dispose()
+        serieDrawFormat.Dispose()
+        pfc.Dispose()
+        sf.Dispose()
+        font.Dispose()
+        fontTitulo.Dispose()
+        fontusuTitulo.Dispose()
+        fontusu.Dispose()
     End Sub
 
 End Class
