@@ -51,7 +51,7 @@ Partial Public Class Imprimir
             ' Only names containing "epson" print here; any other name prints nothing.
             If LCase(ImpresoraPD).Contains("epson") = True Then
 
-                Dim pd As New PrintDocument()
+                Using pd As New PrintDocument()
 
                 pd.PrinterSettings.PrinterName = ImpresoraPD 'El nombre de la impresora
                 ' Prints without the progress dialog.
@@ -66,6 +66,7 @@ Partial Public Class Imprimir
 
                 'Mandamos a imprimir
                 pd.Print()
+                End Using
 
             End If
         Else
