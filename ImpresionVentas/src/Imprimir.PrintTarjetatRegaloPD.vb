@@ -271,14 +271,8 @@ Partial Public Class Imprimir
 
         e.Graphics.DrawString(text, fuenteCuerpo, Brushes.Black, anchoTexto, altoTexto, format)
 
-        ' Both validity lines print only when the card date is later than this cutoff.
+        ' The validity line prints only when the card date is later than this cutoff.
         If fechaTarjeta > (New DateTime(2013, 5, 30)) Then
-            text = "Válida hasta 31 diciembre 2014"
-
-            altoTexto = altoTexto + heightLine
-
-            e.Graphics.DrawString(text, fuenteCuerpo, Brushes.Black, anchoTexto, altoTexto, format)
-
             text = "Válida hasta " & DateTime.Now.ToShortDateString() & " diciembre " & CStr(fechaTarjeta) & "."
 
             altoTexto = altoTexto + heightLine
@@ -343,6 +337,13 @@ Partial Public Class Imprimir
                 e.Graphics.DrawString(text, fuenteCuerpo, Brushes.Black, anchoTexto, altoTexto)
             Next
         End If
+
+        fuenteTitulo.Dispose()
+        fuenteCuerpo.Dispose()
+        fuenteTituloNegr.Dispose()
+        fuenteCuerpoNegr.Dispose()
+        fuenteCodBar.Dispose()
+        pfc.Dispose()
     End Sub
 
 #End Region
