@@ -47,7 +47,7 @@ Partial Public Class Imprimir
         If LCase(impresora).Contains(VENTANA_CONSTANTES.DISTRIBUIDORA) Then texto = texto & VENTANA_CONSTANTES.COMANDOS_I
         If impresora.Length > 0 Then
             Dim q As Integer
-            For q = 0 To numCopias Step 1
+            For q = 1 To numCopias Step 1
                 imprimirTexto(texto, impresora, secuenciaCorte, conCodBarras, numVenta, Nothing, CONSTANTES.NO)
             Next
         Else
@@ -177,6 +177,9 @@ Partial Public Class Imprimir
         ' With Center alignment, this x is the midpoint of the drawn text, not its left edge.
         punto_x = e.PageSettings.PrintableArea.Width / 2
         e.Graphics.DrawString("~" & codigoBarras & "~", Fuente, System.Drawing.Brushes.Black, punto_x, 0, formato)
+        formato.Dispose()
+        Fuente.Dispose()
+        privateFonts.Dispose()
 
     End Sub
 
@@ -203,6 +206,7 @@ Partial Public Class Imprimir
         End Try
 
         e.Graphics.DrawString(textoImpresion, font1, System.Drawing.Brushes.Black, 0, pnt_y)
+        font1.Dispose()
     End Sub
 
     ''' <summary>
