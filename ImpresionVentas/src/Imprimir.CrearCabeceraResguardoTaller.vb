@@ -19,7 +19,7 @@ Partial Public Class Imprimir
         Dim drTemp As DataTableReader
         'Obtenemos el nombre de la empresa y lo centramos
         Dim empresa As String
-        ticket = TextoCentro("RECOGIDA DE ARREGLO", numCaracteres)
+        ticket = TextoCentro("RECOGIDA DE ARREGLO", numCaracteres) & vbNewLine
         drNombre = _database.ConsultaBD_DataTableReader("SELECT Valor FROM ConfEmpresa WHERE Clave='nombre'")
         ' Every row stored under 'nombre' adds its own centred line, and names that are blank
         ' after trimming are skipped.
@@ -88,7 +88,7 @@ Partial Public Class Imprimir
         Dim drTemp As DataTableReader
         'Obtenemos el nombre de la empresa y lo centramos
         Dim empresa As String
-        ticket = TextoCentro("DEBE ENTREGAR A", numCaracteres)
+        ticket = TextoCentro("DEBE ENTREGAR A", numCaracteres) & vbNewLine
         drNombre = _database.ConsultaBD_DataTableReader("SELECT Valor FROM ConfEmpresa WHERE Clave='nombre'")
         While drNombre.Read()
             empresa = TextoCentro(drNombre("Valor"), numCaracteres)
