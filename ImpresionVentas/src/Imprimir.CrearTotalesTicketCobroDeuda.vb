@@ -19,7 +19,7 @@ Partial Public Class Imprimir
 
         'Linea de guiones
         totales = CrearGuiones(numCaracteres) & separador
-        Dim campos As String = "descuentoGeneral"
+        Dim campos As String = "descuentoGeneral, totalFactura, totalfacturasiniva, pagada"
         Dim recordset As DataTableReader = _database.ConsultaBD_DataTableReader("select " & campos & " from ventas where numVenta=" & numVenta)
         If recordset.Read Then
             'Hay que calcular cuanto supone el descuento de la factura
@@ -54,8 +54,8 @@ Partial Public Class Imprimir
 
             End If
 
-            ' The TOTAL DEUDA figure comes from the descuentoGeneral column.
-            Dim tratamientotxt1 As String = FormatNumber(recordset("descuentoGeneral"), numDecimales, TriState.True, TriState.False, TriState.True)
+            ' The TOTAL DEUDA figure comes from the deudainicial parameter.
+            Dim tratamientotxt1 As String = FormatNumber(deudainicial, numDecimales, TriState.True, TriState.False, TriState.True)
             ' Integer width over numCaracteresSinEspacioDoble uses floating division; the label
             ' and amount fill that width, then left spaces push the pair to the right edge.
             ' Example: width 48 and divisor 2 give 24, so "TOTAL DEUDA" (11) takes an amount
@@ -72,7 +72,7 @@ Partial Public Class Imprimir
             ' Paid and pending lines are printed only when the sale's "pagada" column is 0.
             If recordset("pagada") = 0 Then
                 'Total pagado
-                Dim tratamientotxt As String = FormatNumber(recordset("deudapagada"), numDecimales, TriState.True, TriState.False, TriState.True)
+                Dim tratamientotxt As String = FormatNumber(deudapagada, numDecimales, TriState.True, TriState.False, TriState.True)
                 While (tratamientotxt.Length < (numCaracteres / numCaracteresSinEspacioDoble - "TOTAL PAGADO".Length))
                     tratamientotxt = " " & tratamientotxt
                 End While
@@ -83,7 +83,7 @@ Partial Public Class Imprimir
                 totales = totales & tratamientotxt & separador
 
                 'Total pendiente a pagar
-                Dim tratamientotxt3 As String = FormatNumber(recordset("pendienteporpagar"), numDecimales, TriState.True, TriState.False, TriState.True)
+                Dim tratamientotxt3 As String = FormatNumber(pendienteporpagar, numDecimales, TriState.True, TriState.False, TriState.True)
                 While (tratamientotxt3.Length < (numCaracteres / numCaracteresSinEspacioDoble) - "PENDIENTE POR PAGAR".Length)
                     tratamientotxt3 = " " & tratamientotxt3
                 End While
@@ -103,14 +103,14 @@ Partial Public Class Imprimir
         Dim tratamientoFormaPago As String = TextoCentro(("PAGOS HOY " & pagadohoy), numCaracteres)
         totales = totales & tratamientoFormaPago & separador
 
-        tratamientoFormaPago = TextoCentro(("PAGOS ANTERIORES " & pendienteporpagar), numCaracteres)
+        tratamientoFormaPago = TextoCentro(("PAGOS ANTERIORES " & deudapagada), numCaracteres)
         totales = totales & tratamientoFormaPago & separador
 
         'Cargamos las formas que se han usado
         tratamientoFormaPago = ""
         ' SUM gives NULL when no rows join, so the line is left empty; it is still centred and
         ' printed, so every method always takes one line.
-        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(valeTotal) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura")
+        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(valeTotal) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura WHERE Ventas.numVenta=" & numVenta)
         If rsforma.Read Then
             If (IsDBNull(rsforma.Item("importe")) = 0) Then
                 tratamientoFormaPago = GenerarLinea(CStr(rsforma.Item("importe")), numVenta, numDecimales, False, False, False, False)
@@ -120,7 +120,7 @@ Partial Public Class Imprimir
         totales = totales & tratamientoFormaPago & separador
 
         tratamientoFormaPago = ""
-        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(material) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura")
+        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(material) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura WHERE Ventas.numVenta=" & numVenta)
         If rsforma.Read Then
             If (IsDBNull(rsforma.Item("importe")) = 0) Then
                 tratamientoFormaPago = GenerarLinea(CStr(rsforma.Item("importe")), numVenta, numDecimales, False, False, False, False)
@@ -130,7 +130,7 @@ Partial Public Class Imprimir
         totales = totales & tratamientoFormaPago & separador
 
         tratamientoFormaPago = ""
-        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(loteria) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura")
+        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(loteria) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura WHERE Ventas.numVenta=" & numVenta)
         If rsforma.Read Then
             If (IsDBNull(rsforma.Item("importe")) = 0) Then
                 tratamientoFormaPago = GenerarLinea(CStr(rsforma.Item("importe")), numVenta, numDecimales, False, False, False, False)
@@ -140,7 +140,7 @@ Partial Public Class Imprimir
         totales = totales & tratamientoFormaPago & separador
 
         tratamientoFormaPago = ""
-        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(tarjeta) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura")
+        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(tarjeta) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura WHERE Ventas.numVenta=" & numVenta)
         If rsforma.Read Then
             If (IsDBNull(rsforma.Item("importe")) = 0) Then
                 tratamientoFormaPago = GenerarLinea(CStr(rsforma.Item("importe")), numVenta, numDecimales, False, False, False, False)
@@ -150,7 +150,7 @@ Partial Public Class Imprimir
         totales = totales & tratamientoFormaPago & separador
 
         tratamientoFormaPago = ""
-        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(bizum) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura")
+        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(bizum) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura WHERE Ventas.numVenta=" & numVenta)
         If rsforma.Read Then
             If (IsDBNull(rsforma.Item("importe")) = 0) Then
                 tratamientoFormaPago = GenerarLinea(CStr(rsforma.Item("importe")), numVenta, numDecimales, False, False, False, False)
@@ -160,7 +160,7 @@ Partial Public Class Imprimir
         totales = totales & tratamientoFormaPago & separador
 
         tratamientoFormaPago = ""
-        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(efectivo) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura")
+        rsforma = _database.ConsultaBD_DataTableReader("SELECT SUM(efectivo) as importe from Pagos INNER JOIN Ventas ON Ventas.numVenta=pagos.numFactura WHERE Ventas.numVenta=" & numVenta)
         ' Unlike the methods above, cash is read in a loop, appended and not centred.
         While rsforma.Read
             If (IsDBNull(rsforma.Item("importe")) = 0) Then
