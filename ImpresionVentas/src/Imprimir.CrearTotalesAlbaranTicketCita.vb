@@ -138,8 +138,8 @@ Partial Public Class Imprimir
 
         resultado &= CrearGuiones(numCaracteres) & vbCrLf
         cadena1 = DateTime.Now.ToShortDateString
-        ' "hh" is the 12-hour clock with no AM/PM marker, so 14:05:09 prints as 02:05:09.
-        cadena2 = Format(DateTime.Now, "hh:mm:ss")
+        ' "HH" is the 24-hour clock, so 14:05:09 prints as 14:05:09.
+        cadena2 = Format(DateTime.Now, "HH:mm:ss")
 
         While cadena2.Length < (numCaracteres - cadena1.Length)
             cadena2 = " " & cadena2
