@@ -221,11 +221,11 @@ Partial Public Class Imprimir
 
         If mostrarDesgloseIva Then
             detallesTotales &= CrearGuiones(numCaracteres) & vbCrLf
-            detallesTotales &= LineaDesglose(numCaracteres, etiquetaBase, etiquetaTipo, etiquetaCuota) & vbCrLf
+            detallesTotales &= LineaDesglose(numCaracteres, etiquetaTipo, etiquetaBase, etiquetaCuota) & vbCrLf
 
             If numVenta = 0 Then
                 ' Sample tickets get one fixed zero row instead of querying lines.
-                lineasDesglose = LineaDesglose(numCaracteres, "0,00", "0 %", "0,00") & vbCrLf
+                lineasDesglose = LineaDesglose(numCaracteres, "0 %", "0,00", "0,00") & vbCrLf
             Else
                 ' Lines are grouped by tax rate and by whether their Importe already includes tax.
                 Dim IvasDeVenta As String = "SELECT Impuesto, ConImpuestos, SUM(" & tablaLineas & ".Importe) AS Total, SUM(" & tablaLineas & ".Cuota) AS Cuota FROM " & tablaLineas & " INNER JOIN " & tablaVentas & " ON " & tablaLineas & "." & campoNumero & "=" & tablaVentas & ".Numero AND " & tablaLineas & "." & campoNumero & " = " & numVenta & " GROUP BY Impuesto, ConImpuestos"
