@@ -62,9 +62,9 @@ Partial Public Class Imprimir
                 ' column.
                 Dim nCaracteresCortarTexto As Integer = numcaracteres - Len(unidades)
                 Dim textoCortado As String = CortarTextoLargo(nCaracteresCortarTexto, nombre)
-                ' CChar keeps only the first character of vbCrLf, so the split is on the carriage
-                ' return alone.
-                Dim arrayLineasProducto = textoCortado.Split(CChar(vbCrLf))
+                ' The formatting header line is removed first, then the text is split on the full
+                ' line break.
+                Dim arrayLineasProducto = textoCortado.Replace("RTF1\ansi\ansicpg1252\deff0\nouicompat\deflangc1033" & vbCrLf, "").Split(New String() {vbCrLf}, StringSplitOptions.None)
 
                 For i As Integer = 0 To arrayLineasProducto.Length - 1
                     Dim str As String = arrayLineasProducto(i)
@@ -87,7 +87,7 @@ Partial Public Class Imprimir
 
                     Else
                         If str.Length > nCaracteresRestantesDescrip Then
-                            valorDevuelto = valorDevuelto & "ERROR TAMAÑO" & str & vbCrLf
+                            valorDevuelto = valorDevuelto & str & vbCrLf
 
                             If i = arrayLineasProducto.Length - 1 Then
 
@@ -106,7 +106,11 @@ Partial Public Class Imprimir
                                 str = str & " "
                             End While
 
-                            valorDevuelto = String.Concat(valorDevuelto, " ", str, precioUnit, total)
+                            If i = arrayLineasProducto.Length - 1 Then
+                                valorDevuelto = String.Concat(valorDevuelto, " ", str, precioUnit, total)
+                            Else
+                                valorDevuelto = String.Concat(valorDevuelto, " ", str, vbCrLf)
+                            End If
                         End If
                     End If
                 Next
@@ -163,7 +167,7 @@ Partial Public Class Imprimir
             If variasLineas Then
                 Dim nCaracteresCortarTexto As Integer = numcaracteres - Len(unidades)
                 Dim textoCortado As String = CortarTextoLargo(nCaracteresCortarTexto, nombre)
-                Dim arrayLineasProducto = textoCortado.Split(CChar(vbCrLf))
+                Dim arrayLineasProducto = textoCortado.Replace("RTF1\ansi\ansicpg1252\deff0\nouicompat\deflangc1033" & vbCrLf, "").Split(New String() {vbCrLf}, StringSplitOptions.None)
 
                 For i As Integer = 0 To arrayLineasProducto.Length - 1
                     Dim str As String = arrayLineasProducto(i).Replace("RTF1\ansi\ansicpg1252\deff0\nouicompat\deflangc1033" & vbCrLf, "")
@@ -201,7 +205,11 @@ Partial Public Class Imprimir
                                 str = str & " "
                             End While
 
-                            valorDevuelto = String.Concat(valorDevuelto, "", str, precioUnit, total)
+                            If i = arrayLineasProducto.Length - 1 Then
+                                valorDevuelto = String.Concat(valorDevuelto, "", str, precioUnit, total)
+                            Else
+                                valorDevuelto = String.Concat(valorDevuelto, "", str, vbCrLf)
+                            End If
                         End If
                     End If
                 Next
