@@ -11,15 +11,15 @@ Partial Public Class Imprimir
         Dim flag As String
         EnLetras = ""
         flag = "N"
-        ' Splits the characters on flag. "0" characters after the first non-"0" go to enteros and
-        ' those before it go to lnDecimales. Non-"0" characters only switch flag. Example: "0050"
-        ' gives lnDecimales "00" and enteros "0".
+        ' Splits the characters on flag. Characters before the first "." go to enteros and
+        ' those after it go to lnDecimales. The "." character only switches flag. Example: "12.5"
+        ' gives enteros "12" and lnDecimales "5".
         For x = 1 To Len(numero)
-            If Mid(numero, x, 1) <> "0" Then
+            If Mid(numero, x, 1) = "." Then
 
                 flag = "S"
             Else
-                If flag = "S" Then
+                If flag = "N" Then
                     enteros = enteros + Mid(numero, x, 1)
                 Else
                     lnDecimales = lnDecimales + Mid(numero, x, 1)
