@@ -47,7 +47,7 @@ Partial Public Class Imprimir
             Dim dtr As DataTableReader
             dtr = _database.ConsultaBD_DataTableReader(SQL)
             If dtr.Read Then
-                resultado = dtr("codbarrasmenu")
+                resultado = IIf(IsDBNull(dtr("codbarrasmenu")), "", dtr("codbarrasmenu"))
             End If
         End If
         Return resultado
