@@ -345,7 +345,7 @@ Partial Public Class Imprimir
                     ' counts positions from 1.
                     If textoLinea.Length > numCaracteres Then
                         posicion = NumericConstants.GetInt32(36272)
-                        Do While posicion < textoLinea.Length
+                        Do While posicion <= textoLinea.Length
                             emailDocumento = emailDocumento & StringTable.GetString(63645) & Mid(textoLinea, posicion, numCaracteres) & StringTable.GetString(63654)
                             posicion = posicion + numCaracteres
                         Loop
