@@ -105,7 +105,6 @@ Partial Public Class Imprimir
 
         sTicket = sTicket + vbNewLine
         If fechaCaducidad > New DateTime(1970, 1, 1) Then
-            sTicket &= "FINALIZA MARTES 06 DE ENERO DE 2021"
             sTicket = sTicket & "FECHA EMISION: " & DateTime.Now.ToShortDateString() & " - VALIDA HASTA: " & CStr(fechaCaducidad) & "."
         End If
 
@@ -121,7 +120,6 @@ Partial Public Class Imprimir
     Private Sub ImprimirTextoVentaTarjetaRegaloPD()
         'Send the printthread an Apartment object to print
         If (Me.ImpresoraPD.Length > 0) Then
-            If LCase(Me.ImpresoraPD).Contains("pdf") = True Then
                 Dim pd As Printing.PrintDocument = New Printing.PrintDocument()
                 pd.PrinterSettings.PrinterName = Me.ImpresoraPD
                 ' StandardPrintController prints without showing a progress dialog.
@@ -136,7 +134,6 @@ Partial Public Class Imprimir
                 ' twice.
                 AddHandler pd.PrintPage, AddressOf pd_PrintVentaTarjetatRegaloPD
                 pd.Print()
-            End If
         Else
             Dim res As MsgBoxResult = MsgBox(
         "No hay impresoras instaladas",
