@@ -295,6 +295,7 @@ Partial Public Class Imprimir
                 e.Graphics.DrawString(textoLinea, miFuenteTitulo, Brushes.Black, posicionX, posicionY)
 
                 Dim lineaCliente3 As String = IIf(IsDBNull(rsTotal.Item(StringTable.c2116125bdef47f9f4bdc5304693b00c1(46474))), "", rsTotal.Item(StringTable.c2116125bdef47f9f4bdc5304693b00c1(46474))) & textoCliente4
+                If lineaCliente3.Length > numCaracteresPD Then lineaCliente3 = lineaCliente3.Substring(0, numCaracteresPD)
                 textoLinea = AddTextoOnOffNuevo(lineaCliente3)
                 posicionY = posicionY + AlturaCabeceras
                 e.Graphics.DrawString(textoLinea, miFuenteTitulo, Brushes.Black, posicionX, posicionY)
@@ -671,6 +672,15 @@ Partial Public Class Imprimir
                 e.Graphics.DrawString(textoLinea, miFuenteTitulo, Brushes.Black, posicionX, posicionY)
             Next
         End If
+
+        miFuenteCB.Dispose()
+        formatNCB.Dispose()
+        coleccionFuentes.Dispose()
+        formatoTextoIzquierda.Dispose()
+        miFuente.Dispose()
+        miFuenteTitulo.Dispose()
+        miFuenteEnNegrita.Dispose()
+        miFuenteCuerpoEnNegrita.Dispose()
 
     End Sub
 #End Region
