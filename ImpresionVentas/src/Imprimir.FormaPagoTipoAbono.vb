@@ -10,7 +10,7 @@ Partial Public Class Imprimir
         dr = _database.ConsultaBD_DataTableReader(c)
         ' Only the first row is read; with no row for the sale, an empty name is returned.
         If dr.Read Then
-            nombre = dr("desformapago")
+            nombre = dr("desformapago").ToString()
             ' Lowercasing lets "Tarjeta" match whatever its case; any such payment name prints as
             ' the short label.
             If LCase(nombre).Contains("arjeta") Then
@@ -25,7 +25,7 @@ Partial Public Class Imprimir
         Dim abono As String = "VENTA"
         ' tabla sits between each table-name prefix and "fsalidas", so both joined tables share
         ' it.
-        Dim c As String = "SELECT fentradas.CodTipoFac FROM ftarjetasregalo" & tabla & "fsalidas LEFT JOIN fentradas" & tabla & "fsalidas ON ftarjetasregalo" & tabla & "fsalidas.CodEntrada = fentradas" & tabla & "fsalidas.CodEntrada WHERE ftarjetasregalo" & tabla & "fsalidas.NumVenta = " & numventa
+        Dim c As String = "SELECT fentradas" & tabla & "fsalidas.CodTipoFac FROM ftarjetasregalo" & tabla & "fsalidas LEFT JOIN fentradas" & tabla & "fsalidas ON ftarjetasregalo" & tabla & "fsalidas.CodEntrada = fentradas" & tabla & "fsalidas.CodEntrada WHERE ftarjetasregalo" & tabla & "fsalidas.NumVenta = " & numventa
         Dim dr As DataTableReader
         dr = _database.ConsultaBD_DataTableReader(c)
         If dr.Read Then
