@@ -57,10 +57,9 @@ Public Class frmGrafico
         Dim filenameExtension As String = Nothing
 
         Dim bytes() As Byte = Me.ReportViewer1.LocalReport.Render("PDF", Nothing, mimeType, encoding, filenameExtension, streamids, warnings)
-        Dim fs As New System.IO.FileStream(archivoExportar, System.IO.FileMode.Create)
-        fs.Write(bytes, 0, bytes.Length)
-        fs.Close()
-        fs.Dispose()
+        Using fs As New System.IO.FileStream(archivoExportar, System.IO.FileMode.Create)
+            fs.Write(bytes, 0, bytes.Length)
+        End Using
         Do While (Not System.IO.File.Exists(archivoExportar))
         Loop
         Me.Close()
