@@ -181,10 +181,10 @@ Partial Public Class frmEnvioFactura
                             End If
 
                         End If
+                        lblEnviado.Visible = True
                     Else
                         MsgBox("Sin conexion Disponible al Envio de Facturas.", vbInformation, "Aviso")
                     End If
-                    lblEnviado.Visible = True
                     tmrEspera.Enabled = False
                     frEspera.Visible = False
                     ' Reloading the current view also empties mListado, so the next send starts
