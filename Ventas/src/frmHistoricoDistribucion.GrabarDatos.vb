@@ -46,7 +46,7 @@ Partial Public Class frmHistoricoDistribucion
             If Len(Texto) > 0 Then
                 If (Len(Texto) Mod nMax) > 0 Then
                     ' Counts 200-character pieces; e.g. 450 characters give 3.
-                    nBucles = Val(Len(Texto) / nMax + 1)
+                    nBucles = Val(Len(Texto) \ nMax + 1)
                 Else
                     nBucles = Val(Len(Texto) / nMax)
                 End If

@@ -115,9 +115,8 @@ Partial Public Class frmOrdenTrabajo
         If Obs.Length > 0 Then
             If Len(Obs) > 0 Then
                 If Len(Obs) Mod LongTAM > 0 Then
-                    ' The division is floating point and CInt rounds to the nearest whole number,
-                    ' so 100 characters give 100/80 + 1 = 2.25, which becomes 2 rows.
-                    NFilas = CInt(Val(Len(Obs) / LongTAM + 1))
+                    ' Whole-number division plus one: 100 characters give 100 \ 80 + 1 = 2 rows.
+                    NFilas = CInt(Val(Len(Obs) \ LongTAM + 1))
                 Else
                     ' An exact multiple needs no extra row; for example, 160 characters give 2
                     ' rows.

@@ -78,7 +78,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 				' Number of pieces is rounded up. For example, 600 characters give 3 pieces of up
 				' to 250 characters each.
 				If (Len(obs) Mod LongPaquete) > 0 Then
-					NumPaquetes = Val(Len(obs) / LongPaquete + 1)
+					NumPaquetes = Val(Len(obs) \ LongPaquete + 1)
 				Else
 					NumPaquetes = Val(Len(obs) / LongPaquete)
 				End If
