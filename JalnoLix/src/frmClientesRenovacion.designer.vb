@@ -198,7 +198,7 @@ Partial Class frmClientesRenovacion
         'codCliente
         '
         Me.codCliente.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.codCliente.DataPropertyName = "codCliente"
+        Me.codCliente.DataPropertyName = "codCli"
         Me.codCliente.HeaderText = "codCliente"
         Me.codCliente.Name = "codCliente"
         Me.codCliente.ReadOnly = True
