@@ -207,6 +207,7 @@ Public Class frmComprobarVF
     Private Sub cmdAyuda_Click(sender As Object, e As EventArgs) Handles cmdAyuda.Click
         Dim fAyuda As New frmAyudaVF(Principal.bd)
         fAyuda.ShowDialog()
+        fAyuda.Dispose()
     End Sub
 
     Private Sub cmd_Salir_Click(sender As Object, e As EventArgs) Handles cmd_Salir.Click
