@@ -246,7 +246,8 @@ Public Class ModificacionFacturaPV_T
 
     End Sub
     ''' <summary>
-    ''' Returns the highest FE_PV counter code minus one, e.g. 58 gives 57. MAX without GROUP BY
+    ''' Returns the highest FE_PV counter code minus one, e.g. 58 gives 57, or 0 when no FE_PV
+    ''' counter exists yet. MAX without GROUP BY
     ''' always returns one row, so the Else branch is never reached.
     ''' </summary>
     Public Function ObtenerNumFacConsecutivo() As Long
@@ -254,7 +255,7 @@ Public Class ModificacionFacturaPV_T
         Dim nomTabla As String = "CONTADOR_Contadores"
         Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader("SELECT MAX(idCon_codigo) as Numfac FROM " & nomTabla & " WHERE idCon_tipo='FE_PV'")
         If reader.Read Then
-            Numfac = CLng(reader("Numfac"))
+            If Not IsDBNull(reader("Numfac")) Then Numfac = CLng(reader("Numfac"))
         Else
         End If
         reader.Close()
@@ -550,7 +551,7 @@ Public Class ModificacionFacturaPV_T
         strUpdate = strUpdate + ", Madifi_tbai_fecha='" + DateTime.Now.ToString("yyyy-MM-dd") + "'"
         ' Date and time are read from the clock again, separately from the date in TextoQR and
         ' CadenaCRC.
-        strUpdate = strUpdate + ", Madifi_tbai_firmaDigital='" + digest_firma.Substring(0, 100) + "'"
+        strUpdate = strUpdate + ", Madifi_tbai_firmaDigital='" + digest_firma.Substring(0, Math.Min(100, digest_firma.Length)) + "'"
         strUpdate = strUpdate + ", Madifi_tbai_hora='" + DateTime.Now.ToString("HH:mm:ss") + "'"
         strWhere = "IdVenta = " + num_abonero
         Principal.bd.Update_BD_Local("FACTURA_ModificacionFactura", strUpdate, "", False, strWhere, False, "", "", "", -1)
@@ -769,7 +770,6 @@ Public Class ModificacionFacturaPV_T
         If numModificacion > 0 Then cadenasql = "SELECT * FROM HISTORICO_ModificacionLinea WHERE Madifi_NumeroVenta=" & Numero_Factura & " AND Madifi_Codigo=" & CStr(numModificacion)
         Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(cadenasql)
         Do While reader.Read
-            Dim impuestoUnidades As Double = ObtenerValorImpuesto(True, reader("Madifilin_unidades"), reader("Madifilin_tipoIva"))
             Dim impuestoNeto As Double = ObtenerValorImpuesto(True, reader("Madifilin_neto_linea"), reader("Madifilin_tipoIva"))
 
             Dim fila As DataRow = dtColumnasLineas.NewRow()
@@ -779,7 +779,7 @@ Public Class ModificacionFacturaPV_T
             fila("producto_precio_unitario_sin_IVA") = FormatNumber(reader("Madifilin_precioUnitarioSinIVA"), 8)
             fila("producto_iva") = "21%"
             fila("producto_iva_cuota") = reader("Madifilin_IVA")
-            fila("producto_cantidad") = FormatNumber(reader("Madifilin_unidades") - impuestoUnidades, 8)
+            fila("producto_cantidad") = FormatNumber(reader("Madifilin_unidades"), 8)
             fila("producto_importe_sin_IVA") = FormatNumber(reader("Madifilin_unidades") * reader("Madifilin_precioUnitarioSinIVA") - reader("Madifilin_descuento"), 8)
             ' At rate 21 a net line of 121 loses its included tax of 21, leaving 100.
             fila("producto_importe_IVA") = FormatNumber(reader("Madifilin_neto_linea") - impuestoNeto, 8)
@@ -895,12 +895,14 @@ Public Class ModificacionFacturaPV_T
         dtColumnasLineas.Columns.Add("iiff_importe")
 
         Dim filaModificacion As DataRow
-        ' Every modification row is paired with every credited row, and one output row is added
-        ' per pair: a difference row when the rates match and a full row otherwise. With no
-        ' credited rows the inner loop never runs and the result is empty.
+        ' Each modification row gives one output row: a difference row when the credited sale
+        ' has the same rate and a full row otherwise. With no credited rows every rate gives a
+        ' full row.
         For Each filaModificacion In lineasImpuestos.Tables("TablaImpuestos").Rows
+            Dim conAbono As Boolean = False
             For Each filaAbono As DataRow In lineasImpuestosAbono.Tables("TablaImpuestos").Rows
                 If filaModificacion("iiff_concepto") = filaAbono("iiff_concepto") Then
+                    conAbono = True
                     Dim fila As DataRow = dtColumnasLineas.NewRow()
                     fila("iiff_concepto") = filaModificacion("iiff_concepto")
                     ' Example of a matching pair with ImpuestoIncluido True at rate 21: bases 242
@@ -911,16 +913,17 @@ Public Class ModificacionFacturaPV_T
                     fila("iiff_importe") = FormatNumber(impuesto, 2)
                     fila("iiff_BaseImponible") = FormatNumber(diferencia - impuesto, 2)
                     dtColumnasLineas.Rows.Add(fila)
-                Else
-                    Dim fila As DataRow = dtColumnasLineas.NewRow()
-                    fila("iiff_concepto") = filaModificacion("iiff_concepto")
-                    Dim baseImponible As Double = filaModificacion("iiff_BaseImponible")
-                    Dim impuesto As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaModificacion("iiff_BaseImponible"), filaModificacion("iiff_concepto"))
-                    fila("iiff_importe") = FormatNumber(impuesto, 2)
-                    fila("iiff_BaseImponible") = FormatNumber(baseImponible - impuesto, 2)
-                    dtColumnasLineas.Rows.Add(fila)
                 End If
             Next
+            If Not conAbono Then
+                Dim fila As DataRow = dtColumnasLineas.NewRow()
+                fila("iiff_concepto") = filaModificacion("iiff_concepto")
+                Dim baseImponible As Double = filaModificacion("iiff_BaseImponible")
+                Dim impuesto As Double = ObtenerValorImpuesto(ImpuestoIncluido, filaModificacion("iiff_BaseImponible"), filaModificacion("iiff_concepto"))
+                fila("iiff_importe") = FormatNumber(impuesto, 2)
+                fila("iiff_BaseImponible") = FormatNumber(baseImponible - impuesto, 2)
+                dtColumnasLineas.Rows.Add(fila)
+            End If
         Next
         Return ds
     End Function
@@ -995,7 +998,6 @@ Public Class ModificacionFacturaPV_T
         Dim cadenasql As String = "SELECT * FROM " & tabla & " WHERE IdVenta=" & num_abonero
         Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(cadenasql)
         Do While reader.Read
-            Dim impuestoUnidades As Double = ObtenerValorImpuesto(True, reader("Madifilin_unidades"), reader("Madifilin_tipoIva"))
             Dim impuestoNeto As Double = ObtenerValorImpuesto(True, reader("Madifilin_neto_linea"), reader("Madifilin_tipoIva"))
 
             Dim fila As DataRow = dtColumnasLineas.NewRow()
@@ -1005,7 +1007,7 @@ Public Class ModificacionFacturaPV_T
             fila("producto_precio_unitario_sin_IVA") = FormatNumber(Math.Abs(reader("Madifilin_precioUnitarioSinIVA")), 8)
             fila("producto_iva") = "21%"
             fila("producto_iva_cuota") = reader("Madifilin_IVA")
-            fila("producto_cantidad") = FormatNumber(reader("Madifilin_unidades") - impuestoUnidades, 8)
+            fila("producto_cantidad") = FormatNumber(reader("Madifilin_unidades"), 8)
             fila("producto_importe_sin_IVA") = FormatNumber(reader("Madifilin_bruto_linea"), 8)
             fila("producto_importe_IVA") = FormatNumber(reader("Madifilin_neto_linea") - impuestoNeto, 8)
             fila("producto_importe_IVA_Impuesto") = "IVA"
@@ -1121,7 +1123,6 @@ Public Class ModificacionFacturaPV_T
         Dim cadenasql As String = "SELECT * FROM " & tabla & " WHERE IdVenta=" & CStr(numModificacion)
         Dim reader As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(cadenasql)
         Do While reader.Read
-            Dim impuestoUnidades As Double = ObtenerValorImpuesto(True, reader("Madifilin_unidades"), reader("Madifilin_tipoIva"))
             Dim impuestoNeto As Double = ObtenerValorImpuesto(True, reader("Madifilin_neto_linea"), reader("Madifilin_tipoIva"))
 
             Dim fila As DataRow = dtColumnasLineas.NewRow()
@@ -1131,7 +1132,7 @@ Public Class ModificacionFacturaPV_T
             fila("producto_precio_unitario_sin_IVA") = FormatNumber(reader("Madifilin_precioUnitarioSinIVA"), 8)
             fila("producto_iva") = "21%"
             fila("producto_iva_cuota") = reader("Madifilin_IVA")
-            fila("producto_cantidad") = FormatNumber(reader("Madifilin_unidades") - impuestoUnidades, 8)
+            fila("producto_cantidad") = FormatNumber(reader("Madifilin_unidades"), 8)
             fila("producto_importe_sin_IVA") = CDbl(FormatNumber(reader("Madifilin_unidades") * reader("Madifilin_precioUnitarioSinIVA") - reader("Madifilin_neto_linea"), 2)) * -1
             fila("producto_importe_IVA") = FormatNumber(reader("Madifilin_neto_linea") - impuestoNeto, 2)
             fila("producto_importe_IVA_Impuesto") = "IVA"
