@@ -231,7 +231,7 @@ Public Class ModificacionFacturaPV_R
         Dim readerciasTmp As DataTableReader = Principal.bd.ConsultaBD_DataTableReader("SELECT MAX(CONTADORFACT) AS MCONTADOR FROM PARAMETROS2 WHERE COD LIKE '" & _codAPV & "'")
 
         If readerciasTmp.Read Then
-            nfactura = readerciasTmp("MCONTADOR")
+            If Not IsDBNull(readerciasTmp("MCONTADOR")) Then nfactura = readerciasTmp("MCONTADOR")
         End If
         readerciasTmp.Close()
         nfactura = nfactura - 1
