@@ -432,7 +432,7 @@ Public Class EnviarFacturaPV_R
 
         archivoXMlFinal = archivoXMlFinal & "<NumComprobante>" & numeroConsecutivo & ";"
         archivoXMlFinal = archivoXMlFinal & "<Fecha>" & fechaEmision.ToString("yyyy-MM-dd") & ";"
-        archivoXMlFinal = archivoXMlFinal & "<DigestValue>" & xmlString.Substring(0, 100) & ";"
+        archivoXMlFinal = archivoXMlFinal & "<DigestValue>" & xmlString.Substring(0, Math.Min(100, xmlString.Length)) & ";"
         archivoXMlFinal = archivoXMlFinal & "<Hora>" & fechaEmision.ToString("HH:mm:ss") & ";"
         ' XMLFILE holds ultimaFactura, which is -1 when no INTERNAS record matched.
         archivoXMlFinal = archivoXMlFinal & "<XMLFILE>" & ultimaFactura & ";"
