@@ -447,10 +447,14 @@ Public Class SubsanacionAnulacionVF_T
                 Dim xmlcodigo_error As String = ""
                 Dim _id_tbai As String
 
-                ' The sale is marked F4 / Anulada before the reply is checked. The only place the
-                ' error code is kept is EnlaceWebRes.
-                xmlcodigo_error = "<TipoFactura valor=""F4""/>"
-                xmlcodigo_error &= "<EstadoFactura valor=""Anulada""/>"
+                ' The sale is marked F4 / Anulada only when the reply accepts the record. The only
+                ' place the error code is kept is EnlaceWebRes.
+                Dim aceptada As Boolean = messageValue = "" OrElse messageValue.Contains("3000") OrElse messageValue.Contains("3002")
+                xmlcodigo_error = ""
+                If aceptada Then
+                    xmlcodigo_error = "<TipoFactura valor=""F4""/>"
+                    xmlcodigo_error &= "<EstadoFactura valor=""Anulada""/>"
+                End If
                 xmlcodigo_error &= "<DatosAuxiliares01 valor=""" & _EncadenamientoHuella01 & """/>"
                 xmlcodigo_error &= "<DatosAuxiliares02 valor=""" & _EncadenamientoHuella01 & """/>"
                 xmlcodigo_error &= "<EnlaceWebRes valor=""" & messageValue & """/>"
