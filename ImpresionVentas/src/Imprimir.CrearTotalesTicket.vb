@@ -107,13 +107,13 @@ Partial Public Class Imprimir
                 If dtConsulta.Read() Then
 
                     ' This value is kept for the DEVUELTO / QUEDA EN CUENTA choice further down.
-                    TotalEntregado = CDbl(dtConsulta.Item("total_efectivo"))
                     If IsDBNull(dtConsulta.Item("total_efectivo")) = False Then
+                        TotalEntregado = CDbl(dtConsulta.Item("total_efectivo"))
                         If dtConsulta.Item("total_efectivo") <> 0 Then
 
 
                             Dim totalEmt As String = FormatNumber(dtConsulta.Item("total_efectivo"), numDecimales, TriState.True, TriState.False, TriState.False)
-                            Dim lineasEntregadas As String = dtConsulta.Item("total_efectivo") & ":"
+                            Dim lineasEntregadas As String = "EFECTIVO:"
                             ' The label is padded so the amount ends at the last column. With
                             ' numCaracteres 40 and an amount of "12,50", the label grows to 35
                             ' characters.
@@ -130,7 +130,7 @@ Partial Public Class Imprimir
                         If dtConsulta.Item("total_cheques") <> 0 Then
 
                             Dim totalCheque As String = FormatNumber(dtConsulta.Item("total_cheques"), numDecimales, TriState.True, TriState.False, TriState.False)
-                            Dim lineasEntregadas As String = dtConsulta.Item("total_cheques") & ":"
+                            Dim lineasEntregadas As String = "CHEQUE:"
                             While lineasEntregadas.Length < (numCaracteres - totalCheque.Length)
                                 lineasEntregadas &= Chr(32)
                             End While
@@ -145,7 +145,7 @@ Partial Public Class Imprimir
                         If dtConsulta.Item("total_tarjeta") <> 0 Then
 
                             Dim totalCheque As String = FormatNumber(dtConsulta.Item("total_tarjeta"), numDecimales, TriState.True, TriState.False, TriState.False)
-                            Dim lineasEntregadas As String = dtConsulta.Item("total_tarjeta") & ":"
+                            Dim lineasEntregadas As String = "TARJETA:"
                             While lineasEntregadas.Length < (numCaracteres - totalCheque.Length)
                                 lineasEntregadas &= Chr(32)
                             End While
@@ -161,7 +161,7 @@ Partial Public Class Imprimir
                         If dtConsulta.Item("total_otros") > 0 Then
 
                             Dim totalCheque As String = FormatNumber(dtConsulta.Item("total_otros"), numDecimales, TriState.True, TriState.False, TriState.False)
-                            Dim lineasEntregadas As String = dtConsulta.Item("total_otros") & ":"
+                            Dim lineasEntregadas As String = "OTROS:"
                             While lineasEntregadas.Length < (numCaracteres - totalCheque.Length)
                                 lineasEntregadas &= Chr(32)
                             End While
@@ -173,7 +173,7 @@ Partial Public Class Imprimir
 
                     linea &= TextoDerecha(CrearGuiones(7), numCaracteres) & vbCrLf
 
-                    Dim totalEntFor As String = FormatNumber(dtConsulta.Item("total_efectivo"), numDecimales, TriState.True, TriState.False, TriState.False)
+                    Dim totalEntFor As String = FormatNumber(TotalEntregado, numDecimales, TriState.True, TriState.False, TriState.False)
 
                     ' The amount is first padded to half the width minus the title length. The
                     ' whole line is then left-padded to the full width, so it ends up
