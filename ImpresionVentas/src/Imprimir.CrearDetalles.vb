@@ -196,7 +196,7 @@ Partial Public Class Imprimir
         Dim consultaDetalles = "select sum(Importe) as total, sum(ImporteIva) as totaliva from VentasConfeccionArreglosProductosFloristeria where NumArreglo=" & numArreglo & " group by VentasConfeccionArreglosProductosFloristeria.NumArreglo"
         Dim dtrDetallesVenta As DataTableReader = _database.ConsultaBD_DataTableReader(consultaDetalles)
         While dtrDetallesVenta.Read
-            aux = dtrDetallesVenta("descripcion") & ": " & dtrDetallesVenta("total")
+            aux = dtrDetallesVenta("total").ToString()
         End While
 
         Dim iniLinea As Integer = 1
