@@ -149,12 +149,12 @@ Partial Public Class Imprimir
 
                 Dim reader2 As DataTableReader = _database.ConsultaBD_DataTableReader(consulta)
                 If reader2.Read Then
-                    ' A reprint keeps only the stored date. A new print adds the current time in
-                    ' 12-hour format with no AM/PM, so 14:15 prints as 02:15.
+                    ' A reprint keeps only the stored date. A new print adds the current time on
+                    ' the 24-hour clock.
                     If esReimpresion Then
                         fecha = Format(IIf(IsDBNull(reader2(CAMPO_FECHA_FAC_REC)), "", reader2(CAMPO_FECHA_FAC_REC)), "dd/MM/yyyy")
                     Else
-                        fecha = Format(IIf(IsDBNull(reader2(CAMPO_FECHA_FAC_REC)), "", reader2(CAMPO_FECHA_FAC_REC)), "dd/MM/yyyy") & " " & DateTime.Now.ToString("hh:mm")
+                        fecha = Format(IIf(IsDBNull(reader2(CAMPO_FECHA_FAC_REC)), "", reader2(CAMPO_FECHA_FAC_REC)), "dd/MM/yyyy") & " " & DateTime.Now.ToString("HH:mm")
                     End If
 
                     ' IIf evaluates both branches, so the Abono column is read even when Estado is
