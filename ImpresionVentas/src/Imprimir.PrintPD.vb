@@ -1018,7 +1018,7 @@ Partial Public Class Imprimir
 
                     If linea.Length > numCaracteresPD Then
                         Dim posTexto As Integer = NumericConstants.GetInt32(27716)
-                        While posTexto < linea.Length
+                        While posTexto <= linea.Length
                             texto2 = Mid(linea, posTexto, numCaracteresPD)
                             posX = NumericConstants.GetSingle(27720)
                             posY = posY + interLinea
@@ -1123,7 +1123,7 @@ Partial Public Class Imprimir
 
                     If linea.Length > numCaracteresPD Then
                         Dim posTexto As Integer = NumericConstants.GetInt32(27816)
-                        While posTexto < linea.Length
+                        While posTexto <= linea.Length
                             texto2 = Mid(linea, posTexto, numCaracteresPD)
                             posX = NumericConstants.GetSingle(27820)
                             posY = posY + interLinea

@@ -701,7 +701,7 @@ Partial Public Class Imprimir
                     e.Graphics.DrawString(strTexto2, fuente2, Brushes.Black, anchoInicial, altoInicial)
                     If strTexto.Length > numCaracteresPD Then
                         Dim posicion As Integer = NumericConstants.GetInt32(25964)
-                        While posicion < strTexto.Length
+                        While posicion <= strTexto.Length
                             strTexto2 = Mid(strTexto, posicion, numCaracteresPD)
                             anchoInicial = NumericConstants.GetSingle(25968)
                             altoInicial += separacionVertical
