@@ -756,6 +756,7 @@ CREATE TABLE DG_TRANSACCIONESVF_TBL (
     Total DOUBLE,
     Resp_Fiscal TEXT,
     Estado TEXT,
+    Substatus TEXT,
     Impuestos DOUBLE
 );
 CREATE TABLE f_facturasemitidas (
