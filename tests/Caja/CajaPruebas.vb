@@ -175,10 +175,10 @@ Public Class CajaPruebas
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
                 Dim cod As TextBox = Ctl(Of TextBox)(f, "txtCod")
-                ' Con 13 letras o menos Intro no busca nada.
+                ' Intro busca también un nombre de 13 letras o menos.
                 cod.Text = "Camisa lino"
                 Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
-                Assert.False(Ctl(Of Panel)(f, "frProductoLibre").Visible)
+                Assert.True(Ctl(Of Panel)(f, "frProductoLibre").Visible)
                 cod.Text = "Camisa de lino"
                 Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
                 Assert.True(Ctl(Of Panel)(f, "frProductoLibre").Visible)

@@ -83,6 +83,30 @@ Public Class TicketBaiPruebas
     End Sub
 
     <Fact>
+    Public Sub LaModificacionConDosTiposDaUnaFilaPorTipo()
+        Dim anterior = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Try
+            ' The modification sender's step: each rate of the modified sale, less the same rate of the credited one.
+            Dim modificacion = DirectCast(FormatterServices.GetUninitializedObject(GetType(ModificacionFacturaPV_T)), ModificacionFacturaPV_T)
+            modificacion.ImpuestoIncluido = True
+            Dim paso = GetType(ModificacionFacturaPV_T).GetMethod("CalcularDiferenciaImpuestos", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim tabla = Function(filas As String()) As DataSet
+                            Dim ds As New DataSet
+                            Dim t = ds.Tables.Add("TablaImpuestos")
+                            t.Columns.Add("iiff_concepto") : t.Columns.Add("iiff_BaseImponible")
+                            For Each fila In filas : t.Rows.Add(fila.Split("|"c)) : Next
+                            Return ds
+                        End Function
+            Dim diferencia = Function(abonadas As String()) DirectCast(paso.Invoke(modificacion, {tabla({"21|242,00", "10|220,00"}), tabla(abonadas)}), DataSet).Tables("TablaImpuestos").Rows.Cast(Of DataRow).Select(Function(f) f("iiff_concepto") & "|" & f("iiff_BaseImponible") & "|" & f("iiff_importe")).ToArray()
+            Assert.Equal({"21|100,00|21,00", "10|100,00|10,00"}, diferencia({"21|121,00", "10|110,00"}))
+            Assert.Equal({"21|200,00|42,00", "10|200,00|20,00"}, diferencia(New String() {}))
+        Finally
+            Thread.CurrentThread.CurrentCulture = anterior
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ElAbonoRectificativoSeBuscaPorFacturaYTipo()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("CREATE TABLE FPV_DatosLin_Devolucion (FPV_DEV_numDevolucion INTEGER, FPV_DatosLin_precioTot DOUBLE, FPV_CMD_numFactura INTEGER, FPV_CMD_esBoleta BIT, FPV_CMD_numModif INTEGER)")

@@ -37,6 +37,15 @@ Public Class ImpresionVentasPruebas
     End Sub
 
     <Fact>
+    Public Sub TicketSinPagosGrabadosLlevaSuPie()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO configImpresion (pieFrase, celdaspieFrase) VALUES ('GRACIAS POR SU VISITA', 0)")
+            NuevaImpresion(bd).ImprimirTicket("TM-T20", 48, 1500, "", "", "", "")
+            Assert.Contains("GRACIAS POR SU VISITA", Impreso("TM-T20"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TicketRegaloLlevaLasLineasElegidasElMotivoYLasLineasEnBlanco()
         Using bd As New BaseDatosPrueba()
             bd.Ejecutar("INSERT INTO TempTicketRegalo (tmpregalo, motivodev) VALUES ('1', 'Cambio de talla')")
@@ -112,6 +121,16 @@ Public Class ImpresionVentasPruebas
             Assert.Equal("DTO10", filas.Single().Texto10)
             Assert.Equal(10.0, filas.Single().Numerico1)
             Assert.Equal(#1/31/2026#, filas.Single().Fecha1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrdenDeTrabajoSinLineasSeListaSinError()
+        Using bd As New BaseDatosPrueba()
+            Dim listado As New ImpresionVentas.GenerarListado(New ConexionBD.ConexionBD(bd.Conexion, 0, 0))
+            listado.NumeroVentaImprimir = 1
+            listado.CrearListadoOrdenTrabajo()
+            Assert.Empty(listado.listaResultado)
         End Using
     End Sub
 
