@@ -162,6 +162,7 @@ Public Class frmAvisoCaducidadGrati
 
         Dim myLinealBrush As New LinearGradientBrush(New Point(leftDeseado, topDeseado), New Point(leftDeseado, topDeseado + altura), colorInicial, difBlanco)
         e.Graphics.FillRectangle(myLinealBrush, leftDeseado, topDeseado, ancho, altura)
+        myLinealBrush.Dispose()
         topDeseado = topDeseado + (altura + 20)
     End Sub
 
@@ -184,6 +185,7 @@ Public Class frmAvisoCaducidadGrati
 
         Dim myLinealBrush As New LinearGradientBrush(New Point(leftDeseado, topDeseado), New Point(leftDeseado, topDeseado + altura), colorInicial, difBlanco)
         e.Graphics.FillRectangle(myLinealBrush, leftDeseado, topDeseado, ancho, altura)
+        myLinealBrush.Dispose()
         topDeseado = topDeseado + (altura + 20)
     End Sub
 End Class
