@@ -335,6 +335,7 @@ Public Class frmAviso
                                                                     New System.Drawing.Point(X, InitialY + Height), _
                                                                     frAvisoRenovacion.BackColor, Color.White)
         e.Graphics.FillRectangle(GradBrush, X, InitialY, Width, Height)
+        GradBrush.Dispose()
         InitialY += Height + 8
     End Sub
 
@@ -356,6 +357,7 @@ Public Class frmAviso
                                                                     New System.Drawing.Point(X, InitialY + Height), _
                                                                      Panel2.BackColor, Color.White)
         e.Graphics.FillRectangle(GradBrush, X, InitialY, Width, Height)
+        GradBrush.Dispose()
         InitialY += Height + 8
     End Sub
 
