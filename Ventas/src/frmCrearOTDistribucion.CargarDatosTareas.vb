@@ -54,7 +54,7 @@ Partial Public Class frmCrearOTDistribucion
                         Valor = fa
 
                         lblEmpSeleccionados.Visible = True
-                        lblEmpSeleccionados.Text = fa.nombre & " " & fa.apellidos.Substring(0, 1) & "."
+                        lblEmpSeleccionados.Text = If(String.IsNullOrEmpty(fa.apellidos), fa.nombre, fa.nombre & " " & fa.apellidos.Substring(0, 1) & ".")
                         cmdGuardar.Visible = True
 
                     End If

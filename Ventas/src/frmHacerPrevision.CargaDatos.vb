@@ -52,7 +52,7 @@ Partial Public Class frmHacerPrevision
                         lblEmpSeleccionados.Visible = True
                         ' The surname must not be empty; "Ana" and "Ruiz" show the name, the
                         ' spacer resource and "R.".
-                        lblEmpSeleccionados.Text = datos.nombre & My.Resources.Espacio & datos.apellidos.Substring(0, 1) & "."
+                        lblEmpSeleccionados.Text = If(String.IsNullOrEmpty(datos.apellidos), datos.nombre, datos.nombre & My.Resources.Espacio & datos.apellidos.Substring(0, 1) & ".")
                         cmdGuardar.Visible = True
                     End If
                 Next
