@@ -175,10 +175,10 @@ Public Class CajaPruebas
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
                 Dim cod As TextBox = Ctl(Of TextBox)(f, "txtCod")
-                ' Intro busca también un nombre de 13 letras o menos.
+                ' Con 13 letras o menos Intro no busca nada.
                 cod.Text = "Camisa lino"
                 Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
-                Assert.True(Ctl(Of Panel)(f, "frProductoLibre").Visible)
+                Assert.False(Ctl(Of Panel)(f, "frProductoLibre").Visible)
                 cod.Text = "Camisa de lino"
                 Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
                 Assert.True(Ctl(Of Panel)(f, "frProductoLibre").Visible)
@@ -192,6 +192,22 @@ Public Class CajaPruebas
                 Assert.Equal(36.3, CDbl(Ctl(Of TextBox)(f, "txtTotalProdLibre").Text), 6)
             Finally
                 Lookup.AppState.IncludesTax = True
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CodigoDeTreceCifrasOMenosSeBuscaConIntro()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Preparar(bd)
+            Dim f As frm_Caja = AbrirCaja(bd)
+            Try
+                Dim cod As TextBox = Ctl(Of TextBox)(f, "txtCod")
+                cod.Text = "2000001"
+                Lanzar(cod, "KeyPress", New KeyPressEventArgs(Chr(13)))
+                Assert.Equal("Queso", Ctl(Of Label)(f, "lblNomProd").Text)
+            Finally
                 f.Close()
             End Try
         End Using

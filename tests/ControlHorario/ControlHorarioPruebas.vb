@@ -38,6 +38,17 @@ Public Class ControlHorarioPruebas
     End Sub
 
     <Fact>
+    Public Sub EmpleadoSinApellidosFichaIgual()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO EMPLEADOS (CODIGO, NOMBRE, APELLIDOS, CONTRASEÑA, ACTIVO) VALUES (6, 'Eva', '', 'AS', TRUE)")
+            Dim form = frmControl_Horario.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0))
+            form.Show()
+            Fichar(form, "bt_entrada", "A", "S")
+            Assert.Equal(1, CInt(bd.Valor("SELECT COUNT(*) FROM MOVIMIENTO WHERE CODIGOEMPLEADO = 6 AND TIPOMOVIMIENTO = 1")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SalidaSinEntradaGuardaUnaSalidaSuelta()
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)
