@@ -889,17 +889,21 @@ Public Class ModificacionFacturaVF_F
     ''' Example: importe 50 at 10 percent gives 5; a zero or negative percentage gives 0.
     ''' </summary>
     Private Function CalcularBonificacion(codImpuesto As Double, importe As Double) As Double
-        Dim porcentaje As Double = ObtenerPorcentajeBonificacion(CStr(codImpuesto))
+        Dim porcentaje As Double = ObtenerPorcentajeBonificacion("cod_impuesto", codImpuesto)
         Dim bonificacion As Double = 0
         If porcentaje > 0 Then bonificacion = importe * (porcentaje / 100)
         Return bonificacion
     End Function
 
-    Private Function ObtenerPorcentajeBonificacion(codigo As String) As Double
+    ''' <summary>
+    ''' The bonus percentage of the impuestos row whose column, the tax code or the rate, holds
+    ''' the value.
+    ''' </summary>
+    Private Function ObtenerPorcentajeBonificacion(columna As String, valor As Double) As Double
         Dim porcentaje As Double = 0
         ' CStr of a Double uses the current culture, so a decimal comma is turned into a dot for
         ' the SQL text: "7,5" becomes "7.5".
-        Dim sql As String = "select * from impuestos where cod_impuesto=" + codigo.Replace(",", ".")
+        Dim sql As String = "select * from impuestos where " + columna + "=" + CStr(valor).Replace(",", ".")
         Dim dr As DataTableReader
         dr = bd.ConsultaBD_DataTableReader(sql)
         If dr.Read Then
@@ -909,16 +913,6 @@ Public Class ModificacionFacturaVF_F
         Return porcentaje
     End Function
 
-    Private Function ObtenerPorcentajeBonificacionPorTipo(tipo As Double) As Double
-        Dim porcentaje As Double = 0
-        Dim dr As DataTableReader
-        dr = bd.ConsultaBD_DataTableReader("select * from impuestos where porcentaje=" + CStr(tipo).Replace(",", "."))
-        If dr.Read Then
-            porcentaje = IIf(IsDBNull(dr("porcentaje_bonificacion")), 0, dr("porcentaje_bonificacion"))
-        End If
-        dr.Close()
-        Return porcentaje
-    End Function
 
 
     ''' <summary>
@@ -965,7 +959,7 @@ Public Class ModificacionFacturaVF_F
             row("BaseImponible") = FormatNumber(baseImponible, 2)
             row("Cuota") = FormatNumber(cuota, 2)
             If baseImporteBoniPV <> 0 Then
-                Dim porcentaje As Double = ObtenerPorcentajeBonificacionPorTipo(CDbl(drDesgloseImpuestosTicketRectificado("tipo_imp")))
+                Dim porcentaje As Double = ObtenerPorcentajeBonificacion("porcentaje", CDbl(drDesgloseImpuestosTicketRectificado("tipo_imp")))
                 row("PorcentajeBonificacion") = FormatNumber(porcentaje, 2)
                 row("CuotaBonificacion") = FormatNumber(baseImponible * (porcentaje / 100), 2)
             End If
