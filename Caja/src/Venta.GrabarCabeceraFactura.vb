@@ -48,7 +48,7 @@ Partial Public Class Venta
             sql = sql & "'" & Replace(Me.trabajador.Nombre, "'", "''") & "',"
             sql = sql & "" & Convert.ToString(reader("total"), CultureInfo.InvariantCulture) & "," & pagaTarjeta.ToString(CultureInfo.InvariantCulture) & ","
             sql = sql & "'" & Replace(FormaPago, "'", "''") & "','" & Replace(Me.Forma_Pago, "'", "''") & "',"
-            sql = sql & Convert.ToString(Me.visa, CultureInfo.InvariantCulture) & "," & AbonoVenta & ","
+            sql = sql & Me.visa & "," & AbonoVenta & ","
             sql = sql & ImportePagado.ToString(CultureInfo.InvariantCulture) & ",'" & Replace(reader("codigobarras").ToString, "'", "''") & "','" & Replace(reader("obs_factura").ToString, "'", "''") & "','" & Replace(reader("deudor").ToString, "'", "''") & "')"
 
             bd.GrabacionBD(sql)
