@@ -13,6 +13,7 @@ Partial Public Class frmConsultasFacturaVF
         If TieneConexionAInternet() Then
             Dim numero As Long = -1
             Dim tipo As String = "Facturar"
+            Dim numeros As New List(Of Long)
             ' Each row is logged as marked before anything is sent, so a later failed send still
             ' leaves its entry.
             For Each dataGridRow As DataGridViewRow In grid_Facturas.Rows
@@ -21,6 +22,7 @@ Partial Public Class frmConsultasFacturaVF
                 Else
                     numero = dataGridRow.Cells("colId").Value
                 End If
+                numeros.Add(numero)
                 Dim res As String = ""
                 res = "1"
                 ' The trailing tag is 1 when c_marcar is False and 2 when it is True. For id 42
@@ -38,13 +40,8 @@ Partial Public Class frmConsultasFacturaVF
                 ' "Facturar" from this button.
                 EnvioAutomaticoVeriFactu(-1, tipo, c_marcar)
             ElseIf Principal.tipo_programa.ToLower.Contains("facturación lite") Or Principal.tipo_programa.ToLower.Contains("facturación pro") Or Principal.tipo_programa.ToLower.Contains("facturación fx") Then
-                For Each dataGridRow As DataGridViewRow In grid_Facturas.Rows
-                    If Not c_marcar Then
-                        numero = dataGridRow.Cells("id_Factura").Value
-                    Else
-                        numero = dataGridRow.Cells("colId").Value
-                    End If
-                    EnvioAutomaticoVeriFactu_Facturacion(numero, tipo, c_marcar)
+                For Each numeroFila As Long In numeros
+                    EnvioAutomaticoVeriFactu_Facturacion(numeroFila, tipo, c_marcar)
                 Next
             Else
                 EnvioAutomaticoVeriFactu_tpv(-1, tipo, c_marcar, False)
