@@ -387,7 +387,7 @@ Partial Public Class Imprimir
                     Dim num_mostrar As String = ObtenerCodBarras(reader5("numarticulo"), reader5("tabla"))
                     ean = IIf(num_mostrar.Length > 0, num_mostrar & " - ", "") & ean
                 End If
-                linea = LineaDetallesNuevo(printPrecioFormatoUnit, numCaracteres, reader5(CAMPO_DESCRIPCION), ean, FormatNumber(imp, numdecimales, False, False, False), FormatNumber(num, numdecimales, False, False, False), PrecioUnit)
+                linea = LineaDetallesNuevo(printPrecioFormatoUnit, numCaracteres, reader5(CAMPO_DESCRIPCION), ean, FormatNumber(num, numdecimales, False, False, False), FormatNumber(imp, numdecimales, False, False, False), PrecioUnit)
                 impresion.IrTabs()
                 impresion.EscribirLetras(linea)
                 impresion.EscribirLinea("")
@@ -515,7 +515,7 @@ Partial Public Class Imprimir
                     ' toward zero.
                     importeBase = CDbl(Math.Truncate(100D * CDec(importeBase)) / 100D)
 
-                    If importeBase = CAMPO_SIN_VALOR Then
+                    If importeBase <> CAMPO_SIN_VALOR Then
                         textoDesglose = textoDesglose & LineaDesglose(numCaracteres, reader6("TIpo") & PORCENTAJE, FormatNumber(importeBase, numdecimales, False, False, False), FormatNumber(importecuota, numdecimales, False, False, False)) & LINEA_VACIA
                         impresion.DetalleImpuestos(reader6("TIpo") & PORCENTAJE, FormatNumber(importeBase, numdecimales, False, False, False), FormatNumber(importecuota, numdecimales, False, False, False))
                     End If
@@ -561,7 +561,7 @@ Partial Public Class Imprimir
                         ' Mid is 1-based. A 90-character text at width 37 prints from positions 1,
                         ' 38 and 75 as pieces of 37, 37 and 16 characters. This branch is only
                         ' reached when the text is longer than the width.
-                        While i < linea_aux.Length
+                        While i <= linea_aux.Length
                             linea = Mid(linea_aux, i, numCaracteres)
 
                             impresion.EscribirLinea(linea)
@@ -619,7 +619,7 @@ Partial Public Class Imprimir
                 If linea_aux.Length > 0 Then
                     If (linea_aux.Length > numCaracteres) Then
                         Dim i As Integer = 1
-                        While i < linea_aux.Length
+                        While i <= linea_aux.Length
                             linea = Mid(linea_aux, i, numCaracteres)
 
                             impresion.EscribirLinea(linea)
