@@ -76,7 +76,7 @@ Partial Public Class Imprimir
             Dim rutaImagen As String = ""
             ' The resource logo stays in place unless a configured logo row exists.
             If drImagen.Read = True Then
-                rutaImagen = Application.StartupPath + "\img\logoticket.jpg"
+                rutaImagen = Application.StartupPath + "\img\"
                 logoTicket = New PictureBox
                 logoTicket.Width = 10
                 logoTicket.Height = 10
