@@ -22,6 +22,7 @@ Partial Public Class frmReimpresion
                 Dim tam As Size = New Size(Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
                 Dim frm As frmTicketRegalo = New frmTicketRegalo(Me.bd, Me.ut, tam, point, gridVentas.Rows(e.RowIndex).Cells("numero").Value, False, modoTicketRegalo)
                 frm.ShowDialog()
+                frm.Dispose()
             End If
 
         End If
