@@ -59,7 +59,7 @@ Partial Public Class frmReimpresion
     ''' when it ends up True.
     ''' </summary>
     Sub TieneActivadoTicketbai(ByVal bd As ConexionBD.ConexionBD)
-        Dim cad As String = "select verifactu from empresa2"
+        Dim cad As String = "select verifactu, ticketbai from empresa2"
 
         Dim dtr As DataTableReader = bd.ConsultaBD_DataTableReader(cad)
         If dtr.Read Then
@@ -121,12 +121,12 @@ Partial Public Class frmReimpresion
         dtr.Close()
 
         Dim enviadas As Integer = 0
-        cad = "SELECT  .verifactu_estado   FROM [PresupuestosClientes] with (nolock) where numfactura like 'boleta%'"
+        cad = "SELECT  verifactu_estado   FROM [PresupuestosClientes] with (nolock) where numfactura like 'boleta%'"
         dtr = bd.ConsultaBD_DataTableReader(cad)
         Do While dtr.Read
             ' InStr gives the position of "OK", not 1, so a state of "ENVIADO OK" adds 9. Only
             ' whether the total stays zero matters.
-            enviadas = enviadas + IIf(IsDBNull(dtr.Item(".verifactu_estado")) = True, 0, InStr(dtr.Item(".verifactu_estado").ToString.ToUpper(), "OK"))
+            enviadas = enviadas + IIf(IsDBNull(dtr.Item("verifactu_estado")) = True, 0, InStr(dtr.Item("verifactu_estado").ToString.ToUpper(), "OK"))
 
         Loop
         dtr.Close()
