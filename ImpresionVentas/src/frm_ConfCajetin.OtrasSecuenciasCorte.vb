@@ -16,7 +16,7 @@ Partial Public Class frm_ConfCajetin
         fr_OtrasSecuencias.Visible = True
         ' Column 1 must hold a value, because ToString on a null cell throws.
         ' CargarOtrasSecuenciasCorte puts an empty string there.
-        Dim Info_Cols As String() = Split(grid_Otras.CurrentRow.Cells(1).Value.ToString, "")
+        Dim Info_Cols As String() = Split(grid_Otras.CurrentRow.Cells(1).Value.ToString, ",")
 
         ' Tag holds the name of the button that opened the panel, set in cmdOtras_Click. It picks
         ' the serial, parallel or USB text boxes. Any other Tag fills no boxes, but the sequence
@@ -107,7 +107,7 @@ Partial Public Class frm_ConfCajetin
     End Sub
     Private Sub gridCortePapel_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridCortePapel.CellClick
         frCortePapel.Visible = True
-        Dim Info_Cols As String() = Split(gridCortePapel.CurrentRow.Cells(1).Value.ToString, "")
+        Dim Info_Cols As String() = Split(gridCortePapel.CurrentRow.Cells(1).Value.ToString, ",")
 
         If Info_Cols.Length > 0 Then
             TextBox34.Text = Info_Cols(0)
