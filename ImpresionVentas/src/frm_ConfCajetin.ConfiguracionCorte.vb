@@ -45,7 +45,7 @@ Partial Public Class frm_ConfCajetin
     End Sub
 
     Private Sub CargarConfiguracionCorte()
-        ' The panel stays ColorNieto unless a row for this terminal is found.
+        ' The panel stays ColorNieto unless the row for this terminal holds a cut setup.
         Panel9.BackColor = ColorNieto
 
         Dim conjuntoConfCaj As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT * FROM configtrabajo WHERE terminal = '" & Replace(terminal, "'", "''") & "'")
@@ -72,7 +72,7 @@ Partial Public Class frm_ConfCajetin
             ' The sequence is stored as parts joined by "-"; for example, "27-105" fills TextBox34
             ' with 27 and TextBox35 with 105.
             If IsDBNull(conjuntoConfCaj.Item("trsecuencia")) = False And conjuntoConfCaj.Item("trsecuencia").ToString.Length > 0 Then
-                If UBound(Split(conjuntoConfCaj.Item("trsecuencia"), "-")) > 0 Then
+                If UBound(Split(conjuntoConfCaj.Item("trsecuencia"), "-")) >= 0 Then
                     TextBox34.Text = Split(conjuntoConfCaj.Item("trsecuencia"), "-")(0)
                 End If
 
@@ -95,8 +95,10 @@ Partial Public Class frm_ConfCajetin
                 End If
             End If
 
-            Panel9.BackColor = ColorFoco
-            Button11.Text = "Quitar Corte Automatico"
+            If conjuntoConfCaj.Item("trtipo").ToString = "Cortar" Then
+                Panel9.BackColor = ColorFoco
+                Button11.Text = "Quitar Corte Automatico"
+            End If
         End If
     End Sub
 #End Region
