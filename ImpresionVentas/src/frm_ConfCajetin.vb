@@ -49,7 +49,7 @@ Partial Public Class frm_ConfCajetin
             If datos_ext.Contains("Cajón:") = True Then
                 opt_CajonSinImp.Checked = True
                 Me.txtPuerto.Text = dtr.Item("datos_extra").ToString.Substring(6)
-                txtComando.Text = dtr.Item("impresora")
+                txtComando.Text = impresora
                 Panel_SinImp.BackColor = ColorFoco
             ElseIf datos_ext = "Com1" Or datos_ext = "Com2" Or datos_ext = "Com3" Or datos_ext = "Com4" Then
                 ' Each preset's fields are joined with "|" and compared with the stored command;
@@ -61,13 +61,13 @@ Partial Public Class frm_ConfCajetin
                         Panel2.BackColor = ColorFoco
                     Else
                         Panel3.BackColor = ColorFoco
-                        ' Indexes 0 to 4 need at least five "|"-separated fields, or an
-                        ' IndexOutOfRangeException is raised.
+                        ' Indexes 1 to 4 are read only when the value has that many
+                        ' "|"-separated fields.
                         TextBox11.Text = Split(dtr.Item("impresora"), "|", 9)(0)
-                        TextBox12.Text = Split(dtr.Item("impresora"), "|", 9)(1)
-                        TextBox13.Text = Split(dtr.Item("impresora"), "|", 9)(2)
-                        TextBox14.Text = Split(dtr.Item("impresora"), "|", 9)(3)
-                        TextBox15.Text = Split(dtr.Item("impresora"), "|", 9)(4)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 1 Then TextBox12.Text = Split(dtr.Item("impresora"), "|", 9)(1)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 2 Then TextBox13.Text = Split(dtr.Item("impresora"), "|", 9)(2)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 3 Then TextBox14.Text = Split(dtr.Item("impresora"), "|", 9)(3)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 4 Then TextBox15.Text = Split(dtr.Item("impresora"), "|", 9)(4)
                     End If
                 End If
             ElseIf datos_ext = "LPT1" Or datos_ext = "LPT2" Then
@@ -79,10 +79,10 @@ Partial Public Class frm_ConfCajetin
                     Else
                         Panel6.BackColor = ColorFoco
                         TextBox16.Text = Split(dtr.Item("impresora"), "|", 9)(0)
-                        TextBox17.Text = Split(dtr.Item("impresora"), "|", 9)(1)
-                        TextBox18.Text = Split(dtr.Item("impresora"), "|", 9)(2)
-                        TextBox19.Text = Split(dtr.Item("impresora"), "|", 9)(3)
-                        TextBox20.Text = Split(dtr.Item("impresora"), "|", 9)(4)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 1 Then TextBox17.Text = Split(dtr.Item("impresora"), "|", 9)(1)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 2 Then TextBox18.Text = Split(dtr.Item("impresora"), "|", 9)(2)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 3 Then TextBox19.Text = Split(dtr.Item("impresora"), "|", 9)(3)
+                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 4 Then TextBox20.Text = Split(dtr.Item("impresora"), "|", 9)(4)
                     End If
                 End If
             Else
@@ -90,7 +90,7 @@ Partial Public Class frm_ConfCajetin
                 opt_USB.Checked = True
                 ' This branch also catches an empty or unrecognised datos_extra, so USB is the
                 ' default option.
-                If dtr.Item("impresora") = "" Then
+                If impresora = "" Then
                     Panel8.BackColor = ColorFoco
                 Else
                     If dtr.Item("impresora") = TextBox41.Text & "|" & TextBox42.Text & "|" & TextBox43.Text & "|" & TextBox44.Text & "|" & TextBox45.Text Then
@@ -101,10 +101,10 @@ Partial Public Class frm_ConfCajetin
                         Else
                             ' Each field is set only when the split is long enough, so a shorter
                             ' value leaves the other fields with their previous text.
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) > 0 Then TextBox29.Text = Split(dtr.Item("impresora"), "|", 9)(0)
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) > 1 Then TextBox30.Text = Split(dtr.Item("impresora"), "|", 9)(1)
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) > 2 Then TextBox31.Text = Split(dtr.Item("impresora"), "|", 9)(2)
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) > 3 Then TextBox32.Text = Split(dtr.Item("impresora"), "|", 9)(3)
+                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 0 Then TextBox29.Text = Split(dtr.Item("impresora"), "|", 9)(0)
+                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 1 Then TextBox30.Text = Split(dtr.Item("impresora"), "|", 9)(1)
+                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 2 Then TextBox31.Text = Split(dtr.Item("impresora"), "|", 9)(2)
+                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 3 Then TextBox32.Text = Split(dtr.Item("impresora"), "|", 9)(3)
                             If (UBound(Split(dtr.Item("impresora"), "|", 9)) < 4) = False Then TextBox33.Text = Split(dtr.Item("impresora"), "|", 9)(4)
                         End If
                     End If
