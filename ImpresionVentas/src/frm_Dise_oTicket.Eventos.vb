@@ -15,21 +15,21 @@ Partial Public Class frm_DiseñoTicket
             Else
                 Dim caja As TextBox = CType(Me.Controls.Find(Lookups.StringTable.GetString(25461) & CStr(indice), Lookups.NumericConstants.GetInteger(12116) <> 0)(Lookups.NumericConstants.GetInteger(12120)), TextBox)
                 sql = Lookups.StringTable.GetString(25560) & CStr(indice) & Lookups.StringTable.GetString(209)
-                sql = sql & Lookups.StringTable.GetString(25579) & caja.Text & Lookups.StringTable.GetString(209)
+                sql = sql & Lookups.StringTable.GetString(25579) & caja.Text.Replace("'", "''") & Lookups.StringTable.GetString(209)
                 bd.Insert_BD_Local(Lookups.StringTable.GetString(25531), sql, "")
             End If
             indice = indice + Lookups.NumericConstants.GetInteger(12124)
         Loop While indice <= Lookups.NumericConstants.GetInteger(12128)
         If If(ct_datos_16.TextLength > Lookups.NumericConstants.GetInteger(12132), 1, 0) = Lookups.NumericConstants.GetInteger(12136) Then
             sql = Lookups.StringTable.GetString(25560) & CStr(Lookups.NumericConstants.GetInteger(12140)) & Lookups.StringTable.GetString(209)
-            sql = sql & Lookups.StringTable.GetString(25579) & ct_datos_16.Text & Lookups.StringTable.GetString(209)
+            sql = sql & Lookups.StringTable.GetString(25579) & ct_datos_16.Text.Replace("'", "''") & Lookups.StringTable.GetString(209)
             bd.Insert_BD_Local(Lookups.StringTable.GetString(25531), sql, "")
         Else
             Dim linea As Integer = Lookups.NumericConstants.GetInteger(12144)
             indice = Lookups.NumericConstants.GetInteger(12148)
             Do While indice < ct_datos_16.TextLength
                 sql = Lookups.StringTable.GetString(25560) & CStr(linea) & Lookups.StringTable.GetString(209)
-                sql = sql & Lookups.StringTable.GetString(25579) & Mid(ct_datos_16.Text, indice + Lookups.NumericConstants.GetInteger(12152), Lookups.NumericConstants.GetInteger(12156)) & Lookups.StringTable.GetString(209)
+                sql = sql & Lookups.StringTable.GetString(25579) & Mid(ct_datos_16.Text, indice + Lookups.NumericConstants.GetInteger(12152), Lookups.NumericConstants.GetInteger(12156)).Replace("'", "''") & Lookups.StringTable.GetString(209)
                 bd.Insert_BD_Local(Lookups.StringTable.GetString(25531), sql, "")
                 linea = linea + Lookups.NumericConstants.GetInteger(12160)
                 If linea = Lookups.NumericConstants.GetInteger(12164) Then linea = linea + Lookups.NumericConstants.GetInteger(12168)
