@@ -13,7 +13,7 @@ Public Class frm_Impresoras
         Get
             'Aquí definimos nuestro objeto de la clase principal (refleja nuestra ventana). 
             'Debemos ver si es la primera vez que llamamos o no a nuestro proceso/programa
-            If singleInstance Is Nothing Then
+            If singleInstance Is Nothing OrElse singleInstance.IsDisposed Then
                 'Si es la primera vez
                 singleInstance = New frm_Impresoras(_bd, disco, proc)
             Else
@@ -88,6 +88,7 @@ Public Class frm_Impresoras
                 fr_AltaImpresora.Visible = False
                 frSeleccion.Visible = True
                 cmdEliminar.Visible = False
+                fm_boton.Visible = False
                 accion = ""
             End If
         End If
@@ -153,6 +154,9 @@ Public Class frm_Impresoras
         fr_AltaImpresora.Visible = True
         accion = StringTable.String_Encriptado(43652)
         tipo = StringTable.String_Encriptado(3031)
+        Modelo = 0
+        TipoImp = 0
+        fuente = ""
         lblTitAlta.Text = StringTable.String_Encriptado(43677) & cmdTickets.Text & StringTable.String_Encriptado(3497)
         cargarImpresoraSel()
     End Sub
@@ -171,6 +175,7 @@ Public Class frm_Impresoras
         ' 0 and, because of the inversion in guardarDatos, technology 1.
         Modelo = 0
         TipoImp = 0
+        fuente = ""
         lblTitAlta.Text = StringTable.String_Encriptado(43677) & cmdListados.Text & StringTable.String_Encriptado(3497)
         cargarImpresoraSel()
     End Sub
@@ -230,19 +235,27 @@ Public Class frm_Impresoras
                     ' These codes must match the Modelo values set in cmdEpson_Click,
                     ' cmdSamsung_Click and cmdOtros_Click.
                     Case 25
+                        Modelo = 25
+                        fuente = StringTable.String_Encriptado(39670)
                         cmdEpson.BackColor = Color.Yellow
                     Case 24
+                        Modelo = 24
+                        fuente = StringTable.String_Encriptado(39755)
                         cmdSamsung.BackColor = Color.Yellow
                     Case 1
+                        Modelo = 1
+                        fuente = ""
                         cmdOtros.BackColor = Color.Yellow
                 End Select
                 frTipo.Visible = True
                 ' True in this column means thermal. It is the inverse of TipoImp, where 0 means
                 ' thermal.
                 If db.Item(StringTable.String_Encriptado(42408)) = True Then
+                    TipoImp = 0
                     cmdTermica.BackColor = Color.Yellow
                     cmdMatricial.BackColor = Color.White
                 Else
+                    TipoImp = 1
                     cmdTermica.BackColor = Color.White
                     cmdMatricial.BackColor = Color.Yellow
                 End If
@@ -257,6 +270,11 @@ Public Class frm_Impresoras
             ' With no saved row, modificacion is False, so guardarDatos will insert instead of
             ' update.
             txtImpresora.Text = ""
+            cmdEpson.BackColor = Color.White
+            cmdSamsung.BackColor = Color.White
+            cmdOtros.BackColor = Color.White
+            cmdTermica.BackColor = Color.White
+            cmdMatricial.BackColor = Color.White
             frTipo.Visible = False
             frModelo.Visible = False
             cmdEliminar.Visible = False
