@@ -105,7 +105,7 @@ Partial Public Class GenerarListado
         Dim dt As DataTableReader = _connection.ConsultaBD_DataTableReader(select_config)
 
         If dt.Read Then
-            resultado = True
+            resultado = Not IsDBNull(dt.Item("pd_mostrar_texto_factura")) AndAlso CBool(dt.Item("pd_mostrar_texto_factura"))
         End If
         dt.Close()
 
