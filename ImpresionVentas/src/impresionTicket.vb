@@ -88,8 +88,11 @@ Partial Public Class impresionTicket
                 If (StartDocPrinter(hPrinter, 1, di)) Then
                     If (StartPagePrinter(hPrinter)) Then
                         PrinterOpen = True
+                    Else
+                        EndDocPrinter(hPrinter)
                     End If
                 End If
+                If Not PrinterOpen Then ClosePrinter(hPrinter)
             End If
         End If
         Dim abierta As Boolean
@@ -384,9 +387,9 @@ Partial Public Class impresionTicket
 
 #Region "diseno del tiket de venta"
     Private Sub Diseno1(ByVal Cantidad As String, ByVal Descripcion As String, ByVal PrecioUnit As String, ByVal PrecioTotal As String)
-        ' Pass 0 prints the description. Each of the passes 1 to 3 prints the quantity and price
+        ' Pass 0 prints the description. Pass 1 prints the quantity and price
         ' row.
-        For i = 0 To 3
+        For i = 0 To 1
             If i = 0 Then
                 AlignLeft()
                 EscribirLinea(Descripcion)
