@@ -56,8 +56,7 @@ Partial Public Class EnviarCorreo
                 _label = Literals.GetText(71885)
                 _footer = Literals.GetText(71976)
                 _header = Literals.GetText(70729)
-            Case 10
-            Case 12
+            Case 10, 12
                 _label = Literals.GetText(72017)
                 _footer = Literals.GetText(72118)
                 _header = Literals.GetText(70729)
