@@ -20,7 +20,7 @@ Partial Public Class EnviarCorreo
     ''' tipoVenta.
     ''' </summary>
     Public Sub EnviarTicketDigital(tipoVenta As String)
-        Dim selecConfiguracion As Boolean = True
+        Dim selecConfiguracion As Boolean = False
         ' Or does not short-circuit, so all three settings are read, and each must be non-Nothing
         ' or .Length throws.
         If _servidorSmtp.Length = 0 Or _usuarioSmtp.Length = 0 Or _claveSmtp.Length = 0 Then
@@ -52,9 +52,11 @@ Partial Public Class EnviarCorreo
                     Dim listAdjunto As New List(Of String)
                     listAdjunto.Add(nomArchivo)
                     _correoActual = New MailSender(SenderName, _servidorSmtp, _usuarioSmtp, _claveSmtp, asuntoCorreo, mensaje, destinatario, listAdjunto)
-                    ' SendMail runs through a ThreadStart, so its result is not seen here and the
-                    ' thread is only polled until it ends.
-                    _hiloEnvio = New Thread(New ThreadStart(AddressOf _correoActual.SendMail))
+                    ' SendMail runs through a ThreadStart that keeps its result in envioCorrecto, and
+                    ' the thread is only polled until it ends.
+                    Dim correoTicket As MailSender = _correoActual
+                    Dim envioCorrecto As Boolean = False
+                    _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoTicket.SendMail()))
                     _hiloEnvio.Start()
                     Dim texto As String = "Enviando ticket de " & tipoVenta
                     ' The thread is started before this call, so sending may already be under way
@@ -80,9 +82,15 @@ Partial Public Class EnviarCorreo
 
                         End Try
                     End If
-                    _ventanaEspera = New frmEspera("¡Correo enviado!")
-                    _ventanaEspera.Espera_Retardo()
-                    _ventanaEspera.Show()
+                    If envioCorrecto Then
+                        _ventanaEspera = New frmEspera("¡Correo enviado!")
+                        _ventanaEspera.Espera_Retardo()
+                        _ventanaEspera.Show()
+                    Else
+                        Dim mensajeError As String = "El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
+                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente."
+                        MsgBox(mensajeError, vbOKOnly + vbCritical, "Información no enviada")
+                    End If
                 Else
 
                 End If
@@ -93,7 +101,7 @@ Partial Public Class EnviarCorreo
     ''' Sends the registration file using nomRemitente as the sender name instead of SenderName.
     ''' </summary>
     Public Sub EnviarFicheroRegistro(nomCliente As String, nomPrograma As String, webEmpresa As String, nomRemitente As String)
-        Dim selecConfiguracion As Boolean = True
+        Dim selecConfiguracion As Boolean = False
         If _servidorSmtp.Length = 0 Or _usuarioSmtp.Length = 0 Or _claveSmtp.Length = 0 Then
             Dim FormEnvioEmail As New frmOpciones(_conexionBD, _utilidades, True)
             If FormEnvioEmail.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -115,7 +123,9 @@ Partial Public Class EnviarCorreo
                     Dim listAdjunto As New List(Of String)
                     listAdjunto.Add(nomArchivo)
                     _correoActual = New MailSender(nomRemitente, _servidorSmtp, _usuarioSmtp, _claveSmtp, asuntoCorreo, mensaje, destinatario, listAdjunto)
-                    _hiloEnvio = New Thread(New ThreadStart(AddressOf _correoActual.SendMail))
+                    Dim correoEnvio As MailSender = _correoActual
+                    Dim envioCorrecto As Boolean = False
+                    _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoEnvio.SendMail()))
                     _hiloEnvio.Start()
                     Dim texto As String = "Enviando archivo de registro"
                     ToggleWaitForm(False)
@@ -134,9 +144,14 @@ Partial Public Class EnviarCorreo
 
                         End Try
                     End If
-                    _ventanaEspera = New frmEspera("¡Correo enviado!")
-                    _ventanaEspera.Espera_Retardo()
-                    _ventanaEspera.Show()
+                    If envioCorrecto Then
+                        _ventanaEspera = New frmEspera("¡Correo enviado!")
+                        _ventanaEspera.Espera_Retardo()
+                        _ventanaEspera.Show()
+                    Else
+                        MsgBox("El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
+                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente.", vbOKOnly + vbCritical, "Información no enviada")
+                    End If
                 Else
 
                 End If
@@ -147,7 +162,7 @@ Partial Public Class EnviarCorreo
     ''' Sends the layaway statement at nomArchivo, with a fixed subject.
     ''' </summary>
     Public Sub EnviarAbono()
-        Dim selecConfiguracion As Boolean = True
+        Dim selecConfiguracion As Boolean = False
         If _servidorSmtp.Length = 0 Or _usuarioSmtp.Length = 0 Or _claveSmtp.Length = 0 Then
             Dim FormEnvioEmail As New frmOpciones(_conexionBD, _utilidades, True)
             If FormEnvioEmail.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -168,7 +183,9 @@ Partial Public Class EnviarCorreo
                     Dim listAdjunto As New List(Of String)
                     listAdjunto.Add(nomArchivo)
                     _correoActual = New MailSender(SenderName, _servidorSmtp, _usuarioSmtp, _claveSmtp, asuntoCorreo, mensaje, destinatario, listAdjunto)
-                    _hiloEnvio = New Thread(New ThreadStart(AddressOf _correoActual.SendMail))
+                    Dim correoEnvio As MailSender = _correoActual
+                    Dim envioCorrecto As Boolean = False
+                    _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoEnvio.SendMail()))
                     _hiloEnvio.Start()
                     Dim texto As String = "Enviando mensaje de estado de abono"
                     ToggleWaitForm(False)
@@ -187,9 +204,14 @@ Partial Public Class EnviarCorreo
 
                         End Try
                     End If
-                    _ventanaEspera = New frmEspera("¡Correo enviado!")
-                    _ventanaEspera.Espera_Retardo()
-                    _ventanaEspera.Show()
+                    If envioCorrecto Then
+                        _ventanaEspera = New frmEspera("¡Correo enviado!")
+                        _ventanaEspera.Espera_Retardo()
+                        _ventanaEspera.Show()
+                    Else
+                        MsgBox("El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
+                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente.", vbOKOnly + vbCritical, "Información no enviada")
+                    End If
                 Else
 
                 End If
@@ -200,7 +222,7 @@ Partial Public Class EnviarCorreo
     ''' Sends the order at nomArchivo, with a fixed subject.
     ''' </summary>
     Public Sub EnviarPedido()
-        Dim selecConfiguracion As Boolean = True
+        Dim selecConfiguracion As Boolean = False
         If _servidorSmtp.Length = 0 Or _usuarioSmtp.Length = 0 Or _claveSmtp.Length = 0 Then
             Dim FormEnvioEmail As New frmOpciones(_conexionBD, _utilidades, True)
             If FormEnvioEmail.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -221,7 +243,9 @@ Partial Public Class EnviarCorreo
                     Dim listAdjunto As New List(Of String)
                     listAdjunto.Add(nomArchivo)
                     _correoActual = New MailSender(SenderName, _servidorSmtp, _usuarioSmtp, _claveSmtp, asuntoCorreo, mensaje, destinatario, listAdjunto)
-                    _hiloEnvio = New Thread(New ThreadStart(AddressOf _correoActual.SendMail))
+                    Dim correoEnvio As MailSender = _correoActual
+                    Dim envioCorrecto As Boolean = False
+                    _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoEnvio.SendMail()))
                     _hiloEnvio.Start()
                     Dim texto As String = "Enviando mensaje de pedido"
                     ToggleWaitForm(False)
@@ -238,9 +262,14 @@ Partial Public Class EnviarCorreo
                         ' and the confirmation window is not shown.
                         System.IO.File.Delete(nomArchivo)
                     End If
-                    _ventanaEspera = New frmEspera("¡Correo enviado!")
-                    _ventanaEspera.Espera_Retardo()
-                    _ventanaEspera.Show()
+                    If envioCorrecto Then
+                        _ventanaEspera = New frmEspera("¡Correo enviado!")
+                        _ventanaEspera.Espera_Retardo()
+                        _ventanaEspera.Show()
+                    Else
+                        MsgBox("El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
+                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente.", vbOKOnly + vbCritical, "Información no enviada")
+                    End If
                 Else
 
                 End If
@@ -252,7 +281,7 @@ Partial Public Class EnviarCorreo
     ''' blocked until SendMail returns.
     ''' </summary>
     Public Sub EnviarMensajeConfirmacion(direccion As String, asunto As String, mensaje As String, nomEmpleado As String)
-        Dim selecConfiguracion As Boolean = True
+        Dim selecConfiguracion As Boolean = False
         If _servidorSmtp.Length = 0 Or _usuarioSmtp.Length = 0 Or _claveSmtp.Length = 0 Then
             Dim FormEnvioEmail As New frmOpciones(_conexionBD, _utilidades, True)
             If FormEnvioEmail.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -283,7 +312,7 @@ Partial Public Class EnviarCorreo
     ''' Unlike the confirmation sender, the address is not validated and no attachment is used.
     ''' </summary>
     Public Sub EnviarMensajeSimple(direccion As String, asunto As String, mensaje As String, nomEmpleado As String)
-        Dim selecConfiguracion As Boolean = True
+        Dim selecConfiguracion As Boolean = False
         If _servidorSmtp.Length = 0 Or _usuarioSmtp.Length = 0 Or _claveSmtp.Length = 0 Then
             Dim FormEnvioEmail As New frmOpciones(_conexionBD, _utilidades, True)
             If FormEnvioEmail.ShowDialog = Windows.Forms.DialogResult.OK Then
