@@ -48,7 +48,12 @@ Public Class frmImportePresupuesto
 
         If txtImporte.Text.Length > 0 Then
             ' An empty box skips the conversion and keeps the 0 set in Load.
-            importe = CDbl(txtImporte.Text)
+            Try
+                importe = CDbl(txtImporte.Text)
+            Catch ex As Exception
+                txtImporte.Focus()
+                Exit Sub
+            End Try
         End If
         ' Setting DialogResult closes the modal form and makes ShowDialog return OK.
         DialogResult = DialogResult.OK
