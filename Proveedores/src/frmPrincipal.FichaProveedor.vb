@@ -19,7 +19,7 @@ Partial Public Class frmPrincipal
             txtNombre.Text = IIf(IsDBNull(Fila.Cells(NOMBRE_COMERCIAL).Value), "", Fila.Cells(NOMBRE_COMERCIAL).Value)
             txtCIF.Text = IIf(IsDBNull(Fila.Cells(CIF).Value), "", Fila.Cells(CIF).Value)
             txtTelefono.Text = IIf(IsDBNull(Fila.Cells(TELEFONO).Value), "", Fila.Cells(TELEFONO).Value)
-            txtContacto.Text = IIf(IsDBNull(Fila.Cells(NOMBRE_CONTACTO).Value), "", Fila.Cells(APELLIDOS_CONTACTO).Value)
+            txtContacto.Text = IIf(IsDBNull(Fila.Cells(NOMBRE_CONTACTO).Value), "", Fila.Cells(NOMBRE_CONTACTO).Value)
             txtMovil.Text = IIf(IsDBNull(Fila.Cells(MOVIL).Value), "", Fila.Cells(MOVIL).Value)
             txtEmail.Text = IIf(IsDBNull(Fila.Cells(EMAIL).Value), "", Fila.Cells(EMAIL).Value)
             txtWeb.Text = IIf(IsDBNull(Fila.Cells(WEB).Value), "", Fila.Cells(WEB).Value)
@@ -135,7 +135,7 @@ Partial Public Class frmPrincipal
         If (fila < 0) Or (fila >= gridProveedores.Rows.Count) Then
             fila = 0
         End If
-        If fila > -1 Then
+        If fila > -1 AndAlso fila < gridProveedores.Rows.Count Then
             Me.gridProveedores.ClearSelection()
             ' Setting CurrentCell moves CurrentRow to the clicked row, which is the row
             ' LoadSelectedProvider reads. A column-header click (RowIndex -1) falls back to row 0.
@@ -159,6 +159,7 @@ Partial Public Class frmPrincipal
             Cantidad = IIf(IsDBNull(reg("N")), 0, reg("N"))
             Cantidad = Cantidad + 1
         End If
+        reg.Close()
         Return (Cantidad)
     End Function
     Private Function ValidateForm() As Boolean
