@@ -263,6 +263,7 @@ Partial Public Class frmPrincipal
             End If
 
         End If
+        c_forpago.Close()
     End Sub
 
     Private Sub OpenFacebook(sender As Object, e As EventArgs) Handles picFacebook.Click
