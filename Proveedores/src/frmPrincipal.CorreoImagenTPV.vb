@@ -40,7 +40,7 @@ Partial Public Class frmPrincipal
         ElseIf txtAsunto.Text.Length <= 0 Then
             Dim resp As MsgBoxResult = MsgBox("El asunto del mensaje está vacío. ¿Desea continuar?", MsgBoxStyle.YesNo, "Enviar correo")
             txtAsunto.Focus()
-            enviar = False
+            enviar = (resp = MsgBoxResult.Yes)
         ElseIf txtMensajeCorreo.Text.Length <= 0 Then
             MsgBox("No ha indicado mensaje, no es necesario hacer nada mas")
             txtMensajeCorreo.Focus()
@@ -126,6 +126,7 @@ Partial Public Class frmPrincipal
 
         End If
 
+        rs.Close()
         Return usa
     End Function
 
