@@ -65,10 +65,10 @@ Partial Public Class ConexionBD
     Private Function ReabrirConexion() As ConexionBD
 
         Dim idCliente As Long = 5
-        Dim FicheroConfig As String = ObtenerIDClienteYBD(idCliente)
+        Dim FicheroConfig As String = conexion.ConnectionString
         If FicheroConfig.Length > 0 Then
-            conexion = New System.Data.OleDb.OleDbConnection(FicheroConfig)
             Try
+                conexion.Close()
                 conexion.Open()
             Catch ex As Exception
                 MsgBox(ex.ToString, vbOKOnly)
@@ -87,6 +87,7 @@ Partial Public Class ConexionBD
 
         If (nombreServidorBD.Length > 0 And instanciaBD.Length > 0) Then
             Dim aConexion As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Jet OLEDB:Database Password=<password>;Data Source=belmemex_master.accdb")
+            Dim oDR As System.Data.OleDb.OleDbDataReader = Nothing
             Try
                 aConexion.Open()
                 Dim oConexion As New ConexionBD(aConexion, 0, 0)
@@ -95,7 +96,6 @@ Partial Public Class ConexionBD
                 strConsulta = strConsulta & "SERVIDOR_BD = '" & nombreServidorBD.Replace("'", "''") & "' "
                 strConsulta = strConsulta & "AND INSTANCIA_BD = '" & instanciaBD.Replace("'", "''") & "'"
 
-                Dim oDR As System.Data.OleDb.OleDbDataReader
                 oDR = oConexion.ConsultaBD(strConsulta)
                 If oDR.Read Then
                     idCliente = oDR("ID_TIENDA")
@@ -104,7 +104,10 @@ Partial Public Class ConexionBD
                 oDR.Close()
                 aConexion.Close()
             Catch ex As Exception
-
+                MsgBox(ex.ToString, vbOKOnly)
+            Finally
+                If oDR IsNot Nothing Then oDR.Close()
+                aConexion.Close()
             End Try
 
         End If
@@ -134,6 +137,13 @@ Partial Public Class ConexionBD
             If esConectorADO Then
                 If ex.ErrorCode = -2147467259 Then
                     Dim aConexion As ConexionBD = ReabrirConexion()
+                    Try
+                        Comando_open.Dispose()
+                        Comando_open = New System.Data.OleDb.OleDbCommand(consulta, conexion)
+                        resultConsulta = Comando_open.ExecuteReader
+                    Catch ex2 As Exception
+                        MsgBox(ex2.ToString, vbOKOnly)
+                    End Try
                 End If
             End If
         Catch ex As Exception
@@ -182,11 +192,10 @@ Partial Public Class ConexionBD
         Dim Comando_open As New System.Data.OleDb.OleDbCommand
 
         Try
-            consulta = Regex.Replace(consulta, "#([0-9]{4}[-][0-9]{2}[-][0-9]{2})#", "#$1 00:00:00#", RegexOptions.IgnoreCase)
-            consulta = Regex.Replace(consulta, "='([Tt][Rr][Uu][Ee])'", "=True", RegexOptions.IgnoreCase)
-
             'CHEQUEO CAMBIO DE IDIOMA PARA WINDOWS A ESPAÑOL
             If esConectorADO Then
+                consulta = Regex.Replace(consulta, "#([0-9]{4}[-][0-9]{2}[-][0-9]{2})#", "#$1 00:00:00#", RegexOptions.IgnoreCase)
+                consulta = Regex.Replace(consulta, "='([Tt][Rr][Uu][Ee])'", "=True", RegexOptions.IgnoreCase)
                 consulta = consulta.Replace("dm", "d/m")
 
             End If
@@ -201,6 +210,10 @@ Partial Public Class ConexionBD
 
                 If ex.ErrorCode = -2147467259 Then
                     Dim aConexion As ConexionBD = ReabrirConexion()
+                End If
+                If Resp = MsgBoxResult.Retry Then
+                    Comando_open.Dispose()
+                    Return GrabacionBD(consulta)
                 End If
             End If
 
@@ -230,11 +243,13 @@ Partial Public Class ConexionBD
         Dim arCampos_Valores() As String
         arCampos_Valores = Microsoft.VisualBasic.Split(Campos_Valores, ";")
 
+        Dim ultimo As Integer = -1
         For i = 0 To UBound(arCampos_Valores) - 1
             If (InStr(arCampos_Valores(i), "@") > 0) Then
+                ultimo = i
                 Continue For
             Else
-                arCampos_Valores(i - 1) += arCampos_Valores(i)
+                arCampos_Valores(ultimo) += ";" + arCampos_Valores(i)
                 arCampos_Valores(i) = ""
             End If
         Next
@@ -248,14 +263,14 @@ Partial Public Class ConexionBD
         If arCampos_Valores(0) <> "" Then
             arCampos_Valores1(0) = Split(arCampos_Valores(0), "@")(0)
             Dim s = arCampos_Valores(0).Substring(InStr(arCampos_Valores(0), "@"))
-            arCampos_Valores2(0) = s.Replace("@", "'").Replace(";", " ; ")
+            arCampos_Valores2(0) = s.Replace("@", "'")
             strCondición = arCampos_Valores1(0)
         End If
         For i = 1 To UBound(arCampos_Valores) - 1
             If arCampos_Valores(i) <> "" Then
                 arCampos_Valores1(i) = Split(arCampos_Valores(i), "@")(0)
                 Dim s = arCampos_Valores(i).Substring(InStr(arCampos_Valores(i), "@"))
-                arCampos_Valores2(i) = s.Replace("@", "'").Replace(";", " ; ")
+                arCampos_Valores2(i) = s.Replace("@", "'")
                 strCondición += "," + arCampos_Valores1(i)
             End If
         Next
@@ -286,11 +301,13 @@ Partial Public Class ConexionBD
         Dim arCampos_Valores() As String
         arCampos_Valores = Microsoft.VisualBasic.Split(If(esListaSet, "", Campos_Valores), ";")
 
+        Dim ultimo As Integer = -1
         For i = 0 To UBound(arCampos_Valores) - 1
             If (InStr(arCampos_Valores(i), "@") > 0) Then
+                ultimo = i
                 Continue For
             Else
-                arCampos_Valores(i - 1) += arCampos_Valores(i)
+                arCampos_Valores(ultimo) += ";" + arCampos_Valores(i)
                 arCampos_Valores(i) = ""
             End If
         Next
@@ -304,7 +321,7 @@ Partial Public Class ConexionBD
             If arCampos_Valores(i) <> "" Then
                 arCampos_Valores1(i) = Split(arCampos_Valores(i), "@")(0)
                 Dim s = arCampos_Valores(i).Substring(InStr(arCampos_Valores(i), "@"))
-                arCampos_Valores2(i) = s.Replace("@", "'").Replace(";", " ; ")
+                arCampos_Valores2(i) = s.Replace("@", "'")
             End If
         Next
 
@@ -325,7 +342,7 @@ Partial Public Class ConexionBD
         If UCase(condicion).StartsWith("WHERE ") Then condicion = Trim(condicion.Substring(6))
 
         If esConectorADO Then
-            If condicion <> "" Then condicion = " WHERE " + condicion
+            If condicion <> "" Then condicion = " WHERE (" + condicion + ")"
         Else
             If condicion <> "" Then
                 If LCase(condicion).Contains(" and ") Then
@@ -342,9 +359,9 @@ Partial Public Class ConexionBD
                         End If
                     Next
 
-                    condicion = " WHERE " + ncond
+                    condicion = " WHERE (" + ncond + ")"
                 Else
-                    condicion = " WHERE " + condicion
+                    condicion = " WHERE (" + condicion + ")"
                 End If
             End If
         End If
@@ -372,7 +389,7 @@ Partial Public Class ConexionBD
                 condicion = condicion.Replace("md", "m/d")
 
             End If
-            condicion = " WHERE " + condicion
+            condicion = " WHERE (" + condicion + ")"
         End If
 
         If idCliente > 0 Then condicion = condicion & IIf(condicion.Length = 0, " WHERE ", " and ") & "ID_CLIENTE = " & idCliente
@@ -612,7 +629,7 @@ Partial Public Class ConexionBD
         sConsultaI = ""
         If DetalleModificacion = "" Then
             sConsultaI = "INSERT INTO INCIDENCIAS (FECHA_INCIDENCIA, HORA_INCIDENCIA,COD_INCIDENCIA, ID_TABLA_AFECTADA ,CONDICION_CAMBIO, textolibre, CODIGO_EMPLEADO_AUTOR) VALUES ('"
-            sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & textolibreincidencia & "'," & codEmpleado_Autor & ");"
+            sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & Replace(textolibreincidencia, "'", "''") & "'," & codEmpleado_Autor & ");"
             GrabacionBD(sConsultaI)
         Else
             PrimaryKey = Split(DetalleModificacion, ";")(1)
@@ -621,7 +638,7 @@ Partial Public Class ConexionBD
 
             If TomarValores(Tabla, condicion, cadenaValores, PrimaryKey, valorPrimaryKey, CampoC, CampoTratamiento, CampoV, ConsultaC, valorCampoTratamiento, ConsultaV, valorFinal) = True Then
                 sConsultaI = "INSERT INTO INCIDENCIAS (FECHA_INCIDENCIA, HORA_INCIDENCIA,COD_INCIDENCIA, ID_TABLA_AFECTADA, CONDICION_CAMBIO, CAMPO_PRIMARY_KEY, valor_CampoPK, CAMPO_CAMBIADO, VALOR_CAMPO_INICIAL, CAMPO_CAMBIADO2, VALOR_CAMPO_INICIAL2, textolibre, CODIGO_EMPLEADO_AUTOR ) VALUES ('"
-                sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoTratamiento & "','" & CampoV & "','" & valorCampoTratamiento & "','" & ConsultaV & "','" & textolibreincidencia & "'," & codEmpleado_Autor & ");"
+                sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoTratamiento & "','" & CampoV & "','" & valorCampoTratamiento & "','" & ConsultaV & "','" & Replace(textolibreincidencia, "'", "''") & "'," & codEmpleado_Autor & ");"
                 Dim resultado As Integer = GrabacionBD(sConsultaI)
             End If
         End If
