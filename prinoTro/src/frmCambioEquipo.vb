@@ -50,8 +50,8 @@ Partial Public Class frmCambioEquipo
                 _utilidades.RepararDatosTerminal("Resources.Scripts.script_RepararDatoCliUsuarios.sql")
                 _utilidades.RepararDatosTerminal("Resources.Scripts.script_RepararAsentamientos.sql")
                 _utilidades.RegOkWin()
-                blnRet = _utilidades.crearArchivo(Application.StartupPath & "bin_exit.mgr")
-                _utilidades.crearArchivo(Application.StartupPath & "bin_reiniciarapp.msg")
+                blnRet = _utilidades.crearArchivo(Path.Combine(Application.StartupPath, "bin_exit.mgr"))
+                _utilidades.crearArchivo(Path.Combine(Application.StartupPath, "bin_reiniciarapp.msg"))
                 Me.Panel2.Visible = False
                 ' The wait panel takes the place of the hidden input panel.
                 Me.frEspera.Left = Me.Panel2.Left : Me.frEspera.Top = Me.Panel2.Top
@@ -77,7 +77,7 @@ Partial Public Class frmCambioEquipo
         Dim _cons As String = "select max(cli_usuario) as lid from cli_usuarios"
         Dim cmb1 As OleDbCommand = New OleDbCommand(_cons, Embedded.NumberGenerator.Connection)
         Dim reg1 As OleDbDataReader = cmb1.ExecuteReader
-        If reg1.Read() Then _id = CStr(reg1(0))
+        If reg1.Read() AndAlso Not reg1.IsDBNull(0) Then _id = CStr(reg1(0))
         reg1.Close() : cmb1.Dispose()
         _cons = "Select lid from Clientes WHERE cli = ?"
         cmb1 = New OleDbCommand(_cons, Embedded.NumberGenerator.Connection)
@@ -129,12 +129,14 @@ Partial Public Class frmCambioEquipo
             ' The base URL already ends in "?", so the query is appended as is and sent as a GET.
             _pp = _webmail & cad
             Dim _peticion As WebRequest = WebRequest.Create(_pp)
-            Dim _respuesta As WebResponse = _peticion.GetResponse
-            Dim _lector As New StreamReader(_respuesta.GetResponseStream)
-            Dim _mens As String = _lector.ReadToEnd()
-            _retornoDatos = _mens
-            EnviarMail = True
-            _lector.Close() : _respuesta.Close()
+            Using _respuesta As WebResponse = _peticion.GetResponse
+                Using _lector As New StreamReader(_respuesta.GetResponseStream)
+                    Dim _mens As String = _lector.ReadToEnd()
+                    _retornoDatos = _mens
+                    EnviarMail = True
+                    _lector.Close() : _respuesta.Close()
+                End Using
+            End Using
         End If
     End Function
 
