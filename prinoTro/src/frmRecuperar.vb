@@ -163,6 +163,7 @@ Partial Public Class frmRecuperar
         ' Fades from white at the top to frHijo's own BackColor at the bottom.
         Dim degradado As New Drawing2D.LinearGradientBrush(New Point(x, y), New Point(x, y + alto), colorArriba, colorAbajo)
         e.Graphics.FillRectangle(degradado, x, y, ancho, alto)
+        degradado.Dispose()
         y += alto + 1
     End Sub
 
