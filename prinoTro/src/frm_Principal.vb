@@ -57,6 +57,7 @@ Partial Public Class frm_Principal
     Private Sub cmdSolicitar_Click_1(sender As System.Object, e As System.EventArgs) Handles cmdSolicitar.Click
         Dim ventana As New frmSolicitar("")
         Dim resultado As DialogResult = ventana.ShowDialog()
+        ventana.Dispose()
 
     End Sub
 
@@ -64,6 +65,7 @@ Partial Public Class frm_Principal
         Dim frContra As New frmRecuperar
         ' Whatever the dialog returns becomes this window's result, and the window closes.
         Me.DialogResult = frContra.ShowDialog
+        frContra.Dispose()
         Me.Close()
 
     End Sub
@@ -71,6 +73,7 @@ Partial Public Class frm_Principal
     Private Sub cmdRegistrar_Click_1(sender As System.Object, e As System.EventArgs) Handles cmdRegistrar.Click
         Dim frRegistrar As New frm_Registro(NumberGenerator.Connection, NumberGenerator.ProcessCode, NumberGenerator.UnitCode)
         Me.DialogResult = frRegistrar.ShowDialog
+        frRegistrar.Dispose()
         Me.Close()
 
     End Sub
@@ -88,6 +91,7 @@ Partial Public Class frm_Principal
         Dim pincel As New Drawing2D.LinearGradientBrush(New Point(posX, posY), New Point(posX, posY + alto), colorInicio, colorFin)
 
         e.Graphics.FillRectangle(pincel, posX, posY, ancho, alto)
+        pincel.Dispose()
 
         posY += alto + 20
     End Sub
