@@ -136,6 +136,7 @@ Public Class frm_Registro
         'e es el evento de pintar
         Dim graphics As System.Drawing.Graphics = e.Graphics
         graphics.FillRectangle(brushDegradado2, Y, X, ancho, alto)
+        brushDegradado2.Dispose()
         X = X + (alto + 0)
 
     End Sub
