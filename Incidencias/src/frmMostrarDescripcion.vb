@@ -51,7 +51,7 @@ Public Class frmMostrarDescripcion
             Dim frm As New frmCambiaEstadoIncidencia(FilaActual.Cells("Id").Value, FilaActual.Cells("Cliente").Value, FilaActual.Cells("Descripcion").Value)
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                descripcion = "El cliente " & 1 & vbCrLf
+                descripcion = "El cliente " & FilaActual.Cells("Cliente").Value & vbCrLf
                 descripcion = descripcion & "Usuario: " & usuario_logeado.codigo & vbCrLf
                 descripcion = descripcion & "el día " & DateTime.Now.ToString(Formatofecha) & vbCrLf
                 descripcion = descripcion & "a las " & DateTime.Now.ToShortTimeString & vbCrLf
