@@ -40,6 +40,7 @@ Partial Public Class frmPrincipal
                 cfg.Insert_BD_Local("", "", "")
             End If
         End If
+        rs.Close()
     End Sub
 
     Private Sub frmPrincipal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
