@@ -108,6 +108,7 @@ Partial Public Class frmPrincipal
             idIncidencia = IIf(IsDBNull(res("nextIncidencia")), 0, res("nextIncidencia"))
             cBD.Update_BD_Local("constantes", "nextIncidencia=" & (idIncidencia + 1) & "", "")
         End If
+        res.Close()
 
         Return idIncidencia
     End Function
