@@ -133,7 +133,7 @@ Public Class frmCajaInicial
     Private Sub cmd_Aceptar_Click(sender As Object, e As EventArgs) Handles cmd_Aceptar.Click
 
         ' With an empty box the dialog stays open and campoSalida keeps its previous value.
-        If txtCajaInicial.Text.Length > 0 Then
+        If txtCajaInicial.Text.Length > 0 AndAlso IsNumeric(txtCajaInicial.Text) Then
 
             Me.campoSalida = CDbl(txtCajaInicial.Text)
 
