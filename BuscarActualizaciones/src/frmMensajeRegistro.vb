@@ -31,7 +31,7 @@ Public Class frmMensajeRegistro
         ' seconds after tmrCerrar starts.
         If cont > 2211 Then
             Me.Close()
-            tmrCerrar.Enabled = True
+            tmrCerrar.Enabled = False
         End If
     End Sub
 
