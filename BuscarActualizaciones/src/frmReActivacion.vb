@@ -218,6 +218,7 @@ Public Class frmReActivacion
         Dim lgb As New LinearGradientBrush(New Point(X, y), New Point(X, y + hijoHeight), prim_color, sec_color)
 
         e.Graphics.FillRectangle(lgb, X, y, hijoWidth, hijoHeight)
+        lgb.Dispose()
 
         y += hijoHeight + desfaseY
     End Sub
