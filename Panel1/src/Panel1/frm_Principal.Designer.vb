@@ -48,7 +48,7 @@ Partial Class frm_Principal
         Me.fr_cabecera.Controls.Add(Me.lblTitulo)
         Me.fr_cabecera.Location = New System.Drawing.Point(6, 5)
         Me.fr_cabecera.Name = "fr_cabecera"
-        Me.fr_cabecera.Size = New System.Drawing.Size(448, 39)
+        Me.fr_cabecera.Size = New System.Drawing.Size(422, 39)
         Me.fr_cabecera.TabIndex = 5
         '
         'ImagenTitulo
@@ -119,7 +119,7 @@ Partial Class frm_Principal
         Me.frHijo.Controls.Add(Me.fr_Principal)
         Me.frHijo.Location = New System.Drawing.Point(6, 45)
         Me.frHijo.Name = "frHijo"
-        Me.frHijo.Size = New System.Drawing.Size(448, 258)
+        Me.frHijo.Size = New System.Drawing.Size(448, 317)
         Me.frHijo.TabIndex = 6
         '
         'fr_Principal
@@ -131,14 +131,14 @@ Partial Class frm_Principal
         Me.fr_Principal.Controls.Add(Me.Label2)
         Me.fr_Principal.Location = New System.Drawing.Point(4, 4)
         Me.fr_Principal.Name = "fr_Principal"
-        Me.fr_Principal.Size = New System.Drawing.Size(440, 250)
+        Me.fr_Principal.Size = New System.Drawing.Size(440, 309)
         Me.fr_Principal.TabIndex = 2
         '
         'Panel3
         '
         Me.Panel3.Controls.Add(Me.Label4)
         Me.Panel3.Controls.Add(Me.cmdRecuperar)
-        Me.Panel3.Location = New System.Drawing.Point(68, 150)
+        Me.Panel3.Location = New System.Drawing.Point(4, 229)
         Me.Panel3.Name = "Panel3"
         Me.Panel3.Size = New System.Drawing.Size(300, 76)
         Me.Panel3.TabIndex = 8
@@ -175,7 +175,7 @@ Partial Class frm_Principal
         Me.Panel2.Controls.Add(Me.cmdRegistrar)
         Me.Panel2.Location = New System.Drawing.Point(4, 150)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(64, 76)
+        Me.Panel2.Size = New System.Drawing.Size(430, 76)
         Me.Panel2.TabIndex = 7
         '
         'Label3
@@ -210,7 +210,7 @@ Partial Class frm_Principal
         Me.Panel1.Controls.Add(Me.cmdSolicitar)
         Me.Panel1.Location = New System.Drawing.Point(5, 63)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(132, 76)
+        Me.Panel1.Size = New System.Drawing.Size(430, 76)
         Me.Panel1.TabIndex = 6
         '
         'Label1
@@ -256,7 +256,7 @@ Partial Class frm_Principal
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White
-        Me.ClientSize = New System.Drawing.Size(458, 319)
+        Me.ClientSize = New System.Drawing.Size(458, 378)
         Me.Controls.Add(Me.fr_cabecera)
         Me.Controls.Add(Me.fr_botones)
         Me.Controls.Add(Me.frHijo)
