@@ -154,6 +154,8 @@ Public Class frm_Registro
             End If
 
         End If
+        dr14.Close()
+        cmd13.Dispose()
         Return version
     End Function
 
@@ -179,6 +181,7 @@ Public Class frm_Registro
         ' colour.
         Dim gradiente As New System.Drawing.Drawing2D.LinearGradientBrush(New Point(startY, startX), New Point(startY, (startX + sizeY)), color1, color2)
         e.Graphics.FillRectangle(gradiente, startY, startX, sizeX, sizeY)
+        gradiente.Dispose()
         startX = startX + (sizeY + 5)
     End Sub
     Private Sub Label2_Paint(sender As Object, e As PaintEventArgs) Handles Label2.Paint, Label4.Paint, Label3.Paint, Label1.Paint, Label8.Paint, Label7.Paint, Label9.Paint, Label10.Paint, Label11.Paint, Label12.Paint
