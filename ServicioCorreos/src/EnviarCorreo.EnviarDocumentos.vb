@@ -32,12 +32,13 @@ Partial Public Class EnviarCorreo
 
                 ' Esperar un tiempo a que se cree el archivo (si se renderiza el fichero)
                 Dim contador As Long = 0
-                ' The limit counts File.Exists checks, not milliseconds. The loop has no pause, so
-                ' the real wait depends on how fast those checks run.
+                ' The limit is in milliseconds; the loop pauses briefly between File.Exists checks.
                 Const tiempoEspera As Long = 5000
+                Dim reloj As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
 
                 While contador < tiempoEspera And Not File.Exists(nomArchivo)
-                    contador += 1
+                    System.Threading.Thread.Sleep(10)
+                    contador = reloj.ElapsedMilliseconds
                 End While
 
                 If File.Exists(nomArchivo) Then
@@ -56,7 +57,9 @@ Partial Public Class EnviarCorreo
                     Shipment = New Envio(CompanyName, SmtpServer, SmtpUser, SmtpPassword2, nombre, asunto, destinatario, listaArchivos, _database, Attachments)
                     ' Enviar runs on its own thread so the UI thread can keep handling messages
                     ' while the wait form is shown.
-                    _sendThread = New System.Threading.Thread(AddressOf Shipment.Enviar)
+                    Dim envioActual As Envio = Shipment
+                    Dim enviado As Boolean = False
+                    _sendThread = New System.Threading.Thread(New System.Threading.ThreadStart(Sub() enviado = envioActual.Enviar()))
                     _sendThread.Start()
 
                     Dim etiqueta As String = m37 & tipoVenta
@@ -89,11 +92,16 @@ Partial Public Class EnviarCorreo
 
                     'activamos la espera
 
-                    _waitForm = New Utilidades.frmEspera(m72)
-                    ' The m72 form is shown non-modally after every send, whether or not Enviar
-                    ' succeeded. No result is read back from the thread.
-                    _waitForm.Espera_Retardo()
-                    _waitForm.Show()
+                    ' The m72 form is shown non-modally when Enviar succeeded; otherwise the m48
+                    ' warning is shown.
+                    If enviado Then
+                        _waitForm = New Utilidades.frmEspera(m72)
+                        _waitForm.Espera_Retardo()
+                        _waitForm.Show()
+                    Else
+                        Dim CadAviso As String = m48
+                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
+                    End If
 
                 Else
                     'cancelar y salir
@@ -126,9 +134,11 @@ Partial Public Class EnviarCorreo
                 ' Esperar un tiempo a que se cree el archivo (si se renderiza el fichero)
                 Dim contador As Long = 0
                 Const tiempoEspera As Long = 5000
+                Dim reloj As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
 
                 While contador < tiempoEspera And Not File.Exists(nomArchivo)
-                    contador += 1
+                    System.Threading.Thread.Sleep(10)
+                    contador = reloj.ElapsedMilliseconds
                 End While
 
                 If File.Exists(nomArchivo) Then
@@ -147,7 +157,9 @@ Partial Public Class EnviarCorreo
                     'creamos el objeto envio
 
                     Shipment = New Envio(CompanyName, SmtpServer, SmtpUser, SmtpPassword2, nombre, asunto, destinatario, listaArchivos, _database, Attachments)
-                    _sendThread = New System.Threading.Thread(AddressOf Shipment.Enviar)
+                    Dim envioActual As Envio = Shipment
+                    Dim enviado As Boolean = False
+                    _sendThread = New System.Threading.Thread(New System.Threading.ThreadStart(Sub() enviado = envioActual.Enviar()))
                     _sendThread.Start()
 
                     Dim etiqueta As String = m37 & tipoVenta
@@ -173,9 +185,14 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    _waitForm = New Utilidades.frmEspera(m72)
-                    _waitForm.Espera_Retardo()
-                    _waitForm.Show()
+                    If enviado Then
+                        _waitForm = New Utilidades.frmEspera(m72)
+                        _waitForm.Espera_Retardo()
+                        _waitForm.Show()
+                    Else
+                        Dim CadAviso As String = m48
+                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
+                    End If
                 Else
                     'cancelar y salir
                 End If
@@ -207,9 +224,11 @@ Partial Public Class EnviarCorreo
                 ' Esperar un tiempo a que se cree el archivo (si se renderiza el fichero)
                 Dim contador As Long = 0
                 Const tiempoEspera As Long = 5000
+                Dim reloj As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
 
                 While contador < tiempoEspera And Not File.Exists(nomArchivo)
-                    contador += 1
+                    System.Threading.Thread.Sleep(10)
+                    contador = reloj.ElapsedMilliseconds
                 End While
 
                 If File.Exists(nomArchivo) Then
@@ -226,7 +245,9 @@ Partial Public Class EnviarCorreo
                     'creamos el objeto envio
 
                     Shipment = New Envio(nomRemitente, SmtpServer, SmtpUser, SmtpPassword2, asunto, Cuerpo, destinatario, listaArchivos, _database, Attachments)
-                    _sendThread = New System.Threading.Thread(AddressOf Shipment.Enviar)
+                    Dim envioActual As Envio = Shipment
+                    Dim enviado As Boolean = False
+                    _sendThread = New System.Threading.Thread(New System.Threading.ThreadStart(Sub() enviado = envioActual.Enviar()))
                     _sendThread.Start()
 
                     Dim etiqueta As String = m92
@@ -252,9 +273,14 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    _waitForm = New Utilidades.frmEspera(m72)
-                    _waitForm.Espera_Retardo()
-                    _waitForm.Show()
+                    If enviado Then
+                        _waitForm = New Utilidades.frmEspera(m72)
+                        _waitForm.Espera_Retardo()
+                        _waitForm.Show()
+                    Else
+                        Dim CadAviso As String = m48
+                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
+                    End If
                 Else
                     'cancelar y salir
                 End If
@@ -287,9 +313,11 @@ Partial Public Class EnviarCorreo
                 ' Esperar un tiempo a que se cree el archivo (si se renderiza el fichero)
                 Dim contador As Long = 0
                 Const tiempoEspera As Long = 5000
+                Dim reloj As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
 
                 While contador < tiempoEspera And Not File.Exists(nomArchivo)
-                    contador += 1
+                    System.Threading.Thread.Sleep(10)
+                    contador = reloj.ElapsedMilliseconds
                 End While
 
 
@@ -302,7 +330,9 @@ Partial Public Class EnviarCorreo
                     'creamos el objeto envio
 
                     Shipment = New Envio(CompanyName, SmtpServer, SmtpUser, SmtpPassword2, nombre, asunto, destinatario, listaArchivos, _database, Attachments)
-                    _sendThread = New System.Threading.Thread(AddressOf Shipment.Enviar)
+                    Dim envioActual As Envio = Shipment
+                    Dim enviado As Boolean = False
+                    _sendThread = New System.Threading.Thread(New System.Threading.ThreadStart(Sub() enviado = envioActual.Enviar()))
                     _sendThread.Start()
 
                     Dim etiqueta As String = m34 & m05
@@ -327,9 +357,14 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    _waitForm = New Utilidades.frmEspera(m72)
-                    _waitForm.Espera_Retardo()
-                    _waitForm.Show()
+                    If enviado Then
+                        _waitForm = New Utilidades.frmEspera(m72)
+                        _waitForm.Espera_Retardo()
+                        _waitForm.Show()
+                    Else
+                        Dim CadAviso As String = m48
+                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
+                    End If
                 Else
                     'cancelar y salir
                 End If
@@ -363,9 +398,11 @@ Partial Public Class EnviarCorreo
                 ' Esperar un tiempo a que se cree el archivo (si se renderiza el fichero)
                 Dim contador As Long = 0
                 Const tiempoEspera As Long = 5000
+                Dim reloj As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
 
                 While contador < tiempoEspera And Not File.Exists(nomArchivo)
-                    contador += 1
+                    System.Threading.Thread.Sleep(10)
+                    contador = reloj.ElapsedMilliseconds
                 End While
 
                 If File.Exists(nomArchivo) Then
@@ -379,7 +416,9 @@ Partial Public Class EnviarCorreo
                     'creamos el objeto envio
 
                     Shipment = New Envio(CompanyName, SmtpServer, SmtpUser, SmtpPassword2, asunto, Cuerpo, destinatario, listaArchivos, _database, Attachments)
-                    _sendThread = New System.Threading.Thread(AddressOf Shipment.Enviar)
+                    Dim envioActual As Envio = Shipment
+                    Dim enviado As Boolean = False
+                    _sendThread = New System.Threading.Thread(New System.Threading.ThreadStart(Sub() enviado = envioActual.Enviar()))
                     _sendThread.Start()
 
                     Dim etiqueta As String = m97
@@ -405,9 +444,14 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    _waitForm = New Utilidades.frmEspera(m72)
-                    _waitForm.Espera_Retardo()
-                    _waitForm.Show()
+                    If enviado Then
+                        _waitForm = New Utilidades.frmEspera(m72)
+                        _waitForm.Espera_Retardo()
+                        _waitForm.Show()
+                    Else
+                        Dim CadAviso As String = m48
+                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
+                    End If
                 Else
                     'cancelar y salir
                 End If
@@ -537,6 +581,7 @@ Partial Public Class EnviarCorreo
         Dim isAlive As Boolean = True
         Do
             isAlive = _sendThread.IsAlive
+            If (_sendThread.ThreadState And (System.Threading.ThreadState.AbortRequested Or System.Threading.ThreadState.Aborted)) <> 0 Then cancelado = True
             Application.DoEvents()
 
             If Not isAlive Then
