@@ -3,9 +3,9 @@ Imports CodeLookup
 Partial Public Class EnviarCorreo
 
     ''' <summary>
-    ''' Only the listed types assign the three fields. Type 11 and any unlisted value leave them as
-    ''' they were, so the text from the previous call is reused (Nothing before any call). VB has no
-    ''' fall-through, so type 11 does not share type 13's text.
+    ''' Only the listed types assign the three fields. Any unlisted value leaves them as
+    ''' they were, so the text from the previous call is reused (Nothing before any call). Type 11
+    ''' shares type 13's text.
     ''' </summary>
     Private Sub SelectTemplate(ByVal _TipoCorreoSalida As Long)
         Select Case _TipoCorreoSalida
@@ -49,9 +49,7 @@ Partial Public Class EnviarCorreo
                 _leadText = StringTable2.GetString(79263)
                 Suffix = StringTable2.GetString(79354)
                 Separator = StringTable2.GetString(78107)
-            Case 11
-            ' Type 11 has an empty branch and ends up here with nothing assigned.
-            Case 13
+            Case 11, 13
                 _leadText = StringTable2.GetString(79395)
                 Suffix = StringTable2.GetString(79496)
                 Separator = StringTable2.GetString(78107)
