@@ -63,7 +63,7 @@ Public Class frmPlantillaReserva
     ''' </summary>
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As frmPlantillaReserva
         Get
-            If _InstanceCREAR Is Nothing Then
+            If _InstanceCREAR Is Nothing OrElse _InstanceCREAR.IsDisposed Then
                 _InstanceCREAR = New frmPlantillaReserva(_bd, _ut)
                 Return _InstanceCREAR
             Else
@@ -89,9 +89,9 @@ Public Class frmPlantillaReserva
         End If
         Dim c As DataTableReader = bd.ConsultaBD_DataTableReader(s)
         If (c.Read()) Then
-            If (System.IO.File.Exists(Application.StartupPath & "\Banderas\" & c("Bandera")) = True) Then
-                Bandera.Load(Application.StartupPath & "\Banderas\" & c("Bandera"))
-                Bandera.Visible = True
+            If (System.IO.File.Exists(Application.StartupPath & "\Banderas\" & c("Imagen")) = True) Then
+                Bandera.Load(Application.StartupPath & "\Banderas\" & c("Imagen"))
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
         On Error GoTo 0
@@ -152,12 +152,12 @@ Public Class frmPlantillaReserva
         Dim d As DataTableReader = bd.ConsultaBD_DataTableReader(q)
         If d.Read() Then
             Dim snombre As String = "Melrevio"
-            If (System.IO.File.Exists(System.Windows.Forms.Application.StartupPath + "\Plantillas\" + snombre + ".html") = True) Then
+            If (System.IO.File.Exists(System.Windows.Forms.Application.StartupPath + "\PlantillaBase.htm") = True) Then
                 ' Only rows with language 4 fill the editors. Any other row leaves them empty.
                 If d("IDIOMA") = 4 Then
-                    Dim referenciaPrincipal As String = System.Windows.Forms.Application.StartupPath + "\Plantillas\" + snombre + ".html"
+                    Dim referenciaPrincipal As String = System.Windows.Forms.Application.StartupPath + "\PlantillaBase.htm"
                     Dim html As String = System.IO.File.ReadAllText(referenciaPrincipal)
-                    referenciaPrincipal = System.Windows.Forms.Application.StartupPath + "\Plantillas\" + snombre + "Pie.html"
+                    referenciaPrincipal = System.Windows.Forms.Application.StartupPath + "\PiePlantillaBase.htm"
                     Dim pie As String = System.IO.File.ReadAllText(referenciaPrincipal)
                     EditorTituloP1.BodyHtml = String.Empty
                     EditorPieP1.BodyHtml = String.Empty
