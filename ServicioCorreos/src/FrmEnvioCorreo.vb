@@ -78,7 +78,7 @@ Public Class FrmEnvioCorreo
     ''' </summary>
     Public Shared ReadOnly Property Instance(_bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1, Optional _correo As String = "", Optional _mensaje As String = "") As FrmEnvioCorreo
         Get
-            If mInstancia Is Nothing Then
+            If mInstancia Is Nothing OrElse mInstancia.IsDisposed Then
                 mInstancia = New FrmEnvioCorreo(_bd, _ut, _correo, _mensaje)
             Else
                 mInstancia.Activate()
@@ -99,14 +99,15 @@ Public Class FrmEnvioCorreo
                 Me.lblEnviado.Visible = False
                 Dim m_envio As New Envio(Remitente, "", "", "", Asunto, editor.BodyHtml, Destinatario, Nothing, Me.bd, Remitente)
                 Dim e_env As Boolean = m_envio.Enviar
-                ' Shown once Enviar returns. An exception from the send skips this line and leaves
+                ' Shown only when Enviar returns True. An exception from the send skips this line and leaves
                 ' the label hidden.
-                Me.lblEnviado.Visible = True
+                Me.lblEnviado.Visible = e_env
             Else
                 MessageBox.Show(StringTable2.GetString(112916))
             End If
         Catch ex As Exception
             Dim e2 As Exception = ex
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
