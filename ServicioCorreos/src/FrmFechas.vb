@@ -15,7 +15,7 @@ Public Class FrmFechas
     ''' </summary>
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As FrmFechas
         Get
-            If m_vb6FormDefInstance Is Nothing Then
+            If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
                 m_vb6FormDefInstance = New FrmFechas(_bd, _ut)
             Else
                 m_vb6FormDefInstance.Activate()
@@ -90,7 +90,7 @@ Public Class FrmFechas
         If dtr.Read Then
             If IO.File.Exists(Application.StartupPath & "\Archivos\Drapeaux\" & dtr("FICTEC")) Then
                 Bandera.Load(Application.StartupPath & "\Archivos\Drapeaux\" & dtr("FICTEC"))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
         On Error GoTo 0
