@@ -37,7 +37,7 @@ Public Class FrmOpcionesEstadisticas
             ' file is missing, the logo stays hidden.
             If File.Exists(Application.StartupPath & My.Resources.Barra & dIma(My.Resources.imagenes_foto)) Then
                 Bandera.Load(Application.StartupPath & My.Resources.Barra & dIma(My.Resources.imagenes_foto))
-                Bandera.Visible = True
+                Bandera.Visible = (Bandera.Image IsNot Nothing)
             End If
         End If
 
@@ -157,6 +157,7 @@ Public Class FrmOpcionesEstadisticas
             Dim nuevaCop As New FrmEstadisticas(_bd, _ut, nuevo.fechaDesde, nuevo.fechaHasta)
             nuevaCop.Show()
         End If
+        nuevo.Dispose()
 
 
     End Sub
