@@ -67,12 +67,12 @@ Public Class FrmSelPlantilla
     End Sub
 
     ''' <summary>
-    ''' Only the first call builds the form. Later calls ignore _bd and _ut and just bring the
+    ''' Only the first call, or the first after the form is closed, builds the form. Later calls ignore _bd and _ut and just bring the
     ''' existing form to the front.
     ''' </summary>
     Public Shared ReadOnly Property Instance(_bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1) As FrmSelPlantilla
         Get
-            If (_frmInstance Is Nothing) Then
+            If (_frmInstance Is Nothing OrElse _frmInstance.IsDisposed) Then
                 _frmInstance = New FrmSelPlantilla(_bd, _ut)
             Else
                 _frmInstance.Activate()
@@ -102,7 +102,7 @@ Public Class FrmSelPlantilla
         If t.Read() Then
             If IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\Fotos\" & t("tf_foto")) Then
                 Bandera.Load(System.Windows.Forms.Application.StartupPath & "\Fotos\" & t("tf_foto"))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
         On Error GoTo 0
