@@ -19,7 +19,7 @@ Partial Public Class frmFiltro
     ''' </summary>
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _nomplantila As String) As frmFiltro
         Get
-            If _instance Is Nothing Then
+            If _instance Is Nothing OrElse _instance.IsDisposed Then
                 _instance = New frmFiltro(_bd, _ut, _nomplantila)
             Else
                 _instance.Activate()
@@ -83,7 +83,7 @@ Partial Public Class frmFiltro
 
     Private Sub CargarBandera()
         ' Any failure in the query or image load is skipped, and the flag stays hidden.
-        On Error Resume Next
+        On Error GoTo SinBandera
         ' The flag is cleared first so a failed lookup shows no flag rather than a stale one.
         Bandera.Image = Nothing
         Bandera.Visible = False
@@ -110,6 +110,10 @@ Partial Public Class frmFiltro
         End If
 
         On Error GoTo 0
+        Exit Sub
+SinBandera:
+        Bandera.Image = Nothing
+        Bandera.Visible = False
     End Sub
 
     Private Sub cmd_Salir_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_Salir.Click
@@ -185,14 +189,11 @@ Partial Public Class frmFiltro
             Dim mes As Integer
             Dim conMeses As String = ""
             For i = 0 To NDias
-                mes = Month(dtpDesde.Value) + i
-                If mes > 12 Then
-                    mes = Month(dtpDesde.Value) + (i - 12)
-                End If
-                conMeses &= "," & mes
+                mes = Month(dtpDesde.Value.AddDays(i))
+                conMeses &= " OR (MONTH(FECHANACIMIENTO) = " & mes & " AND DAY(FECHANACIMIENTO) = " & dtpDesde.Value.AddDays(i).Day & ")"
             Next
-            ' Mid from position 2 drops the leading comma left by the loop.
-            conMeses = Mid(conMeses, 2)
+            ' Mid from position 5 drops the leading " OR " left by the loop.
+            conMeses = Mid(conMeses, 5)
 
             Dim ndia As Integer = DateDiff("d", dtpDesde.Value, dtpHasta.Value)
             Dim dia As Integer
@@ -208,7 +209,7 @@ Partial Public Class frmFiltro
             Next
             condDias = Mid(condDias, 2)
 
-            wheresql &= " AND MONTH(FECHANACIMIENTO) IN (" & conMeses & ") AND DAY(FECHANACIMIENTO) IN (" & condDias & ")"
+            wheresql &= " AND (" & conMeses & ")"
 
             condicion = True
         End If
@@ -276,7 +277,7 @@ Partial Public Class frmFiltro
 
     Public Sub CargarDatosIniciales()
         ' A null DECIMALES_LITERALES means no decimals.
-        Dim mrs As DataTableReader = Connection.ConsultaBD_DataTableReader("SELECT DECIMALES_LITERALES FROM PARAMETROS")
+        Dim mrs As DataTableReader = Connection.ConsultaBD_DataTableReader("SELECT DECIMALES_LITERALES, IDIOMA FROM PARAMETROS")
         If mrs.Read() Then
             StoredValue = IIf(IsDBNull(mrs("idioma")), "", mrs("idioma"))
             DecimalDigits = IIf(IsDBNull(mrs("DECIMALES_LITERALES")), 0, mrs("DECIMALES_LITERALES"))
