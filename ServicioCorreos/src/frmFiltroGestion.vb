@@ -83,7 +83,7 @@ Public Class frmFiltroGestion
     ''' </summary>
     Shared ReadOnly Property Instance(ByVal _bd As Global.ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _nomplantila As String) As frmFiltro
         Get
-            If instancia Is Nothing Then
+            If instancia Is Nothing OrElse instancia.IsDisposed Then
                 instancia = New frmFiltro(_bd, _ut, _nomplantila)
             Else
                 instancia.Activate()
@@ -119,7 +119,7 @@ Public Class frmFiltroGestion
         If dRead.Read = True Then
             If System.IO.File.Exists(Application.StartupPath & StringTable2.GetString(105908) & dRead(StringTable2.GetString(105941))) Then
                 Bandera.Load(Application.StartupPath & StringTable2.GetString(105908) & dRead(StringTable2.GetString(105941)))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
 
