@@ -16,14 +16,14 @@ Partial Public Class frmListadoClientesGestion
 
         If Me.TipoProgramaSeleccionado.Length > 0 Then
             If Not Me.TipoProgramaSeleccionado.ToLower.Contains("order by") Then
-                sql = sql & " " & Me.TipoProgramaSeleccionado & "'"
+                sql = sql.Replace(" LIMIT ", " " & Me.TipoProgramaSeleccionado & " LIMIT ")
             End If
         End If
         sql = sql & " ;"
 
 
         If txtNroEnvios.Text.Length > 0 Then
-            sql = sql & " LIMIT " & CInt(Val(txtNroEnvios.Text))
+            sql = sql.Replace("LIMIT " & _batchSizeText & ";", "LIMIT " & CInt(Val(txtNroEnvios.Text)) & ";")
         End If
 
         'Reemplaza la cantidad de registros
@@ -31,8 +31,8 @@ Partial Public Class frmListadoClientesGestion
             ' Swaps the row limit only where the text still reads exactly "LIMIT <previous
             ' size>;".
             sql = sql.Replace("LIMIT " & _batchSizeText & ";", "LIMIT " & CInt(Val(txtNroRegistros.Text)) & ";")
-            ' Keeps this field equal to the number now in the query, so the next call's Replace
-            ' finds the same "LIMIT n;" text.
+            ' Keeps this field equal to the requested row count, so the next call's query starts
+            ' from "LIMIT n;" with that number.
             _batchSizeText = CStr(CInt(Val(txtNroRegistros.Text)))
         End If
 
@@ -68,7 +68,7 @@ Partial Public Class frmListadoClientesGestion
     Public Function IsValidEmail(ByVal email As String) As Boolean
         ' In Visual Basic Nothing equals String.Empty, so a null address also returns False here.
         If email = String.Empty Then Return False
-        Dim pattern As New Regex("[-0-9a-zA-Z.+_]+@[-0-9a-zA-Z.+_]+\.[a-zA-Z]{2,4}")
+        Dim pattern As New Regex("^[-0-9a-zA-Z.+_]+@[-0-9a-zA-Z.+_]+\.[a-zA-Z]{2,}$")
         Dim found As Match = pattern.Match(email)
         Return found.Success
     End Function
@@ -79,7 +79,7 @@ Partial Public Class frmListadoClientesGestion
         Me.grid_Clientes.Columns("Nombre").DisplayIndex = 2
         Me.grid_Clientes.Columns("Apellido").DisplayIndex = 3
         Me.grid_Clientes.Columns("Empresa").DisplayIndex = 4
-        Me.grid_Clientes.Columns("marcado").DisplayIndex = 5
+        Me.grid_Clientes.Columns("marcado").DisplayIndex = 0
     End Sub
 
     Private Sub ExportAllEmails(sender As Object, e As EventArgs) Handles cmdCopiarEmails.Click
@@ -126,7 +126,7 @@ Partial Public Class frmListadoClientesGestion
                             ' so a null address ends up with length 0 and is skipped.
                             Dim email As String = (If(reader("email"), "")).ToString().Trim()
                             If email.Length > 0 AndAlso Not email.Contains("'") AndAlso Not email.Contains(";") Then
-                                If IsWellFormedEmail(email) Then
+                                If IsValidEmail(email) Then
                                     writer.WriteLine(email)
                                 End If
                             End If
@@ -276,13 +276,13 @@ Partial Public Class frmListadoClientesGestion
     End Sub
 
     ''' <summary>
-    ''' Sorting clears every mark, and the counter box gets a text message instead of a number.
+    ''' Sorting clears every mark, and the counter box is reset to zero.
     ''' </summary>
     Private Sub ClearAllChecks(sender As Object, e As EventArgs) Handles grid_Clientes.Sorted
         For Each row As DataGridViewRow In Me.grid_Clientes.Rows
             row.Cells("marcado").Value = ""
         Next
-        Me.txtEmailsSeleccionados.Text = "Correos verificados"
+        Me.txtEmailsSeleccionados.Text = "0"
     End Sub
 
     Private Sub AdvanceProgress(sender As Object, e As EventArgs) Handles tmrEspera.Tick
