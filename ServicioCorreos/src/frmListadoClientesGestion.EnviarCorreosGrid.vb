@@ -36,7 +36,7 @@ Partial Public Class frmListadoClientesGestion
                     GuardarHistoricoEnvios(-1, StringTable2.GetString(127086), email, StringTable2.GetString(127089) & AsuntoCorreo, 1)
 
                     Dim sentencia As String = ""
-                    sentencia = StringTable2.GetString(126942) & (email) & StringTable2.GetString(270)
+                    sentencia = StringTable2.GetString(126942) & (email.Replace("'", "''")) & StringTable2.GetString(270)
                     sentencia += StringTable2.GetString(100074) & System.DateTime.Now.ToShortDateString() & StringTable2.GetString(270)
                     Dim consulta As Integer = _database.Insert_BD_Local(StringTable2.GetString(127128), sentencia, "")
 
@@ -78,10 +78,10 @@ Partial Public Class frmListadoClientesGestion
         Dim sentencia As String = StringTable2.GetString(322) & ObtenerSiguienteCodigoHistorico() & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(341) & codDestinatario & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(364) & tipoDestinatario & StringTable2.GetString(270)
-        sentencia += StringTable2.GetString(389) & direccion & StringTable2.GetString(270)
+        sentencia += StringTable2.GetString(389) & direccion.Replace("'", "''") & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(410) & System.DateTime.Now.ToString(strFormato) & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(423) & System.DateTime.Now.ToShortTimeString & StringTable2.GetString(270)
-        sentencia += StringTable2.GetString(434) & descripcion & StringTable2.GetString(270)
+        sentencia += StringTable2.GetString(434) & descripcion.Replace("'", "''") & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(469) & codEmpleado & StringTable2.GetString(270)
 
         _database.Insert_BD_Local(StringTable2.GetString(494), sentencia, "")
@@ -143,10 +143,16 @@ Partial Public Class frmListadoClientesGestion
         Dim factory As New ChannelFactory(Of ServicioCorreosWCF.IService1)(tcpBinding, tcpEndpoint)
 
         Dim channel As ServicioCorreosWCF.IService1 = factory.CreateChannel()
-        If channel.EstaActivo Then
-            Dim res = channel.ActualizarCreditos(ClaveServicio, ListaDestinatarios.Count)
-        End If
-        CType(channel, IClientChannel).Close()
+        Try
+            If channel.EstaActivo Then
+                Dim res = channel.ActualizarCreditos(ClaveServicio, ListaDestinatarios.Count)
+            End If
+            CType(channel, IClientChannel).Close()
+            factory.Close()
+        Finally
+            CType(channel, IClientChannel).Abort()
+            factory.Abort()
+        End Try
 
         'ACTUALIZAR CREDITOS EN LOCAL.
         Dim creditosUsados As Integer = _database.GrabacionBD(StringTable2.GetString(123424) & ListaDestinatarios.Count & StringTable2.GetString(123568) & ListaDestinatarios.Count)
@@ -183,13 +189,13 @@ Partial Public Class frmListadoClientesGestion
 
         Dim strSentencia As String = ""
         strSentencia = StringTable2.GetString(99979) & codigo & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(99994) & remitente & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(100015) & destinatario & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(100042) & asunto & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(99994) & remitente.Replace("'", "''") & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(100015) & destinatario.Replace("'", "''") & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(100042) & asunto.Replace("'", "''") & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100057) & mensajeLimpiado & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100074) & System.DateTime.Now.ToShortDateString() & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100087) & System.DateTime.Now.ToShortTimeString & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(100098) & 202 & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(100098) & estado & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100113) & cliente & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100130) & tipo & StringTable2.GetString(270)
         _database.Insert_BD_Local(StringTable2.GetString(100162), strSentencia, "")
@@ -269,7 +275,8 @@ Partial Public Class frmListadoClientesGestion
 
     Private Sub OnNroEnviosChanged(sender As Object, e As EventArgs) Handles txtNroEnvios.TextChanged
         If txtNroEnvios.Text.Length > 0 Then
-            LoadShipmentCounts(CInt(txtNroEnvios.Text))
+            Dim nroEnvios As Integer
+            If Integer.TryParse(txtNroEnvios.Text, nroEnvios) Then LoadShipmentCounts(nroEnvios)
         Else
             Label14.Text = StringTable2.GetString(127227)
         End If
@@ -326,7 +333,8 @@ Partial Public Class frmListadoClientesGestion
     End Sub
 
     Private Sub OnContarEnviosChanged(sender As Object, e As EventArgs) Handles txtContarEnvios.TextChanged
-        If txtContarEnvios.Text.Length > 0 Then LoadShipmentCounts(CInt(txtContarEnvios.Text))
+        Dim contarEnvios As Integer
+        If txtContarEnvios.Text.Length > 0 AndAlso Integer.TryParse(txtContarEnvios.Text, contarEnvios) Then LoadShipmentCounts(contarEnvios)
 
     End Sub
 End Class
