@@ -19,9 +19,9 @@ Partial Public Class frmListadoClientesGestion
         If drDatos.Read Then
             Label14.Text = "Registros en BD " & vubicacion & ": " & IIf(IsDBNull(drDatos("NumeroRegistros")), 0, drDatos("NumeroRegistros"))
             Label4.Tag = (IIf(IsDBNull(drDatos("NumeroRegistros")), 0, drDatos("NumeroRegistros")))
-            ' Pending is the total held in lblRegistrosBD.Tag minus this unsent count. For
-            ' example, a total of 500 with 120 unsent shows 380.
-            lblPendiente.Text = "Pendiente de Envio: " & CLng(lblRegistrosBD.Tag) - (IIf(IsDBNull(drDatos("NumeroRegistros")), 0, drDatos("NumeroRegistros")))
+            ' Pending is this unsent count. For
+            ' example, a total of 500 with 120 unsent shows 120.
+            lblPendiente.Text = "Pendiente de Envio: " & (IIf(IsDBNull(drDatos("NumeroRegistros")), 0, drDatos("NumeroRegistros")))
         End If
 
         ' Closes the reader whether or not a row was read.
