@@ -113,9 +113,9 @@ Partial Public Class frmListadoClientesGestion
 
         ' If neither text is found in the connection string, _databaseKind stays Nothing, so later
         ' code must allow for an unset value.
-        If UCase(_database.conexion.ConnectionString).Contains("ixvovel") Then
+        If UCase(_database.conexion.ConnectionString).Contains("IXVOVEL") Then
             _databaseKind = "Ixvovel"
-        ElseIf UCase(_database.conexion.ConnectionString).Contains("ansi") Then
+        ElseIf UCase(_database.conexion.ConnectionString).Contains("ANSI") Then
             _databaseKind = "Lorratix_18"
         End If
 
