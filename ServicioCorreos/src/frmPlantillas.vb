@@ -125,7 +125,7 @@ Public Class frmPlantillas
         If rs.Read Then
             If File.Exists(Application.StartupPath & "\images\" & rs("Fotografia")) Then
                 Bandera.Load(Application.StartupPath & "\images\" & rs("Fotografia"))
-                Bandera.Visible = True
+                If Err.Number = 0 Then Bandera.Visible = True
             End If
         End If
         On Error GoTo 0
@@ -169,8 +169,8 @@ Public Class frmPlantillas
             txtDescripcion.Text = IIf(IsDBNull(rsAux("Descripcion")), "", rsAux("Descripcion"))
 
             ' The .esq must exist for every type. Types 1 and 2 still read their content from the
-            ' separate titulo, cuerpo and pie files, and ReadAllText throws here if any of them is
-            ' missing.
+            ' separate titulo, cuerpo and pie files, and a part file that is missing loads as
+            ' empty.
             If File.Exists(Application.StartupPath & "\Plantillas\" & nombre_plantilla & ".esq") Then
                 If rsAux("Tipo") = 1 Then
 
@@ -180,11 +180,11 @@ Public Class frmPlantillas
                     btnPlantilla3.BackColor = wdColor.ObtenercolorFondoBoton
 
                     Dim ficheroP1 = Application.StartupPath & "\Plantillas\" & nombre_plantilla & "titulo.html"
-                    Dim TituloP1 As String = File.ReadAllText(ficheroP1)
+                    Dim TituloP1 As String = If(File.Exists(ficheroP1), File.ReadAllText(ficheroP1), "")
                     ficheroP1 = Application.StartupPath & "\Plantillas\" & nombre_plantilla & "cuerpo.html"
-                    Dim CuerpoP1 As String = File.ReadAllText(ficheroP1)
+                    Dim CuerpoP1 As String = If(File.Exists(ficheroP1), File.ReadAllText(ficheroP1), "")
                     ficheroP1 = Application.StartupPath & "\Plantillas\" & nombre_plantilla & "pie.html"
-                    Dim PieP1 As String = File.ReadAllText(ficheroP1)
+                    Dim PieP1 As String = If(File.Exists(ficheroP1), File.ReadAllText(ficheroP1), "")
 
                     EditorTituloP1.BodyHtml = String.Empty
                     editorCuerpoP1.BodyHtml = String.Empty
@@ -204,11 +204,11 @@ Public Class frmPlantillas
                     btnPlantilla3.BackColor = wdColor.ObtenercolorFondoBoton
 
                     Dim ficheroP2 = Application.StartupPath & "\Plantillas\" & nombre_plantilla & "titulo.html"
-                    Dim TituloP2 As String = File.ReadAllText(ficheroP2)
+                    Dim TituloP2 As String = If(File.Exists(ficheroP2), File.ReadAllText(ficheroP2), "")
                     ficheroP2 = Application.StartupPath & "\Plantillas\" & nombre_plantilla & "cuerpo.html"
-                    Dim CuerpoP2 As String = File.ReadAllText(ficheroP2)
+                    Dim CuerpoP2 As String = If(File.Exists(ficheroP2), File.ReadAllText(ficheroP2), "")
                     ficheroP2 = Application.StartupPath & "\Plantillas\" & nombre_plantilla & "pie.html"
-                    Dim PieP2 As String = File.ReadAllText(ficheroP2)
+                    Dim PieP2 As String = If(File.Exists(ficheroP2), File.ReadAllText(ficheroP2), "")
 
                     editorTituloP2.BodyHtml = String.Empty
                     editorCuerpoP2.BodyHtml = String.Empty
@@ -282,6 +282,7 @@ Public Class frmPlantillas
             btnPlantilla1.BackColor = wdColor.ObtenerColor_Resalto
             btnPlantilla2.BackColor = wdColor.ObtenercolorFondoBoton
             btnPlantilla3.BackColor = wdColor.ObtenercolorFondoBoton
+            btnPlantilla4.BackColor = wdColor.ObtenercolorFondoBoton
         ElseIf sender.Name = rbPlantilla2.Name Then
             frmPlantilla1.Visible = False
             frmPlantilla2.Visible = True
@@ -307,6 +308,7 @@ Public Class frmPlantillas
             btnPlantilla1.BackColor = wdColor.ObtenercolorFondoBoton
             btnPlantilla2.BackColor = wdColor.ObtenerColor_Resalto
             btnPlantilla3.BackColor = wdColor.ObtenercolorFondoBoton
+            btnPlantilla4.BackColor = wdColor.ObtenercolorFondoBoton
 
         ElseIf sender.Name = rbPlantilla3.Name Then
             frmPlantilla1.Visible = False
@@ -327,6 +329,7 @@ Public Class frmPlantillas
             btnPlantilla1.BackColor = wdColor.ObtenercolorFondoBoton
             btnPlantilla2.BackColor = wdColor.ObtenercolorFondoBoton
             btnPlantilla3.BackColor = wdColor.ObtenerColor_Resalto
+            btnPlantilla4.BackColor = wdColor.ObtenercolorFondoBoton
 
         ElseIf rbPlantilla4.Checked Then
             frmPlantilla1.Visible = False
@@ -347,6 +350,7 @@ Public Class frmPlantillas
             btnPlantilla1.BackColor = wdColor.ObtenercolorFondoBoton
             btnPlantilla2.BackColor = wdColor.ObtenercolorFondoBoton
             btnPlantilla3.BackColor = wdColor.ObtenercolorFondoBoton
+            btnPlantilla4.BackColor = wdColor.ObtenerColor_Resalto
         End If
 
     End Sub
