@@ -116,7 +116,7 @@ Public Class frmServiciosEmailGestion
         If dr.Read Then
             If System.IO.File.Exists(Application.StartupPath & "\img\" & dr("Bandera")) Then
                 Bandera.Load(Application.StartupPath & "\img\" & dr("Bandera"))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
 
@@ -148,6 +148,8 @@ Public Class frmServiciosEmailGestion
     ''' timer ticking until the thread ends, and only then is the count shown.
     ''' </summary>
     Private Sub btnCargarDatos_Click(sender As System.Object, e As System.EventArgs) Handles btnCargarDatos.Click, lblCargarDatos.Click
+        If procesando Then Exit Sub
+        procesando = True
         Dim th As System.Threading.Thread
         th = New System.Threading.Thread(AddressOf cargarDatosAzure)
         th.Start()
@@ -170,6 +172,7 @@ Public Class frmServiciosEmailGestion
                 Refresh()
             End If
         Loop While enEjecucion
+        procesando = False
 
     End Sub
 
@@ -513,6 +516,8 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+        If procesando Then Exit Sub
+        procesando = True
         Dim th As System.Threading.Thread
         th = New System.Threading.Thread(AddressOf cargarDatosAntiguo)
         th.Start()
@@ -535,10 +540,13 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
                 Refresh()
             End If
         Loop While enEjecucion
+        procesando = False
 
     End Sub
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+        If procesando Then Exit Sub
+        procesando = True
         Dim th As System.Threading.Thread
         th = New System.Threading.Thread(AddressOf CargarDatosNuevoV6)
         th.Start()
@@ -561,6 +569,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
                 Refresh()
             End If
         Loop While enEjecucion
+        procesando = False
     End Sub
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
@@ -661,9 +670,9 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
             Using cmd As New OleDbCommand(sql, conn)
                 ' Definir parámetros (mismo tipo y longitud que la columna en Access)
                 Dim pEmail1 As OleDbParameter = cmd.Parameters.Add("?", OleDbType.VarWChar, 255)
-                cmd.Parameters.Add("?", OleDbType.VarWChar, 255)
                 cmd.Parameters.Add("?", OleDbType.VarWChar, 255).Value = "Programa Solidario Demo"
                 cmd.Parameters.Add("?", OleDbType.VarWChar, 50).Value = "10"
+                cmd.Parameters.Add("?", OleDbType.VarWChar, 255)
                 cmd.Parameters.Add("?", OleDbType.Integer).Value = 0 ' Estado Contactado = False
                 cmd.Parameters.Add("?", OleDbType.Integer).Value = 1 ' Estado Ingresado = True
                 cmd.Parameters.Add("?", OleDbType.Integer).Value = DBNull.Value ' Estado Baja = Null
@@ -672,7 +681,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
 
                     ' Se asigna valor del correo para la columna de insert y para la condición WHERE NOT EXISTS
                     cmd.Parameters(0).Value = email
-                    cmd.Parameters(1).Value = email
+                    cmd.Parameters(3).Value = email
 
                     Dim filas As Integer = cmd.ExecuteNonQuery()
                     ' When the NOT EXISTS condition finds the address already present, no row is
