@@ -194,11 +194,11 @@ Module DatabaseHelpers
     End Sub
 
     Friend Function IncrementSendSequence(ByVal bd As ConexionBD.ConexionBD) As Long
-        ' When no row is read, this returns 1 and seeds the counter row with 2. Otherwise it
+        ' When no row is read or the maximum is NULL, this returns 1 and seeds the counter row with 2. Otherwise it
         ' returns the stored maximum and writes that value plus 1.
         Dim idEnvio As Long = 1
         Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT MAX(VALOR) AS MAX_IDMAILS	FROM CONTADOR;")
-        If lector.Read Then
+        If lector.Read AndAlso Not IsDBNull(lector("MAX_IDMAILS")) Then
             idEnvio = CLng(lector("MAX_IDMAILS"))
             Dim Umax As String = "UPDATE CONTADOR SET VALOR=" & idEnvio + 1 & ResourceStrings.ReadString(2933)
             Dim sql As String = ResourceStrings.ReadString(31610)
