@@ -132,14 +132,16 @@ Module WebServiceClient
             ' so the two must already end with whatever comes before the query.
             Dim url As String = SMS.My.Settings.PasarelaSms & path & query
             Dim request As WebRequest = WebRequest.Create(url)
-            Dim response As WebResponse = request.GetResponse()
-            Dim reader As New StreamReader(response.GetResponseStream())
-            Dim body As String = reader.ReadToEnd()
-            ' responseText is set only after the whole body has been read.
-            responseText = body
-            result = True
-            reader.Close()
-            response.Close()
+            Using response As WebResponse = request.GetResponse()
+                Using reader As New StreamReader(response.GetResponseStream())
+                    Dim body As String = reader.ReadToEnd()
+                    ' responseText is set only after the whole body has been read.
+                    responseText = body
+                    result = True
+                    reader.Close()
+                    response.Close()
+                End Using
+            End Using
         End If
         Return result
     End Function
