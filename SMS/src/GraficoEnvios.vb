@@ -38,10 +38,11 @@ Public Class GraficoEnvios
 
         ' Fill gives dt the table's columns, so NewRow has total and mes.
         dato = da.Fill(dt)
-        ' Zero rows keep months with no sends in the chart; real counts are added as extra rows,
-        ' not updates.
+        ' Zero rows keep months with no sends in the chart; real counts then replace the zero
+        ' in that month's row.
         For mes As Integer = 1 To 12
             fila = dt.NewRow
+            fila("nombre") = "ENVIOS"
             fila("total") = 0
             fila("mes") = MonthName(mes, False)
             dt.Rows.Add(fila)
@@ -50,10 +51,9 @@ Public Class GraficoEnvios
         ' constructor's connection.
         dr = Me.cb.ConsultaBD_DataTableReader(sqlCons)
         While dr.Read()
-            fila = dt.NewRow
+            fila = dt.Rows(dato + CInt(dr("mes")) - 1)
             fila("total") = dr("total")
             fila("mes") = MonthName(dr("mes"), False)
-            dt.Rows.Add(fila)
         End While
 
         da.Update(dt)
