@@ -17,7 +17,7 @@ Public Class frmCitas
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As frmCitas
         Get
             ' Only one form exists at a time. A second call brings the existing one to the front.
-            If instancia Is Nothing Then
+            If instancia Is Nothing OrElse instancia.IsDisposed Then
                 instancia = New frmCitas(_bd, _ut)
             Else
                 instancia.Activate()
@@ -307,11 +307,10 @@ Public Class frmCitas
         ' Otherwise nothing is recorded and the row stays as it was.
         If ercliente Then
 
-            ' The reply must split into at least three parts. With fewer, auxMenErr(2) throws
-            ' IndexOutOfRangeException. Part 0 is the status tested below, and part 2 is the text
-            ' saved to the history.
+            ' The reply should split into at least three parts; with fewer, the history text stays
+            ' empty. Part 0 is the status tested below, and part 2 is the text saved to the history.
             Dim auxMenErr() As String = Split(auxcoderror, App.ResourceStrings.ReadString(2933))
-            auxFrase = auxMenErr(2)
+            If auxMenErr.Length > 2 Then auxFrase = auxMenErr(2)
             auxResultado = auxMenErr(0) 'es el estado del SMS que sirve para determinar si se puede dar por enviado o no
 
             Select Case auxResultado
