@@ -23,7 +23,7 @@ Public Class frmEnvioIndividual
                                            Optional ByVal _mensaje As String = "") _
                                            As frmEnvioIndividual
     Get
-      If unica_instancia Is Nothing Then
+      If unica_instancia Is Nothing OrElse unica_instancia.IsDisposed Then
         unica_instancia = New frmEnvioIndividual(_bd, _ut, posicion, tamaño, _codCliente, _mensaje)
       Else
         unica_instancia.Activate()
@@ -274,9 +274,9 @@ Public Class frmEnvioIndividual
                                                                             resultado)
     If retorno Then
       ' The reply is expected as "status|...|id". Field 0 is the status and field 2 is the id, so
-      ' a reply with fewer than three fields throws here.
+      ' a reply with fewer than three fields leaves the id empty.
       Dim r() As String = Split(resultado, "|")
-      id = r(2)
+      If r.Length > 2 Then id = r(2)
       Error_ = r(0)
       Select Case Error_
         Case "OK"
@@ -294,7 +294,7 @@ Public Class frmEnvioIndividual
           frError.Visible = True
       End Select
       Dim cliente As String = ""
-      If codCliente > -1 Then
+      If codCliente <= -1 Then
         cliente = "ENVIADO SIN CLIENTE"
       End If
       ' A history row is written for every status the service returns, errors included, but only
