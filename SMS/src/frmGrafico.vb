@@ -11,6 +11,7 @@ Public Class frmGrafico
 
         BD = _bd
         UT = _ut
+        COL = New Redimensionar.Colorear(BD.conexion, UT.disco_num, UT.proc)
         lanzarPrincipal()
     End Sub
 
