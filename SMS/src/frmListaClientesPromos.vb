@@ -177,6 +177,7 @@ Public Class frmListaClientesPromos
             Next
             cmdEnviar.Visible = True
         End If
+        frSeleccionPlantilla.Dispose()
 
 
     End Sub
@@ -303,10 +304,10 @@ Public Class frmListaClientesPromos
         ' Single quotes in the message are sent as double quotes.
         Dim resValidaPostback As Boolean = WebServiceClient.RequestWithOptionalFields(DatabaseHelpers.CurrentSendKey, DatabaseHelpers.ConfigSendKey, txtMensaje.Text.Replace("'", """"), destinatarios, IP, "", "", "", "", resultado)
         If resValidaPostback Then
-            ' The reply must have at least three "#"-separated fields: field 0 is the result code
-            ' and field 2 the message. A shorter reply throws when field 2 is read.
+            ' The reply should have at least three "#"-separated fields: field 0 is the result code
+            ' and field 2 the message. A shorter reply leaves the message empty.
             arrayResultado = Split(resultado, "#")
-            mensaje = arrayResultado(2)
+            If arrayResultado.Length > 2 Then mensaje = arrayResultado(2)
             Dim crResultado As String = arrayResultado(0)
             frEnvio.Visible = True
             ' The bar is cosmetic and not tied to the send: 100 ticks of 50 ms each, about 5
