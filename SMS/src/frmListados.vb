@@ -86,7 +86,7 @@ Public Class frmListados
         ' "#" recipient becomes PUB_textoVacio.
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
-            If fila.Cells(destinatario.Name).Value Is Nothing Then
+            If fila.Cells(destinatario.Name).Value Is Nothing OrElse IsDBNull(fila.Cells(destinatario.Name).Value) OrElse fila.Cells(destinatario.Name).Value.ToString = "" Then
                 fila.Cells(destinatario.Name).Value = PUB_textoVacio
 
             ElseIf fila.Cells(destinatario.Name).Value.ToString = "#" Then
@@ -104,7 +104,7 @@ Public Class frmListados
         & "SELECT TOP 100 * FROM Historicos_mensajes_sms where (fecha between cdate('" _
                                 & Format(mcDesde.SelectionEnd, pValFecha) & "') and cdate('" _
                                 & Format(mcHasta.SelectionEnd, pValFecha) & "')) order by fecha, hora asc" _
-        & ") ORDER BY fecha, hora desc"
+        & ") ORDER BY fecha desc, hora desc"
 
         Dim DataAdapter As New OleDbDataAdapter(strSql, p_ConexionBD.conexion)
         Dim i As New DataSet
@@ -112,7 +112,7 @@ Public Class frmListados
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
-            If fila.Cells(destinatario.Name).Value Is Nothing Then
+            If fila.Cells(destinatario.Name).Value Is Nothing OrElse IsDBNull(fila.Cells(destinatario.Name).Value) OrElse fila.Cells(destinatario.Name).Value.ToString = "" Then
                 fila.Cells(destinatario.Name).Value = PUB_textoVacio
 
             ElseIf fila.Cells(destinatario.Name).Value.ToString = "#" Then
@@ -128,14 +128,14 @@ Public Class frmListados
                                 & Format(mcDesde.SelectionEnd, pValFecha) & "') and cdate('" _
                                 & Format(mcHasta.SelectionEnd, pValFecha) & "')) and fecha<=#" & p_codigoCliente _
         & "# order by fecha, hora asc" _
-        & ") ORDER BY fecha, hora desc"
+        & ") ORDER BY fecha desc, hora desc"
         Dim DataAdapter As New OleDbDataAdapter(strSql, p_ConexionBD.conexion)
         Dim i As New DataSet
         Dim intRecords As Integer = DataAdapter.Fill(i, "historicos_mensajes_sms")
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
-            If fila.Cells(destinatario.Name).Value Is Nothing Then
+            If fila.Cells(destinatario.Name).Value Is Nothing OrElse IsDBNull(fila.Cells(destinatario.Name).Value) OrElse fila.Cells(destinatario.Name).Value.ToString = "" Then
                 fila.Cells(destinatario.Name).Value = PUB_textoVacio
 
             ElseIf fila.Cells(destinatario.Name).Value.ToString = "#" Then
