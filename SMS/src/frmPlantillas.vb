@@ -19,7 +19,7 @@ Public Class frmPlantillas
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal desdeSeleccion As Boolean) As frmPlantillas
         Get
             ' Only one form is kept. A later call just activates it and ignores the new arguments.
-            If instancia Is Nothing Then
+            If instancia Is Nothing OrElse instancia.IsDisposed Then
                 instancia = New frmPlantillas(_bd, _ut, desdeSeleccion)
             Else
                 instancia.Activate()
@@ -143,6 +143,7 @@ Public Class frmPlantillas
     Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
         ' A visible lblEliminar marks delete mode. cmdEliminar_Click sets it, and cmdNuevo_Click
         ' and the text edits clear it.
+        Dim eliminando As Boolean = lblEliminar.Visible
         If lblEliminar.Visible = True Then
             'ELIMINAR
             Dim res As Integer = bd.Delete_BD_Local("plantillas", "numero=" & numPlantilla)
@@ -172,7 +173,7 @@ Public Class frmPlantillas
 
         App.DatabaseHelpers.BindTableToGrid(bd.conexion, Me.gridPlantillas)
         formularioListado()
-        If desdeSeleccion Then
+        If desdeSeleccion AndAlso Not eliminando Then
             ' The caller reads the chosen text from _selectedText once DialogResult is OK.
             Me._selectedText = txtTexto.Text
             Me.DialogResult = DialogResult.OK
