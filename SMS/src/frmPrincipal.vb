@@ -294,6 +294,7 @@ Public Class frmPrincipal
         Dim nc = da.Fill(_datos, "sms_deudas")
         Dim frmC As frmListaClientesPromos = New frmListaClientesPromos(_bd, _ut, cmdDeudas.Text, _datos, cmdDeudas.Text)
         Dim dr As DialogResult = frmC.ShowDialog
+        frmC.Dispose()
     End Sub
 
     Private Sub cmdCadBonos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCadBonos.Click
@@ -307,6 +308,7 @@ Public Class frmPrincipal
         Dim nc = da.Fill(_datos, "sms_deudas")
         Dim frm As New frmListaClientesPromos(_bd, _ut, cmdCadBonos.Text, _datos, cmdCadBonos.Text)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub cmdGenericos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGenericos.Click
@@ -317,6 +319,7 @@ Public Class frmPrincipal
         Dim nc = da.Fill(_datos, "sms_deudas")
         Dim frmC As frmListaClientesPromos = New frmListaClientesPromos(_bd, _ut, cmdGenericos.Text, _datos, cmdGenericos.Text)
         Dim dr As DialogResult = frmC.ShowDialog
+        frmC.Dispose()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -326,7 +329,7 @@ Public Class frmPrincipal
 
     Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1) As frmPrincipal
         Get
-            If _instancia Is Nothing Then
+            If _instancia Is Nothing OrElse _instancia.IsDisposed Then
                 ' Only one menu form exists at a time. When it is already open, it is brought to
                 ' the front and the arguments passed here are ignored, so it keeps the connection
                 ' it was built with.
@@ -406,7 +409,7 @@ Public Class frmPrincipal
             If IO.File.Exists(Application.StartupPath & "\" & dr("Bandera")) Then
 
                 Bandera.Load(Application.StartupPath & "\" & dr("Bandera"))
-                Bandera.Visible = True
+                Bandera.Visible = (Bandera.Image IsNot Nothing)
             End If
         End If
         On Error GoTo 0
