@@ -12,7 +12,7 @@ Public Class frmPromociones
 
             ' There is one shared form. A second request activates the existing one instead of
             ' opening another.
-            If frmInstancia Is Nothing Then
+            If frmInstancia Is Nothing OrElse frmInstancia.IsDisposed Then
                 frmInstancia = New frmPromociones(_bd, _ut)
 
             Else
@@ -42,14 +42,14 @@ Public Class frmPromociones
         c_ut = _ut
 
 
-        ' Only the msolap and ACE OLE DB providers switch from "Short date" to "dd/mm/yyyy". Every
+        ' Only the msolap and ACE OLE DB providers switch from "Short date" to "dd/MM/yyyy". Every
         ' query below puts dates between # delimiters using Formato_Fecha, so this choice decides
         ' how the provider reads them.
         If LCase(c_bd.conexion.ConnectionString).Contains("provider=msolap") _
         Or LCase(c_bd.conexion.ConnectionString).Contains("provider=microsoft.ace.oledb") Then
 
             bIngles = True
-            Formato_Fecha = "dd/mm/yyyy"
+            Formato_Fecha = "dd/MM/yyyy"
         End If
 
 
@@ -136,6 +136,7 @@ Public Class frmPromociones
 
         ' This is modal, so this screen waits until the customer list is closed.
         Dim cdr As DialogResult = f_promoClientesEnvioSMS.ShowDialog()
+        f_promoClientesEnvioSMS.Dispose()
 
     End Sub
 
@@ -146,11 +147,14 @@ Public Class frmPromociones
             Dim bfoco As Boolean = txtConsumoDesde.Focus()
         Else
             ' The Euros range is inclusive at both ends and limited to rows updated in the last
-            ' year. For example, 100 and 500 match 100 <= Euros <= 500. Both boxes pass through
-            ' CDbl and CStr, so only numeric text reaches the SQL.
+            ' year. For example, 100 and 500 match 100 <= Euros <= 500; an empty box leaves that end
+            ' open. The boxes pass through CDbl and invariant formatting, so only numeric text
+            ' reaches the SQL.
             Dim strSql As String = "SELECT * FROM Cliente WHERE Fecha_Actualizacion >= #" _
-                + Format(DateTime.Now.AddYears(-1), Formato_Fecha) + "# AND Euros >= " _
-            + CStr(CDbl(txtConsumoDesde.Text)) + " AND Euros <= " + CStr(CDbl(txtConsumoHasta.Text)) + " order by DNI"
+                + Format(DateTime.Now.AddYears(-1), Formato_Fecha) + "#"
+            If txtConsumoDesde.Text.Length > 0 Then strSql += " AND Euros >= " + CDbl(txtConsumoDesde.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            If txtConsumoHasta.Text.Length > 0 Then strSql += " AND Euros <= " + CDbl(txtConsumoHasta.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            strSql += " order by DNI"
             Dim myDataAdapter As New OleDbDataAdapter(strSql, c_bd.conexion)
             Dim myDataSet As New DataSet
             _recS = myDataAdapter.Fill(myDataSet, "Cliente")
@@ -210,7 +214,7 @@ Public Class frmPromociones
         If Me.txtCompras.Text.Length > 0 Then
             ' The date window here is fixed at six months back from today and does not depend on
             ' the entered value.
-            Dim strSql As String = "SELECT * FROM Cliente WHERE Fecha_Actualizacion >= #" + Format(DateTime.Now.AddMonths(-6), Formato_Fecha) + "# AND Euros >= " + CStr(CDbl(txtCompras.Text)) + " order by DNI"
+            Dim strSql As String = "SELECT * FROM Cliente WHERE Fecha_Actualizacion >= #" + Format(DateTime.Now.AddMonths(-6), Formato_Fecha) + "# AND Euros >= " + CDbl(txtCompras.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) + " order by DNI"
             Dim myDataAdapter As New OleDbDataAdapter(strSql, c_bd.conexion)
             Dim myDataSet As New DataSet
             myDataAdapter.Fill(myDataSet, "Cliente")
