@@ -115,11 +115,13 @@ Public Class NarradorId
 
 
     Public Sub Reproducir()
+        Dim sinVoz As SpeechSynthesizer = Nothing
 
         Try
 
             If _IdAudio.Length > 0 Then
-                Dim sinVoz As New SpeechSynthesizer()
+                sinVoz = New SpeechSynthesizer()
+                AddHandler sinVoz.SpeakCompleted, AddressOf Voz_SpeakCompleted
                 ' SelectVoice throws when this voice is not installed, which sends control to the
                 ' install prompt below.
                 sinVoz.SelectVoice("Microsoft Elena Desktop")
@@ -130,6 +132,7 @@ Public Class NarradorId
             End If
 
         Catch ex As Exception
+            If sinVoz IsNot Nothing Then sinVoz.Dispose()
             ' Any exception in the Try block shows this prompt, not only a missing voice.
             Dim Respuesta As MsgBoxResult = MsgBox("Ejecuta el comando de dicción para instalar Windows LocutorActivo", MsgBoxStyle.YesNo, "¿Desea instalar el programa?")
 
@@ -159,6 +162,7 @@ Public Class NarradorId
                         End If
 
                     Catch ex1 As Exception
+                        MsgBox(ex1.Message)
 
                     End Try
                 End If
@@ -168,6 +172,10 @@ Public Class NarradorId
 
     Private Sub InstallerProcess_Exited(ByVal sender As Object, ByVal e As EventArgs)
         bandera = False
+    End Sub
+
+    Private Sub Voz_SpeakCompleted(ByVal sender As Object, ByVal e As SpeakCompletedEventArgs)
+        DirectCast(sender, SpeechSynthesizer).Dispose()
     End Sub
 
 End Class
@@ -248,11 +256,13 @@ Public Class NarradorTexto
         fs.Write(info, 0, info.Length)
 
         fs.Close()
+        IO.File.SetCreationTime(Ruta, Date.Now)
 
 
     End Sub
 
     Sub Reproducir()
+        Dim sinVoz As SpeechSynthesizer = Nothing
 
         Try
 
@@ -263,13 +273,15 @@ Public Class NarradorTexto
                 ' fails.
                 Dim _Existe As Boolean = ejecutarComando()
 
-                Dim sinVoz As New SpeechSynthesizer()
+                sinVoz = New SpeechSynthesizer()
+                AddHandler sinVoz.SpeakCompleted, AddressOf Voz_SpeakCompleted
                 sinVoz.SelectVoice("Microsoft Elena Desktop")
                 sinVoz.Rate = 0
                 sinVoz.SpeakAsync(_Texto)
             End If
 
         Catch ex As Exception
+            If sinVoz IsNot Nothing Then sinVoz.Dispose()
             Dim Respuesta As MsgBoxResult = MsgBox("Ejecuta el comando de dicción para instalar Windows LocutorActivo", MsgBoxStyle.YesNo, "¿Desea instalar el programa?")
 
             If Respuesta = MsgBoxResult.Yes Then
@@ -294,6 +306,7 @@ Public Class NarradorTexto
                         End If
 
                     Catch ex1 As Exception
+                        MsgBox(ex1.Message)
 
                     End Try
                 End If
@@ -303,6 +316,10 @@ Public Class NarradorTexto
 
     Private Sub InstallerProcess_Exited(ByVal sender As Object, ByVal e As EventArgs)
         bandera = False
+    End Sub
+
+    Private Sub Voz_SpeakCompleted(ByVal sender As Object, ByVal e As SpeakCompletedEventArgs)
+        DirectCast(sender, SpeechSynthesizer).Dispose()
     End Sub
 
 
@@ -323,6 +340,7 @@ Public Class NarradorTexto
                 textoLeido = IIf(IsDBNull(lector("ayt_texto")), "", lector("ayt_texto"))
             End If
             lector.Close()
+            cnn.Close()
         End If
 
         Return textoLeido
@@ -369,6 +387,7 @@ Public Class NarradorTexto
             If cmd.ExecuteNonQuery() > 0 Then
                 actualizado = True
             End If
+            cnn.Close()
 
         End If
 
