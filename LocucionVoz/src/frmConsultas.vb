@@ -74,6 +74,7 @@ Public Class frmConsultas
         Dim dbAdapter As OleDb.OleDbDataAdapter
         Dim nomTablaReporte As String = My.Settings.TablaReporte
         If AbrirConexionNuevo(connsaux) Then
+            Try
             Dim condicion As String = "SELECT * from " + nomTablaReporte + " where TipoProg=? and Total=" & btn
             If m_boton.Length > 0 Then
                 condicion += " OR Boton=?"
@@ -95,6 +96,9 @@ Public Class frmConsultas
             ' Puts Mensaje first whatever column order the table returns.
             gridConsultas.Columns("Mensaje").DisplayIndex = 0
             gridConsultas.ClearSelection()
+            Finally
+                connsaux.Dispose()
+            End Try
         End If
     End Sub
 
@@ -104,6 +108,7 @@ Public Class frmConsultas
         Dim connsaux As OleDb.OleDbConnection = Nothing
         Dim nomTablaPrincipal As String = My.Settings.TablaReporte
         If AbrirConexionNuevo(connsaux) Then
+            Try
             Dim condicion As String = "DELETE from " + nomTablaPrincipal + " where IdAudio=?"
             cmd = New OleDb.OleDbCommand(condicion, connsaux)
             cmd.Parameters.AddWithValue("@IdAudio", id_Audio)
@@ -112,13 +117,18 @@ Public Class frmConsultas
             If cmd.ExecuteNonQuery() > 0 Then
                 conexionOK = True
             End If
+            Finally
+                connsaux.Dispose()
+            End Try
         End If
         Return conexionOK
     End Function
     Public Sub Reproducir(ByVal texto As String)
+        Dim voice As SpeechSynthesizer = Nothing
         Try
             If (texto.Length > 0) Then
-                Dim voice = New SpeechSynthesizer
+                voice = New SpeechSynthesizer
+                AddHandler voice.SpeakCompleted, AddressOf Voz_SpeakCompleted
                 voice.SelectVoice("Microsoft Pablo Desktop - Spanish (Spain)")
                 voice.Rate = 0
                 ' SpeakAsync returns at once. A voice that is not installed makes SelectVoice
@@ -126,6 +136,7 @@ Public Class frmConsultas
                 Dim p As Prompt = voice.SpeakAsync(texto)
             End If
         Catch ex As Exception
+            If voice IsNot Nothing Then voice.Dispose()
             Dim respuesta = MsgBox("No es posible reproducir el archivo de audio. ¿Desea descargar las herramientas necesarias para poder escuchar este audio o previsualizar pulsando el botón Escuchar?", MsgBoxStyle.YesNo, "Atención")
             If (respuesta = vbYes) Then
                 If System.IO.File.Exists(Application.StartupPath & "\Componentes\Voices\spVoice.msi") Then
@@ -149,6 +160,7 @@ Public Class frmConsultas
                             Dim prc As System.Diagnostics.Process = System.Diagnostics.Process.Start(Application.StartupPath & "\Componentes\Voices\Es_tts14.exe")
                         End If
                     Catch ex2 As Exception
+                        MsgBox(ex2.Message)
 
                     End Try
                 End If
@@ -158,6 +170,10 @@ Public Class frmConsultas
 
     Private Sub Process_Exited(ByVal sender As Object, ByVal e As EventArgs)
         reproduciendo = False
+    End Sub
+
+    Private Sub Voz_SpeakCompleted(ByVal sender As Object, ByVal e As SpeakCompletedEventArgs)
+        DirectCast(sender, SpeechSynthesizer).Dispose()
     End Sub
     Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         Me.Close()

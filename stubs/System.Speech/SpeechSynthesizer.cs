@@ -14,6 +14,12 @@ namespace System.Speech.Synthesis
         internal string Texto { get; private set; }
     }
 
+    public class SpeakCompletedEventArgs : EventArgs
+    {
+        internal SpeakCompletedEventArgs(Prompt prompt) { Prompt = prompt; }
+        public Prompt Prompt { get; private set; }
+    }
+
     public sealed class SpeechSynthesizer : IDisposable
     {
         private static readonly List<string> dichos = new List<string>();
@@ -36,9 +42,14 @@ namespace System.Speech.Synthesis
             voz = "es";
         }
 
+        /// <summary>Raised when espeak-ng has ended, or at once when nothing is spoken.</summary>
+        public event EventHandler<SpeakCompletedEventArgs> SpeakCompleted;
+
         public Prompt SpeakAsync(string textToSpeak)
         {
             lock (dichos) dichos.Add(textToSpeak);
+            var prompt = new Prompt(textToSpeak);
+            EventHandler fin = (s, e) => { var h = SpeakCompleted; if (h != null) h(this, new SpeakCompletedEventArgs(prompt)); };
             string programa = Programa();
             if (programa != null && !string.IsNullOrEmpty(textToSpeak))
             {
@@ -48,9 +59,17 @@ namespace System.Speech.Synthesis
                     RedirectStandardError = true,
                     CreateNoWindow = true
                 };
-                try { Process.Start(inicio); } catch (Exception) { }
+                try
+                {
+                    Process proceso = Process.Start(inicio);
+                    proceso.Exited += fin;
+                    proceso.EnableRaisingEvents = true;
+                    return prompt;
+                }
+                catch (Exception) { }
             }
-            return new Prompt(textToSpeak);
+            fin(this, EventArgs.Empty);
+            return prompt;
         }
 
         private static string Programa()
