@@ -107,6 +107,7 @@ Public Class FrmInfoDatosPrueba
         Dim color_fin As System.Drawing.Color = Panel3.BackColor
         Dim d As New Drawing2D.LinearGradientBrush(New Point(posX, posY), New Point(posX, posY + Altura), color_inicio, color_fin)
         e.Graphics.FillRectangle(d, posX, posY, Anchura, Altura)
+        d.Dispose()
 
         posY += Altura + 10
     End Sub
