@@ -112,10 +112,11 @@ Public Class frmCopiaSeguridad
     End Sub
     Private Sub HacerZIP(ByVal fic_Salida As String)
 
-        Dim myZip As New Ionic.Zip.ZipFile(fic_Salida)
-        ' An empty directory path stores the database file at the archive root.
-        Dim e As ZipEntry = myZip.AddFile(bd.conexion.DataSource, "")
-        myZip.Save()
+        Using myZip As New Ionic.Zip.ZipFile(fic_Salida)
+            ' An empty directory path stores the database file at the archive root.
+            Dim e As ZipEntry = myZip.AddFile(bd.conexion.DataSource, "")
+            myZip.Save()
+        End Using
         MsgBox(App.Resources.StringTable.ReadEncodedString(1835), MsgBoxStyle.Information, App.Resources.StringTable.ReadEncodedString(2099))
     End Sub
 
