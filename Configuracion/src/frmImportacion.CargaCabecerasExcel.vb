@@ -42,18 +42,18 @@ Partial Public Class frmImportacion
             Case iClientes
                 Me.frProductos.Visible = False
                 Me.frClientes.Visible = True
-                Me.cmd_Cliente_Nombre.Focus()
+                Me.ActiveControl = Me.cmd_Cliente_Nombre
                 Me.frServicios.Visible = False
             Case iProductos
                 Me.frProductos.Visible = True
                 Me.frClientes.Visible = False
-                Me.cmdProd_Nombre.Focus()
+                Me.ActiveControl = Me.cmdProd_Nombre
                 Me.frServicios.Visible = False
             Case iServicios
                 Me.frProductos.Visible = False
                 Me.frClientes.Visible = False
                 Me.frServicios.Visible = True
-                Me.cmdServ_Codigo.Focus()
+                Me.ActiveControl = Me.cmdServ_Codigo
         End Select
     End Sub
 
