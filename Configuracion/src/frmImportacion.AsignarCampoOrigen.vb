@@ -20,6 +20,8 @@ Partial Public Class frmImportacion
                 ReturnValue = CStr(dt.Rows(0)(2))
             End If
         Catch E As Exception
+        Finally
+            oleDbConnection.Dispose()
         End Try
         GetFirstTableName = ReturnValue
     End Function
