@@ -72,12 +72,12 @@ Partial Public Class frmImportacion
                 cmdNOServ_Impuesto.Visible = False
         End Select
         ' A mapped button holds its source column in Tag. The column goes back to lbOrigen so it
-        ' can be mapped again, and the "(column)" suffix is removed from the caption.
-        If IsNothing(_extraButton.Tag) = False Then
+        ' can be mapped again, and the " con : column" suffix is removed from the caption.
+        If IsNothing(_extraButton.Tag) = False AndAlso _extraButton.Tag.ToString() <> "" Then
             Dim index As Integer
             index = lbOrigen.Items.Add(_extraButton.Tag)
             _extraButton.Tag = ""
-            _extraButton.Text = _extraButton.Text.Substring(0, _extraButton.Text.IndexOf("("))
+            _extraButton.Text = _extraButton.Text.Substring(0, _extraButton.Text.IndexOf(" con : "))
         End If
     End Sub
 
