@@ -32,13 +32,13 @@ Partial Public Class frmImportacion
 
             Select Case confirmacionmsgBox
 
-                Case DialogResult.OK ' Insertar a las ya existentes
+                Case DialogResult.Yes ' Reemplazar Datos
                     sql_comando = Cons_IDIOMA(903) & _targetTable
                     sql_comando_IMPORET = New OleDbCommand(sql_comando, _connection)
                     Dim fi As Integer = sql_comando_IMPORET.ExecuteNonQuery()
                     sql_comando_IMPORET.Dispose()
 
-                Case DialogResult.Yes    ' Reemplazar Datos
+                Case DialogResult.No    ' Insertar a las ya existentes
                     max_ID = Me.GetRecordCount + 1
 
                 Case Else  ' Cancela
@@ -214,6 +214,9 @@ Partial Public Class frmImportacion
         Catch ex As Exception
             Dim msg As MsgBoxResult
             msg = MsgBox(Cons_IDIOMA(10367), MsgBoxStyle.Exclamation, Cons_IDIOMA(6))
+        Finally
+            conOrigen.Close()
+            conOrigen.Dispose()
         End Try
 
     End Sub
