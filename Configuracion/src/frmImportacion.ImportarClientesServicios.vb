@@ -120,6 +120,8 @@ Partial Public Class frmImportacion
             ' Any failure ends the import with a generic message. Rows inserted before the failure
             ' stay in the table because nothing is wrapped in a transaction.
             MsgBox("No es posible importar los datos. " & vbCrLf & "Pulse F1 para solicitar ayuda.", MsgBoxStyle.Exclamation, Titulo_Aviso)
+        Finally
+            cn_Clientesmdb.Dispose()
         End Try
     End Sub
 
@@ -223,7 +225,7 @@ Partial Public Class frmImportacion
                 CMD = New OleDb.OleDbCommand(SQL, _connection)
                 DR_Servicios = CMD.ExecuteReader
                 If DR_Servicios.Read Then
-                    If DR_Servicios("id") = 0 Then
+                    If Not IsDBNull(DR_Servicios("id")) AndAlso DR_Servicios("id") = 0 Then
                         CMD.Dispose()
                         CMD = New OleDb.OleDbCommand("delete * from Articulos_Servicios where id=0;", _connection)
                         Dim R As Integer = CMD.ExecuteNonQuery
@@ -238,6 +240,8 @@ Partial Public Class frmImportacion
             End If
         Catch ex As Exception
             MsgBox("No es posible importar los datos. " & vbCrLf & "Pulse F1 para solicitar ayuda.", MsgBoxStyle.Exclamation, Titulo_Aviso)
+        Finally
+            cn_Serviciosmdb.Dispose()
         End Try
     End Sub
 End Class
