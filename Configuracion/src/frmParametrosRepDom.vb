@@ -95,7 +95,7 @@ Public Class frmParametrosRepDom
             ' same value as NroInicial.
             reg = bd.GrabacionBD("INSERT INTO Empresa_FacturacionElec (Id,CodInicial,NroInicial,NroFinal,CantidadFac,FechaModif) " &
                                  "VALUES(1,'" & Replace(txtCodInicial.Text, "'", "''") & "'," & CStr(CLng(txtNroInicial.Text)) & "," &
-                                  CStr(CLng(txtNroInicial.Text)) & "," & txtCantidadFac.Text & ",'" & Date.Now.ToShortDateString & "')")
+                                  CStr(CLng(txtNroInicial.Text)) & "," & CStr(CLng(txtCantidadFac.Text)) & ",'" & Date.Now.ToString(fu, System.Globalization.CultureInfo.InvariantCulture) & "')")
 
         End If
 
@@ -107,7 +107,7 @@ Public Class frmParametrosRepDom
         If Len(txtCodInicial2.Text) > 0 And Len(txtNroInicial2.Text) > 0 And Len(txtCantidadFac2.Text) > 0 Then
             reg = bd.GrabacionBD("INSERT INTO Empresa_FacturacionElec (Id,CodInicial,NroInicial,NroFinal,CantidadFac,FechaModif) " &
                                  "VALUES(2,'" & Replace(txtCodInicial2.Text, "'", "''") & "'," & CStr(CLng(txtNroInicial2.Text)) & "," &
-                                  CStr(CLng(txtNroInicial2.Text)) & "," & txtCantidadFac2.Text & ",'" & Date.Now.ToShortDateString & "')")
+                                  CStr(CLng(txtNroInicial2.Text)) & "," & CStr(CLng(txtCantidadFac2.Text)) & ",'" & Date.Now.ToString(fu, System.Globalization.CultureInfo.InvariantCulture) & "')")
 
         End If
     End Sub
@@ -118,7 +118,7 @@ Public Class frmParametrosRepDom
         If Len(txtCodInicial3.Text) > 0 And Len(txtNroInicial3.Text) > 0 And Len(txtCantidadFac3.Text) > 0 Then
             bd.GrabacionBD("INSERT INTO Empresa_FacturacionElec (Id,CodInicial,NroInicial,NroFinal,CantidadFac,FechaModif) " &
                                  "VALUES(3,'" & Replace(txtCodInicial3.Text, "'", "''") & "'," & CStr(CLng(txtNroInicial3.Text)) & "," &
-                                  CStr(CLng(txtNroInicial3.Text)) & "," & txtCantidadFac3.Text & ",'" & Date.Now.ToShortDateString & "')")
+                                  CStr(CLng(txtNroInicial3.Text)) & "," & CStr(CLng(txtCantidadFac3.Text)) & ",'" & Date.Now.ToString(fu, System.Globalization.CultureInfo.InvariantCulture) & "')")
 
         End If
     End Sub
@@ -129,7 +129,7 @@ Public Class frmParametrosRepDom
         If Len(txtCodInicial4.Text) > 0 And Len(txtNroInicial4.Text) > 0 And Len(txtCantidadFac4.Text) > 0 Then
             bd.GrabacionBD("INSERT INTO Empresa_FacturacionElec (Id,CodInicial,NroInicial,NroFinal,CantidadFac,FechaModif) " &
                                  "VALUES(4,'" & Replace(txtCodInicial4.Text, "'", "''") & "'," & CStr(CLng(txtNroInicial4.Text)) & "," &
-                                  CStr(CLng(txtNroInicial4.Text)) & "," & txtCantidadFac4.Text & ",'" & Date.Now.ToShortDateString & "')")
+                                  CStr(CLng(txtNroInicial4.Text)) & "," & CStr(CLng(txtCantidadFac4.Text)) & ",'" & Date.Now.ToString(fu, System.Globalization.CultureInfo.InvariantCulture) & "')")
 
         End If
     End Sub
