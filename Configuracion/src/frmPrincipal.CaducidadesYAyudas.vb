@@ -139,8 +139,9 @@ Partial Public Class frmPrincipal
 #Region "General"
 
     Private Sub OpenGeneralConfigForm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_configuraciongeneral.Click
-        Dim f As New frm_ConfiguracionGeneral(_conexionBd, _utilities)
-        f.ShowDialog()
+        Using f As New frm_ConfiguracionGeneral(_conexionBd, _utilities)
+            f.ShowDialog()
+        End Using
     End Sub
 
 #End Region
@@ -291,6 +292,7 @@ Partial Public Class frmPrincipal
             ' CInt throws if cantidad holds a value that is not numeric.
             aux = CInt(IIf(IsDBNull(DataReader("cantidad")), EmbeddedBlob.ReadInt32(9540), DataReader("cantidad")))
         End If
+        DataReader.Close()
 
         Return aux
     End Function
@@ -303,6 +305,7 @@ Partial Public Class frmPrincipal
         If DataReader.Read = True Then
             aux = CInt(IIf(IsDBNull(DataReader("cantidad")), EmbeddedBlob.ReadInt32(9548), DataReader("cantidad")))
         End If
+        DataReader.Close()
 
         Return aux
     End Function
