@@ -25,9 +25,10 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub OpenEmailDialog(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button2.Click
-        Dim frmDis As New frmDisEmail(_conexionBd, _utilities)
-        ' The e-mail dialog is modal, while the language selector is not.
-        frmDis.ShowDialog()
+        Using frmDis As New frmDisEmail(_conexionBd, _utilities)
+            ' The e-mail dialog is modal, while the language selector is not.
+            frmDis.ShowDialog()
+        End Using
     End Sub
     Private Sub HandleEmptyClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdBloqueaVentaActivo.Click
     End Sub
