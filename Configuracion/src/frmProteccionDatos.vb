@@ -86,7 +86,7 @@ Public Class frmProteccionDatos
         If dt.Read = True Then
             If File.Exists(Application.StartupPath & SO(carpBandera) & dt("Bandera")) Then
                 Bandera.Load(Application.StartupPath & SO(carpBandera) & dt("Bandera"))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
         On Error GoTo 0
