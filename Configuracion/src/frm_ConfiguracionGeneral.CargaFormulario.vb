@@ -124,7 +124,7 @@ Partial Public Class frm_ConfiguracionGeneral
         If IsDBNull(ObjetoValor.Path) = 0 Then
             If ObjetoValor.Path.Length > 1 Then
                 ' Path is resolved against the application's startup folder.
-                If System.IO.File.Exists(Application.StartupPath & "\" & ObjetoValor.Path) = 1 Then
+                If System.IO.File.Exists(Application.StartupPath & "\" & ObjetoValor.Path) Then
                     NuevoObjeto.ImagenPictureBox = Image.FromFile(Application.StartupPath & "\" & ObjetoValor.Path)
                 End If
             End If
