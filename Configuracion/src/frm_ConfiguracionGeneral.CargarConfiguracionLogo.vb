@@ -20,6 +20,7 @@ Partial Public Class frm_ConfiguracionGeneral
 
 
         Dim reader As OleDb.OleDbDataReader = _database.ConsultaBD(sSql)
+        Try
         If (reader.Read()) Then
             txtNombre.Text = IIf(IsDBNull(reader("NombreBD")), "", reader("NombreBD"))
             txtDireccion.Text = IIf(IsDBNull(reader("Direccion")), "", reader("Direccion"))
@@ -35,7 +36,7 @@ Partial Public Class frm_ConfiguracionGeneral
             txtWeb.Text = IIf(IsDBNull(reader("Web")), "", reader("Web"))
 
             'Compruebo los decimales
-            If (reader("NumDecimales") = "2") Then
+            If (Not IsDBNull(reader("NumDecimales")) AndAlso reader("NumDecimales") = "2") Then
                 opt2Decimales.Checked = True
             Else
                 opt0Decimales.Checked = True
@@ -51,7 +52,7 @@ Partial Public Class frm_ConfiguracionGeneral
             cbNomImpuesto.Text = IIf(IsDBNull(reader("NomImpuesto")), "", reader("NomImpuesto"))
 
             'Compruebo si el impuesto está incluido o no
-            If (reader("IncluirIVA") = True) Then
+            If (Not IsDBNull(reader("IncluirIVA")) AndAlso reader("IncluirIVA") = True) Then
                 optIncluido.Checked = True
             Else
                 optNoIncluido.Checked = True
@@ -71,7 +72,9 @@ Partial Public Class frm_ConfiguracionGeneral
                 End If
             End If
         End If
-        reader.Close()
+        Finally
+            reader.Close()
+        End Try
         'Por último comprobamos si el usuario tiene permisos para modificar la configuración
         Dim sSql2 As String
 
