@@ -16,6 +16,7 @@ Partial Public Class frm_ContratoConfi
     Dim diBD As ConexionBD.ConexionBD
     Dim caOEntabla As Boolean
     Dim colorFoco As Color = Color.Yellow
+    Dim colorFondoContrato As Color
 
     'CADENAS FIJAS EN CONTRATO NUEVAS
     Public Const sPROTECCION_DATOS_PARRAFO_1 As String = "      En cumplimiento al Reglamento (UE) 2016/679 del Parlamento Europeo de Protección de datos Personales " & _
@@ -156,9 +157,11 @@ Partial Public Class frm_ContratoConfi
                 lblInfo.Visible = False
             End If
         End If
+        dataReader.Close()
         ' The underline is one longer than the date, because the loop runs from 0 to the length
         ' inclusive: "dd/MM/yyyy" gives 10 characters, so 11 underscores.
         Dim piecontrato As Integer = Format(System.DateTime.Now, "dd/MM/yyyy").Length
+        lblPiecontrato.Text = ""
         For index = 0 To piecontrato
             lblPiecontrato.Text = lblPiecontrato.Text & "_"
         Next
@@ -184,11 +187,12 @@ Partial Public Class frm_ContratoConfi
     End Sub
 
     Private Sub txtContrato_GotFocus(sender As Object, e As System.EventArgs) Handles txtContrato.GotFocus
+        colorFondoContrato = sender.BackColor
         sender.BackColor = Me.colorFoco
     End Sub
 
     Private Sub txtContrato_LostFocus(sender As Object, e As System.EventArgs) Handles txtContrato.LostFocus
-        sender.BackColor = Me.colorFoco
+        sender.BackColor = colorFondoContrato
     End Sub
 
     Private Sub txtContrato_TextChanged(sender As Object, e As System.EventArgs) Handles txtContrato.TextChanged
