@@ -159,7 +159,7 @@ Partial Class frmAvisoAntivirus
         '
         'frmAvisoAntivirus
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(468.0!, 472.0!)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(480, 484)
         Me.Controls.Add(Me.Panel3)
