@@ -257,6 +257,7 @@ Partial Public Class frmPrincipalSolver
             PidePassword = Boolean.Parse(CStr(rdoconsul!ValorConfig))
 
         End If
+        rdoconsul.Close()
 
     End Function
 End Class
