@@ -125,7 +125,7 @@ Partial Public Class frmPrincipalSolver
             ' silently stops its scroll step. Each case raises the active panel and the next one
             ' in the chain by 1 px per tick.
             Select Case _activeItem.Name
-                Case "Parte_Hora"
+                Case "cmd_Terminal"
                     _activeItem.Top = _activeItem.Top - 1
 
                     cmdTipoRegistro.Top = cmdTipoRegistro.Top - 1
@@ -151,7 +151,7 @@ Partial Public Class frmPrincipalSolver
 
                     cmd_Terminal.Top = cmd_Terminal.Top - 1
 
-                    If cmd_Terminal.Top > -cmdTipoRegistro.Height * 5 Then
+                    If cmd_Terminal.Top > -cmdTipoRegistro.Height * 3 Then
 
                     Else
                         tmrMovInfo.Enabled = False
