@@ -70,6 +70,7 @@ Partial Public Class frmPrincipalSolver
         Dim varAbrirForm As New InicioFactura.Form1
         Dim varResultado As DialogResult
         varResultado = varAbrirForm.ShowDialog()
+        varAbrirForm.Dispose()
     End Sub
 
     Private Sub OpenScheduleControl(sender As Object, e As EventArgs) Handles bt_controlhorario.Click
@@ -113,6 +114,7 @@ Partial Public Class frmPrincipalSolver
         Dim varAbrirFormulario As New EnvioEmail.frmOpciones(Database, _utilities, False)
         Dim varResultado As DialogResult
         varResultado = varAbrirFormulario.ShowDialog()
+        varAbrirFormulario.Dispose()
     End Sub
 
     Private Sub ConfigureDatabaseConnection(sender As Object, e As EventArgs) Handles Button5.Click
@@ -122,6 +124,7 @@ Partial Public Class frmPrincipalSolver
         Dim varAbrirForm As New frmConexionBDTPV
         Dim varResultado As DialogResult
         varResultado = varAbrirForm.ShowDialog()
+        varAbrirForm.Dispose()
         ' Only OK closes this main form. Any other result leaves it open.
         If varResultado = Windows.Forms.DialogResult.OK Then
             Dim Varvb As MsgBoxResult
