@@ -76,7 +76,7 @@ Partial Public Class frmPrincipalTalmeLin
             End If
         End If
         Dim mdrReader As DataTableReader = Globales.Sesion.ConsultaBD_DataTableReader(sSQL)
-        If mdrReader.Read Then
+        If mdrReader IsNot Nothing AndAlso mdrReader.Read Then
             ' A database null becomes an empty string.
             cLogoEmpresa = IIf(IsDBNull(mdrReader("Datos_Var_AdmonPV.TextoPrintBodyFactura_fp")), "", mdrReader("Datos_Var_AdmonPV.TextoPrintBodyFactura_fp"))
             If File.Exists(Application.StartupPath & "NivelesAcceso.ClipartLogos" & mdrReader("Datos_Emisor.AliasClipart")) Then
