@@ -60,7 +60,7 @@ Partial Public Class frmPrincipalTalmeLin
         textoBanner = CargarTextoBannerSolver()
         ' An empty or missing banner file leaves the label hidden and the timer off.
         If Len(textoBanner) > 0 Then
-            bannerSolver = bannerSolver.PadLeft(100, " "c) & textoBanner
+            bannerSolver = New String(" "c, 100) & textoBanner
             lblBanner.Visible = True
             TmrBanner.Enabled = True
         End If
