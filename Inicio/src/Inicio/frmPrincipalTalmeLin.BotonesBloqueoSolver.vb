@@ -484,10 +484,9 @@ Partial Public Class frmPrincipalTalmeLin
                 ' and a current time of 15:30 on the same day give 5.
                 Dim intNum_Horas_desde_ultima_ejecucion As Integer = CInt(DateDiff(DateInterval.Hour, dtFecha_Ultima_Ejecucion_Control, DateTime.Now))
 
-                ' The limit compared against is the tip_con_id value read from the mod_id 1 row
-                ' and kept in lngIDCliente. If no such row exists, the field keeps whatever value
-                ' it held before.
-                If intNum_Horas_desde_ultima_ejecucion < lngIDCliente Then
+                ' The limit compared against is the hour count read from the mod_id 12 row and
+                ' kept in dblNum_Horas_Bloqueo.
+                If intNum_Horas_desde_ultima_ejecucion < dblNum_Horas_Bloqueo Then
                     'bloqueado
                     Activar_Bloqueo_OFF_Solver = True
 
