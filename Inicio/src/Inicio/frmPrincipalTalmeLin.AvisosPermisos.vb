@@ -1,4 +1,5 @@
 Imports System.Threading
+Imports System.Collections.Generic
 Imports System.Web
 Imports System.Windows
 Imports System.Data.SqlClient
@@ -54,6 +55,7 @@ Partial Public Class frmPrincipalTalmeLin
 
     Private Sub EnviarAvisos()
         Dim hayAvisos As Boolean = False
+        Dim idsEnviados As New List(Of Long)
         Dim strconsultaAvisos As String
 
         ' Picks notices already marked 0 with TipoAviso below 3 and dated before today. Today's
@@ -94,17 +96,17 @@ Partial Public Class frmPrincipalTalmeLin
             Dim numreg As Integer = miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0", "ID=" & ID)
 
             hayAvisos = True
+            idsEnviados.Add(ID)
 
         Loop
 
         drBD.Close()
 
         ' Runs only after the reader is closed, and only if at least one notice was sent. It
-        ' deletes every row with EstadoAviso=0, not just the ones read above. That includes the
-        ' origin rows updated in the loop and rows outside the date and type filter.
+        ' deletes only the rows read and sent above.
         If hayAvisos Then
             'Eliminamos los ya enviados
-            miConexion.Delete_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0")
+            miConexion.Delete_BD_Local("ConstanciaAvisosSMS_Email", "ID IN (" & String.Join(",", idsEnviados) & ")")
         End If
 
     End Sub
