@@ -36,7 +36,7 @@ Public Class frmSolicitar
 
     Private Sub txt_Funotfocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
     txtAutorizacion.LostFocus, txtEmail.LostFocus, txtNombre.LostFocus
-        sender.BackColor = System.Drawing.Color.Yellow
+        sender.BackColor = If(sender Is txtAutorizacion, System.Drawing.SystemColors.Window, System.Drawing.Color.Yellow)
     End Sub
 
     Private Sub txt_Fungotfocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
@@ -310,6 +310,7 @@ Public Class frmSolicitar
             ' direccion is joined to the first key with no separator added here.
             url = direccion & cadena
             navegador = New WebBrowser()
+            AddHandler navegador.DocumentCompleted, Sub(s As Object, ev As WebBrowserDocumentCompletedEventArgs) DirectCast(s, WebBrowser).Dispose()
             navegador.Navigate(url)
         End If
 
