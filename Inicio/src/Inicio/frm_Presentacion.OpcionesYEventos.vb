@@ -81,14 +81,14 @@ Partial Public Class frm_Presentacion
         sSQL = sSQL & ",Mensaje2='" & " ¡Recuerda traer esta nota!" & "'"
         sSQL = sSQL & ",Mensaje3='" & "" & "'"
         sSQL = sSQL & ",Moneda='" & TextoSQL(cbMoneda.Text) & "'"
-        sSQL = sSQL & ",CambioEuro=" & "" & "'" _
-            & TextoSQL(txt_Email.Text) & "'"
+        sSQL = sSQL & ",CambioEuro='" & "" & "'"
         sSQL = sSQL & ",EMail=" _
-            & "'" & CambiaComasPuntos(IIf(opt0Dec.Checked, "0", "1")) & "'"
+            & "'" & TextoSQL(txt_Email.Text) & "'"
         sSQL = sSQL & ",Decimales=" _
-            & "'" & CambiaComasPuntos(IIf(cbImpuesto.Text = "OT", TextoSQL(txtImpuesto.Text), TextoSQL(cbImpuesto.Text))) & "'"
+            & "'" & CambiaComasPuntos(IIf(opt0Dec.Checked, "0", "1")) & "'"
         sSQL = sSQL & ",ImpuestoInc='" & TextoSQL(cbMoneda.Text) & "'"
-        sSQL = sSQL & ",ImpuestoIncluido='" & Clave & "'"
+        sSQL = sSQL & ",ImpuestoIncluido=" _
+            & "'" & CambiaComasPuntos(IIf(cbImpuesto.Text = "OT", TextoSQL(txtImpuesto.Text), TextoSQL(cbImpuesto.Text))) & "'"
         sSQL = sSQL & ",Alias='" & "" & "'"
         sSQL = sSQL & ",Clave='" & Clave & "'"
         sSQL = sSQL & ",ClaveInformes='" & "" & "'"
@@ -105,9 +105,8 @@ Partial Public Class frm_Presentacion
         sSQL = sSQL & ",Version='" & versionLocal & "'"
         _database.GrabacionBD(sSQL)
 
-        ' This overwrites whatever download site was shown, so the row written below always uses
-        ' this text.
-        lblSitioDescarga.Text = "Descarga Directa"
+        ' A blank download site falls back to this text before the row below is written.
+        If Trim(lblSitioDescarga.Text).Length = 0 Then lblSitioDescarga.Text = "Descarga Directa"
 
         ' The delete runs before the insert, so earlier rows matching 'Update%' are removed first;
         ' the row written is the download site (Variable 'Sitio') of the updates.
@@ -152,11 +151,14 @@ Partial Public Class frm_Presentacion
 
     End Sub
 
+    Private _sincronizandoSitio As Boolean = False
     Private Sub SyncDownloadSite(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbSitioDescarga.SelectedIndexChanged
         ' A non-blank choice switches to the "other" option and empties its text box; the label
         ' follows the combo text even when it is blank.
         If Trim(cbSitioDescarga.Text).Length > 0 Then
+            _sincronizandoSitio = True
             optOtrasDescargas.Checked = True
+            _sincronizandoSitio = False
             txtOtrasDescargas.Text = ""
             txtOtrasDescargas.Visible = True
         End If
@@ -167,7 +169,7 @@ Partial Public Class frm_Presentacion
             ' Setting SelectedIndex raises SelectedIndexChanged only if the index changes;
             ' SyncDownloadSite may then clear txtOtrasDescargas and reset the label, so focus is
             ' given afterwards.
-            cbSitioDescarga.SelectedIndex = 0
+            If Not _sincronizandoSitio Then cbSitioDescarga.SelectedIndex = 0
             txtOtrasDescargas.Visible = True
             txtOtrasDescargas.Focus()
         End If
