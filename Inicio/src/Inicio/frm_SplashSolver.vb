@@ -246,6 +246,7 @@ Public Class frm_SplashSolver
                                                                 Color1, Color2)
         'Y pintamos.
         e.Graphics.FillRectangle(_Degradado, Y0Degradado, X0Degradado, XAnchuraDegradado, YAnchuraDegradado)
+        _Degradado.Dispose()
         'Situamos la siguiente fila
         X0Degradado = X0Degradado + (YAnchuraDegradado + 1)
     End Sub
@@ -276,6 +277,7 @@ Public Class frm_SplashSolver
                                                             Color1, Color2)
         'Y pintamos.
         e.Graphics.FillRectangle(_Degradado, Y0Degradado, X0Degradado, XAnchuraDegradado, YAnchuraDegradado)
+        _Degradado.Dispose()
         'Situamos la siguiente fila
         X0Degradado = X0Degradado + (YAnchuraDegradado + 1)
     End Sub
