@@ -53,11 +53,12 @@ Partial Public Class frmListadosGenerales
                 hilo.Start()
                 BarraProgreso(True)
                 Dim HiloAV As Boolean = True
+                Dim hiloListado As Thread = hilo
                 ' Polls the worker and pumps messages with DoEvents so the form keeps repainting.
                 ' Other clicks can therefore run inside this loop and replace hilo and
-                ' _GenerarListado, which this loop reads from the fields rather than from locals.
+                ' _GenerarListado, so this loop reads its own thread from a local.
                 Do While (HiloAV = True)
-                    HiloAV = hilo.IsAlive
+                    HiloAV = hiloListado.IsAlive
                     Application.DoEvents()
                     If HiloAV = False Then
                         ' Runs once, on the pass where IsAlive first reports False, just before
@@ -84,16 +85,20 @@ Partial Public Class frmListadosGenerales
                 _GenerarListado.TituloListado = Button3.Text.Replace(" - ", "")
                 _GenerarListado.tipoVenta = tipoVenta
                 hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadoVentasEliminadas)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = _GenerarListado
                 hilo.Start()
                 BarraProgreso(True)
                 Dim HiloAV As Boolean = True
                 Do While (HiloAV = True)
-                    HiloAV = hilo.IsAlive
+                    HiloAV = hiloPropio.IsAlive
                     Application.DoEvents()
                     If HiloAV = False Then
                         BarraProgreso(False)
                     End If
                 Loop
+                _GenerarListado = listadoPropio
+                hilo = hiloPropio
                 ' listaResultado is read only after IsAlive is False, so the worker has finished
                 ' with it. An empty list shows the no-data notice instead of the viewer.
                 If _GenerarListado.listaResultado.Count > 0 Then
@@ -120,6 +125,7 @@ Partial Public Class frmListadosGenerales
         Dim completo As Boolean = True
         Try
             Dim fs As FileStream = File.Create(nombre)
+            fs.Close()
         Catch ex As Exception
             completo = False
         End Try
@@ -139,16 +145,20 @@ Partial Public Class frmListadosGenerales
                     _GenerarListado.desde = fechas.desde
                     _GenerarListado.hasta = fechas.hasta
                     hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadoControlHorarioTotalizado)
+                    Dim hiloPropio As Thread = hilo
+                    Dim listadoPropio As GenerarListado = _GenerarListado
                     hilo.Start()
                     BarraProgreso(True)
                     Dim HiloAV As Boolean = True
                     Do While (HiloAV = True)
-                        HiloAV = hilo.IsAlive
+                        HiloAV = hiloPropio.IsAlive
                         Application.DoEvents()
                         If HiloAV = False Then
                             BarraProgreso(False)
                         End If
                     Loop
+                    _GenerarListado = listadoPropio
+                    hilo = hiloPropio
                     If _GenerarListado.listaResultado.Count > 0 Then
                         Dim informes As New frmGrafico_Nube
                         informes.tabla = _GenerarListado.listaResultado
@@ -177,16 +187,20 @@ Partial Public Class frmListadosGenerales
                     _GenerarListado.desde = fechas.desde
                     _GenerarListado.hasta = fechas.hasta
                     hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadosCronologia)
+                    Dim hiloPropio As Thread = hilo
+                    Dim listadoPropio As GenerarListado = _GenerarListado
                     hilo.Start()
                     BarraProgreso(True)
                     Dim HiloAV As Boolean = True
                     Do While (HiloAV = True)
-                        HiloAV = hilo.IsAlive
+                        HiloAV = hiloPropio.IsAlive
                         Application.DoEvents()
                         If HiloAV = False Then
                             BarraProgreso(False)
                         End If
                     Loop
+                    _GenerarListado = listadoPropio
+                    hilo = hiloPropio
                     If _GenerarListado.listaResultado.Count > 0 Then
                         Dim informes As New frmGrafico_Nube
                         informes.tabla = _GenerarListado.listaResultado
@@ -217,16 +231,20 @@ Partial Public Class frmListadosGenerales
                     ' btControl_Horario_Click. It opens the viewer even when listaResultado is
                     ' empty.
                     hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadoControlHorarioTotalizado)
+                    Dim hiloPropio As Thread = hilo
+                    Dim listadoPropio As GenerarListado = _GenerarListado
                     hilo.Start()
                     BarraProgreso(True)
                     Dim HiloAV As Boolean = True
                     Do While (HiloAV = True)
-                        HiloAV = hilo.IsAlive
+                        HiloAV = hiloPropio.IsAlive
                         Application.DoEvents()
                         If HiloAV = False Then
                             BarraProgreso(False)
                         End If
                     Loop
+                    _GenerarListado = listadoPropio
+                    hilo = hiloPropio
                     Dim informes As New frmGrafico_Nube
                     informes.tabla = _GenerarListado.listaResultado
                     informes.ReportViewer1.LocalReport.ReportEmbeddedResource = "Listados.PT_EmpleadosHorario.rdlc"
@@ -275,11 +293,12 @@ Partial Public Class frmListadosGenerales
                 _GenerarListado.desde = fechas.desde
                 _GenerarListado.hasta = fechas.hasta
                 hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadoStock)
+                Dim hiloPropio As Thread = hilo
                 hilo.Start()
                 BarraProgreso(True)
                 Dim HiloAV As Boolean = True
                 Do While (HiloAV = True)
-                    HiloAV = hilo.IsAlive
+                    HiloAV = hiloPropio.IsAlive
                     Application.DoEvents()
                     If HiloAV = False Then
                         BarraProgreso(False)
@@ -301,11 +320,12 @@ Partial Public Class frmListadosGenerales
                 _GenerarListado.desde = fechas.desde
                 _GenerarListado.hasta = fechas.hasta
                 hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadoStock)
+                Dim hiloPropio As Thread = hilo
                 hilo.Start()
                 BarraProgreso(True)
                 Dim HiloAV As Boolean = True
                 Do While (HiloAV = True)
-                    HiloAV = hilo.IsAlive
+                    HiloAV = hiloPropio.IsAlive
                     Application.DoEvents()
                     If HiloAV = False Then
                         BarraProgreso(False)
@@ -327,11 +347,12 @@ Partial Public Class frmListadosGenerales
                 _GenerarListado.desde = fechas.desde
                 _GenerarListado.hasta = fechas.hasta
                 hilo = New System.Threading.Thread(AddressOf _GenerarListado.CrearListadoStock)
+                Dim hiloPropio As Thread = hilo
                 hilo.Start()
                 BarraProgreso(True)
                 Dim HiloAV As Boolean = True
                 Do While (HiloAV = True)
-                    HiloAV = hilo.IsAlive
+                    HiloAV = hiloPropio.IsAlive
                     Application.DoEvents()
                     If HiloAV = False Then
                         BarraProgreso(False)
