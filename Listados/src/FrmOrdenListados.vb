@@ -27,7 +27,7 @@ Public Class frmOrdenListados
         Catch exCnx As Exception
 
         End Try
-        If clsBD.conexion.State = ConnectionState.Open Then
+        If clsBD IsNot Nothing AndAlso clsBD.conexion.State = ConnectionState.Open Then
             clsUtilidades = New Utilidades.Utilidades1(clsBD.conexion, "", "", "", Application.StartupPath)     'VARIABLE PARA LAS UTILIDADES      
             clsPermisosEmpleado = New PermisosEmpleado.PermisosEmpleado(2, "")        'DAMOS PERMISOS DE NIVEL 2
             prCargarDatos()
