@@ -37,6 +37,8 @@ Partial Public Class frmPrincipal
                 listadolistados.FacturacionSuperior = ff.FacturacionSuperior
 
                 hilo = New Thread(AddressOf listadolistados.CrearListadoTarjetasRegalo)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
@@ -45,7 +47,7 @@ Partial Public Class frmPrincipal
                 ' and answering input meanwhile, and the handler itself does not go on until the
                 ' data is ready.
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     ' The loading indicator is hidden once, on the pass where IsAlive first reads
                     ' False. That same pass ends the loop.
@@ -56,6 +58,8 @@ Partial Public Class frmPrincipal
 
                 ' The report opens only after the loop, so the worker has finished filling its
                 ' results before they are read.
+                listadolistados = listadoPropio
+                hilo = hiloPropio
                 mostrarReporte("Caja resumen", "")
             End If
         End If
@@ -78,17 +82,21 @@ Partial Public Class frmPrincipal
 
 
                 hilo = New Thread(AddressOf listadolistados.CrearListadoTarifas)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 Dim GraficoTarifas As New frmGrafico_Nube
                 ' listaResultado is read only here, after the wait loop has seen the worker thread
@@ -125,17 +133,21 @@ Partial Public Class frmPrincipal
                 listadolistados.tipoVenta = tipoventa
 
                 hilo = New Thread(AddressOf listadolistados.CrearListadoFacturas)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 Dim GraficoFacturas As New frmGrafico_Nube
                 GraficoFacturas.tabla = listadolistados.listaResultado
@@ -162,17 +174,21 @@ Partial Public Class frmPrincipal
                 listadolistados.tipoVenta = tipoventa
 
                 hilo = New Thread(AddressOf listadolistados.CrearListadoFacturas_GrabandoInformes)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 ' This runs only after the wait loop, so any reports the worker writes are
                 ' finished before the viewer opens.
@@ -199,17 +215,21 @@ Partial Public Class frmPrincipal
                 ' The title and dates must already be set at this point, since the worker takes no
                 ' arguments.
                 hilo = New Thread(AddressOf listadolistados.CrearListadoAvisos)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 Dim GraficoAvisos As New frmGrafico_Nube
                 GraficoAvisos.tabla = listadolistados.listaResultado
@@ -253,17 +273,21 @@ Partial Public Class frmPrincipal
                     listadolistados.codCliente = codigoCliente
 
                     hilo = New Thread(AddressOf listadolistados.CrearListadoVentasPendientes)
+                    Dim hiloPropio As Thread = hilo
+                    Dim listadoPropio As GenerarListado = listadolistados
                     hilo.Start()
                     mostrarCargando(True)
 
                     Dim ejecucion As Boolean = True
                     Do
-                        ejecucion = hilo.IsAlive
+                        ejecucion = hiloPropio.IsAlive
                         Application.DoEvents()
                         If ejecucion = False Then
                             mostrarCargando(False)
                         End If
                     Loop While ejecucion
+                    listadolistados = listadoPropio
+                    hilo = hiloPropio
 
                     Dim GraficoVentasPendientes As New frmGrafico_Nube
                     GraficoVentasPendientes.tabla = listadolistados.listaResultado
@@ -288,17 +312,21 @@ Partial Public Class frmPrincipal
                 ' Inputs are set before Start, because the worker begins reading them as soon as
                 ' it runs.
                 hilo = New Thread(AddressOf listadolistados.CrearListadoCajaDiariaGeneralxEmpleados_lista)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 ' An empty result opens no report window. The no-data panel is shown and its timer
                 ' started instead.
@@ -333,17 +361,21 @@ Partial Public Class frmPrincipal
                 ' The dates are set before Start, like every other listing here, so the worker
                 ' sees the chosen range.
                 hilo = New Thread(AddressOf listadolistados.CrearListadoCajaDiariaGeneralAlbaranesxEmpleados)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 ' Runs once the worker has ended, so its data is complete.
                 mostrarReporte("Listado Albaranes", "")
@@ -366,17 +398,21 @@ Partial Public Class frmPrincipal
                 ' The title comes from the button caption and is set before Start, together with
                 ' the dates.
                 hilo = New Thread(AddressOf listadolistados.CrearListadohistoricoFacturasXEmpleado)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 ' Runs once the worker has ended, so its data is complete.
                 mostrarReporte("Historico facturas", "")
@@ -397,17 +433,21 @@ Partial Public Class frmPrincipal
                 ' The title comes from the button caption and is set before Start, together with
                 ' the dates.
                 hilo = New Thread(AddressOf listadolistados.CrearListadohistoricoAlbaranesXEmpleado)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = listadolistados
                 hilo.Start()
                 mostrarCargando(True)
 
                 Dim ejecucion As Boolean = True
                 Do
-                    ejecucion = hilo.IsAlive
+                    ejecucion = hiloPropio.IsAlive
                     Application.DoEvents()
                     If ejecucion = False Then
                         mostrarCargando(False)
                     End If
                 Loop While ejecucion
+                listadolistados = listadoPropio
+                hilo = hiloPropio
 
                 ' Runs once the worker has ended, so its data is complete.
                 mostrarReporte("Historico facturas", "")
