@@ -38,10 +38,9 @@ Partial Public Class GenerarListado
                 " And LineasFacturaArticulos.codsubSeccionArticulo=" & codFiltroSeccion
         End If
         If conBD.idCliente > -1 Then
-            strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente & " " & _
-                 " And FacturasVenta.codTienda=" & conBD.IdCliente
+            strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente & " "
             If conBD.Tienda > -1 Then
-                strSQL &= " And FacturasVenta.codTienda=" & conBD.IdCliente
+                strSQL &= " And FacturasVenta.codTienda=" & conBD.Tienda
             End If
         End If
 
@@ -83,7 +82,7 @@ Partial Public Class GenerarListado
         If conBD.idCliente > -1 Then
             strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente
             If conBD.Tienda > -1 Then
-                strSQL &= " And FacturasVenta.codTienda=" & conBD.IdCliente
+                strSQL &= " And FacturasVenta.codTienda=" & conBD.Tienda
             End If
         End If
 
@@ -103,10 +102,9 @@ Partial Public Class GenerarListado
                 " And LineasFacturaArticulos.codsubSeccionArticulo=" & codFiltroSeccion
         End If
         If conBD.idCliente > -1 Then
-            strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente & " " & _
-                 " And FacturasVenta.codTienda=" & conBD.IdCliente
+            strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente & " "
             If conBD.Tienda > -1 Then
-                strSQL &= " And FacturasVenta.codTienda=" & conBD.IdCliente
+                strSQL &= " And FacturasVenta.codTienda=" & conBD.Tienda
             End If
         End If
 
@@ -148,7 +146,7 @@ Partial Public Class GenerarListado
         If conBD.idCliente > -1 Then
             strSQL &= " And FacturasVenta.codCliente=" & conBD.idCliente
             If conBD.Tienda > -1 Then
-                strSQL &= " And FacturasVenta.codTienda=" & conBD.idCliente
+                strSQL &= " And FacturasVenta.codTienda=" & conBD.Tienda
             End If
         End If
 
@@ -168,10 +166,9 @@ Partial Public Class GenerarListado
                 " And LineasFacturaArticulos.codsubSeccionArticulo=" & codFiltroSeccion
         End If
         If conBD.idCliente > -1 Then
-            strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente & " " & _
-                 " And FacturasVenta.codTienda=" & conBD.IdCliente
+            strSQL &= " And FacturasVenta.codCliente=" & conBD.IdCliente & " "
             If conBD.Tienda > -1 Then
-                strSQL &= " And FacturasVenta.codTienda=" & conBD.IdCliente
+                strSQL &= " And FacturasVenta.codTienda=" & conBD.Tienda
             End If
         End If
 
@@ -231,7 +228,7 @@ Partial Public Class GenerarListado
         strSQL = My.Resources.qTMPBorraListados
         strSQL &= CrearTablaTMPMovimientos & My.Resources.qTMPInsertaMovimientosCabecera & _
             conBD.ComillasTexto & desde.ToShortDateString & conBD.ComillasTexto & " & " & conBD.ComillasTexto & _
-            hasta.ToShortDateString & conBD.ComillasTexto & ", " & dblTotalFact & ")"
+            hasta.ToShortDateString & conBD.ComillasTexto & ", " & dblTotalFact.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
         myConsulta = New OleDbCommand(strSQL, conn)
 
