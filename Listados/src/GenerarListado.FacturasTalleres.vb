@@ -112,14 +112,16 @@ Partial Public Class GenerarListado
                 d.Texto6 = dr("rMatricula")
                 If Not IsDBNull(dr("numBastidor")) Then
                     ' nombreVehiculo is only reloaded when numBastidor is present. Otherwise
-                    ' Texto11 takes whatever value nombreVehiculo already holds.
+                    ' Texto11 is left blank.
                     CargarDatosVehiculo(dr("numBastidor"))
+                    d.Texto11 = nombreVehiculo
+                Else
+                    d.Texto11 = ""
                 End If
-                d.Texto11 = nombreVehiculo
 
-                d.Texto20 = IIf(IsDBNull(dr("descuentoLinea")), "", dr("descuentoLinea"))
-                d.Texto21 = IIf(IsDBNull(dr("dtoPpago")), "", dr("dtoPpago"))
-                d.Texto22 = IIf(IsDBNull(dr("importeDtoPpago")), "", dr("importeDtoPpago"))
+                d.Texto20 = IIf(IsDBNull(drL("descuentoLinea")), "", drL("descuentoLinea"))
+                d.Texto21 = IIf(IsDBNull(drL("dtoPpago")), "", drL("dtoPpago"))
+                d.Texto22 = IIf(IsDBNull(drL("importeDtoPpago")), "", drL("importeDtoPpago"))
                 d.Numerico22 = CDbl(IIf(IsDBNull(drL("codigo")), 0, drL("codigo")))
 
 
@@ -198,10 +200,10 @@ Partial Public Class GenerarListado
         End If
 
         dr = conexion.ConsultaBD_DataTableReader(consulta)
-        ' Only the first row is read. n is Long, so importeOrden is rounded to whole units.
-        If dr.Read Then
-            n = IIf(IsDBNull(dr("rImporteTotal")), 0, dr("rImporteTotal"))
-        End If
+        ' Every row is added up. n is Long, so importeOrden is rounded to whole units.
+        While dr.Read
+            n = n + IIf(IsDBNull(dr("rImporteTotal")), 0, dr("rImporteTotal"))
+        End While
 
 
         ' Payroll job cards are only added to the workshop invoice listing. tabla now points at
@@ -231,7 +233,7 @@ Partial Public Class GenerarListado
                 consulta = "SELECT tmpIvas.impo1 as baseImponible, tmpIvas.iva1 as tipoIva, " & tablaL & ".codigoArticulo, codigo, tmpIvas.cuota1 as iValor, " &
                                     "descuentoLinea , dtoPpago , importeDtoPpago, " & tablaL & ".cantidad as cantidad, " & tablaL & ".importeLinea as total from " & tablaL &
                                         " JOIN tmpIvas ON " & tablaL & ".tipoIva = tmpIvas.iva1 CROSS JOIN " & TABLA_EMPRESA &
-                                        " WHERE " & tablaL & ".calculado = 1 AND " & tablaL & ".idNominaTaller = " & dr("idTrabajoTaller")
+                                        " WHERE " & tablaL & ".calculado = 1 AND " & tablaL & ".idNominaTaller = " & dr("idNominaTaller")
 
                 Dim drL As DataTableReader = conexion.ConsultaBD_DataTableReader(consulta)
 
@@ -240,7 +242,7 @@ Partial Public Class GenerarListado
                     ' The line amounts are negated unless baseI comes out as "INCLUIDO". The
                     ' invoiced and non-invoiced split otherwise follows the rule used for the
                     ' document lines above.
-                    Dim baseI As String = IIf(IsDBNull(dr("iValor")), "INCLUIDO", dr("iValor"))
+                    Dim baseI As String = IIf(IsDBNull(drL("iValor")), "INCLUIDO", drL("iValor"))
 
                     d.Fecha3 = dr("rFecha")
                     ' The combined id keeps each payroll row apart from rows of the same workshop
@@ -275,9 +277,9 @@ Partial Public Class GenerarListado
                     d.Numerico20 = dr("pvpDescuento")
                     d.Numerico21 = dr("numero2")
                     d.Texto6 = dr("rMatricula")
-                    d.Texto20 = IIf(IsDBNull(dr("descuentoLinea")), "", dr("descuentoLinea"))
-                    d.Texto21 = IIf(IsDBNull(dr("dtoPpago")), "", dr("dtoPpago"))
-                    d.Texto22 = IIf(IsDBNull(dr("importeDtoPpago")), "", dr("importeDtoPpago"))
+                    d.Texto20 = IIf(IsDBNull(drL("descuentoLinea")), "", drL("descuentoLinea"))
+                    d.Texto21 = IIf(IsDBNull(drL("dtoPpago")), "", drL("dtoPpago"))
+                    d.Texto22 = IIf(IsDBNull(drL("importeDtoPpago")), "", drL("importeDtoPpago"))
                     d.Numerico22 = CDbl(IIf(IsDBNull(drL("codigo")), 0, drL("codigo")))
                     d.Texto23 = cior
                     ' Payroll lines leave Texto24 blank, while document lines carry tipoVenta
@@ -349,11 +351,11 @@ Partial Public Class GenerarListado
             End If
 
             dr = conexion.ConsultaBD_DataTableReader(consulta)
-            If dr.Read Then
-                ' Adds the first payroll row's importeOrden to the figure taken from the document
+            While dr.Read
+                ' Adds each payroll row's importeOrden to the figure taken from the document
                 ' table.
                 n = n + IIf(IsDBNull(dr("rImporteTotal")), 0, dr("rImporteTotal"))
-            End If
+            End While
 
         End If
 
