@@ -13,6 +13,7 @@ Partial Public Class GenerarListado
         Dim sSQL As String
         Dim myConsulta As OleDbCommand
         Dim CONTA3 As OleDbConnection = AbrirConexion()
+        Try
         BorrarTemporales(CONTA3)
         Dim BaseImponible = 0#
         Dim difBaseImponible = 0#
@@ -25,7 +26,7 @@ Partial Public Class GenerarListado
         sSQL = "select dias_pago_clientes.idVenta,ventas.fecha as FechaFactura, ventas.idCliente,clientes.nombre," &
         "(TotalBaseImponibleFormaPago*-1) as TotalBaseImponibleFormaPago, dias_pago_clientes.IdFormaPago ,dias_pago_clientes.formapago, ventas.Serie,ventas.NumeroFactura as NF,dias_pago_clientes.Fecha,campos_extra_ventas.cantidad1 as Importe,ventas.matricula " &
         "from " & NOMBRETABLAVENTASTALLERES & " ventas left join campos_extra_ventas ON  (ventas.IdVenta=campos_extra_ventas.IdVenta and ventas.Terminal=campos_extra_ventas.Terminal) ,dias_pago_clientes,clientes " &
-        "where ventas.fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " AND campos_extra_ventas.cantidad1<0"
+        "where ventas.fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " AND campos_extra_ventas.cantidad1<0 AND dias_pago_clientes.IdVenta=ventas.IdVenta AND clientes.IdCliente=ventas.IdCliente"
         'OJO NO VALE PARA LAS FECHAS DE LAS FORMAS DE PAGO
         If idCliente > -1 Then
             ' The shop filter is applied only when a customer is selected.
@@ -33,6 +34,7 @@ Partial Public Class GenerarListado
             If tienda > -1 Then sSQL = sSQL & " and ventas.tienda=" & tienda & " and dias_pago_clientes.tienda=" & tienda & " and clientes.tienda=" & tienda & " and ventas.tienda=" & tienda
         End If
         If Terminal > -1 Then sSQL = sSQL & " and (campos_extra_ventas.Terminal=" & Terminal & ")"
+        sSQL = sSQL & " ORDER BY ventas.NumeroFactura"
         Dim ultimaFactura As Double = -1
         Dim TB_la_consulta As DataTableReader = ConsultaBD_DataTableReader(sSQL)
         Dim BaseImponibleMenos As Double
@@ -86,13 +88,14 @@ Partial Public Class GenerarListado
         sSQL = "select dias_pago_clientes.idVenta,ventas.fecha as FechaFactura, ventas.idCliente,clientes.nombre," &
         "(TotalBaseImponibleFormaPago) as TotalBaseImponibleFormaPago, dias_pago_clientes.IdFormaPago ,dias_pago_clientes.formapago, ventas.Serie,ventas.NumeroFactura as NF,dias_pago_clientes.Fecha,campos_extra_ventas.cantidad1 as Importe,ventas.matricula " &
         "from " & NOMBRETABLAVENTASTALLERES & " ventas left join campos_extra_ventas ON  (ventas.IdVenta=campos_extra_ventas.IdVenta and ventas.Terminal=campos_extra_ventas.Terminal) ,dias_pago_clientes,clientes " &
-        "where ventas.fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " AND campos_extra_ventas.cantidad1>0"
+        "where ventas.fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " AND campos_extra_ventas.cantidad1>0 AND dias_pago_clientes.IdVenta=ventas.IdVenta AND clientes.IdCliente=ventas.IdCliente"
         'OJO NO VALE PARA LAS FECHAS DE LAS FORMAS DE PAGO
         If idCliente > -1 Then
             sSQL = sSQL & " and ventas.IdCliente=" & idCliente & " and dias_pago_clientes.IdCliente=" & idCliente & " and clientes.IdCliente=" & idCliente & " and clientes.IdCliente=" & idCliente
             If tienda > -1 Then sSQL = sSQL & " and ventas.tienda=" & tienda & " and dias_pago_clientes.tienda=" & tienda & " and clientes.tienda=" & tienda & " and ventas.tienda=" & tienda
         End If
         If Terminal > -1 Then sSQL = sSQL & " and (campos_extra_ventas.Terminal=" & Terminal & ")"
+        sSQL = sSQL & " ORDER BY ventas.NumeroFactura"
 
         ' Reset so the repeat check of the previous query does not carry over to the first row of
         ' this one.
@@ -135,13 +138,14 @@ Partial Public Class GenerarListado
         sSQL = "select dias_pago_clientes.idVenta,ventas.fecha as FechaFactura, ventas.idCliente,clientes.nombre," &
         "CantidadAbonada as TotalBaseImponibleFormaPago, dias_pago_clientes.IdFormaPago ,dias_pago_clientes.formapago, ventas.Serie,ventas.NumeroFactura as NF,dias_pago_clientes.Fecha,campos_extra_ventas.cantidad1 as Importe,ventas.matricula " &
         "from " & NOMBRETABLAVENTASTALLERES & " ventas left join campos_extra_ventas ON  (ventas.IdVenta=campos_extra_ventas.IdVenta and ventas.Terminal=campos_extra_ventas.Terminal) ,dias_pago_clientes,clientes " &
-        "where ventas.fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " AND campos_extra_ventas.cantidad1<0 And dias_pago_clientes.CantidadAbonada<>0 "
+        "where ventas.fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " AND campos_extra_ventas.cantidad1<0 And dias_pago_clientes.CantidadAbonada<>0 AND dias_pago_clientes.IdVenta=ventas.IdVenta AND clientes.IdCliente=ventas.IdCliente "
         'OJO NO VALE PARA LAS FECHAS DE LAS FORMAS DE PAGO
         If idCliente > -1 Then
             sSQL = sSQL & " and ventas.IdCliente=" & idCliente & " and dias_pago_clientes.IdCliente=" & idCliente & " and clientes.IdCliente=" & idCliente & " and clientes.IdCliente=" & idCliente
             If tienda > -1 Then sSQL = sSQL & " and ventas.tienda=" & tienda & " and dias_pago_clientes.tienda=" & tienda & " and clientes.tienda=" & tienda & " and ventas.tienda=" & tienda
         End If
         If Terminal > -1 Then sSQL = sSQL & " and (campos_extra_ventas.Terminal=" & Terminal & ")"
+        sSQL = sSQL & " ORDER BY ventas.NumeroFactura"
 
         ultimaFactura = -1
         TB_la_consulta = ConsultaBD_DataTableReader(sSQL)
@@ -181,6 +185,10 @@ Partial Public Class GenerarListado
             & "$DATABASE.dias_pago_clientes.IdFormaPago,$DATABASE.dias_pago_clientes.NumRemesa,$DATABASE.dias_pago_clientes.IdVenta,v.Anulada FROM " & NOMBRETABLAVENTASTALLERES & " As v,$DATABASE.dias_pago_clientes " _
             & "where v.idventa=$DATABASE.dias_pago_clientes.idventa and $DATABASE.dias_pago_clientes.Fecha between " & Format(desde, FormatoFechaSQL) & " and " & Format(hasta, FormatoFechaSQL) & " "
         If Terminal > -1 Then sSQL = sSQL & " AND ($DATABASE.dias_pago_clientes.Terminal=" & Terminal & ")"
+        If idCliente > -1 Then
+            sSQL = sSQL & " AND $DATABASE.dias_pago_clientes.IdCliente=" & idCliente
+            If tienda > -1 Then sSQL = sSQL & " AND $DATABASE.dias_pago_clientes.tienda=" & tienda
+        End If
         sSQL = sSQL & " ORDER BY idVenta,fecha ASC"
         If EsSQLServer Then sSQL = sSQL.Replace("$DATABASE.", "dbo.")
 
@@ -250,10 +258,10 @@ Partial Public Class GenerarListado
             ' The query already negates CantidadaTraspasada, so the row amount is the positive
             ' transferred quantity. Subtracting the column from BaseImponible likewise adds it.
             fila("Importe") = -TB_la_consulta("TotalBaseImponibleFormaPago")
-            fila("Pagado") = -TB_la_consulta("Importe")
+            fila("Pagado") = -IIf(IsDBNull(TB_la_consulta("Importe")), 0, TB_la_consulta("Importe"))
             fila("NombreCliente") = "TRASPASADO A " & TB_la_consulta("nombre")
             BaseImponible = BaseImponible - TB_la_consulta("TotalBaseImponibleFormaPago")
-            difBaseImponible = difBaseImponible - TB_la_consulta("Importe")
+            difBaseImponible = difBaseImponible - IIf(IsDBNull(TB_la_consulta("Importe")), 0, TB_la_consulta("Importe"))
             dS.Rows.Add(fila)
         End While
         TB_la_consulta.Close()
@@ -295,7 +303,9 @@ Partial Public Class GenerarListado
         myConsulta.Parameters.AddWithValue("@Cobrado", difBaseImponible)
         myConsulta.Parameters.AddWithValue("@Redondeo", BaseImponibleMenos)
         Dim nRowsing As Integer = myConsulta.ExecuteNonQuery
+        Finally
         CONTA3.Close()
+        End Try
 
     End Sub
 
