@@ -20,6 +20,7 @@ Partial Public Class GenerarListado
 
         Dim ConexionBaseDatos As OleDbConnection = Conexion.DevolverConexionBaseDatos()
         Conexion.AbrirConexion(ConexionBaseDatos)
+        Try
 
         Dim DatosInforme As New DataTable()
 
@@ -34,10 +35,10 @@ Partial Public Class GenerarListado
         cadena_sql = "SELECT * From VentasFacturasTicket WHERE " &
             "FechaVenta>= #" & Format(desde, FormatoFecha) & "# And fechaventa<=#" & Format(hasta, FormatoFecha) & "#"
 
-        ' String.Replace is case-sensitive. Only the text written exactly as FechaVenta becomes
-        ' FechaRecepcion, and the text written fechaventa is left as it is.
+        ' String.Replace is case-sensitive, so the text written FechaVenta and the text written
+        ' fechaventa are each replaced by FechaRecepcion.
         If modoCodigoBarrasTickets Then
-            cadena_sql = cadena_sql.Replace("FechaVenta", "FechaRecepcion")
+            cadena_sql = cadena_sql.Replace("FechaVenta", "FechaRecepcion").Replace("fechaventa", "FechaRecepcion")
         End If
 
 
@@ -417,7 +418,9 @@ Partial Public Class GenerarListado
 
             ' The same connection served the adapter and the header update, so it is closed only
             ' after both.
+        Finally
             ConexionBaseDatos.Close()
+        End Try
 
     End Sub
 
