@@ -34,6 +34,7 @@ Partial Public Class GenerarListado
 
         Dim MiConexion As System.Data.OleDb.OleDbConnection = dameConexion()
         AbrirConexion(MiConexion)
+        On Error GoTo CerrarConexion
 
         Dim tablaResultado As New DataTable
         ' The adapter's query sets the table schema. The command builder makes the insert used by
@@ -53,7 +54,7 @@ Partial Public Class GenerarListado
         If bd.idCliente > -1 Then
             ConsultaBD = ConsultaBD & stringInformesSQLServer(177995) & CStr(bd.idCliente) & stringInformesSQLServer(178062) & CStr(bd.idCliente)
             If bd.tienda > -1 Then
-                ConsultaBD = ConsultaBD & stringInformesSQLServer(178127) & CStr(bd.idCliente) & stringInformesSQLServer(178188) & CStr(bd.idCliente)
+                ConsultaBD = ConsultaBD & stringInformesSQLServer(178127) & CStr(bd.tienda) & stringInformesSQLServer(178188) & CStr(bd.tienda)
             End If
         End If
         Dim rsAux As DataTableReader = bd.ConsultaBD_DataTableReader(ConsultaBD)
@@ -85,7 +86,7 @@ Partial Public Class GenerarListado
         End While
         rsAux.Close()
         ' From here, errors raise normally again, so a failing total query stops the method.
-        On Error GoTo 0
+        On Error GoTo CerrarConexion
 
         ' The corrective total takes no section filter, only dates, customer and store.
         ConsultaBD = stringInformesSQLServer(189861) & Format(desde, formatoFechaSQL) & stringInformesSQLServer(2422) & Format(hasta, formatoFechaSQL) & stringInformesSQLServer(2437)
@@ -93,7 +94,7 @@ Partial Public Class GenerarListado
         If bd.idCliente > -1 Then
             ConsultaBD = ConsultaBD & stringInformesSQLServer(177995) & CStr(bd.idCliente)
             If bd.tienda > -1 Then
-                ConsultaBD = ConsultaBD & stringInformesSQLServer(178127) & CStr(bd.idCliente)
+                ConsultaBD = ConsultaBD & stringInformesSQLServer(178127) & CStr(bd.tienda)
             End If
         End If
         rsAux = bd.ConsultaBD_DataTableReader(ConsultaBD)
@@ -108,7 +109,7 @@ Partial Public Class GenerarListado
         If bd.idCliente > -1 Then
             ConsultaBD = ConsultaBD & stringInformesSQLServer(179155) & CStr(bd.idCliente) & stringInformesSQLServer(179220) & CStr(bd.idCliente)
             If bd.tienda > -1 Then
-                ConsultaBD = ConsultaBD & stringInformesSQLServer(179283) & CStr(bd.idCliente) & stringInformesSQLServer(179342) & CStr(bd.idCliente)
+                ConsultaBD = ConsultaBD & stringInformesSQLServer(179283) & CStr(bd.tienda) & stringInformesSQLServer(179342) & CStr(bd.tienda)
             End If
         End If
         rsAux = bd.ConsultaBD_DataTableReader(ConsultaBD)
@@ -137,13 +138,13 @@ Partial Public Class GenerarListado
             registro("codigos") = codigos
             tablaResultado.Rows.Add(registro)
         End While
-        On Error GoTo 0
+        On Error GoTo CerrarConexion
         ConsultaBD = stringInformesSQLServer(191456) & Format(desde, formatoFechaSQL) & stringInformesSQLServer(2422) & Format(hasta, formatoFechaSQL) & stringInformesSQLServer(2437)
 
         If bd.idCliente > -1 Then
             ConsultaBD = ConsultaBD & stringInformesSQLServer(179155) & CStr(bd.idCliente)
             If bd.tienda > -1 Then
-                ConsultaBD = ConsultaBD & stringInformesSQLServer(179283) & CStr(bd.idCliente)
+                ConsultaBD = ConsultaBD & stringInformesSQLServer(179283) & CStr(bd.tienda)
             End If
         End If
         rsAux = bd.ConsultaBD_DataTableReader(ConsultaBD)
@@ -159,7 +160,7 @@ Partial Public Class GenerarListado
         If bd.idCliente > -1 Then
             ConsultaBD = ConsultaBD & stringInformesSQLServer(183549) & CStr(bd.idCliente) & stringInformesSQLServer(183612) & CStr(bd.idCliente)
             If bd.tienda > -1 Then
-                ConsultaBD = ConsultaBD & stringInformesSQLServer(183673) & CStr(bd.idCliente) & stringInformesSQLServer(183730) & CStr(bd.idCliente)
+                ConsultaBD = ConsultaBD & stringInformesSQLServer(183673) & CStr(bd.tienda) & stringInformesSQLServer(183730) & CStr(bd.tienda)
             End If
         End If
         rsAux = bd.ConsultaBD_DataTableReader(ConsultaBD)
@@ -214,6 +215,11 @@ Partial Public Class GenerarListado
         ' open since AbrirConexion.
         micom.ExecuteNonQuery()
         MiConexion.Close()
+        Exit Sub
+CerrarConexion:
+        Dim errorListado As Exception = Err.GetException()
+        MiConexion.Close()
+        Throw errorListado
 
     End Sub
 End Class
