@@ -133,9 +133,9 @@ Partial Public Class GenerarListado
                         Dim lineaPortes As New DatosListados
                         lineaPortes.Fecha3 = lector(Literales.Leer(37960))
                         lineaPortes.Texto10 = lector(Literales.Leer(37992))
-                        ' These header fields are copied as read, without the null and description
-                        ' substitutions used on the detail row above.
-                        lineaPortes.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                        ' The description is copied as read, without the substitution used on the
+                        ' detail row above.
+                        lineaPortes.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                         lineaPortes.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                         ' When the header flag is True, field 41627 is taken off the line amount
                         ' before it is used as the carriage base. Field 41522 feeds both
@@ -150,10 +150,10 @@ Partial Public Class GenerarListado
                         lineaPortes.Numerico2 = 0 'sin iva
                         lineaPortes.Numerico3 = importePortes 'iva
                         lineaPortes.Numerico4 = importePortes 'total
-                        lineaPortes.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                        lineaPortes.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                         lineaPortes.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                         lineaPortes.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                        lineaPortes.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                        lineaPortes.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                         listado.Add(lineaPortes)
                     End If
                 End If
@@ -166,16 +166,16 @@ Partial Public Class GenerarListado
                     Dim lineaPortesAlbaran As New DatosListados
                     lineaPortesAlbaran.Fecha3 = lector(Literales.Leer(37960))
                     lineaPortesAlbaran.Texto10 = lector(Literales.Leer(37992))
-                    lineaPortesAlbaran.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                    lineaPortesAlbaran.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                     lineaPortesAlbaran.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                     lineaPortesAlbaran.Texto3 = Literales.Leer(38617) & lector(Literales.Leer(38642)) & Literales.Leer(38661)
                     lineaPortesAlbaran.Numerico2 = 0 'sin iva
                     lineaPortesAlbaran.Numerico3 = lector(Literales.Leer(38595)) 'iva
                     lineaPortesAlbaran.Numerico4 = lector(Literales.Leer(38595)) 'total
-                    lineaPortesAlbaran.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                    lineaPortesAlbaran.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                     lineaPortesAlbaran.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                     lineaPortesAlbaran.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                    lineaPortesAlbaran.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                    lineaPortesAlbaran.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                     listado.Add(lineaPortesAlbaran)
                 End If
             End If
@@ -277,7 +277,7 @@ Partial Public Class GenerarListado
                             Dim lineaPortes As New DatosListados
                             lineaPortes.Fecha3 = lector(Literales.Leer(37960))
                             lineaPortes.Texto10 = lector(Literales.Leer(37992))
-                            lineaPortes.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                            lineaPortes.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                             lineaPortes.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                             Dim importeBase As Double = lectorLineas(Literales.Leer(41452))
                             If lector(Literales.Leer(36630)) = True Then importeBase = importeBase - lectorLineas(Literales.Leer(41627)) 'Se le resta el recargo de portes de este registro en caso de que lo lleve
@@ -287,10 +287,10 @@ Partial Public Class GenerarListado
                             lineaPortes.Numerico2 = 0 'sin iva
                             lineaPortes.Numerico3 = importePortes 'iva
                             lineaPortes.Numerico4 = importePortes 'total
-                            lineaPortes.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                            lineaPortes.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                             lineaPortes.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                             lineaPortes.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                            lineaPortes.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                            lineaPortes.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                             listado.Add(lineaPortes)
                         End If
                     End If
@@ -302,16 +302,16 @@ Partial Public Class GenerarListado
                         Dim lineaPortesAlbaran As New DatosListados
                         lineaPortesAlbaran.Fecha3 = lector(Literales.Leer(37960))
                         lineaPortesAlbaran.Texto10 = lector(Literales.Leer(37992))
-                        lineaPortesAlbaran.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                        lineaPortesAlbaran.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                         lineaPortesAlbaran.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                         lineaPortesAlbaran.Texto3 = Literales.Leer(38617) & lector(Literales.Leer(38642)) & Literales.Leer(38661)
                         lineaPortesAlbaran.Numerico2 = 0 'sin iva
                         lineaPortesAlbaran.Numerico3 = lector(Literales.Leer(38595)) 'iva
                         lineaPortesAlbaran.Numerico4 = lector(Literales.Leer(38595)) 'total
-                        lineaPortesAlbaran.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                        lineaPortesAlbaran.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                         lineaPortesAlbaran.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                         lineaPortesAlbaran.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                        lineaPortesAlbaran.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                        lineaPortesAlbaran.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                         listado.Add(lineaPortesAlbaran)
                     End If
                 End If
@@ -413,7 +413,7 @@ Partial Public Class GenerarListado
                             Dim lineaPortes As New DatosListados
                             lineaPortes.Fecha3 = lector(Literales.Leer(37960))
                             lineaPortes.Texto10 = lector(Literales.Leer(37992))
-                            lineaPortes.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                            lineaPortes.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                             lineaPortes.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                             Dim importeBase As Double = lectorLineas(Literales.Leer(41452))
                             If lector(Literales.Leer(36630)) = True Then importeBase = importeBase - lectorLineas(Literales.Leer(41627)) 'Se le resta el recargo de portes de este registro en caso de que lo lleve
@@ -423,10 +423,10 @@ Partial Public Class GenerarListado
                             lineaPortes.Numerico2 = 0 'sin iva
                             lineaPortes.Numerico3 = importePortes 'iva
                             lineaPortes.Numerico4 = importePortes 'total
-                            lineaPortes.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                            lineaPortes.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                             lineaPortes.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                             lineaPortes.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                            lineaPortes.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                            lineaPortes.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                             listado.Add(lineaPortes)
                         End If
                     End If
@@ -438,16 +438,16 @@ Partial Public Class GenerarListado
                         Dim lineaPortesAlbaran As New DatosListados
                         lineaPortesAlbaran.Fecha3 = lector(Literales.Leer(37960))
                         lineaPortesAlbaran.Texto10 = lector(Literales.Leer(37992))
-                        lineaPortesAlbaran.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                        lineaPortesAlbaran.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                         lineaPortesAlbaran.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                         lineaPortesAlbaran.Texto3 = Literales.Leer(38617) & lector(Literales.Leer(38642)) & Literales.Leer(38661)
                         lineaPortesAlbaran.Numerico2 = 0 'sin iva
                         lineaPortesAlbaran.Numerico3 = lector(Literales.Leer(38595)) 'iva
                         lineaPortesAlbaran.Numerico4 = lector(Literales.Leer(38595)) 'total
-                        lineaPortesAlbaran.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                        lineaPortesAlbaran.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                         lineaPortesAlbaran.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                         lineaPortesAlbaran.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                        lineaPortesAlbaran.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                        lineaPortesAlbaran.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                         listado.Add(lineaPortesAlbaran)
                     End If
                 End If
@@ -566,7 +566,7 @@ Partial Public Class GenerarListado
                             Dim lineaPortes As New DatosListados
                             lineaPortes.Fecha3 = lector(Literales.Leer(37960))
                             lineaPortes.Texto10 = lector(Literales.Leer(37992))
-                            lineaPortes.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                            lineaPortes.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                             lineaPortes.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                             Dim importeBase As Double = lectorLineas(Literales.Leer(41452))
                             If lector(Literales.Leer(36630)) = True Then importeBase = importeBase - lectorLineas(Literales.Leer(41627)) 'Se le resta el recargo de portes de este registro en caso de que lo lleve
@@ -576,10 +576,10 @@ Partial Public Class GenerarListado
                             lineaPortes.Numerico2 = 0 'sin iva
                             lineaPortes.Numerico3 = importePortes 'iva
                             lineaPortes.Numerico4 = importePortes 'total
-                            lineaPortes.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                            lineaPortes.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                             lineaPortes.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                             lineaPortes.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                            lineaPortes.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                            lineaPortes.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                             listado.Add(lineaPortes)
                         End If
                     End If
@@ -591,16 +591,16 @@ Partial Public Class GenerarListado
                         Dim lineaPortesAlbaran As New DatosListados
                         lineaPortesAlbaran.Fecha3 = lector(Literales.Leer(37960))
                         lineaPortesAlbaran.Texto10 = lector(Literales.Leer(37992))
-                        lineaPortesAlbaran.Texto2 = lector(Literales.Leer(38018)) 'la cuenta del cliente
+                        lineaPortesAlbaran.Texto2 = IIf(IsDBNull(lector(Literales.Leer(38018))), Literales.Leer(3947), lector(Literales.Leer(38018))) 'la cuenta del cliente
                         lineaPortesAlbaran.Texto4 = lector(Literales.Leer(41409)) 'Desc cliente
                         lineaPortesAlbaran.Texto3 = Literales.Leer(38617) & lector(Literales.Leer(38642)) & Literales.Leer(38661)
                         lineaPortesAlbaran.Numerico2 = 0 'sin iva
                         lineaPortesAlbaran.Numerico3 = lector(Literales.Leer(38595)) 'iva
                         lineaPortesAlbaran.Numerico4 = lector(Literales.Leer(38595)) 'total
-                        lineaPortesAlbaran.Texto5 = lector(Literales.Leer(38120)) 'la observacion
+                        lineaPortesAlbaran.Texto5 = IIf(IsDBNull(lector(Literales.Leer(38120))), "", lector(Literales.Leer(38120))) 'la observacion
                         lineaPortesAlbaran.Numerico20 = lector(Literales.Leer(41465)) 'IVA
                         lineaPortesAlbaran.Numerico21 = lector(Literales.Leer(3982)) 'RE
-                        lineaPortesAlbaran.Texto6 = lector(Literales.Leer(41480)) 'serie y numero 
+                        lineaPortesAlbaran.Texto6 = IIf(IsDBNull(lector(Literales.Leer(41480))), "", lector(Literales.Leer(41480))) 'serie y numero 
                         listado.Add(lineaPortesAlbaran)
                     End If
                 End If
