@@ -146,7 +146,7 @@ Partial Public Class GenerarListado
                         Dim DatoLinea2 As New DatosListados
                         DatoLinea2.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                         DatoLinea2.Texto10 = odt_DataTableReader("Id") 'Basura
-                        DatoLinea2.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                        DatoLinea2.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                         DatoLinea2.Texto4 = odt_DataTableReader("Texto2") 'Nombre
 
                         ' On a paid document the line's IvaPlugin is subtracted from Importe
@@ -169,10 +169,10 @@ Partial Public Class GenerarListado
                         DatoLinea2.Numerico2 = 0
                         DatoLinea2.Numerico3 = GF
                         DatoLinea2.Numerico4 = GF
-                        DatoLinea2.Texto5 = odt_DataTableReader("Texto5")
+                        DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                         DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                         DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
-                        DatoLinea2.Texto6 = odt_DataTableReader("Texto6")
+                        DatoLinea2.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                         listaResultado.Add(DatoLinea2)
                     End If
                 End If
@@ -190,7 +190,7 @@ Partial Public Class GenerarListado
                     Dim DatoLinea As New DatosListados
                     DatoLinea.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                     DatoLinea.Texto10 = odt_DataTableReader("Id") 'Basura
-                    DatoLinea.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                    DatoLinea.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                     DatoLinea.Texto4 = odt_DataTableReader("Texto2") 'Nombre
                     ' PorcentajeRecargo is joined as it is, with no rounding. The finance cost
                     ' label goes through NumeroADosDecimales instead.
@@ -198,10 +198,10 @@ Partial Public Class GenerarListado
                     DatoLinea.Numerico2 = 0
                     DatoLinea.Numerico3 = odt_DataTableReader("Numerico7")
                     DatoLinea.Numerico4 = odt_DataTableReader("Numerico7")
-                    DatoLinea.Texto5 = odt_DataTableReader("Texto5")
+                    DatoLinea.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                     DatoLinea.Numerico20 = odt_DataTableReader("Numerico20")
                     DatoLinea.Numerico21 = odt_DataTableReader("Numerico21")
-                    DatoLinea.Texto6 = odt_DataTableReader("Texto6")
+                    DatoLinea.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                     listaResultado.Add(DatoLinea)
                 End If
             End If
@@ -288,7 +288,7 @@ Partial Public Class GenerarListado
                             Dim DatoLinea2 As New DatosListados
                             DatoLinea2.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                             DatoLinea2.Texto10 = odt_DataTableReader("Id") 'Basura
-                            DatoLinea2.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                            DatoLinea2.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                             DatoLinea2.Texto4 = odt_DataTableReader("Texto2") 'Nombre
 
                             Dim numero As Double = odt_DataTableReaderInterno("Importe")
@@ -305,10 +305,10 @@ Partial Public Class GenerarListado
                             DatoLinea2.Numerico2 = 0
                             DatoLinea2.Numerico3 = GF
                             DatoLinea2.Numerico4 = GF
-                            DatoLinea2.Texto5 = odt_DataTableReader("Texto5")
+                            DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                             DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                             DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
-                            DatoLinea2.Texto6 = odt_DataTableReader("Texto6")
+                            DatoLinea2.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                             listaResultado.Add(DatoLinea2)
                         End If
                     End If
@@ -321,16 +321,16 @@ Partial Public Class GenerarListado
                         Dim DatoLinea As New DatosListados
                         DatoLinea.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                         DatoLinea.Texto10 = odt_DataTableReader("Id")  'Basura
-                        DatoLinea.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                        DatoLinea.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                         DatoLinea.Texto4 = odt_DataTableReader("Texto2") 'Nombre
                         DatoLinea.Texto3 = "RECARGO FINANCIERO " & odt_DataTableReader("Numerico8") & " %"
                         DatoLinea.Numerico2 = 0
                         DatoLinea.Numerico3 = odt_DataTableReader("Numerico7")
                         DatoLinea.Numerico4 = odt_DataTableReader("Numerico7")
-                        DatoLinea.Texto5 = odt_DataTableReader("Texto5")
+                        DatoLinea.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                         DatoLinea.Numerico20 = odt_DataTableReader("Numerico20")
                         DatoLinea.Numerico21 = odt_DataTableReader("Numerico21")
-                        DatoLinea.Texto6 = odt_DataTableReader("Texto6")
+                        DatoLinea.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                         listaResultado.Add(DatoLinea)
                     End If
                 End If
@@ -429,7 +429,7 @@ Partial Public Class GenerarListado
                             Dim DatoLinea2 As New DatosListados
                             DatoLinea2.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                             DatoLinea2.Texto10 = odt_DataTableReader("Id") 'Basura
-                            DatoLinea2.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                            DatoLinea2.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                             DatoLinea2.Texto4 = odt_DataTableReader("Texto2") 'Nombre
 
                             Dim numero As Double = odt_DataTableReaderInterno("Importe")
@@ -446,10 +446,10 @@ Partial Public Class GenerarListado
                             DatoLinea2.Numerico2 = 0
                             DatoLinea2.Numerico3 = GF
                             DatoLinea2.Numerico4 = GF
-                            DatoLinea2.Texto5 = odt_DataTableReader("Texto5")
+                            DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                             DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                             DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
-                            DatoLinea2.Texto6 = odt_DataTableReader("Texto6")
+                            DatoLinea2.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                             listaResultado.Add(DatoLinea2)
                         End If
                     End If
@@ -462,16 +462,16 @@ Partial Public Class GenerarListado
                         Dim DatoLinea As New DatosListados
                         DatoLinea.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                         DatoLinea.Texto10 = odt_DataTableReader("Id") 'Basura
-                        DatoLinea.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                        DatoLinea.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                         DatoLinea.Texto4 = odt_DataTableReader("Texto2") 'Nombre
                         DatoLinea.Texto3 = "RECARGO FINANCIERO " & odt_DataTableReader("Numerico8") & " %"
                         DatoLinea.Numerico2 = 0
                         DatoLinea.Numerico3 = odt_DataTableReader("Numerico7")
                         DatoLinea.Numerico4 = odt_DataTableReader("Numerico7")
-                        DatoLinea.Texto5 = odt_DataTableReader("Texto5")
+                        DatoLinea.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                         DatoLinea.Numerico20 = odt_DataTableReader("Numerico20")
                         DatoLinea.Numerico21 = odt_DataTableReader("Numerico21")
-                        DatoLinea.Texto6 = odt_DataTableReader("Texto6")
+                        DatoLinea.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                         listaResultado.Add(DatoLinea)
                     End If
                 End If
@@ -555,7 +555,7 @@ Partial Public Class GenerarListado
                             Dim DatoLinea2 As New DatosListados
                             DatoLinea2.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                             DatoLinea2.Texto10 = odt_DataTableReader("Id") 'Basura
-                            DatoLinea2.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                            DatoLinea2.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                             DatoLinea2.Texto4 = odt_DataTableReader("Texto2") 'Nombre
 
                             Dim numero As Double = odt_DataTableReaderInterno("Importe")
@@ -572,10 +572,10 @@ Partial Public Class GenerarListado
                             DatoLinea2.Numerico2 = 0
                             DatoLinea2.Numerico3 = GF
                             DatoLinea2.Numerico4 = GF
-                            DatoLinea2.Texto5 = odt_DataTableReader("Texto5")
+                            DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                             DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                             DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
-                            DatoLinea2.Texto6 = odt_DataTableReader("Texto6")
+                            DatoLinea2.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                             listaResultado.Add(DatoLinea2)
                         End If
                     End If
@@ -588,16 +588,16 @@ Partial Public Class GenerarListado
                         Dim DatoLinea As New DatosListados
                         DatoLinea.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                         DatoLinea.Texto10 = odt_DataTableReader("Id") 'Basura
-                        DatoLinea.Texto2 = odt_DataTableReader("Texto3") 'Cliente 
+                        DatoLinea.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                         DatoLinea.Texto4 = odt_DataTableReader("Texto2") 'Nombre
                         DatoLinea.Texto3 = "RECARGO FINANCIERO " & odt_DataTableReader("Numerico8") & " %"
                         DatoLinea.Numerico2 = 0
                         DatoLinea.Numerico3 = odt_DataTableReader("Numerico7")
                         DatoLinea.Numerico4 = odt_DataTableReader("Numerico7")
-                        DatoLinea.Texto5 = odt_DataTableReader("Texto5")
+                        DatoLinea.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                         DatoLinea.Numerico20 = odt_DataTableReader("Numerico20")
                         DatoLinea.Numerico21 = odt_DataTableReader("Numerico21")
-                        DatoLinea.Texto6 = odt_DataTableReader("Texto6")
+                        DatoLinea.Texto6 = IIf(IsDBNull(odt_DataTableReader("Texto6")), "", odt_DataTableReader("Texto6"))
                         listaResultado.Add(DatoLinea)
                     End If
                 End If
