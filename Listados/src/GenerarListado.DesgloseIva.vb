@@ -15,13 +15,13 @@ Partial Public Class GenerarListado
         resp = ""
         tabla = "SELECT * FROM " & vista & " WHERE " & Tablas.vDesgloseIVAConsultaVistaFac.IdFactura & "=" & nfactura
         Dim dr As DataTableReader = cConexion.ConsultaBD_DataTableReader(tabla)
-        ' Only the first row is read, and nothing is added when no row exists or the looked-up
+        ' Every row is read, and nothing is added when no row exists or the looked-up
         ' rate is zero.
-        If dr.Read Then
+        While dr.Read
             Dim ivaf As Double = IIf(IsDBNull(dr.Item(Tablas.vDesgloseIVAConsultaVistaFac.Iva)), 0, dr.Item(Tablas.vDesgloseIVAConsultaVistaFac.Iva))
             Dim valiva As Double = ObtenerIvaBase(ivaf)
             If valiva > 0 Then resp = resp & valiva & "%, "
-        End If
+        End While
         dr.Close()
         ' Drops the trailing ", " separator, so "21%, " becomes "21%"; an empty result stays
         ' empty.
