@@ -547,6 +547,7 @@ Partial Public Class GenerarListado
         sql = "" & TablaInformes & "" & Usuario & "" & Informe & "" & Titulo & "" & desde.ToShortDateString() _
             & "" & hasta.ToShortDateString() & "" & BaseImpo & "" & IvaRepe & "" & Total & "" & CodigoLiqui
         accionSql = New OleDbCommand(sql, Conexion)
+        If Conexion.State <> ConnectionState.Open Then Conexion.Open()
         accionSql.ExecuteNonQuery()
 
         Conexion.Close()
