@@ -12,11 +12,12 @@ Partial Public Class GenerarListado
         Dim totalPagarDinero As Double = 0
         Dim totalPagarTarjeta As Double = 0
         Dim totalPagarCheque As Double = 0
-        Dim abonosIniciales As Long = 0
+        Dim abonosIniciales As Double = 0
         Dim sql As String
         Dim Comando As OleDbCommand
 
         Dim conn As OleDbConnection = ConectarBD()
+        Try
         DestruirTablaAuxiliar(conn)
 
         ' Table Auxiliar
@@ -408,7 +409,9 @@ Partial Public Class GenerarListado
         Comando.Parameters.AddWithValue("@Empresa", NombreEmpresa & "")
         Comando.Parameters.AddWithValue("@Usuario", NombreUsuario & "")
         Dim rowsAffected2 As Integer = Comando.ExecuteNonQuery()
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
     End Sub
 
