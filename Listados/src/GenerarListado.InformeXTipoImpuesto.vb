@@ -23,6 +23,7 @@ Partial Public Class GenerarListado
         Dim cmd As OleDbCommand
 
         Dim CDBListados = AbrirConexionBDListados()
+        Try
         ' Runs on the listings connection before any query or insert on it.
         ComprobarFormatosDecimalesPuntoComa(CDBListados)
 
@@ -30,6 +31,7 @@ Partial Public Class GenerarListado
         Dim DataSetIvaFactura As New System.Data.DataTable
         Dim DataAdapter As New OleDbDataAdapter(RellenarInformeIva, CDBListados)
         Dim cb As New OleDbCommandBuilder(DataAdapter)
+        Try
         ' The insert command is generated from the RellenarInformeIva select. Any column the loops
         ' write to must exist in that select or the row assignments fail. The True argument names
         ' parameters after the columns.
@@ -239,9 +241,9 @@ Partial Public Class GenerarListado
             "where Fras.abonoRectificativoEnRemesa = false and Fras.fecha >= {d '" & Format(desde, FormatFechaBD) & "'} and Fras.fecha <= {d '" & Format(hasta, FormatFechaBD) & "'}"
 
         If idCliente > -1 Then
-            sql = sql & " and Abonos.idCliente = " & idCliente & " or sustitutoVenta.idCliente = " & idCliente
+            sql = sql & " and (Fras.idCliente = " & idCliente & " or Fras.idClienteFactura = " & idCliente & ")"
             If tienda > -1 Then
-                sql = sql + " and Abonos.tienda = " & tienda & " or sustitutoVenta.tienda = " & tienda
+                sql = sql + " and (Fras.tienda = " & tienda & " or Fras.tiendaFra = " & tienda & ")"
             End If
         End If
 
@@ -276,6 +278,8 @@ Partial Public Class GenerarListado
                     If Not conRE Then fila.Item(ColTotalLinBI) = drReader.Item("baseImponible")
                     fila.Item(ColTotalLinImpte) = BI
                     fila.Item(ColTotalFDto) = "-"
+
+                    DataSetIvaFactura.Rows.Add(fila)
 
                     ' BI goes into both TotalComAbono and TotalRE. The negative blocks below
                     ' subtract it from both, so the two totals move together.
@@ -328,6 +332,8 @@ Partial Public Class GenerarListado
                     fila.Item(ColTotalLinImpte) = -BI
                     fila.Item(ColTotalFDto) = "Facturación serv negs"
 
+                    DataSetIvaFactura.Rows.Add(fila)
+
                     TotalComAbono -= BI
                     TotalRE -= BI
                 End If
@@ -375,6 +381,8 @@ Partial Public Class GenerarListado
                     fila.Item(ColTotalLinImpte) = -BI
                     fila.Item(ColTotalFDto) = "Facturación serv negs"
 
+                    DataSetIvaFactura.Rows.Add(fila)
+
                     TotalComAbono -= BI
                     TotalRE -= BI
                 End If
@@ -392,9 +400,9 @@ Partial Public Class GenerarListado
             "where Fras.abonoRectificativoEnRemesa = false and Fras.fecha >= {d '" & Format(desde, FormatFechaBD) & "'} and Fras.fecha <= {d '" & Format(hasta, FormatFechaBD) & "'}"
 
         If idCliente > -1 Then
-            sql = sql & " and IsNull(Abonos.idCliente) = true or Abonos.idCliente = " & idCliente & " or sustitutoVenta.idCliente = " & idCliente
+            sql = sql & " and (Fras.idCliente = " & idCliente & " or Fras.idClienteFactura = " & idCliente & ")"
             If tienda > -1 Then
-                sql = sql + " and Abonos.tienda = " & tienda & " or sustitutoVenta.tienda = " & tienda
+                sql = sql + " and (Fras.tienda = " & tienda & " or Fras.tiendaFra = " & tienda & ")"
             End If
         End If
 
@@ -421,6 +429,8 @@ Partial Public Class GenerarListado
                     If Not conRE Then fila.Item(ColTotalLinBI) = drReader.Item("baseImponible")
                     fila.Item(ColTotalLinImpte) = BI
                     fila.Item(ColTotalFDto) = "Abono (serv)"
+
+                    DataSetIvaFactura.Rows.Add(fila)
 
                     TotalComAbono += BI
                     TotalRE += BI
@@ -558,10 +568,14 @@ Partial Public Class GenerarListado
         cmd.ExecuteNonQuery()
 
         ' The connection is closed last because the update and the insert both use it.
+        Finally
         DataSetIvaFactura.Dispose()
         cb.Dispose()
         DataAdapter.Dispose()
+        End Try
+        Finally
         CDBListados.Close()
+        End Try
 
     End Sub
 
