@@ -22,6 +22,7 @@ Partial Public Class GenerarListado
 
 		Dim conexionTemporal As OleDb.OleDbConnection = ObtenerConexionTemporal()
 		AbrirConexion(conexionTemporal)
+		On Error GoTo CerrarConexion
 
 		Dim tablaTemporal As New DataTable
 		' Filling the table loads its schema, so NewRow below has every column the loops assign.
@@ -77,7 +78,7 @@ Partial Public Class GenerarListado
 
 			tablaTemporal.Rows.Add(fila)
 		End While
-		On Error GoTo 0
+		On Error GoTo CerrarConexion
 
 		t = LeerSentenciaSQL(89) & (Format(desde, FormatoFecha)) & LeerSentenciaSQL(2586) & (Format(hasta, FormatoFecha)) & LeerSentenciaSQL(59)
 		If v_cliente.idCliente > -1 Then
@@ -130,7 +131,7 @@ Partial Public Class GenerarListado
 
 			tablaTemporal.Rows.Add(fila)
 		End While
-		On Error GoTo 0
+		On Error GoTo CerrarConexion
 
 		t = LeerSentenciaSQL(92) & (Format(desde, FormatoFecha)) & LeerSentenciaSQL(2586) & (Format(hasta, FormatoFecha)) & LeerSentenciaSQL(59)
 		If v_cliente.idCliente > -1 Then
@@ -176,7 +177,7 @@ Partial Public Class GenerarListado
 
 			tablaTemporal.Rows.Add(fila)
 		End While
-		On Error GoTo 0
+		On Error GoTo CerrarConexion
 
 		t = LeerSentenciaSQL(94) & (Format(desde, FormatoFecha)) & LeerSentenciaSQL(2586) & (Format(hasta, FormatoFecha)) & LeerSentenciaSQL(59)
 		If v_cliente.idCliente > -1 Then
@@ -238,7 +239,7 @@ Partial Public Class GenerarListado
 
 			tablaTemporal.Rows.Add(fila)
 		End While
-		On Error GoTo 0
+		On Error GoTo CerrarConexion
 
 		t = LeerSentenciaSQL(96) & (Format(desde, FormatoFecha)) & LeerSentenciaSQL(2586) & (Format(hasta, FormatoFecha)) & LeerSentenciaSQL(59)
 		If v_cliente.idCliente > -1 Then
@@ -249,7 +250,7 @@ Partial Public Class GenerarListado
 		End If
 		dr = v_cliente.ConsultaBD_DataTableReader(t)
 		If dr.Read() Then
-			totalVentas = IIf(IsDBNull(dr.Item(LeerSentenciaSQL(91))), 0, dr.Item(LeerSentenciaSQL(91)))
+			totalVentas += IIf(IsDBNull(dr.Item(LeerSentenciaSQL(91))), 0, dr.Item(LeerSentenciaSQL(91)))
 		End If
 		' Only rows added in the loops are sent as inserts. This must run before the table and
 		' adapter are disposed.
@@ -264,6 +265,10 @@ Partial Public Class GenerarListado
 		Dim cmd As New OleDb.OleDbCommand(t, conexionTemporal)
 		cmd.ExecuteNonQuery()
 		conexionTemporal.Close()
+		Exit Sub
+CerrarConexion:
+		conexionTemporal.Close()
+		Throw Err.GetException()
 	End Sub
 
 
