@@ -331,6 +331,7 @@ Public Class frmSolicitar
         ' area drawn is offset by 10 px, and whatever falls outside the panel is clipped.
         Dim PinturaInterior As New System.Drawing.Drawing2D.LinearGradientBrush(New Point(LeftOffset, TopOffset), New Point(LeftOffset, (TopOffset + Alto)), Color1, Color2)
         e.Graphics.FillRectangle(PinturaInterior, LeftOffset, TopOffset, Ancho, Alto)
+        PinturaInterior.Dispose()
 
     End Sub
 
