@@ -161,6 +161,7 @@ Partial Public Class frm_RegistroAZ
         Dim color_negro As Color = frHijo.BackColor
         Dim linearGradientBrush As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(New Point(x, Y), New Point(x, Y + h), color_gris, color_negro)
         e.Graphics.FillRectangle(linearGradientBrush, x, Y, w, h)
+        linearGradientBrush.Dispose()
 
         Y = Y + (h + 80)
 
