@@ -78,6 +78,7 @@ Public Class frmAviso
                 Version = SeparadorMiles(Version)
             End If
         End If
+        rs.Close()
         Return Version
     End Function
 
@@ -390,9 +391,10 @@ Public Class frmAviso
         Dim ubicacion As String = ""
         Dim x As String = ""
         ObtenerLinkHTML(glb_TipoPrograma, ubicacion, x)
-        Dim URL As String = "SRC='" & glb_TipoPrograma & "_File/Archivos+actualizado+www_archivos/" & obtenerNumero() & ".htm" & x & "" & ubicacion
+        Dim URL As String = glb_TipoPrograma & "_File/Archivos+actualizado+www_archivos/" & obtenerNumero() & ".htm" & x & "" & ubicacion
         System.Diagnostics.Process.Start(URL) 'la ventana del IExplorer.
 
+        _Instance = Nothing
         Me.Close()
     End Sub
 
@@ -407,6 +409,7 @@ Public Class frmAviso
         If rd.Read Then
             numero = IIf(IsDBNull(rd(0)), "", rd(0))
         End If
+        rd.Close()
         Return numero
     End Function
 
@@ -424,19 +427,22 @@ Public Class frmAviso
     End Sub
 
     ''' <summary>
-    ''' Only the first row of Actualizaciones is compared, whatever its Proceso. The updates are
-    ''' keyed by Proceso = glb_idLocal, and an empty table gets a new row marked downloaded but not
-    ''' installed.
+    ''' Only the row of Actualizaciones with Proceso = glb_idLocal is compared. The updates are
+    ''' keyed by Proceso = glb_idLocal, and a machine without a row gets a new row marked downloaded
+    ''' but not installed.
     ''' </summary>
     Private Sub Actualizar()
-        Dim rs As OleDbDataReader = glb_BD.ConsultaBD("Select Top 1 * from Actualizaciones")
+        Dim rs As OleDbDataReader = glb_BD.ConsultaBD("Select Top 1 * from Actualizaciones where Proceso = '" & Replace(glb_idLocal, "'", "''") & "'")
         If rs.Read Then
-            If rs("Actualizacion") = glb_PadreVerisonSolverAct Then
+            Dim bMismaVersion As Boolean = rs("Actualizacion") = glb_PadreVerisonSolverAct
+            rs.Close()
+            If bMismaVersion Then
                 glb_BD.Update_BD_Local("Actualizaciones", "Numero_VersionSolver = '" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "', Descargada = True , Instalada = False, fecha_instalada=Null", "Proceso = '" & Replace(glb_idLocal, "'", "''") & "'")
             Else
                 Dim r As Integer = glb_BD.Update_BD_Local("Actualizaciones", "Numero_VersionSolver = '" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "'", "Proceso = '" & Replace(glb_idLocal, "'", "''") & "'")
             End If
         Else
+            rs.Close()
             Dim r As Integer = glb_BD.GrabacionBD("Insert into actualizaciones (Numero_VersionSolver, Instalada, Descargada, Proceso) Values ('" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "', No, Si, '" & Replace(glb_idLocal, "'", "''") & "')")
         End If
     End Sub
