@@ -478,6 +478,7 @@ Public Class frmControl_Horario
         Dim colorFIN As Color
         Dim oBrush As New Drawing2D.LinearGradientBrush(New Point(Y, i), New Point(Y, i + W), colorInicio, colorFIN)
         e.Graphics.FillRectangle(oBrush, Y, i, H, W)
+        oBrush.Dispose()
         i = i + (W + 10)
     End Sub
 
