@@ -159,6 +159,7 @@ Public Class frmRecuperar
         ' bottom.
         Dim o_linGrBrush As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(New Point(xValue, yValue), New Point(xValue, (yValue + YColorBottom)), startColor, endColor)
         e.Graphics.FillRectangle(o_linGrBrush, xValue, yValue, xColorBottom, YColorBottom)
+        o_linGrBrush.Dispose()
         '-------------------------------------FIN GRADIENTE
 #End Region
 
