@@ -212,6 +212,7 @@ Public Class frmSolicitar
 
         Dim lgb As New Drawing2D.LinearGradientBrush(New Point(x, y), New Point(x, y + h), cFrom, cTo)
         e.Graphics.FillRectangle(lgb, x, y, w, h)
+        lgb.Dispose()
 
         y += h + 1
     End Sub
