@@ -111,6 +111,7 @@ Public Class frm_Principal
         ' Panel3's color.
         Dim oee As New LinearGradientBrush(New Point(x, y), New Point(x, y + altura), color1, color2)
         e.Graphics.FillRectangle(oee, x, y, ancho, altura)
+        oee.Dispose()
         y += altura + 8 'Aumentamos la posición en Y
     End Sub
 
