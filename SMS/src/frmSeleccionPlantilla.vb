@@ -78,6 +78,7 @@ Public Class frmSeleccionPlantilla
             Me.DialogResult = DialogResult.OK
             Me.Close()
         End If
+        objF.Dispose()
     End Sub
 
 End Class
