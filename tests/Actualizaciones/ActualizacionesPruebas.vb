@@ -70,4 +70,25 @@ Public Class ActualizacionesPruebas
             f.Close()
         End Using
     End Sub
+
+    ' A row kept for another machine, read first, does not stand for this one: this machine's record, already on
+    ' the published version, is the one compared, so it is marked downloaded and not installed.
+    <Fact>
+    Public Sub ActualizarComparaElRegistroDelEquipoYNoElDeOtro()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO Actualizacion (idEquipo, Numero_Version) VALUES ('D1P1', '12345678901')")
+            bd.Ejecutar("INSERT INTO equipos (actualizacion) VALUES ('1234567890123')")
+            bd.Ejecutar("INSERT INTO Actualizaciones (Actualizacion, Numero_VersionSolver, Descargada, Instalada, Proceso) VALUES ('1234.567.8901', '1234.567.8901', 0, -1, 'OTRO')")
+            bd.Ejecutar("INSERT INTO Actualizaciones (Actualizacion, Numero_VersionSolver, Descargada, Instalada, Proceso) VALUES ('1234.5678.0123', '1234.567.8901', 0, -1, 'D1P1')")
+            Dim f As New Actualizaciones.frmAviso(Conexion(bd), Util(bd), New Point(0, 0), New Size(500, 113))
+            Try
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdActualizar"))
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
+            Assert.NotEqual(0L, CLng(bd.Valor("SELECT Descargada FROM Actualizaciones WHERE Proceso = 'D1P1'")))
+            Assert.Equal(0L, CLng(bd.Valor("SELECT Instalada FROM Actualizaciones WHERE Proceso = 'D1P1'")))
+            Assert.Equal(0L, CLng(bd.Valor("SELECT Descargada FROM Actualizaciones WHERE Proceso = 'OTRO'")))
+            f.Close()
+        End Using
+    End Sub
 End Class

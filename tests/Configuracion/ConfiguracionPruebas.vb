@@ -108,6 +108,61 @@ Public Class ConfiguracionPruebas
     End Sub
 
     <Fact>
+    Public Sub QuitarUnCampoAsignadoDevuelveSuColumnaALaLista()
+        Dim hoja As String = Path.Combine(Path.GetTempPath(), "productos_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        HojaDeCalculo(hoja, {"Nombre", "PVP"}, {"Tornillo", "1.5"})
+        Dim columnas As New List(Of String)
+        Dim fallo As Exception = Nothing
+        Dim rotulo As String = Nothing, antes As String = Nothing
+        Using bd As New BaseDatosPrueba()
+            Dim form = Abrir(bd)
+            Try
+                Using New CierreDialogos(Function(d)
+                                    If TypeOf d Is Configuracion.frmImporta_Datos Then
+                                        Escribir(d, "txtFichero", hoja)
+                                        Pulsar(d, "cmdImportar")
+                                        Return True
+                                    End If
+                                    antes = Ctl(Of Button)(d, "cmdProd_Nombre").Text
+                                    Ctl(Of Button)(d, "cmdProd_Nombre").Focus()
+                                    Ctl(Of ListBox)(d, "lbOrigen").SelectedIndex = 0
+                                    ' Clicked twice: the first click unmaps it, the second finds nothing to unmap.
+                                    fallo = Record.Exception(Sub()
+                                                                 Pulsar(d, "cmdProd_Nombre")
+                                                                 Pulsar(d, "cmdProd_Nombre")
+                                                             End Sub)
+                                    rotulo = Ctl(Of Button)(d, "cmdProd_Nombre").Text
+                                    columnas.AddRange(Ctl(Of ListBox)(d, "lbOrigen").Items.Cast(Of String)())
+                                    Return True
+                                End Function)
+                    Pulsar(form, "cmdImportaDatos")
+                End Using
+            Finally
+                Cerrar(form)
+            End Try
+        End Using
+        File.Delete(hoja)
+        Assert.Null(fallo)
+        Assert.Equal(antes, rotulo)
+        Assert.Equal({"Nombre", "PVP"}, columnas.OrderBy(Function(c) c))
+    End Sub
+
+    <Fact>
+    Public Sub CancelarElAvisoDeDatosExistentesNoPideBorrarlos()
+        Using aviso As New Configuracion.frmAvisoInfoDestino("Clientes", "6000")
+            Dim respuesta As DialogResult
+            Using New CierreDialogos(Function(d)
+                                Ctl(Of RadioButton)(d, "optEliminar").Checked = True
+                                Pulsar(d, "cmdSalir")
+                                Return True
+                            End Function)
+                respuesta = aviso.ShowDialog()
+            End Using
+            Assert.Equal(DialogResult.Cancel, respuesta)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LosDatosDeLaEmpresaSeGuardan()
         Using bd As New BaseDatosPrueba()
             Dim form = Abrir(bd)

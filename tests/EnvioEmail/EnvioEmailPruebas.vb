@@ -49,4 +49,20 @@ Public Class EnvioEmailPruebas
             End Using
         End Using
     End Sub
+
+    ' A box left with only a sign is no amount: Accept keeps the window open instead of failing.
+    <Fact>
+    Public Sub ElImporteSinNumeroNoSeAcepta()
+        Using bd As New BaseDatosPrueba()
+            Using f As New frmImportePresupuesto(Conexion(bd), Util(bd), New PermisosEmpleado.PermisosEmpleado(1, 1), 7)
+                f.Show()
+                Ctl(Of TextBox)(f, "txtImporte").Text = "-"
+                Ctl(Of Button)(f, "cmdAceptar").PerformClick()
+                Assert.Equal(DialogResult.None, f.DialogResult)
+                Ctl(Of TextBox)(f, "txtImporte").Text = "12"
+                Ctl(Of Button)(f, "cmdAceptar").PerformClick()
+                Assert.Equal(12.0, f.importe)
+            End Using
+        End Using
+    End Sub
 End Class

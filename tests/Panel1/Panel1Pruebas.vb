@@ -28,4 +28,23 @@ Public Class Panel1Pruebas
             End Using
         End Using
     End Sub
+
+    ' Each button of the menu and its label lie where the user points at them, with nothing over them.
+    <Fact>
+    Public Sub ElMenuDejaVerYPulsarCadaBotonYSuEtiqueta()
+        Using bd As New BaseDatosPrueba(), f As New Panel1.frm_Principal(bd.Conexion, "D1", "P1", "")
+            f.Show()
+            For Each nombre In {"cmd_Salir", "cmdSolicitar", "Label1", "cmdRegistrar", "Label3", "cmdRecuperar", "Label4"}
+                Dim c As Control = Ctl(Of Control)(f, nombre)
+                Dim centro As Point = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
+                Dim visto As Control = f
+                Dim debajo As Control = f.GetChildAtPoint(f.PointToClient(centro))
+                While debajo IsNot Nothing
+                    visto = debajo
+                    debajo = visto.GetChildAtPoint(visto.PointToClient(centro))
+                End While
+                Assert.True(visto Is c, nombre & " queda bajo " & visto.Name)
+            Next
+        End Using
+    End Sub
 End Class

@@ -128,6 +128,21 @@ Public Class ProveedoresPruebas
         End Using
     End Sub
 
+    ' A click on the column header of the empty list (the row -1 that .NET hands the handler) shows
+    ' nothing and does not fail.
+    <Fact>
+    Public Sub PulsarLaCabeceraSinProveedoresNoFalla()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Dim f = Abrir(bd)
+            Try
+                Invocar(f, "OnGridCellClick", Ctl(Of DataGridView)(f, "gridProveedores"), New DataGridViewCellEventArgs(0, -1))
+                Assert.Equal("", Ctl(Of TextBox)(f, "txtNombre").Text)
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub BuscarProveedorPorNombreCifOTelefono()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()

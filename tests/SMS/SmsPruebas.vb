@@ -28,6 +28,20 @@ Public Class SmsPruebas
     End Sub
 
     <Fact>
+    Public Sub ElPrimerEnvioSinContadorLoCrea()
+        Using bd As New BaseDatosPrueba(), pasarela As New PasarelaSms.PasarelaSms()
+            bd.Ejecutar("INSERT INTO EmpresaUsuaria (Empresa, SaldoCaracteres) VALUES ('Tienda', 100)")
+            Dim f = EnvioIndividual(bd)
+            Try
+                CierreDialogos.Durante(Sub() Ctl(Of Button)(f, "cmdAceptar").PerformClick())
+                Assert.Equal(2L, CLng(bd.Valor("SELECT VALOR FROM CONTADOR WHERE IDENT = 'IDMAIL'")))
+            Finally
+                Ctl(Of Button)(f, "cmd_Salir").PerformClick()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SinSaldoNoSeEnviaYSeAvisa()
         Using bd As New BaseDatosPrueba(), pasarela As New PasarelaSms.PasarelaSms()
             bd.Ejecutar("INSERT INTO EmpresaUsuaria (Empresa, SaldoCaracteres) VALUES ('Tienda', 0)")
@@ -144,6 +158,20 @@ Public Class SmsPruebas
                 f.Show()
                 Ctl(Of TextBox)(f, "txtCodPostal").Text = "28001"
                 Assert.Equal({"Ana 600111222 "}, ClientesListados(Sub() Ctl(Of Button)(f, "btnOKCodPostal").PerformClick()))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ElConsumoConSoloElMinimoListaASusClientes()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO sms_telefonos (cpp) VALUES (9)")
+            Dim hoy As String = Date.Today.ToString("yyyy-MM-dd")
+            bd.Ejecutar("INSERT INTO Cliente (Codigo, DNI, Nombre, Telefono, Fecha_Actualizacion, Euros) VALUES (1, '1A', 'Ana', '600111222', '" & hoy & "', 150), (2, '2B', 'Luis', '600333444', '" & hoy & "', 20)")
+            Using f As New SMS.frmPromociones(Conexion(bd), Util(bd))
+                f.Show()
+                Ctl(Of TextBox)(f, "txtConsumoDesde").Text = "100"
+                Assert.Equal({"Ana 600111222 "}, ClientesListados(Sub() Ctl(Of Button)(f, "btnOKConsumo").PerformClick()))
             End Using
         End Using
     End Sub
