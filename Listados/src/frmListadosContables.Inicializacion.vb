@@ -21,7 +21,7 @@ Partial Public Class frmListadosContables
             c8c325b12392febcfa2a4701dd2b933cf = ConexionBD.ConexionBD.AbrirConexion()
         Catch ex As Exception
         End Try
-        If c8c325b12392febcfa2a4701dd2b933cf.conexion.State = ConnectionState.Open Then
+        If c8c325b12392febcfa2a4701dd2b933cf IsNot Nothing AndAlso c8c325b12392febcfa2a4701dd2b933cf.conexion.State = ConnectionState.Open Then
             ' The utilities and the form setup run only on an open connection, because the setup
             ' reads the connection and the utilities' disco_num and proc.
             c977c2c1fdd746ee3efecac75a3da0dd3 = New Utilidades.Utilidades1(c8c325b12392febcfa2a4701dd2b933cf.conexion, "", "", "", Application.StartupPath)
