@@ -29,18 +29,22 @@ Partial Public Class frmListadosGenerales
                 lstdo.desde = frm.FechaDesde
                 lstdo.hasta = frm.FechaHasta
                 hilo = New Thread(AddressOf lstdo.CrearListadoStock)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = lstdo
                 hilo.Start()
                 MostrarEsperando(True)
                 Dim vivo As Boolean = True
                 ' The handler does not return until the worker thread ends; DoEvents keeps the
                 ' form painting and responding meanwhile.
                 Do
-                    vivo = hilo.IsAlive
+                    vivo = hiloPropio.IsAlive
                     Application.DoEvents()
                     ' The waiting indicator is hidden on the last pass, so it is gone before the
                     ' listing opens.
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
+                lstdo = listadoPropio
+                hilo = hiloPropio
                 ' This runs only after the thread has finished, so the listing sees everything
                 ' CrearListadoStock produced.
                 MostrarListado("", "")
@@ -59,14 +63,18 @@ Partial Public Class frmListadosGenerales
                 lstdo.hasta = frm.FechaHasta
                 ' Same build-and-wait sequence as ListadoStock1_Click.
                 hilo = New Thread(AddressOf lstdo.CrearListadoStock)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = lstdo
                 hilo.Start()
                 MostrarEsperando(True)
                 Dim vivo As Boolean = True
                 Do
-                    vivo = hilo.IsAlive
+                    vivo = hiloPropio.IsAlive
                     Application.DoEvents()
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
+                lstdo = listadoPropio
+                hilo = hiloPropio
                 MostrarListado("", "")
             End If
         End If
@@ -83,14 +91,18 @@ Partial Public Class frmListadosGenerales
                 lstdo.hasta = frm.FechaHasta
                 ' Same build-and-wait sequence as ListadoStock1_Click.
                 hilo = New Thread(AddressOf lstdo.CrearListadoStock)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = lstdo
                 hilo.Start()
                 MostrarEsperando(True)
                 Dim vivo As Boolean = True
                 Do
-                    vivo = hilo.IsAlive
+                    vivo = hiloPropio.IsAlive
                     Application.DoEvents()
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
+                lstdo = listadoPropio
+                hilo = hiloPropio
                 MostrarListado("", "")
             End If
         End If
@@ -107,16 +119,20 @@ Partial Public Class frmListadosGenerales
                 lstdo.hasta = frm.FechaHasta
                 lstdo.TituloListado = ""
                 hilo = New Thread(AddressOf lstdo.CrearListadoAperturaCierrePrograma)
+                Dim hiloPropio As Thread = hilo
+                Dim listadoPropio As GenerarListado = lstdo
                 hilo.Start()
                 MostrarEsperando(True)
                 Dim vivo As Boolean = True
                 ' Same wait as the stock listings; the handler blocks here until the chart data is
                 ' built.
                 Do
-                    vivo = hilo.IsAlive
+                    vivo = hiloPropio.IsAlive
                     Application.DoEvents()
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
+                lstdo = listadoPropio
+                hilo = hiloPropio
                 ' listaResultado is read only once the thread has ended; with no rows the chart
                 ' form is never created.
                 If lstdo.listaResultado.Count > 0 Then
