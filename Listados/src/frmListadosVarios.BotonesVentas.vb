@@ -247,6 +247,7 @@ Partial Public Class frmListadosVarios
         Dim exito As Boolean = True
         Try
             Dim fs As FileStream = File.Create(nombre)
+            fs.Close()
         Catch ex As Exception
             exito = False
         End Try
