@@ -124,6 +124,7 @@ Partial Public Class frmListadosVentas
         Try
             ' Crea o sobrescribe el archivo.
             Dim fs As FileStream = File.Create(nombre)
+            fs.Close()
         Catch ex As Exception
 
             respuesta = False
