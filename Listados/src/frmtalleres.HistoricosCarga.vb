@@ -283,6 +283,7 @@ Partial Public Class frmtalleres
         Try
 
             Dim miArchivo As System.IO.FileStream = System.IO.File.Create(nombre)
+            miArchivo.Close()
 
         Catch ex As Exception
             resultadoProceso = False
