@@ -364,6 +364,22 @@ Public Class ListadosPruebas
     End Sub
 
     <Fact>
+    Public Sub ElArchivoDeInformeCreadoQuedaLibre()
+        Using bd As New BaseDatosPrueba()
+            Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), "informe_" & Guid.NewGuid().ToString("N") & ".rdlc")
+            Dim f As New frmListadosGenerales(Conexion(bd), Util(bd), Nothing)
+            Try
+                Assert.True(f.crearArchivo(ruta))
+                Using IO.File.Open(ruta, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                End Using
+            Finally
+                f.Dispose()
+                IO.File.Delete(ruta)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BotonRestringidoAvisaYNoAbreInforme()
         Using bd As New BaseDatosPrueba()
             Venta(bd, 1, "FACTURA", Hoy, 10)
