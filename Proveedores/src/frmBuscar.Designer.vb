@@ -472,7 +472,7 @@ Partial Class frmBuscar
         '
         'frmBuscar
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(1100.0!, 1104.0!)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(1120, 1124)
