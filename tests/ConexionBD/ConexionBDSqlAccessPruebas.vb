@@ -153,4 +153,29 @@ Public Class ConexionBDSqlAccessPruebas
             Assert.Equal(5, CInt(fila("CODIGO_EMPLEADO_AUTOR")))
         End Using
     End Sub
+
+    ' Cliente. StartupModule opens the program's ConexionBD with its CompanyId as client; Delete_BD_Local adds
+    ' "ID_CLIENTE = n" to the caller's condition, and a condition with OR stays within that client's rows.
+    <Fact>
+    Public Sub UnBorradoConOrSoloBorraFilasDelCliente()
+        Using bd As New BaseDatosPrueba()
+            Dim oBD As New ConexionBD.ConexionBD(bd.Conexion, 1, 0)
+            For Each cliente In {1, 2}
+                bd.Ejecutar("INSERT INTO Producto (Codigo, Id_Cliente) VALUES ('A', " & cliente & ")")
+                bd.Ejecutar("INSERT INTO Producto (Codigo, Id_Cliente) VALUES ('B', " & cliente & ")")
+            Next
+            Assert.Equal(2, oBD.Delete_BD_Local("Producto", "Codigo='A' OR Codigo='B'"))
+            Assert.Equal(2L, CLng(bd.Valor("SELECT COUNT(*) FROM Producto WHERE Id_Cliente = 2")))
+        End Using
+    End Sub
+
+    ' Textos. Insert_BD_Local takes campo@valor; pairs; a value typed with a semicolon is stored as typed.
+    <Fact>
+    Public Sub UnValorConPuntoYComaSeGrabaTalCual()
+        Using bd As New BaseDatosPrueba()
+            Dim oBD = Conexion(bd)
+            Assert.Equal(1, oBD.Insert_BD_Local("INCIDENCIAS", "COD_INCIDENCIA@A;textolibre@uno;dos;"))
+            Assert.Equal("uno;dos", bd.Valor("SELECT textolibre FROM INCIDENCIAS WHERE COD_INCIDENCIA='A'"))
+        End Using
+    End Sub
 End Class
