@@ -112,7 +112,7 @@ Public Class frmConfEnvioAuto
         If dr.Read Then
             If IO.File.Exists(Application.StartupPath & StringTable2.GetString(105908) & dr(StringTable2.GetString(105941))) Then
                 Bandera.Load(Application.StartupPath & StringTable2.GetString(105908) & dr(StringTable2.GetString(105941)))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
 
         End If
