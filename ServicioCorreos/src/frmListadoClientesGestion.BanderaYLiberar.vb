@@ -29,7 +29,7 @@ Partial Public Class frmListadoClientesGestion
             If System.IO.File.Exists(Application.StartupPath & "\Imagenes\" & rs("Logo")) Then
 
                 Bandera.Load(Application.StartupPath & "\Imagenes\" & rs("Logo"))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
 
             End If
         End If
