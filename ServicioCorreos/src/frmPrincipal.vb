@@ -420,7 +420,7 @@ Public Class frmPrincipal
             ' The image loads only if the file exists under ImagenesMarcas in the startup folder.
             If (IO.File.Exists(Application.StartupPath & "\ImagenesMarcas\" & dtr("Bandera"))) Then
                 Bandera.Load((Application.StartupPath & "\ImagenesMarcas\" & dtr("Bandera")))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
 
         End If
