@@ -20,7 +20,7 @@ Public Class frmTextoEnvioFacturas
     ''' </summary>
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As frmTextoEnvioFacturas
         Get
-            If m_FormDefInstance Is Nothing Then
+            If m_FormDefInstance Is Nothing OrElse m_FormDefInstance.IsDisposed Then
                 m_FormDefInstance = New frmTextoEnvioFacturas(_bd, _ut)
             Else
                 m_FormDefInstance.Activate()
@@ -45,13 +45,13 @@ Public Class frmTextoEnvioFacturas
         ' The first matching branch wins. If none match, strFicheroPort stays empty.
         If UCase(bd.conexion.ConnectionString).Contains("ALRIFENSAN") Then
             strFicheroPort = "PedGesWebSAN"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebSAN") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBSAN") Then
             strFicheroPort = "PedGesWebSAN"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebMAN") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBMAN") Then
             strFicheroPort = "PedGesWebMAN"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebTAC") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBTAC") Then
             strFicheroPort = "PedGesWebTAC"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebTARRAG") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBTARRAG") Then
             strFicheroPort = "PedGesWebTARRAG"
         End If
 
@@ -73,13 +73,13 @@ Public Class frmTextoEnvioFacturas
 
         If UCase(bd.conexion.ConnectionString).Contains("ALRIFENSAN") Then
             strFicheroPort = "PedGesWebSAN"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebSAN") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBSAN") Then
             strFicheroPort = "PedGesWebSAN"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebMAN") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBMAN") Then
             strFicheroPort = "PedGesWebMAN"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebTAC") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBTAC") Then
             strFicheroPort = "PedGesWebTAC"
-        ElseIf UCase(bd.conexion.ConnectionString).Contains("PedGesWebTARRAG") Then
+        ElseIf UCase(bd.conexion.ConnectionString).Contains("PEDGESWEBTARRAG") Then
             strFicheroPort = "PedGesWebTARRAG"
         End If
 
@@ -113,7 +113,7 @@ Public Class frmTextoEnvioFacturas
         If Asig.Read Then
             If IO.File.Exists(Application.StartupPath & "\Imagenes\" & Asig.Item("idioma")) Then
                 Me.Bandera.Load(Application.StartupPath & "\Imagenes\" & Asig.Item("idioma"))
-                Me.Bandera.Visible = True
+                Me.Bandera.Visible = Me.Bandera.Image IsNot Nothing
             End If
         End If
 
