@@ -96,6 +96,18 @@ Public Class ServicioCorreosPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaExportacionEscribeLasDireccionesNormales()
+        Dim fichero As String = Path.Combine(Path.GetTempPath(), "Clientes" & Guid.NewGuid().ToString("N") & ".txt")
+        Using bd As New BaseDatosPrueba(), f As New frmListadoClientesGestion(Conexion(bd), Util(bd), "", False, False, "", "Ofertas", "")
+            bd.Ejecutar("CREATE TABLE ClientesCorreo (email TEXT, clasificacion TEXT)")
+            bd.Ejecutar("INSERT INTO ClientesCorreo (email, clasificacion) VALUES ('ana@correo.example', 'Clientes')")
+            f.ExportarCorreosPorTipo(bd.Conexion, "Clientes", fichero)
+            Assert.Equal({"ana@correo.example"}, File.ReadAllLines(fichero))
+        End Using
+        File.Delete(fichero)
+    End Sub
+
     ' Mono's own call that sets the process's arguments: Application.StartupPath is the folder of the first one.
     <DllImport("__Internal")>
     Private Shared Function mono_runtime_set_main_args(argc As Integer, argv As String()) As Integer
