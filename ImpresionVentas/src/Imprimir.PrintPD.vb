@@ -1175,6 +1175,7 @@ Partial Public Class Imprimir
                     indiceProteccion += NumericConstants.GetInt32(27868)
                 End While
             End If
+            fuenteProteccion.Dispose()
 
         End If
 
@@ -1220,6 +1221,7 @@ Partial Public Class Imprimir
                         e.Graphics.DrawString(texto2, fuenteCuerpo, Brushes.Black, posX, posY)
                         contadorQR += NumericConstants.GetInt32(27940)
                     Loop While contadorQR <= NumericConstants.GetInt32(27944)
+                    imagenQR.Dispose()
                 Catch ex As Exception
                 End Try
 
@@ -1257,6 +1259,8 @@ Partial Public Class Imprimir
                 e.Graphics.DrawString(texto2, fuenteCuerpo, Brushes.Black, posX, posY)
                 contadorCodBarras += NumericConstants.GetInt32(27976)
             Loop While contadorCodBarras <= NumericConstants.GetInt32(27980)
+            fuenteCodBarras.Dispose()
+            fuentesPrivadas.Dispose()
 
         End If
 
@@ -1290,6 +1294,10 @@ Partial Public Class Imprimir
                 contadorCorte += NumericConstants.GetInt32(28008)
             Loop While contadorCorte <= NumericConstants.GetInt32(28012)
         End If
+
+        fuenteCuerpo.Dispose()
+        fTitulo.Dispose()
+        fCuerpo.Dispose()
 
     End Sub
 
