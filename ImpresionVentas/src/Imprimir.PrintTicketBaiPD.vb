@@ -744,6 +744,7 @@ Partial Public Class Imprimir
                     altoInicial += separacionVertical
                 Next
             End If
+            fuenteProteccion.Dispose()
         End If
 
         'texto y codigo QR del documento
@@ -791,6 +792,7 @@ Partial Public Class Imprimir
                 ' not advanced by its height. The loop below moves the cursor down a fixed
                 ' number of rows instead.
                 e.Graphics.DrawImage(imagenQR, NumericConstants.GetSingle(26096), altoInicial, CSng(imagenQR.Width), CSng(imagenQR.Height))
+                imagenQR.Dispose()
                 ' One index draws a marker text and the others draw a filler text, one row
                 ' each, below the QR.
                 For indiceQR As Integer = NumericConstants.GetInt32(26100) To NumericConstants.GetInt32(26112) Step NumericConstants.GetInt32(26108)
@@ -836,6 +838,12 @@ Partial Public Class Imprimir
                 e.Graphics.DrawString(strTexto2, fuente2, Brushes.Black, anchoInicial, altoInicial)
             Next
         End If
+
+        fuente.Dispose()
+        fuente2.Dispose()
+        fuenteBold.Dispose()
+        fuenteBold2.Dispose()
+        formato.Dispose()
 
     End Sub
 
