@@ -147,9 +147,9 @@ Partial Public Class InformesDataSet
             MyBase.Columns.Add(Me.columnEntero2)
             Me.columnEntero3 = New Global.System.Data.DataColumn("Entero3", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnEntero3)
-            Me.columnDoble1 = New Global.System.Data.DataColumn("Doble1", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnDoble1 = New Global.System.Data.DataColumn("Doble1", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDoble1)
-            Me.columnDoble2 = New Global.System.Data.DataColumn("Doble2", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnDoble2 = New Global.System.Data.DataColumn("Doble2", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDoble2)
             Me.columnTexto1.MaxLength = 255
             Me.columnTexto2.MaxLength = 255
