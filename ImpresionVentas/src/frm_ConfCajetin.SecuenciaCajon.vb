@@ -112,7 +112,7 @@ Partial Public Class frm_ConfCajetin
 
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As frm_ConfCajetin
         Get
-            If singleInstance Is Nothing Then
+            If singleInstance Is Nothing OrElse singleInstance.IsDisposed Then
                 singleInstance = New frm_ConfCajetin(_bd, _ut)
             Else
                 singleInstance.Activate()
