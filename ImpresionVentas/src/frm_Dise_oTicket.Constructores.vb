@@ -36,7 +36,7 @@ Partial Public Class frm_DiseñoTicket
     End Sub
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1) As frm_DiseñoTicket
         Get
-            If singleInstance Is Nothing Then
+            If singleInstance Is Nothing OrElse singleInstance.IsDisposed Then
                 singleInstance = New frm_DiseñoTicket(_bd, _ut)
             Else
                 ' Later calls ignore _bd and _ut. The existing window is activated and returned.
