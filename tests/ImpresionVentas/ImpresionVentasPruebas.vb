@@ -264,4 +264,26 @@ Public Class ImpresionVentasPruebas
             CType(frm.Controls.Find("cmd_Salir", True)(0), Button).PerformClick()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CajonUsbSinSecuenciaGuardadaSeAbre()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO terminales (id_terminal, datos_extra) VALUES ('D1P1', 'USB')")
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            Dim frm As frm_ConfCajetin = frm_ConfCajetin.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+            Assert.True(CType(frm.Controls.Find("opt_USB", True)(0), RadioButton).Checked)
+            CType(frm.Controls.Find("cmd_Salir", True)(0), Button).PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CajonConCorteQuitadoOfreceEstablecerlo()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO configtrabajo (terminal, trtipo, trpuerto, trsecuencia) VALUES ('D1P1', '', '', '')")
+            Dim ut As New Utilidades.Utilidades1(bd.Conexion, "D1", "P1", "TPV", "")
+            Dim frm As frm_ConfCajetin = frm_ConfCajetin.Instance(New ConexionBD.ConexionBD(bd.Conexion, 0, 0), ut)
+            Assert.Equal("&Establecer", frm.Controls.Find("Button11", True)(0).Text)
+            CType(frm.Controls.Find("cmd_Salir", True)(0), Button).PerformClick()
+        End Using
+    End Sub
 End Class
