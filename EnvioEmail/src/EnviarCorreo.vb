@@ -82,15 +82,7 @@ Partial Public Class EnviarCorreo
 
                         End Try
                     End If
-                    If envioCorrecto Then
-                        _ventanaEspera = New frmEspera("¡Correo enviado!")
-                        _ventanaEspera.Espera_Retardo()
-                        _ventanaEspera.Show()
-                    Else
-                        Dim mensajeError As String = "El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
-                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente."
-                        MsgBox(mensajeError, vbOKOnly + vbCritical, "Información no enviada")
-                    End If
+                    MostrarResultadoEnvio(envioCorrecto)
                 Else
 
                 End If
@@ -144,14 +136,7 @@ Partial Public Class EnviarCorreo
 
                         End Try
                     End If
-                    If envioCorrecto Then
-                        _ventanaEspera = New frmEspera("¡Correo enviado!")
-                        _ventanaEspera.Espera_Retardo()
-                        _ventanaEspera.Show()
-                    Else
-                        MsgBox("El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
-                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente.", vbOKOnly + vbCritical, "Información no enviada")
-                    End If
+                    MostrarResultadoEnvio(envioCorrecto)
                 Else
 
                 End If
@@ -204,14 +189,7 @@ Partial Public Class EnviarCorreo
 
                         End Try
                     End If
-                    If envioCorrecto Then
-                        _ventanaEspera = New frmEspera("¡Correo enviado!")
-                        _ventanaEspera.Espera_Retardo()
-                        _ventanaEspera.Show()
-                    Else
-                        MsgBox("El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
-                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente.", vbOKOnly + vbCritical, "Información no enviada")
-                    End If
+                    MostrarResultadoEnvio(envioCorrecto)
                 Else
 
                 End If
@@ -262,14 +240,7 @@ Partial Public Class EnviarCorreo
                         ' and the confirmation window is not shown.
                         System.IO.File.Delete(nomArchivo)
                     End If
-                    If envioCorrecto Then
-                        _ventanaEspera = New frmEspera("¡Correo enviado!")
-                        _ventanaEspera.Espera_Retardo()
-                        _ventanaEspera.Show()
-                    Else
-                        MsgBox("El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
-                            "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente.", vbOKOnly + vbCritical, "Información no enviada")
-                    End If
+                    MostrarResultadoEnvio(envioCorrecto)
                 Else
 
                 End If
@@ -328,6 +299,20 @@ Partial Public Class EnviarCorreo
             ' IniciarEnvioSimple, which reads _hiloEnvio.
             Me._hiloEnvio = New Thread(New ThreadStart(AddressOf _correoActual.SendMail))
             IniciarEnvioSimple()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Shows the sent notice when the send thread reported success, or the failure message otherwise.
+    ''' </summary>
+    Private Sub MostrarResultadoEnvio(envioCorrecto As Boolean)
+        If envioCorrecto Then
+            _ventanaEspera = New frmEspera("¡Correo enviado!")
+            _ventanaEspera.Espera_Retardo()
+            _ventanaEspera.Show()
+        Else
+            Dim mensajeError As String = "El envío del correo no ha terminado con éxito." & ControlChars.NewLine &
+                "Por favor, revise la configuración del vendedor o el asistente de conexión si tiene asignado una dirección de correo saliente."
+            MsgBox(mensajeError, vbOKOnly + vbCritical, "Información no enviada")
         End If
     End Sub
 End Class

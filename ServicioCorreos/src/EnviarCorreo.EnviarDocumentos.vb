@@ -92,16 +92,7 @@ Partial Public Class EnviarCorreo
 
                     'activamos la espera
 
-                    ' The m72 form is shown non-modally when Enviar succeeded; otherwise the m48
-                    ' warning is shown.
-                    If enviado Then
-                        _waitForm = New Utilidades.frmEspera(m72)
-                        _waitForm.Espera_Retardo()
-                        _waitForm.Show()
-                    Else
-                        Dim CadAviso As String = m48
-                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
-                    End If
+                    MostrarResultadoEnvio(enviado)
 
                 Else
                     'cancelar y salir
@@ -185,14 +176,7 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    If enviado Then
-                        _waitForm = New Utilidades.frmEspera(m72)
-                        _waitForm.Espera_Retardo()
-                        _waitForm.Show()
-                    Else
-                        Dim CadAviso As String = m48
-                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
-                    End If
+                    MostrarResultadoEnvio(enviado)
                 Else
                     'cancelar y salir
                 End If
@@ -273,14 +257,7 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    If enviado Then
-                        _waitForm = New Utilidades.frmEspera(m72)
-                        _waitForm.Espera_Retardo()
-                        _waitForm.Show()
-                    Else
-                        Dim CadAviso As String = m48
-                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
-                    End If
+                    MostrarResultadoEnvio(enviado)
                 Else
                     'cancelar y salir
                 End If
@@ -357,14 +334,7 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    If enviado Then
-                        _waitForm = New Utilidades.frmEspera(m72)
-                        _waitForm.Espera_Retardo()
-                        _waitForm.Show()
-                    Else
-                        Dim CadAviso As String = m48
-                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
-                    End If
+                    MostrarResultadoEnvio(enviado)
                 Else
                     'cancelar y salir
                 End If
@@ -444,14 +414,7 @@ Partial Public Class EnviarCorreo
                     End If
                     'lo siguiente que se ejecuta es de pantalla
                     'activamos la espera
-                    If enviado Then
-                        _waitForm = New Utilidades.frmEspera(m72)
-                        _waitForm.Espera_Retardo()
-                        _waitForm.Show()
-                    Else
-                        Dim CadAviso As String = m48
-                        Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
-                    End If
+                    MostrarResultadoEnvio(enviado)
                 Else
                     'cancelar y salir
                 End If
@@ -680,4 +643,16 @@ Partial Public Class EnviarCorreo
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the m72 form non-modally when Enviar succeeded; otherwise the m48 warning.
+    ''' </summary>
+    Private Sub MostrarResultadoEnvio(enviado As Boolean)
+        If enviado Then
+            _waitForm = New Utilidades.frmEspera(m72)
+            _waitForm.Espera_Retardo()
+            _waitForm.Show()
+        Else
+            MsgBox(m48, MsgBoxStyle.Information, Warning)
+        End If
+    End Sub
 End Class
