@@ -55,9 +55,9 @@ Partial Public Class GenerarListado
         ' An idCliente of -1 means no client filter. The store filter is only added when a client
         ' is set.
         If c_DB.idCliente > -1 Then
-            sql = sql + " AND FacturaProveedor.idCliente=" & c_DB.idCliente & " AND FacturaVenta.idCliente=" & c_DB.idCliente
+            sql = sql + " AND FacturaProveedor.idCliente=" & c_DB.idCliente
             If c_DB.tienda > -1 Then
-                sql = sql + " AND FacturaProveedor.codTienda=" & c_DB.tienda & " AND FacturaVenta.idTienda=" & c_DB.tienda
+                sql = sql + " AND FacturaProveedor.codTienda=" & c_DB.tienda
             End If
         End If
 
@@ -80,9 +80,10 @@ Partial Public Class GenerarListado
             filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") - dataReader("SumaDeCoste_uni")
             If dataReader("SumaDeCoste_uni") <> False Then
                 filaDR(NOMBRE_CAMPO_MARGENPORC) = dataReader("SumaDeimporte_iva") / dataReader("SumaDeCoste_uni")
-                filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") + dataReader("SumaDeCoste_uni")
+                filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") - dataReader("SumaDeCoste_uni")
             End If
             ' A null section is passed on as -1.
+            seccion = ""
             seccion = ObtenerNombreSeccion(CLng(IIf(IsDBNull(dataReader("seccion")), -1, dataReader("seccion"))), CStr(dataReader("codigo_familia")))
             filaDR(NOMBRE_CAMPO_CLIENTE) = seccion
             tablaTemporal.Rows.Add(filaDR)
@@ -115,9 +116,9 @@ Partial Public Class GenerarListado
             "WHERE FacturasInternas.fecha>=#" + Format(desde, FORMATO_FECHA) + "# AND fecha<=#" + Format(hasta, FORMATO_FECHA) + "#"
         If codFiltroSeccion > 0 Then sql = sql + " AND seccion=" & codFiltroSeccion
         If c_DB.idCliente > -1 Then
-            sql = sql + " AND FacturasInternas.idCliente=" & c_DB.idCliente & " AND FacturaVenta.idCliente=" & c_DB.idCliente
+            sql = sql + " AND FacturasInternas.idCliente=" & c_DB.idCliente
             If c_DB.tienda > -1 Then
-                sql = sql + " AND FacturasInternas.codTienda=" & c_DB.tienda & " AND FacturaVenta.idTienda=" & c_DB.tienda
+                sql = sql + " AND FacturasInternas.codTienda=" & c_DB.tienda
             End If
         End If
 
@@ -143,8 +144,9 @@ Partial Public Class GenerarListado
             filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") - dataReader("SumaDeCoste_uni")
             If dataReader("SumaDeCoste_uni") <> False Then
                 filaDR(NOMBRE_CAMPO_MARGENPORC) = dataReader("SumaDeimporte_iva") / dataReader("SumaDeCoste_uni")
-                filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") + dataReader("SumaDeCoste_uni")
+                filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") - dataReader("SumaDeCoste_uni")
             End If
+            seccion = ""
             seccion = ObtenerNombreSeccion(CLng(IIf(IsDBNull(dataReader("seccion")), -1, dataReader("seccion"))), CStr(dataReader("codigo_familia")))
             filaDR(NOMBRE_CAMPO_CLIENTE) = seccion
             tablaTemporal.Rows.Add(filaDR)
@@ -203,19 +205,20 @@ Partial Public Class GenerarListado
                 filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("VentasIva") - dataReader("Ventas")
                 If dataReader("Ventas") <> False Then
                     filaDR(NOMBRE_CAMPO_MARGENPORC) = dataReader("VentasIva") / dataReader("Ventas")
-                    filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("VentasIva") + dataReader("Ventas")
+                    filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("VentasIva") - dataReader("Ventas")
                 End If
             Else 'Para las que pueden ser negativas
-                ' The SQL already made these sums negative, so negating them again stores positive
-                ' amounts. For example, a VentasIva of -20 is stored as 20.
-                filaDR(NOMBRE_CAMPO_COSTE) = -dataReader("Ventas")
-                filaDR(NOMBRE_CAMPO_PVP) = -dataReader("VentasIva")
-                filaDR(NOMBRE_CAMPO_MARGEN) = -(dataReader("VentasIva") - dataReader("Ventas"))
+                ' The SQL already made these sums negative, so they are stored as they come.
+                ' For example, a VentasIva of -20 is stored as -20.
+                filaDR(NOMBRE_CAMPO_COSTE) = dataReader("Ventas")
+                filaDR(NOMBRE_CAMPO_PVP) = dataReader("VentasIva")
+                filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("VentasIva") - dataReader("Ventas")
                 If dataReader("Ventas") <> False Then
                     filaDR(NOMBRE_CAMPO_MARGENPORC) = -(dataReader("VentasIva") / dataReader("Ventas"))
-                    filaDR(NOMBRE_CAMPO_MARGEN) = -(dataReader("VentasIva") + dataReader("Ventas"))
+                    filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("VentasIva") - dataReader("Ventas")
                 End If
             End If
+            seccion = ""
             seccion = ObtenerNombreSeccion(CLng(IIf(IsDBNull(dataReader("seccion")), -1, dataReader("seccion"))), CStr(dataReader("codigo_familia")))
             filaDR(NOMBRE_CAMPO_CLIENTE) = seccion
             tablaTemporal.Rows.Add(filaDR)
@@ -251,8 +254,8 @@ Partial Public Class GenerarListado
              NOMBRE_CAMPO_COSTE + "," +
              NOMBRE_CAMPO_PVP + "," +
              NOMBRE_CAMPO_MARGEN + "," +
-             NOMBRE_CAMPO_MARGENPORC + ", '" & cCiudadActual & "'," &
-             " '" & cEmpresaActual & "'," &
+             NOMBRE_CAMPO_MARGENPORC + ", '" & Replace(cCiudadActual, "'", "''") & "'," &
+             " '" & Replace(cEmpresaActual, "'", "''") & "'," &
              " '" & desde.ToShortDateString & "'," &
              " '" & hasta.ToShortDateString & "'," &
              " now()," & totalMargen.ToString(Globalization.CultureInfo.InvariantCulture) & "," &
