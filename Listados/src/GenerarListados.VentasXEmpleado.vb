@@ -34,6 +34,7 @@ Partial Public Class GenerarListado
         ' This connection serves the adapter and the final insert and is closed at the end. The
         ' ticket queries go through ConsultaBD_DataTableReader.
         Dim comercio_conectado As OleDbConnection = AbrirConexion()
+        Try
         ' The adapter below selects from the listing table, so this call has to run first.
         Comprobar_Crear_Tabla(comercio_conectado)
         Dim dt As New DataTable
@@ -62,6 +63,8 @@ Partial Public Class GenerarListado
         If serie_defecto > -1 Then
             sSql = sSql & SQLAnd & "TK.NUMERO_SERIE =" & serie_defecto
         End If
+        sSql = sSql & " GROUP BY CL.CODIGO,TK.FECHA,TK.NUMERO_SERIE,TK.NUMERO_TIQUET,CL.IDENTIFICACION,CL.NOMBRE_FISCAL,TK.COMERCIO,CL.CP," &
+            "CL.PROVINCIA,CL.POBLACION,TK.CONTABILIZADO,TK.FACTURADO,TK.ALMACEN,TK.CAJA,TK.ES_ABONO,SC.NOMBRE,TK.EJERCICIO"
         Dim rs_cta As DataTableReader = ConsultaBD_DataTableReader(sSql)
 
         ' A second query runs for every ticket read here. Each ticket therefore costs one extra
@@ -184,6 +187,9 @@ Partial Public Class GenerarListado
         If serie_defecto > -1 Then
             sSql = sSql & SQLAnd & "TK.NUMERO_SERIE =" & serie_defecto
         End If
+        sSql = sSql & " GROUP BY TK.NUMERO_SERIE,TK.EMPLEADO,TK.EJERCICIO,TK.CAJA,TK.NUMERO_TIQUET,TK.COMERCIO,SC.NOMBRE,TK.ENTREGADO_EFECTIVO_CLI," &
+            "TK.FECHA,TK.COD_CLIENTE,TK.CONTABILIZADO,TK.FACTURADO,TK.ES_ABONO,TK.ALMACEN,TK.TOTAL_AJUSTE,TK.PAGADO_VALE,TK.PAGADO_HABITO," &
+            "TK.TOTAL_AJUSTE_FORMA_PAGO,TK.PAGADO_TARJETA,TK.ABONO_CUENTA,TK.EMP_COM_ORIGEN,TK.EJE_COM_ORIGEN,TK.SER_COM_ORIGEN,TK.TIQ_COM_ORIGEN"
         rs_cta = ConsultaBD_DataTableReader(sSql)
 
         Do While rs_cta.Read
@@ -284,6 +290,9 @@ Partial Public Class GenerarListado
         If serie_defecto > -1 Then
             sSql = sSql & SQLAnd & "TK.NUMERO_SERIE = " & serie_defecto
         End If
+        sSql = sSql & " GROUP BY TK.NUMERO_SERIE,TK.EMPLEADO,TK.EJERCICIO,TK.CAJA,TK.NUMERO_TIQUET,TK.COMERCIO,SC.NOMBRE,TK.ENTREGADO_EFECTIVO_CLI," &
+            "TK.FECHA,TK.COD_CLIENTE,TK.CONTABILIZADO,TK.FACTURADO,TK.ES_ABONO,TK.ALMACEN,TK.TOTAL_AJUSTE,TK.PAGADO_VALE,TK.PAGADO_HABITO," &
+            "TK.TOTAL_AJUSTE_FORMA_PAGO,TK.PAGADO_TARJETA,TK.ABONO_CUENTA,TK.EMP_COM_ORIGEN,TK.EJE_COM_ORIGEN,TK.SER_COM_ORIGEN,TK.TIQ_COM_ORIGEN"
         rs_cta = ConsultaBD_DataTableReader(sSql)
 
         Do While rs_cta.Read
@@ -505,7 +514,9 @@ Partial Public Class GenerarListado
         sSql = "" & sCampoCabecera1 & "" & sCampoCabecera2 & "" & sCampoCabecera3 & "" & desde.ToShortDateString & "" & hasta.ToShortDateString & "" & total_efectivo & "" & total_tarjeta & "" & total_vales & "" & TituloListado & "" & total_registros & ""
         cmd_ins = New OleDbCommand(sSql, comercio_conectado)
         Dim filas_insertadas As Integer = cmd_ins.ExecuteNonQuery()
+        Finally
         comercio_conectado.Close()
+        End Try
     End Sub
 
 
