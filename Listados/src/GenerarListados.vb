@@ -49,7 +49,7 @@ Partial Public Class GenerarListado
 
         End Select
 
-        TextoTablas1 = "Select * from CabeceraFacturas Where CabeceraFacturas.Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
+        TextoTablas1 = "Select * from " & Select1 & " Where " & Select1 & ".Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
         ' When table names must be bracketed, every "Table." prefix in the text is wrapped as
         ' "[Table].".
         If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
@@ -65,7 +65,7 @@ Partial Public Class GenerarListado
             Dim Tipo As String = ObtenerTipoDocumento(tipoVenta, DReader1("Numero"))
 
             'Ahora las lineas
-            Dim SelectLineas As String = "Select * from LineasFacturas where NumeroFactura=" & DReader1("Numero")
+            Dim SelectLineas As String = "Select * from " & Select2 & " where NumeroFactura=" & DReader1("Numero")
 
             Dim DReaderLineas As DataTableReader = ConsultaBD_DataTableReader(SelectLineas)
             While DReaderLineas.Read
@@ -113,7 +113,7 @@ Partial Public Class GenerarListado
                     Dim ResultadoLista2 As New DatosListados
                     ResultadoLista2.Fecha3 = DReader1("Fecha")
                     ResultadoLista2.Texto11 = DReader1("Numero")
-                    ResultadoLista2.Texto2 = DReader1("CIF")
+                    ResultadoLista2.Texto2 = IIf(IsDBNull(DReader1("CIF")), "", DReader1("CIF"))
                     ResultadoLista2.Texto4 = DReader1("TipoIVA")
                     ResultadoLista2.Texto20 = "IVA"
                     ResultadoLista2.Texto21 = "Niva"
@@ -185,7 +185,7 @@ Partial Public Class GenerarListado
                 Dim ResultadoLista As New DatosListados
                 ResultadoLista.Fecha3 = DReader1("Fecha")
                 ResultadoLista.Texto11 = DReader1("Numero")
-                ResultadoLista.Texto2 = DReader1("CIF")
+                ResultadoLista.Texto2 = IIf(IsDBNull(DReader1("CIF")), "", DReader1("CIF"))
                 ResultadoLista.Texto4 = DReader1("TipoIVA")
 
                 If DReader1("Contabilizado") = False Then
@@ -219,7 +219,7 @@ Partial Public Class GenerarListado
                     Dim ResultadoLista2 As New DatosListados
                     ResultadoLista2.Fecha3 = DReader1("Fecha")
                     ResultadoLista2.Texto11 = DReader1("Numero")
-                    ResultadoLista2.Texto2 = DReader1("CIF")
+                    ResultadoLista2.Texto2 = IIf(IsDBNull(DReader1("CIF")), "", DReader1("CIF"))
                     ResultadoLista2.Texto4 = DReader1("TipoIVA")
                     ResultadoLista2.Texto20 = "IVA"
                     ResultadoLista2.Texto21 = "Niva"
@@ -331,7 +331,7 @@ Partial Public Class GenerarListado
                         Dim ResultadoLista2 As New DatosListados
                         ResultadoLista2.Fecha3 = DReader1("Fecha")
                         ResultadoLista2.Texto11 = DReader1("Numero")
-                        ResultadoLista2.Texto2 = DReader1("CIF")
+                        ResultadoLista2.Texto2 = IIf(IsDBNull(DReader1("CIF")), "", DReader1("CIF"))
                         ResultadoLista2.Texto4 = DReader1("TipoIVA")
                         ResultadoLista2.Texto20 = "IVA"
                         ResultadoLista2.Texto21 = "Niva"
@@ -425,7 +425,7 @@ Partial Public Class GenerarListado
                         Dim ResultadoLista2 As New DatosListados
                         ResultadoLista2.Fecha3 = DReader1("Fecha")
                         ResultadoLista2.Texto11 = DReader1("Numero")
-                        ResultadoLista2.Texto2 = DReader1("CIF")
+                        ResultadoLista2.Texto2 = IIf(IsDBNull(DReader1("CIF")), "", DReader1("CIF"))
                         ResultadoLista2.Texto4 = DReader1("TipoIVA")
                         ResultadoLista2.Texto20 = "IVA"
                         ResultadoLista2.Texto21 = "Niva"
