@@ -20,6 +20,7 @@ Partial Public Class frmListadosContables
         Try
             c8c325b12392febcfa2a4701dd2b933cf = ConexionBD.ConexionBD.AbrirConexion()
         Catch ex As Exception
+            Throw
         End Try
         If c8c325b12392febcfa2a4701dd2b933cf IsNot Nothing AndAlso c8c325b12392febcfa2a4701dd2b933cf.conexion.State = ConnectionState.Open Then
             ' The utilities and the form setup run only on an open connection, because the setup
