@@ -21,6 +21,8 @@ Partial Public Class frmListadosContables
                 ' list.
                 tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoAlbaranesConvertidosAFactura)
                 tareaEnSegundoPlano.Start()
+                Dim tarea As Threading.Thread = tareaEnSegundoPlano
+                Dim listado As GenerarListado = __listado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 ' The loop only ends once the worker thread has finished, so listaResultado is
@@ -29,11 +31,12 @@ Partial Public Class frmListadosContables
                 Do
                     ' IsAlive is sampled before DoEvents, so the processing panel is hidden on the
                     ' same pass that ends the loop.
-                    salirBucle = tareaEnSegundoPlano.IsAlive
+                    salirBucle = tarea.IsAlive
                     Application.DoEvents()
                     If Not salirBucle Then MostrarPanelProcesando(False)
                 Loop While salirBucle
 
+                __listado = listado
                 MostrarListado("Imp. Albaranes Convertidos a Factura ", "")
             End If
         End If
@@ -52,19 +55,21 @@ Partial Public Class frmListadosContables
                 __listado.tipoVenta = "ALBARAN"
                 tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoModificacionesAlbaran)
                 tareaEnSegundoPlano.Start()
+                Dim tarea As Threading.Thread = tareaEnSegundoPlano
+                Dim listado As GenerarListado = __listado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 Do
-                    salirBucle = tareaEnSegundoPlano.IsAlive
+                    salirBucle = tarea.IsAlive
                     Application.DoEvents()
                     If Not salirBucle Then MostrarPanelProcesando(False)
                 Loop While salirBucle
 
                 ' An empty result opens no report window. The no-data panel is shown and its timer
                 ' is started instead.
-                If ((__listado.listaResultado.Count > 0)) Then
+                If ((listado.listaResultado.Count > 0)) Then
                     Dim f2 As New frmGrafico_Nube
-                    f2.tabla = __listado.listaResultado
+                    f2.tabla = listado.listaResultado
                     f2.ReportViewer1.LocalReport.ReportEmbeddedResource = "ListadosContables.rdlc"
                     f2.Show()
                 Else
@@ -87,17 +92,19 @@ Partial Public Class frmListadosContables
                 __listado.tipoVenta = tipoVenta
                 tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoModificaciones)
                 tareaEnSegundoPlano.Start()
+                Dim tarea As Threading.Thread = tareaEnSegundoPlano
+                Dim listado As GenerarListado = __listado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 Do
-                    salirBucle = tareaEnSegundoPlano.IsAlive
+                    salirBucle = tarea.IsAlive
                     Application.DoEvents()
                     If Not salirBucle Then MostrarPanelProcesando(False)
                 Loop While salirBucle
 
-                If ((__listado.listaResultado.Count > 0)) Then
+                If ((listado.listaResultado.Count > 0)) Then
                     Dim f2 As New frmGrafico_Nube
-                    f2.tabla = __listado.listaResultado
+                    f2.tabla = listado.listaResultado
                     f2.ReportViewer1.LocalReport.ReportEmbeddedResource = "ListadosFacturasModificadas.rdlc"
                     f2.Show()
                 Else
@@ -123,17 +130,19 @@ Partial Public Class frmListadosContables
                 __listado.tipoVenta = tipoVenta
                 tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoVentasEliminadas)
                 tareaEnSegundoPlano.Start()
+                Dim tarea As Threading.Thread = tareaEnSegundoPlano
+                Dim listado As GenerarListado = __listado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 Do
-                    salirBucle = tareaEnSegundoPlano.IsAlive
+                    salirBucle = tarea.IsAlive
                     Application.DoEvents()
                     If Not salirBucle Then MostrarPanelProcesando(False)
                 Loop While salirBucle
 
-                If ((__listado.listaResultado.Count > 0)) Then
+                If ((listado.listaResultado.Count > 0)) Then
                     Dim f2 As New frmGrafico_Nube
-                    f2.tabla = __listado.listaResultado
+                    f2.tabla = listado.listaResultado
                     f2.ReportViewer1.LocalReport.ReportEmbeddedResource = "ListadosVentasEliminadas.rdlc"
                     f2.Show()
                 Else
