@@ -41,11 +41,11 @@ Public Class frmListadosControlHorario
         Try
             frm_ConexionBD = ConexionBD.ConexionBD.AbrirConexion()
         Catch ex As Exception
-
+            Throw
         End Try
 
         ' The controls are built only when the connection opened. A failure in AbrirConexion is
-        ' swallowed and leaves frm_ConexionBD as Nothing.
+        ' passed on to the caller.
         If frm_ConexionBD IsNot Nothing AndAlso frm_ConexionBD.conexion.State = ConnectionState.Open Then
             frm_Utilidades1 = New Utilidades.Utilidades1(frm_ConexionBD.conexion, A.Cadenas.Obtener(14822), A.Cadenas.Obtener(14843), A.Cadenas.Obtener(14880), Application.StartupPath)
             Me.inciarFormulario()
