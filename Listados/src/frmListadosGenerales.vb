@@ -25,11 +25,11 @@ Partial Public Class frmListadosGenerales
         End If
         readerBand = conagenda.ConsultaBD_DataTableReader(acceso)
         ' Only the first returned row is used.
-        If readerBand.Read Then
+        If readerBand IsNot Nothing AndAlso readerBand.Read Then
 
             If File.Exists(Application.StartupPath & "\FotosCliente\" & readerBand("strImagen")) Then
                 Bandera.Load(Application.StartupPath & "\FotosCliente\" & readerBand("strImagen"))
-                Bandera.Visible = True
+                Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
         readerBand.Close()
