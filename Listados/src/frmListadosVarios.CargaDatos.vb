@@ -39,6 +39,7 @@ Partial Public Class frmListadosVarios
         End If
 
         Dim dr As DataTableReader = conex.ConsultaBD_DataTableReader(cadena)
+        If dr Is Nothing Then Exit Sub
 
         ' Only the first returned row is used; with no row, LogoEmpresa keeps its previous
         ' value.
