@@ -177,7 +177,7 @@ Partial Public Class frmListadosVarios
         Me.c = New Colorear(c_conexion.conexion, _ut.disco_num, _ut.proc)
         Me.c.ColorearFormulario(Me)
 
-        If Not (LCase(c_conexion.conexion.ConnectionString).Contains("GarraVio.fdb")) Then
+        If Not (LCase(c_conexion.conexion.ConnectionString).Contains("garravio.fdb")) Then
             esSTOKCenter = True
 
             '------cambio de posición del botón--------
@@ -193,9 +193,9 @@ Partial Public Class frmListadosVarios
             PanelGrati.Visible = False
 
 
-        ElseIf LCase(c_conexion.conexion.ConnectionString).Contains("TORBENOR") _
-            Or LCase(c_conexion.conexion.ConnectionString).Contains("LANTARIO") _
-            Or LCase(c_conexion.conexion.ConnectionString).Contains("RENTELIO") Then
+        ElseIf LCase(c_conexion.conexion.ConnectionString).Contains("torbenor") _
+            Or LCase(c_conexion.conexion.ConnectionString).Contains("lantario") _
+            Or LCase(c_conexion.conexion.ConnectionString).Contains("rentelio") Then
             ' Same move and hiding as above, except that PanelGrati is left as it was.
             esSTOKCenter = True
             '------cambio de posición del botón--------
@@ -224,8 +224,8 @@ Partial Public Class frmListadosVarios
     Public Function obtenerNombreBD() As String
         Dim _nombre As String = ""
         _nombre = Split(Path.GetFileName(c_conexion.conexion.DataSource), ".FDB")(0)
-        If LCase(c_conexion.conexion.ConnectionString).Contains("TORBENOR") _
-            Or LCase(c_conexion.conexion.ConnectionString).Contains("DALMEVO") Then
+        If LCase(c_conexion.conexion.ConnectionString).Contains("torbenor") _
+            Or LCase(c_conexion.conexion.ConnectionString).Contains("dalmevo") Then
 
             ' For these connections the Database property replaces the file-based name. It is
             ' still upper-cased on return.
