@@ -57,9 +57,11 @@ Partial Public Class frmtalleres
                 ' Polls the worker thread and pumps the message queue with DoEvents so the form
                 ' keeps repainting while the report is built. The loading bar is removed on the
                 ' pass that sees the thread has ended, and the loop exits on that same pass.
+                Dim listado As GenerarListado = _Listado
+                Dim hilo As Threading.Thread = _Hilo
                 Dim activo As Boolean = True
                 While activo = True
-                    activo = _Hilo.IsAlive
+                    activo = hilo.IsAlive
                     Windows.Forms.Application.DoEvents()
                     If Not activo Then
                         CrearBarraCarga(False)
@@ -68,10 +70,10 @@ Partial Public Class frmtalleres
 
                 Dim frm1 As New Listados.frmGrafico_Nube
 
-                ' listaResultado is read only after the worker thread has ended. _Listado must
-                ' still be the instance the thread was started on, because this loop pumps
+                ' listaResultado is read only after the worker thread has ended. It is read from
+                ' the local reference to the instance the thread was started on, because this loop pumps
                 ' messages and other report buttons also assign _Listado and _Hilo.
-                frm1.tabla = _Listado.listaResultado
+                frm1.tabla = listado.listaResultado
 
                 ' ReportEmbeddedResource must be the full resource name as embedded in the
                 ' assembly, namespace included. Otherwise the viewer cannot find the report
@@ -108,9 +110,10 @@ Partial Public Class frmtalleres
 
                     CrearBarraCarga(True)
 
+                    Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                     Dim activo As Boolean = True
                     While activo = True
-                        activo = _Hilo.IsAlive
+                        activo = hilo.IsAlive
                         Windows.Forms.Application.DoEvents()
                         If Not activo Then
                             CrearBarraCarga(False)
@@ -119,6 +122,7 @@ Partial Public Class frmtalleres
 
                     ' There is no row-count check here, so MostrarInforme receives the result
                     ' whether or not it is empty.
+                    _Listado = listado
                     MostrarInforme("", "")
                 End If
             End If
@@ -148,9 +152,10 @@ Partial Public Class frmtalleres
 
                 CrearBarraCarga(True)
 
+                Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                 Dim activo As Boolean = True
                 While activo = True
-                    activo = _Hilo.IsAlive
+                    activo = hilo.IsAlive
                     Windows.Forms.Application.DoEvents()
                     If Not activo Then
                         CrearBarraCarga(False)
@@ -159,7 +164,7 @@ Partial Public Class frmtalleres
 
                 Dim frm1 As New Listados.frmGrafico_Nube
 
-                frm1.tabla = _Listado.listaResultado
+                frm1.tabla = listado.listaResultado
 
                 ' No embedded report name is set here, unlike the reports that assign a ".rdlc"
                 ' resource.
@@ -195,9 +200,10 @@ Partial Public Class frmtalleres
 
                     CrearBarraCarga(True)
 
+                    Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                     Dim activo As Boolean = True
                     While activo = True
-                        activo = _Hilo.IsAlive
+                        activo = hilo.IsAlive
                         Windows.Forms.Application.DoEvents()
                         If Not activo Then
                             CrearBarraCarga(False)
@@ -206,10 +212,10 @@ Partial Public Class frmtalleres
 
                     ' An empty result opens no viewer. The no-data panel is shown and its timer is
                     ' started instead.
-                    If _Listado.listaResultado.Count > 0 Then
+                    If listado.listaResultado.Count > 0 Then
                         Dim frm1 As New Listados.frmGrafico_Nube
 
-                        frm1.tabla = _Listado.listaResultado
+                        frm1.tabla = listado.listaResultado
 
                         frm1.ReportViewer1.LocalReport.ReportEmbeddedResource = ""
 
@@ -248,9 +254,10 @@ Partial Public Class frmtalleres
 
                     CrearBarraCarga(True)
 
+                    Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                     Dim activo As Boolean = True
                     While activo = True
-                        activo = _Hilo.IsAlive
+                        activo = hilo.IsAlive
                         Windows.Forms.Application.DoEvents()
                         If Not activo Then
                             CrearBarraCarga(False)
@@ -259,6 +266,7 @@ Partial Public Class frmtalleres
 
                     ' MostrarInforme is called without checking listaResultado.Count, so an empty
                     ' product list is still passed on.
+                    _Listado = listado
                     MostrarInforme("", "")
                 End If
             End If
@@ -291,9 +299,10 @@ Partial Public Class frmtalleres
 
                     CrearBarraCarga(True)
 
+                    Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                     Dim activo As Boolean = True
                     While activo = True
-                        activo = _Hilo.IsAlive
+                        activo = hilo.IsAlive
                         Windows.Forms.Application.DoEvents()
                         If Not activo Then
                             CrearBarraCarga(False)
@@ -302,7 +311,7 @@ Partial Public Class frmtalleres
 
                     Dim frm1 As New Listados.frmGrafico_Nube
 
-                    frm1.tabla = _Listado.listaResultado
+                    frm1.tabla = listado.listaResultado
 
                     frm1.ReportViewer1.LocalReport.ReportEmbeddedResource = ""
 
@@ -334,9 +343,10 @@ Partial Public Class frmtalleres
 
                 CrearBarraCarga(True)
 
+                Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                 Dim activo As Boolean = True
                 While activo = True
-                    activo = _Hilo.IsAlive
+                    activo = hilo.IsAlive
                     Windows.Forms.Application.DoEvents()
                     If Not activo Then
                         CrearBarraCarga(False)
@@ -344,10 +354,10 @@ Partial Public Class frmtalleres
                 End While
 
                 ' An empty list of changes shows the no-data panel instead of an empty report.
-                If _Listado.listaResultado.Count > 0 Then
+                If listado.listaResultado.Count > 0 Then
                     Dim frm1 As New Listados.frmGrafico_Nube
 
-                    frm1.tabla = _Listado.listaResultado
+                    frm1.tabla = listado.listaResultado
 
                     frm1.ReportViewer1.LocalReport.ReportEmbeddedResource = "Listados.rModificaFacturas.rdlc"
 
@@ -386,9 +396,10 @@ Partial Public Class frmtalleres
 
                 CrearBarraCarga(True)
 
+                Dim listado As GenerarListado = _Listado, hilo As Threading.Thread = _Hilo
                 Dim activo As Boolean = True
                 While activo = True
-                    activo = _Hilo.IsAlive
+                    activo = hilo.IsAlive
                     Windows.Forms.Application.DoEvents()
                     If Not activo Then
                         CrearBarraCarga(False)
@@ -397,10 +408,10 @@ Partial Public Class frmtalleres
 
                 ' An empty list of deleted sales shows the no-data panel instead of an empty
                 ' report.
-                If _Listado.listaResultado.Count > 0 Then
+                If listado.listaResultado.Count > 0 Then
                     Dim frm1 As New Listados.frmGrafico_Nube
 
-                    frm1.tabla = _Listado.listaResultado
+                    frm1.tabla = listado.listaResultado
 
                     frm1.ReportViewer1.LocalReport.ReportEmbeddedResource = "Listados.rVentasEliminadas.rdlc"
 
