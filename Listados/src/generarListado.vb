@@ -52,7 +52,7 @@ Partial Public Class GenerarListado
                 datos2.Fecha3 = tabla(cdb.CampoFechaModif)
                 datos2.Texto10 = CStr(tabla(cdb.CampoDescripcionModif) & cdb.TextoPunto & tabla(cdb.CampoIdentificador))
                 datos2.Texto2 = CStr(IIf(IsDBNull(tabla(cdb.CampoCodArticulo)), cdb.TextoServicio, tabla(cdb.CampoCodArticulo)))
-                datos2.Texto4 = CStr(IIf(tabla(cdb.CampoTipoIva) = cdb.TipoArticulo, cdb.TextoArticulos, tabla(cdb.CampoTipoIva)))
+                datos2.Texto4 = CStr(IIf(sTipoIva = cdb.TipoArticulo, cdb.TextoArticulos, sTipoIva))
                 ' Mid is 1-based; descriptions longer than 120 characters are cut to 120.
                 datos2.Texto3 = Mid(CStr(tabla2(cdb.CampoDescripcion)), 1, 120)
 
@@ -112,8 +112,8 @@ Partial Public Class GenerarListado
                         datos3 = New DatosListados
                         datos3.Fecha3 = tabla(cdb.CampoFechaModif)
                         datos3.Texto10 = tabla(cdb.CampoDescripcionModif)
-                        datos3.Texto2 = tabla(cdb.CampoCodArticulo)
-                        datos3.Texto4 = tabla(cdb.CampoTipoIva)
+                        datos3.Texto2 = CStr(IIf(IsDBNull(tabla(cdb.CampoCodArticulo)), cdb.TextoServicio, tabla(cdb.CampoCodArticulo)))
+                        datos3.Texto4 = sTipoIva
 
                         Dim cantAparc As Double = tabla2(cdb.CampoCantidad)
                         ' For returns the parked amount of the line is taken off the quantity
@@ -126,7 +126,7 @@ Partial Public Class GenerarListado
                         datos3.Numerico2 = 0
                         datos3.Numerico3 = importeIvaAparc
                         datos3.Numerico4 = importeIvaAparc
-                        datos3.Texto5 = CStr(tabla(cdb.CampoNumProveedor))
+                        datos3.Texto5 = CStr(IIf(IsDBNull(tabla(cdb.CampoNumProveedor)), "", tabla(cdb.CampoNumProveedor)))
                         datos3.Numerico20 = tabla(cdb.CampoIvaImportePv)
                         datos3.Numerico21 = tabla(cdb.CampoEquivalencia)
                         datos3.Texto6 = CStr(tabla(cdb.CampoCampoAux))
@@ -145,13 +145,13 @@ Partial Public Class GenerarListado
                     datos3 = New DatosListados
                     datos3.Fecha3 = tabla(cdb.CampoFechaModif)
                     datos3.Texto10 = tabla(cdb.CampoDescripcionModif)
-                    datos3.Texto2 = tabla(cdb.CampoCodArticulo)
-                    datos3.Texto4 = tabla(cdb.CampoTipoIva)
+                    datos3.Texto2 = CStr(IIf(IsDBNull(tabla(cdb.CampoCodArticulo)), cdb.TextoServicio, tabla(cdb.CampoCodArticulo)))
+                    datos3.Texto4 = CStr(IIf(IsDBNull(tabla(cdb.CampoTipoIva)), cdb.TextoMercaderia2, tabla(cdb.CampoTipoIva)))
                     datos3.Texto3 = CStr(cdb.TextoBlanco & tabla(cdb.CampoCampoAux) & cdb.TextoParentesis)
                     datos3.Numerico2 = 0
                     datos3.Numerico3 = tabla(cdb.CampoAveria)
                     datos3.Numerico4 = tabla(cdb.CampoAveria)
-                    datos3.Texto5 = CStr(tabla(cdb.CampoNumProveedor))
+                    datos3.Texto5 = CStr(IIf(IsDBNull(tabla(cdb.CampoNumProveedor)), "", tabla(cdb.CampoNumProveedor)))
                     datos3.Numerico20 = tabla(cdb.CampoIvaImportePv)
                     datos3.Numerico21 = tabla(cdb.CampoEquivalencia)
                     datos3.Texto6 = CStr(tabla(cdb.CampoCampoAux))
@@ -191,7 +191,7 @@ Partial Public Class GenerarListado
                 datos2.Fecha3 = tabla(cdb.CampoFechaModif)
                 datos2.Texto10 = CStr(tabla(cdb.CampoDescripcionModif) & cdb.TextoPunto & tabla(cdb.CampoIdentificador))
                 datos2.Texto2 = CStr(IIf(IsDBNull(tabla(cdb.CampoCodArticulo)), cdb.TextoServicio, tabla(cdb.CampoCodArticulo)))
-                datos2.Texto4 = CStr(IIf(tabla(cdb.CampoTipoIva) = cdb.TipoArticulo, cdb.TextoArticulos, tabla(cdb.CampoTipoIva)))
+                datos2.Texto4 = CStr(IIf(sTipoIva = cdb.TipoArticulo, cdb.TextoArticulos, sTipoIva))
                 datos2.Texto3 = Mid(CStr(tabla2(cdb.CampoDescripcion)), 1, 120)
 
 
@@ -245,8 +245,8 @@ Partial Public Class GenerarListado
                         datos3 = New DatosListados
                         datos3.Fecha3 = tabla(cdb.CampoFechaModif)
                         datos3.Texto10 = tabla(cdb.CampoDescripcionModif)
-                        datos3.Texto2 = tabla(cdb.CampoCodArticulo)
-                        datos3.Texto4 = tabla(cdb.CampoTipoIva)
+                        datos3.Texto2 = CStr(IIf(IsDBNull(tabla(cdb.CampoCodArticulo)), cdb.TextoServicio, tabla(cdb.CampoCodArticulo)))
+                        datos3.Texto4 = sTipoIva
 
                         Dim cantAparc As Double = tabla2(cdb.CampoCantidad)
                         If tabla(cdb.CampoEsDevolucion) = True Then cantAparc = cantAparc - tabla2(cdb.CampoAparcado)
@@ -255,7 +255,7 @@ Partial Public Class GenerarListado
                         datos3.Numerico2 = 0
                         datos3.Numerico3 = importeIvaAparc
                         datos3.Numerico4 = importeIvaAparc
-                        datos3.Texto5 = CStr(tabla(cdb.CampoNumProveedor))
+                        datos3.Texto5 = CStr(IIf(IsDBNull(tabla(cdb.CampoNumProveedor)), "", tabla(cdb.CampoNumProveedor)))
                         datos3.Numerico20 = tabla(cdb.CampoIvaImportePv)
                         datos3.Numerico21 = tabla(cdb.CampoEquivalencia)
                         datos3.Texto6 = CStr(tabla(cdb.CampoCampoAux))
@@ -271,13 +271,13 @@ Partial Public Class GenerarListado
                     datos3 = New DatosListados
                     datos3.Fecha3 = tabla(cdb.CampoFechaModif)
                     datos3.Texto10 = tabla(cdb.CampoDescripcionModif)
-                    datos3.Texto2 = tabla(cdb.CampoCodArticulo)
-                    datos3.Texto4 = tabla(cdb.CampoTipoIva)
+                    datos3.Texto2 = CStr(IIf(IsDBNull(tabla(cdb.CampoCodArticulo)), cdb.TextoServicio, tabla(cdb.CampoCodArticulo)))
+                    datos3.Texto4 = CStr(IIf(IsDBNull(tabla(cdb.CampoTipoIva)), cdb.TextoMercaderia2, tabla(cdb.CampoTipoIva)))
                     datos3.Texto3 = CStr(cdb.TextoBlanco & tabla(cdb.CampoCampoAux) & cdb.TextoParentesis)
                     datos3.Numerico2 = 0
                     datos3.Numerico3 = tabla(cdb.CampoAveria)
                     datos3.Numerico4 = tabla(cdb.CampoAveria)
-                    datos3.Texto5 = CStr(tabla(cdb.CampoNumProveedor))
+                    datos3.Texto5 = CStr(IIf(IsDBNull(tabla(cdb.CampoNumProveedor)), "", tabla(cdb.CampoNumProveedor)))
                     datos3.Numerico20 = tabla(cdb.CampoIvaImportePv)
                     datos3.Numerico21 = tabla(cdb.CampoEquivalencia)
                     datos3.Texto6 = CStr(tabla(cdb.CampoCampoAux))
