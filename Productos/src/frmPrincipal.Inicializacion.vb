@@ -200,7 +200,7 @@ Partial Public Class frmPrincipal
         ' only be added inside that branch.
         If _dbConnection.idCliente > -1 Then
             consulta += " where idcliente=" & _dbConnection.idCliente
-            If _dbConnection.tienda < -1 Then
+            If _dbConnection.tienda > -1 Then
                 consulta += " and tienda=" & _dbConnection.tienda
             End If
         End If
