@@ -39,10 +39,10 @@ Partial Public Module Principal
             If (datos.Read) Then
                 Dim insertSql As String = "Insert Into Fenviria_Bicis_Alquiler_Reparaciones (numBici,Inicio,numFactura,iniFecha,iniFechaHora,"
                 insertSql += "fin,finFecha,finFechaHora,importe,idCliente,Distribuidor,Empresa,cliente,tienda,modificado)"
-                insertSql += " VALUES(" & numero
-                insertSql += ",'" & fecha.ToString(formatoFecha) & "',0,'" & Today & "',0,"
+                insertSql += " VALUES(" & numBici
+                insertSql += ",'" & fecha.ToString(formatoFecha) & "',0,'" & Today.ToString(formatoFecha) & "',0,"
                 insertSql &= datos("proximaRevision")
-                insertSql += ",'" & Today & "',0,0"
+                insertSql += ",'" & Today.ToString(formatoFecha) & "',0,0"
                 insertSql += "," & idClienteActivo
                 ' Null distributor, company, client or shop values are stored as 0.
                 insertSql += "," & IIf(IsDBNull(datos("Distribuidor")), 0, datos("Distribuidor"))
