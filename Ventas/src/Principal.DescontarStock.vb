@@ -70,6 +70,7 @@ Partial Public Module Principal
                     End If
                 End If
             End While
+            Resultado = True
 
         Catch ex As Exception
             ' An exception ends the loop at the failing row and is not passed to the caller.
@@ -96,7 +97,7 @@ Partial Public Module Principal
 
         Try
             ''Descontar Preparados
-            Dim consulta = "SELECT * FROM Preparados WHERE DxProducto=" & idProducto
+            Dim consulta = "SELECT * FROM " & tablaPreparados & " WHERE DxProducto=" & idProducto
 
             Dim lector As DataTableReader = conexion.ConsultaBD_DataTableReader(consulta)
 
@@ -107,7 +108,7 @@ Partial Public Module Principal
                 registro = registro & "IdProducto=" & lector.Item("IdPreparado") & "-"
                 registro = registro & "Descripcion=" & lector.Item("DxProducto") & "-"
                 registro = registro & "Precio=" & lector.Item("Precio") & "-"
-                registro = registro & "Iva=" & lector.Item("Total") & "-"
+                registro = registro & "Iva=" & lector.Item("Iva") & "-"
                 registro = registro & "Descuento=" & lector.Item("Descuento") & "-"
                 registro = registro & "Total=" & lector.Item("Total") & "-"
                 ' Cantidad is always 0 here. The row's Cantidad is written as Unidades.
@@ -121,6 +122,7 @@ Partial Public Module Principal
                 registro = registro & "UnidadMedida=" & ObtenerUnidadMedida(conexion, "Preparado", lector.Item("IdPreparado")) & "-"
                 conexion.Insert_BD_Local("Vacio", registro, "")
             End While
+            Resultado = True
 
         Catch ex As Exception
             Resultado = False
