@@ -86,9 +86,10 @@ Partial Public Module Principal
                 ' an empty string.
                 strUpdate_Vehiculo &= " AND TiendaOrigen = '" & literalSQL(IIf(IsDBNull(reader("TiendaOrigen")), 0, reader("TiendaOrigen"))) & "'"
                 bd.Insert_BD_Local("Update_Vehiculo", strUpdate_Vehiculo, "")
+                result = True
             End If
         Catch ex As Exception
-            result = True
+            result = False
         End Try
         Return result
     End Function
