@@ -48,25 +48,25 @@ Partial Public Module Principal
             End If
             dr = conexion.ConsultaBD_DataTableReader(consulta)
             If dr.Read Then
-                Dim sql As String = "insert into CFDI_Log (Factura, Estado, FechaAlta) Values (" + CStr(idFactura) + ", "
-                sql += "FechaAlta = " + fecha.ToString(c84920d20735024f6bfb5c898c0f8a69b) + ", "
-                sql &= "CFDI = " & dr.Item("CFDI") & ", "
-                sql &= "FechaHora = " & dr.Item("FechaHora") & ", "
-                sql &= "C_Digital = " & dr.Item("C_Digital") & ", "
-                sql &= "C_Original = " & dr.Item("C_Original") & ", "
-                sql &= "Serie_Emisor = " & dr.Item("Serie_Emisor") & ", "
-                sql &= "Serie_SAT = " & dr.Item("Serie_SAT") & ", "
-                sql &= "Estado_SAT = " & dr.Item("Estado_SAT") & ", "
-                sql &= "FechaTimbrado = " & dr.Item("FechaTimbrado") & ", "
-                sql += "'Correcto', "
-                sql &= "Error = " & dr.Item("Error") & ", "
-                sql &= "UUID = " & dr.Item("UUID") & ", "
-                sql &= "Version = " & dr.Item("Version") & ", "
-                sql += "Empleado = " + CStr(c7a0f232c9fd5456492f2ae0b6774d3b5) + ", "
-                sql &= "Fecha_Receptor = " & IIf(IsDBNull(dr.Item("Fecha_Receptor")), 0, dr.Item("Fecha_Receptor")) & ", "
-                sql &= "C_Original_SAT = " & IIf(IsDBNull(dr.Item("C_Original_SAT")), 0, dr.Item("C_Original_SAT")) & ", "
-                sql &= "Importe_Total = " & IIf(IsDBNull(dr.Item("Importe_Total")), "", dr.Item("Importe_Total")) & ", "
-                If IsDBNull(dr.Item("Concepto_Cancelar")) = True Then sql &= "Concepto_Cancelar = " & IIf(IsDBNull(dr.Item("Concepto_Cancelar")), "", dr.Item("Concepto_Cancelar")) & ", "
+                Dim sql As String = "Factura@" + CStr(idFactura) + ";"
+                sql += "FechaAlta@" + fecha.ToString(c84920d20735024f6bfb5c898c0f8a69b) + ";"
+                sql &= "CFDI@" & TextoSQLLogCFDI(dr.Item("CFDI")) & ";"
+                sql &= "FechaHora@" & dr.Item("FechaHora") & ";"
+                sql &= "C_Digital@" & TextoSQLLogCFDI(dr.Item("C_Digital")) & ";"
+                sql &= "C_Original@" & TextoSQLLogCFDI(dr.Item("C_Original")) & ";"
+                sql &= "Serie_Emisor@" & TextoSQLLogCFDI(dr.Item("Serie_Emisor")) & ";"
+                sql &= "Serie_SAT@" & TextoSQLLogCFDI(dr.Item("Serie_SAT")) & ";"
+                sql &= "Estado_SAT@" & TextoSQLLogCFDI(dr.Item("Estado_SAT")) & ";"
+                sql &= "FechaTimbrado@" & dr.Item("FechaTimbrado") & ";"
+                sql += "Estado@Correcto;"
+                sql &= "Error@" & TextoSQLLogCFDI(dr.Item("Error")) & ";"
+                sql &= "UUID@" & TextoSQLLogCFDI(dr.Item("UUID")) & ";"
+                sql &= "Version@" & TextoSQLLogCFDI(dr.Item("Version")) & ";"
+                sql += "Empleado@" + CStr(c7a0f232c9fd5456492f2ae0b6774d3b5) + ";"
+                sql &= "Fecha_Receptor@" & IIf(IsDBNull(dr.Item("Fecha_Receptor")), 0, dr.Item("Fecha_Receptor")) & ";"
+                sql &= "C_Original_SAT@" & IIf(IsDBNull(dr.Item("C_Original_SAT")), 0, dr.Item("C_Original_SAT")) & ";"
+                sql &= "Importe_Total@" & IIf(IsDBNull(dr.Item("Importe_Total")), "", dr.Item("Importe_Total")) & ";"
+                If IsDBNull(dr.Item("Concepto_Cancelar")) = False Then sql &= "Concepto_Cancelar@" & TextoSQLLogCFDI(dr.Item("Concepto_Cancelar")) & ";"
                 conexion.Insert_BD_Local("CFDI_Log", sql, "")
             End If
         Catch ex As Exception
@@ -74,6 +74,10 @@ Partial Public Module Principal
         End Try
 
         Return resultado
+    End Function
+
+    Private Function TextoSQLLogCFDI(ByVal valor As Object) As String
+        Return valor.ToString().Replace("'", "''")
     End Function
 
 End Module
