@@ -29,11 +29,16 @@ Partial Public Module Principal
             tipo = "DEVOLUCIONES_DET"
             campo = "numDevolucion"
         End If
+        Dim filtro As String = campo & "=" & numVenta
+        If bd.idCliente > 0 Then
+            filtro &= " and ID_CLIENTE=" & bd.idCliente
+            If bd.tienda > 0 Then filtro &= " and TIENDA=" & bd.tienda
+        End If
         Try
             ' Runs inside the Try, so if restoring stock fails, nothing is archived or deleted.
             If tipoV = "PRESUPUESTOS" Or tipoV = "RESERVAS" Then ActualizarStockPendiente(bd, numVenta, tipoV)
             If userAdmin Then
-                Dim lect = bd.ConsultaBD_DataTableReader("SELECT codProducto,aseguradora,eliminado,iva,unidades,coaseguro,precioUd,dto,PVP,idNumMin,idNumMax FROM " & tipo & " WHERE " & campo & "=" & numVenta)
+                Dim lect = bd.ConsultaBD_DataTableReader("SELECT codProducto,aseguradora,eliminado,iva,unidades,coaseguro,precioUd,dto,PVP,idNumMin,idNumMax FROM " & tipo & " WHERE " & filtro)
                 While lect.Read
                     ' The archived row keeps the key in numVenta even for returns; the tipo column
                     ' records which kind of document it came from.
