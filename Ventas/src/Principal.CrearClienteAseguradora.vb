@@ -7,7 +7,7 @@ Public Module Principal
     Public Function CrearClienteAseguradora(bd As ConexionBD.ConexionBD, codigoAseguradora As Integer) As Integer
         ' Codes at or below this starting value count as "no customer found". The lookups below
         ' replace it only when a matching row exists.
-        Dim codigoCliente As Integer = 420
+        Dim codigoCliente As Integer = 0
 
         Dim nombreFiscal As String = ""
         Dim nifcif As String = ""
@@ -44,14 +44,14 @@ Public Module Principal
         ' DBNull and whitespace-only columns both end up as "", which is what every later
         ' emptiness check relies on.
         nombreFiscal = If(IsDBNull(dtr("nombre")), "", dtr("nombre").ToString.Trim)
-        nifcif = If(IsDBNull(dtr("contacto1")), "", dtr("contacto1").ToString.Trim)
+        nifcif = If(IsDBNull(dtr("nif")), "", dtr("nif").ToString.Trim)
         direccion = If(IsDBNull(dtr("direccion")), "", dtr("direccion").ToString.Trim)
         cp = If(IsDBNull(dtr("codpostal")), "", dtr("codpostal").ToString.Trim)
         poblacion = If(IsDBNull(dtr("poblacion")), "", dtr("poblacion").ToString.Trim)
         provincia = If(IsDBNull(dtr("provincia")), "", dtr("provincia").ToString.Trim)
         comunidad = If(IsDBNull(dtr("comunidad")), "", dtr("comunidad").ToString.Trim)
         pais = If(IsDBNull(dtr("pais")), "", dtr("pais").ToString.Trim)
-        contacto1 = If(IsDBNull(dtr("nif")), "", dtr("nif").ToString.Trim)
+        contacto1 = If(IsDBNull(dtr("contacto1")), "", dtr("contacto1").ToString.Trim)
         moviles = If(IsDBNull(dtr("telefono_moviles")), "", dtr("telefono_moviles").ToString.Trim)
         fax = If(IsDBNull(dtr("fax")), "", dtr("fax").ToString.Trim)
         telefonos = If(IsDBNull(dtr("telefono")), "", dtr("telefono").ToString.Trim)
@@ -84,18 +84,18 @@ Public Module Principal
 
         ' The name lookup runs only when the tax id search left the code at the starting value. It
         ' matches the insurer's name against either nombrefiscal or nombre.
-        If codigoCliente <= 420 Then ' Comprobamos si existe el cliente por el nombre fiscal
+        If codigoCliente <= 0 Then ' Comprobamos si existe el cliente por el nombre fiscal
             Dim sql As String = "SELECT coditem FROM clientes WHERE nombrefiscal = '" & nombreFiscal.Replace("'", "''") & "' OR nombre = '" & nombreFiscal.Replace("'", "''") & "' ORDER BY coditem DESC"
             Dim dtrCli As DataTableReader = bd.ConsultaBD_DataTableReader(sql)
             If dtrCli.Read Then codigoCliente = CLng(dtrCli("coditem"))
             dtrCli.Close()
         End If
 
-        If codigoCliente <= 420 Then 'No hemos encontrado ningun cliente. Damos de alta uno
+        If codigoCliente <= 0 Then 'No hemos encontrado ningun cliente. Damos de alta uno
             'Alta del cliente
-            Dim maxCodigo As Long = 0
+            Dim maxCodigo As Long = 1
             ' The new code is MAX + 1, so a highest code of 1057 gives 1058. If MAX returns no row
-            ' or NULL, maxCodigo stays 0.
+            ' or NULL, maxCodigo stays 1.
             Dim maxCod As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT MAX(coditem) AS maximo FROM clientes")
             If maxCod.Read = True Then
                 If Not IsDBNull(maxCod("maximo")) Then
@@ -107,19 +107,19 @@ Public Module Principal
             Dim query As String = ""
             ' INSERT ... SET is MySQL syntax.
             query &= "INSERT INTO clientes SET coditem = '" & maxCodigo & "'"
-            ' Quotes are removed here rather than doubled, so a name with an apostrophe is stored
-            ' without it and differs from the text used in the lookups.
-            query &= ", nombrefiscal = '" & nombreFiscal.Replace("'", "") & "'"
-            query &= ", nombrecomercial = '" & nombreFiscal.Replace("'", "") & "'"
+            ' Quotes are doubled here, as in the lookups, so the stored name matches the text
+            ' used in the lookups.
+            query &= ", nombrefiscal = '" & nombreFiscal.Replace("'", "''") & "'"
+            query &= ", nombrecomercial = '" & nombreFiscal.Replace("'", "''") & "'"
 
             ' Optional columns are added only when non-empty, so missing insurer data leaves those
             ' customer columns at their defaults.
-            If nifcif <> "" Then query &= ", contacto1 = '" & nifcif.Replace("'", "") & "'"
+            If nifcif <> "" Then query &= ", nif = '" & nifcif.Replace("'", "") & "'"
             If direccion <> "" Then query &= ", direccion = '" & direccion.Replace("'", "") & "'"
             If telefonos <> "" Then query &= ", telefono = '" & telefonos.Replace("'", "") & "'"
             If fax <> "" Then query &= ", fax = '" & fax.Replace("'", "") & "'"
             If comentarios_ficha <> "" Then query &= ", comentarios_ficha = '" & comentarios_ficha.Replace("'", "") & "'"
-            If contacto1 <> "" Then query &= ", nif = '" & contacto1.Replace("'", "") & "'"
+            If contacto1 <> "" Then query &= ", contacto1 = '" & contacto1.Replace("'", "") & "'"
             If cp <> "" Then query &= ", codpostal = '" & cp.Replace("'", "") & "'"
             If poblacion <> "" Then query &= ", poblacion = '" & poblacion.Replace("'", "") & "'"
             If provincia <> "" Then query &= ", provincia = '" & provincia.Replace("'", "") & "'"
