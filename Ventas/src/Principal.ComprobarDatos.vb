@@ -26,9 +26,9 @@ Partial Module Principal
         ' Only the first row is checked. No row leaves the result False.
         If tblEmpresa.Read Then
             ' Telefono and Imagen are selected but not required.
-            If String.IsNullOrEmpty(tblEmpresa("RazonSocial")) = False And String.IsNullOrEmpty(tblEmpresa("CIF")) = False And
-           String.IsNullOrEmpty(tblEmpresa("Direccion")) = False And String.IsNullOrEmpty(tblEmpresa("CodigoPostal")) = False And
-           String.IsNullOrEmpty(tblEmpresa("Poblacion")) = False And String.IsNullOrEmpty(tblEmpresa("Email")) = False Then
+            If String.IsNullOrEmpty(tblEmpresa("RazonSocial").ToString) = False And String.IsNullOrEmpty(tblEmpresa("CIF").ToString) = False And
+           String.IsNullOrEmpty(tblEmpresa("Direccion").ToString) = False And String.IsNullOrEmpty(tblEmpresa("CodigoPostal").ToString) = False And
+           String.IsNullOrEmpty(tblEmpresa("Poblacion").ToString) = False And String.IsNullOrEmpty(tblEmpresa("Email").ToString) = False Then
                 datosEmpresa_ok = True
                 cliente = tblEmpresa("CIF")
             End If
@@ -59,16 +59,16 @@ Partial Module Principal
 
         If tblAseguradora.Read Then
             ' Email and Telefono are selected but not required for an insurer.
-            If String.IsNullOrEmpty(tblAseguradora("Nombre")) = False And String.IsNullOrEmpty(tblAseguradora("NIF")) = False And
-           String.IsNullOrEmpty(tblAseguradora("Direccion")) = False And String.IsNullOrEmpty(tblAseguradora("CodigoPostal")) = False And
-           String.IsNullOrEmpty(tblAseguradora("Poblacion")) = False Then
+            If String.IsNullOrEmpty(tblAseguradora("Nombre").ToString) = False And String.IsNullOrEmpty(tblAseguradora("NIF").ToString) = False And
+           String.IsNullOrEmpty(tblAseguradora("Direccion").ToString) = False And String.IsNullOrEmpty(tblAseguradora("CodigoPostal").ToString) = False And
+           String.IsNullOrEmpty(tblAseguradora("Poblacion").ToString) = False Then
                 datosAseguradora_ok = True
                 nif = tblAseguradora("NIF")
             End If
         End If
         tblAseguradora.Close()
 
-        If datosAseguradora_ok And LCase(pais) = "España" Then
+        If datosAseguradora_ok And LCase(pais) = "españa" Then
             If nif.Length = 0 Then
                 datosAseguradora_ok = False
             Else
@@ -108,9 +108,9 @@ Partial Module Principal
 
         ' Only the first row returned is examined.
         If tblCliente.Read Then
-            If String.IsNullOrEmpty(tblCliente("Nombre")) = False And String.IsNullOrEmpty(tblCliente("NIF")) = False And
-               String.IsNullOrEmpty(tblCliente("Direccion")) = False And String.IsNullOrEmpty(tblCliente("Localidad")) = False And
-               String.IsNullOrEmpty(tblCliente("CodigoPostal")) = False And String.IsNullOrEmpty(tblCliente("Poblacion")) = False Then
+            If String.IsNullOrEmpty(tblCliente("Nombre").ToString) = False And String.IsNullOrEmpty(tblCliente("NIF").ToString) = False And
+               String.IsNullOrEmpty(tblCliente("Direccion").ToString) = False And String.IsNullOrEmpty(tblCliente("Localidad").ToString) = False And
+               String.IsNullOrEmpty(tblCliente("CodigoPostal").ToString) = False And String.IsNullOrEmpty(tblCliente("Poblacion").ToString) = False Then
 
                 datosCliente_ok = True
                 nif = tblCliente("NIF")
