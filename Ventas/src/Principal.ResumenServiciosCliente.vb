@@ -35,21 +35,21 @@ Partial Public Module Principal
         End If
 
         Dim consulta As String = ""
-        Dim filtroCliente As String = "and idcliente=" & bd.idCliente
+        Dim filtroCliente As String = ""
         If bd.idCliente > 0 Then
             filtroCliente = filtroCliente & " and idcliente=" & bd.idCliente
             If bd.tienda > 0 Then
                 filtroCliente = filtroCliente & " and idtienda=" & bd.tienda
             End If
         End If
-        Dim subconsulta As String = "and numfacturaventa in (select numfacturaventa from " & tablaVentas & " where idcliente=" & bd.idCliente & ")"
+        Dim subconsulta As String = If(bd.idCliente > 0, "and numfacturaventa in (select numfacturaventa from " & tablaVentas & " where idcliente=" & bd.idCliente & ")", "")
         If ConsultaServiciosPorTipo Then
             subconsulta = "SELECT dv.Cantidad as " & columnaServicios & ", dv.hco as unidades, dv.Codigo FROM " & tablaVentas & " d join " & columnaOrden & "sventas dv on dv.numfacturaventa=d.numfacturaventa"
         End If
 
         ' One grid row per service code, with pventa summed as hco*pventa; for example 3 units at
         ' 10 give 30.
-        consulta = "SELECT dv.codigo as familias, sum(dv.cantidad) as " & columnaServicios & ", sum(dv.hco) as " & columnaUnidades & ", sum(dv.hco*pventa) as pventa FROM " & tablaVentas & " d join " & columnaOrden & "sventas dv on dv.numfacturaventa=d.numfacturaventa join servicios s on dv.codigo=s.codigo where" & filtroCliente & " " & subconsulta & " and d.numfacturaventa=" & numFacturaVenta
+        consulta = "SELECT dv.codigo as familias, sum(dv.cantidad) as " & columnaServicios & ", sum(dv.hco) as " & columnaUnidades & ", sum(dv.hco*pventa) as pventa FROM " & tablaVentas & " d join " & columnaOrden & "sventas dv on dv.numfacturaventa=d.numfacturaventa join servicios s on dv.codigo=s.codigo where 1=1" & filtroCliente & " " & subconsulta & " and d.numfacturaventa=" & numFacturaVenta
         If bd.idCliente > 0 Then
             consulta = consulta & " and d.idcliente=" & bd.idCliente
             If bd.tienda > 0 Then
@@ -96,7 +96,7 @@ Partial Public Module Principal
                 consulta = "Select SUM(pventa*hco) as Total from " & camposLineas & " a join numfacturaventasproforma n on n.nummodificacion=a.nummodificacion where n.nummodificacion=" & numModificacion
                 ' Albaran and pro-forma revisions share sventasproforma, so the esproforma flag
                 ' keeps one document type's lines out of the other's total.
-                If TipoVenta = "Proformas" Or TipoVenta = "Albaranes" Then consulta = consulta & " and a.esproforma=" & esProforma
+                If TipoVenta = "Proformas" Or TipoVenta = "Albaranes" Then consulta = consulta & " and a.esproforma=" & If(esProforma, "1", "0")
             End If
         End If
         Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
