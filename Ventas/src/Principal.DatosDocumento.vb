@@ -84,7 +84,7 @@ Partial Public Module Principal
             End While
 
         Catch ex As Exception
-            Error_Renamed = VERDADERO
+            Error_Renamed = False
 
         End Try
         DatosDocumento = Error_Renamed
