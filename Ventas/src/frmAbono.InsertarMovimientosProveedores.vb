@@ -86,7 +86,7 @@ Partial Public Class frmAbono
 
                     Dim filas As Integer = cnComun.Update_BD_Local(ConexionBD.ConexionBD.STOCK_TIENDAS,
                              "stock='" & (stock_producto + cantidad) & "'",
-                             "id_tienda=" & CStr(idProducto))
+                             "id_producto=" & CStr(idProducto) & " AND id_tienda=" & CStr(Principal.nTiendaActual))
 
                     If (Principal.USAR_COMANDAS) Then
                         ' Si está pendiente podría ser servido, pero si es perecedero el pedido no es servido
