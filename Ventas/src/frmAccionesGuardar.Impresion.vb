@@ -94,7 +94,7 @@ Partial Public Class frmAccionesGuardar
                     ElseIf tipoDoc = gTipoAbonoRectificativo Then
                         If Abono Then tipoDoc = gTipoAbono
                         Dim c As New FacturacionElectronicaPV.ConexionNet(cone.conexion)
-                        Dim frm As New FacturacionElectronicaPV.MostrarReportVF(c, gTipoAbonoRectificativo, NumDoc, "", CopiaFactura, cAutofacturaActivado)
+                        Dim frm As New FacturacionElectronicaPV.MostrarReportVF(c, tipoDoc, NumDoc, "", CopiaFactura, cAutofacturaActivado)
                     Else
                         Dim frm As New ImpresionVentas.MostrarReport(cone, tipoDoc, NumDoc, "", CopiaFactura, cAutofacturaActivado)
                     End If
@@ -180,7 +180,7 @@ Partial Public Class frmAccionesGuardar
             ' shown through ImpresionVentas.
             If tipoDocumento = gTipoAbono Then
                 If FacturasRectActivado = True And esAbonoRectificativo = True Then tipoDocumento = gTipoAbonoRectificativo
-                Dim NoEnviado As Boolean = EnviarFacturaContaSol(cone, NumeroDocumento, tipoDocumento, cone_criptografia.disco_num & cone_criptografia.proc, False)
+                Dim NoEnviado As Boolean = EnviarFacturaContaSol(cone, NumeroDocumento, tipoDocumento, cone_criptografia.disco_num & cone_criptografia.proc, (tipoDocumento = gTipoAbonoRectificativo))
             Else
                 If tipoDocumento = gTipoAbonoRectificativo Then
                     If Abono Then tipoDocumento = gTipoAbono
