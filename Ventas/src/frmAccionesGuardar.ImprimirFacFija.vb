@@ -88,9 +88,9 @@ Partial Public Class frmAccionesGuardar
 
                     If IsNothing(fechaVencimiento) = False Then
                         If _tipo_venta = "" Then
-                            miConexion.Update_BD_Local("", "" & fechaVencimiento & "", "" & idVenta)
+                            miConexion.Update_BD_Local("", "" & fechaVencimiento.ToString(FormatoFechaMySQL) & "", "" & idVenta)
                         ElseIf _tipo_venta = "" Then
-                            Dim filas As Integer = miConexion.Update_BD_Local("", "" & fechaVencimiento & "", "" & idVenta)
+                            Dim filas As Integer = miConexion.Update_BD_Local("", "" & fechaVencimiento.ToString(FormatoFechaMySQL) & "", "" & idVenta)
                         End If
                     End If
                 End If

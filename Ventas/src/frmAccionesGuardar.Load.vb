@@ -69,9 +69,9 @@ Partial Public Class frmAccionesGuardar
 
 			If IsNothing(fechaVencimiento) = False Then
 				If TipoVenta = PresupuestoAParcial Then
-					Dim de As Integer = ConexionBD.Update_BD_Local("", "" & CStr(fechaVencimiento) & "", "" & CStr(NumVenta))
+					Dim de As Integer = ConexionBD.Update_BD_Local("", "" & fechaVencimiento.ToString(Principal.FormatoFecha) & "", "" & CStr(NumVenta))
 				ElseIf TipoVenta = FacturaAParcial Then
-					Dim dp As Integer = ConexionBD.Update_BD_Local("", "" & CStr(fechaVencimiento) & "", "" & CStr(NumVenta))
+					Dim dp As Integer = ConexionBD.Update_BD_Local("", "" & fechaVencimiento.ToString(Principal.FormatoFecha) & "", "" & CStr(NumVenta))
 				End If
 			End If
 
