@@ -50,12 +50,12 @@ Partial Public Class frmAccionesGuardar
             If If(codigoClienteAseguradora > TablaNumeros.Obtener(12112), 1, 0) = TablaNumeros.Obtener(12116) Then
                 MsgBox(TablaTextos.Obtener(20945), CType(TablaNumeros.Obtener(12120), MsgBoxStyle), TablaTextos.Obtener(21044))
             Else
+                'comprobar la aseguradora
+                If If(ComprobarAeguradora(codigoAseguradoraVenta), 1, 0) = TablaNumeros.Obtener(12124) Then Return
+
                 ' The invoice is moved to the insurer's customer before the sale is saved, so the
                 ' save records the insurer as the customer.
                 conexion.Update_BD_Local(TablaTextos.Obtener(21057), TablaTextos.Obtener(21100) & CStr(codigoClienteAseguradora) & TablaTextos.Obtener(9769), TablaTextos.Obtener(11497) & CStr(codigoFactura))
-
-                'comprobar la aseguradora
-                If If(ComprobarAeguradora(codigoAseguradoraVenta), 1, 0) = TablaNumeros.Obtener(12124) Then Return
                 ' Called directly with this handler's sender and arguments, so the save runs
                 ' inside this flow rather than as a separate click.
                 cmdGuardarVenta_Click(sender, e)
