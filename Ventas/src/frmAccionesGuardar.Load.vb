@@ -57,9 +57,8 @@ Partial Public Class frmAccionesGuardar
 
 			totalFactura = Principal.ObtenerDatosFactura(ConexionBD, numFactura, 0, totalFactura, facturaEspecial)
 
-			' The amount recorded is the invoice total plus TotalDocumento, not the invoice total
-			' alone.
-			Principal.GuardarMovimientoVenta(ConexionBD, TipoVenta, numFactura, fechaVenta.ToString(Principal.FormatoFecha), 0, concepto, CLng(Principal.EmpleadoActual.codigo), totalFactura + TotalDocumento, 0, 0)
+			' The amount recorded is the invoice total alone.
+			Principal.GuardarMovimientoVenta(ConexionBD, TipoVenta, numFactura, fechaVenta.ToString(Principal.FormatoFecha), 0, concepto, CLng(Principal.EmpleadoActual.codigo), totalFactura, 0, 0)
 
 			MostrarNumeroFactura(CStr(numFactura))
 
