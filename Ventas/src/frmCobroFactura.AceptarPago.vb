@@ -34,8 +34,8 @@ Partial Public Class frmCobroFactura
             Dim importeEfectivo As Double = 0
             Dim importeTarjeta As Double = 0
             If formaPago = FPagoMixto Then
-                importeTarjeta = CDbl(IIf(txtMixtoTarjeta.Text.Length = 0, 0, CDbl(txtMixtoTarjeta.Text)))
-                importeEfectivo = CDbl(IIf(txtMixtoEfectivo.Text.Length = 0, 0, CDbl(txtMixtoEfectivo.Text)))
+                importeTarjeta = CDbl(If(txtMixtoTarjeta.Text.Length = 0, 0, CDbl(txtMixtoTarjeta.Text)))
+                importeEfectivo = CDbl(If(txtMixtoEfectivo.Text.Length = 0, 0, CDbl(txtMixtoEfectivo.Text)))
                 ' For mixed payment the typed total is ignored and the two parts are summed, so 30
                 ' cash and 20 card gives 50.
                 importe = importeEfectivo + importeTarjeta
@@ -135,7 +135,7 @@ Partial Public Class frmCobroFactura
                     End If
                     If Import_EfectMix_Ant > 0 And Import_TarjetaMix_Ant > 0 Then
                         MarcarPagoMixtoEf(totalDeuda, Import_EfectMix_Ant, Import_TarjetaMix_Ant, intVenta, tpvTipoDoc)
-                        GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, DateTime.Now.ToString(FormatFechaSql), FPagoAplazadoId, Avisillo & " Canc. Efect.: " & Import_EfectMix_Ant & " €", CLng(usuarioActivo.codigo), 0, Import_TarjetaMix_Ant, FNula)
+                        GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoAplazadoId, Avisillo & " Canc. Efect.: " & Import_EfectMix_Ant & " €", CLng(usuarioActivo.codigo), 0, Import_TarjetaMix_Ant, FNula)
                         importe = CDbl(txtImporte.Text)
                         If importe > totalDeuda - Import_TarjetaMix_Ant Then importe = totalDeuda - Import_TarjetaMix_Ant
                         If Not importe + Import_TarjetaMix_Ant >= totalDeuda = False Then avisillo2 = ", ha pagado todo lo que debe."
@@ -144,6 +144,8 @@ Partial Public Class frmCobroFactura
                 ' A mixed payment is split into one cash movement and one card movement. Each
                 ' method then carries its own amount in the cash records.
                 If formaPago = FPagoMixto Then
+                    If importeTarjeta > importe Then importeTarjeta = importe
+                    If importeEfectivo > importe - importeTarjeta Then importeEfectivo = importe - importeTarjeta
                     GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoEfectivo, Avisillo, CLng(usuarioActivo.codigo), 0, importeEfectivo, FNula)
                     GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoTarjeta, Avisillo, CLng(usuarioActivo.codigo), 0, importeTarjeta, FNula)
                 Else
