@@ -121,7 +121,7 @@ Partial Public Class frmCrearOTDistribucion
                 indexDetalleStockNegativo += 1
 
             Catch ex As Exception
-
+                Throw
             End Try
 
         Next
