@@ -45,11 +45,11 @@ Partial Public Class frmCrearOTDistribucion
             IDFASE_SELECCIONADA = rDatos("Fase")
 
             If IDFASE_SELECCIONADA > 0 Then
-                ' The worker is matched by comparing each employee's codigo with the Fase value
-                ' read from the row. With no match, Valor and the label keep their previous state.
+                ' The worker is matched by comparing each employee's codigo with the assigned
+                ' employee read from the row. With no match, Valor and the label keep their previous state.
                 For Each ptFase As PanelTactil.ObjetoPanel In lTrabajadores
                     Dim fa As Principal.Empleado = CType(ptFase.Valor, Principal.Empleado)
-                    If fa.codigo = IDFASE_SELECCIONADA Then
+                    If fa.codigo = IDEMPLEADOS_SELECCIONADOS Then
 
                         Valor = fa
 
@@ -97,9 +97,9 @@ Partial Public Class frmCrearOTDistribucion
         Dim rDatos As DataTableReader = cBD.ConsultaBD_DataTableReader(sqlDatos)
         Do While rDatos.Read
 
-            ' Each phase row raises CANTIDAD_ENTREGADO by the article's current stock plus the
-            ' row's own quantity. For example, stock 5 and CANTIDAD 3 adds 8.
-            cBD.Update_BD_Local("PRODUCCION_DISTRIBUCION", "CANTIDAD_ENTREGADO=CANTIDAD_ENTREGADO+ " & (Principal.ObtenerStock(cBD, rDatos("article_id")) + rDatos("CANTIDAD")) & ",CANTIDAD=CANTIDAD-", "ARTICULO = " & rDatos("article_id"))
+            ' Each phase row raises CANTIDAD_ENTREGADO by the row's own quantity and lowers
+            ' CANTIDAD by the same amount. For example, CANTIDAD 3 adds 3.
+            cBD.Update_BD_Local("PRODUCCION_DISTRIBUCION", "CANTIDAD_ENTREGADO=CANTIDAD_ENTREGADO+ " & rDatos("CANTIDAD") & ",CANTIDAD=CANTIDAD-" & rDatos("CANTIDAD"), "ARTICULO = " & rDatos("article_id") & " AND PRODUCCION = " & idProduccion)
 
         Loop
     End Sub
