@@ -32,7 +32,7 @@ Partial Public Class frmCrearOTDistribucion
         ' The LEFT JOINs keep order lines that have no units record, and for those lines uva.uds
         ' comes back null.
         Dim strSQL As String = "SELECT uva.uds, vcp.idArticulo, vcp.idConcepto, vcp.refArticulo, vcp.descripcion, vcp.pvpOrdenador," & vbCrLf _
-                        & " vcp.precio, vcp.descuento, vcp.PVPCK, vcp.dtoEuros, vcp.pvpCompuesto, vcp.PVP, vcp.IVA," & vbCrLf _
+                        & " vcp.precio, vcp.precioSinDto, vcp.descuento, vcp.PVPCK, vcp.dtoEuros, vcp.pvpCompuesto, vcp.PVP, vcp.IVA," & vbCrLf _
                         & " vcp.ivaviejo, vcp.cambioIva, vcp.cambioIva, vcp.dtoCliente, " & idVerificado & vbCrLf _
                         & " FROM (vistaClientesParticular vcp" & vbCrLf _
                         & " LEFT JOIN (Uds_Val_Art uva" & vbCrLf _
@@ -73,7 +73,7 @@ Partial Public Class frmCrearOTDistribucion
             agregarLineaGrid(CLng(dtr.Item("vcp.idConcepto")),
                              CStr(IIf(IsDBNull(dtr.Item("vcp.descripcion")), "", dtr.Item("vcp.descripcion"))),
                              CStr(dtr.Item("vcp.refArticulo")),
-                             CDbl(dtr.Item("Uds")),
+                             CDbl(IIf(IsDBNull(dtr.Item("Uds")), 0, dtr.Item("Uds"))),
                              CDbl(dtr.Item("vcp.precio")), CDbl(dtr.Item("vcp.precioSinDto")), CDbl(dtr.Item("vcp.descuento")), CDbl(dtr.Item("vcp.dtoCliente")),
                              CInt(dtr.Item("vcp.PVPCK")), CStr(dtr.Item("vcp.pvpCompuesto")),
                              CInt(dtr.Item("vcp.iva")), False,
