@@ -47,7 +47,7 @@ Partial Public Class frmFactura
     End Sub
 
     ''' <summary>
-    ''' Returns True whenever the count query yields a row.
+    ''' Returns True when the count query yields a count above zero.
     ''' </summary>
     Public Function existeFactura(esBoleta As Boolean) As Boolean
         existeFactura = False
@@ -56,7 +56,7 @@ Partial Public Class frmFactura
         Dim consulta As String = SELECT_COUNT_ASTERISCO_FROM & nombreTablaFacturas & WHERE & COD_EMPRESA & IgualNumerico & cfed5aedcaa15412a187c7ad666d1ce47 & _
                                  " and " & IIf(esBoleta, ESTADO_BOLETA_IGUAL_NUMERICO, ESTADO_FACTURA_IGUAL_NUMERICO)
         Dim dr As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
-        If dr.Read() Then
+        If dr.Read() AndAlso Convert.ToInt64(dr(0)) > 0 Then
             existeFactura = True
         End If
         dr.Close()
