@@ -44,9 +44,9 @@ Partial Public Class frmFactura
                         Dim desc As Integer = CInt(cant + cadaCantidad(row.Cells("colIdProducto").Value, gridDetalles, "Producto"))
 
                         ' When the product's count from cadaCantidad is a multiple of 3, this unit
-                        ' goes in free and earlier matching lines are repriced. A count of 0 also
-                        ' passes this test.
-                        If (desc Mod 3 = 0) Then
+                        ' goes in free and earlier matching lines are repriced. A count of 0 does
+                        ' not pass this test.
+                        If (desc > 0 AndAlso desc Mod 3 = 0) Then
                             precio = 0
                             message = "Promoción 5% por Unidad = " & row.Cells("colProducto").Value
                             For Each row1 As DataGridViewRow In gridDetalles.Rows
@@ -54,7 +54,7 @@ Partial Public Class frmFactura
                                 ' repriced, so lines whose price was already changed are left
                                 ' alone.
                                 If row1.Cells("colTipo").Value = "Producto" And row1.Cells("colProd1").Value = row.Cells("colIdProducto").Value And
-                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento Then
+                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento And Precio5 > 0 Then
                                     row1.Cells("colPrecio").Value = Precio5
                                     row1.Cells("colSubtotal").Value = Precio5 * row1.Cells("colCantidad").Value
                                     Dim impuestoLinea As Double = Principal.ObtenerValorImpuesto(precioPVP, row1.Cells("colSubtotal").Value, row1.Cells("colIva").Value)
@@ -74,13 +74,13 @@ Partial Public Class frmFactura
                     If cant = 0 Then
                         Dim desc As Integer = CInt(cant + cadaCantidad(row.Cells("colIdProducto").Value, gridDetalles, "Producto"))
                         ' Same as type 8, but the count only has to be even.
-                        If (desc Mod 2 = 0) Then
+                        If (desc > 0 AndAlso desc Mod 2 = 0) Then
                             promoAplicada = True
                             precio = 0
                             message = "Promoción Oportunidad Única = " & row.Cells("colProducto").Value
                             For Each row1 As DataGridViewRow In gridDetalles.Rows
                                 If row1.Cells("colTipo").Value = "Producto" And row1.Cells("colProd1").Value = row.Cells("colIdProducto").Value And
-                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento Then
+                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento And Precio5 > 0 Then
                                     row1.Cells("colPrecio").Value = Precio5
                                     row1.Cells("colSubtotal").Value = Precio5 * row1.Cells("colCantidad").Value
                                     Dim impuestoLinea As Double = Principal.ObtenerValorImpuesto(precioPVP, row1.Cells("colSubtotal").Value, row1.Cells("colIva").Value)
