@@ -26,7 +26,7 @@ Partial Public Class frmFactura
         query = ""
         Select Case tipo
             Case "Servicios"
-                query = "SELECT codigo,nombre,impuesto,coste,promocion,porcentajeComision FROM Servicios WHERE id = " & idNumerico
+                query = "SELECT * FROM Servicios WHERE id = " & idNumerico
             Case "Productos"
                 query = "SELECT * FROM Productos WHERE Codigo=" & idNumerico
         End Select
@@ -100,7 +100,9 @@ Partial Public Class frmFactura
             CargarLineaServicio_O_Producto(row.Cells("codigoBarras").Value, row.Cells("descripcion").Value, row.Cells("unidades").Value, 1, nuevoPrecio, row.Cells("impuesto").Value, nuevoPrecio, descuentoT, "Servicios", 0, True, 0, #12:00:00 AM#, "", False, False)
             Dim itPromo As Principal.Item = BuscarProductoVenta(objConexion, regalo, "Servicios")
 
-            CargarLineaServicio_O_Producto(regalo, row.Cells("descripcion").Value, "Promoción: " & itPromo.nombre, 1, 12, itPromo.Impuesto, 12, descuentoT, "Servicios", 0, True, 0, #12:00:00 AM#, "", False, False)
+            If itPromo IsNot Nothing Then
+                CargarLineaServicio_O_Producto(regalo, "Promoción: " & itPromo.nombre, row.Cells("unidades").Value, 1, 0, itPromo.Impuesto, 0, descuentoT, "Servicios", 0, True, 0, #12:00:00 AM#, "", False, False)
+            End If
         End If
         ' The sale grid is reloaded once, after all lines for this click are added.
         CargarGridVenta()
