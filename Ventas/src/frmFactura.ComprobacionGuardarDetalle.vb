@@ -95,6 +95,7 @@ Partial Public Class frmFactura
                 'Cantidades
                 If (CantidadGrid = CantidadBD) = False Then
                     Cambio_Ficheros = True
+                    CantidadNueva = CantidadGrid
 
                     If CantidadGrid > CantidadBD Then
                         'Se ha añadido cantidad, se resta del stock
@@ -199,8 +200,11 @@ Partial Public Class frmFactura
                 Textolinea &= CONCATENAR & (CantidadNueva * Operacion) & PuntoComaSeparacion
                 Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_PRECIO).Value & PuntoComaSeparacion
                 Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_DESCUENTO).Value & PuntoComaSeparacion
+                Textolinea &= CONCATENAR & ImporteModificado * Operacion & PuntoComaSeparacion
                 Textolinea &= CONCATENAR & Impuesto_Actualizar * Operacion & PuntoComaSeparacion
-                Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_IMPUESTO).Value & PuntoComaSeparacion
+                Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_IMPORTE_ACUMULADO).Value & PuntoComaSeparacion
+                Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_PRODUCTO).Value & PuntoComaSeparacion
+                Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_VERSION_PRODUCTO).Value & PuntoComaSeparacion
 
 
                 Textolinea &= CONCATENAR & gridDetalles.Rows(filaActual).Cells(COLUMNA_TIPO_PRODUCTO).Value & PuntoComaSeparacion
@@ -365,7 +369,7 @@ Partial Public Class frmFactura
 
                     End If
                     Modificado_Cambios_Guardar_Detalle = True
-                    If gridDetalles.Rows(i).Cells(COLUMNA_PRODUCTO).Value = DB_AL_ARTICULO Then
+                    If gridDetalles.Rows(i).Cells(DGVC_TIPO).Value = DB_AL_ARTICULO Then
                         'Restamos stock por venta al haber añadido la linea
 
 
