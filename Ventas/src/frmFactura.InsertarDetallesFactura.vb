@@ -69,7 +69,7 @@ Partial Public Class frmFactura
         For Each row As DataGridViewRow In gridDetalles.Rows
             Dim codigoPro As Long = row.Cells("codigo").Value
             Dim referenciaPro As String = row.Cells("referencia").Value
-            Dim descripcionPro As String = row.Cells("descripcion").Value
+            Dim descripcionPro As String = Convert.ToString(row.Cells("descripcion").Value)
             If descripcionPro.Length > 255 Then
                 descripcionPro = descripcionPro.Substring(0, 255)
             End If
@@ -99,8 +99,8 @@ Partial Public Class frmFactura
                 Dim Sql As String = ""
                 Sql = Sql & DescripcionFacturaRelacionada & AppConstants.Sql.MasCampos.CamposIdFactura & CStr(idFacturaRelacionada) & AppConstants.Sql.MasCampos.Coma
                 Sql &= AppConstants.Sql.MasCampos.Campos & CStr(codigoPro) & AppConstants.Sql.MasCampos.Coma
-                Sql &= AppConstants.Sql.MasCampos.CamposRef & referenciaPro & AppConstants.Sql.MasCampos.Coma
-                Sql &= AppConstants.Sql.MasCampos.CamposDesc & descripcionPro & AppConstants.Sql.MasCampos.Coma
+                Sql &= AppConstants.Sql.MasCampos.CamposRef & Replace(referenciaPro, "'", "''") & AppConstants.Sql.MasCampos.Coma
+                Sql &= AppConstants.Sql.MasCampos.CamposDesc & Replace(descripcionPro, "'", "''") & AppConstants.Sql.MasCampos.Coma
                 Sql &= AppConstants.Sql.MasCampos.CamposPrecio & CStr(precioPro) & AppConstants.Sql.MasCampos.Coma
                 Sql &= AppConstants.Sql.MasCampos.CamposCantidad & CStr(cantidadPro) & AppConstants.Sql.MasCampos.Coma
                 Sql &= AppConstants.Sql.MasCampos.CamposImporte & CStr(importePro) & AppConstants.Sql.MasCampos.Coma
@@ -142,7 +142,7 @@ Partial Public Class frmFactura
                         If RegistrarMovimientosStock = True Then
                             Sql = ""
                             Sql &= AppConstants.Sql.Stock.CamposCodigo & CStr(codigoPro) & AppConstants.Sql.MasCampos.Coma
-                            Sql &= AppConstants.Sql.Stock.CamposDescripcion & descripcionPro & AppConstants.Sql.MasCampos.Coma
+                            Sql &= AppConstants.Sql.Stock.CamposDescripcion & Replace(descripcionPro, "'", "''") & AppConstants.Sql.MasCampos.Coma
                             Sql &= AppConstants.Sql.Stock.CamposCantidad & CStr(cantidadPro) & AppConstants.Sql.MasCampos.Coma
                             Sql &= AppConstants.Sql.Stock.CamposFecha & DateTime.Now.ToString(FormatoFecha) & AppConstants.Sql.MasCampos.Coma
                             Sql &= AppConstants.Sql.Stock.CamposIdFactura & CStr(idFactura) & AppConstants.Sql.MasCampos.Coma
@@ -158,6 +158,7 @@ Partial Public Class frmFactura
                     End If
                 End If
             Catch ex As Exception
+                MsgBox("Error: " & ex.Message)
             End Try
 
         Next
@@ -168,7 +169,7 @@ Partial Public Class frmFactura
         Dim ModificarSinDesc As Boolean = False
 
         For Each row As DataGridViewRow In gridDetalles.Rows
-            Dim descripcionPro As String = row.Cells("descripcion").Value
+            Dim descripcionPro As String = Convert.ToString(row.Cells("descripcion").Value)
             If descripcionPro.Length < 1 Then
                 ModificarSinDesc = True
                 MsgBox("Error, todas las líneas necesitan una descripcion.")
