@@ -51,7 +51,7 @@ Partial Public Class frmFactura
 
                 lblEmail.Text = IIf(IsDBNull(dtDatosCliente("Email")), "", dtDatosCliente("Email"))
                 lblCPFact.Text = IIf(IsDBNull(dtDatosCliente("codpostalfac")), "", dtDatosCliente("codpostalfac"))
-                lblPaisFact.Text = IIf(IsDBNull(dtDatosCliente("apellidos")), "", dtDatosCliente("apellidos"))
+                lblPaisFact.Text = IIf(IsDBNull(dtDatosCliente("paisfac")), "", dtDatosCliente("paisfac"))
                 lblMovil.Text = IIf(IsDBNull(dtDatosCliente("movil")), "", dtDatosCliente("movil"))
                 'Se oculta el IRPF si no está activo, en caso de facturación se verifica si el cliente está exento de IRPF
                 frIrpfREquiv.Visible = CInt(gbIRPFActivo)
