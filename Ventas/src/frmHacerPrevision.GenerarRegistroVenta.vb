@@ -57,18 +57,13 @@ Partial Public Class frmHacerPrevision
             Dim valores As String
             Dim estadoCobro As String
             fecha = dtpFecha.Value.ToString(FORMATO_FECHA_BD)
-            ' Without a forecast and with no client id, the display format is stored instead of
-            ' the database format.
-            If NO_PREVISION AndAlso BD_Loc.idCliente = pNULL_DATO Then
-                fecha = dtpFecha.Value.ToString(FORMATO_FECHA_MOSTRAR)
-            End If
 
             valores = ""
             If NO_PREVISION And BD_Loc.idCliente = pNULL_DATO Then
                 If iTipoDoc = TiposDocumento.FACTURA And numFacturaProforma > pNULL_DATO Then
                     valores = valores & CAMPO_FACTURA_PROFORMA & numFacturaProforma & FIN_CAMPO
                     ' A proforma invoice's date replaces the date picker value.
-                    fecha = fechaFacturaProforma.ToString(FORMATO_FECHA_MOSTRAR)
+                    fecha = fechaFacturaProforma.ToString(FORMATO_FECHA_BD)
                 End If
             End If
 
@@ -120,12 +115,13 @@ Partial Public Class frmHacerPrevision
                 If iTipoDoc = TiposDocumento.FACTURA Or iTipoDoc = TiposDocumento.ALBARAN Then
                     Dim concepto As String = CONCEPTO_FACTURA
                     If iTipoDoc = TiposDocumento.ALBARAN Then concepto = CONCEPTO_ALBARAN
+                    Dim codCaja As Long = If(cajaActual Is Nothing, CLng(pNULL_DATO), CLng(cajaActual.codigo))
 
                     Dim cobrado As Double = SumaCantidadProductosVenta_EnPresupuesto_YnoPrefacturadosEnPrevision(BD_Loc, numVentaGenerar, iTipoDoc)
                     ' A zero sum records a charge for the full total. Otherwise a movement is
                     ' recorded only when the total changed.
                     If cobrado = 0 Then
-                        GuardarMovimientoVenta(BD_Loc, iTipoDoc, numVentaGenerar, fecha, MOVIMIENTO_CARGO, concepto, CLng(cajaActual.codigo), CDbl(gridTotales.Rows(0).Cells(nomColImportes).Value), 0, 0)
+                        GuardarMovimientoVenta(BD_Loc, iTipoDoc, numVentaGenerar, fecha, MOVIMIENTO_CARGO, concepto, codCaja, CDbl(gridTotales.Rows(0).Cells(nomColImportes).Value), 0, 0)
                     Else
                         If TotalRegistroParcial <> gridTotales.Rows(0).Cells(nomColImportes).Value Then
                             concepto = CONCEPTO_MODIFICACION_FACTURA
@@ -134,9 +130,9 @@ Partial Public Class frmHacerPrevision
                             ' A charge is recorded when the debt up to movement 1 is zero,
                             ' otherwise an adjustment.
                             If ObtenerDeudaVentaHastaNumMovimiento(BD_Loc, iTipoDoc, numVentaGenerar, 1) = 0 Then
-                                GuardarMovimientoVenta(BD_Loc, iTipoDoc, numVentaGenerar, fecha, MOVIMIENTO_CARGO, concepto, CLng(cajaActual.codigo), CDbl(gridTotales.Rows(0).Cells(nomColImportes).Value), 0, 0)
+                                GuardarMovimientoVenta(BD_Loc, iTipoDoc, numVentaGenerar, fecha, MOVIMIENTO_CARGO, concepto, codCaja, CDbl(gridTotales.Rows(0).Cells(nomColImportes).Value), 0, 0)
                             Else
-                                GuardarMovimientoVenta(BD_Loc, iTipoDoc, numVentaGenerar, fecha, MOVIMIENTO_AJUSTE, concepto, CLng(cajaActual.codigo), CDbl(gridTotales.Rows(0).Cells(nomColImportes).Value), 0, 0)
+                                GuardarMovimientoVenta(BD_Loc, iTipoDoc, numVentaGenerar, fecha, MOVIMIENTO_AJUSTE, concepto, codCaja, CDbl(gridTotales.Rows(0).Cells(nomColImportes).Value), 0, 0)
                             End If
                         End If
                     End If

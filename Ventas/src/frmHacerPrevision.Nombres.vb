@@ -1,6 +1,6 @@
 ' Names that the files use and no file declares, left with the empty value of their kind (Nothing) so
 ' that the class compiles. None of them is filled, for the reason their readers give:
-' - nothing in the build calls GenerarRegistroVenta (58 names).
+' - nothing in the build calls GenerarRegistroVenta (57 names).
 ' - read in a Select that only compiles with it; the method holding it is called by nothing (6 names).
 ' - nothing in the build calls mostrarDetallesPrevision (2 names: AnadirLineaDetalle, Ofertas).
 ' - nothing in the build calls CargarDatos (2 names: cargarTiempos, cargarTotales).
@@ -40,7 +40,6 @@ Partial Class frmHacerPrevision
     Private DESCONTAR_STOCK_ALBARAN As Object
     Private DESCONTAR_STOCK_PRODUCTO_ALBARAN As Object
     Private NO_PREVISION As Object
-    Private FORMATO_FECHA_MOSTRAR As Object
     Private numFacturaProforma As Object
     Private CAMPO_FACTURA_PROFORMA As Object
     Private fechaFacturaProforma As Object
