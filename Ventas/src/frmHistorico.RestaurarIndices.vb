@@ -35,7 +35,7 @@ Partial Public Class frmHistorico
         End Select
 
         Dim query As String = "SELECT TIPO_VENTA, ID_TIPO_VENTA, TICKET FROM " & tipo & " WHERE " & orden & "= " & numero
-        If tipoV = ModuloVentas.ABONO_N_CREDITO Then
+        If tipoV = ModuloVentas.ABONO_CREDITO Then
             query &= " AND NUMERO_ABONO = " & numAbono
         End If
 
