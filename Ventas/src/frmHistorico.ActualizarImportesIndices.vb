@@ -62,17 +62,17 @@ Partial Public Class frmHistorico
             ' surcharge.
             total_impuesto = Principal.ObtenerValorImpuesto(usa_ticketbai, Math.Abs(importe_iva), importe_recargo)
             total_impuesto = FuncionesGlobales.cadenaAFloat(total_impuesto)
-            ' If one line's update throws, the exception is discarded and the loop goes on with
-            ' the next record.
+            ' If one line's update throws, its message is kept and the loop goes on with the
+            ' next record. The kept messages are raised after the reader is closed.
             Try
                 Dim sqlCadena = ""
                 ' Columns and variables don't match by name: importe_neto gets the computed
                 ' importe_iva, and importe_bruto gets subtotal. The doubles become text in the
-                ' current culture's number format.
-                sqlCadena &= "importe_neto='" & importe_iva & "'" & ","
-                sqlCadena &= "importe_iva='" & total_impuesto & "'" & ","
-                sqlCadena &= "importe_recargo='" & importe_recargo & "'" & ","
-                sqlCadena &= "importe_bruto='" & subtotal & "'" & ","
+                ' invariant culture's number format.
+                sqlCadena &= "importe_neto='" & importe_iva.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'" & ","
+                sqlCadena &= "importe_iva='" & total_impuesto.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'" & ","
+                sqlCadena &= "importe_recargo='" & importe_recargo.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'" & ","
+                sqlCadena &= "importe_bruto='" & subtotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'" & ","
                 ' The row key follows the same rule as the query: reference or document number,
                 ' plus linea and clave.
                 If text_idioma = "Albaran_ESP" Then
@@ -84,11 +84,14 @@ Partial Public Class frmHistorico
                 End If
 
             Catch ex As Exception
-
+                texto_aviso &= ex.Message & vbCrLf
             End Try
 
         End While
         reader.Close()
+        If texto_aviso <> "" Then
+            Throw New Exception(texto_aviso)
+        End If
     End Sub
 
     Private Sub RehacerAlbaranes(sender As Object, e As EventArgs)
@@ -108,7 +111,7 @@ Partial Public Class frmHistorico
         Dim mi_localidad As String = ""
         Dim mi_provincia As String = ""
         resultado = FacturacionElectronicaPV.FuncionesComunes.ObtenerDatosTicketBaiClienteXCodigo(conexNet, codigo, mis_telefono, mi_cp, mi_localidad, mi_provincia)
-        Dim result As Boolean = False
+        Dim result As Boolean = True
         ' Phone isn't required. Postal code, town and province are.
         If (resultado.Length > 0 And mi_cp.Length > 0 And mi_localidad.Length > 0 And mi_provincia.Length > 0) Then
             result = False
@@ -137,7 +140,7 @@ Partial Public Class frmHistorico
         Dim mi_provincia As String = ""
 
         resultado = FacturacionElectronicaPV.FuncionesComunes.ObtenerDatosVeriFactuClienteXCodigo(conexNet, codigo, mis_telefono, mi_cp, mi_localidad, mi_provincia)
-        Dim result As Boolean = False
+        Dim result As Boolean = True
         ' Here, besides the lookup result, only the postal code is required.
         If (resultado.Length > 0 And mi_cp.Length > 0) Then
             result = False
