@@ -83,9 +83,11 @@ Partial Public Class frmHistorico
                 If tipoProducto = tiposventas.PRESUPUESTO Or tipoProducto = tiposventas.ANULADA _
                     Or tipoProducto = tiposventas.PEDIDO_VENTA Then
                     .Cells(colFacturadoVenta.Index).Value = IIf(IsDBNull(dr("facturado")), "", dr("facturado"))
-                    ' CLng needs a non-null idProductoVenta, so this branch expects the row to
-                    ' have a product line.
-                    .Cells(colEstadoVenta.Index).Value = ObtenerEstadoVenta(tipoProducto, CLng(dr("idProductoVenta")))
+                    ' CLng needs a non-null idProductoVenta, so the state is only looked up when
+                    ' the row has a product line.
+                    If Not IsDBNull(dr("idProductoVenta")) Then
+                        .Cells(colEstadoVenta.Index).Value = ObtenerEstadoVenta(tipoProducto, CLng(dr("idProductoVenta")))
+                    End If
 
                 End If
 
