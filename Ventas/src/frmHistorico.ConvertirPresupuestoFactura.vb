@@ -53,6 +53,7 @@ Partial Public Class frmHistorico
 
             End If
         End If
+        F.Dispose()
     End Sub
 
     Private Function Insert_BD_Mensajes(grupo As Long) As Boolean
