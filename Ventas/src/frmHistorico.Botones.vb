@@ -175,6 +175,7 @@ Partial Public Class frmHistorico
                     Me.frDatos.Visible = True
                 End If
             End If
+            frApCliente.Dispose()
         Else
             Dim resultado = MsgBox("La factura no es válida.", MsgBoxStyle.Exclamation, "Atención")
         End If
@@ -283,7 +284,7 @@ Partial Public Class frmHistorico
             ' pending.
             If Principal.MostrarBotonTicketBai And Principal.TieneConexionAInternet() And FuncionesComunes.claveCertificadoTicketbai.Length > 0 And FuncionesComunes.NombrecertificadoTicketbai.Length > 0 Then
 
-                If enStandBy = True Then
+                If enStandBy = False Then
                     Dim efe As EnviarFacturaPV_F = New EnviarFacturaPV_F(cn, CStr(numeronuevo), esboleta)
                     efe.Enviar()
                 End If
@@ -310,7 +311,7 @@ Partial Public Class frmHistorico
         If Principal.VeriFactuActivado Then
             If Principal.MostrarBotonVeriFactu And Principal.TieneConexionAInternet() And FuncionesComunes.claveCertificadoVeriFactu.Length > 0 And FuncionesComunes.NombrecertificadoVeriFactu.Length > 0 Then
 
-                If enStandBy = True Then
+                If enStandBy = False Then
                     Dim efe As EnviarFacturaVF_F = New EnviarFacturaVF_F(cn, CStr(numeronuevo), esboleta)
                     efe.Enviar()
                 End If
