@@ -85,6 +85,7 @@ Partial Public Class frmHistorico
                     End If
                 End If
             Catch EX As Exception
+                System.Windows.Forms.MessageBox.Show(EX.Message)
             End Try
 
         End While
