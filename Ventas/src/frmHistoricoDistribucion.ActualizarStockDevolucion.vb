@@ -41,7 +41,7 @@ Partial Public Class frmHistoricoDistribucion
             ' Rounds to two decimals with halves away from zero, so 2.125 becomes 2.13.
             importe = Math.Round(importe, 2, MidpointRounding.AwayFromZero)
             Dim controla_stock As String = IIf(IsDBNull(dtrfila.Item("")), "", dtrfila.Item(""))
-            ' A failure on one row is caught, so the loop goes on with the next row.
+            ' A failure on one row closes the reader and is passed on to the caller.
             Try
                 Dim valores As String = ""
                 valores = valores & "" & codigo & ""
@@ -86,6 +86,8 @@ Partial Public Class frmHistoricoDistribucion
                     End If
                 End If
             Catch ex As Exception
+                dtrfila.Close()
+                Throw
             End Try
         End While
         dtrfila.Close()
