@@ -31,7 +31,7 @@ Partial Public Class frmHistoricoDistribucion
     ''' </summary>
     Private Function InsertarFacturasRelacionDevolucion(tipoDocumento As String, idUsuario As Long, ByRef numRectificativa As Long) As Boolean
         Dim formatoFecha As String = MiFormatoFecha
-        Dim continuar As Boolean = False
+        Dim continuar As Boolean = True
         Dim continuar2 As Boolean = False
         ' Any value other than the three corrective types falls back to a refund invoice.
         Dim tipoDoc As String = rectificativa
@@ -109,10 +109,11 @@ Partial Public Class frmHistoricoDistribucion
                         Dim concepto As String = ""
                         If tipoDocumento = presupuestoRectificativo Then concepto = ""
                         Dim diferencia As Double = 0
-                        If diferencia = 0 Then GuardarMovimientoVentaCopia(conexion, tipoDocumento, idVentaRef, fecha, TIPO_RECTIFICATIVA, concepto, CLng(Principal.clienteEmpresa.codigo), CDbl(IIf(IsDBNull(VR("Importe")), 0, VR("Importe"))), 0, CStr(IIf(IsDBNull(VR("forma_devolucion")), "", VR("forma_devolucion"))), 0)
+                        If diferencia = 0 Then GuardarMovimientoVentaCopia(conexion, tipoDocumento, idVentaRef, fecha, TIPO_RECTIFICATIVA, concepto, If(Principal.clienteEmpresa Is Nothing, 0L, CLng(Principal.clienteEmpresa.codigo)), CDbl(IIf(IsDBNull(VR("Importe")), 0, VR("Importe"))), 0, CStr(IIf(IsDBNull(VR("forma_devolucion")), "", VR("forma_devolucion"))), 0)
                     End If
                 End If
             End If
+            VR.Close()
         End If
         Return continuar
     End Function
