@@ -44,6 +44,7 @@ Partial Public Class frmHistoricoDistribucion
                 If LCase(estadoFila) = "iniciado" = True Then
 
                     Dim consulta As DataTableReader
+                    Dim cargado As Boolean = False
                     Dim fechaOperacion As Date = gridVentas.CurrentRow.Cells(Fecha.GetNumber).Value
                     Dim idHistoricoDisOperacion As String = gridVentas.CurrentRow.Cells(IdOperacion.GetNumber).Value
                     Dim idHistoricoOperacion As Long = gridVentas.CurrentRow.Cells(IdHistoricoOp.GetNumber).Value
@@ -64,6 +65,7 @@ Partial Public Class frmHistoricoDistribucion
 
                             If cancelar.ShowDialog() = DialogResult.OK Then
 
+                                cargado = True
                                 Dim Cantidad = ObtenerStock(cx, consulta.Item("Id_Producto"))
                                 Dim cantidadACargar = cancelar.cantidadACerrar
                                 Dim TotalCantidad = Cantidad + cantidadACargar
@@ -80,6 +82,7 @@ Partial Public Class frmHistoricoDistribucion
                                                                                                 VariablesBD.IDOperacion + "=" & idHistoricoOperacion)
 
                             End If
+                            cancelar.Dispose()
 
                         End If
 
@@ -87,10 +90,12 @@ Partial Public Class frmHistoricoDistribucion
 
                     consulta.Close()
 
-                    Dim registroOperacion1 As Integer = cx.Update_BD_Local(Tablas_BD.AlbaranesVenta, VariablesBD.Estado + "= " + "[" + Cerrado + "]" + ", " +
+                    If cargado Then
+                        Dim registroOperacion1 As Integer = cx.Update_BD_Local(Tablas_BD.AlbaranesVenta, VariablesBD.Estado + "= " + "[" + Cerrado + "]" + ", " +
                                                                        VariablesBD.Devuelto + "=" + VariablesBD.FA,
                                                                        VariablesBD.Concepto + "=" + "[" + idHistoricoDisOperacion +
                                                                                       "]" + " and " + VariablesBD.IdHistoricoOperacion + "=" + CStr(idHistoricoOperacion))
+                    End If
                     cargarDatos(True, True)
 
                 Else
@@ -124,6 +129,7 @@ Partial Public Class frmHistoricoDistribucion
                         cargarDatos(True, True)
 
                     End If
+                    cancelar.Dispose()
 
                 Else
 
@@ -157,6 +163,7 @@ Partial Public Class frmHistoricoDistribucion
                         End If
 
                     End If
+                    cancelar.Dispose()
 
                 Else
 
