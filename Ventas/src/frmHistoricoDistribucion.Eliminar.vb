@@ -98,7 +98,7 @@ Partial Public Class frmHistoricoDistribucion
                             _documento = _documento & "codigoLineaDistribucion: " & IIf(IsDBNull(sql("codigoLineaDistribucion")), "Sin línea", sql("codigoLineaDistribucion")) & vbCrLf
                             _documento = _documento & "Fecha eliminación: " & DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss") & vbCrLf
 
-                            Dim insertado = conexion.Insert_BD_Local("historialErrores", _documento, "")
+                            Dim insertado = conexion.Insert_BD_Local("historialErrores", "'" & _documento.Replace("'", "''") & "'", "")
 
                             ' The incident is raised only when the invoice line row was found.
                             conexion.GenerarIncidencia("Eliminación", "Eliminar distribución en el histórico por el usuario " & Principal.DatosAplicacion.codigo, "", "", CStr(7), CLng(Principal.DatosAplicacion.codigo), "Eliminar distribución: " & idHistorico & " - " & sql("idTipoIva"))
