@@ -26,20 +26,20 @@ Partial Public Class frmHistoricoDistribucion
             Dim DR As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(SQL)
             If DR.Read Then
                 SQL = INSERT_DISTRIBUCION_MOV & idMovimientoNuevo & "', "
-                SQL &= CAMPO_MOV_01 & DR.Item(CodigoBarras) & "', "
-                SQL &= CAMPO_MOV_02 & DR.Item(COLUMNA_MOV_02) & "', "
-                SQL &= CAMPO_MOV_03 & DR.Item(COLUMNA_MOV_03) & "', "
-                SQL &= CAMPO_MOV_04 & DR.Item(COLUMNA_MOV_04) & "', "
-                SQL &= CAMPO_MOV_05 & DR.Item(COLUMNA_MOV_05) & "', "
-                SQL &= CAMPO_MOV_06 & DR.Item(COLUMNA_MOV_06) & "', "
-                SQL &= CAMPO_MOV_07 & DR.Item(COLUMNA_MOV_07) & "', "
-                SQL &= CAMPO_MOV_08 & DR.Item(COLUMNA_MOV_08) & "', "
-                SQL &= CAMPO_MOV_09 & DR.Item(COLUMNA_MOV_09) & "', "
+                SQL &= CAMPO_MOV_01 & Replace("" & DR.Item(CodigoBarras), "'", "''") & "', "
+                SQL &= CAMPO_MOV_02 & Replace("" & DR.Item(COLUMNA_MOV_02), "'", "''") & "', "
+                SQL &= CAMPO_MOV_03 & Replace("" & DR.Item(COLUMNA_MOV_03), "'", "''") & "', "
+                SQL &= CAMPO_MOV_04 & Replace("" & DR.Item(COLUMNA_MOV_04), "'", "''") & "', "
+                SQL &= CAMPO_MOV_05 & Replace("" & DR.Item(COLUMNA_MOV_05), "'", "''") & "', "
+                SQL &= CAMPO_MOV_06 & Replace("" & DR.Item(COLUMNA_MOV_06), "'", "''") & "', "
+                SQL &= CAMPO_MOV_07 & Replace("" & DR.Item(COLUMNA_MOV_07), "'", "''") & "', "
+                SQL &= CAMPO_MOV_08 & Replace("" & DR.Item(COLUMNA_MOV_08), "'", "''") & "', "
+                SQL &= CAMPO_MOV_09 & Replace("" & DR.Item(COLUMNA_MOV_09), "'", "''") & "', "
                 SQL &= VALORES_MEDIO_MOV
-                SQL &= CAMPO_MOV_10 & DR.Item(COLUMNA_MOV_10) & "', "
-                SQL &= CAMPO_MOV_11 & DR.Item(idCliente) & "', "
-                SQL &= CAMPO_MOV_12 & DR.Item(COLUMNA_MOV_12) & "', "
-                SQL &= CAMPO_MOV_13 & DR.Item(COLUMNA_MOV_13) & "', "
+                SQL &= CAMPO_MOV_10 & Replace("" & DR.Item(COLUMNA_MOV_10), "'", "''") & "', "
+                SQL &= CAMPO_MOV_11 & Replace("" & DR.Item(idCliente), "'", "''") & "', "
+                SQL &= CAMPO_MOV_12 & Replace("" & DR.Item(COLUMNA_MOV_12), "'", "''") & "', "
+                SQL &= CAMPO_MOV_13 & Replace("" & DR.Item(COLUMNA_MOV_13), "'", "''") & "', "
                 SQL &= VALORES_FIN3
                 SQL &= CAMPO_USUARIO_MOV & Usuario & "', "
                 Dim idInsertado As Integer = c8c325b12392febcfa2a4701dd2b933cf.Insert_BD_Local(MOVIMIENTOS_ARTICULO, SQL, "")
@@ -70,6 +70,7 @@ Partial Public Class frmHistoricoDistribucion
 
                 Dim r As MsgBoxResult
                 r = MsgBox(msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.ApplicationModal Or MsgBoxStyle.DefaultButton1, BASE_TITULO_APLICACION)
+                If r = MsgBoxResult.Ok Then b = True
             End If
             If b Then
                 Dim frm As New frmModificar(c8c325b12392febcfa2a4701dd2b933cf, c977c2c1fdd746ee3efecac75a3da0dd3, c7bc727e056e11863bcce890bb750c09a, c81ac72974ef216ffe981001bd94ebea9, CDate(lblFecha.Text), lblCliente.Text, Nothing)
