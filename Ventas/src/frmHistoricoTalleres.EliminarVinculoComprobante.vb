@@ -80,7 +80,8 @@ Partial Public Class frmHistoricoTalleres
                 End If
 
             Catch ex As Exception
-
+                Lector.Close()
+                Throw
             End Try
         End While
         Lector.Close()
