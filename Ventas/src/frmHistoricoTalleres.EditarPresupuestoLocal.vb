@@ -91,9 +91,9 @@ Partial Public Class frmHistoricoTalleres
             If BD.Delete_BD_Local(tabla, Codigos.FC_Incidencias.ID_PRESUPUESTO_VENTAS & nombre_cliente) > 0 Then
 
                 If proc = Codigos.BBDD.BODY_SHOP Then
-                    ' Body shop service rows are deleted from the BD_SERVI table by the BD_SERVI
-                    ' field, not by the campo_venta set above.
-                    If BD.Delete_BD_Local(BD_SERVI.Tablas.Servicio_Ventas.tabla_servicio_ventas, BD_SERVI.Tablas.Servicio_Ventas.numero_venta & "=" & nombre_cliente) > 0 Then
+                    ' Body shop service rows are deleted from the BD_BODY table by the campo_venta
+                    ' set above.
+                    If BD.Delete_BD_Local(BD_BODY.Tablas.Servicio_Ventas.tabla_servicio_ventas, campo_venta & "=" & nombre_cliente) > 0 Then
 
                     End If
                 ElseIf proc <> Codigos.BBDD.SERVIDOR Then
@@ -105,7 +105,7 @@ Partial Public Class frmHistoricoTalleres
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 

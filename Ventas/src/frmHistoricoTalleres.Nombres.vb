@@ -29,6 +29,7 @@ Partial Class frmHistoricoTalleres
         Friend Class Tablas
             Friend Class Servicio_Ventas
                 Public Shared ReadOnly numero_venta As Object
+                Public Shared ReadOnly tabla_servicio_ventas As Object
             End Class
             Friend Class Ventas
                 Public Shared ReadOnly TABLA_VENTAS As Object
@@ -56,7 +57,6 @@ Partial Class frmHistoricoTalleres
         Friend Class Tablas
             Friend Class Servicio_Ventas
                 Public Shared ReadOnly numero_venta As Object
-                Public Shared ReadOnly tabla_servicio_ventas As Object
             End Class
             Friend Class Ventas
                 Public Shared ReadOnly TABLA_VENTAS As Object
