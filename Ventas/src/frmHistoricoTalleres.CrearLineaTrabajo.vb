@@ -22,14 +22,14 @@ Partial Public Class frmHistoricoTalleres
                 Dim Cons As String
                 Cons = "IdVenta = '" & IdVenta & "', "
                 Cons = Cons & "IdArticulo = '" & DtrAux("IdArticulo") & "', "
-                Cons = Cons & "Descripcion = '" & DtrAux("Descripcion") & "', "
+                Cons = Cons & "Descripcion = '" & DtrAux("Descripcion").ToString().Replace("'", "''") & "', "
                 Cons = Cons & "IdAlmacen = '" & DtrAux("IdAlmacen") & "', "
                 Cons = Cons & "Precio = '" & DtrAux("Precio") & "', "
                 Cons = Cons & "Unidades = '" & DtrAux("Unidades") & "', "
                 Cons = Cons & "Descuento = '" & DtrAux("Descuento") & "', "
                 Cons = Cons & "Importe = '" & DtrAux("Importe") & "', "
                 Cons = Cons & "IVA = '" & DtrAux("IVA") & "', "
-                Cons = Cons & "Observaciones = '" & DtrAux("Observaciones") & "', "
+                Cons = Cons & "Observaciones = '" & DtrAux("Observaciones").ToString().Replace("'", "''") & "', "
                 Cons = Cons & "IdServicio = '" & DtrAux("IdServicio") & "', "
                 Cons = Cons & "Total = '" & DtrAux("Total") & "', "
                 Dim IdVentaLinea As Integer = SqlTalleres.Insert_BD_Local("VentasLineas", Cons, "")
@@ -53,6 +53,7 @@ Partial Public Class frmHistoricoTalleres
                     End If
                 End If
             Loop
+            CrearLineaTrabajo_VentaLinea = True
         Catch ex As Exception
             CrearLineaTrabajo_VentaLinea = 1 = 0
         End Try
@@ -72,7 +73,7 @@ Partial Public Class frmHistoricoTalleres
             End If
 
             DtrAux = SqlTalleres.ConsultaBD_DataTableReader(Consulta)
-            If DtrAux.Read Then
+            Do While DtrAux.Read
                 Dim Cons As String
                 Cons = "IdVenta = '" & IdVenta & "', "
                 Cons = Cons & "Mecanico = '" & DtrAux("Mecanico") & "', "
@@ -87,13 +88,14 @@ Partial Public Class frmHistoricoTalleres
                 Cons = Cons & "Estado = 'Pendiente', "
                 Cons = Cons & "IdCliente = '" & DtrAux("IdCliente") & "', "
                 Cons = Cons & "IdUsuario = '" & DtrAux("IdUsuario") & "', "
-                Cons = Cons & "Observaciones = '" & DtrAux("Observaciones") & "', "
+                Cons = Cons & "Observaciones = '" & DtrAux("Observaciones").ToString().Replace("'", "''") & "', "
                 Cons = Cons & "FormaPago = '" & DtrAux("FormaPago") & "', "
                 Cons = Cons & "Origen = 'Taller', "
                 Cons = Cons & "Caja = '" & CStr(Principal.NumeroCaja) & "', "
                 Dim IdVentaMecanico As Integer = SqlTalleres.Insert_BD_Local("VentasMecanicos", Cons, "")
                 Principal.GuardarMovimientoVenta(SqlTalleres, Empleado, IdVenta, CStr(DtrAux("Mecanico")), 1, "Venta Taller", CLng(DtrAux("IdUsuario")), CDbl(DtrAux("Importe")), 0, 0)
-            End If
+            Loop
+            CrearLineaTrabajo_VentasMecanicos = True
         Catch ex As Exception
             CrearLineaTrabajo_VentasMecanicos = 1 = 0
         End Try
