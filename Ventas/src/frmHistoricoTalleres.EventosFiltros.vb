@@ -25,6 +25,7 @@ Partial Public Class frmHistoricoTalleres
                 Dim sMensaje As String = c.Lng("msgModificarVenta")
                 If bFacturaVisibleAParcelar Then sMensaje = c.Lng("msgModificarVentaVisible")
                 Dim r As MsgBoxResult = MsgBox(sMensaje, vbYesNo + vbDefaultButton1, c.Lng("msgAtencion"))
+                bRespuesta = (r = MsgBoxResult.Yes)
 
             ElseIf tipo = c.TipoRB Then
                 'Recibo pago de gastos
@@ -34,6 +35,7 @@ Partial Public Class frmHistoricoTalleres
                 If LCase(sGrupo) = "gastos" Or LCase(sGrupo) = "conceptos" Then
                     bRespuesta = True
                     Dim r As MsgBoxResult = MsgBox(c.Lng("msgModificarReciboPagoVenta"), vbYesNo + vbDefaultButton1, c.Lng("msgAtencion"))
+                    bRespuesta = (r = MsgBoxResult.Yes)
                 End If
             End If
 
@@ -127,6 +129,8 @@ Partial Public Class frmHistoricoTalleres
     Private Sub cmdAbreFiltros_Click(sender As Object, e As EventArgs)
         ' The filter button is shown only while the data panel is visible.
         cmdAbreFiltros.Visible = frDatos.Visible
+        frDatos.Visible = False
+        frFiltros.Visible = True
     End Sub
 
     Private Sub cmdAceptarFiltros_Click(sender As Object, e As EventArgs)
