@@ -124,6 +124,7 @@ Partial Public Class frmHistorico
         Dim _contenedor As Size = New Size(CInt((Width / 2)), Height)
         Dim frm As New FacturacionElectronicaPV.frmAvisoClienteIncompleto(conex.conexion, util.disco_num, util.proc, "", ubicacion, _contenedor, codigo)
         Dim resulWindos As DialogResult = frm.ShowDialog()
+        frm.Dispose()
         If resulWindos = DialogResult.OK Then
             result = False
             Return result
@@ -151,6 +152,7 @@ Partial Public Class frmHistorico
         Dim _contenedor As Size = New Size(CInt((Width / 2)), Height)
         Dim frm As New FacturacionElectronicaPV.frmAvisoClienteIncompleto(conex.conexion, util.disco_num, util.proc, "", ubicacion, _contenedor, codigo)
         Dim resulWindos As DialogResult = frm.ShowDialog()
+        frm.Dispose()
         If resulWindos = DialogResult.OK Then
             result = False
             Return result

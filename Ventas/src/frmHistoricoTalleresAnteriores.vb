@@ -42,12 +42,12 @@ Partial Public Class frmHistoricoTalleres
         Dim seguir As Boolean = True
         If TicketbaiActivado And esAseguradora = False Then
             If ClienteIncompletoTicketbai(cliente) = True Then
-                seguir = True
+                seguir = False
             End If
         End If
         If VeriFactuActivado And esAseguradora = False Then
             If ClienteIncompletoVeriFactu(cliente) = True Then
-                seguir = True
+                seguir = False
             End If
         End If
 
@@ -85,6 +85,7 @@ Partial Public Class frmHistoricoTalleres
                             frDatos.Visible = False
                         End If
                     End If
+                    f_PasarAFactura.Dispose()
                 Else
                     MsgBox("No es posible tranformar un presupuesto de renting a" & vbCrLf & "factura o albarán.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "A tener en cuenta")
 
@@ -113,6 +114,7 @@ Partial Public Class frmHistoricoTalleres
                             frDatos.Visible = False
                         End If
                     End If
+                    f_PasarAFactura.Dispose()
                 Else
                     MsgBox("No es posible tranformar una OT de renting a" & vbCrLf & "factura o albarán.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "A tener en cuenta")
 
@@ -182,6 +184,7 @@ Partial Public Class frmHistoricoTalleres
             Dim tamano As New Size(CInt(Me.Width / 2), Me.Height)
             Dim f As New FacturacionElectronicaPV.frmAvisoClienteIncompleto(conn.conexion, Util.disco_num, Util.proc, "Serie", posicion, tamano, codigo)
             Dim resultado As DialogResult = f.ShowDialog
+            f.Dispose()
             If resultado = DialogResult.OK Then
                 seguir = False
             End If
@@ -215,6 +218,7 @@ Partial Public Class frmHistoricoTalleres
             Dim tamano As New Size(CInt(Me.Width / 1), Me.Height)
             Dim f As New FacturacionElectronicaPV.frmAvisoClienteIncompleto(conn.conexion, Util.disco_num, Util.proc, "Serie", posicion, tamano, codigo)
             Dim resultado As DialogResult = f.ShowDialog
+            f.Dispose()
             If resultado = DialogResult.OK Then
                 seguir = False
             End If
