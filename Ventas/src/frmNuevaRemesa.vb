@@ -12,14 +12,14 @@ Partial Public Class frmNuevaRemesa
     Private Sub btnAceptarRecibo_Click(sender As Object, e As EventArgs) Handles btnAceptarRecibo.Click
         Dim total As Double = 0
 
-        ' Only emptiness is checked here; text that is not a number makes CDbl throw.
-        If txtImporteCobrar.Text.Length > 0 Then
+        ' Empty or non-numeric text is rejected before CDbl is used.
+        If txtImporteCobrar.Text.Length > 0 AndAlso IsNumeric(txtImporteCobrar.Text) Then
 
             total = CDbl(txtImporteCobrar.Text)
 
-            Dim prefix As String = "VEN"
+            Dim prefix As String = "COM"
             If FacturasNombreTabla = TABLA_BBDD_VENTAS_FACTURAS Then
-                prefix = "COM"
+                prefix = "VEN"
             End If
 
             Dim row As Integer = Me.gridRecibos.Rows.Add()
@@ -43,7 +43,7 @@ Partial Public Class frmNuevaRemesa
 
                 .Cells("Importe").Value = total
 
-                .Cells("Cliente").Value = filaAct.Cells("Serie").Value
+                .Cells("Cliente").Value = filaAct.Cells("Cliente").Value
 
                 .Cells("ModoPago").Value = filaAct.Cells("ModoPago").Value
 
@@ -174,7 +174,7 @@ Partial Public Class frmNuevaRemesa
 
     Private Sub btnSiEliminarAbono_Click(sender As Object, e As EventArgs) Handles btnSiEliminarAbono.Click
         ' Eliminar registro de abono o pago
-        Dim result1 = _BD.Delete_BD_Local(TABLA_BBDD_CONTABILIDAD_PAGOS, "IdAbono = " & CStr(idPagoAEliminar) & " AND Serie = " & filaAct.Cells("Serie").Value)
+        Dim result1 = _BD.Delete_BD_Local(TABLA_BBDD_CONTABILIDAD_PAGOS, "IdPago = " & CStr(idPagoAEliminar) & " AND Serie = " & filaAct.Cells("Serie").Value)
         frEliminarPago.Visible = False
         ' Reload so the payments grid and balance reflect the deletion.
         MostrarPagos()
@@ -199,6 +199,7 @@ Partial Public Class frmNuevaRemesa
 
         Dim frBancos As New Bancos.frmPrincipal(_BD, _Utilidades)
         Dim dr As DialogResult = frBancos.ShowDialog()
+        frBancos.Dispose()
         ' Banks are reloaded whatever the dialog returns.
         CargarBancos()
 
