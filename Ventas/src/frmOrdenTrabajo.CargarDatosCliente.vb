@@ -19,7 +19,7 @@ Partial Public Class frmOrdenTrabajo
         ' shown instead.
         If IdVenta > 0 Then
             Dim consulta, consultaDIR As String
-            consulta = "Select Nombre, Direccion, Poblacion, Provincia, CP, Cif, Telefono, Email, Irpf, REquiv, AplicarIRPF, AplicarREquiv,Descuento, DescuentoOrden, FichaDescuento from Clientes "
+            consulta = "Select Nombre, Direccion, Poblacion, Provincia, CP, Cif, Telefono, Email, Irpf, REquiv, AplicarIRPF, AplicarREquiv,Descuento, DescuentoOrden, FichaDescuento as IdFichaDescuento, BloqueadoFactura, BloqueadoPresupuesto from Clientes "
             If bd.IdCliente > 0 Then
                 consulta = consulta & " Where IdCliente = " & bd.IdCliente
                 If bd.Tienda > 0 Then consulta = consulta & " and Tienda = " & bd.Tienda
