@@ -76,8 +76,9 @@ Partial Public Class frmOrdenTrabajo
 
         Try
             conBD.Delete_BD_Local(tabla, "idVenta=" & idVenta)
-        Catch ex As Exception
             res = True
+        Catch ex As Exception
+            res = False
         End Try
         Return res
     End Function
@@ -108,7 +109,7 @@ Partial Public Class frmOrdenTrabajo
         If conBD.idCliente > 0 Then
             sql &= " WHERE " & tab & ".idCliente=" & conBD.idCliente
             If conBD.tienda > 0 Then
-                sql &= " WHERE " & tab & "" & conBD.tienda
+                sql &= " AND " & tab & "" & conBD.tienda
             End If
         End If
 
