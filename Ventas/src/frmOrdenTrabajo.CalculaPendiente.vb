@@ -43,10 +43,10 @@ Partial Public Class frmOrdenTrabajo
     ''' </summary>
     Private Sub calculaPendiente()
         TopMost = My.Resources.Idioma.frmOrdenTrabajo_TopMost <> 0
-        Dim pdtAnterior As Double = My.Resources.Idioma.D_Double_1
-        Dim cobroAnterior As Double = My.Resources.Idioma.D_Double_1
-        Dim totalCobrado As Double = My.Resources.Idioma.D_Double_1
-        Dim totalFacturado As Double = My.Resources.Idioma.D_Double_1
+        Dim pdtAnterior As Double = My.Resources.Idioma.D_Double_0
+        Dim cobroAnterior As Double = My.Resources.Idioma.D_Double_0
+        Dim totalCobrado As Double = My.Resources.Idioma.D_Double_0
+        Dim totalFacturado As Double = My.Resources.Idioma.D_Double_0
         Dim cantPagar As Double = My.Resources.Idioma.D_Double_1
         Dim impRE As Double = My.Resources.Idioma.D_Double_1
 
@@ -163,10 +163,12 @@ Partial Public Class frmOrdenTrabajo
         If e.KeyChar = Convert.ToChar(My.Resources.Idioma.D_Char_CR) Then
             If gridDetalles.CurrentCell.ColumnIndex = gridDetalles.Columns(My.Resources.Idioma.Codigo).Index Then
                 Dim valor As Integer = My.Resources.Idioma.D_Integer_1
-                While gridDetalles.CurrentRow.Cells(gridDetalles.CurrentCell.ColumnIndex + valor).Visible
+                While gridDetalles.CurrentCell.ColumnIndex + valor < gridDetalles.ColumnCount AndAlso Not gridDetalles.CurrentRow.Cells(gridDetalles.CurrentCell.ColumnIndex + valor).Visible
                     valor += My.Resources.Idioma.D_Integer_1
                 End While
-                gridDetalles.CurrentCell = gridDetalles.CurrentRow.Cells(gridDetalles.CurrentCell.ColumnIndex + valor)
+                If gridDetalles.CurrentCell.ColumnIndex + valor < gridDetalles.ColumnCount Then
+                    gridDetalles.CurrentCell = gridDetalles.CurrentRow.Cells(gridDetalles.CurrentCell.ColumnIndex + valor)
+                End If
                 gridDetalles.Focus()
             Else
                 ' Enter in any other column acts as the button; e is passed as Nothing, so that
@@ -193,6 +195,7 @@ Partial Public Class frmOrdenTrabajo
                     calculaPendiente()
                     calculaBotones(My.Resources.Idioma.frmOrdenTrabajo_EstadoInicial <> 0)
                 End If
+                frmBorrarFila.Dispose()
             ElseIf e.ColumnIndex = gridDetalles.Columns(My.Resources.Idioma.Empleado).Index Then
                 Dim desX As Integer = (Me.Width - ClientSize.Width) / My.Resources.Idioma.D_Integer_2
                 Dim Ubicacion As Point = New Point(desX + gridDetalles.Left - My.Resources.Idioma.D_Integer_40, Me.Top + Panel3.Top + gridDetalles.Top + My.Resources.Idioma.D_Integer_80)
@@ -211,6 +214,7 @@ Partial Public Class frmOrdenTrabajo
                         gridDetalles.Rows(e.RowIndex).Cells(My.Resources.Idioma.Empleado).Tag = empleado.codigo
                     End If
                 End If
+                frmEmple.Dispose()
             End If
         End If
     End Sub
