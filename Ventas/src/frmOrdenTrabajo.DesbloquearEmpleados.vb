@@ -59,8 +59,8 @@ Partial Public Class frmOrdenTrabajo
                             consulta = consulta & "idEmpleadoHora=" & dtr("idEmpleado")
                             consulta = consulta & ",tipoHora=" & ConexionBD.EMPLEADO
                             consulta = consulta & ",motivo=" & ConexionBD.MOTIVO_HORAS_STOCK.AJUSTE_MANUAL
-                            ' This date text follows the short date format of the current culture.
-                            consulta = consulta & ",FH_stock='" & DateTime.Now.ToShortDateString & "'"
+                            ' This date text uses the yyyyMMdd form, read the same under any database language.
+                            consulta = consulta & ",FH_stock='" & DateTime.Now.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'"
                             consulta = consulta & ",FH_inicio='" & LiteralSql(dtr("FH_inicio")) & "'"
                             consulta = consulta & ",idOrdenTrabajo=" & idOT
                             consulta = consulta & ",idProveedor=" & Principal.Proveedor_Propio.codigo
