@@ -76,7 +76,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 
         DTR.Close()
 
-        gridDetalles.Columns("PrecioCostoSinIVa").HeaderText = monedaCliente & "P. Costo sin"
+        gridDetalles.Columns("PrecioCostoSinIVa").HeaderText = "P. Costo sin " & monedaCliente
         gridDetalles.Columns("PrecioUdSinIVA").HeaderText = "P. Unit. sin " & monedaCliente
         gridDetalles.Columns("totalSinIVA").HeaderText = "Total sin " & monedaCliente
         gridTotales.Columns("SinIVA").HeaderText = monedaCliente
@@ -88,6 +88,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
         If DTR.Read Then
             verPrecioCoste = True
         End If
+        DTR.Close()
 
         ' Half the difference between outer and client width is taken as the border thickness,
         ' e.g. Width 1016 and ClientSize.Width 1000 give 8.
