@@ -37,7 +37,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 
         'activamos si está eliminando
         Me.TopMost = True
-        Dim f As New frmEliminar(New Point(posicionX, posicionY),
+        Using f As New frmEliminar(New Point(posicionX, posicionY),
                                  tamaño, strItemEliminar)
 
         If f.ShowDialog() = DialogResult.OK Then
@@ -62,6 +62,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
             End If
 
         End If
+        End Using
         ' False when the dialog is not confirmed with OK or the payment deletion fails.
         Return lblnCorrecto
 
@@ -77,12 +78,9 @@ Partial Public Class frmOrdenTrabajoDistribucion
             ItemBorrado = "VentaPlazos"
         ElseIf strItemEliminar = "Recibo" Then
             ItemBorrado = "FormaPagoRecibo"
-            ' Stock is returned only for Recibo and Factura, and before the payment delete, so it
-            ' is returned even if that delete fails.
-            DevolverStock(llngIdItemEliminar)
+            ' Stock is returned only for Recibo and Factura, after the payment delete succeeds.
         ElseIf strItemEliminar = "Factura" Then
             ItemBorrado = "FormaPagoFactura"
-            DevolverStock(llngIdItemEliminar)
         ElseIf strItemEliminar = "Recibo de Caja" Then
             ItemBorrado = "VentaReciboCaja"
         End If
@@ -91,6 +89,9 @@ Partial Public Class frmOrdenTrabajoDistribucion
             ' The returned row count is not checked, so deleting zero rows still counts as
             ' success; only an exception gives False.
             Dim lint As Integer = cConexion.Delete_BD_Local(ItemBorrado, "idFormaPago=" & llngIdItemEliminar)
+            If strItemEliminar = "Recibo" OrElse strItemEliminar = "Factura" Then
+                DevolverStock(llngIdItemEliminar)
+            End If
 
         Catch ex As Exception
             lblnCorrecto = False
