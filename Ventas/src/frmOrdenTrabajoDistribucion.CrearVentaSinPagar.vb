@@ -160,10 +160,12 @@ Partial Public Class frmOrdenTrabajoDistribucion
                 If (tipoDoc = tlblServicio) Or (tipoDoc = tlblTaller) Then
                     Dim concepto As String = cte_ConceptoFacturaServicio
                     If tipoDoc = tlblTaller Then concepto = cte_ConceptoFacturaTaller
+                    Dim codEmpleado As Long = 0
+                    If empleadoActual IsNot Nothing Then codEmpleado = CLng(empleadoActual.codigo)
                     Dim nImporteVenta As Double = ObtenerImporteFacturaVenta(conexion, numVenta, tipoDoc)
                     ' No earlier invoice amount, so the full total is booked as an invoice.
                     If (nImporteVenta = 0) Then
-                        GuardarMovimientoVenta(conexion, tipoDoc, numVenta, fechaDevolver, cte_Factura, concepto, CLng(empleadoActual.codigo), CDbl(gridTotales.Rows(0).Cells(cte_ColTotal).Value), 0, cte_NoDevuelveIva)
+                        GuardarMovimientoVenta(conexion, tipoDoc, numVenta, fechaDevolver, cte_Factura, concepto, codEmpleado, CDbl(gridTotales.Rows(0).Cells(cte_ColTotal).Value), 0, cte_NoDevuelveIva)
                     Else
                         ' Only a changed total produces a rectification; a credit note is booked
                         ' when the debt up to the invoice is zero, otherwise an invoice.
@@ -171,9 +173,9 @@ Partial Public Class frmOrdenTrabajoDistribucion
                             concepto = cte_ConceptoRectificacionServicio
                             If tipoDoc = tlblTaller Then concepto = cte_ConceptoRectificacionTaller
                             If (ObtenerDeudaVentaHastaNumMovimiento(conexion, tipoDoc, numVenta, cte_Factura) = 0) Then
-                                GuardarMovimientoVenta(conexion, tipoDoc, numVenta, fechaDevolver, cte_Abono, concepto, CLng(empleadoActual.codigo), CDbl(gridTotales.Rows(0).Cells(cte_ColTotal).Value), 0, cte_NoDevuelveIva)
+                                GuardarMovimientoVenta(conexion, tipoDoc, numVenta, fechaDevolver, cte_Abono, concepto, codEmpleado, CDbl(gridTotales.Rows(0).Cells(cte_ColTotal).Value), 0, cte_NoDevuelveIva)
                             Else
-                                GuardarMovimientoVenta(conexion, tipoDoc, numVenta, fechaDevolver, cte_Factura, concepto, CLng(empleadoActual.codigo), CDbl(gridTotales.Rows(0).Cells(cte_ColTotal).Value), 0, cte_NoDevuelveIva)
+                                GuardarMovimientoVenta(conexion, tipoDoc, numVenta, fechaDevolver, cte_Factura, concepto, codEmpleado, CDbl(gridTotales.Rows(0).Cells(cte_ColTotal).Value), 0, cte_NoDevuelveIva)
                             End If
                         End If
                     End If
