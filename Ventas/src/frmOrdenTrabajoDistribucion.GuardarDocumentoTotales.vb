@@ -47,11 +47,11 @@ Partial Public Class frmOrdenTrabajoDistribucion
                 Dim frmDialog As New frmAccionesGuardar(DatosConexion, Utilidades, opcionGuardar, IdFactura, IdPedido, DataGridView1.Rows(0).Cells(1).Value, lblEmail.Text, Principal.NumeroFacturaUnica, maximo, False, 0, 0, False)
 
                 Dim result As DialogResult = frmDialog.ShowDialog()
-                ' Nothing is done on OK. Any other result disposes the dialog, reloads the
+                ' On OK the dialog is only disposed. Any other result disposes the dialog, reloads the
                 ' configuration and sets this form's DialogResult to Cancel, which closes it when
                 ' it is shown modally.
                 If result = Windows.Forms.DialogResult.OK Then
-
+                    frmDialog.Dispose()
                 Else
                     frmDialog.Dispose()
                     cargarConfiguracion(True)
