@@ -29,6 +29,7 @@ Partial Public Class frmPrincipal
                 Dim tamano As New Size(Recursos.Enteros.Obtener(142060), Recursos.Enteros.Obtener(142064))
                 Dim envios As New FacturacionElectronicaPV.frmEnviosPendientes(conBD.conexion, util.disco_num, util.proc, Recursos.Cadenas.Obtener(89635), ubicacion, tamano)
                 envios.ShowDialog()
+                envios.Dispose()
             End If
         End If
         If Principal.VeriFactuActivado And Principal.MostrarBotonVeriFactu Then
@@ -37,6 +38,7 @@ Partial Public Class frmPrincipal
                 Dim tamanoVF As New Size(Recursos.Enteros.Obtener(142076), Recursos.Enteros.Obtener(142080))
                 Dim enviosVF As New FacturacionElectronicaPV.FrmEnviosPendientesVF(conBD.conexion, util.disco_num, util.proc, Recursos.Cadenas.Obtener(89635), ubicacionVF, tamanoVF)
                 Dim resultadoVF As DialogResult = enviosVF.ShowDialog()
+                enviosVF.Dispose()
             End If
         End If
         ' The two branches run the same permission check. They differ only in opening the
@@ -127,6 +129,7 @@ Partial Public Class frmPrincipal
                 Dim f1 As frmFactura = frmFactura.Instance(numFactura, conBD, util, Principal.EmpleadoActual, Recursos.Cadenas.Obtener(5168))
                 Dim sol As DialogResult = f1.ShowDialog()
             End If
+            f.Dispose()
 
         End If
     End Sub
@@ -167,7 +170,9 @@ Partial Public Class frmPrincipal
                     Dim codCliente As Long = f.codCliente
                     Dim abono As New frmAbono(conBD, util, numFactura, codCliente, Recursos.Cadenas.Obtener(5202), Principal.EmpleadoActual)
                     Dim sol As DialogResult = abono.ShowDialog()
+                    abono.Dispose()
                 End If
+                f.Dispose()
             End If
         End If
     End Sub

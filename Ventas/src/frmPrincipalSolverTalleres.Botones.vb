@@ -65,9 +65,11 @@ Partial Public Class frmPrincipalSolverTalleres
                 Else
                     Dim Formulario As New frmAbono(Me.conn, Me.util, numventa, codCliente, ventasTalleres.frmAbono_Etiqueta, Principal.Todas)
                     Dim respuesta As DialogResult = Formulario.ShowDialog
+                    Formulario.Dispose()
                 End If
 
             End If
+            frmBuscar.Dispose()
         End If
     End Sub
 
@@ -154,8 +156,10 @@ Partial Public Class frmPrincipalSolverTalleres
 
                     Dim Formulario As New frmAbono(Me.conn, Me.util, numventa, codCliente, ventasTalleres.frmAbonoAlbaran_Etiqueta, Principal.Todas)
                     Dim respuesta As DialogResult = Formulario.ShowDialog
+                    Formulario.Dispose()
 
                 End If
+                frmBuscar.Dispose()
 
 
             End If

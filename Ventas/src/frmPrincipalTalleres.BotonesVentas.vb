@@ -42,6 +42,7 @@ Partial Public Class frmPrincipalTalleres
                 Dim f As New frmEnviosPendientes(clspub.conexion, clss.disco_num, clss.proc, Name_Facturas_Ayuda_Talleres, pos, siz)
                 ' The dialog result is not used. Customer entry goes on whatever the user chose.
                 Dim hol As DialogResult = f.ShowDialog
+                f.Dispose()
             End If
         End If
         If Principal.VeriFactuActivado And Principal.MostrarBotonVeriFactu Then
@@ -50,6 +51,7 @@ Partial Public Class frmPrincipalTalleres
                 Dim sizVf As Size = New Size(800, 600)
                 Dim g As New FrmEnviosPendientesVF(clspub.conexion, clss.disco_num, clss.proc, Name_Facturas_Ayuda_Talleres, posVf, sizVf)
                 Dim hol2 As DialogResult = g.ShowDialog
+                g.Dispose()
             End If
         End If
 
