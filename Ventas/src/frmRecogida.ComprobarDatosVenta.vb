@@ -40,14 +40,16 @@ Partial Public Class frmRecogida
     End Sub
     Private Sub CompruebaLineasCobradas(sender As Object, e As EventArgs) 
         ' Nothing is checked until a sale has been loaded. After that, a sale with idVentaBD 0
-        ' prompts the user and moves focus to the client search box.
+        ' prompts the user and, on Yes, moves focus to the client search box.
         If registroCargado = False Then
             Exit Sub
         End If
 
         If idVentaBD = 0 Then
             Dim r = MsgBox("Antes de añadir servicios/productos al pago tienes que guardar la información del cliente." & vbNewLine & "¿Quieres ir a la ventana de búsqueda de clientes?", vbYesNo, "Información")
-            Dim ok = txtBuscaCliente.Focus()
+            If r = MsgBoxResult.Yes Then
+                Dim ok = txtBuscaCliente.Focus()
+            End If
             Exit Sub
         End If
     End Sub
@@ -55,6 +57,7 @@ Partial Public Class frmRecogida
         TopMost = False
         Dim FProductos = New Productos.frmPrincipal(cBD, cUtilidades, EmpleadoRecogida, False)
         Dim response As Integer = FProductos.ShowDialog
+        FProductos.Dispose()
         If response = DialogResult.OK Then
         End If
     End Sub
@@ -149,7 +152,7 @@ Partial Public Class frmRecogida
         
     End Sub
     Private Function BorrarRegistro() As Boolean 
-        Dim okBorrar As Boolean = True
+        Dim okBorrar As Boolean = False
         
         ' The horizontal offset adds half the border width, minus 8. For example, Width 816 and
         ' ClientSize.Width 800 add 4 − 8 = −4.
@@ -164,6 +167,7 @@ Partial Public Class frmRecogida
         
         Dim FEliminar = New frmEliminar(posicionVentana, tamanoVentana, tipoVenta)
         Dim response As Integer = FEliminar.ShowDialog
+        FEliminar.Dispose()
         
         ' Payment details are deleted first. The sale row is deleted only when BorraPago returns
         ' True.
@@ -180,8 +184,8 @@ Partial Public Class frmRecogida
                     tabla = "Cita"
                 End If
 
-                ' Both deletes match idVentaFinalizada against numPresupuesto.
-                Dim where As String = "idVentaFinalizada=" & numPresupuesto
+                ' The sale row is matched on idVentaFinalizada against idVentaBD.
+                Dim where As String = "idVentaFinalizada=" & idVentaBD
                 cBD.Delete_BD_Local(tabla, where)
 
                 okBorrar = True
@@ -208,7 +212,7 @@ Partial Public Class frmRecogida
         End If
         
         Try
-            Dim i = cBD.Delete_BD_Local(tabla, "idVentaFinalizada=" & numPresupuesto)
+            Dim i = cBD.Delete_BD_Local(tabla, "idVentaFinalizada=" & idVentaBD)
 
             If EmpleadoSupervisor = 0 Then
             End If
