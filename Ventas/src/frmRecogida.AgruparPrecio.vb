@@ -60,6 +60,7 @@ Partial Public Class frmRecogida
                     Dim frmG = New frmAccionesGuardar(conn, util, tipo_documento, idFactura, numFactura, 0, lblEmail.Text, EmpleadoRecogida, False, False, 0, 0, False)
                     ' Cancel leaves this form open without setting DialogResult.
                     If frmG.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                        frmG.Dispose()
 
                     Else
                         frmG.Dispose()
