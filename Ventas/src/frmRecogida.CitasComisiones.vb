@@ -39,7 +39,7 @@ Partial Public Class frmRecogida
                 Dim sql2 As String = "idRecogida='" & idRecogida & "',"
 
                 sql2 = sql2 & "idProducto='" & dr.Item("idProducto") & "',"
-                sql2 = sql2 & "descripcion='" & dr.Item("descripcion") & "',"
+                sql2 = sql2 & "descripcion='" & dr.Item("descripcion").ToString.Replace("'", "''") & "',"
                 sql2 = sql2 & "idAlmacen='" & dr.Item("idAlmacen") & "',"
                 sql2 = sql2 & "precio='" & dr.Item("precio") & "',"
                 sql2 = sql2 & "cantidad='" & dr.Item("cantidad") & "',"
@@ -48,7 +48,7 @@ Partial Public Class frmRecogida
                 sql2 = sql2 & "importe='" & dr.Item("importe") & "',"
                 sql2 = sql2 & "total='" & dr.Item("total") & "',"
                 sql2 = sql2 & "tipo='" & dr.Item("tipo") & "',"
-                sql2 = sql2 & "observaciones='" & dr.Item("observaciones") & "',"
+                sql2 = sql2 & "observaciones='" & dr.Item("observaciones").ToString.Replace("'", "''") & "',"
 
                 Dim num As Integer = miConexion.Insert_BD_Local("recogidasLineas", sql2, "")
 
@@ -107,7 +107,7 @@ Partial Public Class frmRecogida
             End If
 
             dr = miConexion.ConsultaBD_DataTableReader(sql)
-            If dr.Read Then
+            Do While dr.Read
                 Dim sql2 As String = "idFactura='" & idRecogida & "',"
                 sql2 = sql2 & "idComercial='" & dr.Item("commercial") & "',"
                 sql2 = sql2 & "idVendedor='" & dr.Item("seller") & "',"
@@ -124,7 +124,7 @@ Partial Public Class frmRecogida
 
                 Dim num As Integer = miConexion.Insert_BD_Local("comisiones", sql2, "")
 
-            End If
+            Loop
         Catch ex As Exception
             salir = True
         End Try
