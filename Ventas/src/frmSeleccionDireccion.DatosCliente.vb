@@ -58,7 +58,11 @@ Partial Public Class frmSeleccionDireccion
             txtTelefonoEnt.Text = IIf(IsDBNull(dr("TelefonoEnt")), "", dr("TelefonoEnt"))
             cbPais_Ent.SelectedValue = iPaisDefault
             If IsDBNull(dr("PaisEnv")) = False Then
-                If IsNumeric(dr("PaisEnv")) Then cbPais_Ent.SelectedValue = dr("PaisEnv")
+                If IsNumeric(dr("PaisEnv")) Then
+                    cbPais_Ent.SelectedValue = dr("PaisEnv")
+                Else
+                    cbPais_Ent.Text = dr("PaisEnv")
+                End If
             End If
             lblInfoCliente.Text = txtnombre.Text & IIf(cbPais_Fact.Text.Length > 0, " (Pais:" & cbPais_Fact.Text, "")
         Else
@@ -93,6 +97,8 @@ Partial Public Class frmSeleccionDireccion
         txt_NumeroEnt.Text = ""
         txt_pisoEnt.Text = ""
         txt_puertaEnt.Text = ""
+        txtContactoEnt.Text = ""
+        txtTelefonoEnt.Text = ""
 
         codigo = -1
         fecha_validando = False
