@@ -405,7 +405,7 @@ Partial Class frmSeleccionDireccion
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(38, 13)
         Me.Label1.TabIndex = 139
-        Me.Label1.Text = "CP (*)"
+        Me.Label1.Text = "Puerta"
         '
         'Label2
         '
@@ -418,7 +418,7 @@ Partial Class frmSeleccionDireccion
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(36, 13)
         Me.Label2.TabIndex = 137
-        Me.Label2.Text = "Provincia"
+        Me.Label2.Text = "Piso *"
         '
         'txtProvEnt
         '
@@ -442,7 +442,7 @@ Partial Class frmSeleccionDireccion
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(34, 13)
         Me.Label3.TabIndex = 135
-        Me.Label3.Text = "Población (*)"
+        Me.Label3.Text = "CP (*)"
         '
         'txt_puertaEnt
         '
@@ -479,7 +479,7 @@ Partial Class frmSeleccionDireccion
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(65, 13)
         Me.Label6.TabIndex = 129
-        Me.Label6.Text = "Número"
+        Me.Label6.Text = "Población (*)"
         '
         'txt_NumeroEnt
         '
@@ -503,7 +503,7 @@ Partial Class frmSeleccionDireccion
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(51, 13)
         Me.Label7.TabIndex = 127
-        Me.Label7.Text = "Piso *"
+        Me.Label7.Text = "Número"
         '
         'txt_pisoEnt
         '
