@@ -18,6 +18,7 @@ Partial Public Class frmSeleccionDireccion
     Dim c0feeb96218b304e252176780741e82aa As String = ""
 
     Public Sub New()
+        InitializeComponent()
         Me.c8c325b12392febcfa2a4701dd2b933cf = ConexionBD.ConexionBD.AbrirConexion()
         Me.c977c2c1fdd746ee3efecac75a3da0dd3 = New Utilidades.Utilidades1(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion, "", "", "", Application.StartupPath)
         Me.c60d242242178b2641d76a9fb31886dfd = New PermisosEmpleado.PermisosEmpleado(CStr(1), "")

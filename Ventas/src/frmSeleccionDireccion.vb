@@ -133,6 +133,7 @@ Partial Public Class frmSeleccionDireccion
         VieneCaja = _vieneCaja
         Tipo_Venta = _tipo_Venta
         numVenta = _numVenta
+        InitializeComponent()
         ' This runs after all the fields are assigned, so any field it reads already holds the
         ' caller's values rather than the configuration defaults.
         AbroConexionInformes()
