@@ -14,9 +14,9 @@ Module PanelLoader
     Public Function LoadPanelObjects(ByVal DataAccess As ConexionBD.ConexionBD) As List(Of Object)
 
         LoadPanelObjects = New List(Of Object)
-        Dim rutaImagenes As String = Application.StartupPath + "\ImagenesTFs"
+        Dim rutaImagenes As String = Application.StartupPath + "\ImagenesTFs\"
         If UseLocalImages And DataAccess.idCliente = 1 Then
-            rutaImagenes = Application.StartupPath + "\ImagenesTFs"
+            rutaImagenes = Application.StartupPath + "\ImagenesTFs\"
         End If
         Dim col As Integer = 0
         Dim sql As String = "SELECT * FROM Empleado "
@@ -62,6 +62,7 @@ Module PanelLoader
             LoadPanelObjects.Add(pan)
             col += 1
         End While
+        dr.Close()
 
     End Function
 
