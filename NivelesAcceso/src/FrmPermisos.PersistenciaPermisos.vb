@@ -172,11 +172,15 @@ Partial Public Class frmPermisos
 
         Dim strSQL As String = StringResourceReader.GetString(6573) & _employee.codigo
         Dim rs As OleDb.OleDbDataReader = _database.ConsultaBD(strSQL)
-        While rs.Read()
-            Dim permiso As Permisos
-            permiso = New Permisos(rs(StringResourceReader.GetString(6686)), rs(StringResourceReader.GetString(6693)), rs(StringResourceReader.GetString(6702)))
-            LstAsignaciones.Add(permiso)
-        End While
+        Try
+            While rs.Read()
+                Dim permiso As Permisos
+                permiso = New Permisos(rs(StringResourceReader.GetString(6686)), rs(StringResourceReader.GetString(6693)), rs(StringResourceReader.GetString(6702)))
+                LstAsignaciones.Add(permiso)
+            End While
+        Finally
+            rs.Close()
+        End Try
 
         Return LstAsignaciones
 
