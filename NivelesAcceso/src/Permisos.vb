@@ -22,4 +22,11 @@ Public Class Permisos
         End If
     End Function
 
+    ''' <summary>
+    ''' Matches Equals: Nothing and an empty string give the same hash.
+    ''' </summary>
+    Public Overrides Function GetHashCode() As Integer
+        Return (If(dll, "") & ChrW(0) & If(formulario, "") & ChrW(0) & If(boton, "")).GetHashCode()
+    End Function
+
 End Class

@@ -32,6 +32,13 @@ Public Class Permisos
             Return False
         End If
     End Function
+
+    ''' <summary>
+    ''' Matches Equals: Nothing and an empty string give the same hash.
+    ''' </summary>
+    Public Overrides Function GetHashCode() As Integer
+        Return (If(extension, "") & ChrW(0) & If(formulario, "") & ChrW(0) & If(boton, "")).GetHashCode()
+    End Function
     ''' <summary>The kinds of sale the report menus (042) hand to the listings as tipoVenta.</summary>
     Public Class TipoVentaListados
         Public Const TipoVentas As String = "V"
