@@ -191,7 +191,9 @@ Public Class frmCambioPWDireccion
     Private Sub guardar_fecha()
         Dim tbl As String = "select * from empleados where id_empleado=1"
         Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
-        If rs.Read Then
+        Dim existe As Boolean = rs.Read
+        rs.Close()
+        If existe Then
             Dim campos As String = "pwd='" + Replace(Me.txtPwNueva.Text, "'", "''") + "'"
             Dim where As String = "id_empleado = 1"
             bd.Update_BD_Local("empleados", campos, where)
@@ -215,7 +217,9 @@ Public Class frmCambioPWDireccion
     Private Sub guardar_fecha(ByVal fecha As String, ByVal apellidoMadre As String)
         Dim tbl As String = "select * from empleados where id_empleado=1"
         Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
-        If rs.Read Then
+        Dim existe As Boolean = rs.Read
+        rs.Close()
+        If existe Then
             Dim campos As String = "fecha_cambio_pwd=#" + fecha + "#"
             campos = campos + ",apellido_madre_cambio_pwd='" + Replace(apellidoMadre, "'", "''") + "'"
             Dim where As String = "id_empleado = 1"
@@ -258,12 +262,13 @@ Public Class frmCambioPWDireccion
         Dim tbl As String = "select * from empleados where id_empleado=1"
         Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
         If rs.Read Then
-            If rs.Item("fecha_cambio_pwd") = fecha And LCase(rs.Item("apellido_madre_cambio_pwd").ToString) = LCase(apellidoMadre) = True Then
+            If Convert.ToDateTime(rs.Item("fecha_cambio_pwd")).Date = Date.ParseExact(fecha, "MM/dd/yyyy", System.Globalization.CultureInfo.CurrentCulture).Date And LCase(rs.Item("apellido_madre_cambio_pwd").ToString) = LCase(apellidoMadre) = True Then
                 resul = True
             End If
         Else
             resul = False
         End If
+        rs.Close()
 
         Return resul
     End Function
@@ -275,6 +280,7 @@ Public Class frmCambioPWDireccion
         If rs.Read Then
             If Not IsDBNull(rs.Item("pwd")) Then resul = rs.Item("pwd")
         End If
+        rs.Close()
 
         Return resul
     End Function
