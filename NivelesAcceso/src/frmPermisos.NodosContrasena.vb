@@ -33,13 +33,14 @@ Partial Public Class frmPermisos
         ' Evento de marcar todos los nodos
 
         If _isDirty = False Then
+            _isDirty = True
             For Each nodo As TreeNode In trvPermisos.Nodes()
                 ' Si se marca el nodo, tambien se van a marcar todos los
                 ' nodos hijos que hay debajo
                 nodo.Checked = True
                 SetNodeCheckedRecursive(nodo, True)
             Next
-            _isDirty = True
+            _isDirty = False
         End If
     End Sub
 
@@ -54,6 +55,7 @@ Partial Public Class frmPermisos
     Private Sub ConfirmPasswordChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
         If txtAntigua.Text = _employee.contraseña And txtNueva.Text = txtConfirmacion.Text Then
             Me._database.Update_BD_Local("Empleados", "Contraseña='" & txtNueva.Text.Replace("'", "''") & "'", "Codigo='" & _employee.codigo & "'")
+            _employee.contraseña = txtNueva.Text
 
             Me.Panel4.Visible = True
             Me.Button1.Visible = True
