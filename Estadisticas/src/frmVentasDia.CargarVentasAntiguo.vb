@@ -33,7 +33,7 @@ Partial Public Class frmVentasDia
 
 
         ' SI EL GRID CONSULTADO ES DE CADA EMPRESA O DE LA MAQUINA LOCAL (SI ES DE LA MAQUINA LOCAL LA EMPRESA SELECCIONADA SERÁ -1)
-        Dim consultaVentas As String = "SELECT tick.idlocal,tick.idcliente,tick.tienda," & campoTermina & _
+        Dim consultaVentas As String = "SELECT tick.idlocal,tick.idticket,tick.idcliente,tick.tienda," & campoTermina & _
  ",tick.usuariocerrado,res.usuario,tick.fechacreada,tick.usuariocrea,cli.usuario," & _
 "tick.fechacerrada,tick.maniobra,sum((td.unidades*td.precio)) AS precio_venta,sum(td.unidades*td.pmedio) AS pmedio," & _
 "sum(case when ((cast(td.esIVA as signed)=0 AND fich.tiene_recargo=0) OR (cast(td.esIVA as signed)=1 AND fich.tiene_recargo=1)) then (td.precio*td.unidades) else (td.precio*td.unidades)-((td.precio*td.unidades)/(1+(ROUND((td.precio-(td.precio/(fich.recargo_equiv/100+1)))/(td.precio/(fich.recargo_equiv/100+1))*100)/100))) end) as importe_Recargo," & _
