@@ -320,6 +320,10 @@ Public Class PanelTactil
             End If
             cmd_Izq.Visible = True
             cmd_Der.Visible = True
+            Panel_1.Visible = False
+            Panel_3.Visible = False
+            Panel_2.Left = 0
+            Panel_2.Visible = True
         Else 'una porcion
             ' With a single page only Panel_2 is shown, at the left edge, and there is nothing to
             ' page to.
@@ -330,6 +334,7 @@ Public Class PanelTactil
             Panel_2.Visible = True
             Panel_2.Left = 0
         End If
+        _indicePanelActual = 1
         ' The first page covers indices 0 to count - 1. For an empty list this is -1.
         _IndObjDer = Panel_2.Controls.Count - 1
         _IndObjIzq = 0
@@ -452,7 +457,7 @@ Public Class PanelTactil
         Panel_1.Visible = False
         Panel_2.Visible = False
         Panel_3.Visible = False
-        _indicePanelActual = 2
+        _indicePanelActual = 1
     End Sub
 
     Private Sub cmd_Izq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Izq.Click
@@ -558,7 +563,7 @@ Public Class PanelTactil
             End Select
         Else
         End If
-        If (MovimientoActivado = True) Then
+        If (MovimientoActivado = False) Then
             mueve_Siguiente()
         Else
         End If
@@ -582,7 +587,7 @@ Public Class PanelTactil
                         Panel_3.Left = 0
                         Panel_3.Visible = True
                         Panel_1.Visible = False
-                        _indicePanelActual = 1
+                        _indicePanelActual = 2
                     End If
                 Case 1
                     If (MovimientoActivado = True) Then
@@ -594,7 +599,7 @@ Public Class PanelTactil
                         Panel_1.Left = 0
                         Panel_1.Visible = True
                         Panel_2.Visible = False
-                        _indicePanelActual = 2
+                        _indicePanelActual = 0
                     End If
                 Case 2
                     If (MovimientoActivado = True) Then
@@ -606,7 +611,7 @@ Public Class PanelTactil
                         Panel_2.Left = 0
                         Panel_2.Visible = True
                         Panel_3.Visible = False
-                        _indicePanelActual = 0
+                        _indicePanelActual = 1
                     End If
                 Case Else
             End Select
@@ -639,7 +644,7 @@ Public Class PanelTactil
             End Select
         Else
         End If
-        If (MovimientoActivado = True) Then
+        If (MovimientoActivado = False) Then
             mueve_anterior()
         Else
         End If
@@ -727,7 +732,7 @@ Public Class PanelTactil
                     If Panel_3.Left >= 0 = True Then
                         Panel_3.Left = 0
                         tmrMovIzquierda.Enabled = False
-                        _indicePanelActual = 1
+                        _indicePanelActual = 2
                         ultimo = True
                     End If
                 Case 1
@@ -736,7 +741,7 @@ Public Class PanelTactil
                     If (Panel_1.Left >= 0) = True Then
                         Panel_1.Left = 0
                         tmrMovIzquierda.Enabled = False
-                        _indicePanelActual = 2
+                        _indicePanelActual = 0
                         ultimo = True
                     End If
                 Case 2
@@ -745,7 +750,7 @@ Public Class PanelTactil
                     If Panel_2.Left >= 0 Then
                         Panel_2.Left = 0
                         tmrMovIzquierda.Enabled = False
-                        _indicePanelActual = 0
+                        _indicePanelActual = 1
                         ultimo = True
                     End If
             End Select
@@ -754,14 +759,14 @@ Public Class PanelTactil
             Panel_2.Left = Panel_2.Left + 50
             Select Case _indicePanelActual
                 Case 0
-                    If Panel_3.Left >= 0 = False Then
+                    If Panel_3.Left >= 0 = True Then
                         Panel_3.Left = 0
                         tmrMovIzquierda.Enabled = False
                         _indicePanelActual = 2
                         ultimo = True
                     End If
                 Case 2
-                    If Panel_2.Left >= 0 = False Then
+                    If Panel_2.Left >= 0 = True Then
                         Panel_2.Left = 0
                         tmrMovIzquierda.Enabled = False
                         _indicePanelActual = 0
