@@ -70,6 +70,7 @@ Public Class frmBuscar
             ' Only the first row is read. A DBNull value becomes 0.
             formatoAnchoColumnas = IIf(IsDBNull(rsPerfiles(ParaIdiomas.LetraIdioma(3334))), 0, rsPerfiles(ParaIdiomas.LetraIdioma(3334)))
         End If
+        rsPerfiles.Close()
 
     End Sub
 
@@ -137,6 +138,7 @@ Public Class frmBuscar
             valorElemento = valorElemento + 1
 
         End While
+        rsProveedor.Close()
 
         Dim y As New MonthCalendar
         panelProveedor.MostrarLista(colelem)
