@@ -18,6 +18,7 @@ Partial Public Class frmMovimientos
             lblNomProducto.Visible = True
             cmdBuscar.Visible = True
         End If
+        f.Dispose()
     End Sub
 
 
@@ -131,9 +132,8 @@ Partial Public Class frmMovimientos
 
 #Region "Operaciones con datagrids - filtros"
     Private Sub gridStock_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridStock.CellClick
-        ' Header clicks report -1 and are skipped, but the > 0 test also skips every click on the
-        ' first row and the first column.
-        If e.RowIndex > 0 And e.ColumnIndex > 0 Then OcultarRegistros(gridStock.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, gridStock.Columns(e.ColumnIndex).Name, Me.gridStock)
+        ' Header clicks report -1 and are skipped.
+        If e.RowIndex >= 0 And e.ColumnIndex >= 0 Then OcultarRegistros(Convert.ToString(gridStock.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), gridStock.Columns(e.ColumnIndex).Name, Me.gridStock)
     End Sub
     ''' <summary>
     ''' Ocultar registros de un datagrid
