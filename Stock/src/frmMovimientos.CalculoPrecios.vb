@@ -41,6 +41,7 @@ Partial Public Class frmMovimientos
         If RsCodigo.Read Then
             resu = IIf(IsDBNull(RsCodigo(StringTable.GetString(12307))), IntConstants.GetInteger(6072), RsCodigo(StringTable.GetString(12307)))
         End If
+        RsCodigo.Close()
 
         Return resu
     End Function
@@ -55,6 +56,7 @@ Partial Public Class frmMovimientos
             ' A missing row or a null value yields an empty string.
             resu = IIf(IsDBNull(RsDescripcion(StringTable.GetString(8828))), "", RsDescripcion(StringTable.GetString(8828)))
         End If
+        RsDescripcion.Close()
 
         Return resu
     End Function
