@@ -73,8 +73,9 @@ Partial Public Class frmPrincipal
         Else
             ' The key is the clicked button's name, while the title always comes from Button1.
             If HasPermission(sender.Name) Then
-                Dim formulario As New frmStockBase(Constantes.cRegularizacion, Button1.Text)
-                formulario.ShowDialog()
+                Using formulario As New frmStockBase(Constantes.cRegularizacion, Button1.Text)
+                    formulario.ShowDialog()
+                End Using
             End If
         End If
     End Sub

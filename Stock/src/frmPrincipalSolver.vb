@@ -139,8 +139,9 @@ Public Class frmPrincipalSolver
         If TienePermiso(CStr(sender.Name)) Then
             ' frmStockBase serves three buttons. The first argument tells them apart (1, 2, 3),
             ' and the second is the caption.
-            Dim f As New frmStockBase(1, cmdRegularizacion.Text)
-            Dim resultado As DialogResult = f.ShowDialog()
+            Using f As New frmStockBase(1, cmdRegularizacion.Text)
+                Dim resultado As DialogResult = f.ShowDialog()
+            End Using
         End If
     End Sub
 
