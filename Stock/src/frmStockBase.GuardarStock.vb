@@ -32,7 +32,7 @@ Partial Public Class frmStockBase
         objpanel_Prov.ModoTamañoImagenPictureBox = PictureBoxSizeMode.StretchImage
         objpanel_Prov.FuenteTextoBoton = New Font("Wide Latin", 9, FontStyle.Bold)
         objpanel_Prov.TextoBoton = "Todos"
-        objpanel_Prov.Anchor = AnchorStyles.Top And AnchorStyles.Bottom And AnchorStyles.Left
+        objpanel_Prov.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left
         objpanel_Prov.Valor = Nothing
         AddHandler objpanel_Prov.ClickBoton, AddressOf OnSupplierButtonClick
         listaPanel.Add(objpanel_Prov)
@@ -53,7 +53,7 @@ Partial Public Class frmStockBase
             objpanel_Prov.ModoTamañoImagenPictureBox = PictureBoxSizeMode.StretchImage
             objpanel_Prov.FuenteTextoBoton = New Font("Wide Latin", 9, FontStyle.Bold)
             objpanel_Prov.TextoBoton = ReaderCodigo("Nombre")
-            objpanel_Prov.Anchor = AnchorStyles.Top And AnchorStyles.Bottom And AnchorStyles.Left
+            objpanel_Prov.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left
 
             'Valor del Panel (en este caso el código)
             objValor = New AppState.TextPair(ReaderCodigo("IDCOMPROBANTE").ToString, ReaderCodigo("Nombre").ToString)
@@ -155,7 +155,7 @@ Partial Public Class frmStockBase
     End Sub
     Private Function ValidateStockLimit(ByVal cantidad As Double) As Boolean
         Dim correcta As Boolean = True
-        If (_currentMode = stockENTRADA) Then
+        If (_currentMode = stockSALIDA) Then
             If (cantidad > CDbl(txtStocActual.Text)) Then
                 correcta = False
                 MsgBox("No hay suficiente stock", MsgBoxStyle.OkOnly, "")
@@ -221,7 +221,7 @@ Partial Public Class frmStockBase
         OperadorBD = OperadorBD + "" + txtCoste.Text + ", "
         OperadorBD = OperadorBD + "" + txtPrecio.Text + ", "
 
-        Dim resultado As Integer = AppState.Database.Update_BD_Local(TABLA_PRODUCTO, OperadorBD, "CODIGO" + CStr(_limitValue))
+        Dim resultado As Integer = AppState.Database.Update_BD_Local(TABLA_PRODUCTO, OperadorBD, "CODIGO=" + CStr(_limitValue))
 
     End Sub
 
