@@ -67,7 +67,7 @@ Partial Public Class frmStockBase
         fr_botones.Top = fr_cabecera.Height + ChildPanel.Height + gFramesSeparacion
     End Sub
     Private Sub OpenHelpLink(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Select Case _currentMode
+        Select Case gIdEmpresa
             Case gIdObriBex
                 Process.Start(gObriBex_Youtube_Stock)
             Case gIdBrasarel
@@ -98,6 +98,7 @@ Partial Public Class frmStockBase
             ' is read, and with no row the value stays 0.
             _modeCode = IIf(IsDBNull(rwDatos.Item("pais")), gIDAndorra, rwDatos.Item("pais"))
         End If
+        rwDatos.Close()
 
     End Sub
 
