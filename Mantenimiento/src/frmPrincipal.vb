@@ -40,6 +40,7 @@ Public Class frmPrincipal
         NombreBD = obtenerNombreBD()
         Dim tt As New Redimensionar.Redimensionar
         tt.CambiarTamaño((Me), Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        coloreador = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
         CambiarColorGrati()
 
     End Sub

@@ -40,6 +40,7 @@ Public Class frmPrincipalTalleres
         ' Add any initialization after the InitializeComponent() call. 
         Dim oRedimensionar As New Redimensionar.Redimensionar()
         oRedimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Colorea = New Redimensionar.Colorear(conn.conexion, _ut.disco_num, _ut.proc)
         CompletarInicializacion()
     End Sub
 
