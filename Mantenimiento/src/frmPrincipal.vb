@@ -64,8 +64,9 @@ Public Class frmPrincipal
         ' The update dialog is modal, so closing waits for it, and it only appears when the
         ' current day of the month is 8.
         If Date.Now.Day = 8 Then
-            Dim fb As New Buscar_Actualizaciones.frmBuscar(bd, ut)
-            fb.ShowDialog()
+            Using fb As New Buscar_Actualizaciones.frmBuscar(bd, ut)
+                fb.ShowDialog()
+            End Using
         End If
 
         ' Clearing the shared instance makes the next Instance call build a new form instead of
@@ -139,8 +140,9 @@ Public Class frmPrincipal
             If empAcceso.ListaRestricciones Is Nothing = False Then
                 Dim per = New PermisosEmpleado.Permisos(cifrar.Mantenimiento_S, Me.Name, textoBoton)
                 If empAcceso.ListaRestricciones.Contains(per) Then
-                    Dim aviso As New Avisos.frmPermisoDenegado(Concesionario)
-                    aviso.ShowDialog()
+                    Using aviso As New Avisos.frmPermisoDenegado(Concesionario)
+                        aviso.ShowDialog()
+                    End Using
                     temp = False
                 End If
 

@@ -90,8 +90,9 @@ Public Class frmPrincipalSolver
         ' The update search runs only when the menu closes on the fifth day of the month, by local
         ' clock. It is modal, so closing waits until the search dialog is dismissed.
         If (Date.Now.Day = 5) Then
-            Dim b As New frmBuscar(bd, ut)
-            Dim result As DialogResult = b.ShowDialog()
+            Using b As New frmBuscar(bd, ut)
+                Dim result As DialogResult = b.ShowDialog()
+            End Using
 
         End If
         ' Clearing the shared instance lets the next call to Instance build a new form instead of
@@ -164,8 +165,9 @@ Public Class frmPrincipalSolver
                 ' The list holds restrictions, not grants. Finding an entry for this menu name
                 ' blocks access after the denial notice is shown.
                 If empAcceso.ListaRestricciones.Contains(restriccionBuscada) Then
-                    Dim mens As New Avisos.frmPermisoDenegado(False)
-                    Dim result As DialogResult = mens.ShowDialog()
+                    Using mens As New Avisos.frmPermisoDenegado(False)
+                        Dim result As DialogResult = mens.ShowDialog()
+                    End Using
                     acceso = False
                 End If
             End If

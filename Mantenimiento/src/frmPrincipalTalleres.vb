@@ -86,8 +86,9 @@ Public Class frmPrincipalTalleres
 
     Private Sub frmPrincipal_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Now.Day = 169 Then
-            Dim f As New Buscar_Actualizaciones.frmBuscar(Me.conn, _ut)
-            Dim dr As DialogResult = f.ShowDialog()
+            Using f As New Buscar_Actualizaciones.frmBuscar(Me.conn, _ut)
+                Dim dr As DialogResult = f.ShowDialog()
+            End Using
         End If
         ' Clearing the shared instance lets the next Instance call build a fresh form after this
         ' one closes.
@@ -158,8 +159,9 @@ Public Class frmPrincipalTalleres
             If permiso.ListaRestricciones Is Nothing = False Then
                 Dim p = New PermisosEmpleado.Permisos("Mantenimiento", Me.Name, nombreBoton)
                 If permiso.ListaRestricciones.Contains(p) Then
-                    Dim f As New Avisos.frmPermisoDenegado(False)
-                    Dim d As DialogResult = f.ShowDialog()
+                    Using f As New Avisos.frmPermisoDenegado(False)
+                        Dim d As DialogResult = f.ShowDialog()
+                    End Using
                     dev = False
                 End If
             End If

@@ -135,8 +135,10 @@ namespace Mantenimiento
 					                                                        nombreBoton);
 				if (empAcceso.ListaRestricciones.Contains(permiso))
 				{
-					Avisos.frmPermisoDenegado aviso = new Avisos.frmPermisoDenegado(true);
-					System.Windows.Forms.DialogResult resultado = aviso.ShowDialog();
+					using (Avisos.frmPermisoDenegado aviso = new Avisos.frmPermisoDenegado(true))
+					{
+						System.Windows.Forms.DialogResult resultado = aviso.ShowDialog();
+					}
 					permitido = false;
 				}
 			}
