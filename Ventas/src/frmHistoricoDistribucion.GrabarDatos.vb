@@ -54,9 +54,8 @@ Partial Public Class frmHistoricoDistribucion
                 For k = 0 To it
                     Dim Dato As String = ""
                     Dim lista As String = ""
-                    ' Mid is 1-based, so piece k starts at 200*k+1; trimming drops spaces at piece
-                    ' edges.
-                    Dato = Trim(Mid(Texto, nMax * k + 1, nMax))
+                    ' Mid is 1-based, so piece k starts at 200*k+1; spaces at piece edges are kept.
+                    Dato = Mid(Texto, nMax * k + 1, nMax)
                     lista = "'" & idVenta & "'"
                     lista = lista & ",'" & accionComp & "'"
                     ' The 1-based piece number keeps the order for reassembling the text.

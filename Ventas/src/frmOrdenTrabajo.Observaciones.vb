@@ -124,10 +124,9 @@ Partial Public Class frmOrdenTrabajo
                 End If
 
                 For i = 0 To (NFilas - 1)
-                    ' Each 80-character slice is trimmed before it is stored, and
-                    ' MostrarObservaciones joins the rows with no separator, so spaces at an
-                    ' 80-character boundary do not come back on reload.
-                    Dim Comentario As String = Trim(Strings.Mid(Obs, (LongTAM * i) + 1, LongTAM))
+                    ' Each 80-character slice is stored untrimmed, since MostrarObservaciones
+                    ' joins the rows with no separator.
+                    Dim Comentario As String = Strings.Mid(Obs, (LongTAM * i) + 1, LongTAM)
                     Dim SQL3 As String = "('" & Me.Id & "'"
                     SQL3 = SQL3 & ",'" & TipoOrden & "'"
                     ' Orden is numbered from 1, and the reload sorts on it to put the slices back

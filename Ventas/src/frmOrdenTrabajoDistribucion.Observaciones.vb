@@ -83,7 +83,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
 					NumPaquetes = Val(Len(obs) / LongPaquete)
 				End If
 				For i = 0 To NumPaquetes - 1
-					Trozo = Trim(Mid(obs, LongPaquete * i + 1, LongPaquete))
+					Trozo = Mid(obs, LongPaquete * i + 1, LongPaquete)
 
 					query_Obs = "id_Presupuesto_Pedido = '" & id_Ppto & "'"
 					query_Obs &= ", volante = '" & volante & "'"
