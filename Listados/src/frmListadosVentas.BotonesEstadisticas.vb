@@ -46,7 +46,7 @@ Partial Public Class frmListadosVentas
                         fdesactivar(False)
                     End If
                 End While
-                seleccionado("CmdToolBorrarBusquedaCliente", "")
+                seleccionado("cmd_historicopresupuestos", "")
             End If
         End If
     End Sub
