@@ -169,4 +169,26 @@ Public Class FacturaPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnaDescripcionBorradaSeAvisaYConApostrofoSeGuarda()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Catalogo(bd)
+            Dim f As frmFactura = Abrir(bd, "PRESUPUESTO")
+            Try
+                Ctl(Of Button)(f, "cmdLibre").PerformClick()
+                Dim descripcion As DataGridViewCell = Ctl(Of DataGridView)(f, "gridDetalles").Rows(0).Cells("descripcion")
+                ' A description cleared in the grid holds DBNull.
+                descripcion.Value = DBNull.Value
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM ventas")))
+                Assert.Equal(1, dialogos.Vistos.Count)
+                descripcion.Value = "Cambio d'aceite"
+                Ctl(Of Button)(f, "cmdGuardar").PerformClick()
+                Assert.Equal("Cambio d'aceite", bd.Valor("SELECT descripcion FROM DetallesVentas WHERE numVenta = 1"))
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
 End Class
