@@ -84,4 +84,19 @@ Public Class HistoricoPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnClienteSinCodigoPostalNiDireccionEsIncompletoParaTicketBai()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("INSERT INTO Clientes (Codigo, NIF, Apellidos, DNI, cp, direccion) VALUES (5, 'Ana', 'Pérez', '12345678Z', '48001', 'Calle Mayor 1')")
+            bd.Ejecutar("INSERT INTO Clientes (Codigo, NIF, Apellidos, DNI) VALUES (6, 'Luis', 'Gómez', '12345678Z')")
+            Using f As New frmHistorico(Conexion(bd), Util(bd), "", New PermisosEmpleado.PermisosEmpleado(1, "Ana"), False, False)
+                Assert.False(f.ClienteIncompletoTicketbai(5))
+                Assert.Empty(dialogos.Ventanas)
+                ' The notice opens and is closed without completing the customer.
+                Assert.True(f.ClienteIncompletoTicketbai(6))
+                Assert.Single(dialogos.Ventanas)
+            End Using
+        End Using
+    End Sub
+
 End Class
