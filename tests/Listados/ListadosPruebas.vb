@@ -347,6 +347,35 @@ Public Class ListadosPruebas
     End Sub
 
     <Fact>
+    Public Sub ResumenContableListaFacturasYServiciosConRecargoSinCIF()
+        Using bd As New BaseDatosPrueba()
+            Dim d = Hoy.ToString("yyyy-MM-dd")
+            For Each t In {"Facturas", "Servicios"}
+                bd.Ejecutar("INSERT INTO Cabecera" & t & " (Numero, Fecha, CIF, Nombre, TipoIVA, Contabilizado, Niva) VALUES (1, '" & d & "', NULL, 'Uno', 'General', False, 1)")
+                bd.Ejecutar("INSERT INTO Lineas" & t & " (NumeroFactura, BaseImponible, ImporteIVA, Importe, CuotaIVA, Aux7) VALUES (1, 100, 21, 100, 21, 5.2)")
+            Next
+            Dim l As New Listados.GenerarListado(Conexion(bd)) With {.desde = Hoy, .hasta = Hoy, .tipoVenta = "C"}
+            l.CrearListadoContableFacturasResumido()
+            Assert.Equal({"", "", "", ""}, l.listaResultado.Select(Function(x) x.Texto2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuVentasAbreElHistoricoDePresupuestosConSuInforme()
+        Using bd As New BaseDatosPrueba()
+            Venta(bd, 1, "PRESUPUESTO", Hoy, 10)
+            Dim f As New frmListadosVentas(Conexion(bd), Util(bd), Nothing)
+            Try
+                f.Show()
+                Pulsar(f, "cmd_historicopresupuestos")
+                Assert.Equal("cmd_historicopresupuestos", Visor(Informe()).LocalReport.ReportEmbeddedResource)
+            Finally
+                CerrarVentanas()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProductosDadosDeAltaSeFiltranPorStockYSeOrdenan()
         Using bd As New BaseDatosPrueba()
             Dim d = Hoy.ToString("yyyy-MM-dd")
