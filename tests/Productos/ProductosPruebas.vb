@@ -186,4 +186,16 @@ Public Class ProductosPruebas
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub SoloSeListanLosProveedoresDeLaTienda()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("INSERT INTO proveedores (idproveedor, nombre, tienda) VALUES (1, 'Norte', 1), (2, 'Sur', 2)")
+            Using f As New Productos.frmPrincipal(New ConexionBD.ConexionBD(bd.Conexion, 0, 2), Util(bd), New PermisosEmpleado.PermisosEmpleado("1", ""), False)
+                Invocar(f, "LoadSuppliers")
+                Dim proveedores = CType(Ctl(Of ComboBox)(f, "cbProveedor").DataSource, DataTable)
+                Assert.Equal({"Sur"}, proveedores.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("nombre"))).ToArray())
+            End Using
+        End Using
+    End Sub
 End Class

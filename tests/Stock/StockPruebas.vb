@@ -63,6 +63,33 @@ Public Class StockPruebas
     End Sub
 
     <Fact>
+    Public Sub SoloLaRegularizacionSeNiegaAQuitarMasDelStock()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Producto(bd, 2, "B20", "Bujía", 3, 0)
+            Globals.AppState.Database = Conexion(bd)
+            Globals.AppState.Utilities = Util(bd)
+            ' 1 regularización (salida), 3 entrada: 5 unidades con 3 en stock.
+            For Each modo As Integer In {1, 3}
+                Dim f As New Stock.frmStockBase(modo, "Stock")
+                Try
+                    f.Show()
+                    Escribir(f, "txtCodigo", "B20")
+                    Pulsar(f, "cmdBuscarCodigo")
+                    CierreDialogos.PulsarCelda(Ctl(Of DataGridView)(f, "grid_Stock"), 0)
+                    Escribir(f, "text_Unidades", "5")
+                    dialogos.Vistos.Clear()
+                    Pulsar(f, "cmdAceptar")
+                    Assert.Equal(modo = 1, dialogos.Vistos.Any(Function(v) v.EndsWith("No hay suficiente stock")))
+                    Assert.Equal(modo = 3, dialogos.Vistos.Any(Function(v) v.StartsWith("frmAviso")))
+                Finally
+                    f.Close()
+                End Try
+            Next
+            Globals.AppState.Database = Nothing
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MovimientosAbreYListaElStockDeCadaProducto()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
             bd.Ejecutar("UPDATE configuracion SET NumDecimales = '1', Articulo = 'Artículo'")
@@ -78,6 +105,28 @@ Public Class StockPruebas
                 Pulsar(f, "cmdStock")
                 Assert.Equal(2, Ctl(Of DataGridView)(f, "gridStockActual").Rows.Count)
                 Assert.Equal(FormatNumber(10.5, 1), Ctl(Of Control)(f, "txtTotal").Text)
+            Finally
+                f.Close()
+                Globals.AppState.Database = Nothing
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MovimientosFiltraPorLaCeldaPulsadaTambienEnLaPrimeraFila()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            Globals.AppState.Database = Conexion(bd)
+            Globals.AppState.Utilities = Util(bd)
+            Dim f As Stock.frmMovimientos = Stock.frmMovimientos.Instance()
+            Try
+                f.Show()
+                Dim grid = Ctl(Of DataGridView)(f, "gridStock")
+                grid.Rows.Clear()
+                For Each tipo In {"Entrada", "Consumo", "Entrada"}
+                    grid.Rows(grid.Rows.Add()).Cells("Tipo").Value = tipo
+                Next
+                CierreDialogos.PulsarCelda(grid, 0, grid.Columns("Tipo").Index)
+                Assert.Equal({True, False, True}, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Visible).ToArray())
             Finally
                 f.Close()
                 Globals.AppState.Database = Nothing
