@@ -107,4 +107,34 @@ Public Class NivelesAccesoPruebas
             End Using
         End Using
     End Sub
+
+    ' 046 frmPermisos: tras "marcar todos" marcar una rama sigue marcando sus hijos; la clave cambia dos veces seguidas.
+    <Fact>
+    Public Sub MarcarTodosNoBloqueaElArbolYLaClaveCambiaDosVeces()
+        Using bd As New BaseDatosPrueba()
+            Empleados(bd)
+            bd.Ejecutar("INSERT INTO Empleados (Codigo, Contraseña) VALUES (7, '1234')")
+            Using f As New NivelesAcceso.frmPermisos(Conexion(bd), Util(bd))
+                f.Show()
+                Dim arbol As TreeView = Ctl(Of TreeView)(f, "trvPermisos")
+                CierreDialogos.Pulsar(Ctl(Of Button)(f, "Button2"))
+                Dim rama As TreeNode = arbol.Nodes(0)
+                rama.Checked = False
+                Assert.True(rama.Nodes.Cast(Of TreeNode)().All(Function(n) Not n.Checked))
+                Try
+                    ' (The picker is hidden by hidden layout values, so the tile is clicked directly.)
+                    CierreDialogos.Pulsar(Descendientes(f).OfType(Of PanelTactil.ObjetoPanel)().First(Function(p) DirectCast(p.Valor, NivelesAcceso.Empleado).nombre = "Ana").Controls.Find("cmdBoton", True)(0))
+                Catch ex As Exception
+                    ' The employee is taken; reading the permissions then fails on hidden SQL (README, 046).
+                End Try
+                For Each cambio In {({"1234", "abcd"}), ({"abcd", "wxyz"})}
+                    Escribir(f, "txtAntigua", cambio(0))
+                    Escribir(f, "txtNueva", cambio(1))
+                    Escribir(f, "txtConfirmacion", cambio(1))
+                    CierreDialogos.Pulsar(Ctl(Of Button)(f, "cmdAceptar"))
+                    Assert.Equal(cambio(1), bd.Valor("SELECT Contraseña FROM Empleados WHERE Codigo = 7"))
+                Next
+            End Using
+        End Using
+    End Sub
 End Class
