@@ -98,7 +98,6 @@ Partial Public Class frmListadosGenerales
                     End If
                 Loop
                 _GenerarListado = listadoPropio
-                hilo = hiloPropio
                 ' listaResultado is read only after IsAlive is False, so the worker has finished
                 ' with it. An empty list shows the no-data notice instead of the viewer.
                 If _GenerarListado.listaResultado.Count > 0 Then
@@ -158,7 +157,6 @@ Partial Public Class frmListadosGenerales
                         End If
                     Loop
                     _GenerarListado = listadoPropio
-                    hilo = hiloPropio
                     If _GenerarListado.listaResultado.Count > 0 Then
                         Dim informes As New frmGrafico_Nube
                         informes.tabla = _GenerarListado.listaResultado
@@ -200,7 +198,6 @@ Partial Public Class frmListadosGenerales
                         End If
                     Loop
                     _GenerarListado = listadoPropio
-                    hilo = hiloPropio
                     If _GenerarListado.listaResultado.Count > 0 Then
                         Dim informes As New frmGrafico_Nube
                         informes.tabla = _GenerarListado.listaResultado
@@ -244,7 +241,6 @@ Partial Public Class frmListadosGenerales
                         End If
                     Loop
                     _GenerarListado = listadoPropio
-                    hilo = hiloPropio
                     Dim informes As New frmGrafico_Nube
                     informes.tabla = _GenerarListado.listaResultado
                     informes.ReportViewer1.LocalReport.ReportEmbeddedResource = "Listados.PT_EmpleadosHorario.rdlc"

@@ -59,7 +59,6 @@ Partial Public Class frmPrincipal
                 ' The report opens only after the loop, so the worker has finished filling its
                 ' results before they are read.
                 listadolistados = listadoPropio
-                hilo = hiloPropio
                 mostrarReporte("Caja resumen", "")
             End If
         End If
@@ -96,7 +95,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 Dim GraficoTarifas As New frmGrafico_Nube
                 ' listaResultado is read only here, after the wait loop has seen the worker thread
@@ -147,7 +145,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 Dim GraficoFacturas As New frmGrafico_Nube
                 GraficoFacturas.tabla = listadolistados.listaResultado
@@ -188,7 +185,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 ' This runs only after the wait loop, so any reports the worker writes are
                 ' finished before the viewer opens.
@@ -229,7 +225,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 Dim GraficoAvisos As New frmGrafico_Nube
                 GraficoAvisos.tabla = listadolistados.listaResultado
@@ -287,7 +282,6 @@ Partial Public Class frmPrincipal
                         End If
                     Loop While ejecucion
                     listadolistados = listadoPropio
-                    hilo = hiloPropio
 
                     Dim GraficoVentasPendientes As New frmGrafico_Nube
                     GraficoVentasPendientes.tabla = listadolistados.listaResultado
@@ -326,7 +320,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 ' An empty result opens no report window. The no-data panel is shown and its timer
                 ' started instead.
@@ -375,7 +368,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 ' Runs once the worker has ended, so its data is complete.
                 mostrarReporte("Listado Albaranes", "")
@@ -412,7 +404,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 ' Runs once the worker has ended, so its data is complete.
                 mostrarReporte("Historico facturas", "")
@@ -447,7 +438,6 @@ Partial Public Class frmPrincipal
                     End If
                 Loop While ejecucion
                 listadolistados = listadoPropio
-                hilo = hiloPropio
 
                 ' Runs once the worker has ended, so its data is complete.
                 mostrarReporte("Historico facturas", "")

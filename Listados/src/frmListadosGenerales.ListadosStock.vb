@@ -44,7 +44,6 @@ Partial Public Class frmListadosGenerales
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
                 lstdo = listadoPropio
-                hilo = hiloPropio
                 ' This runs only after the thread has finished, so the listing sees everything
                 ' CrearListadoStock produced.
                 MostrarListado("", "")
@@ -74,7 +73,6 @@ Partial Public Class frmListadosGenerales
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
                 lstdo = listadoPropio
-                hilo = hiloPropio
                 MostrarListado("", "")
             End If
         End If
@@ -102,7 +100,6 @@ Partial Public Class frmListadosGenerales
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
                 lstdo = listadoPropio
-                hilo = hiloPropio
                 MostrarListado("", "")
             End If
         End If
@@ -132,7 +129,6 @@ Partial Public Class frmListadosGenerales
                     If Not vivo Then MostrarEsperando(False)
                 Loop While vivo
                 lstdo = listadoPropio
-                hilo = hiloPropio
                 ' listaResultado is read only once the thread has ended; with no rows the chart
                 ' form is never created.
                 If lstdo.listaResultado.Count > 0 Then
