@@ -565,15 +565,7 @@ Partial Public Class EnviarCorreo
 
         ' cancelado is set only by the Aborted check inside the loop. Every other ending shows the
         ' m72 form instead of the m48 warning.
-        If Not cancelado Then
-            'activamos la espera
-            _waitForm = New Utilidades.frmEspera(m72)
-            _waitForm.Espera_Retardo()
-            _waitForm.Show()
-        Else
-            Dim CadAviso As String = m48
-            Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
-        End If
+        MostrarResultadoEnvio(Not cancelado)
 
 
     End Sub
