@@ -2,7 +2,7 @@ Partial Public Class GenerarListado
 
 #Region "Atributos"
 
-    Private c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Private conexionDatos As ConexionNet
 #End Region
 
 #Region "Métodos públicos"
@@ -22,7 +22,7 @@ Partial Public Class GenerarListado
             sql = "select nombreseccion from seccionserv where codseccion =" & cod
         End If
         Dim dr As DataTableReader
-        dr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        dr = conexionDatos.ConsultaBD_DataTableReader(sql)
         ' Only the first row is read; an unknown code leaves the result empty.
         If dr.Read Then
             ' A NULL name also returns empty text.

@@ -1,5 +1,5 @@
 Partial Public Class ImprimirFacturaVF_T
-    Private c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Private conexionDatos As ConexionNet
 
 #Region "qr"
 
@@ -39,7 +39,7 @@ Partial Public Class ImprimirFacturaVF_T
         ' The chosen table and the invoice number are joined into the query text.
         Dim __cadena As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(97714) & __tabla_referencia &
                                  A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(97767) & p_ID_Factura
-        Using __dtr As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(__cadena)
+        Using __dtr As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(__cadena)
 
         ' Only the first row is read; any further rows are ignored.
         If __dtr.Read = True Then

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Partial Public Class ImprimirFactura_R
 
 #Region "..:: Campos ::.."
-    Dim c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Dim conexionDatos As ConexionNet
     Dim c90cb85ac0f67db1eef2143004d88ca82 As ConexionNet
     Dim ca8ff3efd99f73de014981290f74f5007 As String
     Dim c713cab793dc451289d09bdb909788dbb As String
@@ -44,7 +44,7 @@ Partial Public Class ImprimirFactura_R
         Dim datoCliente5 As String = ""
 
         sql = "" & numero
-        dtr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        dtr = conexionDatos.ConsultaBD_DataTableReader(sql)
         If dtr.Read Then
             fecha = dtr("")
             ' A null amount is stored as 0.
@@ -59,7 +59,7 @@ Partial Public Class ImprimirFactura_R
                 sql = "" & dtr("")
                 ' This reuses dtr, which drops the header reader. The header values are already
                 ' copied at this point.
-                dtr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+                dtr = conexionDatos.ConsultaBD_DataTableReader(sql)
                 If dtr.Read Then
                     nombreCliente = dtr("") & "" & dtr("")
                     datoCliente1 = IIf(IsDBNull(dtr("")), "", dtr(""))
@@ -72,7 +72,7 @@ Partial Public Class ImprimirFactura_R
         End If
 
         sql = "" & numero
-        dtr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        dtr = conexionDatos.ConsultaBD_DataTableReader(sql)
         While dtr.Read
             Dim fila As DataRow = tablaPresupuesto.NewRow
             fila("") = c713cab793dc451289d09bdb909788dbb
@@ -135,7 +135,7 @@ Partial Public Class ImprimirFactura_R
         End Select
 
         sql = "" & campo & "" & numero
-        dtr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        dtr = conexionDatos.ConsultaBD_DataTableReader(sql)
         If dtr.Read Then
             If Not IsDBNull(dtr("")) Then
                 valor = dtr("")

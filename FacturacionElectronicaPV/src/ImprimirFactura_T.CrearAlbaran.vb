@@ -3,7 +3,7 @@ Imports System.Drawing.Printing
 Imports System.Security.Cryptography.X509Certificates
 Imports ComprobacionQR
 Partial Public Class ImprimirFactura_T
-    Dim c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Dim conexionDatos As ConexionNet
     Dim c90cb85ac0f67db1eef2143004d88ca82 As ConexionNet
     Dim ca8ff3efd99f73de014981290f74f5007 As String
     Dim c713cab793dc451289d09bdb909788dbb As String
@@ -21,7 +21,7 @@ Partial Public Class ImprimirFactura_T
     ''' them from any row.
     ''' </summary>
     Public Sub CrearAlbaran(numero As Long)
-        Dim nombreSucursal As String = Principal.ObtenerComprobanteFiscal(c8c325b12392febcfa2a4701dd2b933cf)
+        Dim nombreSucursal As String = Principal.ObtenerComprobanteFiscal(conexionDatos)
 
         Dim sql As String = ""
         ' Runs on the second connection before the adapter fills the table, so the table loaded
@@ -50,7 +50,7 @@ Partial Public Class ImprimirFactura_T
         'datos de cabecera
         sql = ManejoLenguaje.DatosBase64("F3h0nFy5v0j44YzGF9ccuNUm6hokfRNzZXniu9QD7bQ=") & numero
         ' numero is a Long, so only digits and a sign are appended to this SQL.
-        reader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        reader = conexionDatos.ConsultaBD_DataTableReader(sql)
         ' When no header row is found, fechaComp keeps the Date default, totalCargos stays 0 and
         ' all customer texts stay empty. The lines are still read, and the document is still
         ' printed.
@@ -71,7 +71,7 @@ Partial Public Class ImprimirFactura_T
                 sql = ManejoLenguaje.DatosBase64("YlphCkjG53HMyzE/uwZ7/g==") & reader(ManejoLenguaje.DatosBase64("8OHWMyrRDYypHjEnBkJz5A=="))
                 ' This replaces the header reader. fechaComp and totalCargos must be read before
                 ' this line, because the header row is not available afterwards.
-                reader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+                reader = conexionDatos.ConsultaBD_DataTableReader(sql)
                 If reader.Read Then
                     cliente = reader(ManejoLenguaje.DatosBase64("RzARio5x5PhHG7jG09qRpw==")) & ManejoLenguaje.DatosBase64("Mf6hnijAcLvwn06sr20+IQ==") & reader(ManejoLenguaje.DatosBase64("4qEneW+NZ+sIif74BWME5A=="))
                     ' IIf evaluates both branches, so each field is read twice. Only the DBNull
@@ -91,7 +91,7 @@ Partial Public Class ImprimirFactura_T
         sql = ManejoLenguaje.DatosBase64("dnL01Ufy/Q/ybkLv61+RTHlx8cEV1a/2INYTlSuqHrU=") & numero
         ' Each line of the document adds exactly one print row. With no lines, nothing is
         ' inserted, but the labels are still written and the print still runs.
-        reader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        reader = conexionDatos.ConsultaBD_DataTableReader(sql)
         Do While reader.Read
 
             Dim nuevaLinea As DataRow = tabla.NewRow()
@@ -153,26 +153,26 @@ Partial Public Class ImprimirFactura_T
         dataAdapter.Update(tabla)
         ' Each label is translated through the first connection and written through the second
         ' connection as a separate statement. The same closing text ends every statement.
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("v/QoGNWkTy5I9XLSsDlMEg==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg8") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("uEOKqk5tjH9RCTM0mDbkEQ==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg3") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("bJnMTf4wjjyzAguuIzsA5A==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg0") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("0Ddz02XjJVWA/02muBvApg==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg2") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("v8az9HDYi3w9RLfxmBsAzQ==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg5") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("lJ2K6ILC/gR1JEuaxMEDGA==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg4") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("yzc2TBsNrZEJ4QnDtOzNBg==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg1") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("kPh9RQS8btgsvXflAQ/iZw==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg5kzFCGwHbWr4BxC5m0zKUFQ==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("5Wd7hBqDD6HdUh5pQBuAtMBReFwAz4lLhMElksPNm18=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7tjsYcTk3esLuIsinXfoHcg==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("paHm9YrDxJCIaeg1n/4fuurDcPJkcNY5LhY3AfJZzxQ=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg9") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("3ZueeLsIFqz9X51AE4r0+A==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg+") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("tWA6qKYG/UWHcVx0U7KxjQ==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg/j33HAlj/e7I51ReiUc8qxQ==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("3aFjcNydjqjE9vs+ksVadtlUVQIw1GcaxcSMSIRFD7U=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7uzIKvY7mevspuYeDPSdTHg==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("EHy7+F/yZKILVhTir9Lvv7v/x5h3CBda7HNEUL40mU8=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg2Pf2UVfsl+uklYmvC73HuGw==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("dEGTt/eTvZAepdtstAHGIhTnbaL+PavRW3v6LGV9Q0U=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7jPcm+T5AWKl4fnNc9syW1w==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("0wr+ujMnr1BtD4I/gWIPRqPuxTPc/GaFzbimp8+ZM6w=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7YCorpxX3fHgRBAtx9GmV8Q==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("olxc8dRjtZhafk6Zlow0qn9wjTSEzg329a9n5lzdvBM=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(TextosCifrados.Obtener(120128) & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("iRHJeRzaaNI+u/800CWFglacQxlmq1PIg5BGp1GfEkw=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xgol+yqaKSG4QZF6GU8hMrdCg==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("9TlpMFg/2F2QTgECUEsyKG7RisqQ/9F7VDfHzILBDT0=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1XgomMO7sLhV9UIrPMjBQ4jUow==") & Principal.traducirTexto(c8c325b12392febcfa2a4701dd2b933cf, ManejoLenguaje.DatosBase64("WZ/oMnUiOQKU/ulfi4YP3VEQYqJedO5191weNDXROyY=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("v/QoGNWkTy5I9XLSsDlMEg==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg8") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("uEOKqk5tjH9RCTM0mDbkEQ==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg3") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("bJnMTf4wjjyzAguuIzsA5A==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg0") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("0Ddz02XjJVWA/02muBvApg==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg2") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("v8az9HDYi3w9RLfxmBsAzQ==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg5") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("lJ2K6ILC/gR1JEuaxMEDGA==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg4") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("yzc2TBsNrZEJ4QnDtOzNBg==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg1") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("kPh9RQS8btgsvXflAQ/iZw==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg5kzFCGwHbWr4BxC5m0zKUFQ==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("5Wd7hBqDD6HdUh5pQBuAtMBReFwAz4lLhMElksPNm18=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7tjsYcTk3esLuIsinXfoHcg==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("paHm9YrDxJCIaeg1n/4fuurDcPJkcNY5LhY3AfJZzxQ=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg9") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("3ZueeLsIFqz9X51AE4r0+A==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg+") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("tWA6qKYG/UWHcVx0U7KxjQ==")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg/j33HAlj/e7I51ReiUc8qxQ==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("3aFjcNydjqjE9vs+ksVadtlUVQIw1GcaxcSMSIRFD7U=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7uzIKvY7mevspuYeDPSdTHg==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("EHy7+F/yZKILVhTir9Lvv7v/x5h3CBda7HNEUL40mU8=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg2Pf2UVfsl+uklYmvC73HuGw==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("dEGTt/eTvZAepdtstAHGIhTnbaL+PavRW3v6LGV9Q0U=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7jPcm+T5AWKl4fnNc9syW1w==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("0wr+ujMnr1BtD4I/gWIPRqPuxTPc/GaFzbimp8+ZM6w=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xg7YCorpxX3fHgRBAtx9GmV8Q==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("olxc8dRjtZhafk6Zlow0qn9wjTSEzg329a9n5lzdvBM=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(TextosCifrados.Obtener(120128) & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("iRHJeRzaaNI+u/800CWFglacQxlmq1PIg5BGp1GfEkw=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1Xgol+yqaKSG4QZF6GU8hMrdCg==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("9TlpMFg/2F2QTgECUEsyKG7RisqQ/9F7VDfHzILBDT0=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
+        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD(ManejoLenguaje.DatosBase64("bmSMvmaa+DnsyWADb/XCRJkZPGTgdhr+aIiDcppNMG3X5Gstf9LXCXUy+f5C1XgomMO7sLhV9UIrPMjBQ4jUow==") & Principal.traducirTexto(conexionDatos, ManejoLenguaje.DatosBase64("WZ/oMnUiOQKU/ulfi4YP3VEQYqJedO5191weNDXROyY=")) & ManejoLenguaje.DatosBase64("zLDdE5kWXDl1EyEi6Tq64g=="))
         ' Printing comes last, after the rows and all labels are stored.
         c9df504acf99e15c21c151e64ead1c3e2(ManejoLenguaje.DatosBase64("VfIQ1qS+f4CwMbb9Gtm13BUfS4olWygy9rOQ9Vb1Tgc="))
     End Sub

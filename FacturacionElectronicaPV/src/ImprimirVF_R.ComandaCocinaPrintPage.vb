@@ -14,7 +14,7 @@ Partial Public Class ImprimirVF_R
                                  Me.c04afefdc47bb9e6b124b77c86c7f3850 &
                                  A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(107810) &
                                  Me.c51df7c9a2079c88fbb27f1f45cefcd7b
-        Dim lectorPedido As System.Data.DataTableReader = Me.c8c325b12392febcfa2a4701dd2b933cf.
+        Dim lectorPedido As System.Data.DataTableReader = Me.conexionDatos.
             ConsultaBD_DataTableReader(consulta)
         ' Nothing is drawn when the order query returns no row, or when its id is null (read as
         ' -1) or not above zero.
@@ -113,7 +113,7 @@ Partial Public Class ImprimirVF_R
                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                 Dim observaciones As String = ""
                 ' Observations add a row only when the returned text is non-empty.
-                observaciones = Me.ObtenerObservacionesEntrega(Me.c8c325b12392febcfa2a4701dd2b933cf, CLng(Me.c04afefdc47bb9e6b124b77c86c7f3850))
+                observaciones = Me.ObtenerObservacionesEntrega(Me.conexionDatos, CLng(Me.c04afefdc47bb9e6b124b77c86c7f3850))
                 If observaciones.Length > 0 Then
                     cadena = Me.c257f0848397b5422b97f3c383fa7914d(observaciones)
                     posY += altoLinea
@@ -178,7 +178,7 @@ Partial Public Class ImprimirVF_R
                 Me.cf15eccb9baf6fb144e72e1b1eabf63d8 = False
                 Dim columnasTabulacion As Integer = 2
                 Dim lectorConfiguracion As System.Data.DataTableReader =
-                    Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(37830))
+                    Me.conexionDatos.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(37830))
                 ' Without a configuration row every setting keeps its default. No separator row is
                 ' drawn here, lineasFinales stays 0 so no trailing rows are added, and the first
                 ' footer text is used.
@@ -239,7 +239,7 @@ Partial Public Class ImprimirVF_R
                 registroLog &=
                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108113) & Me.obtenerIndiceEnvioCocina(CLng(Me.c04afefdc47bb9e6b124b77c86c7f3850)) &
                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307)
-                Me.c8c325b12392febcfa2a4701dd2b933cf.Insert_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108128), registroLog, "", False, "")
+                Me.conexionDatos.Insert_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108128), registroLog, "", False, "")
 
                 Dim textoAuxiliar1 As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49674)
                 Dim textoAuxiliar2 As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49693)
@@ -267,7 +267,7 @@ Partial Public Class ImprimirVF_R
                                                    Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(21886) &
                                                    aliasTabla & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108468) & Me.c51df7c9a2079c88fbb27f1f45cefcd7b &
                                                    A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102910)
-                    lectorLineas = Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consultaLineas)
+                    lectorLineas = Me.conexionDatos.ConsultaBD_DataTableReader(consultaLineas)
                     Dim cantidadPendiente As Double
                     Dim descripcion As String
                     Dim numeroLinea As Long
@@ -308,7 +308,7 @@ Partial Public Class ImprimirVF_R
                                         A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109065)
 
                                 Dim lectorComentarios As System.Data.DataTableReader =
-                                        Me.c8c325b12392febcfa2a4701dd2b933cf.
+                                        Me.conexionDatos.
                                             ConsultaBD_DataTableReader(consultaComentarios)
                                 ' All comments for the line are loaded before anything is drawn,
                                 ' so the n-th comment can be paired with the n-th unit below. Only
@@ -331,7 +331,7 @@ Partial Public Class ImprimirVF_R
                                 ' the statement text, so O'Neil becomes O''Neil and the quoted
                                 ' literal is not cut short. This insert runs once per line with
                                 ' the full pending quantity, not once per unit.
-                                Me.c8c325b12392febcfa2a4701dd2b933cf.GrabacionBD(
+                                Me.conexionDatos.GrabacionBD(
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108607) & idEnvioCocina &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(4022) & descripcion.Replace("'", "''") & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108853) & CStr(Me.c67549401bae699e488cdc3696b7c29f5).Replace("'", "''") &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108860) & cantidadPendiente & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) &
@@ -353,7 +353,7 @@ Partial Public Class ImprimirVF_R
                                     ' Each pass updates the line with 1, where the single-row path
                                     ' passes the whole pending amount once. After the loop the
                                     ' line has received one update per printed unit.
-                                    Me.c8c325b12392febcfa2a4701dd2b933cf.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(66399),
+                                    Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(66399),
                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109527) & 1 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108551) &
                                             Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108580) &
@@ -417,7 +417,7 @@ Partial Public Class ImprimirVF_R
                                                         ' The comment is marked with this send number after
                                                         ' each printed piece. A comment split into three
                                                         ' pieces issues the same update three times.
-                                                        Me.c8c325b12392febcfa2a4701dd2b933cf.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
+                                                        Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
                                                              A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109281) &
                                                              Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109302) & lectorLineas(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(16196)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108997) & Me.c51df7c9a2079c88fbb27f1f45cefcd7b &
                                                              A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109327) &
@@ -443,7 +443,7 @@ Partial Public Class ImprimirVF_R
                                                     posY += altoLinea
                                                     e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                                                 End If
-                                                Me.c8c325b12392febcfa2a4701dd2b933cf.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
+                                                Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
                                                      A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109281) &
                                                      Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109302) & lectorLineas(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(16196)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108997) & Me.c51df7c9a2079c88fbb27f1f45cefcd7b &
                                                      A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109327) &
@@ -456,14 +456,14 @@ Partial Public Class ImprimirVF_R
                                 ' In the single-row path the line is updated with the whole
                                 ' pending amount, then the history insert runs, then the row is
                                 ' drawn. A negative amount is passed through as it is.
-                                Me.c8c325b12392febcfa2a4701dd2b933cf.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(66399),
+                                Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(66399),
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109527) & cantidadPendiente & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "",
                                     False,
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108551) &
                                     Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108580) & lectorLineas(
                                         A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(16196)) &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109564) & numeroLinea, False, "", "", "", -1L)
-                                Me.c8c325b12392febcfa2a4701dd2b933cf.GrabacionBD(
+                                Me.conexionDatos.GrabacionBD(
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108607) & idEnvioCocina &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(4022) & descripcion.Replace("'", "''") & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108853) & CStr(Me.c67549401bae699e488cdc3696b7c29f5).Replace("'", "''") &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108860) & cantidadPendiente & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) &
@@ -492,7 +492,7 @@ Partial Public Class ImprimirVF_R
                                             Me.c51df7c9a2079c88fbb27f1f45cefcd7b & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109040) & numeroLinea & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(
                                                 109065)
                                     Dim lectorComentarios As System.Data.DataTableReader =
-                                            Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consultaComentarios)
+                                            Me.conexionDatos.ConsultaBD_DataTableReader(consultaComentarios)
                                     While lectorComentarios.Read
                                         Dim comentario As String =
                                                 IIf(IsDBNull(lectorComentarios(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109128))), "",
@@ -524,7 +524,7 @@ Partial Public Class ImprimirVF_R
                                                             posY += altoLinea
                                                             e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                                                         End If
-                                                        Me.c8c325b12392febcfa2a4701dd2b933cf.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207),
+                                                        Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207),
                                                                                                              A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina &
                                                                                                              A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
                                                                                                              A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109281) &
@@ -555,7 +555,7 @@ Partial Public Class ImprimirVF_R
                                                     e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                                                 End If
 
-                                                Me.c8c325b12392febcfa2a4701dd2b933cf.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
+                                                Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109207), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109246) & idEnvioCocina & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
                                                      A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109281) &
                                                      Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109302) & lectorLineas(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(16196)) &
                                                      A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108997) & Me.c51df7c9a2079c88fbb27f1f45cefcd7b &
@@ -600,7 +600,7 @@ Partial Public Class ImprimirVF_R
                 ' The customer row is added only when c232e87f18fad1594db9008eedf8e193d is above
                 ' zero.
                 If Me.c232e87f18fad1594db9008eedf8e193d > 0 Then
-                    nombreCliente = Me.ObtenerNombreClienteXCodigo(Me.c8c325b12392febcfa2a4701dd2b933cf, Me.c232e87f18fad1594db9008eedf8e193d)
+                    nombreCliente = Me.ObtenerNombreClienteXCodigo(Me.conexionDatos, Me.c232e87f18fad1594db9008eedf8e193d)
 
                     ' tipoLinea holds the type of the last line read by the loop above. It keeps
                     ' its initial value when no line was read or the line section was skipped.

@@ -7,7 +7,7 @@ Partial Public Class ImprimirVF_R
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
     Dim cfac023fc71c5fefc26335072f8d9affe As Image
     Dim c35f055a6474a179a6a1e99eeb526373d As Point
-    Private c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Private conexionDatos As ConexionNet
     Dim cb39252f2497bc30b14612f877c3e1765 As Integer
     Dim c5b8dd322f962582f4d21aaa938f3030b As String
     Dim c5d0c393f9e72ffd79513e886a2a4c1a1 As Integer
@@ -75,7 +75,7 @@ Partial Public Class ImprimirVF_R
         Dim dataReaderDim As DataTableReader
         Dim igic_ As String = ""
         ' Only the first row is read. With no row or a null name, the shop name stays empty.
-        dataReaderDim = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select Nombre from Tiendas")
+        dataReaderDim = conexionDatos.ConsultaBD_DataTableReader("select Nombre from Tiendas")
         If dataReaderDim.Read Then
             igic_ = IIf(IsDBNull(dataReaderDim.Item("Nombre")) = True, "", dataReaderDim.Item("Nombre"))
         End If
@@ -153,7 +153,7 @@ Partial Public Class ImprimirVF_R
 
         Dim dataReaderDim As DataTableReader
         Dim igic_ As String = ""
-        dataReaderDim = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select Nombre from Tiendas")
+        dataReaderDim = conexionDatos.ConsultaBD_DataTableReader("select Nombre from Tiendas")
         If dataReaderDim.Read Then
             igic_ = IIf(IsDBNull(dataReaderDim.Item("Nombre")) = True, "", dataReaderDim.Item("Nombre"))
         End If

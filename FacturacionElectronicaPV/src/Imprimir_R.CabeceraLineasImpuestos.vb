@@ -12,7 +12,7 @@ Partial Public Class Imprimir_R
     Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ancho As Integer, ByVal idDocumento As Long, ByVal fecha As Date, ByVal texto1 As String, ByVal texto2 As String, ByVal valorReemplazo As String) As String
         Dim resultado = ""
         resultado += cd019117115b52243aa0e1288d7a27ec0(Chr(Asc("x") - 10) & Chr(Asc("c") + 13) & Chr(Asc("c") - 3), ancho)
-        Dim dto As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader((Chr(Asc("P") - 4) & Chr(Asc("y") - 11) & Chr(Asc("Q") + 16)))
+        Dim dto As DataTableReader = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("P") - 4) & Chr(Asc("y") - 11) & Chr(Asc("Q") + 16)))
         ' Rows that trim to empty are dropped, so blank entries leave no gap.
         While (dto.Read())
             Dim linea As String = cd019117115b52243aa0e1288d7a27ec0(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), ancho)
@@ -25,7 +25,7 @@ Partial Public Class Imprimir_R
         resultado += Chr(13) & Chr(10)
 
         ' Only the first row of each query is used. A DBNull or blank result adds nothing.
-        dto = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader((Chr(Asc("Y") - 3) & Chr(Asc("s") + 4) & Chr(Asc("P") - 47)))
+        dto = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("Y") - 3) & Chr(Asc("s") + 4) & Chr(Asc("P") - 47)))
         If dto.Read() Then
             If Not IsDBNull(dto.Item(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7))) Then
                 Dim string_aux As String = c9dddaf8f060739789da10709d33e071a(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), idDocumento, 2, False, False, False, False)
@@ -34,17 +34,7 @@ Partial Public Class Imprimir_R
                 End If
             End If
         End If
-        dto = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader((Chr(Asc("w") - 41) & Chr(Asc("S") + 5) & Chr(Asc(",") + 23)))
-        If dto.Read() Then
-            If Not IsDBNull(dto.Item(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7))) Then
-                Dim string_aux As String = c9dddaf8f060739789da10709d33e071a(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), idDocumento, 2, False, False, False, False)
-                If string_aux.Trim.Length > 0 Then
-                    resultado += string_aux & Chr(13) & Chr(10)
-                End If
-            End If
-        End If
-
-        dto = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader((Chr(Asc("}") + 7) & Chr(Asc("3") - 16) & Chr(Asc("_") + 26)))
+        dto = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("w") - 41) & Chr(Asc("S") + 5) & Chr(Asc(",") + 23)))
         If dto.Read() Then
             If Not IsDBNull(dto.Item(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7))) Then
                 Dim string_aux As String = c9dddaf8f060739789da10709d33e071a(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), idDocumento, 2, False, False, False, False)
@@ -54,7 +44,17 @@ Partial Public Class Imprimir_R
             End If
         End If
 
-        dto = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader((Chr(Asc("d") + 34) & Chr(Asc("?") - 29) & Chr(Asc("X") + 28) & Chr(Asc("B") - 25) & Chr(Asc("[") - 42) & Chr(Asc("A") - 3) & Chr(Asc("G") - 17) & Chr(Asc("9") + 24) & Chr(Asc("*") + 71)))
+        dto = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("}") + 7) & Chr(Asc("3") - 16) & Chr(Asc("_") + 26)))
+        If dto.Read() Then
+            If Not IsDBNull(dto.Item(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7))) Then
+                Dim string_aux As String = c9dddaf8f060739789da10709d33e071a(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), idDocumento, 2, False, False, False, False)
+                If string_aux.Trim.Length > 0 Then
+                    resultado += string_aux & Chr(13) & Chr(10)
+                End If
+            End If
+        End If
+
+        dto = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("d") + 34) & Chr(Asc("?") - 29) & Chr(Asc("X") + 28) & Chr(Asc("B") - 25) & Chr(Asc("[") - 42) & Chr(Asc("A") - 3) & Chr(Asc("G") - 17) & Chr(Asc("9") + 24) & Chr(Asc("*") + 71)))
         If dto.Read() Then
             If Not IsDBNull(dto.Item(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7))) Then
                 Dim string_aux As String = c9dddaf8f060739789da10709d33e071a(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), idDocumento, 2, False, False, False, False)
@@ -111,7 +111,7 @@ Partial Public Class Imprimir_R
             ' appears three times, columna_camvbia_2 and columna_camvbia_margen twice each.
             ' idDocumento is appended last as a number.
             Dim consulta As String = (Chr(Asc("r") - 7) & Chr(Asc("v") + 29) & Chr(Asc("{") + 1) & Chr(Asc("h") + 9) & Chr(Asc("_") + 15) & Chr(Asc("#") + 44) & Chr(Asc("q") - 6) & Chr(Asc("2") + 67) & Chr(Asc(" ") + 67) & Chr(Asc("d") - 1)) & columna_camvbia_8 & (Chr(Asc("#") + 12) & Chr(Asc("h") - 19) & Chr(Asc("9") + 29) & Chr(Asc("!") + 67) & Chr(Asc("X") - 16) & Chr(Asc("z") - 32) & Chr(Asc("z") + 2)) & columna_camvbia_8 & (Chr(Asc("\") + 1) & Chr(Asc("a") + 13) & Chr(Asc("%") - 18) & Chr(Asc("=") + 38) & Chr(Asc("C") - 41) & Chr(Asc("O") - 3) & Chr(Asc("=") + 33) & Chr(Asc("X") + 5) & Chr(Asc("z") - 40)) & columna_camvbia_2 & (Chr(Asc(" ") + 6) & Chr(Asc("d") - 30) & Chr(Asc(":") - 4) & Chr(Asc("4") + 44) & Chr(Asc("v") + 7) & Chr(Asc("y") - 6) & Chr(Asc("T") + 30) & Chr(Asc("i") - 10) & Chr(Asc(":") + 45) & Chr(Asc("u") - 19)) & columna_camvbia_8 & (Chr(Asc("g") - 5) & Chr(Asc("R") + 9) & Chr(Asc("1") + 3) & Chr(Asc("t") - 21)) & columna_camvbia_margen & (Chr(Asc("w") + 10) & Chr(Asc("x") - 50) & Chr(Asc("=") - 60) & Chr(Asc(":") + 12)) & columna_camvbia_2 & (Chr(Asc("e") + 6) & Chr(Asc("K") - 12) & Chr(Asc("8") + 27) & Chr(Asc("|") - 50) & Chr(Asc("Z") - 7)) & columna_camvbia_margen & (Chr(Asc("w") + 10) & Chr(Asc("x") - 50) & Chr(Asc("=") - 60) & Chr(Asc(":") + 12)) & idDocumento
-            Dim dt2 = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+            Dim dt2 = conexionDatos.ConsultaBD_DataTableReader(consulta)
             Dim porcent As Double
 
             While (dt2.Read())
@@ -240,7 +240,7 @@ Partial Public Class Imprimir_R
     Private Function c362241311091dc3fe7663c6f1867cf3f(ByVal ancho As Integer, ByVal idDocumento As Integer, ByVal decimales As Integer) As String
         Dim resultado = ""
         If (idDocumento > -1) Then
-            Dim dt2 = c8c325b12392febcfa2a4701dd2b933cf.
+            Dim dt2 = conexionDatos.
                 ConsultaBD_DataTableReader((Chr(Asc("j") - 10) & Chr(Asc("Y") + 5) & Chr(Asc("w") - 8) & Chr(Asc("1") + 29) & Chr(Asc("u") - 41) & Chr(Asc("x") - 33) & Chr(Asc("T") - 8) & Chr(Asc("A") + 45) & Chr(Asc("+") + 75) & Chr(Asc("u") + 18) & Chr(Asc("u") - 7) & Chr(Asc("J") - 9) & Chr(Asc("8") - 42) & Chr(Asc("S") + 20) & Chr(Asc("u") - 5) & Chr(Asc("v") - 15) & Chr(Asc("E") - 13) & Chr(Asc("v") + 33) & Chr(Asc("p") + 1) & Chr(Asc("-") - 5) & Chr(Asc(")") - 5) & Chr(Asc("q") + 18) & Chr(Asc("t") - 5)) & idDocumento)
             While (dt2.Read())
 
@@ -318,7 +318,7 @@ Partial Public Class Imprimir_R
         Dim s1 = (Chr(Asc("~") + 29) & Chr(Asc("a") + 21) & Chr(Asc("w") + 21) & Chr(Asc("p") + 17) & Chr(Asc("^") + 27) & Chr(Asc("U") - 39) & Chr(Asc("=") + 8))
         Dim s2 = (Chr(Asc("0") - 30) & Chr(Asc("Q") - 38) & Chr(Asc("B") + 26) & Chr(Asc("~") - 30) & Chr(Asc("y") - 57) & Chr(Asc("d") - 34) & Chr(Asc("=") + 39))
         Dim query = (Chr(Asc("V") - 10) & Chr(Asc("b") - 37) & Chr(Asc("j") + 18) & Chr(Asc("y") + 26) & Chr(Asc("q") + 0) & Chr(Asc("u") + 2) & Chr(Asc("w") + 15) & Chr(Asc("O") + 27) & Chr(Asc("<") + 27) & Chr(Asc("v") + 24)) & idDocumento
-        Dim dt2 = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(query)
+        Dim dt2 = conexionDatos.ConsultaBD_DataTableReader(query)
         While (dt2.Read())
             If dt2.Item(Chr(Asc("x") + 15) & Chr(Asc("B") - 17) & Chr(Asc("]") - 45) & Chr(Asc("Z") + 6) & Chr(Asc("[") + 11) & Chr(Asc("p") - 41)) = "0" Then
                 s1 &= dt2.Item(Chr(Asc("m") + 21) & Chr(Asc("X") - 19) & Chr(Asc("c") - 53) & Chr(Asc("+") + 13) & Chr(Asc("o") + 36))

@@ -19,7 +19,7 @@ Partial Public Class Imprimir_R
         Dim comentarios As String = ""
         Dim consulta As String = "Select comentario1, comentario2, comentario3, comentario4, comentario5 From ParametrosGenerales Where Id_Tienda = " & idTienda
 
-        Dim lector As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        Dim lector As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(consulta)
 
         ' If several rows match, only the last row's text is kept. With no row, comentarios stays
         ' empty and a single blank line is printed.
@@ -71,7 +71,7 @@ Partial Public Class Imprimir_R
         Dim texto As String = ""
         Dim leyenda As String = ""
 
-        Dim lector As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("Select Leyenda From vParametrosFacturacion")
+        Dim lector As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("Select Leyenda From vParametrosFacturacion")
         ' Only the first row is read. With no row the legend stays empty.
         If lector.Read Then
             leyenda = lector("Leyenda")

@@ -13,7 +13,7 @@ Partial Public Class Imprimir_R
         Dim Resultado As String = ""
         Dim ExtractTextoProducto As String = ""
         Dim SQL As String = "Select convert(numeric(18,4),0) as numero, convert(numeric(18,4),0) as valor, P.cod_producto as cod, P.descripcion_producto, P.impuesto_producto from Documentos_Pagos_Detalles PD left join productos P on P.id_producto = PD.id_producto where " & vbCrLf & " PD.serie = '" & Me.LiteralSql(Me.c04afefdc47bb9e6b124b77c86c7f3850) & "' and PD.id_factura = " & Me.ce42650504e894aed8146c62d90bbb869
-        Dim DTCodigoQR As System.Data.DataTableReader = Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(SQL)
+        Dim DTCodigoQR As System.Data.DataTableReader = Me.conexionDatos.ConsultaBD_DataTableReader(SQL)
         ' The header is written only when at least one detail row exists, and only from the first
         ' row.
         If DTCodigoQR.Read() Then
@@ -31,7 +31,7 @@ Partial Public Class Imprimir_R
         ' Unlike the header query, this one also filters on the document type, so it can return
         ' fewer rows.
         SQL = "Select convert(numeric(18,4),0) as numero, PD.id_producto, P.descripcion_producto, convert(numeric(18,2),PD.cantidad) as cantidad from Documentos_Pagos_Detalles PD left join productos P on P.id_producto = PD.id_producto where " & vbCrLf & " PD.serie = '" & Me.LiteralSql(Me.c04afefdc47bb9e6b124b77c86c7f3850) & "' and PD.id_factura = " & Me.ce42650504e894aed8146c62d90bbb869 & " and Cod_Tipo_Documento = '" & Me.LiteralSql(Me.c67549401bae699e488cdc3696b7c29f5) & "'"
-        DTCodigoQR = Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(SQL)
+        DTCodigoQR = Me.conexionDatos.ConsultaBD_DataTableReader(SQL)
         While DTCodigoQR.Read()
             Resultado = Resultado & Me.c51601ca98339c4711dd122e2ffeb2f0a(False, Me.c36f75c4acb04087b3dafe4433aafa177, DTCodigoQR.Item("descripcion_producto"), DTCodigoQR.Item("cantidad")) & vbCrLf
             ' The left join can yield a NULL product id; such lines fall back to product id 1.
@@ -39,7 +39,7 @@ Partial Public Class Imprimir_R
             ' texto is the first 72 characters of the description, or '' when the description is
             ' NULL.
             Dim SQLProducto As String = "SELECT " & vbCrLf & "iif(IsNull(SUBSTRING(P.descripcion_producto," & DTCodigoQR.Item("numero") & ",100000)),'',SUBSTRING(P.descripcion_producto,1,72)) as texto, '" & Me.LiteralSql(Me.c04afefdc47bb9e6b124b77c86c7f3850) & "' as serie, " & Me.c51df7c9a2079c88fbb27f1f45cefcd7b & " as id_procesodt, " & Me.ce42650504e894aed8146c62d90bbb869 & " as id_factura, P.descripcion_producto" & vbCrLf & "FROM productos P where P.id_producto=" & IdProducto & "" & vbCrLf
-            Dim DTProducto As System.Data.DataTableReader = Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(SQLProducto)
+            Dim DTProducto As System.Data.DataTableReader = Me.conexionDatos.ConsultaBD_DataTableReader(SQLProducto)
             While DTProducto.Read()
                 Dim DescripcionCorta As String = IIf(IsDBNull(DTProducto.Item("texto")), "", DTProducto.Item("texto"))
                 Dim DescripcionLarga As String = IIf(IsDBNull(DTProducto.Item("descripcion_producto")), "", DTProducto.Item("descripcion_producto"))

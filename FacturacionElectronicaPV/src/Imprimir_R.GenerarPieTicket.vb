@@ -35,7 +35,7 @@ Partial Public Class Imprimir_R
             If esVale = True Then
                 consultaDetalle = Chr(27) + Chr(33) + CStr(idDocumento) & RSet(CStr(Chr(2)), 50)
             End If
-            lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consultaDetalle)
+            lector = conexionDatos.ConsultaBD_DataTableReader(consultaDetalle)
             Dim cantidad As Double
             Dim cantidadNeta As Double
             Dim cantidadCobrada As Double
@@ -89,7 +89,7 @@ Partial Public Class Imprimir_R
                 consultaDocumento = "SELECT * FROM ExVales WHERE Id_Vales = " & CStr(idDocumento)
             End If
             Dim lectorDocumento As DataTableReader
-            lectorDocumento = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consultaDocumento)
+            lectorDocumento = conexionDatos.ConsultaBD_DataTableReader(consultaDocumento)
             ' If no document row exists, no totals are printed and totalDocumento stays 0 for the
             ' change calculation.
             If lectorDocumento.Read() Then
@@ -204,7 +204,7 @@ Partial Public Class Imprimir_R
                 resultado = resultado & textoCambio & RSet(CStr(Chr(2)), 50)
             End If
             Dim lectorDomicilio As DataTableReader
-            lectorDomicilio = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT DomFisc_Establecimiento,DomFisc_Pais,DomFiscal FROM ExDomiciliosFiscales")
+            lectorDomicilio = conexionDatos.ConsultaBD_DataTableReader("SELECT DomFisc_Establecimiento,DomFisc_Pais,DomFiscal FROM ExDomiciliosFiscales")
             ' The stub is printed only when ExDomiciliosFiscales has at least one row. With no
             ' document it is just two dashed lines.
             If lectorDomicilio.Read Then
@@ -220,7 +220,7 @@ Partial Public Class Imprimir_R
 
         ' The five legends are appended in this fixed order. Each always adds a line end, even
         ' when the parameter row or its text is missing.
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_CE'")
+        lector = conexionDatos.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_CE'")
         If lector.Read Then
             If Not IsDBNull(lector("Empresa_ConLeyenda")) Then
                 leyenda = ReemplazarVariablesLeyenda(lector("Empresa_ConLeyenda"), idDocumento, decimales, esVale, banderaLeyenda, False, False)
@@ -231,7 +231,7 @@ Partial Public Class Imprimir_R
 
         leyenda = ""
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_PROV'")
+        lector = conexionDatos.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_PROV'")
         If lector.Read Then
             If Not IsDBNull(lector("Empresa_ConLeyenda")) Then
                 leyenda = ReemplazarVariablesLeyenda(lector("Empresa_ConLeyenda"), idDocumento, decimales, esVale, banderaLeyenda, False, False)
@@ -242,7 +242,7 @@ Partial Public Class Imprimir_R
 
         leyenda = ""
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_VEN'")
+        lector = conexionDatos.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_VEN'")
         If lector.Read Then
             If Not IsDBNull(lector("Empresa_ConLeyenda")) Then
                 leyenda = ReemplazarVariablesLeyenda(lector("Empresa_ConLeyenda"), idDocumento, decimales, esVale, banderaLeyenda, False, False)
@@ -253,7 +253,7 @@ Partial Public Class Imprimir_R
 
         leyenda = ""
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_REM'")
+        lector = conexionDatos.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_REM'")
         If lector.Read Then
             If Not IsDBNull(lector("Empresa_ConLeyenda")) Then
                 leyenda = ReemplazarVariablesLeyenda(lector("Empresa_ConLeyenda"), idDocumento, decimales, esVale, banderaLeyenda, False, False)
@@ -264,7 +264,7 @@ Partial Public Class Imprimir_R
 
         leyenda = ""
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_CFD'")
+        lector = conexionDatos.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='PreImp_MsgAPieDeDoc_CFD'")
         If lector.Read Then
             If Not IsDBNull(lector("Empresa_ConLeyenda")) Then
                 leyenda = ReemplazarVariablesLeyenda(lector("Empresa_ConLeyenda"), idDocumento, decimales, esVale, banderaLeyenda, False, False)
@@ -275,7 +275,7 @@ Partial Public Class Imprimir_R
 
         If esVale = False Then
             leyenda = ""
-            lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='MsgMarketing_Ticket'")
+            lector = conexionDatos.ConsultaBD_DataTableReader("SELECT * FROM CatParametros WHERE Parametro_Nombre ='MsgMarketing_Ticket'")
             If lector.Read Then
                 If Not IsDBNull(lector("Empresa_ConLeyenda")) Then
                     leyenda = CStr(IIf(IsDBNull(lector("Empresa_ConLeyenda")), "", lector("Empresa_ConLeyenda")))

@@ -3,13 +3,13 @@ Imports System.Drawing.Printing
 Imports Newtonsoft.Json.Linq
 Partial Public Class Imprimir_R
 
-    Private cfac023fc71c5fefc26335072f8d9affe As Image, c8c325b12392febcfa2a4701dd2b933cf As ConexionNet, _
+    Private cfac023fc71c5fefc26335072f8d9affe As Image, conexionDatos As ConexionNet, _
                 cb39252f2497bc30b14612f877c3e1765 As Integer, c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean, ccbcda077360d3ec160628e90560c7bf2 As PictureBox, _
                 c1dd50ecda2d05c81ce1f553fa911df8b As Integer, c221b079498817c80b0a7acb037b3540f As String
 
     Private Function ObtenerValorConsulta() As String
         Dim valor As String = "VALOR_POR_DEFECTO"
-        Dim tabla As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("CONSULTA_VALOR")
+        Dim tabla As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("CONSULTA_VALOR")
         If tabla.Read = True Then
             ' A null column or a missing row both fall back to the default text.
             valor = IIf(IsDBNull(tabla("CAMPO_VALOR")), "VALOR_POR_DEFECTO", tabla("CAMPO_VALOR"))
@@ -57,7 +57,7 @@ Partial Public Class Imprimir_R
     End Sub
     Private Function FacturacionElectronicaActiva() As Boolean
         Dim devolver As Boolean = True
-        Dim Tabla As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT TOP 1 FACTELECTRPV FROM TIENDAS")
+        Dim Tabla As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("SELECT TOP 1 FACTELECTRPV FROM TIENDAS")
         If Tabla.Read = True Then
             ' Only the exact string "False" turns this off. A null value, any other value or no
             ' row leaves it True.
@@ -120,7 +120,7 @@ Partial Public Class Imprimir_R
     Public Function obtenerIndiceEnvioCocina(numpedido As Long) As Integer
         Dim indice As Integer = 1
         Dim qry As String = "SELECT MAX(INDICE) AS INDICE FROM ENVIOSPREPARACIONPEDIDO WHERE NUMPEDIDO = " & numpedido
-        Dim tabla As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(qry)
+        Dim tabla As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(qry)
 
         If tabla.Read = True Then
             If Not IsDBNull(tabla("INDICE")) Then
@@ -136,7 +136,7 @@ Partial Public Class Imprimir_R
     Public Function obtenerIdEnvioCocina(numpedido As Long) As Long
         Dim indice As Integer = 1
         Dim qry As String = "SELECT MAX(ID) AS ID FROM ENVIOSPREPARACIONPEDIDO WHERE NUMPEDIDO = " & numpedido
-        Dim tabla As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(qry)
+        Dim tabla As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(qry)
 
         If tabla.Read = True Then
             If Not IsDBNull(tabla("ID")) Then
@@ -155,7 +155,7 @@ Partial Public Class Imprimir_R
         ' This takes the newest row by FECHAHORA for this zone and terminal. Single quotes are
         ' doubled so the terminal name stays inside the SQL literal.
         Dim query As String = "SELECT TOP 1 SECUENCIA_CORTE FROM ENTORNOS WHERE ZONA = " & zona & " AND TERMINAL = '" & Replace(c221b079498817c80b0a7acb037b3540f, "'", "''") & "' ORDER BY FECHAHORA Desc"
-        Dim tabla As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(query)
+        Dim tabla As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(query)
         Dim nombre As String = ""
         If tabla.Read = True Then
             ' A null column or no matching row gives an empty string, which ImprimirTextoTirilla

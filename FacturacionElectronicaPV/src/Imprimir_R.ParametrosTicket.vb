@@ -86,7 +86,7 @@ Partial Public Class Imprimir_R
         ' Single quotes in the card group are doubled so the text fits inside the SQL literal.
         ' Entero1 holds the document type.
         Dim sql = "select Valor From ParamVenta Where Codigo=104903 and Texto='" & Replace(grupotarjetaTX, "'", "''") & "' and Entero1=" & tipoDocTX
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
 
         If rd.Read Then
             ' A missing row or a null Valor both give 0 copies.
@@ -99,7 +99,7 @@ Partial Public Class Imprimir_R
     Private Function hayAltasDocumentos() As Boolean
         Dim ahora As Boolean = False
 
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select * From TipoDocumento Where AltaPuntoVenta='S'")
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("select * From TipoDocumento Where AltaPuntoVenta='S'")
         ' Only the first row with AltaPuntoVenta='S' is checked, and the result is true only when
         ' its Codigo is "TK".
         If rd.Read Then
@@ -111,7 +111,7 @@ Partial Public Class Imprimir_R
         Else
             ' When no document type is enabled, this enables "TK" as a side effect, so the next
             ' call finds it and returns true.
-            c8c325b12392febcfa2a4701dd2b933cf.GrabacionBD("insert into TipoDocumento (Codigo,Descripcion,AltaPuntoVenta) values ('TK','Ticket','S')")
+            conexionDatos.GrabacionBD("insert into TipoDocumento (Codigo,Descripcion,AltaPuntoVenta) values ('TK','Ticket','S')")
             ahora = True
         End If
         rd.Close()
@@ -160,7 +160,7 @@ Partial Public Class Imprimir_R
         Dim modoTurismo As Boolean = False
 
         Dim q1 = "select valor FROM PARAMVENTA Where CODIGO=51700"
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' Turismo mode is on only when the row exists and Valor equals "27". A missing row leaves
         ' it off.
         If rd.Read Then
@@ -178,7 +178,7 @@ Partial Public Class Imprimir_R
         Dim modoComida As Boolean = False
 
         Dim q1 = "select valor FROM PARAMVENTA Where CODIGO=105273"
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' Comida mode is on only when the row exists and Valor equals "25".
         If rd.Read Then
             If Not IsDBNull(rd("Valor")) Then
@@ -194,7 +194,7 @@ Partial Public Class Imprimir_R
     Private Function microprint() As String
         Dim ruta As String = "C:\SC\Tickets.txt"
         Dim q1 = "select VALTEXTO FROM PARAMETRO Where CODIGO=51807"
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' The built-in path is kept when the row is missing or VALTEXTO is null.
         If rd.Read Then
             If Not IsDBNull(rd("VALTEXTO")) Then
@@ -208,7 +208,7 @@ Partial Public Class Imprimir_R
     Private Function microprintPrefijoNombre() As String
         Dim microprint As String = "Tickets"
         Dim q1 = "select VALTEXTO FROM PARAMETRO Where CODIGO=51942"
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' The default "Tickets" is kept when the row is missing or VALTEXTO is null.
         If rd.Read Then
             If Not IsDBNull(rd("VALTEXTO")) Then
@@ -222,7 +222,7 @@ Partial Public Class Imprimir_R
     Private Function microprintPrefijoNombreComun() As String
         Dim microprint As String = "Tickets"
         Dim q1 = "select VALTEXTO FROM PARAMETRO Where CODIGO=52072"
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' The default "Tickets" is kept when the row is missing or VALTEXTO is null.
         If rd.Read Then
             If Not IsDBNull(rd("VALTEXTO")) Then
@@ -236,7 +236,7 @@ Partial Public Class Imprimir_R
     Private Function DireccionImagenCabeceraTicket() As String
         Dim microprint As String = "Tickets"
         Dim q1 = "select VALTEXTO FROM PARAMETRO Where CODIGO=105370"
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' The default "Tickets" is kept when the row is missing or VALTEXTO is null.
         If rd.Read Then
             If Not IsDBNull(rd("VALTEXTO")) Then
@@ -250,7 +250,7 @@ Partial Public Class Imprimir_R
     Private Function ParamAltaCodigoNomenclador(ByVal codigo As Integer) As String
         Dim ParamAlta As String = ""
         Dim q1 = "select Valor from ParamVenta where Codigo=105500 and Entero1=" & codigo
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         ' A missing row gives "", but a row with a null Valor gives CHR_0_167_A3.
         If rd.Read Then
             ParamAlta = IIf(IsDBNull(rd("Valor")), CHR_0_167_A3, rd("Valor"))
@@ -262,7 +262,7 @@ Partial Public Class Imprimir_R
     Private Function ParamAltaNombreNomenclador(ByVal codigo As Integer) As String
         Dim ParamAlta As String = ""
         Dim q1 = "SELECT Texto   FROM ParamVenta  WHERE Codigo=105604 AND Entero1=" & codigo
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
         If rd.Read Then
             ParamAlta = IIf(IsDBNull(rd("Texto")), "", rd("Texto"))
         End If
@@ -272,7 +272,7 @@ Partial Public Class Imprimir_R
 
     Public Function PonerLineaPropina() As Boolean
         Dim AltaPropinas As Boolean = False
-        Dim rd As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=105702")
+        Dim rd As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=105702")
         ' The row only has to exist; its values are not read.
         If rd.Read Then
             AltaPropinas = True
@@ -287,7 +287,7 @@ Partial Public Class Imprimir_R
         ' Codes of 0 or below never query and return 0. Only the first matching row is used.
         If codigo > 0 Then
             Dim q2 = "select Importe   from RecargoPV r where TipoDocumento='REC PV' And CodigoArticulo=" & codigo
-            Dim dr2 As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q2)
+            Dim dr2 As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q2)
             If dr2.Read Then
                 importeRecargo = IIf(IsDBNull(dr2("Importe")), 0, dr2("Importe"))
             End If
@@ -302,7 +302,7 @@ Partial Public Class Imprimir_R
             ' The inner join means a surcharge with no matching tabla_clau entry yields no row, so
             ' the name stays "RECARGO".
             Dim q2 = "select UPPER(t2.Texto) Texto from RecargoPV r INNER JOIN tabla_clau t2 ON t2.Codigo= r.CodigoArticulo where TipoDocumento='REC PV' And CodigoArticulo=" & codigo
-            Dim dr2 As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q2)
+            Dim dr2 As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q2)
             If dr2.Read Then
                 NombreRecargo = IIf(IsDBNull(dr2("Texto")), "RECARGO", dr2("Texto"))
             End If
@@ -320,7 +320,7 @@ Partial Public Class Imprimir_R
         ' 0 and this default basis.
         CalculoSobre = "Neto por Impuesto"
         importe = 0
-        Dim dr As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(q1)
+        Dim dr As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(q1)
 
         If dr.Read Then
             concepto = IIf(IsDBNull(dr("Texto")), "", dr("Texto"))
@@ -346,19 +346,19 @@ Partial Public Class Imprimir_R
 
         ' Suggestions exist if any of the three codes has a row. Each reader is closed before the
         ' variable is reused.
-        Dim dr As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=106096")
+        Dim dr As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=106096")
         If dr.Read Then
             ExisteSugerencia = True
         End If
         dr.Close()
 
-        dr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=106230")
+        dr = conexionDatos.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=106230")
         If dr.Read Then
             ExisteSugerencia = True
         End If
         dr.Close()
 
-        dr = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=106364")
+        dr = conexionDatos.ConsultaBD_DataTableReader("select * From ParamVenta where Codigo=106364")
         If dr.Read Then
             ExisteSugerencia = True
         End If

@@ -13,7 +13,7 @@ Partial Public Class Imprimir_T
     Private Function c6bd90aaecc63440feac21909aa0a56e2(ByVal anchoTicket As Integer, ByVal idDocumento As Long, ByVal opcion As Integer, ByVal tabla As String) As String
         Dim texto As String = ""
         Dim reader As System.Data.DataTableReader
-        reader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(37830))
+        reader = conexionDatos.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(37830))
         ' Every block below depends on this settings row. Without it nothing is appended, and the
         ' reader is still closed further down.
         If reader.Read Then
@@ -53,7 +53,7 @@ Partial Public Class Imprimir_T
                  & tabla & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(48515) & tabla & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(124537) & tabla & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(48641) _
                  & tabla & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(48684) & idDocumento
 
-                Dim rLibrex As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+                Dim rLibrex As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(consulta)
                 If rLibrex.Read Then
                     fechaHora = Format(IIf(IsDBNull(rLibrex(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(124630))), "", rLibrex(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(124630))), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(48701))
                     ' With And, both sides are evaluated. The document time is added only when its
@@ -93,7 +93,7 @@ Partial Public Class Imprimir_T
             ' When this check is true, a relation row for the document can replace both the prefix
             ' and the printed number.
             If c8bb8a2be804196ee7e54a31d9247f6af() Then
-                Dim rRel As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(101950) & idDocumento)
+                Dim rRel As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(101950) & idDocumento)
                 If rRel.Read Then
                     If Not IsDBNull(rRel(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102049))) Then
                         ' Only type codes 1 to 4 change the prefix. Any other code keeps the

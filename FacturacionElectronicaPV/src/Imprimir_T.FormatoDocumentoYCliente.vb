@@ -23,7 +23,7 @@ Partial Public Class Imprimir_T
 
         'Pintar cabecera del detalle
         texto = c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-        cabecera = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127891) & numDocumento)
+        cabecera = conexionDatos.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127891) & numDocumento)
 
         ' Only the first header row is used. With no row, discount, total, details and payments
         ' are all left out, but the footer, date and observations below are still printed.
@@ -79,7 +79,7 @@ Partial Public Class Imprimir_T
             detalle = c2385320f3f4b27df05c12941b9952d0b(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58875) & c0129ce2a1c2a2bd7a4f82eb83bc4cc5e(), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58886), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58895), ancho)
             consulta = ""
             consulta = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127994) & numDocumento & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(15425)
-            lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+            lector = conexionDatos.ConsultaBD_DataTableReader(consulta)
             Do While lector.Read
                 ' The printed amount is one column minus the other, subtracted before CDbl
                 ' converts it. The same subtraction is used for payments.
@@ -94,7 +94,7 @@ Partial Public Class Imprimir_T
 
             pagos = ""
             consulta = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(128278) & numDocumento & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127765)
-            lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+            lector = conexionDatos.ConsultaBD_DataTableReader(consulta)
             Do While lector.Read
                 importePago = CDbl(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10968)) - lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14838)))
                 If Not IsDBNull(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127862))) Then
@@ -130,7 +130,7 @@ Partial Public Class Imprimir_T
         Loop
         texto += fecha & hora & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
 
-        observaciones = Principal.ObtenerobservacionesAlbaran(c8c325b12392febcfa2a4701dd2b933cf, numDocumento)
+        observaciones = Principal.ObtenerobservacionesAlbaran(conexionDatos, numDocumento)
         ' The three separators and the observation text are added only when observations are not
         ' empty.
         If observaciones.Length > 0 Then
@@ -164,7 +164,7 @@ Partial Public Class Imprimir_T
         Dim linea As String
         Dim posicion As Integer
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        lector = conexionDatos.ConsultaBD_DataTableReader(consulta)
         If lector.Read Then
             linea = CStr(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(57228) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(53577)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(12931) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(63188)))
             texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)

@@ -22,7 +22,7 @@ Partial Public Class Imprimir_T
         Dim drDatos As DataTableReader
 
         'Nombre Fantasía
-        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT Empresa_fantas FROM Configuraciones")
+        drDatos = conexionDatos.ConsultaBD_DataTableReader("SELECT Empresa_fantas FROM Configuraciones")
 
         If drDatos.Read Then
 
@@ -32,7 +32,7 @@ Partial Public Class Imprimir_T
         drDatos.Close()
 
 
-        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT EmpresasID FROM Empresas")
+        drDatos = conexionDatos.ConsultaBD_DataTableReader("SELECT EmpresasID FROM Empresas")
 
         Dim resaltado As Boolean
 
@@ -70,7 +70,7 @@ Partial Public Class Imprimir_T
 
 
         '*********************
-        drDatos = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT m_Total, m_Fec_cancelacion FROM Maestro WHERE Maestro_tipo like 'FT%'  And m_Numero=" & numero)
+        drDatos = conexionDatos.ConsultaBD_DataTableReader("SELECT m_Total, m_Fec_cancelacion FROM Maestro WHERE Maestro_tipo like 'FT%'  And m_Numero=" & numero)
         ' Total and the cancellation date keep these defaults when no row matches numero.
         Dim total As Double = 0
         ' 1900-01-01 means not cancelled: only a later stored date adds the cancellation mark
@@ -197,7 +197,7 @@ Partial Public Class Imprimir_T
     Private Function c0129ce2a1c2a2bd7a4f82eb83bc4cc5e() As String
         Dim clave As String = "CAMBIAR_CLAVE"
 
-        Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("SELECT Config_Facturacion_cancelarUltimo FROM Configuraciones")
+        Dim drConfig As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("SELECT Config_Facturacion_cancelarUltimo FROM Configuraciones")
         If drConfig.Read Then
             If Not IsDBNull(drConfig("Config_Facturacion_cancelarUltimo")) Then
                 clave = drConfig("Config_Facturacion_cancelarUltimo")
@@ -215,7 +215,7 @@ Partial Public Class Imprimir_T
     Private Function cb216c5c22516f8f50c8f37955911c70a(ByVal numero As Long) As Boolean
         Dim tieneChecksum As Boolean = False
         ' se verifica que si tiene integrigy_checksum se imprime, verificacion de cadena
-        Dim drChecksum As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select m_factura_recibo_integrity_checksum from maestro where m_numero=" & numero)
+        Dim drChecksum As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("select m_factura_recibo_integrity_checksum from maestro where m_numero=" & numero)
         If drChecksum.Read Then
             If Not IsDBNull(drChecksum.Item("m_factura_recibo_integrity_checksum")) AndAlso (drChecksum.Item("m_factura_recibo_integrity_checksum") > 0) Then tieneChecksum = True
         End If
@@ -231,7 +231,7 @@ Partial Public Class Imprimir_T
         Dim texto As String = ""
 
         Dim consulta As String = "SELECT Config_Facturacion_pie_factura_1 FROM Configuraciones"
-        Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        Dim drConfig As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(consulta)
         If drConfig.Read Then
             If Not IsDBNull(drConfig("Config_Facturacion_pie_factura_1")) Then
                 texto = drConfig("Config_Facturacion_pie_factura_1")
@@ -248,7 +248,7 @@ Partial Public Class Imprimir_T
         Dim texto As String = ""
 
         Dim consulta As String = "SELECT Config_Facturacion_encabezado_2 FROM Configuraciones"
-        Dim drConfig As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        Dim drConfig As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(consulta)
         If drConfig.Read Then
             If Not IsDBNull(drConfig("Config_Facturacion_encabezado_2")) Then
                 texto = drConfig("Config_Facturacion_encabezado_2")

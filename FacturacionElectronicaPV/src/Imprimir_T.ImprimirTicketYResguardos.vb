@@ -3,7 +3,7 @@ Partial Public Class Imprimir_T
     Dim c04afefdc47bb9e6b124b77c86c7f3850 As String
     Dim c36f75c4acb04087b3dafe4433aafa177 As Integer
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
-    Dim c8c325b12392febcfa2a4701dd2b933cf As ConexionNet
+    Dim conexionDatos As ConexionNet
     Dim cb39252f2497bc30b14612f877c3e1765 As Integer
     Dim cf15eccb9baf6fb144e72e1b1eabf63d8 As Boolean
     Dim c700d683c14e21b0188c0c91a7038be84 As String
@@ -76,14 +76,14 @@ Partial Public Class Imprimir_T
         Dim texto As String = ""
 
         Dim lector As DataTableReader
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select cliente_venta from ventas where id_venta_r=" & c04afefdc47bb9e6b124b77c86c7f3850)
+        lector = conexionDatos.ConsultaBD_DataTableReader("select cliente_venta from ventas where id_venta_r=" & c04afefdc47bb9e6b124b77c86c7f3850)
 
         If lector.Read Then
             clienteVenta = IIf(IsDBNull(lector.Item("cliente_venta")), "", lector.Item("cliente_venta"))
         End If
         lector.Close()
 
-        lector = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select nombre, cif, direccion, localidad, provincia, codpostal, telefono, email from clientes where id_cliente=" & Val(clienteVenta))
+        lector = conexionDatos.ConsultaBD_DataTableReader("select nombre, cif, direccion, localidad, provincia, codpostal, telefono, email from clientes where id_cliente=" & Val(clienteVenta))
 
 
         If lector.Read Then
@@ -154,7 +154,7 @@ Partial Public Class Imprimir_T
 
         Dim lectorFactura As DataTableReader
         ' Abs makes negative totals print without a sign.
-        lectorFactura = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("Select len(Abs(TotalAmount)), FirstIssueDateTime, Abs(totalamount) as TotalAmount, FirstIssueDateTime, InvoiceNumber from tb_Invoice where IDTransaction=" & c04afefdc47bb9e6b124b77c86c7f3850)
+        lectorFactura = conexionDatos.ConsultaBD_DataTableReader("Select len(Abs(TotalAmount)), FirstIssueDateTime, Abs(totalamount) as TotalAmount, FirstIssueDateTime, InvoiceNumber from tb_Invoice where IDTransaction=" & c04afefdc47bb9e6b124b77c86c7f3850)
 
         ' Only the first row is used. With no row, the total stays 0 and the date stays at the
         ' marker.
@@ -358,7 +358,7 @@ Partial Public Class Imprimir_T
     ''' <param name="impresora"></param>
     Private Sub imprimirResguardo(ByVal impresora As String, ByVal texto As String, ByVal numVenta As Long, ByVal secuenciaCorte As String, puerto As String)
         ' When paper cutting is off, two line breaks are added to the end of the text.
-        Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(c8c325b12392febcfa2a4701dd2b933cf)
+        Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(conexionDatos)
         If Not cortePapel Then texto += vbCrLf & vbCrLf
         ' Printer names containing "urovi", in any case, get an extra LF at the end.
         If LCase(impresora).Contains("urovi") Then texto += vbLf
@@ -381,7 +381,7 @@ Partial Public Class Imprimir_T
     Public Sub ImprimirTrabajoTaller(ByVal numCopias As Integer, ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal fechaRecogida As Date, ByVal cliente As String, ByVal telefono As String, ByVal taller As String, ByVal numArreglo As Long, ByVal secuenciaCorte As String, puerto As String)
 
         ' The same end-of-text rules as in imprimirResguardo are applied here inline.
-        Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(c8c325b12392febcfa2a4701dd2b933cf)
+        Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(conexionDatos)
         Dim text As String = c7b3ea603ce819921d982eaccad9e2b74(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
 
         If Not cortePapel Then text += vbCrLf & vbCrLf
@@ -410,7 +410,7 @@ Partial Public Class Imprimir_T
     Public Sub ImprimirAlbaran(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal secuenciaCorte As String, ByVal puerto As String)
 
         Dim drVer As DataTableReader
-        drVer = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader("select * from configuracion")
+        drVer = conexionDatos.ConsultaBD_DataTableReader("select * from configuracion")
         If drVer.Read Then
             ' -1 sets the flag to False and any other value sets it to True. Only the first row is
             ' read, and with no row the flag keeps its previous value.
@@ -419,7 +419,7 @@ Partial Public Class Imprimir_T
         End If
         drVer.Close()
 
-        Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(c8c325b12392febcfa2a4701dd2b933cf)
+        Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(conexionDatos)
 
         ' Header, lines and footer are joined in this order, each using the decimal count from the
         ' field.

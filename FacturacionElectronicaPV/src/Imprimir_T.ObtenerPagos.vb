@@ -22,7 +22,7 @@ Partial Public Class Imprimir_T
             ' Single quotes in tipoPago are doubled so the text stays inside its SQL literal;
             ' renglon is numeric and appended as is.
             Dim sql As String = CadenasCifradas.Obtener(51136) & Replace(tipoPago, "'", "''") & CadenasCifradas.Obtener(36289) & renglon
-            Dim reader As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+            Dim reader As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
             If reader.Read Then
                 If Not IsDBNull(reader.Item(0)) Then
                     total = reader.Item(0)
@@ -51,7 +51,7 @@ Partial Public Class Imprimir_T
         Dim total As Double = 0
         Try
             Dim sql As String = CadenasCifradas.Obtener(51277) & subtipo & CadenasCifradas.Obtener(14603) & renglon
-            Dim reader As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+            Dim reader As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
             If reader.Read Then
                 If Not IsDBNull(reader.Item(0)) Then
                     total = reader.Item(0)
@@ -74,7 +74,7 @@ Partial Public Class Imprimir_T
             'verificamos si no hay efectivo
             If tipoPago.ToLower <> tipo And tipoPago.ToLower <> CadenasCifradas.Obtener(87981) Then Return 0
             Dim sql As String = CadenasCifradas.Obtener(132182) & Replace(tipoPago, "'", "''") & CadenasCifradas.Obtener(36289) & renglon
-            Dim reader As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+            Dim reader As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
             If reader.Read Then
                 If Not IsDBNull(reader.Item(0)) Then
                     total = reader.Item(0)
@@ -98,7 +98,7 @@ Partial Public Class Imprimir_T
         Try
 
             Dim sql As String = CadenasCifradas.Obtener(51534) & renglon
-            Dim reader As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+            Dim reader As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
             If reader.Read Then
                 If Not IsDBNull(reader.Item(0)) Then
                     total = reader.Item(0)
@@ -124,7 +124,7 @@ Partial Public Class Imprimir_T
 
             sql = CadenasCifradas.Obtener(132243) & idPago
 
-            Dim reader As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+            Dim reader As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
             If reader.Read Then
                 ' A null receipt becomes an empty string, which then triggers the fallback to the
                 ' second field.
@@ -142,7 +142,7 @@ Partial Public Class Imprimir_T
 
             sql = CadenasCifradas.Obtener(132375) & idPago
 
-            Dim reader As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+            Dim reader As DataTableReader = conexionDatos.ConsultaBD_DataTableReader(sql)
             If reader.Read Then
                 numRecibo = reader.Item(CadenasCifradas.Obtener(97800))
             End If
