@@ -26,23 +26,23 @@ Partial Public Class ImprimirVF_R
                 Dim posX As Single = 0
                 Dim posY As Single = 0
                 Dim modoImpresion As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(65939)
-                Me.c7cf341fb552d01de62821ceb3f46f529 = Me.c47adc03c5a741a925b441418b47b952c()
-                Me.c8bfa438ad6265d85f87fd3e652a2796d = 16.0F
-                Me.c8bfa438ad6265d85f87fd3e652a2796d = Convert.ToSingle(Me.c8bfa438ad6265d85f87fd3e652a2796d)
+                Me.nombreFuente = Me.c47adc03c5a741a925b441418b47b952c()
+                Me.tamanoFuenteGrande = 16.0F
+                Me.tamanoFuenteGrande = Convert.ToSingle(Me.tamanoFuenteGrande)
                 ' The medium size is read in tenths of a point, so a returned value of 85 becomes
                 ' 8.5 points. The large size is fixed at 16 points.
-                Me.caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(Me.ca67b90ba78000054be9294f4201bd9a8())
-                Me.caaf357d70830c5110a75dec73eea8310 = Me.caaf357d70830c5110a75dec73eea8310 / 10.0F
-                Me.caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(Me.caaf357d70830c5110a75dec73eea8310)
-                Dim fuente As New Font(Me.c7cf341fb552d01de62821ceb3f46f529,
-                                       Me.c8bfa438ad6265d85f87fd3e652a2796d)
-                Dim fuenteMedia As New Font(Me.c7cf341fb552d01de62821ceb3f46f529,
-                                            Me.caaf357d70830c5110a75dec73eea8310) ' font mediano
-                Dim fuenteNegrita As New Font(Me.c7cf341fb552d01de62821ceb3f46f529,
-                                              Me.c8bfa438ad6265d85f87fd3e652a2796d,
+                Me.tamanoFuenteMedia = Convert.ToSingle(Me.ca67b90ba78000054be9294f4201bd9a8())
+                Me.tamanoFuenteMedia = Me.tamanoFuenteMedia / 10.0F
+                Me.tamanoFuenteMedia = Convert.ToSingle(Me.tamanoFuenteMedia)
+                Dim fuente As New Font(Me.nombreFuente,
+                                       Me.tamanoFuenteGrande)
+                Dim fuenteMedia As New Font(Me.nombreFuente,
+                                            Me.tamanoFuenteMedia) ' font mediano
+                Dim fuenteNegrita As New Font(Me.nombreFuente,
+                                              Me.tamanoFuenteGrande,
                                               System.Drawing.FontStyle.Bold)
-                Dim fuenteMediaNegrita As New Font(Me.c7cf341fb552d01de62821ceb3f46f529,
-                                                   Me.caaf357d70830c5110a75dec73eea8310,
+                Dim fuenteMediaNegrita As New Font(Me.nombreFuente,
+                                                   Me.tamanoFuenteMedia,
                                                    System.Drawing.FontStyle.Bold)
                 Dim centrado As New System.Drawing.StringFormat()
                 centrado.Alignment = System.Drawing.StringAlignment.Center
@@ -50,27 +50,27 @@ Partial Public Class ImprimirVF_R
                 ' above 8 to 9 gives 14, and above 9 gives 15. A size of 8.5 advances each row by
                 ' 14.
                 Dim altoLinea As Integer = 10
-                If Me.caaf357d70830c5110a75dec73eea8310 <= 7 Then
+                If Me.tamanoFuenteMedia <= 7 Then
                     altoLinea = 10
-                ElseIf Me.caaf357d70830c5110a75dec73eea8310 > 7 And Me.caaf357d70830c5110a75dec73eea8310 <= 8 Then
+                ElseIf Me.tamanoFuenteMedia > 7 And Me.tamanoFuenteMedia <= 8 Then
                     altoLinea = 12
-                ElseIf Me.caaf357d70830c5110a75dec73eea8310 > 8 And Me.caaf357d70830c5110a75dec73eea8310 <= 9 Then
+                ElseIf Me.tamanoFuenteMedia > 8 And Me.tamanoFuenteMedia <= 9 Then
                     altoLinea = 14
-                ElseIf Me.caaf357d70830c5110a75dec73eea8310 > 9 Then
+                ElseIf Me.tamanoFuenteMedia > 9 Then
                     altoLinea = 15
                 End If
                 ' c36f75c4acb04087b3dafe4433aafa177 is a field, so this subtraction stacks on
                 ' whatever value it already holds. Every call removes another 1 or 3 unless the
                 ' value is set again before printing. The value is the number of characters per
                 ' row used when long comments are cut below.
-                If Me.c7cf341fb552d01de62821ceb3f46f529 = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47618) Then
+                If Me.nombreFuente = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47618) Then
                     Me.c36f75c4acb04087b3dafe4433aafa177 -= 1
                 Else
                     Me.c36f75c4acb04087b3dafe4433aafa177 -= 3
                 End If
                 ' A medium size of 11 or more overrides the subtraction above and fixes the row
                 ' width at 28 characters.
-                If Me.caaf357d70830c5110a75dec73eea8310 >= 11 Then Me.c36f75c4acb04087b3dafe4433aafa177 = 28
+                If Me.tamanoFuenteMedia >= 11 Then Me.c36f75c4acb04087b3dafe4433aafa177 = 28
                 Dim textoLinea As String = ""
                 Dim idEnvioCocina As Integer = 1
                 Dim lectorLineas As System.Data.DataTableReader
@@ -85,7 +85,7 @@ Partial Public Class ImprimirVF_R
                     cadena = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109504)
                     e.Graphics.DrawString(cadena, fuenteNegrita, System.Drawing.Brushes.Black, posX, posY)
                     idEnvioCocina = Me.c95cdf29b18215fc99ecad53e52e32157
-                    posY = Me.c8bfa438ad6265d85f87fd3e652a2796d + altoLinea
+                    posY = Me.tamanoFuenteGrande + altoLinea
                 End If
                 cadena = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(107895) &
                          idEnvioCocina &
@@ -98,7 +98,7 @@ Partial Public Class ImprimirVF_R
                 cadena = Me.c257f0848397b5422b97f3c383fa7914d(etiqueta & Me.c04afefdc47bb9e6b124b77c86c7f3850)
                 ' posY is advanced here by one large-font height plus one row height, e.g.
                 ' 16 + 14 = 30 at a medium size of 8.5.
-                posY += Me.c8bfa438ad6265d85f87fd3e652a2796d + altoLinea
+                posY += Me.tamanoFuenteGrande + altoLinea
                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                 cadena = Me.c257f0848397b5422b97f3c383fa7914d(fechaHora)
                 posY += altoLinea

@@ -13,9 +13,9 @@ Partial Public Class ImprimirVF_R
     Dim c5d0c393f9e72ffd79513e886a2a4c1a1 As Integer
     Dim c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean
     Dim ccbcda077360d3ec160628e90560c7bf2 As PictureBox
-    Dim c7cf341fb552d01de62821ceb3f46f529 As String
-    Dim c8bfa438ad6265d85f87fd3e652a2796d As Single
-    Dim caaf357d70830c5110a75dec73eea8310 As Single
+    Dim nombreFuente As String
+    Dim tamanoFuenteGrande As Single
+    Dim tamanoFuenteMedia As Single
 
 
 #Region "Imprimir"
@@ -25,44 +25,44 @@ Partial Public Class ImprimirVF_R
     ''' the first line already sits one spacing below the top of the page.
     ''' </summary>
     Private Sub ImprimirVenta(ByVal sender As Object, ByVal e As PrintPageEventArgs)
-        c7cf341fb552d01de62821ceb3f46f529 = c47adc03c5a741a925b441418b47b952c()
+        nombreFuente = c47adc03c5a741a925b441418b47b952c()
 
         ' Font sizes are in tenths of a point. 160 gives a 16-point size for fn and fn2, and a
         ' value of 85 from the call below gives 8.5 points for fn1 and fn3.
-        c8bfa438ad6265d85f87fd3e652a2796d = 160
-        c8bfa438ad6265d85f87fd3e652a2796d = c8bfa438ad6265d85f87fd3e652a2796d / 10
-        c8bfa438ad6265d85f87fd3e652a2796d = Convert.ToSingle(c8bfa438ad6265d85f87fd3e652a2796d)
-        caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(cacd3b666ef40f41ed2ddafb2f1e12c79())
-        caaf357d70830c5110a75dec73eea8310 = caaf357d70830c5110a75dec73eea8310 / 10
-        caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(caaf357d70830c5110a75dec73eea8310)
+        tamanoFuenteGrande = 160
+        tamanoFuenteGrande = tamanoFuenteGrande / 10
+        tamanoFuenteGrande = Convert.ToSingle(tamanoFuenteGrande)
+        tamanoFuenteMedia = Convert.ToSingle(cacd3b666ef40f41ed2ddafb2f1e12c79())
+        tamanoFuenteMedia = tamanoFuenteMedia / 10
+        tamanoFuenteMedia = Convert.ToSingle(tamanoFuenteMedia)
 
         Dim x, y As Single
 
         x = 0.0
         y = 0.0
-        Dim fn As New Font(c7cf341fb552d01de62821ceb3f46f529, c8bfa438ad6265d85f87fd3e652a2796d)
-        Dim fn1 As New Font(c7cf341fb552d01de62821ceb3f46f529, caaf357d70830c5110a75dec73eea8310)
-        Dim fn2 As New Font(c7cf341fb552d01de62821ceb3f46f529, c8bfa438ad6265d85f87fd3e652a2796d, FontStyle.Bold)
-        Dim fn3 As New Font(c7cf341fb552d01de62821ceb3f46f529, caaf357d70830c5110a75dec73eea8310, FontStyle.Bold)
+        Dim fn As New Font(nombreFuente, tamanoFuenteGrande)
+        Dim fn1 As New Font(nombreFuente, tamanoFuenteMedia)
+        Dim fn2 As New Font(nombreFuente, tamanoFuenteGrande, FontStyle.Bold)
+        Dim fn3 As New Font(nombreFuente, tamanoFuenteMedia, FontStyle.Bold)
 
         Dim d11 As New StringFormat()
         d11.Alignment = StringAlignment.Center
         Dim miny As Integer = 10
         ' Line spacing follows the small font size. Up to 7 gives 10, up to 8 gives 12, up to 9
         ' gives 14, and above 9 gives 15. For example, 8.5 gives 14.
-        If caaf357d70830c5110a75dec73eea8310 <= 7 Then
+        If tamanoFuenteMedia <= 7 Then
             miny = 10
-        ElseIf caaf357d70830c5110a75dec73eea8310 > 7 And caaf357d70830c5110a75dec73eea8310 <= 8 Then
+        ElseIf tamanoFuenteMedia > 7 And tamanoFuenteMedia <= 8 Then
             miny = 12
-        ElseIf caaf357d70830c5110a75dec73eea8310 > 8 And caaf357d70830c5110a75dec73eea8310 <= 9 Then
+        ElseIf tamanoFuenteMedia > 8 And tamanoFuenteMedia <= 9 Then
             miny = 14
-        ElseIf caaf357d70830c5110a75dec73eea8310 > 9 Then
+        ElseIf tamanoFuenteMedia > 9 Then
             miny = 15
         End If
 
         ' This changes the field itself, not a local copy, so every call lowers the value again by
         ' 1 or 3.
-        If c7cf341fb552d01de62821ceb3f46f529 = "Lucida Console" Then
+        If nombreFuente = "Lucida Console" Then
             c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 1
         Else
             c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 3
@@ -81,10 +81,10 @@ Partial Public Class ImprimirVF_R
         End If
 
         textoAImprimir = "VENTA: "
-        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
+        y = y + tamanoFuenteGrande + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
         textoAImprimir = c871d146ad48fbb04bd957588057c41cf(c36f75c4acb04087b3dafe4433aafa177)
-        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
+        y = y + tamanoFuenteGrande + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
         y = y + miny
 
@@ -105,11 +105,11 @@ Partial Public Class ImprimirVF_R
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
         textoAImprimir = c257f0848397b5422b97f3c383fa7914d(igic_)
-        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny
+        y = y + tamanoFuenteGrande + miny
         e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
         textoAImprimir = "Cliente"
-        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny
+        y = y + tamanoFuenteGrande + miny
         y = y + miny
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
@@ -118,7 +118,7 @@ Partial Public Class ImprimirVF_R
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
         textoAImprimir = c871d146ad48fbb04bd957588057c41cf(c36f75c4acb04087b3dafe4433aafa177)
-        y = y + c8bfa438ad6265d85f87fd3e652a2796d + miny
+        y = y + tamanoFuenteGrande + miny
         e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
 

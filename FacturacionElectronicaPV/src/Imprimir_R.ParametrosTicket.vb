@@ -3,8 +3,8 @@ Imports System.Drawing.Text
 
 Partial Public Class Imprimir_R
     Private cd3c0923b3a8bb3308d861fa05f235977 As String
-    Private c7cf341fb552d01de62821ceb3f46f529 As String
-    Private caaf357d70830c5110a75dec73eea8310 As Single
+    Private nombreFuente As String
+    Private tamanoFuenteMedia As Single
 
 
     Public Function ObtenerFPagoCentrado(ByVal bd As ConexionNet) As Boolean
@@ -394,11 +394,11 @@ Partial Public Class Imprimir_R
             ' Printers whose name contains ticketera get nothing from this method. Only standard
             ' printers are printed to here.
             If Not LCase(cd3c0923b3a8bb3308d861fa05f235977).Contains(ticketera) Then
-                Me.caaf357d70830c5110a75dec73eea8310 = Convert.ToSingle(tamLetra)
+                Me.tamanoFuenteMedia = Convert.ToSingle(tamLetra)
                 ' The size is given in tenths, so "72" becomes a 7.2 point font. Convert.ToSingle
                 ' parses with the current culture.
-                Me.caaf357d70830c5110a75dec73eea8310 /= 10
-                Me.c7cf341fb552d01de62821ceb3f46f529 = nomFuente
+                Me.tamanoFuenteMedia /= 10
+                Me.nombreFuente = nomFuente
                 Dim pd As New PrintDocument()
                 pd.PrinterSettings.PrinterName = Me.cd3c0923b3a8bb3308d861fa05f235977
                 ' StandardPrintController prints without showing the progress dialog.
@@ -427,7 +427,7 @@ Partial Public Class Imprimir_R
             'caracteres de fin de linea en en la impresora térmica
             texto &= CHR_10
         End If
-        Dim font As New Font(c7cf341fb552d01de62821ceb3f46f529, Me.caaf357d70830c5110a75dec73eea8310)
+        Dim font As New Font(nombreFuente, Me.tamanoFuenteMedia)
         ' HasMorePages is never set, so exactly one page is printed, with the text drawn at the
         ' top-left corner.
         e.Graphics.DrawString(texto, font, Brushes.Black, 0, 0)
