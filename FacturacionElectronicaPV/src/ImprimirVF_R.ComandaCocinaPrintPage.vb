@@ -59,18 +59,18 @@ Partial Public Class ImprimirVF_R
                 ElseIf Me.tamanoFuenteMedia > 9 Then
                     altoLinea = 15
                 End If
-                ' c36f75c4acb04087b3dafe4433aafa177 is a field, so this subtraction stacks on
+                ' caracteresPorLinea is a field, so this subtraction stacks on
                 ' whatever value it already holds. Every call removes another 1 or 3 unless the
                 ' value is set again before printing. The value is the number of characters per
                 ' row used when long comments are cut below.
                 If Me.nombreFuente = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47618) Then
-                    Me.c36f75c4acb04087b3dafe4433aafa177 -= 1
+                    Me.caracteresPorLinea -= 1
                 Else
-                    Me.c36f75c4acb04087b3dafe4433aafa177 -= 3
+                    Me.caracteresPorLinea -= 3
                 End If
                 ' A medium size of 11 or more overrides the subtraction above and fixes the row
                 ' width at 28 characters.
-                If Me.tamanoFuenteMedia >= 11 Then Me.c36f75c4acb04087b3dafe4433aafa177 = 28
+                If Me.tamanoFuenteMedia >= 11 Then Me.caracteresPorLinea = 28
                 Dim textoLinea As String = ""
                 Dim idEnvioCocina As Integer = 1
                 Dim lectorLineas As System.Data.DataTableReader
@@ -193,7 +193,7 @@ Partial Public Class ImprimirVF_R
                     ' Only -1 in this column sets the flag. Any other value, 1 included, leaves it
                     ' False.
                     If lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49365)) = -1 And
-                       Me.c36f75c4acb04087b3dafe4433aafa177 >= 32 Then
+                       Me.caracteresPorLinea >= 32 Then
                         Me.cf15eccb9baf6fb144e72e1b1eabf63d8 = True
                     End If
                     opcionTerminal4 = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49390))
@@ -206,7 +206,7 @@ Partial Public Class ImprimirVF_R
                     lineasFinales = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49528))
                     usaPieAlternativo = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49559))
                     formatoCompleto = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49604))
-                    cadena = Me.c871d146ad48fbb04bd957588057c41cf(Me.c36f75c4acb04087b3dafe4433aafa177)
+                    cadena = Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea)
                     posY += altoLinea
                     e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
 
@@ -362,7 +362,7 @@ Partial Public Class ImprimirVF_R
                                     ' signo is passed as the quantity, so each row shows 1 or -1
                                     ' rather than the total.
                                     cadena = Me.c51601ca98339c4711dd122e2ffeb2f0a(formatoCompleto,
-                                                                                   Me.c36f75c4acb04087b3dafe4433aafa177,
+                                                                                   Me.caracteresPorLinea,
                                                                                    signo,
                                                                                    descripcion)
                                     posY += altoLinea
@@ -396,18 +396,18 @@ Partial Public Class ImprimirVF_R
                                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
                                                     If textoLinea.Length > 0 Then
                                                         ' Long text is cut into rows of
-                                                        ' c36f75c4acb04087b3dafe4433aafa177 characters with
+                                                        ' caracteresPorLinea characters with
                                                         ' Mid, which counts from 1. A 60-character text with
                                                         ' width 28 prints rows starting at 1, 29 and 57,
                                                         ' holding 28, 28 and 4 characters. The width must be
                                                         ' above zero, or the position never advances.
-                                                        If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
+                                                        If textoLinea.Length > Me.caracteresPorLinea Then
                                                             Dim posicion As Integer = 1
                                                             While posicion <= textoLinea.Length
-                                                                cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
+                                                                cadena = Mid(textoLinea, posicion, Me.caracteresPorLinea)
                                                                 posY += altoLinea
                                                                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
-                                                                posicion += Me.c36f75c4acb04087b3dafe4433aafa177
+                                                                posicion += Me.caracteresPorLinea
                                                             End While
                                                         Else
                                                             cadena = textoLinea
@@ -430,13 +430,13 @@ Partial Public Class ImprimirVF_R
                                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109594) & comentarioUnidad &
                                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
                                             If textoLinea.Length > 0 Then
-                                                If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
+                                                If textoLinea.Length > Me.caracteresPorLinea Then
                                                     Dim posicion As Integer = 1
                                                     While posicion <= textoLinea.Length
-                                                        cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
+                                                        cadena = Mid(textoLinea, posicion, Me.caracteresPorLinea)
                                                         posY += altoLinea
                                                         e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
-                                                        posicion += Me.c36f75c4acb04087b3dafe4433aafa177
+                                                        posicion += Me.caracteresPorLinea
                                                     End While
                                                 Else
                                                     cadena = textoLinea
@@ -471,7 +471,7 @@ Partial Public Class ImprimirVF_R
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) & Me.c51df7c9a2079c88fbb27f1f45cefcd7b &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) & numeroLinea & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(4391))
                                 cadena = Me.c51601ca98339c4711dd122e2ffeb2f0a(formatoCompleto,
-                                                                               Me.c36f75c4acb04087b3dafe4433aafa177,
+                                                                               Me.caracteresPorLinea,
                                                                                cantidadPendiente,
                                                                                descripcion)
 
@@ -511,13 +511,13 @@ Partial Public Class ImprimirVF_R
                                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109594) & parte &
                                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
                                                     If textoLinea.Length > 0 Then
-                                                        If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
+                                                        If textoLinea.Length > Me.caracteresPorLinea Then
                                                             Dim posicion As Integer = 1
                                                             While posicion <= textoLinea.Length
-                                                                cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
+                                                                cadena = Mid(textoLinea, posicion, Me.caracteresPorLinea)
                                                                 posY += altoLinea
                                                                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
-                                                                posicion += Me.c36f75c4acb04087b3dafe4433aafa177
+                                                                posicion += Me.caracteresPorLinea
                                                             End While
                                                         Else
                                                             cadena = textoLinea
@@ -541,13 +541,13 @@ Partial Public Class ImprimirVF_R
                                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109594) & comentario & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(
                                                         50067)
                                             If textoLinea.Length > 0 Then
-                                                If textoLinea.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
+                                                If textoLinea.Length > Me.caracteresPorLinea Then
                                                     Dim posicion As Integer = 1
                                                     While posicion <= textoLinea.Length
-                                                        cadena = Mid(textoLinea, posicion, Me.c36f75c4acb04087b3dafe4433aafa177)
+                                                        cadena = Mid(textoLinea, posicion, Me.caracteresPorLinea)
                                                         posY += altoLinea
                                                         e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
-                                                        posicion += Me.c36f75c4acb04087b3dafe4433aafa177
+                                                        posicion += Me.caracteresPorLinea
                                                     End While
                                                 Else
                                                     cadena = textoLinea
@@ -585,7 +585,7 @@ Partial Public Class ImprimirVF_R
                         textoPie = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50200)
                     End If
                     cadena = Me.c8dca2e82d79f20fc7b0698676f815d4e(formatoCompleto,
-                                                                   Me.c36f75c4acb04087b3dafe4433aafa177,
+                                                                   Me.caracteresPorLinea,
                                                                    A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50354),
                                                                    textoPie,
                                                                    A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50359),
@@ -649,7 +649,7 @@ Partial Public Class ImprimirVF_R
                     e.Graphics.DrawString(cadena, fuenteMedia, System.Drawing.Brushes.Black, posX, posY)
                 End If
 
-                cadena = Me.c871d146ad48fbb04bd957588057c41cf(Me.c36f75c4acb04087b3dafe4433aafa177)
+                cadena = Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea)
                 posY += altoLinea
                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                 ' lineasFinales rows are drawn with a yellow brush after the closing separator,

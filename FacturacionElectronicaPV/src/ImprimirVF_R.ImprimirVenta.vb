@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 Partial Public Class ImprimirVF_R
     Dim c49ac87b6a4912aeebe4a49d0aaae9404 As String
     Dim cddaa45dd4d50eb06eb12e0adbb331a70 As String
-    Dim c36f75c4acb04087b3dafe4433aafa177 As Integer
+    Dim caracteresPorLinea As Integer
     Dim cf2e2dcd7a456657d97c854e01868580a As String
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
     Dim cfac023fc71c5fefc26335072f8d9affe As Image
@@ -63,9 +63,9 @@ Partial Public Class ImprimirVF_R
         ' This changes the field itself, not a local copy, so every call lowers the value again by
         ' 1 or 3.
         If nombreFuente = "Lucida Console" Then
-            c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 1
+            caracteresPorLinea = caracteresPorLinea - 1
         Else
-            c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 3
+            caracteresPorLinea = caracteresPorLinea - 3
         End If
 
 
@@ -83,7 +83,7 @@ Partial Public Class ImprimirVF_R
         textoAImprimir = "VENTA: "
         y = y + tamanoFuenteGrande + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
-        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(c36f75c4acb04087b3dafe4433aafa177)
+        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(caracteresPorLinea)
         y = y + tamanoFuenteGrande + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
         y = y + miny
@@ -117,7 +117,7 @@ Partial Public Class ImprimirVF_R
         y = y + miny
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
-        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(c36f75c4acb04087b3dafe4433aafa177)
+        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(caracteresPorLinea)
         y = y + tamanoFuenteGrande + miny
         e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 

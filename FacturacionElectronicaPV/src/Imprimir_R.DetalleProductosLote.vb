@@ -7,7 +7,7 @@ Partial Public Class Imprimir_R
     Private c67549401bae699e488cdc3696b7c29f5 As String
     Private c608eefc0dcfd66ef02107a44805938ef As String
     Private c04afefdc47bb9e6b124b77c86c7f3850 As String
-    Private c36f75c4acb04087b3dafe4433aafa177 As Integer
+    Private caracteresPorLinea As Integer
 
     Private Function c74c894cf16a49a0b4076a0d5b4d93fa4() As String
         Dim Resultado As String = ""
@@ -24,7 +24,7 @@ Partial Public Class Imprimir_R
             Resultado = Resultado & Me.c257f0848397b5422b97f3c383fa7914d(Fecha & Me.c04afefdc47bb9e6b124b77c86c7f3850) & ";" & Me.c257f0848397b5422b97f3c383fa7914d(FechaProceso) & vbCrLf
             Resultado &= "   <codigo> " & DTCodigoQR.Item("cod") & vbCrLf
             Resultado &= "   <descripcion> " & DTCodigoQR.Item("descripcion_producto") & ";" & Me.c608eefc0dcfd66ef02107a44805938ef & vbCrLf
-            Resultado = Resultado & Me.c871d146ad48fbb04bd957588057c41cf(Me.c36f75c4acb04087b3dafe4433aafa177) & vbCrLf
+            Resultado = Resultado & Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea) & vbCrLf
         End If
         ' The reader is closed before the variable is reused for the next query.
         DTCodigoQR.Close()
@@ -33,7 +33,7 @@ Partial Public Class Imprimir_R
         SQL = "Select convert(numeric(18,4),0) as numero, PD.id_producto, P.descripcion_producto, convert(numeric(18,2),PD.cantidad) as cantidad from Documentos_Pagos_Detalles PD left join productos P on P.id_producto = PD.id_producto where " & vbCrLf & " PD.serie = '" & Me.LiteralSql(Me.c04afefdc47bb9e6b124b77c86c7f3850) & "' and PD.id_factura = " & Me.ce42650504e894aed8146c62d90bbb869 & " and Cod_Tipo_Documento = '" & Me.LiteralSql(Me.c67549401bae699e488cdc3696b7c29f5) & "'"
         DTCodigoQR = Me.conexionDatos.ConsultaBD_DataTableReader(SQL)
         While DTCodigoQR.Read()
-            Resultado = Resultado & Me.c51601ca98339c4711dd122e2ffeb2f0a(False, Me.c36f75c4acb04087b3dafe4433aafa177, DTCodigoQR.Item("descripcion_producto"), DTCodigoQR.Item("cantidad")) & vbCrLf
+            Resultado = Resultado & Me.c51601ca98339c4711dd122e2ffeb2f0a(False, Me.caracteresPorLinea, DTCodigoQR.Item("descripcion_producto"), DTCodigoQR.Item("cantidad")) & vbCrLf
             ' The left join can yield a NULL product id; such lines fall back to product id 1.
             Dim IdProducto As Long = IIf(IsDBNull(DTCodigoQR.Item("id_producto")), 1, DTCodigoQR.Item("id_producto"))
             ' texto is the first 72 characters of the description, or '' when the description is
@@ -45,14 +45,14 @@ Partial Public Class Imprimir_R
                 Dim DescripcionLarga As String = IIf(IsDBNull(DTProducto.Item("descripcion_producto")), "", DTProducto.Item("descripcion_producto"))
                 ExtractTextoProducto = "Lote: " & DescripcionCorta
                 If ExtractTextoProducto.Length > 0 Then
-                    If ExtractTextoProducto.Length > Me.c36f75c4acb04087b3dafe4433aafa177 Then
+                    If ExtractTextoProducto.Length > Me.caracteresPorLinea Then
                         ' Wraps the lot text into chunks of the printer width; for a width of 40
                         ' and a text of 90 characters, chunks start at 1, 41 and 81 and hold 40,
                         ' 40 and 10 characters.
-                        For i As Integer = 1 To ExtractTextoProducto.Length Step Me.c36f75c4acb04087b3dafe4433aafa177
+                        For i As Integer = 1 To ExtractTextoProducto.Length Step Me.caracteresPorLinea
                             ' Mid returns only what remains, so the last chunk may be shorter than
                             ' the width.
-                            Resultado = Resultado + Mid(ExtractTextoProducto, i, Me.c36f75c4acb04087b3dafe4433aafa177) + vbCrLf
+                            Resultado = Resultado + Mid(ExtractTextoProducto, i, Me.caracteresPorLinea) + vbCrLf
                         Next
                     Else
                         Resultado = Resultado & ExtractTextoProducto & vbCrLf
@@ -62,7 +62,7 @@ Partial Public Class Imprimir_R
             DTProducto.Close()
         End While
         DTCodigoQR.Close()
-        Resultado = Resultado + Me.c871d146ad48fbb04bd957588057c41cf(Me.c36f75c4acb04087b3dafe4433aafa177) & vbCrLf
+        Resultado = Resultado + Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea) & vbCrLf
         Return Resultado
     End Function
 

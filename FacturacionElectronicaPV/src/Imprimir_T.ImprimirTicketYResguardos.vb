@@ -1,7 +1,7 @@
 Partial Public Class Imprimir_T
 
     Dim c04afefdc47bb9e6b124b77c86c7f3850 As String
-    Dim c36f75c4acb04087b3dafe4433aafa177 As Integer
+    Dim caracteresPorLinea As Integer
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
     Dim conexionDatos As ConexionNet
     Dim cb39252f2497bc30b14612f877c3e1765 As Integer
@@ -67,9 +67,9 @@ Partial Public Class Imprimir_T
         ' Narrows the field value that is passed with the QR text below: by 1 for MS Serif and by
         ' 3 for any other font. The field itself is changed, not a local copy.
         If nombreFuente = "MS Serif" Then
-            c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 1
+            caracteresPorLinea = caracteresPorLinea - 1
         Else
-            c36f75c4acb04087b3dafe4433aafa177 = c36f75c4acb04087b3dafe4433aafa177 - 3
+            caracteresPorLinea = caracteresPorLinea - 3
         End If
 
         Dim clienteVenta As String = ""
@@ -232,7 +232,7 @@ Partial Public Class Imprimir_T
             e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY, formatoCentro)
         Else
             ' The result may span several lines separated by Chr(13).
-            Dim textoLineas As String = c8d92dbc11ea1b4d77020e097ef8a0629(c36f75c4acb04087b3dafe4433aafa177, textoQR)
+            Dim textoLineas As String = c8d92dbc11ea1b4d77020e097ef8a0629(caracteresPorLinea, textoQR)
             texto = c257f0848397b5422b97f3c383fa7914d(textoLineas)
             If texto.Length > 0 Then
                 posX = e.PageSettings.PrintableArea.Width / 2
