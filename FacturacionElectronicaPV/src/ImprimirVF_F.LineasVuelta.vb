@@ -1,6 +1,6 @@
 Partial Public Class ImprimirVF_F
 
-    Private cb39252f2497bc30b14612f877c3e1765 As Integer
+    Private decimalesImpresion As Integer
 
     Private Function crIniLineVuelta(ByVal c_st As Integer, ByVal PuntosVuelta As String, ByVal texto As String, ByVal espacios As String) As String
         While Len(espacios) < 10
@@ -27,7 +27,7 @@ Partial Public Class ImprimirVF_F
         Dim linea As String = ""
         Dim cant_lineas As Integer = 16
         ' When this field is 0, the quantity column is 14 characters wide instead of 16.
-        If cb39252f2497bc30b14612f877c3e1765 = 0 Then
+        If decimalesImpresion = 0 Then
             cant_lineas = 14
         End If
 

@@ -54,7 +54,7 @@ Partial Public Class ImprimirVF_R
     Private Function FormatearLineaProducto(ByVal presentacion As Boolean, ancho As Integer, cantidad As String, descripcion As String, precio As String, importe As String, mostrarPrecio As Boolean, Optional conSaltoLinea As Boolean = False) As String
         Dim resultado As String = ""
         Dim largoCantidad = 12
-        If cb39252f2497bc30b14612f877c3e1765 = 0 Then
+        If decimalesImpresion = 0 Then
             largoCantidad = 10
         End If
         While (Len(importe) < largoCantidad)
@@ -327,7 +327,7 @@ Partial Public Class ImprimirVF_R
     Private Function FormatearLineaItem(ByVal presentacion As Boolean, ancho As Integer, cantidad As String, descripcion As String, precio As String, importe As String, mostrarPrecio As Boolean) As String
         Dim resultado As String = ""
         Dim largoCantidad = 12
-        If cb39252f2497bc30b14612f877c3e1765 = 0 Then
+        If decimalesImpresion = 0 Then
             largoCantidad = 10
         End If
         While (Len(importe) < largoCantidad)

@@ -8,7 +8,7 @@ Partial Public Class ImprimirVF_R
     Dim cfac023fc71c5fefc26335072f8d9affe As Image
     Dim c35f055a6474a179a6a1e99eeb526373d As Point
     Private conexionDatos As ConexionNet
-    Dim cb39252f2497bc30b14612f877c3e1765 As Integer
+    Dim decimalesImpresion As Integer
     Dim c5b8dd322f962582f4d21aaa938f3030b As String
     Dim c5d0c393f9e72ffd79513e886a2a4c1a1 As Integer
     Dim c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean
@@ -192,7 +192,7 @@ Partial Public Class ImprimirVF_R
         ' send routine.
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, albaran, entrega, cambio)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, Abono, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
 
         If es_generico = False Then
             ' VB does not process escape sequences, so this appends the four literal characters
@@ -230,7 +230,7 @@ Partial Public Class ImprimirVF_R
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
 
-        Dim str_print As String = c7d2b042e8eb1c6cffce6cc9b59fdadbd(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765) & c362241311091dc3fe7663c6f1867cf3f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765) & cffb5f0587a83c4d71c6ac2db64d4b740(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, entrega, cambio)
+        Dim str_print As String = c7d2b042e8eb1c6cffce6cc9b59fdadbd(numCaracteres, numVenta, decimalesImpresion) & c362241311091dc3fe7663c6f1867cf3f(numCaracteres, numVenta, decimalesImpresion) & cffb5f0587a83c4d71c6ac2db64d4b740(numCaracteres, numVenta, decimalesImpresion, entrega, cambio)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -250,7 +250,7 @@ Partial Public Class ImprimirVF_R
         Dim es_generico As Boolean
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, decimalesImpresion, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -268,7 +268,7 @@ Partial Public Class ImprimirVF_R
 
         ' The header, the product lines and the footer are joined in that order into one raw
         ' string.
-        Dim str_print As String = c7b722cf86107dc5d5c9d4900a4c66115(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Temporal) & c147e975d4a6c783f571e7fd1ad0f9dec(numCaracteres, ListaProductosTicket) & ce4cd1e8d52b771e8c1c559f23eee1b1a(numCaracteres)
+        Dim str_print As String = c7b722cf86107dc5d5c9d4900a4c66115(numCaracteres, numVenta, decimalesImpresion, Temporal) & c147e975d4a6c783f571e7fd1ad0f9dec(numCaracteres, ListaProductosTicket) & ce4cd1e8d52b771e8c1c559f23eee1b1a(numCaracteres)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -397,7 +397,7 @@ Partial Public Class ImprimirVF_R
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, True) & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, False, True) & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"

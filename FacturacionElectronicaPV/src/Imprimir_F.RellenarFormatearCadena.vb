@@ -8,7 +8,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Data.SqlClient
 
 Partial Public Class Imprimir_F
-    Private cb39252f2497bc30b14612f877c3e1765 As Integer
+    Private decimalesImpresion As Integer
 
 
     ''' <summary>
@@ -44,7 +44,7 @@ Partial Public Class Imprimir_F
         Dim Retorno As String = ""
         Dim CantPRefijoPan As Integer = 16
         ' When the field is zero, Palabra3 gets 14 positions instead of 16.
-        If cb39252f2497bc30b14612f877c3e1765 = 0 Then
+        If decimalesImpresion = 0 Then
             CantPRefijoPan = 14
         End If
 

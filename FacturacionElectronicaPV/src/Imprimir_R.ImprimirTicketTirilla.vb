@@ -4,7 +4,7 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class Imprimir_R
 
     Private cfac023fc71c5fefc26335072f8d9affe As Image, conexionDatos As ConexionNet, _
-                cb39252f2497bc30b14612f877c3e1765 As Integer, c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean, ccbcda077360d3ec160628e90560c7bf2 As PictureBox, _
+                decimalesImpresion As Integer, c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean, ccbcda077360d3ec160628e90560c7bf2 As PictureBox, _
                 c1dd50ecda2d05c81ce1f553fa911df8b As Integer, c221b079498817c80b0a7acb037b3540f As String
 
     Private Function ObtenerValorConsulta() As String
@@ -100,9 +100,9 @@ Partial Public Class Imprimir_R
         '*******************************************************************************************************
         Dim es_no_fiscal As Boolean = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim datosTicket As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, False) _
-                                  & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, False) _
-                                  & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, Abono, albaran, entrega, cambio)
+        Dim datosTicket As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, Abono, False) _
+                                  & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, Abono, False) _
+                                  & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
 
         If Not es_no_fiscal Then
             datosTicket = datosTicket & vbNewLine & "Total Iva incluido"

@@ -127,13 +127,13 @@ Partial Public Class Imprimir_R
         Dim grupoTarjeta = "TK"
         If esPreticket Then
             grupoTarjeta = "PT"
-            cadena = ImprimirTicket_PrefacturaNue(longLinea, numVenta, cb39252f2497bc30b14612f877c3e1765, grupoTarjeta, entrega, cambio, valSubtotal, valImpuesto, valrecargo, valdescuento)
+            cadena = ImprimirTicket_PrefacturaNue(longLinea, numVenta, decimalesImpresion, grupoTarjeta, entrega, cambio, valSubtotal, valImpuesto, valrecargo, valdescuento)
 
         Else
             longLinea = 50
             ' The invoice is the header text followed by the closing text. Subtotal, tax,
             ' surcharge and discount are passed only on the pre-ticket path.
-            cadena = ImprimirFacturaA4_PrefacturaNue(longLinea, numVenta, cb39252f2497bc30b14612f877c3e1765, grupoTarjeta) & ImprimirFacturaA4_PrefacturaFinNue(longLinea, numVenta, cb39252f2497bc30b14612f877c3e1765, grupoTarjeta, entrega, cambio)
+            cadena = ImprimirFacturaA4_PrefacturaNue(longLinea, numVenta, decimalesImpresion, grupoTarjeta) & ImprimirFacturaA4_PrefacturaFinNue(longLinea, numVenta, decimalesImpresion, grupoTarjeta, entrega, cambio)
 
         End If
 

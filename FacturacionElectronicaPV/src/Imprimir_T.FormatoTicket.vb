@@ -92,7 +92,7 @@ Partial Public Class Imprimir_T
         ticket &= cd019117115b52243aa0e1288d7a27ec0("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
 
         ' FormatNumber applies the current culture's separators.
-        Dim totalFormateado As String = FormatNumber(total, cb39252f2497bc30b14612f877c3e1765)
+        Dim totalFormateado As String = FormatNumber(total, decimalesImpresion)
         ' "Subtotal" has 8 characters, so the width passed here is 6.
         totalFormateado = cd019117115b52243aa0e1288d7a27ec0(totalFormateado, separador.Length - 2)
         totalFormateado = "" & totalFormateado & ""

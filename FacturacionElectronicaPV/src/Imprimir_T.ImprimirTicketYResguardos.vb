@@ -4,7 +4,7 @@ Partial Public Class Imprimir_T
     Dim caracteresPorLinea As Integer
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
     Dim conexionDatos As ConexionNet
-    Dim cb39252f2497bc30b14612f877c3e1765 As Integer
+    Dim decimalesImpresion As Integer
     Dim cf15eccb9baf6fb144e72e1b1eabf63d8 As Boolean
     Dim c700d683c14e21b0188c0c91a7038be84 As String
 
@@ -181,7 +181,7 @@ Partial Public Class Imprimir_T
 
         ' The decimal count comes from the field, and UseDefault takes grouping and sign style
         ' from regional settings. With 2 decimals, 12.5 prints as 12.50.
-        Dim totalFormateado As String = FormatNumber(totalFactura, cb39252f2497bc30b14612f877c3e1765, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+        Dim totalFormateado As String = FormatNumber(totalFactura, decimalesImpresion, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
         totalFormateado = c257f0848397b5422b97f3c383fa7914d(totalFormateado)
 
         posY += interlineado
@@ -423,8 +423,8 @@ Partial Public Class Imprimir_T
 
         ' Header, lines and footer are joined in this order, each using the decimal count from the
         ' field.
-        Dim text As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765, False, True) _
-                           & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, cb39252f2497bc30b14612f877c3e1765)
+        Dim text As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, False, True) _
+                           & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
 
         If Not cortePapel Then text += vbCrLf & vbCrLf
         If LCase(impresora).Contains("urovi") Then text += vbLf
