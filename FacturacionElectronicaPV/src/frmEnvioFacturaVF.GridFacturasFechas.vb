@@ -4,8 +4,8 @@ Partial Public Class frmEnvioFacturaVF
     Inherits System.Windows.Forms.Form
 
     Private c43eaf6be8e833062c6cc0ac74d442551 As String
-    Private c7d5ddbd79b62656e6e8dde45689db779 As String
-    Friend c5c0365a8cf2297184e20f63ddb9d8577 As String
+    Private sqlGrid As String
+    Friend formatoFechaGrid As String
     Private ca965fa9adcb63d40c301051862afaeb2 As Boolean
 
     Public Sub TieneDobleNumeracion()
@@ -23,22 +23,22 @@ Partial Public Class frmEnvioFacturaVF
     ''' Selecciona los albaranes facturados
     ''' </summary>
     Private Sub cargarGridFacturasFechas()
-        c7d5ddbd79b62656e6e8dde45689db779 = ValorDefecto(247274)
+        sqlGrid = ValorDefecto(247274)
 
         If Principal.bdGarravio = True Then
-            c5c0365a8cf2297184e20f63ddb9d8577 = ValorDefecto(77291)
-            c7d5ddbd79b62656e6e8dde45689db779 = c7d5ddbd79b62656e6e8dde45689db779 + ValorDefecto(198130) + Format(dpDesde.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70331) + Format(dpHasta.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70346)
+            formatoFechaGrid = ValorDefecto(77291)
+            sqlGrid = sqlGrid + ValorDefecto(198130) + Format(dpDesde.Value, formatoFechaGrid) + ValorDefecto(70331) + Format(dpHasta.Value, formatoFechaGrid) + ValorDefecto(70346)
         Else
             ' The format field is only assigned in the other branch, so this branch formats the
             ' dates with whatever the field already holds from an earlier call.
-            c7d5ddbd79b62656e6e8dde45689db779 = c7d5ddbd79b62656e6e8dde45689db779 + ValorDefecto(198300) + Format(dpDesde.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70331) + Format(dpHasta.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70346)
+            sqlGrid = sqlGrid + ValorDefecto(198300) + Format(dpDesde.Value, formatoFechaGrid) + ValorDefecto(70331) + Format(dpHasta.Value, formatoFechaGrid) + ValorDefecto(70346)
         End If
 
-        c7d5ddbd79b62656e6e8dde45689db779 = c7d5ddbd79b62656e6e8dde45689db779 + ValorDefecto(70398)
+        sqlGrid = sqlGrid + ValorDefecto(70398)
 
         Dim rd As DataTableReader
 
-        rd = Principal.bd.ConsultaBD_DataTableReader(c7d5ddbd79b62656e6e8dde45689db779)
+        rd = Principal.bd.ConsultaBD_DataTableReader(sqlGrid)
 
         Dim pos As Integer
 
@@ -115,24 +115,24 @@ Partial Public Class frmEnvioFacturaVF
             Or c43eaf6be8e833062c6cc0ac74d442551.ToLower.Contains(ValorDefecto(82537)) _
             Or c43eaf6be8e833062c6cc0ac74d442551.ToUpper.Contains(ValorDefecto(77877)) Or c43eaf6be8e833062c6cc0ac74d442551.ToUpper.Contains(ValorDefecto(47656)) Then
 
-            c7d5ddbd79b62656e6e8dde45689db779 = ValorDefecto(248532)
+            sqlGrid = ValorDefecto(248532)
 
             If Principal.bdGarravio = True Then
-                c5c0365a8cf2297184e20f63ddb9d8577 = ValorDefecto(77291)
-                c7d5ddbd79b62656e6e8dde45689db779 = c7d5ddbd79b62656e6e8dde45689db779 + ValorDefecto(200205) + Format(dpDesde.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70331) + Format(dpHasta.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70346)
+                formatoFechaGrid = ValorDefecto(77291)
+                sqlGrid = sqlGrid + ValorDefecto(200205) + Format(dpDesde.Value, formatoFechaGrid) + ValorDefecto(70331) + Format(dpHasta.Value, formatoFechaGrid) + ValorDefecto(70346)
             Else
-                c7d5ddbd79b62656e6e8dde45689db779 = c7d5ddbd79b62656e6e8dde45689db779 + ValorDefecto(200399) + Format(dpDesde.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70331) + Format(dpHasta.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70346)
+                sqlGrid = sqlGrid + ValorDefecto(200399) + Format(dpDesde.Value, formatoFechaGrid) + ValorDefecto(70331) + Format(dpHasta.Value, formatoFechaGrid) + ValorDefecto(70346)
             End If
         Else
             ' This branch also formats with the format field's current value, which this method
             ' never assigns.
-            c7d5ddbd79b62656e6e8dde45689db779 = ValorDefecto(236499) + Format(dpDesde.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70331) + Format(dpHasta.Value, c5c0365a8cf2297184e20f63ddb9d8577) + ValorDefecto(70346)
+            sqlGrid = ValorDefecto(236499) + Format(dpDesde.Value, formatoFechaGrid) + ValorDefecto(70331) + Format(dpHasta.Value, formatoFechaGrid) + ValorDefecto(70346)
         End If
 
-        c7d5ddbd79b62656e6e8dde45689db779 = c7d5ddbd79b62656e6e8dde45689db779 + ValorDefecto(76546)
+        sqlGrid = sqlGrid + ValorDefecto(76546)
 
         Dim rd1 As DataTableReader
-        rd1 = Principal.bd.ConsultaBD_DataTableReader(c7d5ddbd79b62656e6e8dde45689db779)
+        rd1 = Principal.bd.ConsultaBD_DataTableReader(sqlGrid)
 
         Dim pos As Integer
 
