@@ -4,7 +4,7 @@ Partial Public Class ImprimirFactura_R
 
 #Region "..:: Campos ::.."
     Dim conexionDatos As ConexionNet
-    Dim c90cb85ac0f67db1eef2143004d88ca82 As ConexionNet
+    Dim conexionEscritura As ConexionNet
     Dim ca8ff3efd99f73de014981290f74f5007 As String
     Dim c713cab793dc451289d09bdb909788dbb As String
     Dim c62aea74dca3fcab1947c9baadda6ff1d As String
@@ -23,7 +23,7 @@ Partial Public Class ImprimirFactura_R
     ''' </summary>
     Sub CrearPresupuesto(numero As Long)
         Dim sql As String = ""
-        c90cb85ac0f67db1eef2143004d88ca82.GrabacionBD("")
+        conexionEscritura.GrabacionBD("")
         Dim dtr As DataTableReader
         Dim tablaPresupuesto As New DataTable
         Dim adaptador As New OleDbDataAdapter("", c7c674758be26e93c39151a671e758909)
