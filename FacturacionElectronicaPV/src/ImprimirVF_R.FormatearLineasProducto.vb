@@ -90,7 +90,7 @@ Partial Public Class ImprimirVF_R
             If presentacion = True Then 'presentacion tomar el importe segun presentacion en el header
                 Dim lentSpace As Integer = ancho - Len(cantidad)
 
-                Dim lines() As String = c8d92dbc11ea1b4d77020e097ef8a0629(lentSpace, descripcion).Split(vbCr)
+                Dim lines() As String = AjustarTextoEnLineas(lentSpace, descripcion).Split(vbCr)
                 For i As Integer = 0 To lines.Length - 1
                     Dim newline As String = lines(i).Replace(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50072), "")
                     If i = 0 Then
@@ -175,7 +175,7 @@ Partial Public Class ImprimirVF_R
                 ' Same wrap as in FormatearLineaProductoCorta, without price columns: the first
                 ' piece follows cantidad, and a single-piece text still gets a trailing row of
                 ' largo padding strings.
-                Dim lines() As String = c8d92dbc11ea1b4d77020e097ef8a0629(lentSpace, descripcion).Split(vbCr)
+                Dim lines() As String = AjustarTextoEnLineas(lentSpace, descripcion).Split(vbCr)
                 For i As Integer = 0 To lines.Length - 1
                     Dim newline As String = lines(i).Replace(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50072), "")
                     If i = 0 Then
@@ -263,7 +263,7 @@ Partial Public Class ImprimirVF_R
 
                 ' The wrap width is ancho - Len(cantidad), not largo. A piece can therefore be
                 ' wider than the space left beside precio and importe.
-                Dim lines() As String = c8d92dbc11ea1b4d77020e097ef8a0629(lentSpace, descripcion).Split(vbCr)
+                Dim lines() As String = AjustarTextoEnLineas(lentSpace, descripcion).Split(vbCr)
                 For i As Integer = 0 To lines.Length - 1
                     Dim newline As String = lines(i).Replace(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50072), "")
                     ' The first piece never carries precio or importe. If the text gives only one
@@ -354,7 +354,7 @@ Partial Public Class ImprimirVF_R
             If presentacion = True Then 'presentacion tomar el importe segun presentacion en el header
                 Dim lentSpace As Integer = ancho - Len(cantidad)
 
-                Dim lines() As String = c8d92dbc11ea1b4d77020e097ef8a0629(lentSpace, descripcion).Split(vbCr)
+                Dim lines() As String = AjustarTextoEnLineas(lentSpace, descripcion).Split(vbCr)
                 For i As Integer = 0 To lines.Length - 1
                     Dim newline As String = lines(i).Replace(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50072), "")
                     If i = 0 Then

@@ -127,9 +127,9 @@ Partial Public Class Imprimir_T
                 texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49052))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49052))) & promoTexto, anchoTicket, False, HorizontalAlignment.Left)
                 texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49067))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49067))) & promoValor1 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49088) & IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49095))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49095))) & promoValor2, anchoTicket, False, HorizontalAlignment.Left)
                 Dim gLinea As String = IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49126))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49126))) & promoLinea
-                ' Only the promotion line goes through c8d92dbc11ea1b4d77020e097ef8a0629 before
+                ' Only the promotion line goes through AjustarTextoEnLineas before
                 ' the usual line call.
-                gLinea = c8d92dbc11ea1b4d77020e097ef8a0629(anchoTicket, gLinea)
+                gLinea = AjustarTextoEnLineas(anchoTicket, gLinea)
                 texto &= c678ead7fa553a46e863ab43379528aae(gLinea, anchoTicket, False, HorizontalAlignment.Left)
                 texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))) & promoImporte, anchoTicket, False, HorizontalAlignment.Left)
             End If

@@ -83,24 +83,24 @@ Partial Public Class Imprimir_T
 
         End If
         drDatos.Close()
-        ticket &= cd019117115b52243aa0e1288d7a27ec0("            TOTAL:", ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho("            TOTAL:", ancho) & c679cf273b86a88113767c4ae289848e9
 
         Dim separador As String = "Subtotal"
 
-        ticket &= cd019117115b52243aa0e1288d7a27ec0(separador, ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho(separador, ancho) & c679cf273b86a88113767c4ae289848e9
 
-        ticket &= cd019117115b52243aa0e1288d7a27ec0("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
 
         ' FormatNumber applies the current culture's separators.
         Dim totalFormateado As String = FormatNumber(total, decimalesImpresion)
         ' "Subtotal" has 8 characters, so the width passed here is 6.
-        totalFormateado = cd019117115b52243aa0e1288d7a27ec0(totalFormateado, separador.Length - 2)
+        totalFormateado = AlinearIzquierdaAncho(totalFormateado, separador.Length - 2)
         totalFormateado = "" & totalFormateado & ""
-        ticket &= cd019117115b52243aa0e1288d7a27ec0(totalFormateado, ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho(totalFormateado, ancho) & c679cf273b86a88113767c4ae289848e9
 
-        ticket &= cd019117115b52243aa0e1288d7a27ec0("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
-        ticket &= cd019117115b52243aa0e1288d7a27ec0(separador, ancho) & c679cf273b86a88113767c4ae289848e9
-        ticket &= cd019117115b52243aa0e1288d7a27ec0("Factura: " & numero, ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho("Tel:", ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho(separador, ancho) & c679cf273b86a88113767c4ae289848e9
+        ticket &= AlinearIzquierdaAncho("Factura: " & numero, ancho) & c679cf273b86a88113767c4ae289848e9
 
         Dim pieFactura As String = c52c5db99203253b26f300baf3cf764e4()
 
@@ -114,7 +114,7 @@ Partial Public Class Imprimir_T
             ticket &= c679cf273b86a88113767c4ae289848e9
             ticket &= ""
         Else
-            ticket &= c8d92dbc11ea1b4d77020e097ef8a0629(ancho, pieFactura)
+            ticket &= AjustarTextoEnLineas(ancho, pieFactura)
 
         End If
         ticket &= c679cf273b86a88113767c4ae289848e9

@@ -66,12 +66,12 @@ Partial Class Imprimir_T
         Return FormatoTexto.QuitarAcentos(a0)
     End Function
 
-    ' Layout helpers under names the files hide, handing on to the shared ticket layout: a text
+    ' More layout helpers, handing on to the shared ticket layout: a text
     ' wrapped to a width, and a text fitted to a width.
-    Private Function c8d92dbc11ea1b4d77020e097ef8a0629(ByVal a0 As Object, ByVal a1 As Object) As String
+    Private Function AjustarTextoEnLineas(ByVal a0 As Object, ByVal a1 As Object) As String
         Return FormatoTexto.AjustarTexto(a0, a1)
     End Function
-    Private Function cd019117115b52243aa0e1288d7a27ec0(ByVal a0 As Object, ByVal a1 As Object) As String
+    Private Function AlinearIzquierdaAncho(ByVal a0 As Object, ByVal a1 As Object) As String
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
 
