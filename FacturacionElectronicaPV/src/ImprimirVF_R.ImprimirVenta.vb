@@ -5,12 +5,12 @@ Partial Public Class ImprimirVF_R
     Dim caracteresPorLinea As Integer
     Dim cf2e2dcd7a456657d97c854e01868580a As String
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
-    Dim cfac023fc71c5fefc26335072f8d9affe As Image
-    Dim c35f055a6474a179a6a1e99eeb526373d As Point
+    Dim imagenImprimir As Image
+    Dim posicionImagen As Point
     Private conexionDatos As ConexionNet
     Dim decimalesImpresion As Integer
-    Dim c5b8dd322f962582f4d21aaa938f3030b As String
-    Dim c5d0c393f9e72ffd79513e886a2a4c1a1 As Integer
+    Dim textoImprimir As String
+    Dim altoPapel As Integer
     Dim c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean
     Dim ccbcda077360d3ec160628e90560c7bf2 As PictureBox
     Dim nombreFuente As String
@@ -454,7 +454,7 @@ Partial Public Class ImprimirVF_R
                 prnDoc.PrintController = New StandardPrintController()
                 ' The PrintPage handler draws this field, so it must be set before Print is
                 ' called.
-                cfac023fc71c5fefc26335072f8d9affe = _imagen
+                imagenImprimir = _imagen
 
 
                 ' The paper source is chosen by raw kind only; the source name is left empty.
@@ -482,22 +482,22 @@ Partial Public Class ImprimirVF_R
             If Not LCase(impresora).Contains("nitrogeno") Then
                 ' The text and the image position are handed to the PrintPage handlers through
                 ' fields, so they must be set before Print.
-                c5b8dd322f962582f4d21aaa938f3030b = texto
+                textoImprimir = texto
 
-                cfac023fc71c5fefc26335072f8d9affe = _imagen
+                imagenImprimir = _imagen
 
-                c35f055a6474a179a6a1e99eeb526373d = New Point(_PosImagen, 0)
+                posicionImagen = New Point(_PosImagen, 0)
 
 
                 Dim prnDoc As New PrintDocument()
 
                 'inici Modificació alçada del paper
-                If c5d0c393f9e72ffd79513e886a2a4c1a1 <> 0 Then
+                If altoPapel <> 0 Then
                     Dim cm As Single
                     ' PaperSize works in hundredths of an inch, and 1 cm is 39.3701 of them. This
                     ' value is therefore hundredths of an inch, not centimetres. For example, 20
                     ' gives 787.4, stored as 787.
-                    cm = c5d0c393f9e72ffd79513e886a2a4c1a1 * 39.3701
+                    cm = altoPapel * 39.3701
                     Dim costatCurt As Single
                     ' Only the height changes; the width is kept from the driver's default paper
                     ' size. A value of 0 leaves the default size untouched.

@@ -3,7 +3,7 @@ Imports System.Drawing.Printing
 Imports Newtonsoft.Json.Linq
 Partial Public Class Imprimir_R
 
-    Private cfac023fc71c5fefc26335072f8d9affe As Image, conexionDatos As ConexionNet, _
+    Private imagenImprimir As Image, conexionDatos As ConexionNet, _
                 decimalesImpresion As Integer, c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean, ccbcda077360d3ec160628e90560c7bf2 As PictureBox, _
                 c1dd50ecda2d05c81ce1f553fa911df8b As Integer, c221b079498817c80b0a7acb037b3540f As String
 

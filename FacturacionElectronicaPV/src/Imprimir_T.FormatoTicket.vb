@@ -3,7 +3,7 @@ Partial Public Class Imprimir_T
     ''' <summary>
     ''' Set just before printing and read by the PrintPage handler, which draws this image.
     ''' </summary>
-    Private cfac023fc71c5fefc26335072f8d9affe As Image  'clase imagen to print
+    Private imagenImprimir As Image  'clase imagen to print
 
 
     ' *********************************************************************************
@@ -263,8 +263,8 @@ Partial Public Class Imprimir_T
     Private Sub cf61cf0f9fbc2f9aa2cc3165c16d9424d(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         ' Centres the image horizontally from the top edge: printable width 280 and image width
         ' 200 give x = 40.
-        Dim posicionX As Single = e.PageSettings.PrintableArea.Width / 2 - cfac023fc71c5fefc26335072f8d9affe.Width / 2
-        e.Graphics.DrawImage(cfac023fc71c5fefc26335072f8d9affe, posicionX, 0.0F)
+        Dim posicionX As Single = e.PageSettings.PrintableArea.Width / 2 - imagenImprimir.Width / 2
+        e.Graphics.DrawImage(imagenImprimir, posicionX, 0.0F)
     End Sub
 
     Public Sub ImprimirImagen(ByVal impresora As String, ByVal _imagen As Image)
@@ -279,7 +279,7 @@ Partial Public Class Imprimir_T
                 documento.PrintController = New Drawing.Printing.StandardPrintController
 
                 ' Must be assigned before Print, because the handler draws this field.
-                cfac023fc71c5fefc26335072f8d9affe = _imagen
+                imagenImprimir = _imagen
                 Dim papelAImprimir As New System.Drawing.Printing.PaperSource
                 papelAImprimir.SourceName = "Predeterminada"
                 papelAImprimir.RawKind = 276
