@@ -1,7 +1,7 @@
 Imports System.Drawing.Printing
 Partial Public Class ImprimirVF_R
-    Dim c49ac87b6a4912aeebe4a49d0aaae9404 As String
-    Dim cddaa45dd4d50eb06eb12e0adbb331a70 As String
+    Dim nombreDependiente As String
+    Dim nombreTerminal As String
     Dim caracteresPorLinea As Integer
     Dim cf2e2dcd7a456657d97c854e01868580a As String
     Dim cd81fa5a26c06b6a3144aad18345091b6 As String
@@ -96,11 +96,11 @@ Partial Public Class ImprimirVF_R
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
         y = y + miny
-        textoAImprimir = "Terminal: " & cddaa45dd4d50eb06eb12e0adbb331a70
+        textoAImprimir = "Terminal: " & nombreTerminal
         y = y + miny
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
-        textoAImprimir = " Dependienta: " & c49ac87b6a4912aeebe4a49d0aaae9404
+        textoAImprimir = " Dependienta: " & nombreDependiente
         y = y + miny + miny 'ponemos esta doble porque como siempre necesita mas de una fila la primera fila del encabezado se dejaba un buen hueco en blanco
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
