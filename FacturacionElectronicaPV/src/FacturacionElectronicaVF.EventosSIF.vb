@@ -51,9 +51,9 @@ Public Class ServicioEventosVF
     ''' <summary>
     ''' Constructor con tipo de programa y terminal; usa la ruta de eventos por defecto.
     ''' </summary>
-    Public Sub New(__bd As ConexionNet, tipoPrograma As String, terminal As String)
-        bd = __bd
-        Principal.bd = __bd
+    Public Sub New(conexion As ConexionNet, tipoPrograma As String, terminal As String)
+        bd = conexion
+        Principal.bd = conexion
         ' tipoPrograma and terminal must be set before CargarSIF, which reads both.
         Me.tipoPrograma = tipoPrograma
         Me.terminal = terminal
@@ -65,9 +65,9 @@ Public Class ServicioEventosVF
     ''' Constructor con ruta de eventos explícita.
     ''' Si basePathEventos es Nothing o vacío, se usa la ruta por defecto.
     ''' </summary>
-    Public Sub New(__bd As ConexionNet, basePathEventos As String)
-        bd = __bd
-        Principal.bd = __bd
+    Public Sub New(conexion As ConexionNet, basePathEventos As String)
+        bd = conexion
+        Principal.bd = conexion
         ' Nothing is treated as empty, and trailing separators are removed so Path.Combine gets a
         ' clean root.
         Me.basePathEventos = If(basePathEventos, "").TrimEnd(Path.DirectorySeparatorChar, "/"c)
@@ -81,9 +81,9 @@ Public Class ServicioEventosVF
     ''' Constructor con ruta de eventos y configuración SIF explícitas.
     ''' Si sif es Nothing, la configuración se carga desde BBDD.
     ''' </summary>
-    Public Sub New(__bd As ConexionNet, basePathEventos As String, sif As SIFConfig)
-        bd = __bd
-        Principal.bd = __bd
+    Public Sub New(conexion As ConexionNet, basePathEventos As String, sif As SIFConfig)
+        bd = conexion
+        Principal.bd = conexion
         Me.basePathEventos = If(basePathEventos, "").TrimEnd(Path.DirectorySeparatorChar, "/"c)
         If String.IsNullOrEmpty(Me.basePathEventos) Then Me.basePathEventos = RutaEventosPorDefecto()
         Me.tipoPrograma = Principal.tipo_programa

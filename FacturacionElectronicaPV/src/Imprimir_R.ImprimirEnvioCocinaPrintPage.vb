@@ -212,19 +212,19 @@ Partial Public Class Imprimir_R
                 End If
                 EntraeliminarB = True
 
-                Dim __Sql As String = ""
-                __Sql = "Envio_Num='" & vm_Envio_Cocina & "'"
-                __Sql = __Sql & ", ID_WWWS='" & ls_cn_mysql & "'"
-                __Sql = __Sql & ", Mozo='" & ls_cn_MO & "'"
-                __Sql = __Sql & ", Hora='" & Date.Now.ToShortTimeString & "'"
-                __Sql = __Sql & ", Usuario='" & ls_cn_MO & "'"
-                __Sql = __Sql & ", Fecha='" & Date.Now.ToShortDateString & "'"
-                __Sql = __Sql & ", Pedido='" & Param2 & "'"
-                __Sql = __Sql & ", Atendido='" & ls_cn_mysql_Atendido & "'"
-                __Sql = __Sql & ", TiqCliente='" & Tiquet_Selecionado & "'"
-                __Sql = __Sql & ", Indice_Envio='" & obtenerIndiceEnvioCocina(CLng(ls_cn_mysql)) & "'"
+                Dim camposEnvio As String = ""
+                camposEnvio = "Envio_Num='" & vm_Envio_Cocina & "'"
+                camposEnvio = camposEnvio & ", ID_WWWS='" & ls_cn_mysql & "'"
+                camposEnvio = camposEnvio & ", Mozo='" & ls_cn_MO & "'"
+                camposEnvio = camposEnvio & ", Hora='" & Date.Now.ToShortTimeString & "'"
+                camposEnvio = camposEnvio & ", Usuario='" & ls_cn_MO & "'"
+                camposEnvio = camposEnvio & ", Fecha='" & Date.Now.ToShortDateString & "'"
+                camposEnvio = camposEnvio & ", Pedido='" & Param2 & "'"
+                camposEnvio = camposEnvio & ", Atendido='" & ls_cn_mysql_Atendido & "'"
+                camposEnvio = camposEnvio & ", TiqCliente='" & Tiquet_Selecionado & "'"
+                camposEnvio = camposEnvio & ", Indice_Envio='" & obtenerIndiceEnvioCocina(CLng(ls_cn_mysql)) & "'"
 
-                BD.Insert_BD_Local("tb_Envio_Cocina", __Sql, "", False, "")
+                BD.Insert_BD_Local("tb_Envio_Cocina", camposEnvio, "", False, "")
 
                 Dim vm_Cantidad_M As String = "/"
 
