@@ -367,12 +367,12 @@ Partial Public Class ImprimirVF_R
                                                                                    descripcion)
                                     posY += altoLinea
                                     e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
-                                    ' When caa14be0203c02ad1dedd0bc27408c219 is set, one blank row
+                                    ' When descripcionPartida is set, one blank row
                                     ' is left and the flag is cleared. The gap therefore follows
                                     ' only one printed line.
-                                    If Me.caa14be0203c02ad1dedd0bc27408c219 Then
+                                    If Me.descripcionPartida Then
                                         posY += altoLinea
-                                        Me.caa14be0203c02ad1dedd0bc27408c219 = False
+                                        Me.descripcionPartida = False
                                     End If
                                     Dim comentarioUnidad As String = ""
                                     ' Units beyond the number of comments print without one.
@@ -477,9 +477,9 @@ Partial Public Class ImprimirVF_R
 
                                 posY += altoLinea
                                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
-                                If Me.caa14be0203c02ad1dedd0bc27408c219 Then
+                                If Me.descripcionPartida Then
                                     posY += altoLinea
-                                    Me.caa14be0203c02ad1dedd0bc27408c219 = False
+                                    Me.descripcionPartida = False
                                 End If
                                 ' Comments are printed only for a positive pending amount. For a
                                 ' negative one the comment query is not run and no comment is

@@ -19,7 +19,7 @@ Partial Public Class ImprimirVF_R
     ''' Set True by FormatearLineaCantidadDescripcion and FormatearLineaProductoCorta whenever they
     ''' wrap a description, and never set False in this class.
     ''' </summary>
-    Private caa14be0203c02ad1dedd0bc27408c219 As Boolean
+    Private descripcionPartida As Boolean
 
     ''' <summary>
     ''' Builds a detail row from fixed column widths. The description column is always ancho - 20
@@ -168,7 +168,7 @@ Partial Public Class ImprimirVF_R
 
             If presentacion = True Then
                 ' Set whenever a description is wrapped here. Nothing in this class resets it.
-                caa14be0203c02ad1dedd0bc27408c219 = True
+                descripcionPartida = True
 
                 Dim lentSpace As Integer = ancho - Len(cantidad)
 
@@ -257,7 +257,7 @@ Partial Public Class ImprimirVF_R
 
         If (Len(descripcion) >= largo) Then
             If presentacion = True Then
-                caa14be0203c02ad1dedd0bc27408c219 = True
+                descripcionPartida = True
 
                 Dim lentSpace As Integer = ancho - Len(cantidad)
 
