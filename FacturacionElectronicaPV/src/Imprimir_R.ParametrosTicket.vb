@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 Imports System.Drawing.Text
 
 Partial Public Class Imprimir_R
-    Private cd3c0923b3a8bb3308d861fa05f235977 As String
+    Private impresoraCaracteres As String
     Private nombreFuente As String
     Private tamanoFuenteMedia As Single
 
@@ -389,18 +389,18 @@ Partial Public Class Imprimir_R
     Public Sub ImprimirCaracteresImpresora(ByVal impresora As String, ByVal secuenciaCorte As String, ByVal puerto As String, Optional ByVal nomFuente As String = "Consolas", Optional ByVal tamLetra As String = "72")
         ' The printer, font and size are stored in fields because doc_PrintPage reads them when
         ' Print raises the event.
-        Me.cd3c0923b3a8bb3308d861fa05f235977 = impresora
-        If cd3c0923b3a8bb3308d861fa05f235977.Length > 0 Then
+        Me.impresoraCaracteres = impresora
+        If impresoraCaracteres.Length > 0 Then
             ' Printers whose name contains ticketera get nothing from this method. Only standard
             ' printers are printed to here.
-            If Not LCase(cd3c0923b3a8bb3308d861fa05f235977).Contains(ticketera) Then
+            If Not LCase(impresoraCaracteres).Contains(ticketera) Then
                 Me.tamanoFuenteMedia = Convert.ToSingle(tamLetra)
                 ' The size is given in tenths, so "72" becomes a 7.2 point font. Convert.ToSingle
                 ' parses with the current culture.
                 Me.tamanoFuenteMedia /= 10
                 Me.nombreFuente = nomFuente
                 Dim pd As New PrintDocument()
-                pd.PrinterSettings.PrinterName = Me.cd3c0923b3a8bb3308d861fa05f235977
+                pd.PrinterSettings.PrinterName = Me.impresoraCaracteres
                 ' StandardPrintController prints without showing the progress dialog.
                 pd.PrintController = New StandardPrintController()
                 Dim PaperSource As PaperSource
@@ -423,7 +423,7 @@ Partial Public Class Imprimir_R
     Private Sub doc_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
         Dim texto As String = CHR_27_264_CHR_2 & CHR_27_116 & CHR_2 & CHR_27_77
 
-        If LCase(cd3c0923b3a8bb3308d861fa05f235977).Contains(ticketera) Then
+        If LCase(impresoraCaracteres).Contains(ticketera) Then
             'caracteres de fin de linea en en la impresora térmica
             texto &= CHR_10
         End If
