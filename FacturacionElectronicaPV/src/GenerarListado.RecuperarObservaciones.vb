@@ -35,18 +35,18 @@ Partial Public Class GenerarListado
                     ' Mid is 1-based, so chunk cont starts at 255 * cont + 1. Words can be cut
                     ' across chunks, and Trim can leave a line shorter than 255.
                     Dim str As String = Trim(Mid(observaciones, (lenghtLinea * cont) + 1, lenghtLinea))
-                    Dim obj As New DatosListados
-                    obj.Texto1 = str
-                    lista.Add(obj)
+                    Dim lineaObservacion As New DatosListados
+                    lineaObservacion.Texto1 = str
+                    lista.Add(lineaObservacion)
                 Next
             End If
         End If
 
         ' The marker row is added even when there are no notes, so the list is never empty. It
         ' goes in Texto2, not Texto1.
-        Dim obj3 As New DatosListados
-        obj3.Texto2 = TraducirTexto(cn, "Datos Mandatorio -->")
-        lista.Add(obj3)
+        Dim filaMarcador As New DatosListados
+        filaMarcador.Texto2 = TraducirTexto(cn, "Datos Mandatorio -->")
+        lista.Add(filaMarcador)
 
         ' Replaces any list left by an earlier call rather than appending to it.
         listaObservaciones = lista
@@ -85,16 +85,16 @@ Partial Public Class GenerarListado
                 End If
                 For cont = 0 To numLineas - 1
                     Dim str As String = Trim(Mid(observaciones, (lenghtLinea * cont) + 1, lenghtLinea))
-                    Dim obj As New DatosListados
-                    obj.Texto1 = str
-                    lista.Add(obj)
+                    Dim lineaObservacion As New DatosListados
+                    lineaObservacion.Texto1 = str
+                    lista.Add(lineaObservacion)
                 Next
             End If
         End If
 
-        Dim obj3 As New DatosListados
-        obj3.Texto2 = TraducirTexto(cn, "Datos Mandatorio -->")
-        lista.Add(obj3)
+        Dim filaMarcador As New DatosListados
+        filaMarcador.Texto2 = TraducirTexto(cn, "Datos Mandatorio -->")
+        lista.Add(filaMarcador)
 
         listaObservaciones = lista
     End Sub
@@ -126,16 +126,16 @@ Partial Public Class GenerarListado
                 End If
                 For cont = 0 To numLineas - 1
                     Dim str As String = Trim(Mid(observaciones, (lenghtLinea * cont) + 1, lenghtLinea))
-                    Dim obj As New DatosListados
-                    obj.Texto1 = str
-                    lista.Add(obj)
+                    Dim lineaObservacion As New DatosListados
+                    lineaObservacion.Texto1 = str
+                    lista.Add(lineaObservacion)
                 Next
             End If
         End If
 
-        Dim obj3 As New DatosListados
-        obj3.Texto2 = TraducirTexto(cn, "Datos Mandatorio -->")
-        lista.Add(obj3)
+        Dim filaMarcador As New DatosListados
+        filaMarcador.Texto2 = TraducirTexto(cn, "Datos Mandatorio -->")
+        lista.Add(filaMarcador)
 
         listaObservaciones = lista
     End Sub
@@ -165,10 +165,10 @@ Partial Public Class GenerarListado
                 End If
                 For cont = 0 To numLineas - 1
                     Dim str As String = Trim(Mid(observacioncontrol, (lenghtLinea * cont) + 1, lenghtLinea))
-                    Dim obj As New DatosListados
+                    Dim lineaObservacion As New DatosListados
                     ' Control text goes to Texto49, unlike the other note kinds, which use Texto1.
-                    obj.Texto49 = str
-                    lista.Add(obj)
+                    lineaObservacion.Texto49 = str
+                    lista.Add(lineaObservacion)
                 Next
             End If
         End If
