@@ -43,10 +43,10 @@ Partial Public Class GenerarListadoVF
         Dim consultaReader As DataTableReader = ConexionBD.ConsultaBD_DataTableReader(consulta)
 
         While consultaReader.Read
-            Dim obj2 As New DatosListados
-            obj2.Numerico1 = NumeroAbonoImprimir
-            obj2.Texto18 = consultaReader.Item("NumFactura")
-            obj2.Texto19 = consultaReader.Item("PorcentajeIVA")
+            Dim filaFactura As New DatosListados
+            filaFactura.Numerico1 = NumeroAbonoImprimir
+            filaFactura.Texto18 = consultaReader.Item("NumFactura")
+            filaFactura.Texto19 = consultaReader.Item("PorcentajeIVA")
             If SeHaAnadidoTextoIRPF = False Then
                 ' A rate whose text contains "E" sets the flag. Once it is set, later rows are not
                 ' checked.
@@ -57,29 +57,29 @@ Partial Public Class GenerarListadoVF
             ' Any type other than "Venta" counts as a return, and its totals are negated.
             ' BaseImponibleSinIva and IVA keep their stored sign.
             If tipoVentasTickets = "Venta" Then
-                obj2.Numerico2 = consultaReader.Item("BaseImponibleSinIva")
-                obj2.Numerico3 = consultaReader.Item("BaseImponibleTotal")
-                obj2.Numerico4 = consultaReader.Item("BaseImponible")
-                obj2.Numerico5 = consultaReader.Item("IVA")
-                obj2.Numerico6 = consultaReader.Item("ImporteTotalEfectivo")
+                filaFactura.Numerico2 = consultaReader.Item("BaseImponibleSinIva")
+                filaFactura.Numerico3 = consultaReader.Item("BaseImponibleTotal")
+                filaFactura.Numerico4 = consultaReader.Item("BaseImponible")
+                filaFactura.Numerico5 = consultaReader.Item("IVA")
+                filaFactura.Numerico6 = consultaReader.Item("ImporteTotalEfectivo")
                 ' Without per-VAT totals, the line total also includes the pending amount.
                 If Not TotalesPorIvas Then
-                    obj2.Numerico6 = consultaReader.Item("ImporteTotalEfectivo") + consultaReader.Item("ImportePendiente")
+                    filaFactura.Numerico6 = consultaReader.Item("ImporteTotalEfectivo") + consultaReader.Item("ImportePendiente")
                 End If
             Else 'devolución
-                obj2.Numerico2 = consultaReader.Item("BaseImponibleSinIva")
-                obj2.Numerico3 = -consultaReader.Item("BaseImponibleTotal")
-                obj2.Numerico4 = -consultaReader.Item("BaseImponible")
-                obj2.Numerico5 = consultaReader.Item("IVA")
-                obj2.Numerico6 = -consultaReader.Item("ImporteTotalEfectivo")
+                filaFactura.Numerico2 = consultaReader.Item("BaseImponibleSinIva")
+                filaFactura.Numerico3 = -consultaReader.Item("BaseImponibleTotal")
+                filaFactura.Numerico4 = -consultaReader.Item("BaseImponible")
+                filaFactura.Numerico5 = consultaReader.Item("IVA")
+                filaFactura.Numerico6 = -consultaReader.Item("ImporteTotalEfectivo")
                 If Not TotalesPorIvas Then
-                    obj2.Numerico6 = -(consultaReader.Item("ImporteTotalEfectivo") + consultaReader.Item("ImportePendiente"))
+                    filaFactura.Numerico6 = -(consultaReader.Item("ImporteTotalEfectivo") + consultaReader.Item("ImportePendiente"))
                 End If
             End If
             ImporteTotalPositivo += consultaReader.Item("ImporteTotalEfectivo")
             TotalCambio += consultaReader.Item("ImporteTotalEfectivo") + consultaReader.Item("BaseImponible")
             TotalBaseImponible += consultaReader.Item("BaseImponible")
-            listaDataSources.Add(obj2)
+            listaDataSources.Add(filaFactura)
         End While
         consultaReader.Close()
         ' The default footer image is replaced only when the configured file exists under Img.
@@ -119,53 +119,53 @@ Partial Public Class GenerarListadoVF
             ' Header values and the totals gathered above are repeated on every line row. With no
             ' header row this loop is skipped, and the heading stays "Factura" with an empty
             ' generation date.
-            For Each obj In listaDataSources
-                obj.Texto31 = IIf(TotalesPorIvas, "Neto a pagar", "Total")
-                obj.Numerico30 = BArsNumRedondeo
+            For Each fila In listaDataSources
+                fila.Texto31 = IIf(TotalesPorIvas, "Neto a pagar", "Total")
+                fila.Numerico30 = BArsNumRedondeo
                 If tipoVentasTickets = "Venta" Then
-                    obj.Numerico7 = TotalCambio
-                    obj.Numerico8 = TotalBaseImponible
-                    obj.Numerico9 = ImporteTotalPositivo
-                    obj.Numerico10 = consultaReader2.Item("ImportePendiente")
-                    obj.Numerico11 = consultaReader2.Item("ImporteTicketEuros")
-                    obj.Texto21 = TextoCabeceraIRPF
-                    obj.Numerico20 = ValorIRPFFactura
+                    fila.Numerico7 = TotalCambio
+                    fila.Numerico8 = TotalBaseImponible
+                    fila.Numerico9 = ImporteTotalPositivo
+                    fila.Numerico10 = consultaReader2.Item("ImportePendiente")
+                    fila.Numerico11 = consultaReader2.Item("ImporteTicketEuros")
+                    fila.Texto21 = TextoCabeceraIRPF
+                    fila.Numerico20 = ValorIRPFFactura
 
                 Else 'devolución
-                    obj.Numerico7 = -TotalCambio
-                    obj.Numerico8 = -TotalBaseImponible
-                    obj.Numerico9 = -ImporteTotalPositivo
-                    obj.Numerico10 = -consultaReader2.Item("ImportePendiente")
-                    obj.Numerico11 = -consultaReader2.Item("ImporteTicketEuros")
-                    obj.Texto21 = TextoCabeceraIRPF
-                    obj.Numerico20 = -ValorIRPFFactura
+                    fila.Numerico7 = -TotalCambio
+                    fila.Numerico8 = -TotalBaseImponible
+                    fila.Numerico9 = -ImporteTotalPositivo
+                    fila.Numerico10 = -consultaReader2.Item("ImportePendiente")
+                    fila.Numerico11 = -consultaReader2.Item("ImporteTicketEuros")
+                    fila.Texto21 = TextoCabeceraIRPF
+                    fila.Numerico20 = -ValorIRPFFactura
                 End If
-                obj.Fecha1 = consultaReader2.Item("FechaVenta")
-                obj.Texto20 = CodigoDescripcionTienda
-                obj.Texto8 = IIf(IsDBNull(consultaReader2.Item("Observaciones")), "", consultaReader2.Item("Observaciones"))
-                obj.Texto9 = IIf(IsDBNull(consultaReader2.Item("NombreCajero")), "", consultaReader2.Item("NombreCajero"))
-                obj.Texto10 = IIf(IsDBNull(consultaReader2.Item("CodigoCajero")), "", consultaReader2.Item("CodigoCajero"))
-                obj.Texto11 = IIf(IsDBNull(consultaReader2.Item("Terminal")), "", consultaReader2.Item("Terminal"))
-                obj.Texto12 = IIf(IsDBNull(consultaReader2.Item("IdTicket")), "", consultaReader2.Item("IdTicket"))
-                obj.Texto13 = IIf(IsDBNull(consultaReader2.Item("IdPeriodoLiquidacion")), "", consultaReader2.Item("IdPeriodoLiquidacion"))
-                obj.Texto14 = IIf(IsDBNull(consultaReader2.Item("IdDispositivo")), "", consultaReader2.Item("IdDispositivo"))
-                obj.Texto15 = IIf(IsDBNull(consultaReader2.Item("NumeroReferencia1")), "", consultaReader2.Item("NumeroReferencia1"))
-                obj.Texto50 = "albaranes"
+                fila.Fecha1 = consultaReader2.Item("FechaVenta")
+                fila.Texto20 = CodigoDescripcionTienda
+                fila.Texto8 = IIf(IsDBNull(consultaReader2.Item("Observaciones")), "", consultaReader2.Item("Observaciones"))
+                fila.Texto9 = IIf(IsDBNull(consultaReader2.Item("NombreCajero")), "", consultaReader2.Item("NombreCajero"))
+                fila.Texto10 = IIf(IsDBNull(consultaReader2.Item("CodigoCajero")), "", consultaReader2.Item("CodigoCajero"))
+                fila.Texto11 = IIf(IsDBNull(consultaReader2.Item("Terminal")), "", consultaReader2.Item("Terminal"))
+                fila.Texto12 = IIf(IsDBNull(consultaReader2.Item("IdTicket")), "", consultaReader2.Item("IdTicket"))
+                fila.Texto13 = IIf(IsDBNull(consultaReader2.Item("IdPeriodoLiquidacion")), "", consultaReader2.Item("IdPeriodoLiquidacion"))
+                fila.Texto14 = IIf(IsDBNull(consultaReader2.Item("IdDispositivo")), "", consultaReader2.Item("IdDispositivo"))
+                fila.Texto15 = IIf(IsDBNull(consultaReader2.Item("NumeroReferencia1")), "", consultaReader2.Item("NumeroReferencia1"))
+                fila.Texto50 = "albaranes"
                 ' Empty logo settings fall back to the bundled images. LogoPie4 has no fallback
                 ' and stays empty.
-                obj.Texto1 = IIf(LogoPie1.Length = 0, "Img\pie_factura.png", LogoPie1)
-                obj.Texto2 = IIf(LogoPie2.Length = 0, "Img\pie_02.png", LogoPie2)
-                obj.Texto7 = IIf(LogoPie5.Length = 0, "Img\footer_v.png", LogoPie5)
-                obj.Texto3 = IIf(LogoPie8.Length = 0, "Img\footer_h.png", LogoPie8)
-                obj.Texto6 = IIf(LogoPie3.Length = 0, "Img\pie_03.png", LogoPie3)
-                obj.Texto4 = IIf(LogoPie4.Length = 0, "", LogoPie4)
-                obj.Texto5 = IIf(LogoPie7.Length = 0, "Img\footer_v2.png", LogoPie7)
-                obj.Texto34 = IIf(Flogo.Length = 0, "Img\cabecera.png", Flogo)
-                obj.Texto35 = ruta
-                obj.Texto17 = IIf(FlagAnioActualTicket, Year(consultaReader2.Item("FechaVenta")), "")
-                obj.Texto16 = "IRPF " & CampoNumEfecto
-                obj.Numerico29 = ImporteIRPFFactura
-                obj.Numerico28 = IRPFFactura
+                fila.Texto1 = IIf(LogoPie1.Length = 0, "Img\pie_factura.png", LogoPie1)
+                fila.Texto2 = IIf(LogoPie2.Length = 0, "Img\pie_02.png", LogoPie2)
+                fila.Texto7 = IIf(LogoPie5.Length = 0, "Img\footer_v.png", LogoPie5)
+                fila.Texto3 = IIf(LogoPie8.Length = 0, "Img\footer_h.png", LogoPie8)
+                fila.Texto6 = IIf(LogoPie3.Length = 0, "Img\pie_03.png", LogoPie3)
+                fila.Texto4 = IIf(LogoPie4.Length = 0, "", LogoPie4)
+                fila.Texto5 = IIf(LogoPie7.Length = 0, "Img\footer_v2.png", LogoPie7)
+                fila.Texto34 = IIf(Flogo.Length = 0, "Img\cabecera.png", Flogo)
+                fila.Texto35 = ruta
+                fila.Texto17 = IIf(FlagAnioActualTicket, Year(consultaReader2.Item("FechaVenta")), "")
+                fila.Texto16 = "IRPF " & CampoNumEfecto
+                fila.Numerico29 = ImporteIRPFFactura
+                fila.Numerico28 = IRPFFactura
                 fechaGeneracion = DateTime.Now.ToShortDateString
                 If Not IsDBNull(consultaReader2.Item("BorradoLogico")) Then
                     ' Only the value -1 switches the heading to the deleted-invoice text.
@@ -189,64 +189,64 @@ Partial Public Class GenerarListadoVF
         consultaReader2 = ConexionBD.ConsultaBD_DataTableReader(consulta)
 
         While consultaReader2.Read
-            Dim obj As New DatosListados
+            Dim fila As New DatosListados
             If tipoVentasTickets = "Venta" Then
-                obj.Numerico4 = consultaReader2.Item("TotalPorIVA")
-                obj.Numerico2 = consultaReader2.Item("TipoIVA")
+                fila.Numerico4 = consultaReader2.Item("TotalPorIVA")
+                fila.Numerico2 = consultaReader2.Item("TipoIVA")
                 ' The base and quota are worked back from the VAT-inclusive total. For example,
                 ' 121 at 21 % gives a base of 121 / 1.21 = 100 and a quota of 100 * 0.21 = 21.
                 ' Each is rounded on its own, so base plus quota can differ from the total in the
                 ' last decimal.
-                Dim importeBase1 As Double = consultaReader2.Item("TotalPorIVA") / (1 + obj.Numerico2 / 100)
-                Dim importeBase As Double = importeBase1 * (obj.Numerico2 / 100)
-                obj.Numerico3 = Math.Round(importeBase, BArsNumRedondeo, MidpointRounding.AwayFromZero)
-                obj.Numerico1 = Math.Round(importeBase1, BArsNumRedondeo, MidpointRounding.AwayFromZero)
+                Dim importeBase1 As Double = consultaReader2.Item("TotalPorIVA") / (1 + fila.Numerico2 / 100)
+                Dim importeBase As Double = importeBase1 * (fila.Numerico2 / 100)
+                fila.Numerico3 = Math.Round(importeBase, BArsNumRedondeo, MidpointRounding.AwayFromZero)
+                fila.Numerico1 = Math.Round(importeBase1, BArsNumRedondeo, MidpointRounding.AwayFromZero)
             Else
-                obj.Numerico4 = -consultaReader2.Item("TotalPorIVA")
-                obj.Numerico2 = consultaReader2.Item("TipoIVA")
-                Dim importeBase1 As Double = consultaReader2.Item("TotalPorIVA") / (1 + obj.Numerico2 / 100)
-                Dim importeBase As Double = importeBase1 * (obj.Numerico2 / 100)
+                fila.Numerico4 = -consultaReader2.Item("TotalPorIVA")
+                fila.Numerico2 = consultaReader2.Item("TipoIVA")
+                Dim importeBase1 As Double = consultaReader2.Item("TotalPorIVA") / (1 + fila.Numerico2 / 100)
+                Dim importeBase As Double = importeBase1 * (fila.Numerico2 / 100)
                 ' Rounding is done on the stored amount and the sign is applied afterwards. This
                 ' way a refund rounds to the same magnitude as the matching sale.
-                obj.Numerico3 = -Math.Round(importeBase, BArsNumRedondeo, MidpointRounding.AwayFromZero)
-                obj.Numerico1 = -Math.Round(importeBase1, BArsNumRedondeo, MidpointRounding.AwayFromZero)
+                fila.Numerico3 = -Math.Round(importeBase, BArsNumRedondeo, MidpointRounding.AwayFromZero)
+                fila.Numerico1 = -Math.Round(importeBase1, BArsNumRedondeo, MidpointRounding.AwayFromZero)
             End If
 
-            obj.Numerico30 = BArsNumRedondeo
-            listaSubListado.Add(obj)
+            fila.Numerico30 = BArsNumRedondeo
+            listaSubListado.Add(fila)
         End While
 
         CargarDatosCliente()
 
         ' This runs after the header loop, so the sub-report rows pick up the deleted heading and
         ' the generation date.
-        For Each obj In listaSubListado
-            obj.Texto23 = TextoCabeceraFactura
-            obj.Texto24 = fechaGeneracion
-            obj.Texto34 = Flogo
+        For Each fila In listaSubListado
+            fila.Texto23 = TextoCabeceraFactura
+            fila.Texto24 = fechaGeneracion
+            fila.Texto34 = Flogo
         Next
 
-        For Each obj In listaDataSources
-            obj.Texto48 = traducirTexto(ConexionBD, "Abono")
-            obj.Texto51 = traducirTexto(ConexionBD, "Factura rectificada")
-            obj.Texto29 = traducirTexto(ConexionBD, "Fecha")
+        For Each fila In listaDataSources
+            fila.Texto48 = traducirTexto(ConexionBD, "Abono")
+            fila.Texto51 = traducirTexto(ConexionBD, "Factura rectificada")
+            fila.Texto29 = traducirTexto(ConexionBD, "Fecha")
             ' This runs after the header loop, so this label replaces the one set there from
             ' TotalesPorIvas.
-            obj.Texto31 = traducirTexto(ConexionBD, "Total a pagar")
-            obj.Texto52 = traducirTexto(ConexionBD, "Cajero")
-            obj.Texto53 = traducirTexto(ConexionBD, "Terminal")
-            obj.Texto45 = traducirTexto(ConexionBD, "Cantidad")
-            obj.Texto44 = traducirTexto(ConexionBD, "Descripción")
-            obj.Texto47 = traducirTexto(ConexionBD, "Precio")
-            obj.Texto46 = traducirTexto(ConexionBD, "Importe")
-            obj.Texto37 = traducirTexto(ConexionBD, "Base imponible")
-            obj.Texto38 = traducirTexto(ConexionBD, "% IVA")
-            obj.Texto39 = traducirTexto(ConexionBD, "Cuota IVA")
-            obj.Texto40 = traducirTexto(ConexionBD, "Importe total")
-            obj.Texto43 = traducirTexto(ConexionBD, "Observaciones")
-            obj.Texto41 = traducirTexto(ConexionBD, "Efectivo")
-            obj.Texto42 = traducirTexto(ConexionBD, "Tarjeta")
-            obj.Texto36 = traducirTexto(ConexionBD, "Gracias por su visita")
+            fila.Texto31 = traducirTexto(ConexionBD, "Total a pagar")
+            fila.Texto52 = traducirTexto(ConexionBD, "Cajero")
+            fila.Texto53 = traducirTexto(ConexionBD, "Terminal")
+            fila.Texto45 = traducirTexto(ConexionBD, "Cantidad")
+            fila.Texto44 = traducirTexto(ConexionBD, "Descripción")
+            fila.Texto47 = traducirTexto(ConexionBD, "Precio")
+            fila.Texto46 = traducirTexto(ConexionBD, "Importe")
+            fila.Texto37 = traducirTexto(ConexionBD, "Base imponible")
+            fila.Texto38 = traducirTexto(ConexionBD, "% IVA")
+            fila.Texto39 = traducirTexto(ConexionBD, "Cuota IVA")
+            fila.Texto40 = traducirTexto(ConexionBD, "Importe total")
+            fila.Texto43 = traducirTexto(ConexionBD, "Observaciones")
+            fila.Texto41 = traducirTexto(ConexionBD, "Efectivo")
+            fila.Texto42 = traducirTexto(ConexionBD, "Tarjeta")
+            fila.Texto36 = traducirTexto(ConexionBD, "Gracias por su visita")
         Next
 
         ' Variables para metodo actual Verifactu.
@@ -268,8 +268,8 @@ Partial Public Class GenerarListadoVF
                 ' mode.
                 If FuncionesComunes.VeriFactuModoOnline(ConexionBD) Then
                     ' Metodo actual de envio VeriFactu Online.
-                    For Each obj In listaDataSources
-                        obj.Texto32 = "Factura  registrada  en  el  Sistema  de  VeriFactu"
+                    For Each fila In listaDataSources
+                        fila.Texto32 = "Factura  registrada  en  el  Sistema  de  VeriFactu"
                     Next
                 End If
 
@@ -305,8 +305,8 @@ Partial Public Class GenerarListadoVF
                         ' Every invoice writes to the same file name, so each run replaces the
                         ' previous image.
                         img.Save(Application.StartupPath + "\img\codigo_qr.png", ImageFormat.Png)
-                        For Each obj In listaDataSources
-                            obj.Texto33 = Application.StartupPath + "\img\codigo_qr.png"
+                        For Each fila In listaDataSources
+                            fila.Texto33 = Application.StartupPath + "\img\codigo_qr.png"
                         Next
                         End Using
                     Catch ex As Exception
