@@ -206,7 +206,7 @@ Partial Public Class ImprimirVF_R
                     lineasFinales = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49528))
                     usaPieAlternativo = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49559))
                     formatoCompleto = lectorConfiguracion(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49604))
-                    cadena = Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea)
+                    cadena = Me.LineaSubrayada(Me.caracteresPorLinea)
                     posY += altoLinea
                     e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
 
@@ -649,7 +649,7 @@ Partial Public Class ImprimirVF_R
                     e.Graphics.DrawString(cadena, fuenteMedia, System.Drawing.Brushes.Black, posX, posY)
                 End If
 
-                cadena = Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea)
+                cadena = Me.LineaSubrayada(Me.caracteresPorLinea)
                 posY += altoLinea
                 e.Graphics.DrawString(cadena, fuenteMediaNegrita, System.Drawing.Brushes.Black, posX, posY)
                 ' lineasFinales rows are drawn with a yellow brush after the closing separator,

@@ -83,7 +83,7 @@ Partial Public Class ImprimirVF_R
         textoAImprimir = "VENTA: "
         y = y + tamanoFuenteGrande + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
-        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(caracteresPorLinea)
+        textoAImprimir = LineaSubrayada(caracteresPorLinea)
         y = y + tamanoFuenteGrande + miny : e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
         y = y + miny
@@ -117,7 +117,7 @@ Partial Public Class ImprimirVF_R
         y = y + miny
         e.Graphics.DrawString(textoAImprimir, fn1, Brushes.Black, x, y)
 
-        textoAImprimir = c871d146ad48fbb04bd957588057c41cf(caracteresPorLinea)
+        textoAImprimir = LineaSubrayada(caracteresPorLinea)
         y = y + tamanoFuenteGrande + miny
         e.Graphics.DrawString(textoAImprimir, fn2, Brushes.Black, x, y)
 
@@ -159,7 +159,7 @@ Partial Public Class ImprimirVF_R
         End If
 
         textoImagen = textoImagen & "                          VENTA: "
-        textoImagen = textoImagen & c871d146ad48fbb04bd957588057c41cf(numCaracteres) & vbCrLf
+        textoImagen = textoImagen & LineaSubrayada(numCaracteres) & vbCrLf
         textoImagen = textoImagen & c678ead7fa553a46e863ab43379528aae(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
 
         textoImagen = textoImagen & vbCrLf
@@ -175,7 +175,7 @@ Partial Public Class ImprimirVF_R
 
         textoImagen = textoImagen & "Cliente."
         textoImagen = textoImagen & vbCrLf
-        textoImagen = textoImagen & c871d146ad48fbb04bd957588057c41cf(numCaracteres) & vbCrLf
+        textoImagen = textoImagen & LineaSubrayada(numCaracteres) & vbCrLf
         textoImagen = textoImagen & vbCrLf
         textoImagen = textoImagen & vbCrLf
 

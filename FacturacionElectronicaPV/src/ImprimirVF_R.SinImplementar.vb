@@ -44,7 +44,7 @@ Partial Class ImprimirVF_R
     Private Function c7d2b042e8eb1c6cffce6cc9b59fdadbd(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
+    Private Function LineaSubrayada(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object

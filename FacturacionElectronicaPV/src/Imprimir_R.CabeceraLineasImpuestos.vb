@@ -75,7 +75,7 @@ Partial Public Class Imprimir_R
         resultado += Chr(Asc("i") + 4) & Chr(Asc("w") - 14) & Chr(Asc("k") + 1) & Chr(Asc("[") + 5) & Chr(Asc("$") + 44) & Chr(Asc("y") + 51) & Chr(Asc("r") - 44) & Chr(Asc("0") - 13)
 
         ' The same closing line is built here and in c147e975d4a6c783f571e7fd1ad0f9dec.
-        resultado += c871d146ad48fbb04bd957588057c41cf(ancho) & Chr(13) & Chr(10)
+        resultado += LineaSubrayada(ancho) & Chr(13) & Chr(10)
 
         Return resultado
     End Function
@@ -304,7 +304,7 @@ Partial Public Class Imprimir_R
         Next
 
 
-        resultado += c871d146ad48fbb04bd957588057c41cf(ancho) & Chr(13) & Chr(10)
+        resultado += LineaSubrayada(ancho) & Chr(13) & Chr(10)
         Return resultado
     End Function
 

@@ -12,7 +12,7 @@ Partial Public Class Imprimir_R
 
         Dim texto As String = ""
 
-        texto = c871d146ad48fbb04bd957588057c41cf(anchoColumna) + vbCrLf
+        texto = LineaSubrayada(anchoColumna) + vbCrLf
         texto &= "Comentarios adicionales al pie:" + vbCrLf
 
         'Cargar De BD

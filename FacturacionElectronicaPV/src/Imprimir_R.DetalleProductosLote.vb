@@ -24,7 +24,7 @@ Partial Public Class Imprimir_R
             Resultado = Resultado & Me.c257f0848397b5422b97f3c383fa7914d(Fecha & Me.c04afefdc47bb9e6b124b77c86c7f3850) & ";" & Me.c257f0848397b5422b97f3c383fa7914d(FechaProceso) & vbCrLf
             Resultado &= "   <codigo> " & DTCodigoQR.Item("cod") & vbCrLf
             Resultado &= "   <descripcion> " & DTCodigoQR.Item("descripcion_producto") & ";" & Me.c608eefc0dcfd66ef02107a44805938ef & vbCrLf
-            Resultado = Resultado & Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea) & vbCrLf
+            Resultado = Resultado & Me.LineaSubrayada(Me.caracteresPorLinea) & vbCrLf
         End If
         ' The reader is closed before the variable is reused for the next query.
         DTCodigoQR.Close()
@@ -62,7 +62,7 @@ Partial Public Class Imprimir_R
             DTProducto.Close()
         End While
         DTCodigoQR.Close()
-        Resultado = Resultado + Me.c871d146ad48fbb04bd957588057c41cf(Me.caracteresPorLinea) & vbCrLf
+        Resultado = Resultado + Me.LineaSubrayada(Me.caracteresPorLinea) & vbCrLf
         Return Resultado
     End Function
 

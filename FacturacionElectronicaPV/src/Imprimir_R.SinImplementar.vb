@@ -14,7 +14,7 @@ Partial Class Imprimir_R
     Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ParamArray valores() As Object) As Object
+    Private Function LineaSubrayada(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c9dddaf8f060739789da10709d33e071a(ByVal ParamArray valores() As Object) As Object

@@ -109,16 +109,16 @@ Partial Public Class Imprimir_T
                     Dim numero As String = IIf(IsDBNull(rRel(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102168))), idDocumento, rRel(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102168)))
                     ' With a relation row, the number and the date go on two separate lines. Every
                     ' other path combines them into one line through
-                    ' c3b4fe56683e682a8a7cd47ad0fd986a9.
+                    ' EtiquetaYValor.
                     texto &= c678ead7fa553a46e863ab43379528aae(prefijo & numero, anchoTicket, False, HorizontalAlignment.Left)
                     texto &= c678ead7fa553a46e863ab43379528aae(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102175) & fechaHora, anchoTicket, False, HorizontalAlignment.Left)
                 Else
                     ' With no relation row, the layout matches the path where the check is false.
-                    texto &= c678ead7fa553a46e863ab43379528aae(c3b4fe56683e682a8a7cd47ad0fd986a9(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
+                    texto &= c678ead7fa553a46e863ab43379528aae(EtiquetaYValor(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
                 End If
                 rRel.Close()
             Else
-                texto &= c678ead7fa553a46e863ab43379528aae(c3b4fe56683e682a8a7cd47ad0fd986a9(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
+                texto &= c678ead7fa553a46e863ab43379528aae(EtiquetaYValor(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
             End If
 
 

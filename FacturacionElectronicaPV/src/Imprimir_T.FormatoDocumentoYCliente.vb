@@ -22,7 +22,7 @@ Partial Public Class Imprimir_T
         Dim textoObservaciones As String
 
         'Pintar cabecera del detalle
-        texto = c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+        texto = LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
         cabecera = conexionDatos.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127891) & numDocumento)
 
         ' Only the first header row is used. With no row, discount, total, details and payments
@@ -73,10 +73,10 @@ Partial Public Class Imprimir_T
             Loop
 
             texto += importe & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-            texto += c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
 
             'Si tiene lineas de detalle
-            detalle = c2385320f3f4b27df05c12941b9952d0b(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58875) & c0129ce2a1c2a2bd7a4f82eb83bc4cc5e(), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58886), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58895), ancho)
+            detalle = TresColumnasProporcionales(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58875) & c0129ce2a1c2a2bd7a4f82eb83bc4cc5e(), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58886), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58895), ancho)
             consulta = ""
             consulta = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127994) & numDocumento & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(15425)
             lector = conexionDatos.ConsultaBD_DataTableReader(consulta)
@@ -86,7 +86,7 @@ Partial Public Class Imprimir_T
                 importeLinea = CDbl(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10968)) - lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14838)))
                 ' Each detail row is preceded by a separator, so the heading and the rows never
                 ' end with one. The payments block relies on the same order.
-                detalle += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067) & c2385320f3f4b27df05c12941b9952d0b(CStr(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14896)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(59882)), FormatNumber(importeLinea, decimales), FormatNumber(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14838)), decimales), ancho)
+                detalle += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067) & TresColumnasProporcionales(CStr(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14896)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(59882)), FormatNumber(importeLinea, decimales), FormatNumber(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14838)), decimales), ancho)
             Loop
             ' The reader is closed before the variable is reused for the payments query.
             lector.Close()
@@ -102,7 +102,7 @@ Partial Public Class Imprimir_T
                     ' why DBNull is ruled out first. Payments with an empty value or one equal to
                     ' the excluded text are left off the receipt.
                     If (lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127862)).ToString.Length > 0) And (lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127862)) <> A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(26591)) Then
-                        pagos += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067) & c2385320f3f4b27df05c12941b9952d0b(CStr(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127862)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(59882)), FormatNumber(importePago, decimales), FormatNumber(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14838)), decimales), ancho)
+                        pagos += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067) & TresColumnasProporcionales(CStr(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127862)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(59882)), FormatNumber(importePago, decimales), FormatNumber(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(14838)), decimales), ancho)
                     End If
                 End If
             Loop
@@ -110,7 +110,7 @@ Partial Public Class Imprimir_T
             ' The payments block also starts each row with a separator, so only one is added here
             ' to close it.
             texto += pagos & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-            texto += c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
         End If
         cabecera.Close()
 
@@ -118,7 +118,7 @@ Partial Public Class Imprimir_T
         texto += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
         texto += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
         texto += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50888)
-        texto += c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+        texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
 
         ' Date and time are taken from the clock when the layout is built, not from the document.
         fecha = System.DateTime.Now.ToShortDateString
@@ -167,27 +167,27 @@ Partial Public Class Imprimir_T
         lector = conexionDatos.ConsultaBD_DataTableReader(consulta)
         If lector.Read Then
             linea = CStr(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(57228) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(53577)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(12931) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(63188)))
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             ' This is today's date, not a date stored in the record.
             linea = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129704) & FormatDateTime(System.DateTime.Today, DateFormat.ShortDate)
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             ' CDate throws if this field is DBNull, so the record must hold a date here.
             linea = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129741) & FormatDateTime(CDate(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10909))), DateFormat.ShortDate)
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             texto += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             linea = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129792)
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-            texto += c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             linea = CStr(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129857)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129868) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(3664)))
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             linea = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129909)
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-            texto += c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             linea = CStr(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129972)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(129981) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(130002)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(130013) & lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(130038)))
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             linea = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(37662)
-            texto += c6b5b15e49fb3aa014664dfc21c4af31d(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
-            texto += c871d146ad48fbb04bd957588057c41cf(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += RecortarTexto(linea, ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
+            texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             ' A null or empty field adds nothing, not even a separator.
             If Not IsDBNull(lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58654))) Then
                 If lector.Item(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58654)).ToString.Length > 0 Then

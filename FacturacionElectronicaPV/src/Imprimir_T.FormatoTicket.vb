@@ -138,7 +138,7 @@ Partial Public Class Imprimir_T
     ''' <summary>
     ''' Returns exactly ancho underscores, or an empty string when ancho is 0 or less.
     ''' </summary>
-    Private Function c871d146ad48fbb04bd957588057c41cf(ByVal ancho As Integer) As String
+    Private Function LineaSubrayada(ByVal ancho As Integer) As String
         Dim linea As String = ""
         While linea.Length < ancho
             linea &= "_"
@@ -150,7 +150,7 @@ Partial Public Class Imprimir_T
     ''' <summary>
     ''' Cuts text to ancho characters. Shorter text comes back unchanged, without padding.
     ''' </summary>
-    Private Function c6b5b15e49fb3aa014664dfc21c4af31d(ByVal texto As String, ByVal ancho As Integer) As String
+    Private Function RecortarTexto(ByVal texto As String, ByVal ancho As Integer) As String
         If texto.Length > ancho Then
             Return texto.Substring(0, ancho)
         Else
@@ -158,7 +158,7 @@ Partial Public Class Imprimir_T
         End If
     End Function
 
-    Private Function c2385320f3f4b27df05c12941b9952d0b(ByVal izquierda As String, ByVal centro As String, ByVal derecha As String, ByVal ancho As Integer) As String
+    Private Function TresColumnasProporcionales(ByVal izquierda As String, ByVal centro As String, ByVal derecha As String, ByVal ancho As Integer) As String
 
 
         ' The left column takes 40% of the width and the centre and right columns 30% each, both
@@ -298,7 +298,7 @@ Partial Public Class Imprimir_T
     ''' Right-aligns text in exactly ancho columns, dropping characters past ancho from the end.
     ''' "12,50" with ancho 8 gives "   12,50".
     ''' </summary>
-    Private Function cc5195bfb88569eb58d481946c025a865(ByVal texto As String, ByVal ancho As Integer) As String
+    Private Function AlinearDerechaRecortado(ByVal texto As String, ByVal ancho As Integer) As String
         'recorto la cadena original si es necesario
         Dim resultado As String = ""
         Dim largo As Integer = texto.Length
@@ -320,7 +320,7 @@ Partial Public Class Imprimir_T
     ''' Left-pads valor so that label and value fill ancho. Nothing is trimmed when they are already
     ''' longer.
     ''' </summary>
-    Private Function c3b4fe56683e682a8a7cd47ad0fd986a9(ByVal ancho As Integer, ByVal etiqueta As String, ByVal valor As String) As String
+    Private Function EtiquetaYValor(ByVal ancho As Integer, ByVal etiqueta As String, ByVal valor As String) As String
         While Len(valor) < (ancho - Len(etiqueta))
             valor = " " & valor
         End While
