@@ -192,7 +192,7 @@ Partial Public Class ImprimirVF_R
         ' send routine.
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, Abono, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, Abono, False) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
 
         If es_generico = False Then
             ' VB does not process escape sequences, so this appends the four literal characters
@@ -230,7 +230,7 @@ Partial Public Class ImprimirVF_R
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
 
-        Dim str_print As String = c7d2b042e8eb1c6cffce6cc9b59fdadbd(numCaracteres, numVenta, decimalesImpresion) & c362241311091dc3fe7663c6f1867cf3f(numCaracteres, numVenta, decimalesImpresion) & cffb5f0587a83c4d71c6ac2db64d4b740(numCaracteres, numVenta, decimalesImpresion, entrega, cambio)
+        Dim str_print As String = c7d2b042e8eb1c6cffce6cc9b59fdadbd(numCaracteres, numVenta, decimalesImpresion) & LineasPorImpuestoFijas(numCaracteres, numVenta, decimalesImpresion) & cffb5f0587a83c4d71c6ac2db64d4b740(numCaracteres, numVenta, decimalesImpresion, entrega, cambio)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -250,7 +250,7 @@ Partial Public Class ImprimirVF_R
         Dim es_generico As Boolean
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, False) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, decimalesImpresion, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, False) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, decimalesImpresion, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -268,7 +268,7 @@ Partial Public Class ImprimirVF_R
 
         ' The header, the product lines and the footer are joined in that order into one raw
         ' string.
-        Dim str_print As String = c7b722cf86107dc5d5c9d4900a4c66115(numCaracteres, numVenta, decimalesImpresion, Temporal) & c147e975d4a6c783f571e7fd1ad0f9dec(numCaracteres, ListaProductosTicket) & ce4cd1e8d52b771e8c1c559f23eee1b1a(numCaracteres)
+        Dim str_print As String = c7b722cf86107dc5d5c9d4900a4c66115(numCaracteres, numVenta, decimalesImpresion, Temporal) & LineasConCierre(numCaracteres, ListaProductosTicket) & ce4cd1e8d52b771e8c1c559f23eee1b1a(numCaracteres)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -367,7 +367,7 @@ Partial Public Class ImprimirVF_R
         Dim es_generico As Boolean
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        strRawConEspacio = c7b3ea603ce819921d982eaccad9e2b74(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
+        strRawConEspacio = CabeceraResguardo(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
 
         If es_generico = False Then
             strRawConEspacio = strRawConEspacio & "\x0c"
@@ -397,7 +397,7 @@ Partial Public Class ImprimirVF_R
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, False, True) & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"

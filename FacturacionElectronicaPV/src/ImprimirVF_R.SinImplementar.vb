@@ -14,7 +14,7 @@ Partial Class ImprimirVF_R
     Private Function c112118c695facb5357c7de582003b9e4(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c147e975d4a6c783f571e7fd1ad0f9dec(ByVal ParamArray valores() As Object) As Object
+    Private Function LineasConCierre(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
@@ -23,7 +23,7 @@ Partial Class ImprimirVF_R
     Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c362241311091dc3fe7663c6f1867cf3f(ByVal ParamArray valores() As Object) As Object
+    Private Function LineasPorImpuestoFijas(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c3aa6df111ad8eef4326f4be212104ce6(ByVal ParamArray valores() As Object) As Object
@@ -35,7 +35,7 @@ Partial Class ImprimirVF_R
     Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ParamArray valores() As Object) As Object
+    Private Function CabeceraResguardo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c7b722cf86107dc5d5c9d4900a4c66115(ByVal ParamArray valores() As Object) As Object
@@ -80,7 +80,7 @@ Partial Class ImprimirVF_R
     Private Function cb304fdb0943210454ffc36bad9878996(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function cc6ae1a3d863510c4cf122611a3981ea8(ByVal ParamArray valores() As Object) As Object
+    Private Function LineasPorImpuesto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function cd1b190b6cfe447f334eb20ccf2e81f9c(ByVal ParamArray valores() As Object) As Object

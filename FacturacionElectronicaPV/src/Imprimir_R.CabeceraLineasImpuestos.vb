@@ -9,7 +9,7 @@ Partial Public Class Imprimir_R
     ''' Builds the receipt header. It adds the lines from one query, then up to four single-value
     ''' lines, then the date and the two texts, and then a closing line.
     ''' </summary>
-    Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ancho As Integer, ByVal idDocumento As Long, ByVal fecha As Date, ByVal texto1 As String, ByVal texto2 As String, ByVal valorReemplazo As String) As String
+    Private Function CabeceraResguardo(ByVal ancho As Integer, ByVal idDocumento As Long, ByVal fecha As Date, ByVal texto1 As String, ByVal texto2 As String, ByVal valorReemplazo As String) As String
         Dim resultado = ""
         resultado += AlinearIzquierdaAncho(Chr(Asc("x") - 10) & Chr(Asc("c") + 13) & Chr(Asc("c") - 3), ancho)
         Dim dto As DataTableReader = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("P") - 4) & Chr(Asc("y") - 11) & Chr(Asc("Q") + 16)))
@@ -74,7 +74,7 @@ Partial Public Class Imprimir_R
         resultado = Replace(resultado, (Chr(Asc(";") + 89) & Chr(Asc("F") - 29) & Chr(Asc("3") - 13) & Chr(Asc("B") - 27)), Chr(Asc("9") - 49) & Chr(Asc("#") + 55) & Chr(Asc(">") - 24) & valorReemplazo & Chr(Asc("%") + 42) & Chr(Asc("$") - 8) & Chr(Asc(">") - 3))
         resultado += Chr(Asc("i") + 4) & Chr(Asc("w") - 14) & Chr(Asc("k") + 1) & Chr(Asc("[") + 5) & Chr(Asc("$") + 44) & Chr(Asc("y") + 51) & Chr(Asc("r") - 44) & Chr(Asc("0") - 13)
 
-        ' The same closing line is built here and in c147e975d4a6c783f571e7fd1ad0f9dec.
+        ' The same closing line is built here and in LineasConCierre.
         resultado += LineaSubrayada(ancho) & Chr(13) & Chr(10)
 
         Return resultado
@@ -84,7 +84,7 @@ Partial Public Class Imprimir_R
     ''' Builds one line per tax row for the document. alternativo and segundaVariante select which
     ''' columns the query reads.
     ''' </summary>
-    Private Function cc6ae1a3d863510c4cf122611a3981ea8(ByVal ancho As Integer, ByVal idDocumento As Integer, ByVal decimales As Integer, ByVal alternativo As Boolean, Optional ByVal segundaVariante As Boolean = False) As String
+    Private Function LineasPorImpuesto(ByVal ancho As Integer, ByVal idDocumento As Integer, ByVal decimales As Integer, ByVal alternativo As Boolean, Optional ByVal segundaVariante As Boolean = False) As String
         Dim resultado = ""
         ' A negative idDocumento means there is no document. A single fixed line is printed
         ' instead of one line per tax.
@@ -237,7 +237,7 @@ Partial Public Class Imprimir_R
     ''' Builds one line per tax row for the document using a fixed query, with no column variants
     ''' and no alternativo prefix. The other layout rules are the same as above.
     ''' </summary>
-    Private Function c362241311091dc3fe7663c6f1867cf3f(ByVal ancho As Integer, ByVal idDocumento As Integer, ByVal decimales As Integer) As String
+    Private Function LineasPorImpuestoFijas(ByVal ancho As Integer, ByVal idDocumento As Integer, ByVal decimales As Integer) As String
         Dim resultado = ""
         If (idDocumento > -1) Then
             Dim dt2 = conexionDatos.
@@ -297,7 +297,7 @@ Partial Public Class Imprimir_R
     ''' <summary>
     ''' ancho is used only for the closing line. An empty list yields just that line.
     ''' </summary>
-    Private Function c147e975d4a6c783f571e7fd1ad0f9dec(ByVal ancho As Integer, ByVal lineas As List(Of String)) As String
+    Private Function LineasConCierre(ByVal ancho As Integer, ByVal lineas As List(Of String)) As String
         Dim resultado = ""
         For Each linea As String In lineas
             resultado += linea & Chr(13) & Chr(10)

@@ -382,7 +382,7 @@ Partial Public Class Imprimir_T
 
         ' The same end-of-text rules as in imprimirResguardo are applied here inline.
         Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(conexionDatos)
-        Dim text As String = c7b3ea603ce819921d982eaccad9e2b74(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
+        Dim text As String = CabeceraResguardo(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
 
         If Not cortePapel Then text += vbCrLf & vbCrLf
         If LCase(impresora).Contains("urovi") Then text += vbLf
@@ -423,7 +423,7 @@ Partial Public Class Imprimir_T
 
         ' Header, lines and footer are joined in this order, each using the decimal count from the
         ' field.
-        Dim text As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & cc6ae1a3d863510c4cf122611a3981ea8(numCaracteres, numVenta, decimalesImpresion, False, True) _
+        Dim text As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) _
                            & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
 
         If Not cortePapel Then text += vbCrLf & vbCrLf

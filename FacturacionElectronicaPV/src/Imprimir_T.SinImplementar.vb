@@ -29,7 +29,7 @@ Partial Class Imprimir_T
     Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c7b3ea603ce819921d982eaccad9e2b74(ByVal ParamArray valores() As Object) As Object
+    Private Function CabeceraResguardo(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
@@ -53,7 +53,7 @@ Partial Class Imprimir_T
     Private Function cb304fdb0943210454ffc36bad9878996(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function cc6ae1a3d863510c4cf122611a3981ea8(ByVal ParamArray valores() As Object) As Object
+    Private Function LineasPorImpuesto(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function centrarVenta(ByVal ParamArray valores() As Object) As Object
