@@ -313,7 +313,7 @@ Partial Public Class ImprimirVF_R
         Dim es_generico As Boolean
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c112118c695facb5357c7de582003b9e4(numCaracteres, numTarjetaRegalo)
+        Dim str_print As String = TextoTicketFactura(numCaracteres, numTarjetaRegalo)
 
         If LCase(impresora).Contains("nitrogeno") Then
             str_print = str_print & "\x0c"
@@ -397,7 +397,7 @@ Partial Public Class ImprimirVF_R
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
+        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) & CuerpoDocumento(numCaracteres, numVenta, decimalesImpresion)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"

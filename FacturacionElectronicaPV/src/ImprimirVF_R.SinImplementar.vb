@@ -11,7 +11,7 @@ Partial Class ImprimirVF_R
     Private Function AvisoLCD(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c112118c695facb5357c7de582003b9e4(ByVal ParamArray valores() As Object) As Object
+    Private Function TextoTicketFactura(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LineasConCierre(ByVal ParamArray valores() As Object) As Object
@@ -50,7 +50,7 @@ Partial Class ImprimirVF_R
     Private Function c92caa029a98c50a4171b0549b6c45755(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c9724f3c97765eaef5296f0517261ad97(ByVal ParamArray valores() As Object) As Object
+    Private Function CuerpoDocumento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CabeceraEmpresa(ByVal ParamArray valores() As Object) As Object

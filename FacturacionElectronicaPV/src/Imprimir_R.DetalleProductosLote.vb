@@ -9,7 +9,7 @@ Partial Public Class Imprimir_R
     Private c04afefdc47bb9e6b124b77c86c7f3850 As String
     Private caracteresPorLinea As Integer
 
-    Private Function c74c894cf16a49a0b4076a0d5b4d93fa4() As String
+    Private Function DetalleProductosLote() As String
         Dim Resultado As String = ""
         Dim ExtractTextoProducto As String = ""
         Dim SQL As String = "Select convert(numeric(18,4),0) as numero, convert(numeric(18,4),0) as valor, P.cod_producto as cod, P.descripcion_producto, P.impuesto_producto from Documentos_Pagos_Detalles PD left join productos P on P.id_producto = PD.id_producto where " & vbCrLf & " PD.serie = '" & Me.LiteralSql(Me.c04afefdc47bb9e6b124b77c86c7f3850) & "' and PD.id_factura = " & Me.ce42650504e894aed8146c62d90bbb869

@@ -10,7 +10,7 @@ Partial Public Class Imprimir_T
     ''' anchoTicket controls alignment and whether times are printed. tabla both selects the
     ''' document data and picks the number prefix.
     ''' </summary>
-    Private Function c6bd90aaecc63440feac21909aa0a56e2(ByVal anchoTicket As Integer, ByVal idDocumento As Long, ByVal opcion As Integer, ByVal tabla As String) As String
+    Private Function BloqueCabeceraDocumento(ByVal anchoTicket As Integer, ByVal idDocumento As Long, ByVal opcion As Integer, ByVal tabla As String) As String
         Dim texto As String = ""
         Dim reader As System.Data.DataTableReader
         reader = conexionDatos.ConsultaBD_DataTableReader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(37830))

@@ -1,6 +1,6 @@
 Partial Public Class Imprimir_T
 
-    Private Function c9724f3c97765eaef5296f0517261ad97(ancho As Integer, numDocumento As Integer, ByVal decimales As Integer) As String
+    Private Function CuerpoDocumento(ancho As Integer, numDocumento As Integer, ByVal decimales As Integer) As String
         Dim texto As String = ""
         Dim lector As DataTableReader
         Dim total As Double = 0
@@ -155,7 +155,7 @@ Partial Public Class Imprimir_T
     ''' Builds the customer layout for the record idRegistro. If no row is found, only the footer
     ''' lines and the two final separators are returned.
     ''' </summary>
-    Private Function c46f1126f8daa6bef131405a9f480a8bb(ancho As Integer, ByVal idRegistro As Long) As String
+    Private Function BloqueCliente(ancho As Integer, ByVal idRegistro As Long) As String
         Dim texto As String = ""
         Dim consulta As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(128570) & idRegistro
         Dim lector As DataTableReader

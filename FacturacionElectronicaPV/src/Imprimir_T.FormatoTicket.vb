@@ -9,7 +9,7 @@ Partial Public Class Imprimir_T
     ' *********************************************************************************
     ' Formato ticket
 
-    Private Function c112118c695facb5357c7de582003b9e4(ByVal ancho As Integer,
+    Private Function TextoTicketFactura(ByVal ancho As Integer,
                                ByVal numero As Long) As String
 
         ' Builds the ticket for invoice numero, padded to ancho columns. Stays empty when

@@ -424,7 +424,7 @@ Partial Public Class Imprimir_T
         ' Header, lines and footer are joined in this order, each using the decimal count from the
         ' field.
         Dim text As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) _
-                           & c9724f3c97765eaef5296f0517261ad97(numCaracteres, numVenta, decimalesImpresion)
+                           & CuerpoDocumento(numCaracteres, numVenta, decimalesImpresion)
 
         If Not cortePapel Then text += vbCrLf & vbCrLf
         If LCase(impresora).Contains("urovi") Then text += vbLf
