@@ -102,7 +102,7 @@ Partial Public Class Imprimir_T
         ticket &= AlinearIzquierdaAncho(separador, ancho) & c679cf273b86a88113767c4ae289848e9
         ticket &= AlinearIzquierdaAncho("Factura: " & numero, ancho) & c679cf273b86a88113767c4ae289848e9
 
-        Dim pieFactura As String = c52c5db99203253b26f300baf3cf764e4()
+        Dim pieFactura As String = ObtenerPieFactura1()
 
 
         ' An empty configured footer selects the fixed tax-status notice with the trade name
@@ -212,7 +212,7 @@ Partial Public Class Imprimir_T
     ''' True only when the invoice row exists and its checksum is greater than 0. No row gives
     ''' False.
     ''' </summary>
-    Private Function cb216c5c22516f8f50c8f37955911c70a(ByVal numero As Long) As Boolean
+    Private Function TieneChecksumIntegridad(ByVal numero As Long) As Boolean
         Dim tieneChecksum As Boolean = False
         ' se verifica que si tiene integrigy_checksum se imprime, verificacion de cadena
         Dim drChecksum As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("select m_factura_recibo_integrity_checksum from maestro where m_numero=" & numero)
@@ -226,7 +226,7 @@ Partial Public Class Imprimir_T
     ''' <summary>
     ''' Empty string when there is no row or the column is null.
     ''' </summary>
-    Private Function c52c5db99203253b26f300baf3cf764e4() As String
+    Private Function ObtenerPieFactura1() As String
 
         Dim texto As String = ""
 
@@ -243,7 +243,7 @@ Partial Public Class Imprimir_T
         Return texto
     End Function
 
-    Private Function c1574e4ff904599ee2d82105c468e7b47() As String
+    Private Function ObtenerEncabezado2() As String
 
         Dim texto As String = ""
 

@@ -208,7 +208,7 @@ Partial Public Class Imprimir_T
         e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY, formatoCentro)
 
         '--------------- Tomaremos los datos para el texto del QR -------------------------
-        Dim textoQR As String = c52c5db99203253b26f300baf3cf764e4()
+        Dim textoQR As String = ObtenerPieFactura1()
         ' Without QR text, instructions are printed instead of the QR block.
         If textoQR.Length = 0 Then
             texto = "Es necesario generar la factura."
