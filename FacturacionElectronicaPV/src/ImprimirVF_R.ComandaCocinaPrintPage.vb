@@ -7,7 +7,7 @@ Partial Public Class ImprimirVF_R
     ''' HasMorePages is never set, so the output is always a single page, however many lines the
     ''' order has.
     ''' </summary>
-    Private Sub c990437869e5a870783287f51cab8406c(ByVal sender As Object,
+    Private Sub ComandaCocina_PrintPage(ByVal sender As Object,
                                                   ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim cadena As String = ""
         Dim consulta As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(107610) &

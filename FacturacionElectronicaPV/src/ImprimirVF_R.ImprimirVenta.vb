@@ -426,7 +426,7 @@ Partial Public Class ImprimirVF_R
                 ' reads it from there.
                 cd81fa5a26c06b6a3144aad18345091b6 = cb304fdb0943210454ffc36bad9878996(globalnumVenta.ToString())
                 Dim prnDoc As New PrintDocument()
-                AddHandler prnDoc.PrintPage, AddressOf c98ffc4e7660088d766f391e6b2e95697
+                AddHandler prnDoc.PrintPage, AddressOf ImprimirTexto_PrintPage
                 prnDoc.PrinterSettings.PrinterName = GlobalImpresora
                 ' StandardPrintController prints without the WinForms progress dialog.
                 prnDoc.PrintController = New StandardPrintController()
@@ -462,7 +462,7 @@ Partial Public Class ImprimirVF_R
                 SourceLogo.SourceName = ""
                 SourceLogo.RawKind = 276
                 prnDoc.DefaultPageSettings.PaperSource = SourceLogo
-                AddHandler prnDoc.PrintPage, AddressOf cf61cf0f9fbc2f9aa2cc3165c16d9424d
+                AddHandler prnDoc.PrintPage, AddressOf ImprimirImagen_PrintPage
                 prnDoc.Print()
                 prnDoc.Dispose()
 
@@ -506,10 +506,10 @@ Partial Public Class ImprimirVF_R
                 End If
                 'fi modificicació
 
-                AddHandler prnDoc.PrintPage, AddressOf cf61cf0f9fbc2f9aa2cc3165c16d9424d
+                AddHandler prnDoc.PrintPage, AddressOf ImprimirImagen_PrintPage
                 ' Handlers run in the order they were added, so the image is drawn first and the
                 ' text is drawn over it.
-                AddHandler prnDoc.PrintPage, AddressOf c8bfa9bc7bb500eff62b420d95c4e18bc
+                AddHandler prnDoc.PrintPage, AddressOf TextoImprimir_PrintPage
                 prnDoc.PrinterSettings.PrinterName = impresora
                 prnDoc.PrintController = New StandardPrintController()
                 prnDoc.Print()

@@ -301,11 +301,11 @@ Partial Class ImprimirVF_R
     End Sub
     Private Sub ImprimirEnvioCocinaImp()
     End Sub
-    Private Sub c8bfa9bc7bb500eff62b420d95c4e18bc()
+    Private Sub TextoImprimir_PrintPage()
     End Sub
-    Private Sub c98ffc4e7660088d766f391e6b2e95697()
+    Private Sub ImprimirTexto_PrintPage()
     End Sub
-    Private Sub cf61cf0f9fbc2f9aa2cc3165c16d9424d()
+    Private Sub ImprimirImagen_PrintPage()
     End Sub
     Private Sub doc_PrintPaymentRopaOK()
     End Sub

@@ -260,7 +260,7 @@ Partial Public Class Imprimir_T
         Return texto
     End Function
 
-    Private Sub cf61cf0f9fbc2f9aa2cc3165c16d9424d(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub ImprimirImagen_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         ' Centres the image horizontally from the top edge: printable width 280 and image width
         ' 200 give x = 40.
         Dim posicionX As Single = e.PageSettings.PrintableArea.Width / 2 - imagenImprimir.Width / 2
@@ -285,7 +285,7 @@ Partial Public Class Imprimir_T
                 papelAImprimir.RawKind = 276
                 documento.DefaultPageSettings.PaperSource = papelAImprimir
 
-                AddHandler documento.PrintPage, AddressOf cf61cf0f9fbc2f9aa2cc3165c16d9424d
+                AddHandler documento.PrintPage, AddressOf ImprimirImagen_PrintPage
 
                 documento.Print()
             End If
