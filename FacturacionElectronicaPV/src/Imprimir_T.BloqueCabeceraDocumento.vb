@@ -22,14 +22,14 @@ Partial Public Class Imprimir_T
 
             ' A DBNull column becomes an empty string, so each header line is still emitted,
             ' possibly blank, and the line count stays fixed.
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47635))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47635))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10127))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10127))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18121))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18121))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18140))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18140))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13381))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13381))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18177))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18177))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13139))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13139))), anchoTicket, negrita, HorizontalAlignment.Left)
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13156))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13156))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47635))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(47635))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10127))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(10127))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18121))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18121))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18140))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18140))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13381))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13381))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18177))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(18177))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13139))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13139))), anchoTicket, negrita, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13156))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(13156))), anchoTicket, negrita, HorizontalAlignment.Left)
             texto &= A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49211)
             Dim fechaHora As String = Format(Now, A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(48701))
             ' Times are appended only on tickets at least 32 wide. A narrower ticket shows the
@@ -110,28 +110,28 @@ Partial Public Class Imprimir_T
                     ' With a relation row, the number and the date go on two separate lines. Every
                     ' other path combines them into one line through
                     ' EtiquetaYValor.
-                    texto &= c678ead7fa553a46e863ab43379528aae(prefijo & numero, anchoTicket, False, HorizontalAlignment.Left)
-                    texto &= c678ead7fa553a46e863ab43379528aae(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102175) & fechaHora, anchoTicket, False, HorizontalAlignment.Left)
+                    texto &= AlinearEnAncho(prefijo & numero, anchoTicket, False, HorizontalAlignment.Left)
+                    texto &= AlinearEnAncho(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(102175) & fechaHora, anchoTicket, False, HorizontalAlignment.Left)
                 Else
                     ' With no relation row, the layout matches the path where the check is false.
-                    texto &= c678ead7fa553a46e863ab43379528aae(EtiquetaYValor(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
+                    texto &= AlinearEnAncho(EtiquetaYValor(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
                 End If
                 rRel.Close()
             Else
-                texto &= c678ead7fa553a46e863ab43379528aae(EtiquetaYValor(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
+                texto &= AlinearEnAncho(EtiquetaYValor(anchoTicket, prefijo & idDocumento, fechaHora), anchoTicket, False, HorizontalAlignment.Left)
             End If
 
 
-            texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(29009))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(29009))) & importe, anchoTicket, False, HorizontalAlignment.Left)
+            texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(29009))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(29009))) & importe, anchoTicket, False, HorizontalAlignment.Left)
             If hayPromo Then
-                texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49052))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49052))) & promoTexto, anchoTicket, False, HorizontalAlignment.Left)
-                texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49067))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49067))) & promoValor1 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49088) & IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49095))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49095))) & promoValor2, anchoTicket, False, HorizontalAlignment.Left)
+                texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49052))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49052))) & promoTexto, anchoTicket, False, HorizontalAlignment.Left)
+                texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49067))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49067))) & promoValor1 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49088) & IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49095))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49095))) & promoValor2, anchoTicket, False, HorizontalAlignment.Left)
                 Dim gLinea As String = IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49126))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49126))) & promoLinea
                 ' Only the promotion line goes through AjustarTextoEnLineas before
                 ' the usual line call.
                 gLinea = AjustarTextoEnLineas(anchoTicket, gLinea)
-                texto &= c678ead7fa553a46e863ab43379528aae(gLinea, anchoTicket, False, HorizontalAlignment.Left)
-                texto &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))) & promoImporte, anchoTicket, False, HorizontalAlignment.Left)
+                texto &= AlinearEnAncho(gLinea, anchoTicket, False, HorizontalAlignment.Left)
+                texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))) & promoImporte, anchoTicket, False, HorizontalAlignment.Left)
             End If
 
         End If

@@ -42,26 +42,26 @@ Partial Public Class Imprimir_T
             resaltado = drDatos("EmpresasID")
 
             'Nombre
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Nombre")), "", drDatos("Empresas_Nombre")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_Nombre")), "", drDatos("Empresas_Nombre")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
             'domicilio
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_domicilio")), "", drDatos("Empresas_domicilio")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_domicilio")), "", drDatos("Empresas_domicilio")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
             'Ubicacion
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Ubicacion")), "", drDatos("Empresas_Ubicacion")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_Ubicacion")), "", drDatos("Empresas_Ubicacion")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
             'Telefono
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Telefono1")), "", drDatos("Empresas_Telefono1")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_Telefono1")), "", drDatos("Empresas_Telefono1")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
             'Cuit
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_CUIT")), "", drDatos("Empresas_CUIT")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_CUIT")), "", drDatos("Empresas_CUIT")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
             'IngB
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Ingresos")), "", drDatos("Empresas_Ingresos")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_Ingresos")), "", drDatos("Empresas_Ingresos")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
             'Inicio Actividades
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("Empresas_Inicio_actividades")), "", drDatos("Empresas_Inicio_actividades")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("Empresas_Inicio_actividades")), "", drDatos("Empresas_Inicio_actividades")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
-            ticket &= c678ead7fa553a46e863ab43379528aae(IIf(IsDBNull(drDatos("")), "", drDatos("")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
+            ticket &= AlinearEnAncho(IIf(IsDBNull(drDatos("")), "", drDatos("")), ancho, resaltado, Windows.Forms.HorizontalAlignment.Left)
 
         End If
         drDatos.Close()

@@ -23,7 +23,7 @@ Partial Class Imprimir_T
     Private Function c3aa6df111ad8eef4326f4be212104ce6(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c678ead7fa553a46e863ab43379528aae(ByVal ParamArray valores() As Object) As Object
+    Private Function AlinearEnAncho(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c6f9946dff35dc18f71f49f3861a3bcf6(ByVal ParamArray valores() As Object) As Object
