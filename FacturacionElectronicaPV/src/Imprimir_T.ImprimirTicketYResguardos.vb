@@ -343,11 +343,11 @@ Partial Public Class Imprimir_T
     Public Sub imprimirResguardoArreglo(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numVenta As Long, ByVal fechaRecogida As Date, ByVal cliente As String, ByVal telefono As String, ByVal num_arreglo As Long, ByVal secuenciaCorte As String, puerto As String)
         ' The text is built as a header followed by two sections for the repair number, in that
         ' order.
-        Dim text As String = c92caa029a98c50a4171b0549b6c45755(numCaracteres, numVenta, fechaRecogida, cliente, telefono) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, num_arreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, num_arreglo)
+        Dim texto As String = c92caa029a98c50a4171b0549b6c45755(numCaracteres, numVenta, fechaRecogida, cliente, telefono) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, num_arreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, num_arreglo)
         ' With no printer name, nothing is printed and no preview is shown, unlike the other
         ' documents.
         If impresora.Length > 0 Then
-            imprimirResguardo(impresora, text, numVenta, secuenciaCorte, puerto)
+            imprimirResguardo(impresora, texto, numVenta, secuenciaCorte, puerto)
         End If
     End Sub
 
@@ -382,20 +382,20 @@ Partial Public Class Imprimir_T
 
         ' The same end-of-text rules as in imprimirResguardo are applied here inline.
         Dim cortePapel As Boolean = Principal.ca7d55d54b0c6039bf4109fc8363dc30c(conexionDatos)
-        Dim text As String = CabeceraResguardo(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
+        Dim texto As String = CabeceraResguardo(numCaracteres, numVenta, fechaRecogida, cliente, telefono, taller) & c6f9946dff35dc18f71f49f3861a3bcf6(numCaracteres, numArreglo) & c3aa6df111ad8eef4326f4be212104ce6(numCaracteres, numArreglo)
 
-        If Not cortePapel Then text += vbCrLf & vbCrLf
-        If LCase(impresora).Contains("urovi") Then text += vbLf
+        If Not cortePapel Then texto += vbCrLf & vbCrLf
+        If LCase(impresora).Contains("urovi") Then texto += vbLf
 
         'Llamtada al handler de impresion
         If impresora.Length > 0 Then
             ' Each copy is sent as a separate job. A numCopias of 0 or less sends nothing.
             For I As Integer = 1 To numCopias
-                c78a122ccdfbacca1de43f1bcae4a5e5a(text, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
+                c78a122ccdfbacca1de43f1bcae4a5e5a(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
             Next
         Else
             ' With no printer, a modal preview is shown once, whatever numCopias is.
-            Dim ticketPantalla As New frmTicketPantalla(text)
+            Dim ticketPantalla As New frmTicketPantalla(texto)
             ticketPantalla.ShowDialog()
         End If
 
@@ -423,16 +423,16 @@ Partial Public Class Imprimir_T
 
         ' Header, lines and footer are joined in this order, each using the decimal count from the
         ' field.
-        Dim text As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) _
+        Dim texto As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) _
                            & CuerpoDocumento(numCaracteres, numVenta, decimalesImpresion)
 
-        If Not cortePapel Then text += vbCrLf & vbCrLf
-        If LCase(impresora).Contains("urovi") Then text += vbLf
+        If Not cortePapel Then texto += vbCrLf & vbCrLf
+        If LCase(impresora).Contains("urovi") Then texto += vbLf
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(text, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
+            c78a122ccdfbacca1de43f1bcae4a5e5a(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
         Else
-            Dim ticketPantalla As New frmTicketPantalla(text)
+            Dim ticketPantalla As New frmTicketPantalla(texto)
             ticketPantalla.ShowDialog()
         End If
     End Sub
