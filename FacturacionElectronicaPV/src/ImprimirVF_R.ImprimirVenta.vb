@@ -4,7 +4,7 @@ Partial Public Class ImprimirVF_R
     Dim nombreTerminal As String
     Dim caracteresPorLinea As Integer
     Dim cf2e2dcd7a456657d97c854e01868580a As String
-    Dim cd81fa5a26c06b6a3144aad18345091b6 As String
+    Dim codigoBarrasCodificado As String
     Dim imagenImprimir As Image
     Dim posicionImagen As Point
     Private conexionDatos As ConexionNet
@@ -424,7 +424,7 @@ Partial Public Class ImprimirVF_R
             If Not LCase(GlobalImpresora).Contains("nitrogeno") Then
                 ' The text must be stored in the field before Print, because the PrintPage handler
                 ' reads it from there.
-                cd81fa5a26c06b6a3144aad18345091b6 = cb304fdb0943210454ffc36bad9878996(globalnumVenta.ToString())
+                codigoBarrasCodificado = CodificarCodigoBarras(globalnumVenta.ToString())
                 Dim prnDoc As New PrintDocument()
                 AddHandler prnDoc.PrintPage, AddressOf ImprimirTexto_PrintPage
                 prnDoc.PrinterSettings.PrinterName = GlobalImpresora

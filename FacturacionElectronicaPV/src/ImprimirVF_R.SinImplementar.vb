@@ -77,7 +77,7 @@ Partial Class ImprimirVF_R
     Private Function calcularCantidadFinales(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function cb304fdb0943210454ffc36bad9878996(ByVal ParamArray valores() As Object) As Object
+    Private Function CodificarCodigoBarras(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LineasPorImpuesto(ByVal ParamArray valores() As Object) As Object

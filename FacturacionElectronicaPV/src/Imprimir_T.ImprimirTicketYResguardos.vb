@@ -2,7 +2,7 @@ Partial Public Class Imprimir_T
 
     Dim c04afefdc47bb9e6b124b77c86c7f3850 As String
     Dim caracteresPorLinea As Integer
-    Dim cd81fa5a26c06b6a3144aad18345091b6 As String
+    Dim codigoBarrasCodificado As String
     Dim conexionDatos As ConexionNet
     Dim decimalesImpresion As Integer
     Dim cf15eccb9baf6fb144e72e1b1eabf63d8 As Boolean
@@ -279,9 +279,9 @@ Partial Public Class Imprimir_T
 
 
         ' Kept in the field so that imprimirQR_PrintPage can draw the same encoding.
-        cd81fa5a26c06b6a3144aad18345091b6 = cb304fdb0943210454ffc36bad9878996(c04afefdc47bb9e6b124b77c86c7f3850)
+        codigoBarrasCodificado = CodificarCodigoBarras(c04afefdc47bb9e6b124b77c86c7f3850)
 
-        e.Graphics.DrawString("|" & cd81fa5a26c06b6a3144aad18345091b6 & "|", ZebraTLP2844_8_66, System.Drawing.Brushes.Black, posX, posY, formatoCentrado)
+        e.Graphics.DrawString("|" & codigoBarrasCodificado & "|", ZebraTLP2844_8_66, System.Drawing.Brushes.Black, posX, posY, formatoCentrado)
 
         ' Feed of seven placeholder lines, with "-" on the eighth.
         For i As Integer = 1 To 8
@@ -444,7 +444,7 @@ Partial Public Class Imprimir_T
             If Not LCase(impresora).Contains("urovi") Then
 
                 ' Must be set before Print, because imprimirQR_PrintPage reads the field.
-                cd81fa5a26c06b6a3144aad18345091b6 = cb304fdb0943210454ffc36bad9878996(numVenta.ToString)
+                codigoBarrasCodificado = CodificarCodigoBarras(numVenta.ToString)
 
                 Dim pdToPrint As New System.Drawing.Printing.PrintDocument
                 'Añadimos su manejador
@@ -491,7 +491,7 @@ Partial Public Class Imprimir_T
 
         Dim posX As Single = e.PageSettings.PrintableArea.Width / 2
 
-        e.Graphics.DrawString("|" & cd81fa5a26c06b6a3144aad18345091b6 & "|", ZebraTLP2844_8_66, System.Drawing.Brushes.Black, posX, 0, formatoCentrado)
+        e.Graphics.DrawString("|" & codigoBarrasCodificado & "|", ZebraTLP2844_8_66, System.Drawing.Brushes.Black, posX, 0, formatoCentrado)
 
         ZebraTLP2844_8_66.Dispose()
         formatoCentrado.Dispose()

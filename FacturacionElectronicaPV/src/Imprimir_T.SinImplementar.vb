@@ -50,7 +50,7 @@ Partial Class Imprimir_T
     Private Function CalcularNumDatosAdicionales(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function cb304fdb0943210454ffc36bad9878996(ByVal ParamArray valores() As Object) As Object
+    Private Function CodificarCodigoBarras(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LineasPorImpuesto(ByVal ParamArray valores() As Object) As Object
