@@ -210,7 +210,7 @@ Partial Public Class ImprimirVF_R
         ' An empty printer name sends nothing and shows no message. A Nothing name throws here
         ' because Length is read directly.
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
         End If
     End Sub
 
@@ -237,7 +237,7 @@ Partial Public Class ImprimirVF_R
         End If
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
         End If
     End Sub
 
@@ -257,7 +257,7 @@ Partial Public Class ImprimirVF_R
         End If
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
         End If
     End Sub
 
@@ -275,7 +275,7 @@ Partial Public Class ImprimirVF_R
         End If
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
         End If
     End Sub
 
@@ -304,7 +304,7 @@ Partial Public Class ImprimirVF_R
 
         If impresora.Length > 0 Then
             ' True is always passed here, whatever es_generico returned.
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, True, numvale, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, True, numvale, Nothing, 0)
         End If
     End Sub
 
@@ -321,7 +321,7 @@ Partial Public Class ImprimirVF_R
 
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, True, numTarjetaRegalo, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, True, numTarjetaRegalo, Nothing, 0)
         End If
 
 
@@ -358,7 +358,7 @@ Partial Public Class ImprimirVF_R
             Str = Str & "\x0c"
         End If
 
-        c78a122ccdfbacca1de43f1bcae4a5e5a(Str, GlobalImpresora, GlobalSecuenciaCorte, es_generico, globalnumVenta, Nothing, 0)
+        EnviarAImpresora(Str, GlobalImpresora, GlobalSecuenciaCorte, es_generico, globalnumVenta, Nothing, 0)
 
     End Sub
 
@@ -380,7 +380,7 @@ Partial Public Class ImprimirVF_R
         If impresora.Length > 0 Then
             ' The same string is sent once per copy. A numCopias of zero or less sends nothing.
             For i As Integer = 1 To numCopias
-                c78a122ccdfbacca1de43f1bcae4a5e5a(strRawConEspacio, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+                EnviarAImpresora(strRawConEspacio, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
             Next
         End If
     End Sub
@@ -409,7 +409,7 @@ Partial Public Class ImprimirVF_R
 
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
+            EnviarAImpresora(str_print, impresora, secuenciaCorte, es_generico, numVenta, Nothing, 0)
         End If
     End Sub
 

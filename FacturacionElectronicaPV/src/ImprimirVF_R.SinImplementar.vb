@@ -270,7 +270,7 @@ Partial Class ImprimirVF_R
     Private Function c52d866fd4b0dd5eaf80ec54a04fb9a18(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object) As Object
+    Private Function EnviarAImpresora(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function CuerpoTicket(ByVal ParamArray valores() As Object) As Object

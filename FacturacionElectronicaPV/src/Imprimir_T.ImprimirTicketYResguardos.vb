@@ -362,7 +362,7 @@ Partial Public Class Imprimir_T
         If Not cortePapel Then texto += vbCrLf & vbCrLf
         ' Printer names containing "urovi", in any case, get an extra LF at the end.
         If LCase(impresora).Contains("urovi") Then texto += vbLf
-        c78a122ccdfbacca1de43f1bcae4a5e5a(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
+        EnviarAImpresora(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
     End Sub
 
 
@@ -391,7 +391,7 @@ Partial Public Class Imprimir_T
         If impresora.Length > 0 Then
             ' Each copy is sent as a separate job. A numCopias of 0 or less sends nothing.
             For I As Integer = 1 To numCopias
-                c78a122ccdfbacca1de43f1bcae4a5e5a(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
+                EnviarAImpresora(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
             Next
         Else
             ' With no printer, a modal preview is shown once, whatever numCopias is.
@@ -430,7 +430,7 @@ Partial Public Class Imprimir_T
         If LCase(impresora).Contains("urovi") Then texto += vbLf
 
         If impresora.Length > 0 Then
-            c78a122ccdfbacca1de43f1bcae4a5e5a(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
+            EnviarAImpresora(texto, impresora, secuenciaCorte, cortePapel, numVenta, Nothing)
         Else
             Dim ticketPantalla As New frmTicketPantalla(texto)
             ticketPantalla.ShowDialog()

@@ -276,7 +276,7 @@ Partial Class Imprimir_T
         Return Nothing
     End Function
 
-    Private Function c78a122ccdfbacca1de43f1bcae4a5e5a(ByVal ParamArray valores() As Object) As Object
+    Private Function EnviarAImpresora(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function ComandoTicketera(ByVal ParamArray valores() As Object) As Object
