@@ -192,7 +192,7 @@ Partial Public Class ImprimirVF_R
         ' send routine.
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, Abono, False) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
+        Dim str_print As String = CabeceraDocumento(numCaracteres, numVenta, decimalesImpresion, Abono, False) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, Abono, False) & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
 
         If es_generico = False Then
             ' VB does not process escape sequences, so this appends the four literal characters
@@ -250,7 +250,7 @@ Partial Public Class ImprimirVF_R
         Dim es_generico As Boolean
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, False) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, decimalesImpresion, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
+        Dim str_print As String = CabeceraDocumento(numCaracteres, numVenta, decimalesImpresion, False, False) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, False) & cf1c7205da326c9546b70b9de12e59a6a(numCaracteres, numVenta, decimalesImpresion, deudainicial, deudapagada, pagadohoy, pendienteporpagar)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"
@@ -397,7 +397,7 @@ Partial Public Class ImprimirVF_R
         es_generico = ca7d55d54b0c6039bf4109fc8363dc30c()
 
 
-        Dim str_print As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) & CuerpoDocumento(numCaracteres, numVenta, decimalesImpresion)
+        Dim str_print As String = CabeceraDocumento(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) & CuerpoDocumento(numCaracteres, numVenta, decimalesImpresion)
 
         If es_generico = False Then
             str_print = str_print & "\x0c"

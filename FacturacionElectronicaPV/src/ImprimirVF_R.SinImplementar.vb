@@ -20,7 +20,7 @@ Partial Class ImprimirVF_R
     Private Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
+    Private Function CabeceraDocumento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function LineasPorImpuestoFijas(ByVal ParamArray valores() As Object) As Object

@@ -100,7 +100,7 @@ Partial Public Class Imprimir_R
         '*******************************************************************************************************
         Dim es_no_fiscal As Boolean = ca7d55d54b0c6039bf4109fc8363dc30c()
 
-        Dim datosTicket As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, Abono, False) _
+        Dim datosTicket As String = CabeceraDocumento(numCaracteres, numVenta, decimalesImpresion, Abono, False) _
                                   & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, Abono, False) _
                                   & c45d6d053877f079959045e28163f71c7(numCaracteres, numVenta, decimalesImpresion, Abono, albaran, entrega, cambio)
 

@@ -8,7 +8,7 @@ Partial Class Imprimir_R
     Private Function bConFirmav2(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
+    Private Function CabeceraDocumento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c45d6d053877f079959045e28163f71c7(ByVal ParamArray valores() As Object) As Object

@@ -423,7 +423,7 @@ Partial Public Class Imprimir_T
 
         ' Header, lines and footer are joined in this order, each using the decimal count from the
         ' field.
-        Dim texto As String = c29c92d7205626f925993f2f630864e4f(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) _
+        Dim texto As String = CabeceraDocumento(numCaracteres, numVenta, decimalesImpresion, False, True) & LineasPorImpuesto(numCaracteres, numVenta, decimalesImpresion, False, True) _
                            & CuerpoDocumento(numCaracteres, numVenta, decimalesImpresion)
 
         If Not cortePapel Then texto += vbCrLf & vbCrLf

@@ -17,7 +17,7 @@ Partial Class Imprimir_T
     Private Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Private Function c29c92d7205626f925993f2f630864e4f(ByVal ParamArray valores() As Object) As Object
+    Private Function CabeceraDocumento(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Private Function c3aa6df111ad8eef4326f4be212104ce6(ByVal ParamArray valores() As Object) As Object
