@@ -361,7 +361,7 @@ Partial Public Class ImprimirVF_R
                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109564) & numeroLinea, False, "", "", "", -1L)
                                     ' signo is passed as the quantity, so each row shows 1 or -1
                                     ' rather than the total.
-                                    cadena = Me.c51601ca98339c4711dd122e2ffeb2f0a(formatoCompleto,
+                                    cadena = Me.LineaCantidadDescripcion(formatoCompleto,
                                                                                    Me.caracteresPorLinea,
                                                                                    signo,
                                                                                    descripcion)
@@ -470,7 +470,7 @@ Partial Public Class ImprimirVF_R
                                     Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) & lectorLineas(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(16196)) &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) & Me.c51df7c9a2079c88fbb27f1f45cefcd7b &
                                     A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(8735) & numeroLinea & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(4391))
-                                cadena = Me.c51601ca98339c4711dd122e2ffeb2f0a(formatoCompleto,
+                                cadena = Me.LineaCantidadDescripcion(formatoCompleto,
                                                                                Me.caracteresPorLinea,
                                                                                cantidadPendiente,
                                                                                descripcion)

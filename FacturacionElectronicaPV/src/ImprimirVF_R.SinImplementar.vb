@@ -309,7 +309,7 @@ Partial Class ImprimirVF_R
     End Sub
     Private Sub doc_PrintPaymentRopaOK()
     End Sub
-    Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
+    Friend Function LineaCantidadDescripcion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
     Friend Function c7102ad21f291778c9b65d160e047bfbb(ByVal ParamArray valores() As Object) As Object

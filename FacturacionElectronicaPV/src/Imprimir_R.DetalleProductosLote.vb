@@ -33,7 +33,7 @@ Partial Public Class Imprimir_R
         SQL = "Select convert(numeric(18,4),0) as numero, PD.id_producto, P.descripcion_producto, convert(numeric(18,2),PD.cantidad) as cantidad from Documentos_Pagos_Detalles PD left join productos P on P.id_producto = PD.id_producto where " & vbCrLf & " PD.serie = '" & Me.LiteralSql(Me.c04afefdc47bb9e6b124b77c86c7f3850) & "' and PD.id_factura = " & Me.ce42650504e894aed8146c62d90bbb869 & " and Cod_Tipo_Documento = '" & Me.LiteralSql(Me.c67549401bae699e488cdc3696b7c29f5) & "'"
         DTCodigoQR = Me.conexionDatos.ConsultaBD_DataTableReader(SQL)
         While DTCodigoQR.Read()
-            Resultado = Resultado & Me.c51601ca98339c4711dd122e2ffeb2f0a(False, Me.caracteresPorLinea, DTCodigoQR.Item("descripcion_producto"), DTCodigoQR.Item("cantidad")) & vbCrLf
+            Resultado = Resultado & Me.LineaCantidadDescripcion(False, Me.caracteresPorLinea, DTCodigoQR.Item("descripcion_producto"), DTCodigoQR.Item("cantidad")) & vbCrLf
             ' The left join can yield a NULL product id; such lines fall back to product id 1.
             Dim IdProducto As Long = IIf(IsDBNull(DTCodigoQR.Item("id_producto")), 1, DTCodigoQR.Item("id_producto"))
             ' texto is the first 72 characters of the description, or '' when the description is

@@ -302,7 +302,7 @@ Partial Class Imprimir_R
     Friend Function c257f0848397b5422b97f3c383fa7914d(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
-    Friend Function c51601ca98339c4711dd122e2ffeb2f0a(ByVal ParamArray valores() As Object) As Object
+    Friend Function LineaCantidadDescripcion(ByVal ParamArray valores() As Object) As Object
         Return Nothing
     End Function
 
