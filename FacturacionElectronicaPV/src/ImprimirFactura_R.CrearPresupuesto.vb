@@ -5,11 +5,11 @@ Partial Public Class ImprimirFactura_R
 #Region "..:: Campos ::.."
     Dim conexionDatos As ConexionNet
     Dim conexionEscritura As ConexionNet
-    Dim ca8ff3efd99f73de014981290f74f5007 As String
-    Dim c713cab793dc451289d09bdb909788dbb As String
-    Dim c62aea74dca3fcab1947c9baadda6ff1d As String
+    Dim formaPago As String
+    Dim numeroExpediente As String
+    Dim fechaSistema As String
     Dim cdeaab68e3e77e3654574b0d483d908f8 As String
-    Dim ce4ade3b82dcf110cd59c053f0533c7c0 As String
+    Dim linea As String
     Dim c564c0777564be23a79ae98a24367ede0 As String
     Dim cfd9194de47d7e73b42e462fb0361156e As String
     Dim c67e70c5dbc8e764d656e95faf59a7e15 As String
@@ -75,11 +75,11 @@ Partial Public Class ImprimirFactura_R
         dtr = conexionDatos.ConsultaBD_DataTableReader(sql)
         While dtr.Read
             Dim fila As DataRow = tablaPresupuesto.NewRow
-            fila("") = c713cab793dc451289d09bdb909788dbb
+            fila("") = numeroExpediente
             fila("") = IIf(c67e70c5dbc8e764d656e95faf59a7e15 <> "", c67e70c5dbc8e764d656e95faf59a7e15 & "" & cdeaab68e3e77e3654574b0d483d908f8, cdeaab68e3e77e3654574b0d483d908f8)
             fila("") = IIf(c67e70c5dbc8e764d656e95faf59a7e15 <> "", c67e70c5dbc8e764d656e95faf59a7e15 & "", "")
-            fila("") = c62aea74dca3fcab1947c9baadda6ff1d
-            fila("") = ce4ade3b82dcf110cd59c053f0533c7c0
+            fila("") = fechaSistema
+            fila("") = linea
             fila("") = c564c0777564be23a79ae98a24367ede0
             fila("") = nombreCliente
             fila("") = "" & cfd9194de47d7e73b42e462fb0361156e
@@ -105,7 +105,7 @@ Partial Public Class ImprimirFactura_R
                 fila("") = ""
             End If
             fila("") = dtr("")
-            fila("") = ca8ff3efd99f73de014981290f74f5007
+            fila("") = formaPago
             tablaPresupuesto.Rows.Add(fila)
         End While
         ' All added rows are inserted in this one call, after the loop.

@@ -5,12 +5,12 @@ Imports ComprobacionQR
 Partial Public Class ImprimirFactura_T
     Dim conexionDatos As ConexionNet
     Dim conexionEscritura As ConexionNet
-    Dim ca8ff3efd99f73de014981290f74f5007 As String
-    Dim c713cab793dc451289d09bdb909788dbb As String
-    Dim c62aea74dca3fcab1947c9baadda6ff1d As String
-    Dim c02ec7f102eeb703030aff342cfd7a48d As String
+    Dim formaPago As String
+    Dim numeroExpediente As String
+    Dim fechaSistema As String
+    Dim familia As String
     Dim cdeaab68e3e77e3654574b0d483d908f8 As String
-    Dim ce4ade3b82dcf110cd59c053f0533c7c0 As String
+    Dim linea As String
     Dim cfd9194de47d7e73b42e462fb0361156e As String
     Dim c67e70c5dbc8e764d656e95faf59a7e15 As String
     Dim cf52f32ddefb62837a496a31b2d09c849 As Boolean
@@ -96,7 +96,7 @@ Partial Public Class ImprimirFactura_T
 
             Dim nuevaLinea As DataRow = tabla.NewRow()
 
-            nuevaLinea(ManejoLenguaje.DatosBase64("oybOfgYXMhNKX/NURC275A==")) = c713cab793dc451289d09bdb909788dbb ' numero exped.
+            nuevaLinea(ManejoLenguaje.DatosBase64("oybOfgYXMhNKX/NURC275A==")) = numeroExpediente ' numero exped.
             ' When c67e70c5dbc8e764d656e95faf59a7e15 is non-empty, it is joined to
             ' cdeaab68e3e77e3654574b0d483d908f8 with a fixed text between them. When it is empty,
             ' only cdeaab68e3e77e3654574b0d483d908f8 is used.
@@ -104,9 +104,9 @@ Partial Public Class ImprimirFactura_T
             ' Uses the same condition as the previous field: either the prefixed text or a fixed
             ' text.
             nuevaLinea(ManejoLenguaje.DatosBase64("1ljDcso0TTMOJhGO3Mcn2Q==")) = IIf(c67e70c5dbc8e764d656e95faf59a7e15 <> "", c67e70c5dbc8e764d656e95faf59a7e15 & ManejoLenguaje.DatosBase64("RN9a9H3FUznZ1wKUW4afMS8Rkv5TxmV2SrkH/eCB8Z0="), ManejoLenguaje.DatosBase64("9VMcn5AQ9WH4N2K2UcFpPg==")) ' serie exped.
-            nuevaLinea(ManejoLenguaje.DatosBase64("RxpKlD2UWtX3aWiP3ONqxw==")) = c62aea74dca3fcab1947c9baadda6ff1d 'fecha sistema
-            nuevaLinea(ManejoLenguaje.DatosBase64("N8w0eLPDquvE/VnKb1u4gw==")) = ce4ade3b82dcf110cd59c053f0533c7c0 'linea
-            nuevaLinea(ManejoLenguaje.DatosBase64("Z8cVW7BGW7VfV/lhGjgcvg==")) = c02ec7f102eeb703030aff342cfd7a48d ' familia
+            nuevaLinea(ManejoLenguaje.DatosBase64("RxpKlD2UWtX3aWiP3ONqxw==")) = fechaSistema 'fecha sistema
+            nuevaLinea(ManejoLenguaje.DatosBase64("N8w0eLPDquvE/VnKb1u4gw==")) = linea 'linea
+            nuevaLinea(ManejoLenguaje.DatosBase64("Z8cVW7BGW7VfV/lhGjgcvg==")) = familia ' familia
             nuevaLinea(ManejoLenguaje.DatosBase64("SZhYYwl5X4nt610NQiuQAg==")) = cliente
             nuevaLinea(ManejoLenguaje.DatosBase64("0Ya8GOoYlhM2c7AroYOpOQ==")) = TextosCifrados.Obtener(93353) & cfd9194de47d7e73b42e462fb0361156e
             nuevaLinea(ManejoLenguaje.DatosBase64("1W7F1KdP6HAqklLFhexdrw==")) = loccliente
@@ -138,7 +138,7 @@ Partial Public Class ImprimirFactura_T
             End If
             nuevaLinea(ManejoLenguaje.DatosBase64("NKSLzpQQzi3qNPaO/Mv9Iw==")) = reader(ManejoLenguaje.DatosBase64("XCxxHbHfAPA/Ed7efWRUuA==")) 'cstn
 
-            nuevaLinea(ManejoLenguaje.DatosBase64("St6HKpYhQBbrG22UjaaD0g==")) = ca8ff3efd99f73de014981290f74f5007 'FORMA PAGO
+            nuevaLinea(ManejoLenguaje.DatosBase64("St6HKpYhQBbrG22UjaaD0g==")) = formaPago 'FORMA PAGO
             ' nombreSucursal was fetched once before the loop, so every row carries the same text.
             nuevaLinea(ManejoLenguaje.DatosBase64("Hi8cyRm95u0l8KKXc7LNyw==")) = nombreSucursal ' TEXTO
             ' The QR value is computed per line from two fields of that line.
