@@ -7,7 +7,7 @@ Imports System.data.SqlClient
 Imports System.math
 Partial Public Class Imprimir_R
 #Disable Warning IDE1006 ' Estilos de nombres: Los elementos de miembro de acceso público no se deberían poner en minúsculas
-    Dim cdf36ebd9ff05051ba1a219fff6f4cbb7 As String
+    Dim tipoNegocio As String
 #Enable Warning IDE1006 ' Estilos de nombres: Los elementos de miembro de acceso público no se deberían poner en minúsculas
     ''' <summary>
     ''' Builds the receipt footer text. Every line ends with RSet(CStr(Chr(2)), 50), a 50-character
@@ -79,7 +79,7 @@ Partial Public Class Imprimir_R
             encabezado = "Codigo"
             ' UCase makes the comparison case-insensitive, so "minimarket" also switches the
             ' header.
-            If UCase(cdf36ebd9ff05051ba1a219fff6f4cbb7) = "MINIMARKET" Then encabezado = "C.Barras"
+            If UCase(tipoNegocio) = "MINIMARKET" Then encabezado = "C.Barras"
             resultado = resultado & FormatearRenglon(encabezado, "", CStr(Math.Round(totalProductos, decimales, MidpointRounding.AwayFromZero)), anchoTicket) & RSet(CStr(Chr(2)), 50)
 
             resultado = resultado & detalleTicket
