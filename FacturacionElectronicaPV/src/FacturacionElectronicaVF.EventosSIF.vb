@@ -405,8 +405,7 @@ Public Class ServicioEventosVF
         If dtr.IsDBNull(i) Then Return defaultValue
         Dim o = dtr.GetValue(i)
         If o Is Nothing Then Return defaultValue
-        Dim s As String = o.ToString().Trim()
-        Return s
+        Return o.ToString().Trim()
     End Function
 
     Private Function CalcularTipoDocEvento(tipo As RegistroEvento.TipoEvento) As String

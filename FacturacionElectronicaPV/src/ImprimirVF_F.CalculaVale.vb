@@ -261,8 +261,7 @@ Partial Public Class ImprimirVF_F
     End Function
 
     Private Function CompruebaVale(ByVal idVale As Long) As Boolean
-        Dim resultado As Boolean = False
-        Return resultado
+        Return False
     End Function
 
     Private Function ObtenerNombreLocal(ByVal idLocal As Long) As String

@@ -212,8 +212,7 @@ Partial Public Class ImprimirVF_R
 
     Private Function esReemision(ByVal codigo As Long) As Boolean
 
-        Dim _t As Boolean = False
-        Return _t
+        Return False
 
     End Function
 

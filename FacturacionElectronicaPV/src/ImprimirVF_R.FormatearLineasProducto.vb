@@ -434,8 +434,7 @@ Partial Public Class ImprimirVF_R
             valor = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(12931) & valor
         End While
 
-        Dim resu As String = etiqueta + valor
-        Return resu
+        Return etiqueta + valor
     End Function
 
 End Class

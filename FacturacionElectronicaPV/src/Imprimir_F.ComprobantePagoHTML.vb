@@ -299,8 +299,7 @@ Partial Public Class Imprimir_F
     End Function
 
     Private Function fValidarComprobante(ByVal idComprobante As Long) As Boolean
-        Dim resultado As Boolean = False
-        Return resultado
+        Return False
     End Function
 
     Private Function fObtenerNombreByID(ByVal id As Long) As String
