@@ -14,7 +14,7 @@ Partial Public Class ImprimirFactura_R
     Dim cfd9194de47d7e73b42e462fb0361156e As String
     Dim c67e70c5dbc8e764d656e95faf59a7e15 As String
     Dim cf52f32ddefb62837a496a31b2d09c849 As Boolean
-    Dim c7c674758be26e93c39151a671e758909 As OleDb.OleDbConnection
+    Dim conexionAdaptador As OleDb.OleDbConnection
 #End Region
 
     ''' <summary>
@@ -26,7 +26,7 @@ Partial Public Class ImprimirFactura_R
         conexionEscritura.GrabacionBD("")
         Dim dtr As DataTableReader
         Dim tablaPresupuesto As New DataTable
-        Dim adaptador As New OleDbDataAdapter("", c7c674758be26e93c39151a671e758909)
+        Dim adaptador As New OleDbDataAdapter("", conexionAdaptador)
         Dim generador As New OleDbCommandBuilder(adaptador)
         ' The builder derives the insert statement from the adapter's select, so the columns
         ' filled below must exist in that table.

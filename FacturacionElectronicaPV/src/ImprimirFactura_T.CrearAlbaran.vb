@@ -14,7 +14,7 @@ Partial Public Class ImprimirFactura_T
     Dim cfd9194de47d7e73b42e462fb0361156e As String
     Dim c67e70c5dbc8e764d656e95faf59a7e15 As String
     Dim cf52f32ddefb62837a496a31b2d09c849 As Boolean
-    Dim c7c674758be26e93c39151a671e758909 As OleDbConnection
+    Dim conexionAdaptador As OleDbConnection
     ''' <summary>
     ''' Builds the print rows for delivery note numero, stores the translated report labels and then
     ''' prints. Header fields are read once and copied onto every line row, so the report can take
@@ -31,7 +31,7 @@ Partial Public Class ImprimirFactura_T
         Dim tabla As New DataTable
         ' The adapter's select gives the table its columns, so NewRow in the loop has every field
         ' it assigns. Rows already returned stay Unchanged and are not inserted again by Update.
-        Dim dataAdapter As OleDbDataAdapter = New OleDbDataAdapter(ManejoLenguaje.DatosBase64("XakT4LLmg2bOUK7WoZR2MBpqgxFjQ0Sz5hJC5THmtL4="), c7c674758be26e93c39151a671e758909)
+        Dim dataAdapter As OleDbDataAdapter = New OleDbDataAdapter(ManejoLenguaje.DatosBase64("XakT4LLmg2bOUK7WoZR2MBpqgxFjQ0Sz5hJC5THmtL4="), conexionAdaptador)
         Dim objCmdBuilder As OleDbCommandBuilder = New OleDbCommandBuilder(dataAdapter)
         ' True makes the generated insert name its parameters after the columns. It must be set
         ' before Update, which sends each Added row through this command.
