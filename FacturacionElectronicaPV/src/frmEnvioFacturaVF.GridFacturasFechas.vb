@@ -6,14 +6,14 @@ Partial Public Class frmEnvioFacturaVF
     Private c43eaf6be8e833062c6cc0ac74d442551 As String
     Private sqlGrid As String
     Friend formatoFechaGrid As String
-    Private ca965fa9adcb63d40c301051862afaeb2 As Boolean
+    Private dobleNumeracion As Boolean
 
     Public Sub TieneDobleNumeracion()
         Dim dtr As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(ValorDefecto(152748))
         ' Only the presence of a row matters. The flag is never set back to False, so once True it
         ' stays True for the life of the form.
         If dtr.Read = True Then
-            ca965fa9adcb63d40c301051862afaeb2 = True
+            dobleNumeracion = True
         End If
         dtr.Close()
     End Sub
