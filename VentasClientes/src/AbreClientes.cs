@@ -18,7 +18,7 @@ namespace Ventas_Clientes
             Int64 CodCliente = 0;
             // Passing code 0 and an empty sale type opens the form with no existing customer,
             // which is what makes this a create rather than a view.
-            Clientes.frmClientes ClienteEditar = Clientes.frmClientes.get_Instance(bd, ut, empleadoAcceso, false, Convert.ToInt64(0), "");
+            Clientes.frmClientes ClienteEditar = Clientes.frmClientes.get_Instance(bd, ut, empleadoAcceso, false, 0, "");
 
             // Any result other than OK returns 0, so callers treat 0 as "no customer".
             if (ClienteEditar.ShowDialog() == DialogResult.OK)
@@ -43,7 +43,7 @@ namespace Ventas_Clientes
         public Int64 CrearClienteTalleres(ConexionBD.ConexionBD bd, Utilidades.Utilidades1 ut, PermisosEmpleado.PermisosEmpleado empleadoAcceso)
         {
 			Int64 CodCliente = 0;
-		    Clientes.frmClientesTalleres ClienteEditar = Clientes.frmClientesTalleres.get_Instance(bd, ut, empleadoAcceso, false, Convert.ToInt64(0), "");
+		    Clientes.frmClientesTalleres ClienteEditar = Clientes.frmClientesTalleres.get_Instance(bd, ut, empleadoAcceso, false, 0, "");
 
 			if( ClienteEditar.ShowDialog() == DialogResult.OK )
 				CodCliente = ClienteEditar.codigo;
