@@ -1,10 +1,10 @@
 Partial Public Class frmFactura
     Inherits System.Windows.Forms.Form
 
-    Dim c8c325b12392febcfa2a4701dd2b933cf As ConexionBD.ConexionBD
+    Dim bd As ConexionBD.ConexionBD
     'XE PASARSE POR PARÁMETRO
-    Dim c7bc727e056e11863bcce890bb750c09a As String
-    Dim cfed5aedcaa15412a187c7ad666d1ce47 As Long
+    Dim tipoVenta As String
+    Dim codEmpresa As Long
 
     ''' <summary>
     ''' Builds one line per billing label, plus the invoice number, message and date, and stores it
@@ -15,7 +15,7 @@ Partial Public Class frmFactura
         Dim mensajeFacturas As String = ""
         ' Only the pv and loginEscuela modes pick a message; any other value leaves it empty, so
         ' nothing below is saved.
-        Select Case (c7bc727e056e11863bcce890bb750c09a)
+        Select Case (tipoVenta)
             Case pv
                 mensajeFacturas = FACTURA_TICKET
             Case loginEscuela
@@ -40,8 +40,8 @@ Partial Public Class frmFactura
             datosCliente = datosCliente & FECHA_VENTA & dtpFecha.Value.ToString(formatoFecha) & FIN_LINEA
             ' The database record is written before the local copy, and both carry the same
             ' invoice number.
-            c8c325b12392febcfa2a4701dd2b933cf.GrabacionBD(REGISTRO_COM_AVISO & CStr(numero) & MENSAJE_AVISO & mensajeFacturas & FIN_REGISTRO_AVISO)
-            c8c325b12392febcfa2a4701dd2b933cf.Insert_BD_Local(AVISO_FACTURA, datosCliente, "")
+            bd.GrabacionBD(REGISTRO_COM_AVISO & CStr(numero) & MENSAJE_AVISO & mensajeFacturas & FIN_REGISTRO_AVISO)
+            bd.Insert_BD_Local(AVISO_FACTURA, datosCliente, "")
         End If
 
     End Sub
@@ -53,9 +53,9 @@ Partial Public Class frmFactura
         existeFactura = False
         ' esBoleta selects the sales-slip state filter; otherwise the invoice state filter
         ' applies.
-        Dim consulta As String = SELECT_COUNT_ASTERISCO_FROM & nombreTablaFacturas & WHERE & COD_EMPRESA & IgualNumerico & cfed5aedcaa15412a187c7ad666d1ce47 & _
+        Dim consulta As String = SELECT_COUNT_ASTERISCO_FROM & nombreTablaFacturas & WHERE & COD_EMPRESA & IgualNumerico & codEmpresa & _
                                  " and " & IIf(esBoleta, ESTADO_BOLETA_IGUAL_NUMERICO, ESTADO_FACTURA_IGUAL_NUMERICO)
-        Dim dr As DataTableReader = c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(consulta)
+        Dim dr As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
         If dr.Read() AndAlso Convert.ToInt64(dr(0)) > 0 Then
             existeFactura = True
         End If
