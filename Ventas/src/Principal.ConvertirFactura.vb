@@ -32,7 +32,7 @@ Imports EnvioMensajes
 Imports SMS
 Partial Public Module Principal
     Friend cff963fbe0dfda06ce4d91812d03d3891 As Boolean
-    Friend c7a0f232c9fd5456492f2ae0b6774d3b5 As Long
+    Friend idTrabajador As Long
     Friend c60d242242178b2641d76a9fb31886dfd As PermisosEmpleado.PermisosEmpleado
     Private Function actualizarSalidaVehiculo(ByVal tipo As String, ByVal bd As ConexionBD.ConexionBD, ByVal numMov As Long, ByVal idVehiculo As Long, ByVal kmEntrada As Long, ByVal fechaSalida As Date) As Boolean
         '---------------------------------------------------------------------------------------------------
@@ -62,7 +62,7 @@ Partial Public Module Principal
                 Dim strUpdate_Vehiculo As String = "UPDATE vehiculo SET KmEntrada = '" & kmEntrada & "'"
                 ' The exit date is formatted with the module-level format string before being
                 ' quoted.
-                strUpdate_Vehiculo &= ", FechaSalida = '" & fechaSalida.ToString(c84920d20735024f6bfb5c898c0f8a69b) & "'"
+                strUpdate_Vehiculo &= ", FechaSalida = '" & fechaSalida.ToString(formatoFechaRegistro) & "'"
                 ' These columns are written back with the values just read from the same vehicle
                 ' row.
                 strUpdate_Vehiculo &= ", NumeroLote = '" & literalSQL(reader("NumeroLote")) & "'"
@@ -80,7 +80,7 @@ Partial Public Module Principal
                 strUpdate_Vehiculo &= ", NotasRecepcion = '" & literalSQL(reader("NotasRecepcion")) & "'"
                 strUpdate_Vehiculo &= ", TiempoTaller = ''"
                 ' IdTrabajador comes from the module-level value, not from the row.
-                strUpdate_Vehiculo &= ", IdTrabajador = '" & c7a0f232c9fd5456492f2ae0b6774d3b5 & "'"
+                strUpdate_Vehiculo &= ", IdTrabajador = '" & idTrabajador & "'"
                 strUpdate_Vehiculo &= " WHERE Id = '" & idVehiculo & "'"
                 ' A null TiendaOrigen becomes 0, so the condition compares against '0' rather than
                 ' an empty string.

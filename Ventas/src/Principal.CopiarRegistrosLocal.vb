@@ -8,7 +8,7 @@ Imports Utilidades
 
 Partial Public Module Principal
 
-    Friend c84920d20735024f6bfb5c898c0f8a69b As String
+    Friend formatoFechaRegistro As String
 
 #Region "Aplicación POS"
 
@@ -49,7 +49,7 @@ Partial Public Module Principal
                 insercion = insercion & "" & lector("") & ""
                 insercion = insercion & "" & lector("") & ""
                 insercion = insercion & tablaDestino & "" & idOrigen & ""
-                insercion = insercion & campoId & "" & fecha.ToString(c84920d20735024f6bfb5c898c0f8a69b) & ""
+                insercion = insercion & campoId & "" & fecha.ToString(formatoFechaRegistro) & ""
                 insercion = insercion & "" & c8d1788b462b85458cd7c4bba34029de2(conexion, CStr(lector("")), CInt(lector(""))) & ""
                 Dim filas As Integer = conexion.Insert_BD_Local("", insercion, "")
             End While

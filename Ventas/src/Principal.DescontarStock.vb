@@ -61,7 +61,7 @@ Partial Public Module Principal
                         registro = registro & "IdPreparado=" & idPreparado & "-"
                         ' The key name depends on the state, and the value is the sale id.
                         registro = registro & claveEtiquetas & "=" & idVenta & "-"
-                        registro = registro & claveStock & "=" & fecha.ToString(c84920d20735024f6bfb5c898c0f8a69b) & "-"
+                        registro = registro & claveStock & "=" & fecha.ToString(formatoFechaRegistro) & "-"
                         registro = registro & "UnidadMedida=" & ObtenerUnidadMedida(conexion, lector.Item("TipoProducto"), lector.Item("IdEtiqueta")) & "-"
 
                         ' Each row is queued on its own. Rows already queued stay queued if a
@@ -117,7 +117,7 @@ Partial Public Module Principal
                 registro &= "Observaciones=-"
                 registro = registro & "Regalo=" & 0 & "-"
                 registro = registro & claveEtiquetas & "=" & idVenta & "-"
-                registro = registro & claveStock & "=" & fecha.ToString(c84920d20735024f6bfb5c898c0f8a69b) & "-"
+                registro = registro & claveStock & "=" & fecha.ToString(formatoFechaRegistro) & "-"
                 ' The unit of measure is looked up with the fixed product type "Preparado".
                 registro = registro & "UnidadMedida=" & ObtenerUnidadMedida(conexion, "Preparado", lector.Item("IdPreparado")) & "-"
                 conexion.Insert_BD_Local("Vacio", registro, "")

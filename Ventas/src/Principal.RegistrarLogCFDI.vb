@@ -49,7 +49,7 @@ Partial Public Module Principal
             dr = conexion.ConsultaBD_DataTableReader(consulta)
             If dr.Read Then
                 Dim sql As String = "Factura@" + CStr(idFactura) + ";"
-                sql += "FechaAlta@" + fecha.ToString(c84920d20735024f6bfb5c898c0f8a69b) + ";"
+                sql += "FechaAlta@" + fecha.ToString(formatoFechaRegistro) + ";"
                 sql &= "CFDI@" & TextoSQLLogCFDI(dr.Item("CFDI")) & ";"
                 sql &= "FechaHora@" & dr.Item("FechaHora") & ";"
                 sql &= "C_Digital@" & TextoSQLLogCFDI(dr.Item("C_Digital")) & ";"
@@ -62,7 +62,7 @@ Partial Public Module Principal
                 sql &= "Error@" & TextoSQLLogCFDI(dr.Item("Error")) & ";"
                 sql &= "UUID@" & TextoSQLLogCFDI(dr.Item("UUID")) & ";"
                 sql &= "Version@" & TextoSQLLogCFDI(dr.Item("Version")) & ";"
-                sql += "Empleado@" + CStr(c7a0f232c9fd5456492f2ae0b6774d3b5) + ";"
+                sql += "Empleado@" + CStr(idTrabajador) + ";"
                 sql &= "Fecha_Receptor@" & IIf(IsDBNull(dr.Item("Fecha_Receptor")), 0, dr.Item("Fecha_Receptor")) & ";"
                 sql &= "C_Original_SAT@" & IIf(IsDBNull(dr.Item("C_Original_SAT")), 0, dr.Item("C_Original_SAT")) & ";"
                 sql &= "Importe_Total@" & IIf(IsDBNull(dr.Item("Importe_Total")), "", dr.Item("Importe_Total")) & ";"

@@ -43,7 +43,7 @@ Partial Public Class frmHistorico
                 consulta = consulta & "" & TextoSQL(lector("")) & ""
                 consulta = consulta & "" & TextoSQL(lector("")) & ""
                 consulta &= ""
-                consulta = consulta & "" & CStr(Principal.c7a0f232c9fd5456492f2ae0b6774d3b5) & ""
+                consulta = consulta & "" & CStr(Principal.idTrabajador) & ""
                 c8c325b12392febcfa2a4701dd2b933cf.Insert_BD_Local("", consulta, "")
                 ' Runs after the insert, so an exception in these conversions leaves the inserted
                 ' row in place and the function returns False.
