@@ -5,28 +5,28 @@ Partial Public Class frmSeleccionDireccion
     Dim c60d242242178b2641d76a9fb31886dfd As PermisosEmpleado.PermisosEmpleado
     Dim c977c2c1fdd746ee3efecac75a3da0dd3 As Utilidades.Utilidades1
     Dim c8c1b94a2f81da4d352eb92ab2ec758f9 As String = Chr(39) & Chr(39)
-    Dim c57120a35211956a40a3d47271ca21f00 As Long = 0
+    Dim conexionInternet As Long = 0
     Dim c1df4a4f2144778afdc24fa406437f446 As Boolean = False
     Dim cff963fbe0dfda06ce4d91812d03d3891 As Boolean = False
-    Dim c7c674758be26e93c39151a671e758909 As OleDb.OleDbConnection
-    Private cd2965f9587991264464a2c52eaa7cb7d As Redimensionar.Colorear
-    Private Shared c4c920c32a0a4236fcca610ec869a74c3 As frmSeleccionDireccion
-    Private c90c9111b9432d84dfeecaec381e0accb As System.ComponentModel.IContainer
-    Dim c8c325b12392febcfa2a4701dd2b933cf As ConexionBD.ConexionBD
+    Dim conexionInformes As OleDb.OleDbConnection
+    Private colorear As Redimensionar.Colorear
+    Private Shared instanciaUnica As frmSeleccionDireccion
+    Private componentes As System.ComponentModel.IContainer
+    Dim conexion As ConexionBD.ConexionBD
     Dim c7bc727e056e11863bcce890bb750c09a As String = Chr(39) & Chr(39)
     Dim c5f22581ed1d2284c4df9683d766fce69 As Boolean = False
     Dim c0feeb96218b304e252176780741e82aa As String = ""
 
     Public Sub New()
         InitializeComponent()
-        Me.c8c325b12392febcfa2a4701dd2b933cf = ConexionBD.ConexionBD.AbrirConexion()
-        Me.c977c2c1fdd746ee3efecac75a3da0dd3 = New Utilidades.Utilidades1(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion, "", "", "", Application.StartupPath)
+        Me.conexion = ConexionBD.ConexionBD.AbrirConexion()
+        Me.c977c2c1fdd746ee3efecac75a3da0dd3 = New Utilidades.Utilidades1(Me.conexion.conexion, "", "", "", Application.StartupPath)
         Me.c60d242242178b2641d76a9fb31886dfd = New PermisosEmpleado.PermisosEmpleado(CStr(1), "")
         Me.cba6ef4496f057752a9fdc24954797952 = False
         ' The match ignores case and looks anywhere in the connection string, so any server, path
         ' or name containing one of these words switches codigo to 1. The same list is tested
         ' again in InicializoPantalla.
-        If LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("gestioncyct") Or LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("cytmadrid") Or LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("gestionmcgarage") Then
+        If LCase(Me.conexion.conexion.ConnectionString).Contains("gestioncyct") Or LCase(Me.conexion.conexion.ConnectionString).Contains("cytmadrid") Or LCase(Me.conexion.conexion.ConnectionString).Contains("gestionmcgarage") Then
             Me.codigo = 1
         Else
             Me.codigo = 0
@@ -42,18 +42,18 @@ Partial Public Class frmSeleccionDireccion
             ' Only the first call builds the form, so the arguments of later calls are ignored
             ' until the shared instance is replaced; those calls just bring the existing window
             ' forward.
-            If frmSeleccionDireccion.c4c920c32a0a4236fcca610ec869a74c3 Is Nothing Then
-                frmSeleccionDireccion.c4c920c32a0a4236fcca610ec869a74c3 = New frmSeleccionDireccion(_bd, _ut, _empleadoAcceso, _vieneCaja, _codCliente, _tipo_Venta, _numVenta)
+            If frmSeleccionDireccion.instanciaUnica Is Nothing Then
+                frmSeleccionDireccion.instanciaUnica = New frmSeleccionDireccion(_bd, _ut, _empleadoAcceso, _vieneCaja, _codCliente, _tipo_Venta, _numVenta)
             Else
-                frmSeleccionDireccion.c4c920c32a0a4236fcca610ec869a74c3.Activate()
+                frmSeleccionDireccion.instanciaUnica.Activate()
 
             End If
-            Return frmSeleccionDireccion.c4c920c32a0a4236fcca610ec869a74c3
+            Return frmSeleccionDireccion.instanciaUnica
         End Get
     End Property
 
     Private Sub InicializoPantalla()
-        Me.c57120a35211956a40a3d47271ca21f00 = ConsultoConexionInternet()
+        Me.conexionInternet = ConsultoConexionInternet()
         Me.CargoContactos()
         Dim redimension As New Redimensionar.Redimensionar
 
@@ -61,17 +61,17 @@ Partial Public Class frmSeleccionDireccion
         ' which excludes the taskbar.
         redimension.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         Me.CargoEmpresa()
-        Me.cd2965f9587991264464a2c52eaa7cb7d = New Redimensionar.Colorear(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion, Me.c977c2c1fdd746ee3efecac75a3da0dd3.disco_num, Me.c977c2c1fdd746ee3efecac75a3da0dd3.proc)
-        Me.cd2965f9587991264464a2c52eaa7cb7d.ColorearFormulario(Me)
+        Me.colorear = New Redimensionar.Colorear(Me.conexion.conexion, Me.c977c2c1fdd746ee3efecac75a3da0dd3.disco_num, Me.c977c2c1fdd746ee3efecac75a3da0dd3.proc)
+        Me.colorear.ColorearFormulario(Me)
         ' Order matters: a connection string containing both "temp" and "PGP" ends up as "TEMP",
         ' because "temp" is tested first. Both tests ignore case.
-        If LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("temp") Then
+        If LCase(Me.conexion.conexion.ConnectionString).Contains("temp") Then
             Me.c8c1b94a2f81da4d352eb92ab2ec758f9 = "TEMP"
         Else
-            If UCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("PGP") Then
+            If UCase(Me.conexion.conexion.ConnectionString).Contains("PGP") Then
                 Me.c8c1b94a2f81da4d352eb92ab2ec758f9 = "PGP"
             Else
-                If LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("gestioncyct") Or LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("cytmadrid") Or LCase(Me.c8c325b12392febcfa2a4701dd2b933cf.conexion.ConnectionString).Contains("gestionmcgarage") Then
+                If LCase(Me.conexion.conexion.ConnectionString).Contains("gestioncyct") Or LCase(Me.conexion.conexion.ConnectionString).Contains("cytmadrid") Or LCase(Me.conexion.conexion.ConnectionString).Contains("gestionmcgarage") Then
                     Me.c8c1b94a2f81da4d352eb92ab2ec758f9 = "TEMP"
                     ' The 1 converts to True for this Boolean field.
                     Me.cff963fbe0dfda06ce4d91812d03d3891 = 1
@@ -88,7 +88,7 @@ Partial Public Class frmSeleccionDireccion
     Private Function ConsultoConexionInternet() As Long
         Dim v As Long = 0
         Dim sql As String = "select * from empresa"
-        Dim RowData As DataTableReader = Me.c8c325b12392febcfa2a4701dd2b933cf.ConsultaBD_DataTableReader(sql)
+        Dim RowData As DataTableReader = Me.conexion.ConsultaBD_DataTableReader(sql)
         ' If the empresa table is empty, the result stays 0. Only the first row is read.
         If RowData.Read Then
             v = RowData.Item("conexion_internet")
@@ -106,15 +106,15 @@ Partial Public Class frmSeleccionDireccion
 
     Public Sub AbroConexionInformes()
         Dim cadena As String = "" & Application.StartupPath & ""
-        Me.c7c674758be26e93c39151a671e758909 = New OleDb.OleDbConnection(cadena)
+        Me.conexionInformes = New OleDb.OleDbConnection(cadena)
     End Sub
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso c90c9111b9432d84dfeecaec381e0accb IsNot Nothing Then
-                c90c9111b9432d84dfeecaec381e0accb.Dispose()
+            If disposing AndAlso componentes IsNot Nothing Then
+                componentes.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)
