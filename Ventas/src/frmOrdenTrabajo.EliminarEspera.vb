@@ -46,7 +46,7 @@ Partial Public Class frmOrdenTrabajo
 
                 ' The filter has no table prefix, so every row with this idVenta in the chosen
                 ' table is deleted.
-                Dim nu As Integer = conBD.Delete_BD_Local(nomTab, "idVenta=" & idVenta)
+                conBD.Delete_BD_Local(nomTab, "idVenta=" & idVenta)
                 res = True
             End If
         End If

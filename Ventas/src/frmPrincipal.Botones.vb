@@ -127,7 +127,7 @@ Partial Public Class frmPrincipal
                 Dim numFactura As Long = f.numSeleccionado
                 Dim codCliente As Long = f.codCliente
                 Dim f1 As frmFactura = frmFactura.Instance(numFactura, conBD, util, Principal.EmpleadoActual, Recursos.Cadenas.Obtener(5168))
-                Dim sol As DialogResult = f1.ShowDialog()
+                f1.ShowDialog()
             End If
             f.Dispose()
 
@@ -169,7 +169,7 @@ Partial Public Class frmPrincipal
                     Dim numFactura As Long = f.numSeleccionado
                     Dim codCliente As Long = f.codCliente
                     Dim abono As New frmAbono(conBD, util, numFactura, codCliente, Recursos.Cadenas.Obtener(5202), Principal.EmpleadoActual)
-                    Dim sol As DialogResult = abono.ShowDialog()
+                    abono.ShowDialog()
                     abono.Dispose()
                 End If
                 f.Dispose()

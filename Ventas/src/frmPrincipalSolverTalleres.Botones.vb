@@ -61,7 +61,7 @@ Partial Public Class frmPrincipalSolverTalleres
                 ' form frmAbono. Both branches use the sale picked in the search.
                 If Principal.VeriFactuActivado = True Or Principal.TicketbaiActivado = True Then
                     Dim frmeditar As New frmModificar(Me.conn, Me.util, ventasTalleres.frmModificar_Etiqueta, numventa, frmBuscar.fechaVenta, frmBuscar.nomCliente, Nothing)
-                    Dim Rest As DialogResult = frmeditar.ShowDialog
+                    frmeditar.ShowDialog()
                 Else
                     Dim Formulario As New frmAbono(Me.conn, Me.util, numventa, codCliente, ventasTalleres.frmAbono_Etiqueta, Principal.Todas)
                     Dim respuesta As DialogResult = Formulario.ShowDialog

@@ -41,7 +41,7 @@ Partial Public Class frmPrincipalTalleres
                 Dim siz As Size = New Size(1000, 600)
                 Dim f As New frmEnviosPendientes(clspub.conexion, clss.disco_num, clss.proc, Name_Facturas_Ayuda_Talleres, pos, siz)
                 ' The dialog result is not used. Customer entry goes on whatever the user chose.
-                Dim hol As DialogResult = f.ShowDialog
+                f.ShowDialog()
                 f.Dispose()
             End If
         End If
@@ -50,7 +50,7 @@ Partial Public Class frmPrincipalTalleres
                 Dim posVf As Point = New Point(700, 518)
                 Dim sizVf As Size = New Size(800, 600)
                 Dim g As New FrmEnviosPendientesVF(clspub.conexion, clss.disco_num, clss.proc, Name_Facturas_Ayuda_Talleres, posVf, sizVf)
-                Dim hol2 As DialogResult = g.ShowDialog
+                g.ShowDialog()
                 g.Dispose()
             End If
         End If
@@ -124,7 +124,7 @@ Partial Public Class frmPrincipalTalleres
                 Dim idVenta As Long = buscador.numSeleccionado
                 Dim cod_cliente As Long = buscador.codCliente
                 Dim f As frmFactura = frmFactura.Instance(idVenta, clspub, clss, Principal.usuarioAcceso, Name_Facturas_Presu_Talleres)
-                Dim z As DialogResult = f.ShowDialog
+                f.ShowDialog()
             End If
         End If
     End Sub
