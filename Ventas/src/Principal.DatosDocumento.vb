@@ -9,11 +9,11 @@ Partial Public Module Principal
     ''' </summary>
     Private Function DatosDocumento(tipoFactura As String, con As ConexionBD.ConexionBD, idCabecera As Long, idLinea As Long, fechaVenta As Date) As Boolean
 
-        Dim Error_Renamed As Boolean
+        Dim resultado As Boolean
         Dim tabla As String = ""
         Dim campoDocumento As String = ""
         Dim campoFecha As String = ""
-        Error_Renamed = VERDADERO
+        resultado = VERDADERO
 
         If tipoFactura = "F" Then
             tabla = ""
@@ -84,10 +84,10 @@ Partial Public Module Principal
             End While
 
         Catch ex As Exception
-            Error_Renamed = False
+            resultado = False
 
         End Try
-        DatosDocumento = Error_Renamed
+        DatosDocumento = resultado
     End Function
 
 End Module

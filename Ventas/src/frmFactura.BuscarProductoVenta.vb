@@ -114,14 +114,14 @@ Partial Public Class frmFactura
     'Funcion que calcula el numero de elementos con ese código de barras en el grid de venta
     Private Function ObtenerNumeroElementos_gridventa(ByVal codigo As Long, ByVal gridventa As DataGridView, ByVal idCliente As String) As Double
         Dim resultado As Double = 0
-        Dim vano As String = ""
+        Dim codigoTexto As String = ""
 
         ' The code is compared as text against the grid cell.
-        vano = codigo
+        codigoTexto = codigo
         For Each fila As DataGridViewRow In gridventa.Rows
             ' Only rows of the given client count; And evaluates both comparisons. An empty grid
             ' gives 0.
-            If (fila.Cells("id").Value = idCliente And fila.Cells("codigoBarras").Value = vano) Then
+            If (fila.Cells("id").Value = idCliente And fila.Cells("codigoBarras").Value = codigoTexto) Then
                 resultado += fila.Cells("unidades").Value
             End If
         Next

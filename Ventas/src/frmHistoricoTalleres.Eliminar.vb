@@ -54,8 +54,8 @@ Partial Public Class frmHistoricoTalleres
                 If Principal.TieneConexionAInternet And Principal.MostrarBotonTicketBai Then
                     Dim pos = New Point(0, 0)
                     Dim tam = New Size(664, 363)
-                    Dim purgador As New FacturacionElectronicaPV.frmAvisoAnulacionTB(conector.conexion, util.disco_num, util.proc, Meta_GroupAnulacion, pos, tam, reparacion)
-                    If purgador.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    Dim avisoAnulacion As New FacturacionElectronicaPV.frmAvisoAnulacionTB(conector.conexion, util.disco_num, util.proc, Meta_GroupAnulacion, pos, tam, reparacion)
+                    If avisoAnulacion.ShowDialog = Windows.Forms.DialogResult.OK Then
                         ' The cancellation is saved before any send. Without a connection or
                         ' certificate data, it is marked pending instead.
                         FacturacionElectronicaPV.FuncionesComunes.GuardarAnulacionFacturaElectronica(facf, reparacion)
@@ -91,8 +91,8 @@ Partial Public Class frmHistoricoTalleres
                 If Principal.TieneConexionAInternet And Principal.MostrarBotonVeriFactu Then
                     Dim pos = New Point(0, 0)
                     Dim tam = New Size(664, 363)
-                    Dim purgador As New FacturacionElectronicaPV.frmAvisoAnulacionVF(conector.conexion, util.disco_num, util.proc, Meta_GroupAnulacion, pos, tam, reparacion)
-                    If purgador.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    Dim avisoAnulacion As New FacturacionElectronicaPV.frmAvisoAnulacionVF(conector.conexion, util.disco_num, util.proc, Meta_GroupAnulacion, pos, tam, reparacion)
+                    If avisoAnulacion.ShowDialog = Windows.Forms.DialogResult.OK Then
                         FacturacionElectronicaPV.FuncionesComunes.GuardarAnulacionFacturaElectronica(facf, reparacion)
 
                         If Principal.TieneConexionAInternet And FacturacionElectronicaPV.FuncionesComunes.claveCertificadoVeriFactu.Length > 0 And FacturacionElectronicaPV.FuncionesComunes.NombrecertificadoVeriFactu.Length > 0 Then
@@ -118,8 +118,8 @@ Partial Public Class frmHistoricoTalleres
                 End If
             Else
                 ' Without electronic invoicing, the user confirms in frmEliminar.
-                Dim pano As New frmEliminar(posbarra, frDatos.Size, tabla)
-                If pano.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Dim confirmacion As New frmEliminar(posbarra, frDatos.Size, tabla)
+                If confirmacion.ShowDialog = Windows.Forms.DialogResult.OK Then
                     If CancelarAnticipos() Then
                         LimpiarDatosReparacion()
                         ConpagosYanticiposHabilitarcontroles(False, False)
