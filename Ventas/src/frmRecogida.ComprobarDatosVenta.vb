@@ -171,7 +171,7 @@ Partial Public Class frmRecogida
         
         ' Payment details are deleted first. The sale row is deleted only when BorraPago returns
         ' True.
-        If response = 1 Then
+        If response = DialogResult.OK Then
             If BorraPago() Then
                 Dim tabla As String = ""
                 If tipoVenta = "Servicios" Then
