@@ -87,7 +87,7 @@ Partial Public Class frmPrincipal
     End Function
 #End Region
 
-    Private Function IsLargeFile(pathDocument As String) As Boolean
+    Private Function IsWithinSizeLimit(pathDocument As String) As Boolean
         'tam maximo 2MB
 
         Dim tam As Long = FileLen(pathDocument)

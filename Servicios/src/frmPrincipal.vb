@@ -199,22 +199,22 @@ Partial Public Class frmPrincipal
                 End If
             End If
 
-            Dim patch = ""
+            Dim rutaImagen = ""
             picImagenTPV.Image = Nothing
             If IsDBNull(row.Cells("ImagenTPV").Value) = False Then
                 If row.Cells("ImagenTPV").Value.ToString.Length > 0 Then
                     ' ImagenTPV is a file name under the Img folder next to the executable. A
                     ' missing file empties the path, so Load is skipped and Tag ends up "".
-                    patch = Application.StartupPath & "\Img\" & row.Cells("ImagenTPV").Value
-                    If IO.File.Exists(patch) = False Then
-                        patch = ""
+                    rutaImagen = Application.StartupPath & "\Img\" & row.Cells("ImagenTPV").Value
+                    If IO.File.Exists(rutaImagen) = False Then
+                        rutaImagen = ""
                     End If
                 End If
             End If
-            If patch.Length > 0 Then
-                picImagenTPV.Load(patch)
+            If rutaImagen.Length > 0 Then
+                picImagenTPV.Load(rutaImagen)
             End If
-            picImagenTPV.Tag = patch
+            picImagenTPV.Tag = rutaImagen
             row = Nothing
             If cbSubSeccion.Text = "" Then
                 cbSubSeccion.Visible = True
