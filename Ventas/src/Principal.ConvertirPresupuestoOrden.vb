@@ -93,7 +93,7 @@ Partial Public Module Principal
         Dim resultadoOperacion As Boolean = all_bien
 
         'Revisamos si fechaFactura es vacío y lo sustituimos por la fecha del último estado del presupuesto
-        If CDate(fechaFactura) = #1/1/1900# Then
+        If fechaFactura = #1/1/1900# Then
             ' The 1/1/1900 default means no date was given, so the date of the last state change
             ' is used.
             fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
@@ -132,7 +132,7 @@ Partial Public Module Principal
         Dim resultadoOperacion As Boolean = all_bien
 
         'Revisamos si fechaFactura es vacío y lo sustituimos por la fecha del último estado del presupuesto
-        If CDate(fechaFactura) = #1/1/1900# Then
+        If fechaFactura = #1/1/1900# Then
             fechaFactura = obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)
         End If
 

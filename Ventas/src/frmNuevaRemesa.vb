@@ -59,7 +59,7 @@ Partial Public Class frmNuevaRemesa
 
             ' Running total; txtTotal must already hold a number. For example, 100,00 plus 25,50
             ' shows 125,50 with DECIMALES_WS decimals.
-            txtTotal.Text = FormatNumber(CDbl(txtTotal.Text) + CDbl(total), DECIMALES_WS, TriState.True, TriState.False, TriState.False)
+            txtTotal.Text = FormatNumber(CDbl(txtTotal.Text) + total, DECIMALES_WS, TriState.True, TriState.False, TriState.False)
 
             ' A row that holds the current cell cannot be hidden, so the selection is cleared
             ' before filaAct is hidden.
