@@ -68,9 +68,9 @@ Partial Public Class frmAccionesGuardar
 
 			If IsNothing(fechaVencimiento) = False Then
 				If TipoVenta = PresupuestoAParcial Then
-					Dim de As Integer = ConexionBD.Update_BD_Local("", "" & fechaVencimiento.ToString(Principal.FormatoFecha) & "", "" & CStr(NumVenta))
+					ConexionBD.Update_BD_Local("", "" & fechaVencimiento.ToString(Principal.FormatoFecha) & "", "" & CStr(NumVenta))
 				ElseIf TipoVenta = FacturaAParcial Then
-					Dim dp As Integer = ConexionBD.Update_BD_Local("", "" & fechaVencimiento.ToString(Principal.FormatoFecha) & "", "" & CStr(NumVenta))
+					ConexionBD.Update_BD_Local("", "" & fechaVencimiento.ToString(Principal.FormatoFecha) & "", "" & CStr(NumVenta))
 				End If
 			End If
 
@@ -83,7 +83,7 @@ Partial Public Class frmAccionesGuardar
 			If TipoVenta = PresupuestoAParcial Then
 				ConexionBD.Update_BD_Local("", "" & estadoCita & "", "" & CStr(NumVenta))
 			ElseIf TipoVenta = FacturaAParcial Then
-				Dim ep As Integer = ConexionBD.Update_BD_Local("", "" & estadoCita & "", "" & CStr(NumVenta))
+				ConexionBD.Update_BD_Local("", "" & estadoCita & "", "" & CStr(NumVenta))
 			Else
 				ConexionBD.Update_BD_Local("", "" & estadoCita & "", "" & CStr(NumVenta))
 			End If

@@ -199,7 +199,7 @@ Partial Public Class frmHistorico
 
         ' The filter is built by concatenation, and because idServicio is a Long it can only add
         ' digits.
-        Dim fr = conexionBDLocal.Update_BD_Local(tabla, estadoNuevo, C_ID & "=" & idServicio)
+        conexionBDLocal.Update_BD_Local(tabla, estadoNuevo, C_ID & "=" & idServicio)
 
     End Sub
 

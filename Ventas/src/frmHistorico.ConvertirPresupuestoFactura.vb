@@ -88,14 +88,14 @@ Partial Public Class frmHistorico
                 strInsert = strInsert & "'" & Convert.ToString(resultados("texto")).Replace("'", "''") & "'" & ","
                 strInsert = strInsert & "'" & Convert.ToString(resultados("adjunto")).Replace("'", "''") & "'" & ")"
 
-                Dim Err_scope = _conBD.Insert_BD_Local("mensajes", strInsert, "")
+                _conBD.Insert_BD_Local("mensajes", strInsert, "")
 
                 If resultados("destino") = "Taller" Then
                     ' Descontamos el stock de las materias de taller
                     Dim stLt = ObtenerStock(_conBD, resultados("articulo"))
 
                     ' Actualizamos el stock del articulo de taller
-                    Dim Err_scope2 = _conBD.Update_BD_Local("articulos", "stock=" & stLt - resultados("cantidad"), "codigo=" & resultados("articulo"))
+                    _conBD.Update_BD_Local("articulos", "stock=" & stLt - resultados("cantidad"), "codigo=" & resultados("articulo"))
 
                     If COMPGRUPSERV Then
                         strInsert = ""

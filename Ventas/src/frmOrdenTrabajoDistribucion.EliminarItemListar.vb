@@ -88,7 +88,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
         Try
             ' The returned row count is not checked, so deleting zero rows still counts as
             ' success; only an exception gives False.
-            Dim lint As Integer = cConexion.Delete_BD_Local(ItemBorrado, "idFormaPago=" & llngIdItemEliminar)
+            cConexion.Delete_BD_Local(ItemBorrado, "idFormaPago=" & llngIdItemEliminar)
             If strItemEliminar = "Recibo" OrElse strItemEliminar = "Factura" Then
                 DevolverStock(llngIdItemEliminar)
             End If

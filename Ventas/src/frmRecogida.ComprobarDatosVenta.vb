@@ -212,7 +212,7 @@ Partial Public Class frmRecogida
         End If
         
         Try
-            Dim i = cBD.Delete_BD_Local(tabla, "idVentaFinalizada=" & idVentaBD)
+            cBD.Delete_BD_Local(tabla, "idVentaFinalizada=" & idVentaBD)
 
             If EmpleadoSupervisor = 0 Then
             End If
