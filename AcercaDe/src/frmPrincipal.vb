@@ -131,7 +131,7 @@ Public Class frmPrincipal
         If File.Exists(Application.StartupPath & "\ayuda\" & LCase(Replace(Label1.Text, "CM ", "", 1, 2)) & ".chm") = True Then
             System.Diagnostics.Process.Start(Application.StartupPath & "\ayuda\" & LCase(Replace(Label1.Text, "CM ", "", 1, 2)) & ".chm")
         Else
-            Dim intresp As MsgBoxResult = MsgBox("No se ha encontrado el archivo de Ayuda [" & LCase(Replace(Label1.Text, "CM ", "", 1, 2)) & ".chm]en el directorio:" & Chr(13) & Chr(13) & Application.StartupPath & Chr(13) & Chr(13) & "Se debe copiar en dicho directorio", MsgBoxStyle.Exclamation, "Ayuda")
+            MsgBox("No se ha encontrado el archivo de Ayuda [" & LCase(Replace(Label1.Text, "CM ", "", 1, 2)) & ".chm]en el directorio:" & Chr(13) & Chr(13) & Application.StartupPath & Chr(13) & Chr(13) & "Se debe copiar en dicho directorio", MsgBoxStyle.Exclamation, "Ayuda")
         End If
 
     End Sub

@@ -166,7 +166,7 @@ Public Class frmPrincipalSolver
         If File.Exists(Application.StartupPath & ObtenerValorCampoString(661) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(681)) Then
             System.Diagnostics.Process.Start(Application.StartupPath & ObtenerValorCampoString(661) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(681))
         Else
-            Dim mostrar As MsgBoxResult = MsgBox(ObtenerValorCampoString(692) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(727) & Application.StartupPath & ObtenerValorCampoString(768), MsgBoxStyle.Critical, ObtenerValorCampoString(783))
+            MsgBox(ObtenerValorCampoString(692) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(727) & Application.StartupPath & ObtenerValorCampoString(768), MsgBoxStyle.Critical, ObtenerValorCampoString(783))
         End If
     End Sub
     Private Sub Panel3_Paintr(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
@@ -179,7 +179,7 @@ Public Class frmPrincipalSolver
     End Sub
     
     Private Sub cmdYoutube_Click(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Dim envios As Process = System.Diagnostics.Process.Start(ObtenerValorCampoString(4660))
+        System.Diagnostics.Process.Start(ObtenerValorCampoString(4660))
     End Sub
 
     Private Sub picFacebook_Click(sender As Object, e As EventArgs) Handles picFacebook.Click
@@ -187,7 +187,7 @@ Public Class frmPrincipalSolver
     End Sub
 
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
-        Dim envios As Process = System.Diagnostics.Process.Start(ObtenerValorCampoString(5016))
+        System.Diagnostics.Process.Start(ObtenerValorCampoString(5016))
     End Sub
 
     Private Sub picGoogleMas_Click(sender As Object, e As EventArgs) Handles picGoogleMas.Click
