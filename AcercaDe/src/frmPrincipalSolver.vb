@@ -169,7 +169,7 @@ Public Class frmPrincipalSolver
             MsgBox(ObtenerValorCampoString(692) & LCase(Replace(Label1.Text, ObtenerValorCampoString(678), "")) & ObtenerValorCampoString(727) & Application.StartupPath & ObtenerValorCampoString(768), MsgBoxStyle.Critical, ObtenerValorCampoString(783))
         End If
     End Sub
-    Private Sub Panel3_Paintr(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
+    Private Sub Panel3_Paint(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
 
     End Sub
 
