@@ -140,7 +140,6 @@ Public Class frmAviso
     ''' </summary>
     Private Function ComprobarSiHayInternet() As Boolean
         Dim bHayInternet As Boolean = 1
-        Dim sFicheroDescarga As String = glb_VersionPrograma & "version.txt"
         Try
 
             glb_PadreVerisonSolverAct = ObtenerVersionesProgramas()
@@ -439,11 +438,11 @@ Public Class frmAviso
             If bMismaVersion Then
                 glb_BD.Update_BD_Local("Actualizaciones", "Numero_VersionSolver = '" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "', Descargada = True , Instalada = False, fecha_instalada=Null", "Proceso = '" & Replace(glb_idLocal, "'", "''") & "'")
             Else
-                Dim r As Integer = glb_BD.Update_BD_Local("Actualizaciones", "Numero_VersionSolver = '" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "'", "Proceso = '" & Replace(glb_idLocal, "'", "''") & "'")
+                glb_BD.Update_BD_Local("Actualizaciones", "Numero_VersionSolver = '" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "'", "Proceso = '" & Replace(glb_idLocal, "'", "''") & "'")
             End If
         Else
             rs.Close()
-            Dim r As Integer = glb_BD.GrabacionBD("Insert into actualizaciones (Numero_VersionSolver, Instalada, Descargada, Proceso) Values ('" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "', No, Si, '" & Replace(glb_idLocal, "'", "''") & "')")
+            glb_BD.GrabacionBD("Insert into actualizaciones (Numero_VersionSolver, Instalada, Descargada, Proceso) Values ('" & Replace(glb_PadreVerisonSolverAct, "'", "''") & "', No, Si, '" & Replace(glb_idLocal, "'", "''") & "')")
         End If
     End Sub
 
