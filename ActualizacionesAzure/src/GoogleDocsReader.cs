@@ -16,8 +16,7 @@ public class GoogleDocsReader
             HttpResponseMessage response = await client.GetAsync(url);
             response.EnsureSuccessStatusCode();
 
-            string responseBody = await response.Content.ReadAsStringAsync();
-            return responseBody;
+            return await response.Content.ReadAsStringAsync();
         }
         catch (HttpRequestException)
         {
