@@ -508,7 +508,7 @@ Partial Public Class GenerarListado
                         ' rounded remaining amount is above the threshold, so floating-point
                         ' residue does not trigger it.
                         If If(Not (Math.Round(importeConvertido, NumericConstants.GetInt32(55104), CType(NumericConstants.GetInt32(55108), MidpointRounding)) <= NumericConstants.GetDouble(55112)), 1, 0) = NumericConstants.GetInt32(55120) Then
-                            Dim filasUp As Integer = _connection.Update_BD_Local(Presupuestos, StringTable.GetString(110993), StringTable.GetString(111022) & NumeroVentaImprimir)
+                            _connection.Update_BD_Local(Presupuestos, StringTable.GetString(110993), StringTable.GetString(111022) & NumeroVentaImprimir)
                         End If
                     End If
                 End If

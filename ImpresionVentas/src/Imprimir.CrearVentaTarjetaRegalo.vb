@@ -135,7 +135,7 @@ Partial Public Class Imprimir
                 AddHandler pd.PrintPage, AddressOf pd_PrintVentaTarjetatRegaloPD
                 pd.Print()
         Else
-            Dim res As MsgBoxResult = MsgBox(
+            MsgBox(
         "No hay impresoras instaladas",
         MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, Application.ProductName)
         End If

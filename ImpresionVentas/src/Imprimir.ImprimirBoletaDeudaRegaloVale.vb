@@ -29,7 +29,7 @@ Partial Public Class Imprimir
                 imprimirTexto(textoImprimir, impresora, secuenciaCorte, impCodigoBarras, numVenta)
             Else
                 Dim frm As New frmTicketPantalla(textoImprimir)
-                Dim rdr As DialogResult = frm.ShowDialog
+                frm.ShowDialog
             End If
         End If
     End Sub
@@ -116,7 +116,7 @@ Partial Public Class Imprimir
                 imprimirTexto(textoImprimir, impresora, secuenciaCorte, SiNo.Si, numvale)
             Else
                 Dim frm As New frmTicketPantalla(textoImprimir, numvale, Color.FromArgb(79, 129, 188))
-                Dim rdr As DialogResult = frm.ShowDialog
+                frm.ShowDialog
             End If
         End If
     End Sub

@@ -52,7 +52,7 @@ Partial Public Class Imprimir
             Next
         Else
             Dim f As frmTicketPantalla = New frmTicketPantalla(texto)
-            Dim re As DialogResult = f.ShowDialog()
+            f.ShowDialog()
         End If
     End Sub
 
@@ -72,7 +72,7 @@ Partial Public Class Imprimir
                 imprimirTexto(texto, impresora, secuenciaCorte, conCodBarras, numVenta, Nothing, CONSTANTES.SI)
             Else
                 Dim f As frmTicketPantalla = New frmTicketPantalla(texto)
-                Dim re As DialogResult = f.ShowDialog()
+                f.ShowDialog()
             End If
         End If
     End Sub
@@ -236,7 +236,7 @@ Partial Public Class Imprimir
             imprimirTexto(texto, impresora, secuenciaCorte, NO, Nothing, Nothing, NO)
         Else
             Dim f As frmTicketPantalla = New frmTicketPantalla(texto)
-            Dim re As DialogResult = f.ShowDialog()
+            f.ShowDialog()
         End If
     End Sub
 

@@ -284,7 +284,7 @@ Partial Public Class Imprimir
             Else
                 'muestra de sistema
                 Dim InterfazTicket As New frmTicketPantalla(textoTicket)
-                Dim resultadoVentana As DialogResult = InterfazTicket.ShowDialog
+                InterfazTicket.ShowDialog
             End If
 
         End If

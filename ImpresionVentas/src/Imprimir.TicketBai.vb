@@ -29,18 +29,18 @@ Partial Public Class Imprimir
             _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
             sqlstring = "('0','" + CStr(obtNumTicket) + "',"
             sqlstring = sqlstring + "'" & EscaparTextoSql(IIf(IsDBNull(reader.Item("DIRECCION_EMPRESA")), "", reader.Item("DIRECCION_EMPRESA"))) & "   " & EscaparTextoSql(IIf(IsDBNull(reader.Item("TELEFONO_EMPRESA")), "", reader.Item("TELEFONO_EMPRESA"))) & "'" + ")"
-            Dim resultadoDireccion As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+            _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
             sqlstring = "('0','" + CStr(obtNumTicket) + "',"
             sqlstring = sqlstring + "'" + obtenerNomIDFiscal() + ": " & EscaparTextoSql(IIf(IsDBNull(reader.Item("NIF_EMPRESA")), "", reader.Item("NIF_EMPRESA"))) & "'" + ")"
-            Dim resultadoNif As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+            _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
             sqlstring = "('0','" + CStr(obtNumTicket) + "',"
             sqlstring = sqlstring + "'" & EscaparTextoSql(IIf(IsDBNull(reader.Item("FACTURA_MOSTRAR_NOMBRE_FANTASIA")), "", reader.Item("FACTURA_MOSTRAR_NOMBRE_FANTASIA"))) & "'" + ")"
-            Dim resultadoFantasia As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+            _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         End If
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         ' The fixed column header and separators are sized for a 53-character line.
         sqlstring = sqlstring + "'Código  | Descripción             | Unids |    P.U. |    Totales'" + ")"
-        Dim resultadoCabeceraDetalle As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+        _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         sqlstring = sqlstring + "'<--------------------------------------------------->'" + ")"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
@@ -48,7 +48,7 @@ Partial Public Class Imprimir
         ' This row stays as the literal marker text in the layout rather than being replaced with
         ' sale lines here.
         sqlstring = sqlstring + "'#LINEAS_DETALLES#'" + ")"
-        Dim resultadoLineasDetalles As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+        _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         sqlstring = sqlstring + "'<--------------------------------------------------->'" + ")"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
@@ -61,7 +61,10 @@ Partial Public Class Imprimir
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         sqlstring = sqlstring + "'')"
-        Dim resultadoLinea7 As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+        _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+        sqlstring = "('0','" + CStr(obtNumTicket) + "',"
+        sqlstring = sqlstring + "'')"
+        _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         sqlstring = sqlstring + "'')"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
@@ -70,10 +73,7 @@ Partial Public Class Imprimir
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         sqlstring = sqlstring + "'')"
-        Dim resultadoLinea10 As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
-        sqlstring = "('0','" + CStr(obtNumTicket) + "',"
-        sqlstring = sqlstring + "'')"
-        Dim resultadoLinea11 As Integer = _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
+        _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
         sqlstring = "('0','" + CStr(obtNumTicket) + "',"
         sqlstring = sqlstring + "'')"
         _database.Insert_BD_Local("diseno_ticket", sqlstring, "")
@@ -197,7 +197,7 @@ Partial Public Class Imprimir
                 End If
             End If
             Dim TicketVenta As New frmTicketPantalla(TextoDetalle)
-            Dim result As DialogResult = TicketVenta.ShowDialog()
+            TicketVenta.ShowDialog()
         End If
     End Sub
     ''' <summary>

@@ -131,7 +131,7 @@ Partial Public Class frmReimpresion
                 If tipo = 0 Then
                     texto = "No existe ningún ticket con ese numero"
                 End If
-                Dim bt As MsgBoxResult = MsgBox(texto, , Me.lblTitulo.Text)
+                MsgBox(texto, , Me.lblTitulo.Text)
             End If
         End If
 

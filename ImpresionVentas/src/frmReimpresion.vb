@@ -75,7 +75,7 @@ Partial Public Class frmReimpresion
             Me.TicketbaiActivado = (1)
 
             Dim insert As String = "INSERT INTO empresa2([nif],[razonsocial],frase,codigo,[verifactu]) VALUES('','','',NEWID(),'verifactu')"
-            Dim res As Integer = bd.GrabacionBD(insert)
+            bd.GrabacionBD(insert)
 
         End If
         dtr.Close()
@@ -134,7 +134,7 @@ Partial Public Class frmReimpresion
         ' rows exist, and empresa2.ticketbai is set to 1.
         If enviadas = 0 Then  'desactivamos
             activarenviotb = (0)
-            Dim res As Integer = bd.GrabacionBD("update empresa2 set ticketbai=1")
+            bd.GrabacionBD("update empresa2 set ticketbai=1")
         End If
 
         Return activarenviotb

@@ -29,7 +29,7 @@ Partial Public Class frm_ConfCajetin
         If conjunto.Read Then
             ' Single quotes are doubled so values that contain one stay inside the SQL string
             ' literals.
-            Dim resultado As Integer = bd.GrabacionBD("UPDATE configtrabajo SET trtipo = 'Cortar', trpuerto = '" & Replace(puerto, "'", "''") & "', trsecuencia = '" & Replace(secuencia, "'", "''") & "' Where terminal = '" & Replace(terminal, "'", "''") & "'")
+            bd.GrabacionBD("UPDATE configtrabajo SET trtipo = 'Cortar', trpuerto = '" & Replace(puerto, "'", "''") & "', trsecuencia = '" & Replace(secuencia, "'", "''") & "' Where terminal = '" & Replace(terminal, "'", "''") & "'")
         Else
             MsgBox("No se ha encontrado ningun cajetin de dinero! Por favor primero establezca el cajetin de dinero", vbCritical, "Error Guardando...")
         End If
@@ -41,7 +41,7 @@ Partial Public Class frm_ConfCajetin
     Private Sub QuitarConfiguracionCorte()
         ' Blanks only the three tr fields and keeps the row, so a later save still finds this
         ' terminal.
-        Dim resultado As Integer = bd.GrabacionBD("Update configtrabajo Set trtipo = '', trpuerto = '', trsecuencia = '' Where terminal = '" & Replace(terminal, "'", "''") & "'")
+        bd.GrabacionBD("Update configtrabajo Set trtipo = '', trpuerto = '', trsecuencia = '' Where terminal = '" & Replace(terminal, "'", "''") & "'")
     End Sub
 
     Private Sub CargarConfiguracionCorte()

@@ -175,7 +175,7 @@ Partial Public Class frm_ConfCajetin
                 fr_OtrasSecuencias.Visible = True
                 fr_OtrasSecuencias.Tag = b.Name
             Else
-                Dim msgres As MsgBoxResult = MsgBox("No ha Seleccionado puerto GTI para la Impresora", MsgBoxStyle.Information, Application.ProductName)
+                MsgBox("No ha Seleccionado puerto GTI para la Impresora", MsgBoxStyle.Information, Application.ProductName)
             End If
         ElseIf (b.Name = "cmdOtras_3") = True Then
             If opt_USB.Checked Then
@@ -184,7 +184,7 @@ Partial Public Class frm_ConfCajetin
                 fr_OtrasSecuencias.Visible = True
                 fr_OtrasSecuencias.Tag = b.Name
             Else
-                Dim msgres As MsgBoxResult = MsgBox("No ha Seleccionado puerto GTI para la Impresora", MsgBoxStyle.Information, Application.ProductName)
+                MsgBox("No ha Seleccionado puerto GTI para la Impresora", MsgBoxStyle.Information, Application.ProductName)
             End If
         End If
     End Sub

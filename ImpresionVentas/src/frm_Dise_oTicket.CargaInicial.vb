@@ -53,7 +53,7 @@ Partial Public Class frm_DiseñoTicket
     End Sub
 
     Private Sub cmdYoutube_Click(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Dim myProcess As Process = Process.Start("https://youtu.be/HJsn7Pu3t")
+        Process.Start("https://youtu.be/HJsn7Pu3t")
     End Sub
 
     Sub CargarDatosCabecera()

@@ -36,8 +36,8 @@ Partial Public Class frm_DiseñoTicket
                 indice = indice + Lookups.NumericConstants.GetInteger(12172)
             Loop
         End If
-        Dim resultadoGrabacion As Integer = bd.GrabacionBD(Lookups.StringTable.GetString(26372))
-        Dim resultadoLineas As Integer = bd.GrabacionBD(Lookups.StringTable.GetString(26522) & Trim(lblNumLineas.Text) & Lookups.StringTable.GetString(3497))
+        bd.GrabacionBD(Lookups.StringTable.GetString(26372))
+        bd.GrabacionBD(Lookups.StringTable.GetString(26522) & Trim(lblNumLineas.Text) & Lookups.StringTable.GetString(3497))
         fr_cabecera.Enabled = Lookups.NumericConstants.GetInteger(12176) <> 0
         MostrarGuardado(Lookups.NumericConstants.GetInteger(12180) <> 0)
     End Sub
@@ -48,7 +48,7 @@ Partial Public Class frm_DiseñoTicket
 
     Private Sub cmdAceptarCaracteres_Click(sender As Object, e As EventArgs) Handles cmdAceptarCaracteres.Click
         If txtCaracteres.Text.Length = Lookups.NumericConstants.GetInteger(12188) Then
-            Dim filas As Integer = bd.Update_BD_Local(Lookups.StringTable.GetString(4909), Lookups.StringTable.GetString(26690), Lookups.StringTable.GetString(26725) & impresora & Lookups.StringTable.GetString(2966))
+            bd.Update_BD_Local(Lookups.StringTable.GetString(4909), Lookups.StringTable.GetString(26690), Lookups.StringTable.GetString(26725) & impresora & Lookups.StringTable.GetString(2966))
             CambiarLongitudMaximaCajas(Lookups.NumericConstants.GetInteger(12192))
         Else
             bd.Update_BD_Local(Lookups.StringTable.GetString(4909), Lookups.StringTable.GetString(26748) & txtCaracteres.Text & Lookups.StringTable.GetString(209), Lookups.StringTable.GetString(26725) & impresora & Lookups.StringTable.GetString(2966))

@@ -117,7 +117,7 @@ Partial Public Class frm_DiseñoTicket
     Private Sub cmd_Ayuda_Click(sender As Object, e As EventArgs) Handles cmdAyuda.Click
         ' If the help file is not beside the executable, nothing happens and no message is shown.
         If IO.File.Exists(Application.StartupPath & "\ivayudadiseñoticket.pdf") Then
-            Dim Proc As Process = Process.Start(Application.StartupPath & "\ivayudadiseñoticket.pdf")
+            Process.Start(Application.StartupPath & "\ivayudadiseñoticket.pdf")
         End If
     End Sub
 #End Region

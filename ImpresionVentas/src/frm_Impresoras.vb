@@ -106,7 +106,7 @@ Public Class frm_Impresoras
             s(3) = Application.StartupPath
             s(4) = StringTable.String_Encriptado(43462)
 
-            Dim i As MsgBoxResult = MsgBox(String.Concat(s), vbCritical, StringTable.String_Encriptado(43477))
+            MsgBox(String.Concat(s), vbCritical, StringTable.String_Encriptado(43477))
         End If
     End Sub
 
@@ -194,7 +194,7 @@ Public Class frm_Impresoras
         ' The list is cleared first so that calling this again does not add duplicate names.
         For Each impresora As String In PrinterSettings.InstalledPrinters
             'Agregar la impresora a la lista
-            Dim i As Integer = lb_Impresoras.Items.Add(impresora.ToString)
+            lb_Impresoras.Items.Add(impresora.ToString)
         Next
     End Sub
 
@@ -345,15 +345,15 @@ Public Class frm_Impresoras
 
         ' modificacion comes from the last cargarImpresoraSel call, which picks insert or update.
         If modificacion = False Then
-            Dim resul As Integer = bd.Insert_BD_Local(StringTable.String_Encriptado(2084), s, "")
+            bd.Insert_BD_Local(StringTable.String_Encriptado(2084), s, "")
         Else
             ' The update is keyed by terminal and tipo, so each terminal has one row per printer
             ' type.
-            Dim resul As Integer = bd.Update_BD_Local(StringTable.String_Encriptado(2084), s, StringTable.String_Encriptado(43868) & terminal & StringTable.String_Encriptado(3556) & tipo & StringTable.String_Encriptado(2966))
+            bd.Update_BD_Local(StringTable.String_Encriptado(2084), s, StringTable.String_Encriptado(43868) & terminal & StringTable.String_Encriptado(3556) & tipo & StringTable.String_Encriptado(2966))
         End If
 
         'Qué programa de impresion van a utilizar
-        Dim resu As Integer = bd.GrabacionBD(StringTable.String_Encriptado(3720) & terminal & StringTable.String_Encriptado(4028) & tipo & StringTable.String_Encriptado(2966))
+        bd.GrabacionBD(StringTable.String_Encriptado(3720) & terminal & StringTable.String_Encriptado(4028) & tipo & StringTable.String_Encriptado(2966))
 
     End Sub
 

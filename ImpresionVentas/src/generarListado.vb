@@ -93,7 +93,7 @@ Partial Public Class GenerarListado
             TicketbaiActivado = False
             ' When config has no row, one is created with the mode off, so later reads of
             ' tb_config find a row.
-            Dim res As Integer = bd.GrabacionBD("insert into config (tb_config) values ('false')")
+            bd.GrabacionBD("insert into config (tb_config) values ('false')")
         End If
         dt.Close()
     End Sub
