@@ -42,7 +42,7 @@ Partial Public Class frmPrincipalTalmeLin
 
                 res = True
                 'Actualizamos el registro para que no vuelva a mandar el mensaje
-                Dim numreg As Integer = miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0", "ID=" & ID)
+                miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0", "ID=" & ID)
 
             End If
 
@@ -90,10 +90,10 @@ Partial Public Class frmPrincipalTalmeLin
             CorreoEnviado.EnviarMensajePromocionSendGrid(nomDestino, emailDestino, MensajeHTML, NombreArchivoAdjuntoSolicitud, rutaArchivoAdjuntoSolicitud, Format(Date.Now, g_valorFmtFechaHora), tituloEspecifico & IDOrigen)
 
             'actualizamos el estado
-            Dim numreg2 As Integer = miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0,resultadoAviso = 'enviado " & Date.Now & "'", "ID=" & IDOrigen)
+            miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0,resultadoAviso = 'enviado " & Date.Now & "'", "ID=" & IDOrigen)
 
             ' Sets the row's own state again so the delete after the loop picks it up as well.
-            Dim numreg As Integer = miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0", "ID=" & ID)
+            miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0", "ID=" & ID)
 
             hayAvisos = True
             idsEnviados.Add(ID)
@@ -333,7 +333,7 @@ Partial Public Class frmPrincipalTalmeLin
             ' False is returned.
             If permisoEmp.ListaRestricciones.Contains(p) Then
                 Dim frmDeniedMensaje As New Avisos.frmPermisoDenegado(True)
-                Dim res2 As DialogResult = frmDeniedMensaje.ShowDialog()
+                frmDeniedMensaje.ShowDialog()
                 res = False
             End If
         End If

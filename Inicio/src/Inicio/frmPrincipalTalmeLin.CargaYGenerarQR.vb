@@ -102,7 +102,7 @@ Partial Public Class frmPrincipalTalmeLin
             End If
         Else
             MostrarTicketBai = False
-            Dim pos As Integer = BaseDatos.GrabacionBD(Cadenas.Descifrar(4571))
+            BaseDatos.GrabacionBD(Cadenas.Descifrar(4571))
         End If
         RS.Close()
 

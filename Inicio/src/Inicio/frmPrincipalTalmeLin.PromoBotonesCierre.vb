@@ -96,10 +96,10 @@ Partial Public Class frmPrincipalTalmeLin
             Dim objRedimensionarNet As New FacturacionElectronicaPV.RedimensionarNet(Conexion.conexion, DireccionNegocio, PuertoServer)
 
             Dim frm As New FacturacionElectronicaPV.frmOpciones(Conexion.conexion, DireccionNegocio, PuertoServer, objRedimensionarNet, idioma.ObtenerTextoTraducido(11782))
-            Dim resul As DialogResult = frm.ShowDialog()
+            frm.ShowDialog()
         Else
             Dim frm As New InicioFactura.Form1
-            Dim resul As DialogResult = frm.ShowDialog()
+            frm.ShowDialog()
 
         End If
 
@@ -140,7 +140,7 @@ Partial Public Class frmPrincipalTalmeLin
         Dim frm As New frmConexionBDTPV
         Dim resul As DialogResult = frm.ShowDialog()
         If resul = DialogResult.OK Then
-            Dim resul2 As MsgBoxResult = MsgBox(idioma.ObtenerTextoTraducido(9756), MsgBoxStyle.Information, idioma.ObtenerTextoTraducido(2637))
+            MsgBox(idioma.ObtenerTextoTraducido(9756), MsgBoxStyle.Information, idioma.ObtenerTextoTraducido(2637))
             ' The main window closes only after the new connection is accepted and the message is
             ' acknowledged.
             Me.Close()
@@ -187,7 +187,7 @@ Partial Public Class frmPrincipalTalmeLin
 
     Private Sub imgQrSolver_Click(sender As Object, e As EventArgs) Handles imgQrSolver.Click
         Dim cadenaAcceso As String = idioma.ObtenerTextoTraducido(28568)
-        Dim p As Process = Process.Start(cadenaAcceso)
+        Process.Start(cadenaAcceso)
     End Sub
 
     Private Sub VersionSistema_Click(sender As Object, e As EventArgs)
@@ -213,7 +213,7 @@ Partial Public Class frmPrincipalTalmeLin
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim cadenaAcceso As String = idioma.ObtenerTextoTraducido(29056)
-        Dim p As Process = Process.Start(cadenaAcceso)
+        Process.Start(cadenaAcceso)
     End Sub
 
 
