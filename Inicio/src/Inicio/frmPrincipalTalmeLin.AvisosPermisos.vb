@@ -211,8 +211,7 @@ Partial Public Class frmPrincipalTalmeLin
     ''' Always returns False.
     ''' </summary>
     Private Function ComprobarSincronizacionPendiente() As Boolean
-        Dim res As Boolean = False
-        Return res
+        Return False
     End Function
 
     Private Sub cmdEstadisticas_Click(sender As Object, e As EventArgs)
