@@ -154,8 +154,7 @@ Partial Public Class Imprimir
         Return texto
     End Function
     Private Function TieneDeuda(numVenta As Long) As Boolean
-        Dim deuda As Boolean = 0
-        Return deuda
+        Return False
     End Function
     Private Function obtenerFormaPago(numventa As Long) As String
         Dim fpago As String = ""

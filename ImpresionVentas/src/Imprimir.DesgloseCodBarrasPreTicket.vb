@@ -1,7 +1,6 @@
 Partial Public Class Imprimir
 
     Private Function LineaDesglose(numcaracteres As Integer, Tipo As String, base As String, Cuota As String) As String
-        Dim LineaNueva As String
         Const numespaciotipo = 22
         Const NumEspacioBase = 10
         Const numespaciocuota = 11
@@ -24,8 +23,7 @@ Partial Public Class Imprimir
             Tipo = Mid(Tipo, 1, numespBase)
         End If
 
-        LineaNueva = Tipo + base + " " + Cuota
-        Return LineaNueva
+        Return Tipo + base + " " + Cuota
     End Function
 
     Private Function ObtenerCodBarras(codigo As Int64, tipoitem As String) As String
