@@ -76,7 +76,7 @@ Partial Public Class frm_DiseñoTicket
         If rsDatos.Read Then
             ' A NULL num_decimales falls back to gc_2. With no row, NumDecimales keeps its
             ' previous value.
-            NumDecimales = IIf(IsDBNull(rsDatos("num_decimales")), CInt(gc_2), rsDatos("num_decimales"))
+            NumDecimales = IIf(IsDBNull(rsDatos("num_decimales")), gc_2, rsDatos("num_decimales"))
         End If
         chkMostrarPUnit.Checked = MostrarPUnit()
         chkCodBarras.Checked = ImpCodBarras(bd)
