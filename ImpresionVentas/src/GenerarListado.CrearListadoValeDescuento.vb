@@ -337,35 +337,35 @@ Partial Public Class GenerarListado
                     datos.Numerico2 = reader.Item("cantidad")
                     ' cantidad is used as a percentage rate here. For example, 121 / (1 + 21/100)
                     ' = 100 base and 21 tax.
-                    Dim importeHidden As Double = reader.Item("importe_neto_inc") / (1 + datos.Numerico2 / 100)
-                    Dim impuestosHidden As Double = importeHidden * (datos.Numerico2 / 100)
+                    Dim importeBase As Double = reader.Item("importe_neto_inc") / (1 + datos.Numerico2 / 100)
+                    Dim importeImpuestos As Double = importeBase * (datos.Numerico2 / 100)
 
                     ' Rounds halves away from zero. For example, 0.125 at 2 decimals gives 0.13.
-                    datos.Numerico3 = Math.Round(impuestosHidden, numDecimales, MidpointRounding.AwayFromZero)
-                    datos.Numerico1 = Math.Round(importeHidden, numDecimales, MidpointRounding.AwayFromZero)
+                    datos.Numerico3 = Math.Round(importeImpuestos, numDecimales, MidpointRounding.AwayFromZero)
+                    datos.Numerico1 = Math.Round(importeBase, numDecimales, MidpointRounding.AwayFromZero)
                 Else
                     ' In the +IVA view, precio_neto is the base and porc_dto_comercial the tax.
                     datos.Numerico4 = reader.Item("precio_neto") + reader.Item("porc_dto_comercial")
                     datos.Numerico2 = reader.Item("cantidad")
-                    Dim importeHidden As Double = reader.Item("precio_neto")
-                    Dim impuestosHidden As Double = reader.Item("porc_dto_comercial")
+                    Dim importeBase As Double = reader.Item("precio_neto")
+                    Dim importeImpuestos As Double = reader.Item("porc_dto_comercial")
                     ' A positive tax on a negative base is negated so both share a sign. For
                     ' example, -100 and 21 give tax -21 and total -121.
                     If (reader.Item("precio_neto") < 0 And reader.Item("porc_dto_comercial") > 0) Then
-                        impuestosHidden = -reader.Item("porc_dto_comercial")
+                        importeImpuestos = -reader.Item("porc_dto_comercial")
                         datos.Numerico4 = reader.Item("precio_neto") - reader.Item("porc_dto_comercial")
                     End If
-                    datos.Numerico3 = Math.Round(impuestosHidden, numDecimales, MidpointRounding.AwayFromZero)
-                    datos.Numerico1 = Math.Round(importeHidden, numDecimales, MidpointRounding.AwayFromZero)
+                    datos.Numerico3 = Math.Round(importeImpuestos, numDecimales, MidpointRounding.AwayFromZero)
+                    datos.Numerico1 = Math.Round(importeBase, numDecimales, MidpointRounding.AwayFromZero)
                 End If
             Else
                 ' Non-rectifying returns print every breakdown amount negated.
                 datos.Numerico4 = -reader.Item("importe_neto_inc")
                 datos.Numerico2 = reader.Item("cantidad")
-                Dim importeHidden As Double = reader.Item("importe_neto_inc") / (1 + datos.Numerico2 / 100)
-                Dim impuestosHidden As Double = importeHidden * (datos.Numerico2 / 100)
-                datos.Numerico3 = -Math.Round(impuestosHidden, numDecimales, MidpointRounding.AwayFromZero)
-                datos.Numerico1 = -Math.Round(importeHidden, numDecimales, MidpointRounding.AwayFromZero)
+                Dim importeBase As Double = reader.Item("importe_neto_inc") / (1 + datos.Numerico2 / 100)
+                Dim importeImpuestos As Double = importeBase * (datos.Numerico2 / 100)
+                datos.Numerico3 = -Math.Round(importeImpuestos, numDecimales, MidpointRounding.AwayFromZero)
+                datos.Numerico1 = -Math.Round(importeBase, numDecimales, MidpointRounding.AwayFromZero)
             End If
             datos.Numerico30 = numDecimales
             ListadoSubInforme.Add(datos)
