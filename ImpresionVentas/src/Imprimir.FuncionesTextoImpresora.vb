@@ -93,12 +93,12 @@ Partial Public Class Imprimir
     End Function
     Private Function TextoCentro(texto As String, numCaracteres As Integer) As String
         Dim cadena As String = ""
-        Dim num, num2 As Integer
+        Dim num, exceso As Integer
 
         num = texto.Length
         If num > numCaracteres Then
-            num2 = num - numCaracteres
-            cadena = texto.Remove(numCaracteres, num2)
+            exceso = num - numCaracteres
+            cadena = texto.Remove(numCaracteres, exceso)
         Else
             cadena = texto
         End If
@@ -116,12 +116,12 @@ Partial Public Class Imprimir
 
     Private Function TextoDerecha(texto As String, numCaracteres As Integer) As String
         Dim cadena As String = ""
-        Dim num, num2 As Integer
+        Dim num, exceso As Integer
 
         num = texto.Length
         If num > numCaracteres Then
-            num2 = num - numCaracteres
-            cadena = texto.Remove(numCaracteres, num2)
+            exceso = num - numCaracteres
+            cadena = texto.Remove(numCaracteres, exceso)
         Else
             cadena = texto
         End If
