@@ -345,8 +345,7 @@ Partial Public Class frmPrincipal
 
 
         Dim FrmMail As New EnvioEmail.frmOpciones(StartupModule.Database, _utilidades, True)
-        Dim respuesta As DialogResult
-        respuesta = FrmMail.ShowDialog
+        FrmMail.ShowDialog
     End Sub
 
     Private Sub OpenMensajes(sender As Object, e As EventArgs) Handles cmdWhatsApp.Click

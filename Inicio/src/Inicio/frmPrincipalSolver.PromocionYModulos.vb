@@ -68,8 +68,7 @@ Partial Public Class frmPrincipalSolver
 
     Private Sub OpenInvoiceForm(sender As Object, e As EventArgs) Handles cmdFacturaE.Click
         Dim varAbrirForm As New InicioFactura.Form1
-        Dim varResultado As DialogResult
-        varResultado = varAbrirForm.ShowDialog()
+        varAbrirForm.ShowDialog()
         varAbrirForm.Dispose()
     End Sub
 
@@ -112,8 +111,7 @@ Partial Public Class frmPrincipalSolver
 
     Private Sub OpenEmailOptions(sender As Object, e As EventArgs) Handles cmdCorreoElectronico.Click
         Dim varAbrirFormulario As New EnvioEmail.frmOpciones(Database, _utilities, False)
-        Dim varResultado As DialogResult
-        varResultado = varAbrirFormulario.ShowDialog()
+        varAbrirFormulario.ShowDialog()
         varAbrirFormulario.Dispose()
     End Sub
 
@@ -127,8 +125,7 @@ Partial Public Class frmPrincipalSolver
         varAbrirForm.Dispose()
         ' Only OK closes this main form. Any other result leaves it open.
         If varResultado = Windows.Forms.DialogResult.OK Then
-            Dim Varvb As MsgBoxResult
-            Varvb = MsgBox("", MsgBoxStyle.Information, "")
+            MsgBox("", MsgBoxStyle.Information, "")
             Close()
         End If
     End Sub
