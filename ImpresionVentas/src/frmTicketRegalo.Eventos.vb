@@ -10,9 +10,7 @@ Partial Public Class frmTicketRegalo
 
     Private Sub grid_Detalles_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grid_Detalles.CellClick
         If e.RowIndex > -1 Then
-            Dim irow As Integer
-            irow = e.RowIndex
-            PasarItem(grid_Detalles, grid_TicketRegalo, irow)
+            PasarItem(grid_Detalles, grid_TicketRegalo, e.RowIndex)
         End If
     End Sub
     Private Sub PasarItem(gridOrigen As DataGridView, gridDestino As DataGridView, filaorigen As Integer)
@@ -38,8 +36,7 @@ Partial Public Class frmTicketRegalo
             Exit Sub
         End If
 
-        Dim filaDestino As Integer
-        filaDestino = gridDestino.Rows.Add()
+        gridDestino.Rows.Add()
 
         ' The loop stops at Cells.Count - 4, so the last three columns are not copied into the new
         ' row.
@@ -63,9 +60,7 @@ Partial Public Class frmTicketRegalo
 
     Private Sub grid_TicketRegalo_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grid_TicketRegalo.CellClick
         If e.RowIndex > -1 Then
-            Dim irow As Integer
-            irow = e.RowIndex
-            PasarItem(grid_TicketRegalo, grid_Detalles, irow)
+            PasarItem(grid_TicketRegalo, grid_Detalles, e.RowIndex)
         End If
     End Sub
 
