@@ -27,11 +27,9 @@ Partial Public Class Imprimir
         ' 30 becomes 10.
         tamLetraTitulo = Convert.ToSingle(obtenerTamLetraTitulo())
         tamLetraTitulo = tamLetraTitulo / 3
-        tamLetraTitulo = CSng(tamLetraTitulo)
 
         tamLetraCuerpo = Convert.ToSingle(obtenerTamLetraCuerpo())
         tamLetraCuerpo = tamLetraCuerpo / 3
-        tamLetraCuerpo = CSng(tamLetraCuerpo)
 
         ' From here on the width is reduced: by 2 for this font file, by 3 for any other. For
         ' example, 40 becomes 38 or 37. Every later truncation and wrap uses the reduced value.
