@@ -166,7 +166,7 @@ Partial Public Class frm_DiseñoTicket
     Private Sub lbl_datos_10_TextChanged(sender As Object, e As EventArgs) Handles lbl_datos_10.TextChanged
     End Sub
 
-    Private Sub chkQuitarPUnit_CheckedChanged(sender As Object, e As EventArgs) Handles chkMostrarPUnit.CheckedChanged
+    Private Sub chkMostrarPUnit_CheckedChanged(sender As Object, e As EventArgs) Handles chkMostrarPUnit.CheckedChanged
         GrabarSiMuestraPUnitario(chkMostrarPUnit.Checked)
     End Sub
 
