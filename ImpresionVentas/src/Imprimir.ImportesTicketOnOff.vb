@@ -178,7 +178,7 @@ Partial Public Class Imprimir
             End If
 
             Dim frm As New frmTicketPantalla(ticket)
-            Dim res = frm.ShowDialog
+            frm.ShowDialog
         End If
 
 

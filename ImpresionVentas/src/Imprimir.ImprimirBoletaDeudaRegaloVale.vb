@@ -77,7 +77,7 @@ Partial Public Class Imprimir
     ''' from there, so they must all be set before ImprimirTextoValeDescuentoPD runs.
     ''' </summary>
     Public Sub ImprimirValeDescuento(impresora As String, numCaracteres As Integer, numvale As Long, descuento As String, fechahasta As String, minproximaCompra As String, secuenciaCorte As String, puerto As String)
-        Dim impCodigoBarras As Boolean = ImpCodBarras()
+        ImpCodBarras()
         Dim tipoImpresion As Integer = ObtenerModoImpresion()
         If tipoImpresion = ModoImpresion.Comandas Then
             NumVentaPD = numvale

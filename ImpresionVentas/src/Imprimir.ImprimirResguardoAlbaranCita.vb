@@ -120,7 +120,7 @@ Partial Public Class Imprimir
                 pd.Dispose()
             End If
         Else
-            Dim MensajeD = MsgBox(SELECCIONAR_IMPRESORA, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, TITULO_MENSAJES)
+            MsgBox(SELECCIONAR_IMPRESORA, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, TITULO_MENSAJES)
         End If
     End Sub
 
@@ -157,7 +157,7 @@ Partial Public Class Imprimir
                 pd.Dispose()
             End If
         Else
-            Dim MensajeD = MsgBox(SELECCIONAR_IMPRESORA, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, TITULO_MENSAJES)
+            MsgBox(SELECCIONAR_IMPRESORA, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, TITULO_MENSAJES)
         End If
     End Sub
 

@@ -31,7 +31,7 @@ Partial Public Class Imprimir
 
             End If
         Else
-            Dim dialogResult As MsgBoxResult = (MsgBox(Lookups.StringTable.GetString(44903), CType(Lookups.NumericConstants.GetValue(24812), MsgBoxStyle), Lookups.MessageTitles.Title))
+            MsgBox(Lookups.StringTable.GetString(44903), CType(Lookups.NumericConstants.GetValue(24812), MsgBoxStyle), Lookups.MessageTitles.Title)
 
         End If
 

@@ -187,7 +187,7 @@ Partial Public Class Imprimir
             ImprimirImagen(impresora, imagen)
         End If
 
-        Dim resultado As Object = RawPrinterHelper.SendStringToPrinter(impresora, texto)
+        RawPrinterHelper.SendStringToPrinter(impresora, texto)
         ' When a barcode is printed the cut sequence is not sent, and a missing barcode number of
         ' -1 is printed as 0.
         If codbarras Then

@@ -57,7 +57,7 @@ Public Class frmAvisoImpresora
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim p As New frm_Impresoras(bd, ut.disco_num, ut.proc)
-        Dim dr = p.ShowDialog()
+        p.ShowDialog()
         p.Dispose()
         ' Returns OK whatever the printer dialog returned, so the caller sees OK either way.
         DialogResult = Windows.Forms.DialogResult.OK : singleInstance = Nothing : Me.Close()
