@@ -77,7 +77,7 @@ Partial Public Class Imprimir
         'COMANDO PARA CORTAR CON CORTE PARCIAL
         ' CHR(29)+CHR(86)+'A'+CHR(6);
 
-        Dim r As Object = RawPrinterHelper.SendStringToPrinter(impresora, String.Concat(New String() {Chr(Val(c1)), Chr(Val(c2)), Chr(Val(c3)), Chr(Val(c4)), Chr(Val(c5))}))
+        RawPrinterHelper.SendStringToPrinter(impresora, String.Concat(New String() {Chr(Val(c1)), Chr(Val(c2)), Chr(Val(c3)), Chr(Val(c4)), Chr(Val(c5))}))
     End Sub
 
 

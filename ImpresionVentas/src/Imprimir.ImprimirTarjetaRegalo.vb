@@ -7,7 +7,7 @@ Partial Public Class Imprimir
 #Region "Tarjeta de regalo"
     Public Sub ImprimirTarjetaRegalo(ByVal impresora As String, ByVal numCaracteres As Integer, ByVal numTarjetaRegalo As Long, ByVal secuenciaCorte As String, ByVal puerto As String)
 
-        Dim impCodeBarras = ImpCodBarras()
+        ImpCodBarras()
         Dim modoImpresion As Integer = ObtenerModoImpresion()
 
         If modoImpresion = ModosImpresion.Texto Then

@@ -372,7 +372,7 @@ Partial Public Class impresionTicket
         EndDoc()
     End Sub
     Public Sub ImprimirComando(ByVal Line As String)
-        Dim value As Boolean = EnviarComando(nombreImpresora, Line)
+        EnviarComando(nombreImpresora, Line)
     End Sub
     ''' <summary>
     ''' ESC @ resets the printer, then ESC p pulses the drawer with a pin number and two timing
