@@ -78,7 +78,7 @@ Partial Public Class frmPrincipalSolver
     End Sub
 
     Private Sub OpenHelpPage(sender As Object, e As EventArgs) Handles picFacebook.Click
-        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(miCuentaFB)
+        System.Diagnostics.Process.Start(miCuentaFB)
 
     End Sub
 
@@ -87,11 +87,11 @@ Partial Public Class frmPrincipalSolver
     End Sub
 
     Private Sub OpenUpdatesPage(sender As Object, e As EventArgs) Handles PictureBox3.Click
-        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(miCuentaWeb)
+        System.Diagnostics.Process.Start(miCuentaWeb)
     End Sub
 
     Private Sub OpenManualPage(sender As Object, e As EventArgs) Handles PictureBox4.Click
-        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(miCuentaYtb)
+        System.Diagnostics.Process.Start(miCuentaYtb)
 
     End Sub
 

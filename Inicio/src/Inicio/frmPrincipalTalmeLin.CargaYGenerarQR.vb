@@ -130,7 +130,7 @@ Partial Public Class frmPrincipalTalmeLin
         Catch ex As Exception
 
             ' Encoding errors are only reported, and the form keeps loading.
-            Dim resQr = MsgBox(ex.Message, MsgBoxStyle.Critical)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
 
         End Try
 

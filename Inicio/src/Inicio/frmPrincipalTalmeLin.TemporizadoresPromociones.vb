@@ -105,7 +105,7 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        Dim x = Process.Start(PATH_VIDEO_2)
+        Process.Start(PATH_VIDEO_2)
     End Sub
 
     Private Sub cmd_Terminal_Click(sender As Object, e As EventArgs) Handles cmd_Terminal.Click
@@ -184,14 +184,14 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
     Private Sub picFacebook_Click(sender As Object, e As EventArgs) Handles picFacebook.Click
-        Dim x = Process.Start(PATH_FACEBOOK)
+        Process.Start(PATH_FACEBOOK)
     End Sub
 
     Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
         Dim j As String
 
         j = PATH_TELEFONO
-        Dim x = Process.Start(j)
+        Process.Start(j)
     End Sub
 
     Private Sub PictureBox3_Click(sender As Object, e As EventArgs)
@@ -202,7 +202,7 @@ Partial Public Class frmPrincipalTalmeLin
         Dim j As String
 
         j = PATH_EMAIL
-        Dim x = Process.Start(j)
+        Process.Start(j)
     End Sub
 
     Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click, frDescuento.Click, lblDesc.Click, picDescuento30.Click, picDescuento50.Click, Label7.Click
@@ -221,7 +221,7 @@ Partial Public Class frmPrincipalTalmeLin
         Dim j As String
 
         j = PATH_WEB_DESCARGA_APPS
-        Dim x = Process.Start(j)
+        Process.Start(j)
     End Sub
 
     Private Sub tmrActiva180_Tick(sender As Object, e As EventArgs) Handles tmrActiva180.Tick
