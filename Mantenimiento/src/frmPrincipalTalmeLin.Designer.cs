@@ -29,7 +29,7 @@ namespace Mantenimiento
 			Redimensionar.Colorear colorear = nuevoColorear;
 			System.Windows.Forms.Form formulario = this;
 			colorear.ColorearFormulario(formulario);
-			cb959dd6bd0e67fa56f82bdbfc820339b();
+			CargarRestricciones();
 		}
 
 		public frmPrincipalTalmeLin()
@@ -56,7 +56,7 @@ namespace Mantenimiento
 			Redimensionar.Colorear colorear = nuevoColorear;
 			System.Windows.Forms.Form formulario = this;
 			colorear.ColorearFormulario(formulario);
-			cb959dd6bd0e67fa56f82bdbfc820339b();
+			CargarRestricciones();
 		}
 
 		[global::System.Diagnostics.DebuggerNonUserCode()]
