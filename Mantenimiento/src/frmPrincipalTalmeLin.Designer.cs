@@ -23,12 +23,10 @@ namespace Mantenimiento
 			InitializeComponent();
 			Redimensionar.Redimensionar redim = new Redimensionar.Redimensionar();
 			redim.CambiarTamaño(this, Width, Height, System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height);
-			Redimensionar.Colorear nuevoColorear = new
+			Redimensionar.Colorear colorear = new
 				                           Redimensionar.Colorear(bd.conexion,
 				                                                  ut.disco_num, ut.proc);
-			Redimensionar.Colorear colorear = nuevoColorear;
-			System.Windows.Forms.Form formulario = this;
-			colorear.ColorearFormulario(formulario);
+			colorear.ColorearFormulario(this);
 			CargarRestricciones();
 		}
 
@@ -50,12 +48,10 @@ namespace Mantenimiento
 			InitializeComponent();
 			Redimensionar.Redimensionar redim = new Redimensionar.Redimensionar();
 			redim.CambiarTamaño(this, Width, Height, System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height);
-			Redimensionar.Colorear nuevoColorear = new
+			Redimensionar.Colorear colorear = new
 				                           Redimensionar.Colorear(bd.conexion,
 				                                                  ut.disco_num, ut.proc);
-			Redimensionar.Colorear colorear = nuevoColorear;
-			System.Windows.Forms.Form formulario = this;
-			colorear.ColorearFormulario(formulario);
+			colorear.ColorearFormulario(this);
 			CargarRestricciones();
 		}
 
