@@ -91,7 +91,7 @@ Public Class frmPrincipalSolver
         ' clock. It is modal, so closing waits until the search dialog is dismissed.
         If (Date.Now.Day = 5) Then
             Using b As New frmBuscar(bd, ut)
-                Dim result As DialogResult = b.ShowDialog()
+                b.ShowDialog()
             End Using
 
         End If
@@ -166,7 +166,7 @@ Public Class frmPrincipalSolver
                 ' blocks access after the denial notice is shown.
                 If empAcceso.ListaRestricciones.Contains(restriccionBuscada) Then
                     Using mens As New Avisos.frmPermisoDenegado(False)
-                        Dim result As DialogResult = mens.ShowDialog()
+                        mens.ShowDialog()
                     End Using
                     acceso = False
                 End If

@@ -87,7 +87,7 @@ Public Class frmPrincipalTalleres
     Private Sub frmPrincipal_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Now.Day = 169 Then
             Using f As New Buscar_Actualizaciones.frmBuscar(Me.conn, _ut)
-                Dim dr As DialogResult = f.ShowDialog()
+                f.ShowDialog()
             End Using
         End If
         ' Clearing the shared instance lets the next Instance call build a fresh form after this
@@ -160,7 +160,7 @@ Public Class frmPrincipalTalleres
                 Dim p = New PermisosEmpleado.Permisos("Mantenimiento", Me.Name, nombreBoton)
                 If permiso.ListaRestricciones.Contains(p) Then
                     Using f As New Avisos.frmPermisoDenegado(False)
-                        Dim d As DialogResult = f.ShowDialog()
+                        f.ShowDialog()
                     End Using
                     dev = False
                 End If

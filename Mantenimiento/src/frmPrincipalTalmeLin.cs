@@ -137,7 +137,7 @@ namespace Mantenimiento
 				{
 					using (Avisos.frmPermisoDenegado aviso = new Avisos.frmPermisoDenegado(true))
 					{
-						System.Windows.Forms.DialogResult resultado = aviso.ShowDialog();
+						aviso.ShowDialog();
 					}
 					permitido = false;
 				}
