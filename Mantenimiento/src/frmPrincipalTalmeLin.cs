@@ -124,7 +124,7 @@ namespace Mantenimiento
 		private bool TienePermiso(string nombreBoton)
 		{
 			bool permitido = true;
-			if ((object)empAcceso != null) if (empAcceso.ListaRestricciones != null)
+			if (empAcceso != null) if (empAcceso.ListaRestricciones != null)
 			{
 				// The key is the form text resource, a fixed resource string and the button's
 				// Name. Renaming a button in the designer therefore changes which restriction
