@@ -5,9 +5,9 @@ Partial Public Class frmPrincipal
 
     Dim _isLoaded As Boolean = False
     ''' <summary>
-    ''' Stays 2 unless LoadDefaultSection reads a non-null value.
+    ''' Stays 2 unless LoadDecimalPlaces reads a non-null value.
     ''' </summary>
-    Dim _selectedRow As Integer = 2
+    Dim _decimalPlaces As Integer = 2
     ''' <summary>
     ''' -1 means no product is selected. Cancel resets it so the caller does not look one up.
     ''' </summary>
@@ -70,7 +70,7 @@ Partial Public Class frmPrincipal
         ' ClearFields comes first because it also resets codigo to -1 and the combos to no
         ' selection.
         Call ClearFields()
-        Call LoadDefaultSection()
+        Call LoadDecimalPlaces()
         Call LoadSuppliers()
         Call LoadSections()
         ' Runs after LoadSections. If no section is selected, CInt(Nothing) gives 0.
@@ -157,12 +157,12 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub LoadDefaultSection()
+    Private Sub LoadDecimalPlaces()
         Dim consulta As String = PooledStringReader.ReadPooledString(7180)
         Dim rs As System.Data.DataTableReader = _dbConnection.ConsultaBD_DataTableReader(consulta)
         If rs.Read Then
             If Not IsDBNull(rs(PooledStringReader.ReadPooledString(7247))) Then
-                _selectedRow = CInt(rs(PooledStringReader.ReadPooledString(7247)))
+                _decimalPlaces = CInt(rs(PooledStringReader.ReadPooledString(7247)))
             End If
         End If
     End Sub

@@ -19,7 +19,7 @@ Partial Public Class frmPrincipal
                     _dbConnection.Insert_BD_Local("TCostesProveedor", def, "")
                     Me.RefreshSupplierGrid()
                     cbProveedorAux.SelectedIndex = -1
-                    txtCosteAux.Text = FormatNumber(0, _selectedRow)
+                    txtCosteAux.Text = FormatNumber(0, _decimalPlaces)
                 Else
                     Dim resp As MsgBoxResult
                     resp = MsgBox("Para dar de alta un proveedor es necesario indicar el Coste", MsgBoxStyle.Information, "Costes de proveedor")

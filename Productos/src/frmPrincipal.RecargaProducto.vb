@@ -94,7 +94,7 @@ Partial Public Class frmPrincipal
     ''' <summary>Amounts take digits and the decimal places the shop uses.</summary>
     Private Sub AmountKeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCoste.KeyPress, txtCosteAux.KeyPress, txtImpuesto.KeyPress, txtPrecio.KeyPress
         Dim comprobar As New Comprobaciones.Comprobaciones
-        e.KeyChar = comprobar.textoNumerico(e.KeyChar, sender, _selectedRow)
+        e.KeyChar = comprobar.textoNumerico(e.KeyChar, sender, _decimalPlaces)
     End Sub
 
     Private Sub CodeKeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCodigo.KeyPress
