@@ -283,7 +283,7 @@ Partial Public Class frmPrincipal
         If System.IO.File.Exists(Application.StartupPath & "\ayuda\" & LCase(Replace(Me.lblTitulo.Text, " ", "")) & ".pdf") Then
             Process.Start(Application.StartupPath & "\ayuda\" & LCase(Replace(Me.lblTitulo.Text, " ", "")) & ".pdf")
         Else
-            Dim Respuesta = MsgBox(My.Resources.Mensajes.An41 & LCase(Replace(Me.lblTitulo.Text, " ", "")) & My.Resources.Mensajes.An42 & Application.StartupPath & My.Resources.Mensajes.An43, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
+            MsgBox(My.Resources.Mensajes.An41 & LCase(Replace(Me.lblTitulo.Text, " ", "")) & My.Resources.Mensajes.An42 & Application.StartupPath & My.Resources.Mensajes.An43, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
         End If
 
     End Sub

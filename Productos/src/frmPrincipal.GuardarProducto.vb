@@ -138,12 +138,12 @@ Partial Public Class frmPrincipal
         sentencia = sentencia & "Fecha@" & Date.Now.ToShortDateString() & ";"
         sentencia = sentencia & "Virtual@" & _employeePermissions.codigo & ";"
         sentencia = sentencia & "fCreacion@" & Date.Now.ToShortDateString & ";"
-        Dim ult_id_movimiento As Integer = _dbConnection.Insert_BD_Local("Movimientos_Stock", sentencia, "")
+        _dbConnection.Insert_BD_Local("Movimientos_Stock", sentencia, "")
 
         'Modificamos el Stock del producto
         Dim sentenciaStock As String = ""
         sentenciaStock = sentenciaStock & "Stock@" & CDbl(txtStock.Text) & ";"
-        Dim result = _dbConnection.Update_BD_Local("Producto", sentenciaStock, "Codigo_Cliente = " & codigo)
+        _dbConnection.Update_BD_Local("Producto", sentenciaStock, "Codigo_Cliente = " & codigo)
     End Sub
 
     ''' <summary>

@@ -108,7 +108,7 @@ Partial Public Class frmPrincipal
                         esAsesor = True
                     End If
                     Dim fm As New Avisos.frmPermisoDenegado(esAsesor)
-                    Dim ds As DialogResult = fm.ShowDialog()
+                    fm.ShowDialog()
                     flag = False
                 End If
             End If

@@ -53,8 +53,6 @@ Partial Public Class frmPrincipal
             _appMode = s_DBO
         End If
 
-        Dim strent As String = Application.StartupPath
-
         If Not _hasPermission Then UpdateLocalDatabase()
     End Sub
 

@@ -62,7 +62,7 @@ Partial Public Class frmPrincipal
                 If _employeePermissions.ListaRestricciones.Contains(perm) Then
                     borrar = False
                     Dim frm As New Avisos.frmPermisoDenegado
-                    Dim resp As DialogResult = frm.ShowDialog
+                    frm.ShowDialog
                 End If
             End If
         End If
@@ -282,7 +282,7 @@ Partial Public Class frmPrincipal
             defBytes = defBytes & "CodigoBarras@" + nuevocodigo + ";"
             defBytes = defBytes & "FechaCreacion@" + CStr(Date.Now) + ";"
             defBytes = defBytes & "Codigo@" + CStr(codigo) + ";"
-            Dim linA As Integer = _dbConnection.Insert_BD_Local("TCodigosProducto", defBytes, "")
+            _dbConnection.Insert_BD_Local("TCodigosProducto", defBytes, "")
             CargarCodigosBarras(grid, codigo)
         End If
     End Sub
@@ -309,7 +309,7 @@ Partial Public Class frmPrincipal
 
     Public Sub EliminarCodigoBarras(nuevocodigo As String, codigo As Long, ByRef grid As DataGridView)
         If nuevocodigo <> "" Then
-            Dim linA As Integer = _dbConnection.Delete_BD_Local("TCodigosProducto", "Codigo=" + CStr(codigo) & " And CodigoBarras='" & nuevocodigo.Replace("'", "''") & "'")
+            _dbConnection.Delete_BD_Local("TCodigosProducto", "Codigo=" + CStr(codigo) & " And CodigoBarras='" & nuevocodigo.Replace("'", "''") & "'")
             CargarCodigosBarras(grid, codigo)
         End If
     End Sub
@@ -330,7 +330,7 @@ Partial Public Class frmPrincipal
 
     Private Sub OpenSubsectionDialog(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBox5.Click
         Dim frm As SubSecciones.frmPrincipal = SubSecciones.frmPrincipal.Instance(_dbConnection, _utilities)
-        Dim resp As DialogResult = frm.ShowDialog
+        frm.ShowDialog
         Dim IdSubSeccion = Me.cbSubSeccion.SelectedValue
         If Not IsNothing(Me.cbSeccion.SelectedValue) Then
             LoadSubSections(CInt(cbSeccion.SelectedValue))
@@ -361,16 +361,16 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub FilterProductsSecond(ByVal sender As Object, ByVal e As EventArgs) Handles txtBuscaFila.TextChanged
-        Dim res As Integer = Filtrar_DataGridView(sender.Text, "IdSeccion", Me.gridProductos)
+        Filtrar_DataGridView(sender.Text, "IdSeccion", Me.gridProductos)
     End Sub
 
     Private Sub FilterProductsThird(ByVal sender As Object, ByVal e As EventArgs) Handles txtBuscaColumna.TextChanged
-        Dim res As Integer = Filtrar_DataGridView(sender.Text, "Precio", Me.gridProductos)
+        Filtrar_DataGridView(sender.Text, "Precio", Me.gridProductos)
     End Sub
 
     Private Sub OpenComponentsForm(ByVal sender As Object, ByVal e As EventArgs) Handles cmdComponentes.Click
         Dim frm As New frmComponentes(_dbConnection, _utilities, _employeePermissions, codigo, txtDescripcion.Text)
-        Dim resp As DialogResult = frm.ShowDialog
+        frm.ShowDialog
     End Sub
 
 End Class
