@@ -98,7 +98,7 @@ Partial Public Class frmPrincipal
     ''' list loaded yet, everything is allowed.
     ''' </summary>
     Private Function CheckPermission(codperm As String) As Boolean
-        Dim flag As Boolean = True
+        Dim permitido As Boolean = True
         If _employeePermissions IsNot Nothing Then
             If _employeePermissions.ListaRestricciones IsNot Nothing Then
                 Dim permiso As New PermisosEmpleado.Permisos(PooledStringReader.ReadPooledString(669), "cbProveedor", codperm)
@@ -109,11 +109,11 @@ Partial Public Class frmPrincipal
                     End If
                     Dim fm As New Avisos.frmPermisoDenegado(esAsesor)
                     fm.ShowDialog()
-                    flag = False
+                    permitido = False
                 End If
             End If
         End If
-        Return flag
+        Return permitido
     End Function
 
     ''' <summary>
