@@ -8,7 +8,7 @@ Imports Globals
 Partial Public Class frmStockBase
     Inherits System.Windows.Forms.Form
 
-    Dim _limitValue As Long
+    Dim _codigoProducto As Long
     Dim _lastStatus As String
     Dim _maxValue As Long
     Dim _flagEnabled As Boolean
@@ -99,7 +99,7 @@ Partial Public Class frmStockBase
             text_Unidades.Text = "" 'TextBoxes del panel frDatos
             frDatos.Visible = True
             frBotones.Visible = True
-            _limitValue = CLng(row.Cells("Codigo").Value)
+            _codigoProducto = CLng(row.Cells("Codigo").Value)
             text_Unidades.Focus()
             _lastStatus = CStr(INICIAL)
         End If
@@ -131,7 +131,7 @@ Partial Public Class frmStockBase
     Private Sub ResetDetailVisibility(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
         frDatos.Visible = False
         frBotones.Visible = False
-        _limitValue = NULO
+        _codigoProducto = NULO
     End Sub
 
     Private Sub ConfirmAndSave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
@@ -188,7 +188,7 @@ Partial Public Class frmStockBase
     End Function
     Private Sub ClearInputs()
         txtnombre.Text = "" : txtCodigo.Text = ""
-        _limitValue = CInt(VALOR_NULO)
+        _codigoProducto = CInt(VALOR_NULO)
         _lastStatus = "TODOS"
         _maxValue = CInt(VALOR_NULO)
         LoadStockGrid("", NULO)
@@ -196,7 +196,7 @@ Partial Public Class frmStockBase
     Private Sub SaveRecord()
         Dim Comentario = ""
         Dim OperadorBD As String = ""
-        Comentario = Comentario + " Producto: " + CStr(_limitValue) + ", "
+        Comentario = Comentario + " Producto: " + CStr(_codigoProducto) + ", "
         Comentario = Comentario + "" + txtNomProd.Text + ", "
         Comentario = Comentario + "" + CStr(_currentMode) + ", "
         Comentario = Comentario + "" + CStr(CDbl(text_Unidades.Text)) + ", "
@@ -206,12 +206,12 @@ Partial Public Class frmStockBase
 
         Select Case _currentMode
             Case stockENTRADA
-                OperadorBD = OperadorBD + " + " + CStr(GetInboundTotal(_limitValue) + CDbl(text_Unidades.Text)) + ", "
-                OperadorBD = OperadorBD + "" + CStr(GetOutboundTotal(_limitValue) + CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + " + " + CStr(GetInboundTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + "" + CStr(GetOutboundTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
 
             Case stockSALIDA
-                OperadorBD = OperadorBD + " - " + CStr(GetReservedTotal(_limitValue) + CDbl(text_Unidades.Text)) + ", "
-                OperadorBD = OperadorBD + "" + CStr(GetOutboundTotal(_limitValue) - CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + " - " + CStr(GetReservedTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + "" + CStr(GetOutboundTotal(_codigoProducto) - CDbl(text_Unidades.Text)) + ", "
             Case stockSALIDA + 1
                 OperadorBD = OperadorBD + "=" + CStr(CDbl(text_Unidades.Text)) + ", "
                 OperadorBD = OperadorBD + "" + CStr(CDbl(text_Unidades.Text)) + ", "
@@ -221,7 +221,7 @@ Partial Public Class frmStockBase
         OperadorBD = OperadorBD + "" + txtCoste.Text + ", "
         OperadorBD = OperadorBD + "" + txtPrecio.Text + ", "
 
-        Dim resultado As Integer = AppState.Database.Update_BD_Local(TABLA_PRODUCTO, OperadorBD, "CODIGO=" + CStr(_limitValue))
+        Dim resultado As Integer = AppState.Database.Update_BD_Local(TABLA_PRODUCTO, OperadorBD, "CODIGO=" + CStr(_codigoProducto))
 
     End Sub
 
