@@ -32,7 +32,7 @@ Partial Public Class frmStockBase
     Friend WithEvents cmdYoutube As System.Windows.Forms.Button
     Friend WithEvents objpanel_Prov As PanelTactil.ObjetoPanel
     Friend WithEvents objpanel_Secc As PanelTactil.ObjetoPanel
-    Private _modeCode As Integer
+    Private _codigoPais As Integer
 
     Private Sub OnFormLoad(sender As Object, e As EventArgs)
 
@@ -96,7 +96,7 @@ Partial Public Class frmStockBase
         If rwDatos.Read Then
             ' IIf evaluates both branches. A null country becomes gIDAndorra. Only the first row
             ' is read, and with no row the value stays 0.
-            _modeCode = IIf(IsDBNull(rwDatos.Item("pais")), gIDAndorra, rwDatos.Item("pais"))
+            _codigoPais = IIf(IsDBNull(rwDatos.Item("pais")), gIDAndorra, rwDatos.Item("pais"))
         End If
         rwDatos.Close()
 
