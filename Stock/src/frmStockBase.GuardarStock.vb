@@ -188,9 +188,9 @@ Partial Public Class frmStockBase
     End Function
     Private Sub ClearInputs()
         txtnombre.Text = "" : txtCodigo.Text = ""
-        _codigoProducto = CInt(VALOR_NULO)
+        _codigoProducto = VALOR_NULO
         _lastStatus = "TODOS"
-        _maxValue = CInt(VALOR_NULO)
+        _maxValue = VALOR_NULO
         LoadStockGrid("", NULO)
     End Sub
     Private Sub SaveRecord()
