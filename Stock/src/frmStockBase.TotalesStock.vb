@@ -108,8 +108,8 @@ Partial Public Class frmStockBase
 
         Dim Aviso As New frmAvisoInventario
 
-        ' 1 is DialogResult.OK; any other close leaves the database and the screen unchanged.
-        If Aviso.ShowDialog() = 1 Then
+        ' Any close other than OK leaves the database and the screen unchanged.
+        If Aviso.ShowDialog() = DialogResult.OK Then
 
             Dim IdConsulta As Long = 0
 
