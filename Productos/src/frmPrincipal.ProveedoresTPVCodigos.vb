@@ -267,7 +267,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub NewBarcodeKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtNuevoCodigo.KeyPress
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             If Not CodeExists2(txtNuevoCodigo.Text) Then
                 AñadirCodigoBarras(txtNuevoCodigo.Text, codigo, grid_Codigos)
                 txtNuevoCodigo.Text = ""

@@ -98,7 +98,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub CodeKeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCodigo.KeyPress
-        If Asc(e.KeyChar) = 13 Then txtDescripcion.Focus()
+        If Asc(e.KeyChar) = Keys.Enter Then txtDescripcion.Focus()
     End Sub
 
 End Class
