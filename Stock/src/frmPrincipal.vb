@@ -177,7 +177,7 @@ Partial Public Class frmPrincipal
                     Dim tk = formBuscarTicket.numSeleccionado
                     Dim c = formBuscarTicket.codCliente
                     Dim FormAbono As New Ventas.frmAbono(AppState.Database, AppState.Utilities, tk, c, Constantes.cDevClientes, AppState.Permissions)
-                    Dim resultado As DialogResult = FormAbono.ShowDialog()
+                    FormAbono.ShowDialog()
                 End If
             End If
         End If

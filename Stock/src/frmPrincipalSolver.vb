@@ -121,7 +121,7 @@ Public Class frmPrincipalSolver
     "  ", "STOCK", nombreBoton)
                 If AppState.Permissions.ListaRestricciones.Contains(permiso) Then
                     Dim aviso As New Avisos.frmPermisoDenegado(True)
-                    Dim resultado As DialogResult = aviso.ShowDialog()
+                    aviso.ShowDialog()
                     permitido = False
                 End If
             End If
@@ -140,7 +140,7 @@ Public Class frmPrincipalSolver
             ' frmStockBase serves three buttons. The first argument tells them apart (1, 2, 3),
             ' and the second is the caption.
             Using f As New frmStockBase(1, cmdRegularizacion.Text)
-                Dim resultado As DialogResult = f.ShowDialog()
+                f.ShowDialog()
             End Using
         End If
     End Sub

@@ -172,7 +172,7 @@ Partial Public Class frmStockBase
                 If (txtCoste.Text.Length > NULO) Then
                     correcto = True
                 Else
-                    Dim datoPrecio = MsgBox("No hay suficiente Coste Rellenos ", MsgBoxStyle.OkOnly, "")
+                    MsgBox("No hay suficiente Coste Rellenos ", MsgBoxStyle.OkOnly, "")
                     txtCoste.Focus()
                 End If
 
@@ -217,11 +217,11 @@ Partial Public Class frmStockBase
                 OperadorBD = OperadorBD + "" + CStr(CDbl(text_Unidades.Text)) + ", "
                 OperadorBD = OperadorBD + ", DESCRIPCION='Pedido a proveedor'"
         End Select
-        Dim resultadoA As Integer = AppState.Database.Insert_BD_Local("Movimiento", Comentario, "")
+        AppState.Database.Insert_BD_Local("Movimiento", Comentario, "")
         OperadorBD = OperadorBD + "" + txtCoste.Text + ", "
         OperadorBD = OperadorBD + "" + txtPrecio.Text + ", "
 
-        Dim resultado As Integer = AppState.Database.Update_BD_Local(TABLA_PRODUCTO, OperadorBD, "CODIGO=" + CStr(_codigoProducto))
+        AppState.Database.Update_BD_Local(TABLA_PRODUCTO, OperadorBD, "CODIGO=" + CStr(_codigoProducto))
 
     End Sub
 

@@ -111,11 +111,9 @@ Partial Public Class frmStockBase
         ' Any close other than OK leaves the database and the screen unchanged.
         If Aviso.ShowDialog() = DialogResult.OK Then
 
-            Dim IdConsulta As Long = 0
-
             ' The count row is written before the inputs are cleared, dated by the database's
             ' Now().
-            IdConsulta = Database.GrabacionBD("INSERT INTO Inventarios (Fecha) Values (Now())")
+            Database.GrabacionBD("INSERT INTO Inventarios (Fecha) Values (Now())")
             ClearInputs()
 
         End If
