@@ -33,7 +33,7 @@ Partial Public Class frmMovimientos
         Return resultado
     End Function
 
-    Private Sub cmdBuscar_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblNomProducto.MouseMove
+    Private Sub lblNomProducto_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblNomProducto.MouseMove
         lblNomProducto.Visible = True
         cmdBuscar.Visible = True
     End Sub
