@@ -56,8 +56,8 @@ Partial Public Class frmMovimientos
                 .Cells("").Value = rsMovimientos("")
                 .Cells("").Value = rsMovimientos("")
                 .Cells("").Value = rsMovimientos("")
-                ' A null balance is passed to GetBalance as 0.
-                .Cells("").Value = GetBalance(IIf(IsDBNull(rsMovimientos("")), 0, rsMovimientos("")))
+                ' A null value is passed to GetUnitPrice as 0.
+                .Cells("").Value = GetUnitPrice(IIf(IsDBNull(rsMovimientos("")), 0, rsMovimientos("")))
                 .Cells("").Value = rsMovimientos("")
                 .Cells("").Value = rsMovimientos("")
                 Select Case tipoMovimiento

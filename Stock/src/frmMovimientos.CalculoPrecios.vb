@@ -4,7 +4,7 @@ Partial Public Class frmMovimientos
     Inherits System.Windows.Forms.Form
 
 #Region "Calculo precios"
-    Private Function GetBalance(ByVal idle As Long) As Double
+    Private Function GetUnitPrice(ByVal idle As Long) As Double
         Dim resu As Double = 0
 
         Dim sql As String = "Select * from articulosLin where idle=" & idle
@@ -30,7 +30,7 @@ Partial Public Class frmMovimientos
         Dim resu As Long = IntConstants.GetInteger(6060)
 
         Dim sql As String = StringTable.GetString(12198) & id
-        ' As in GetBalance, the shop condition is added only after the client condition.
+        ' As in GetUnitPrice, the shop condition is added only after the client condition.
         If AppState.Database.idCliente > IntConstants.GetInteger(6064) Then
             sql = sql + " and cliente=" & AppState.Database.idCliente
             If AppState.Database.tienda > IntConstants.GetInteger(6068) Then sql = sql + " and tienda=" & AppState.Database.tienda
