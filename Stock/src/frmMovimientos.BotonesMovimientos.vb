@@ -103,7 +103,7 @@ Partial Public Class frmMovimientos
 
     Sub CrearYColocarBoton(botonPadre As Button)
         Dim nuevoBoton As Button
-        Dim colorBorde As Integer
+        Dim tipoMovimiento As Integer
         Dim nomBoton As String
 
         LimpiarVentana()
@@ -144,25 +144,25 @@ Partial Public Class frmMovimientos
             colorFondoPadre = botonPadre.BackColor
             Select Case botonPadre.Name
                 Case ART_CONSUMOS
-                    colorBorde = VENTA_CONSUMO_BAJA
+                    tipoMovimiento = VENTA_CONSUMO_BAJA
                 Case ART_DEV_CONSUMO
-                    colorBorde = DEV_CONSUMO
+                    tipoMovimiento = DEV_CONSUMO
                 Case ART_ENTRADAS
-                    colorBorde = ENTRADAS
+                    tipoMovimiento = ENTRADAS
                 Case ART_DEV_PROVEEDOR
-                    colorBorde = DEV_PROVEEDOR
+                    tipoMovimiento = DEV_PROVEEDOR
                 Case ART_INVENTARIO
-                    colorBorde = INVENTARIO
+                    tipoMovimiento = INVENTARIO
                 Case N_ARTICULO_GENERICO
-                    colorBorde = VENTA_CONSUMO_BAJA
+                    tipoMovimiento = VENTA_CONSUMO_BAJA
             End Select
 
             nuevoBoton.BackColor = colorFondoPadre
             'Añadimos el botón a la lista
             ActiveButtons.Add(nuevoBoton)
-            ' The colorBorde value picked above is passed as the movement type, which decides
-            ' which detail cells get filled. A parent name not in the list leaves it at 0.
-            FillStockGrid(botonPadre, colorFondoPadre, colorBorde)
+            ' The movement type picked above decides which detail cells get filled. A parent name
+            ' not in the list leaves it at 0.
+            FillStockGrid(botonPadre, colorFondoPadre, tipoMovimiento)
         End If
     End Sub
 
