@@ -30,9 +30,9 @@ Partial Public Class frmMovimientos
         If rsConfiguracion.Read Then
             ' A null decimals setting falls back to CONF_NUM_DEC_DEFECTO.
             numDecimales = IIf(IsDBNull(rsConfiguracion(CONF_NUM_DECIMALES)), CONF_NUM_DEC_DEFECTO, rsConfiguracion(CONF_NUM_DECIMALES))
-            MeasureUnit = IIf(IsDBNull(rsConfiguracion(CONF_ARTICULO)), "", rsConfiguracion(CONF_ARTICULO))
-            ProductCode = IIf(IsDBNull(rsConfiguracion(CONF_NOM_ARTICULO)), "", rsConfiguracion(CONF_NOM_ARTICULO))
-            ProductCategory = IIf(IsDBNull(rsConfiguracion(CONF_REF_ARTICULO)), "", rsConfiguracion(CONF_REF_ARTICULO))
+            TextoArticulo = IIf(IsDBNull(rsConfiguracion(CONF_ARTICULO)), "", rsConfiguracion(CONF_ARTICULO))
+            TextoNomArticulo = IIf(IsDBNull(rsConfiguracion(CONF_NOM_ARTICULO)), "", rsConfiguracion(CONF_NOM_ARTICULO))
+            TextoRefArticulo = IIf(IsDBNull(rsConfiguracion(CONF_REF_ARTICULO)), "", rsConfiguracion(CONF_REF_ARTICULO))
         End If
     End Sub
 

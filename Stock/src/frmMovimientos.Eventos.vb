@@ -226,9 +226,9 @@ Partial Public Class frmMovimientos
             reg.Numerico3 = row.Cells("stockMinimo").Value
             reg.Numerico4 = row.Cells("precio").Value
             reg.Texto5 = row.Cells("UDVENTA").Value
-            reg.Texto35 = MeasureUnit
-            reg.Texto34 = ProductCode
-            reg.Texto33 = ProductCategory
+            reg.Texto35 = TextoArticulo
+            reg.Texto34 = TextoNomArticulo
+            reg.Texto33 = TextoRefArticulo
             listado.Add(reg)
         Next
         Return listado
@@ -247,9 +247,9 @@ Partial Public Class frmMovimientos
             ' An empty order number stays empty; otherwise it gets the "P." prefix, e.g. 123
             ' becomes "P.123".
             reg.Texto4 = IIf(row.Cells("NumPedido").Value = "", "", "P." & row.Cells("NumPedido").Value)
-            reg.Texto35 = MeasureUnit
-            reg.Texto34 = ProductCode
-            reg.Texto33 = ProductCategory
+            reg.Texto35 = TextoArticulo
+            reg.Texto34 = TextoNomArticulo
+            reg.Texto33 = TextoRefArticulo
             listado.Add(reg)
         Next
         Return listado

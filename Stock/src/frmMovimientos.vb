@@ -7,7 +7,7 @@ Partial Public Class frmMovimientos
     Private Shared _formInstance As frmMovimientos
     Private _components As System.ComponentModel.IContainer
 
-    Private MeasureUnit, ProductCode, ProductCategory As String
+    Private TextoArticulo, TextoNomArticulo, TextoRefArticulo As String
     Private ActiveButtons As List(Of Button) = New List(Of Button)
     ''' <summary>
     ''' Field initialisers run before the constructor body, so numDecimales is already set when
