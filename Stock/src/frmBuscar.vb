@@ -140,7 +140,6 @@ Public Class frmBuscar
         End While
         rsProveedor.Close()
 
-        Dim y As New MonthCalendar
         panelProveedor.MostrarLista(colelem)
     End Sub
 

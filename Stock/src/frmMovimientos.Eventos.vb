@@ -117,9 +117,8 @@ Partial Public Class frmMovimientos
         If (File.Exists(Application.StartupPath & My.Resources.dirManual & LCase(Replace(lblTitulo.Text, My.Resources.titGestionStock, "")) & ".pdf")) Then
             Process.Start(Application.StartupPath & My.Resources.dirManual & LCase(Replace(lblTitulo.Text, My.Resources.titGestionStock, "")) & ".pdf")
         Else
-            Dim res As MsgBoxResult
             Dim msg() As String = {My.Resources.msgNoAyuda1 & My.Resources.titGestionStock & ": ", LCase(Replace(lblTitulo.Text, My.Resources.titGestionStock, "")), My.Resources.msgNoAyuda2, Application.StartupPath, My.Resources.dirManual}
-            res = MsgBox(String.Concat(msg), vbCritical, "Ayuda")
+            MsgBox(String.Concat(msg), vbCritical, "Ayuda")
         End If
     End Sub
 
