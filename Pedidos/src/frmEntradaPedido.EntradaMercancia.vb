@@ -241,7 +241,7 @@ Partial Public Class frmEntradaPedido
         Using confirmar As New frmEliminarEntrada(CStr(fila.Cells(nombreEntrada.Index).Value), frEntrada.Size, lugar)
             If confirmar.ShowDialog() <> DialogResult.Yes Then Exit Sub
         End Using
-        ReplaceOrderLine(CLng(fila.Tag), CDbl(fila.Cells(codProductoEntrada.Index).Value))
+        DeleteEntryLine(CLng(fila.Tag), CDbl(fila.Cells(codProductoEntrada.Index).Value))
         RemoveEntryRow(e.RowIndex)
         If Not _detailsHidden Then CargarDetallesPedido()
     End Sub

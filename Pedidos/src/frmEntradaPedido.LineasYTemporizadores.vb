@@ -4,7 +4,7 @@ Partial Public Class frmEntradaPedido
     Inherits System.Windows.Forms.Form
 
     'Elimina una línea de la entrada y actualiza la entrada quitando del stock lo que la línea había sumado y variando los importes
-    Private Sub ReplaceOrderLine(ByVal cod_detalle As Long, ByVal cod_prod As Double)
+    Private Sub DeleteEntryLine(ByVal cod_detalle As Long, ByVal cod_prod As Double)
         Dim unidadesLinea As Object = Comando(_connection, "SELECT unidades FROM LineasPedido WHERE Cod_Pedido = ? AND Cod_Detalle = ?", _entryId, cod_detalle).ExecuteScalar()
 
         'Elimina la línea del pedido:
