@@ -102,7 +102,7 @@ Partial Public Class frmEntradaPedido
     End Sub
 
     'Respuesta frente al botón que crea un nuevo pedido:
-    Private Sub OnSupplierChanged(sender As Object, e As EventArgs) Handles cmdSinPedido.Click
+    Private Sub cmdSinPedido_Click(sender As Object, e As EventArgs) Handles cmdSinPedido.Click
         If _selectedSupplier Is ProveedorSlot.Proveedor OrElse _selectedSupplier.codigo = -1 Then
             'El proveedor no puede ser 'SIN PROVEEDOR'
             MsgBox("Debe seleccionar primero el proveedor al que se va a realizar el pedido (no puede estar definido 'SIN PROVEEDOR')", MsgBoxStyle.OkOnly, "Es Obligatorio Seleccionar Primero El Proveedor")
