@@ -15,7 +15,6 @@ Public Class frmHistoricoRemesas
         myFunc.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
                              Screen.PrimaryScreen.WorkingArea.Height)
 
-        Dim cRutaFondo As String = Application.StartupPath
         If IsNothing(ColorearModule.Colorizer) = False Then ColorearModule.Colorizer.ColorearFormulario(Me)
 
     End Sub
@@ -111,7 +110,7 @@ Public Class frmHistoricoRemesas
         If System.IO.File.Exists(Application.StartupPath & "\" & LCase(Replace(lblTitulo.Text,
                                                                                " ",
                                                                                "")) & ".pdf") = True Then
-            Dim x01 As Process = Process.Start(
+            Process.Start(
                 Application.StartupPath & "\" & LCase(Replace(lblTitulo.Text,
                                  " ",
                                  "")) & ".pdf")
@@ -126,7 +125,7 @@ Public Class frmHistoricoRemesas
                    vbCr & vbCr & "Compruebe que dicho archivo existe o que en el fichero 'Mantenimiento/Tablas/Configuración' se indica la ruta correcta."
                    )
 
-            Dim Result = MsgBox(MensajeError, MsgBoxStyle.Critical, "ERROR")
+            MsgBox(MensajeError, MsgBoxStyle.Critical, "ERROR")
         End If
     End Sub
 End Class

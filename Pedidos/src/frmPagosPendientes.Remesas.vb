@@ -37,7 +37,7 @@ Partial Public Class frmPagosPendientes
         If lista.Read() Then
             id = lista.Item(ConstantesModuloCompras.CAMPO_IDNUMEROREMESA)
         Else
-            Dim a As Integer = _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, CAMPO_IDNUMEROREMESA & "@1;", "")
+            _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, CAMPO_IDNUMEROREMESA & "@1;", "")
         End If
 
         Return id

@@ -153,7 +153,7 @@ Module OrderDispatchModule
 
         Else
 
-            Dim res As MsgBoxResult = MsgBox(TextResourceReader.ReadString(41635) & _
+            MsgBox(TextResourceReader.ReadString(41635) & _
                                              dist.nombre & _
                                              TextResourceReader.ReadString(41662), _
                                              BinaryDataReader.ReadInt32(20532), TextResourceReader.ReadString(41769))
