@@ -30,8 +30,8 @@ Public Class GraficoEnvios
         Dim dr As DataTableReader
         Dim dt As New DataTable
         Dim da As New OleDbDataAdapter("Select * From grafico_envio ", App.DatabaseHelpers.SharedConnection)
-        Dim cb As New OleDbCommandBuilder(da)
-        da.InsertCommand = cb.GetInsertCommand(True)
+        Dim generador As New OleDbCommandBuilder(da)
+        da.InsertCommand = generador.GetInsertCommand(True)
         Dim dato As Integer
         Dim fila As DataRow
         Dim numFilasAfectadas As Integer
@@ -47,8 +47,7 @@ Public Class GraficoEnvios
             fila("mes") = MonthName(mes, False)
             dt.Rows.Add(fila)
         Next
-        ' Me is required because the local cb hides the field; the counts come from the
-        ' constructor's connection.
+        ' The counts come from the constructor's connection.
         dr = Me.cb.ConsultaBD_DataTableReader(sqlCons)
         While dr.Read()
             fila = dt.Rows(dato + CInt(dr("mes")) - 1)
