@@ -32,12 +32,12 @@ Public Class GraficoEnvios
         Dim da As New OleDbDataAdapter("Select * From grafico_envio ", App.DatabaseHelpers.SharedConnection)
         Dim generador As New OleDbCommandBuilder(da)
         da.InsertCommand = generador.GetInsertCommand(True)
-        Dim dato As Integer
+        Dim filasLeidas As Integer
         Dim fila As DataRow
         Dim numFilasAfectadas As Integer
 
         ' Fill gives dt the table's columns, so NewRow has total and mes.
-        dato = da.Fill(dt)
+        filasLeidas = da.Fill(dt)
         ' Zero rows keep months with no sends in the chart; real counts then replace the zero
         ' in that month's row.
         For mes As Integer = 1 To 12
@@ -50,7 +50,7 @@ Public Class GraficoEnvios
         ' The counts come from the constructor's connection.
         dr = Me.cb.ConsultaBD_DataTableReader(sqlCons)
         While dr.Read()
-            fila = dt.Rows(dato + CInt(dr("mes")) - 1)
+            fila = dt.Rows(filasLeidas + CInt(dr("mes")) - 1)
             fila("total") = dr("total")
             fila("mes") = MonthName(dr("mes"), False)
         End While
