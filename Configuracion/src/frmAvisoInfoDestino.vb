@@ -5,7 +5,7 @@ Public Class frmAvisoInfoDestino
         Label1.Text = Label1.Text.Replace(My.Resources.Recursos.Tabla, tabla)
         Label1.Text = Label1.Text.Replace(My.Resources.Recursos.and_, registros)
     End Sub
-    Private Sub cmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Yes means delete and No means keep; with neither checked, DialogResult stays None, so
         ' the dialog remains open.
         If optEliminar.Checked Then
@@ -17,7 +17,7 @@ Public Class frmAvisoInfoDestino
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSalir.Click
+    Private Sub cmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSalir.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 End Class
