@@ -37,7 +37,7 @@ Public Class frmCopiaSeguridad
         CargarImagenes()
 
     End Sub
-    Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCopia.Click
+    Private Sub cmdCopia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCopia.Click
         Panel3.Visible = False
         frInfo.Visible = False
     End Sub
@@ -79,10 +79,9 @@ Public Class frmCopiaSeguridad
     End Sub
 
     ''' <summary>
-    ''' This handles Button1, the Aceptar button on frInfo, so the backup starts from there;
-    ''' cmdCopia.Click goes to cmdAceptar_Click.
+    ''' Button1 is the Aceptar button on frInfo, so the backup starts from there.
     ''' </summary>
-    Private Sub cmdCopia_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         GenerarCopia()
     End Sub
     Private Sub GenerarCopia()
