@@ -316,7 +316,7 @@ Public Class frmEnvioIndividual
 #End Region
 
 #Region "  Timer  Progreso  y Fade  "
-  Private Sub TiempoProgreso_Tick(sender As Object, e As EventArgs) Handles tmrProgreso.Tick
+  Private Sub tmrProgreso_Tick(sender As Object, e As EventArgs) Handles tmrProgreso.Tick
     'sacamos la barra de progreso
     If ProgressBar1.Value < 100 Then
       ProgressBar1.Value += 1

@@ -385,7 +385,7 @@ Public Class frmListaClientesPromos
 #End Region
 
 
-    Private Sub cmdAyuda_Click(sender As Object, e As EventArgs) Handles cmd_Ayuda.Click
+    Private Sub cmd_Ayuda_Click(sender As Object, e As EventArgs) Handles cmd_Ayuda.Click
 
         ' The help file is ayudas\<NOM_AYUDA without "sms_", lower-cased>.pdf. For example,
         ' "sms_Promos" becomes promos.pdf. If the file is missing, nothing happens.

@@ -57,7 +57,7 @@ Public Class frmPrincipal
 
     End Sub
 
-    Private Sub CerrarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Salir.Click
+    Private Sub cmd_Salir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Salir.Click
         ' While the purchase panel is showing, the first press returns to the menu. Only a press
         ' from the menu closes the form and clears the instance, so the next Instance call builds
         ' a new one.
@@ -237,7 +237,7 @@ Public Class frmPrincipal
 
     End Sub
 
-    Private Sub cmdRemitente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCambioRemitente.Click
+    Private Sub cmdCambioRemitente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCambioRemitente.Click
         'llamamos a un formulario de cambio de remitente.
         Dim _loc As Point = New Point(Me.Left + frHijo.Left + fr_menu.Left + 3, Me.Top + frHijo.Top + fr_menu.Top + 23)
         Dim _sz As Size = fr_menu.Size
