@@ -72,7 +72,7 @@ Public Class frmGrafico
         Me.Close()
     End Sub
 
-    Private Sub BindingNavigator1_RefreshItems(sender As Object, e As EventArgs) Handles DatosListadosBindingSource.CurrentChanged
+    Private Sub DatosListadosBindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles DatosListadosBindingSource.CurrentChanged
 
     End Sub
 End Class
