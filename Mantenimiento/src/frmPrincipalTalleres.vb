@@ -25,7 +25,7 @@ Public Class frmPrincipalTalleres
         ' Runs after InitializeComponent because it resizes the controls just created, from the
         ' designed size to the primary screen's working area.
         oRedimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        ' Colorea needs the open connection and _ut; Form1_Load reads the bar colour from it.
+        ' Colorea needs the open connection and _ut; frmPrincipalTalleres_Load reads the bar colour from it.
         Colorea = New Redimensionar.Colorear(conn.conexion, _ut.disco_num, _ut.proc)
         Colorea.ColorearFormulario(Me)
         CompletarInicializacion()
@@ -67,7 +67,7 @@ Public Class frmPrincipalTalleres
         If LCase(conn.conexion.ConnectionString).Contains("demo") Or LCase(conn.conexion.ConnectionString).Contains("prueba") Then
             nom = conn.conexion.Database
         End If
-        ' Upper-cased so the "MS" test in Form1_Load matches regardless of the stored casing.
+        ' Upper-cased so the "MS" test in frmPrincipalTalleres_Load matches regardless of the stored casing.
         Return UCase(nom)
     End Function
 
@@ -84,7 +84,7 @@ Public Class frmPrincipalTalleres
         Close()
     End Sub
 
-    Private Sub frmPrincipal_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmPrincipalTalleres_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Now.Day = 169 Then
             Using f As New Buscar_Actualizaciones.frmBuscar(Me.conn, _ut)
                 f.ShowDialog()
@@ -95,7 +95,7 @@ Public Class frmPrincipalTalleres
         mInstance = Nothing
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+    Private Sub frmPrincipalTalleres_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Me.BackColor = Colorea.ObtenerColor_Barras
         ' When the database name contains "MS", PanelGrati takes Panel5's place and is shown
         ' instead of it.
