@@ -63,7 +63,7 @@ Public Class frmPedirClave
     Private Sub FormShow(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         txtClave.Focus()
     End Sub
-    Private Sub cmd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         If pedirClaveDirector Then
             If claveDirectorCorrecta(txtClave.Text) Then
@@ -125,7 +125,7 @@ Public Class frmPedirClave
 
     Private Sub txtClave_keypress(sender As Object, e As KeyPressEventArgs) Handles txtClave.KeyPress, txtClaveEmpleado.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
-            cmd_Click(sender, Nothing)
+            Button1_Click(sender, Nothing)
         End If
     End Sub
 
