@@ -60,13 +60,13 @@ Namespace Lookup
 
 #Region "Venta en curso"
         ''' <summary>Number of the open sale (its VentasCabecera row and its lines).</summary>
-        Public Shared CurrentUserCode As Long
+        Public Shared NumVentaActual As Long
         ''' <summary>Code of the employee at the till.</summary>
         Public Shared CurrentEmployeeId As Long
 
-        Public Shared ReadOnly Property CashierId As Long
+        Public Shared ReadOnly Property CodigoVenta As Long
             Get
-                Return CurrentUserCode
+                Return NumVentaActual
             End Get
         End Property
 

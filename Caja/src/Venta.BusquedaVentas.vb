@@ -28,7 +28,7 @@ Partial Public Class Venta
             End If
         End If
         ' The row is chosen by the current user code, not by a sale number.
-        Call bd.Update_BD_Local(Lookup.TextResources.DecodeString(38458), camposActualizar, Lookup.TextResources.DecodeString(22961) & Lookup.AppState.CurrentUserCode)
+        Call bd.Update_BD_Local(Lookup.TextResources.DecodeString(38458), camposActualizar, Lookup.TextResources.DecodeString(22961) & Lookup.AppState.NumVentaActual)
     End Sub
 
     ''' <summary>

@@ -211,7 +211,7 @@ Partial Public Class Venta
                 .Cells(TextResources.GetText(16254)).Value = unidades
                 .Cells(TextResources.GetText(15804)).Value = subtotalProductoPrimeraTarifa
                 .Cells(TextResources.GetText(45331)).Value = subtotalNetoPrimeraTarifa
-                .Cells(TextResources.GetText(20689)).Value = CurrentUserCode
+                .Cells(TextResources.GetText(20689)).Value = NumVentaActual
                 .Cells(TextResources.GetText(16294)).Value = subtotalProductoSegundaTarifa
                 .Cells(TextResources.GetText(45378)).Value = IntConstants.GetInt(31888)
                 .Cells(TextResources.GetText(45416)).Value = IntConstants.GetInt(31892) <> 0
@@ -244,7 +244,7 @@ Partial Public Class Venta
 
             ' Read before UpdateLocalSaleTotals, so this tax total does not yet include the
             ' current line when it is passed on.
-            Dim totalImpuesto As Double = GetTotalTax(bd, CurrentUserCode)
+            Dim totalImpuesto As Double = GetTotalTax(bd, NumVentaActual)
 
             ' Every branch adds only the units from this call, so the stored totals grow step by
             ' step rather than being replaced by the row's full amount.
@@ -276,8 +276,8 @@ Partial Public Class Venta
             End If
 
             ' Read after the update, so the total shown includes this line.
-            totalImpuesto = GetTotalTax(bd, CurrentUserCode)
-            Dim montantePSV As Double = GetTotal(bd, CurrentUserCode)
+            totalImpuesto = GetTotalTax(bd, NumVentaActual)
+            Dim montantePSV As Double = GetTotal(bd, NumVentaActual)
             cajaTotal.Text = FormatNumber(montantePSV, NumberFormat, TriState.True, TriState.False, TriState.True)
             cajaTotalImpuesto.Text = FormatNumber(totalImpuesto, NumberFormat, TriState.True, TriState.False, TriState.True)
 

@@ -10,7 +10,7 @@ Partial Public Class Venta
 
     Private Sub SaveSaleRow(ByVal cBD As ConexionBD.ConexionBD, ByVal dgvrFila As DataGridViewRow, ByVal bPausada As Boolean)
         Dim sinsert_venta_local As String = ""
-        sinsert_venta_local = Lookup.TextResources.GetText(61918) & CStr(Lookup.AppState.CurrentUserCode) & Lookup.TextResources.GetText(3434)
+        sinsert_venta_local = Lookup.TextResources.GetText(61918) & CStr(Lookup.AppState.NumVentaActual) & Lookup.TextResources.GetText(3434)
         sinsert_venta_local = sinsert_venta_local & Lookup.TextResources.GetText(52180) & dgvrFila.Cells(Lookup.TextResources.GetText(16344)).Value & Lookup.TextResources.GetText(3434)
         sinsert_venta_local = sinsert_venta_local & Lookup.TextResources.GetText(61943) & dgvrFila.Cells(Lookup.TextResources.GetText(16367)).Value & Lookup.TextResources.GetText(3434)
         If Operators.ConditionalCompareObjectEqual(dgvrFila.Cells(Lookup.TextResources.GetText(16167)).Value, Lookup.TextResources.GetText(61964), Lookup.IntConstants.GetInt(31528) <> 0) Then
@@ -29,7 +29,7 @@ Partial Public Class Venta
         If bPausada Then
             cBD.Insert_BD_Local(Lookup.TextResources.GetText(39635), sinsert_venta_local, "")
             Dim nIdCierre As Long = Lookup.IntConstants.GetInt(31544)
-            If VentaYaCerrada(cBD, Lookup.AppState.CurrentUserCode, nIdCierre) Then
+            If VentaYaCerrada(cBD, Lookup.AppState.NumVentaActual, nIdCierre) Then
                 Dim sPartes As String() = Lookup.StringArrayFactory.CreateArray(Lookup.IntConstants.GetInt(31552))
                 sPartes(Lookup.IntConstants.GetInt(31556)) = Lookup.TextResources.GetText(62078)
                 sPartes(Lookup.IntConstants.GetInt(31560)) = CStr(nIdCierre)
@@ -39,9 +39,9 @@ Partial Public Class Venta
                 cBD.GenerarIncidencia(Lookup.TextResources.GetText(62018), Lookup.TextResources.GetText(62049) & CStr(nIdCierre), "", "", CStr(Lookup.IntConstants.GetInt(31548)), Lookup.AppState.CurrentEmployeeId, String.Concat(sPartes) & dgvrFila.Cells(Lookup.TextResources.GetText(15804)).Value)
             End If
         Else
-            cBD.Update_BD_Local(Lookup.TextResources.GetText(39635), sinsert_venta_local, Lookup.TextResources.GetText(12562) & CStr(Lookup.AppState.CurrentUserCode) & Lookup.TextResources.GetText(62245) & dgvrFila.Cells(Lookup.TextResources.GetText(45768)).Value)
+            cBD.Update_BD_Local(Lookup.TextResources.GetText(39635), sinsert_venta_local, Lookup.TextResources.GetText(12562) & CStr(Lookup.AppState.NumVentaActual) & Lookup.TextResources.GetText(62245) & dgvrFila.Cells(Lookup.TextResources.GetText(45768)).Value)
             Dim nIdCierre As Long = Lookup.IntConstants.GetInt(31588)
-            If VentaYaCerrada(cBD, Lookup.AppState.CurrentUserCode, nIdCierre) Then
+            If VentaYaCerrada(cBD, Lookup.AppState.NumVentaActual, nIdCierre) Then
                 Dim sPartes As String() = Lookup.StringArrayFactory.CreateArray(Lookup.IntConstants.GetInt(31596))
                 sPartes(Lookup.IntConstants.GetInt(31600)) = Lookup.TextResources.GetText(62078)
                 sPartes(Lookup.IntConstants.GetInt(31604)) = CStr(nIdCierre)

@@ -81,14 +81,14 @@ Partial Public Class frm_Caja
 
     ''' <summary>An open sale with no lines is dropped when the till closes; one with lines stays among the active sales.</summary>
     Private Sub frm_Caja_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        If AppState.CurrentUserCode > 0 Then
+        If AppState.NumVentaActual > 0 Then
             If LineasVenta() = 0 Then
-                AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, AppState.CurrentUserCode, AppState.codTienda, False, AppState.CurrentEmployeeId)
+                AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, AppState.NumVentaActual, AppState.codTienda, False, AppState.CurrentEmployeeId)
             Else
                 AparcarVenta()
             End If
         End If
-        AppState.CurrentUserCode = 0
+        AppState.NumVentaActual = 0
         _defaultInstance = Nothing
     End Sub
 
@@ -118,22 +118,22 @@ Partial Public Class frm_Caja
     ''' <summary>Starts a new sale: a clean screen and a new VentasCabecera row.</summary>
     Private Sub NuevaVenta()
         LimpiarPantalla()
-        AppState.CurrentUserCode = AppState.ItemLookup.NuevaVentaTemporal(AppState.Database, AppState.CurrentEmployeeId)
+        AppState.NumVentaActual = AppState.ItemLookup.NuevaVentaTemporal(AppState.Database, AppState.CurrentEmployeeId)
         _isSaleOpen = True
     End Sub
 
     Private Function LineasVenta() As Integer
         Using cmd As New OleDbCommand("SELECT COUNT(*) FROM FacturasTemp_Det WHERE NumFactura = ?", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", AppState.CurrentUserCode)
+            cmd.Parameters.AddWithValue("?", AppState.NumVentaActual)
             Return CInt(cmd.ExecuteScalar())
         End Using
     End Function
 
     ''' <summary>Keeps the open sale among the active sales (ventas), with its customer and the observation typed.</summary>
     Private Sub AparcarVenta()
-        Ejecutar("DELETE FROM ventas WHERE codVenta = ?", AppState.CurrentUserCode)
+        Ejecutar("DELETE FROM ventas WHERE codVenta = ?", AppState.NumVentaActual)
         Ejecutar("INSERT INTO ventas (codVenta, codCliente, comentarios, codTienda, cerrada, fecha, total) VALUES (?, ?, ?, ?, ?, ?, ?)",
-                 AppState.CurrentUserCode, _rateSettings.Codigo, txtObservaciones.Text, CLng(Val(AppState.codTienda)), False, Date.Now, TotalVenta())
+                 AppState.NumVentaActual, _rateSettings.Codigo, txtObservaciones.Text, CLng(Val(AppState.codTienda)), False, Date.Now, TotalVenta())
     End Sub
 
     Private Sub Ejecutar(ByVal sql As String, ByVal ParamArray valores As Object())
@@ -147,7 +147,7 @@ Partial Public Class frm_Caja
 
     Private Function TotalVenta() As Double
         Using cmd As New OleDbCommand("SELECT SUM(Importe) FROM FacturasTemp_Det WHERE NumFactura = ?", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", AppState.CurrentUserCode)
+            cmd.Parameters.AddWithValue("?", AppState.NumVentaActual)
             Dim total As Object = cmd.ExecuteScalar()
             Return If(IsDBNull(total), 0, CDbl(total))
         End Using
@@ -175,7 +175,7 @@ Partial Public Class frm_Caja
 
     ''' <summary>Shows an open sale: its customer and its lines, and makes it the till's sale.</summary>
     Private Sub MostrarVenta(ByVal numVenta As Long)
-        AppState.CurrentUserCode = numVenta
+        AppState.NumVentaActual = numVenta
         _isSaleOpen = True
         Dim cliente As Object = Nothing
         Using cmd As New OleDbCommand("SELECT clientes FROM VentasCabecera WHERE NumPedido = ?", AppState.Database.conexion)
@@ -191,7 +191,7 @@ Partial Public Class frm_Caja
         grid_Detalles.Rows.Clear()
         Dim impuestos As Double = 0
         Using cmd As New OleDbCommand("SELECT Linea, Codigo, Denominaacion, Cantidad, Precio, Impuesto, Importe FROM FacturasTemp_Det WHERE NumFactura = ? ORDER BY Linea", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", AppState.CurrentUserCode)
+            cmd.Parameters.AddWithValue("?", AppState.NumVentaActual)
             Using dr As OleDbDataReader = cmd.ExecuteReader()
                 While dr.Read
                     Dim fila As Integer = grid_Detalles.Rows.Add()
@@ -224,7 +224,7 @@ Partial Public Class frm_Caja
         End Using
         txtnomCliente.Text = _rateSettings.Nombre
         txtnomCliente.Tag = codCliente
-        Ejecutar("UPDATE VentasCabecera SET clientes = ? WHERE NumPedido = ?", CStr(codCliente), AppState.CurrentUserCode)
+        Ejecutar("UPDATE VentasCabecera SET clientes = ? WHERE NumPedido = ?", CStr(codCliente), AppState.NumVentaActual)
     End Sub
 
     ''' <summary>
@@ -389,7 +389,7 @@ Partial Public Class frm_Caja
 
 #Region "Botones de la venta"
     Private Sub cmdNuevaVenta_Click(sender As Object, e As EventArgs) Handles cmdNuevaVenta.Click
-        If LineasVenta() > 0 Then AparcarVenta() Else AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, AppState.CurrentUserCode, AppState.codTienda, False, AppState.CurrentEmployeeId)
+        If LineasVenta() > 0 Then AparcarVenta() Else AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, AppState.NumVentaActual, AppState.codTienda, False, AppState.CurrentEmployeeId)
         NuevaVenta()
     End Sub
 
@@ -401,7 +401,7 @@ Partial Public Class frm_Caja
         Next
         If filas.Count = 0 AndAlso grid_Detalles.CurrentRow IsNot Nothing Then filas.Add(grid_Detalles.CurrentRow)
         For Each fila As DataGridViewRow In filas
-            AppState.ItemLookup.BorrarDetalle_Factura_Temp(AppState.Database, AppState.CurrentUserCode, CLng(Val(fila.Cells(codigo_item.Index).Value)), fila.Cells(indice_item.Index).Value)
+            AppState.ItemLookup.BorrarDetalle_Factura_Temp(AppState.Database, AppState.NumVentaActual, CLng(Val(fila.Cells(codigo_item.Index).Value)), fila.Cells(indice_item.Index).Value)
         Next
         CargarLineas()
     End Sub
@@ -412,7 +412,7 @@ Partial Public Class frm_Caja
             Return
         End If
         Dim total As Double = TotalVenta()
-        Dim cobro As New frmCobrar(Location, Size, AppState.CurrentUserCode, total, _rateSettings, lbl_Empleado.Tag, dtpFechaVenta.Value)
+        Dim cobro As New frmCobrar(Location, Size, AppState.NumVentaActual, total, _rateSettings, lbl_Empleado.Tag, dtpFechaVenta.Value)
         If cobro.ShowDialog() = DialogResult.OK Then
             _lastInvoiceNumber = cobro.NumFacturaCobrada
             lblUltimaFactura.Text = CStr(_lastInvoiceNumber)
@@ -452,11 +452,11 @@ Partial Public Class frm_Caja
         If descuento > total Then descuento = total
         Dim linea As Object = Nothing
         Using cmd As New OleDbCommand("SELECT MAX(Linea) FROM FacturasTemp_Det WHERE NumFactura = ?", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", AppState.CurrentUserCode)
+            cmd.Parameters.AddWithValue("?", AppState.NumVentaActual)
             linea = cmd.ExecuteScalar()
         End Using
         Ejecutar("INSERT INTO FacturasTemp_Det (NumFactura, Linea, Codigo, Denominaacion, Cantidad, Precio, Impuesto, Importe) VALUES (?, ?, ?, ?, ?, ?, ?, ?)",
-                 AppState.CurrentUserCode, If(IsDBNull(linea), 1, CInt(linea) + 1), "0", If(porcentaje, "Descuento " & dlg.Valor & "%", "Descuento"), 1.0, -descuento, 0.0, -descuento)
+                 AppState.NumVentaActual, If(IsDBNull(linea), 1, CInt(linea) + 1), "0", If(porcentaje, "Descuento " & dlg.Valor & "%", "Descuento"), 1.0, -descuento, 0.0, -descuento)
         _isDiscountApplied = True
         lblDescuento.Text = FormatNumber(descuento, AppState.NumberFormat)
         frDescuento.Visible = True
@@ -593,7 +593,7 @@ Partial Public Class frm_Caja
     Private Sub cmd_VentasActivas_Click(sender As Object, e As EventArgs) Handles cmd_VentasActivas.Click
         Dim dlg As New frmVentasActivas(Location, Size, lbl_Empleado.Tag)
         If dlg.ShowDialog() <> DialogResult.OK Then Return
-        If LineasVenta() > 0 Then AparcarVenta() Else AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, AppState.CurrentUserCode, AppState.codTienda, False, AppState.CurrentEmployeeId)
+        If LineasVenta() > 0 Then AparcarVenta() Else AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, AppState.NumVentaActual, AppState.codTienda, False, AppState.CurrentEmployeeId)
         LimpiarPantalla()
         Ejecutar("DELETE FROM ventas WHERE codVenta = ?", dlg.Valor)
         MostrarVenta(dlg.Valor)

@@ -44,10 +44,10 @@ Partial Public Class frm_Caja
                 Dim sql3 As String = "recargo=" & sumSql & ", "
                 sql3 = sql3 & campoRecargo & "=" & sumSql & ", valRecargo=" & sumSql & ", "
                 sql3 = sql3 & campoTransferencia & "=" & porcentaje.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", "
-                localDatabase.Update_BD_Local("Ventas", sql3, "Codigo=" & AppState.CashierId)
+                localDatabase.Update_BD_Local("Ventas", sql3, "Codigo=" & AppState.CodigoVenta)
                 ' Reads the row back so the pending total and surcharge shown come from the stored
                 ' sale rather than the local sum.
-                Dim consulta As String = "SELECT ptePago," & campoRecargo & " FROM Ventas WHERE Codigo=" & AppState.CashierId
+                Dim consulta As String = "SELECT ptePago," & campoRecargo & " FROM Ventas WHERE Codigo=" & AppState.CodigoVenta
                 Dim resultado As OleDb.OleDbDataReader = localDatabase.ConsultaBD(consulta)
                 ' If the row is missing, the label keeps the unformatted sum set above.
                 If resultado.Read Then

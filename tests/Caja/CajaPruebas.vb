@@ -64,7 +64,7 @@ Public Class CajaPruebas
             Assert.Equal("Camisa", Ctl(Of Label)(f, "lblNomProd").Text)
             Assert.Equal("84123456789012", CType(Ctl(Of TextBox)(f, "txtCantidad").Tag, Lookup.AppState.SaleLine).codigo)
 
-            Dim venta As Long = Lookup.AppState.CurrentUserCode
+            Dim venta As Long = Lookup.AppState.NumVentaActual
             Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM VentasCabecera WHERE NumPedido = " & venta)))
             Lineas(bd, venta, "84123456789012", "Camisa", 3, 20)
             ' Un 10 % de descuento sobre los 60 queda como línea negativa.
@@ -112,7 +112,7 @@ Public Class CajaPruebas
             bd.Ejecutar("INSERT INTO configImpresion (pieFrase, celdaspieFrase) VALUES ('GRACIAS POR SU VISITA', 0)")
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
-                Lineas(bd, Lookup.AppState.CurrentUserCode, "84123456789012", "Camisa", 2, 20, "2000001", "Queso", 1, 11)
+                Lineas(bd, Lookup.AppState.NumVentaActual, "84123456789012", "Camisa", 2, 20, "2000001", "Queso", 1, 11)
                 bd.Ejecutar("UPDATE FacturasTemp_Det SET Impuesto = 21 WHERE Linea = 1")
                 bd.Ejecutar("UPDATE FacturasTemp_Det SET Impuesto = 10 WHERE Linea = 2")
                 Assert.Equal(49.0, Cobrar(dialogos, f, "100"))
@@ -137,13 +137,13 @@ Public Class CajaPruebas
             Preparar(bd)
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
-            Dim venta As Long = Lookup.AppState.CurrentUserCode
+            Dim venta As Long = Lookup.AppState.NumVentaActual
             Lineas(bd, venta, "84123456789012", "Camisa", 1, 20)
             dialogos.Al(Of frmCobrar)(Sub(c) Ctl(Of Button)(c, "cmdSalirCobrar").PerformClick())
             Ctl(Of Button)(f, "cmdTerminarVenta").PerformClick()
             Assert.Equal(0L, CLng(bd.Valor("SELECT COUNT(*) FROM FacturasABono")))
             Assert.Equal(1L, CLng(bd.Valor("SELECT COUNT(*) FROM FacturasTemp_Det WHERE NumFactura = " & venta)))
-            Assert.Equal(venta, Lookup.AppState.CurrentUserCode)
+            Assert.Equal(venta, Lookup.AppState.NumVentaActual)
             Assert.Equal("", Impreso("TM-T20"))
             Finally
                 f.Close()
@@ -238,7 +238,7 @@ Public Class CajaPruebas
             Preparar(bd)
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
-                Dim venta As Long = Lookup.AppState.CurrentUserCode
+                Dim venta As Long = Lookup.AppState.NumVentaActual
                 Lineas(bd, venta, "84123456789012", "Camisa", 2, 20)
                 dialogos.Al(Of Clientes.frmBuscarClientes)(Sub(b)
                                                               b.codigoSeleccionado = 5
@@ -249,12 +249,12 @@ Public Class CajaPruebas
 
                 Ctl(Of Button)(f, "cmdNuevaVenta").PerformClick()
                 Assert.Equal(40.0, CDbl(bd.Valor("SELECT total FROM ventas WHERE codVenta = " & venta & " AND codCliente = 5 AND cerrada = 0")))
-                Assert.NotEqual(venta, Lookup.AppState.CurrentUserCode)
+                Assert.NotEqual(venta, Lookup.AppState.NumVentaActual)
                 Assert.Equal("", Ctl(Of TextBox)(f, "txtnomCliente").Text)
 
                 dialogos.Al(Of frmVentasActivas)(Sub(v) CierreDialogos.Pulsar(BotonDe(Ctl(Of Control)(v, "panelVentasActivas"), "5--Ana Ruiz")))
                 Ctl(Of Button)(f, "cmd_VentasActivas").PerformClick()
-                Assert.Equal(venta, Lookup.AppState.CurrentUserCode)
+                Assert.Equal(venta, Lookup.AppState.NumVentaActual)
                 Assert.Equal("Ana Ruiz", Ctl(Of TextBox)(f, "txtnomCliente").Text)
                 Assert.Equal(1, Ctl(Of DataGridView)(f, "grid_Detalles").Rows.Count)
                 Assert.Equal(40.0, CDbl(Ctl(Of TextBox)(f, "CajaText_Pago").Text))
@@ -294,7 +294,7 @@ Public Class CajaPruebas
             Preparar(bd)
             Dim f As frm_Caja = AbrirCaja(bd)
             Try
-                Dim venta As Long = Lookup.AppState.CurrentUserCode
+                Dim venta As Long = Lookup.AppState.NumVentaActual
                 Lineas(bd, venta, "84123456789012", "Camisa", 3, 20)
                 dialogos.Al(Of Clientes.frmBuscarClientes)(Sub(b)
                                                               b.codigoSeleccionado = 5
