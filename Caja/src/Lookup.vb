@@ -286,8 +286,8 @@ Namespace Lookup
             Public tabla As String
             Public precioa As Double
             Public preciob As Double
-            Public codigoa As Double
-            Public codigob As Double
+            Public impuestoa As Double
+            Public impuestob As Double
             Public tipo As Integer
             Public IdGrupo As Integer
 
@@ -301,8 +301,8 @@ Namespace Lookup
                 Me.tabla = tabla
                 precioa = precio
                 preciob = precio2
-                codigoa = impuesto
-                codigob = impuesto2
+                impuestoa = impuesto
+                impuestob = impuesto2
                 Me.tipo = tipo
                 IdGrupo = grupo
             End Sub

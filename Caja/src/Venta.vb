@@ -147,14 +147,14 @@ Partial Public Class Venta
 
             End If
 
-            Dim impuestoPrimeraTarifa As Double = ObtenerValorImpuesto(IncludesTax, precioPrimeraTarifa, producto.codigoa)
-            Dim impuestoSegundaTarifa As Double = ObtenerValorImpuesto(IncludesTax, precioPrimeraTarifa, producto.codigob)
+            Dim impuestoPrimeraTarifa As Double = ObtenerValorImpuesto(IncludesTax, precioPrimeraTarifa, producto.impuestoa)
+            Dim impuestoSegundaTarifa As Double = ObtenerValorImpuesto(IncludesTax, precioPrimeraTarifa, producto.impuestob)
 
             ''rectificamos los impuestos si en tarifa segunda hay precio
             If precioFinal > IntConstants.GetDouble(31792) Then
 
-                impuestoPrimeraTarifa = ObtenerValorImpuesto(IncludesTax, precioFinal, producto.codigoa)
-                impuestoSegundaTarifa = ObtenerValorImpuesto(IncludesTax, precioFinal, producto.codigob)
+                impuestoPrimeraTarifa = ObtenerValorImpuesto(IncludesTax, precioFinal, producto.impuestoa)
+                impuestoSegundaTarifa = ObtenerValorImpuesto(IncludesTax, precioFinal, producto.impuestob)
 
             End If
 
@@ -220,12 +220,12 @@ Partial Public Class Venta
                 .Cells(TextResources.GetText(45540)).Value = IntConstants.GetInt(31904)
                 .Cells(TextResources.GetText(16460)).Value = impuestoTotalPrimeraTarifa
                 .Cells(TextResources.GetText(45565)).Value = IntConstants.GetInt(31908) <> 0
-                .Cells(TextResources.GetText(16386)).Value = producto.codigoa
+                .Cells(TextResources.GetText(16386)).Value = producto.impuestoa
 
                 .Cells(TextResources.GetText(16167)).Value = tipo_itemVenta
                 .Cells(TextResources.GetText(45657)).Value = _extraNote
                 .Cells(TextResources.GetText(16487)).Value = impuestoTotalSegundaTarifa
-                .Cells(TextResources.GetText(16421)).Value = producto.codigob
+                .Cells(TextResources.GetText(16421)).Value = producto.impuestob
                 .Cells(TextResources.GetText(45722)).Value = IntConstants.GetInt(31912) <> 0
                 .Cells(TextResources.GetText(45768)).Value = filaExistente
             End With

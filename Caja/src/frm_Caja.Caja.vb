@@ -373,7 +373,7 @@ Partial Public Class frm_Caja
         Dim precio As Double = CDbl(txtPrecio.Text)
         If AppState.AskTotalPrice Then precio = Math.Round(precio / peso, 4)
         Dim pesado As New AppState.SaleLine(producto.codigo, producto.descripcion, producto.nombre, producto.ColorFondo, producto.tabla,
-                                            precio, producto.preciob, producto.codigoa, producto.codigob, producto.tipo, producto.IdGrupo)
+                                            precio, producto.preciob, producto.impuestoa, producto.impuestob, producto.tipo, producto.IdGrupo)
         Venta(pesado, False, peso)
         frVentaPeso.Visible = False
         txtPeso.Tag = Nothing
