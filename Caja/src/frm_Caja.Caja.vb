@@ -255,7 +255,7 @@ Partial Public Class frm_Caja
         Dim sql As String = "SELECT Codigo AS codigo, Nombre AS nombre, Nombre AS descripcion, Precio_Venta AS precio, Precio_Venta AS precio_tactil, " &
                             "Porcentaje_IVA AS impuesto, Stock AS stock, Stock_Minimo AS stockminimo, Por_Unidades AS modoVenta, Color AS color, Imagen_TPV AS imagen " &
                             "FROM Producto WHERE Bien_Servicio = ?"
-        Dim seleccion As AppState.SaleLine = If(AppState.ModoProveedores, _customerRecords, _saleRecords)
+        Dim seleccion As AppState.SaleLine = If(AppState.ModoProveedores, _proveedorElegido, _seccionElegida)
         If seleccion IsNot Nothing Then sql &= If(AppState.ModoProveedores, " AND Id_Proveedor = ?", " AND Id_Seccion = ?")
         MostrarItems(sql & " ORDER BY Nombre", seleccion)
     End Sub

@@ -45,14 +45,14 @@ Partial Class frm_Caja
         Dim clrFondo As Color
         ' White stays the background when there is no sale line or its colour is empty.
         clrFondo = Color.White
-        If _saleRecords Is Nothing Then
+        If _seccionElegida Is Nothing Then
 
 
         Else
-            If _saleRecords.ColorFondo Is StringHolder.Text = True Then
-                If IsDBNull(_saleRecords.ColorFondo) = False Then
-                    If _saleRecords.ColorFondo.Length > 0 Then
-                        clrFondo = Color.FromArgb(_saleRecords.ColorFondo)
+            If _seccionElegida.ColorFondo Is StringHolder.Text = True Then
+                If IsDBNull(_seccionElegida.ColorFondo) = False Then
+                    If _seccionElegida.ColorFondo.Length > 0 Then
+                        clrFondo = Color.FromArgb(_seccionElegida.ColorFondo)
                     End If
                 End If
             End If

@@ -143,7 +143,7 @@ Partial Public Class frm_Caja
         panelProveedores.MostrarLista(listaboton)
         If listaboton.Count > 0 Then
             Dim Expresion As AppState.SaleLine = CType(listaboton(0), PanelTactil.ObjetoPanel).Valor
-            _customerRecords = Expresion
+            _proveedorElegido = Expresion
             lblInfoSeccion.Text = Expresion.nombre
             lblInfoSeccion.Tag = Expresion.tabla
         End If
@@ -200,7 +200,7 @@ Partial Public Class frm_Caja
         panelSecciones.MostrarLista(listaboton)
         If listaboton.Count > 0 Then
             Dim Expresion As AppState.SaleLine = CType(listaboton(0), PanelTactil.ObjetoPanel).Valor
-            _saleRecords = Expresion
+            _seccionElegida = Expresion
             lblInfoSeccion.Text = Expresion.nombre
             lblInfoSeccion.Tag = Expresion.tabla
         End If
@@ -215,10 +215,10 @@ Partial Public Class frm_Caja
         If objPanelSecc.Valor IsNot ObjectHolder.Item Then
             ' Clearing the supplier selection means a section and a supplier are never held at the
             ' same time.
-            _customerRecords = Nothing
+            _proveedorElegido = Nothing
             Dim i As String
             Dim Expresion As AppState.SaleLine = objPanelSecc.Valor
-            _saleRecords = Expresion
+            _seccionElegida = Expresion
             Label12.Text = "Servicios"
             lblDescItem.Text = cmdServicios.Text & "/" & Label12.Text
             ' In this price mode the description is prefixed with the products button text instead
@@ -243,10 +243,10 @@ Partial Public Class frm_Caja
         If objPanelSecc.Valor IsNot ObjectHolder.Item Then
             ' Clearing the section selection means a supplier and a section are never held at the
             ' same time.
-            _saleRecords = Nothing
+            _seccionElegida = Nothing
             Dim i As String
             Dim Expresion As AppState.SaleLine = objPanelSecc.Valor
-            _customerRecords = Expresion
+            _proveedorElegido = Expresion
             i = Expresion.tabla
             Label12.Text = "Proveedores"
             lblDescItem.Text = cmdServicios.Text & "/" & Label12.Text

@@ -24,8 +24,8 @@ Partial Public Class frm_Caja
 
     Private _inputBox As TextBox
     Private _rateSettings As CajaHelpers.AppState.CustomerRecord
-    Private _saleRecords As CajaHelpers.AppState.SaleLine
-    Private _customerRecords As CajaHelpers.AppState.SaleLine
+    Private _seccionElegida As CajaHelpers.AppState.SaleLine
+    Private _proveedorElegido As CajaHelpers.AppState.SaleLine
     ''' <summary>
     ''' Like the other Boolean fields below, this starts as False. The form counts as not loaded
     ''' until code sets it.
