@@ -48,7 +48,7 @@ Partial Public Class frm_Caja
         If titulo <> "" Then Text = titulo
         _tipoDocumentoInicial = tipoDocumento
         _gridBindingSource = New BindingSource
-        _rateSettings = New AppState.CustomerRecord
+        _clienteVenta = New AppState.CustomerRecord
         _defaultInstance = Me
     End Sub
 
@@ -133,7 +133,7 @@ Partial Public Class frm_Caja
     Private Sub AparcarVenta()
         Ejecutar("DELETE FROM ventas WHERE codVenta = ?", AppState.NumVentaActual)
         Ejecutar("INSERT INTO ventas (codVenta, codCliente, comentarios, codTienda, cerrada, fecha, total) VALUES (?, ?, ?, ?, ?, ?, ?)",
-                 AppState.NumVentaActual, _rateSettings.Codigo, txtObservaciones.Text, CLng(Val(AppState.codTienda)), False, Date.Now, TotalVenta())
+                 AppState.NumVentaActual, _clienteVenta.Codigo, txtObservaciones.Text, CLng(Val(AppState.codTienda)), False, Date.Now, TotalVenta())
     End Sub
 
     Private Sub Ejecutar(ByVal sql As String, ByVal ParamArray valores As Object())
@@ -160,7 +160,7 @@ Partial Public Class frm_Caja
         txtImpuesto.Text = FormatNumber(0, AppState.NumberFormat)
         txtnomCliente.Text = ""
         txtnomCliente.Tag = Nothing
-        _rateSettings = New AppState.CustomerRecord
+        _clienteVenta = New AppState.CustomerRecord
         frTarifa.Visible = False
         frDescuento.Visible = False
         _isDiscountApplied = False
@@ -219,10 +219,10 @@ Partial Public Class frm_Caja
             cmd.Parameters.AddWithValue("?", codCliente)
             Using dr As OleDbDataReader = cmd.ExecuteReader()
                 If Not dr.Read Then Return
-                _rateSettings = New AppState.CustomerRecord With {.Codigo = codCliente, .Nombre = dr("Nombre").ToString}
+                _clienteVenta = New AppState.CustomerRecord With {.Codigo = codCliente, .Nombre = dr("Nombre").ToString}
             End Using
         End Using
-        txtnomCliente.Text = _rateSettings.Nombre
+        txtnomCliente.Text = _clienteVenta.Nombre
         txtnomCliente.Tag = codCliente
         Ejecutar("UPDATE VentasCabecera SET clientes = ? WHERE NumPedido = ?", CStr(codCliente), AppState.NumVentaActual)
     End Sub
@@ -234,7 +234,7 @@ Partial Public Class frm_Caja
     Private Sub Venta(ByVal producto As AppState.SaleLine, ByVal filaNueva As Boolean, ByVal unidades As Double)
         Dim importeNeto As Double = 0
         AppState.ItemLookup.VentaItem(AppState.Database, producto, BuildEmployeeList(producto), unidades, grid_Detalles, CajaText_Pago, txtImpuesto,
-                                      AppState.PriceMode, importeNeto, filaNueva, _rateSettings.tarifa)
+                                      AppState.PriceMode, importeNeto, filaNueva, _clienteVenta.tarifa)
     End Sub
 
     ''' <summary>The employee who makes the line: picked on the employee panel, or the one at the till when none is picked.</summary>
@@ -412,7 +412,7 @@ Partial Public Class frm_Caja
             Return
         End If
         Dim total As Double = TotalVenta()
-        Dim cobro As New frmCobrar(Location, Size, AppState.NumVentaActual, total, _rateSettings, lbl_Empleado.Tag, dtpFechaVenta.Value)
+        Dim cobro As New frmCobrar(Location, Size, AppState.NumVentaActual, total, _clienteVenta, lbl_Empleado.Tag, dtpFechaVenta.Value)
         If cobro.ShowDialog() = DialogResult.OK Then
             _lastInvoiceNumber = cobro.NumFacturaCobrada
             lblUltimaFactura.Text = CStr(_lastInvoiceNumber)
@@ -427,7 +427,7 @@ Partial Public Class frm_Caja
 
     ''' <summary>The sale for a customer: the customer is asked for first when the sale has none.</summary>
     Private Sub cmdTerminarVentaCliente_Click(sender As Object, e As EventArgs) Handles cmdTerminarVentaCliente.Click
-        If _rateSettings.Codigo = 0 AndAlso SelectClient() Then Return
+        If _clienteVenta.Codigo = 0 AndAlso SelectClient() Then Return
         OnFinishSaleClick(cmdTerminarVenta, e)
     End Sub
 
@@ -488,26 +488,26 @@ Partial Public Class frm_Caja
     End Sub
 
     Private Sub cmdVerFichaCliente_Click(sender As Object, e As EventArgs) Handles cmdVerFichaCliente.Click
-        If _rateSettings.Codigo = 0 Then Return
-        Dim ficha As Clientes.frmClientes = Clientes.frmClientes.Instance(AppState.Database, AppState.GestorLic, AppState.EmpleadoSesion, True, _rateSettings.Codigo)
+        If _clienteVenta.Codigo = 0 Then Return
+        Dim ficha As Clientes.frmClientes = Clientes.frmClientes.Instance(AppState.Database, AppState.GestorLic, AppState.EmpleadoSesion, True, _clienteVenta.Codigo)
         ficha.ShowDialog()
     End Sub
 
     ''' <summary>The agenda (Agenda.frm_General, as the menus open it); the sale's customer, if any, is the new appointments'.</summary>
     Private Sub cmd_Agenda_Click(sender As Object, e As EventArgs) Handles cmd_Agenda.Click
-        Dim generalAgenda As Agenda.frm_General = Agenda.frm_General.Instance(AppState.Database, AppState.GestorLic, If(_rateSettings.Codigo = 0, "", _rateSettings.Nombre))
+        Dim generalAgenda As Agenda.frm_General = Agenda.frm_General.Instance(AppState.Database, AppState.GestorLic, If(_clienteVenta.Codigo = 0, "", _clienteVenta.Nombre))
         generalAgenda.Show()
     End Sub
 
     ''' <summary>What the sale's customer still owes (invoices not fully paid), shown for a while.</summary>
     Private Sub cmdClientesDeuda_Click(sender As Object, e As EventArgs) Handles cmdClientesDeuda.Click
-        If _rateSettings.Codigo = 0 AndAlso SelectClient() Then Return
+        If _clienteVenta.Codigo = 0 AndAlso SelectClient() Then Return
         Dim deuda As Object
         Using cmd As New OleDbCommand("SELECT SUM(Total - ImportePagado) FROM hco_operaciones_facturas WHERE Cliente = ? AND Cobrada = 0", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", CStr(_rateSettings.Codigo))
+            cmd.Parameters.AddWithValue("?", CStr(_clienteVenta.Codigo))
             deuda = cmd.ExecuteScalar()
         End Using
-        lblNomClienteDeuda.Text = _rateSettings.Nombre
+        lblNomClienteDeuda.Text = _clienteVenta.Nombre
         txtImporteDeuda.Text = FormatNumber(If(IsDBNull(deuda), 0, CDbl(deuda)), AppState.NumberFormat)
         frDeuda.Visible = True
         tmrfinDeuda.Enabled = True
@@ -523,7 +523,7 @@ Partial Public Class frm_Caja
         gridConsumo.Rows.Clear()
         Using cmd As New OleDbCommand("SELECT f.IdFactura, f.FechaFactura, d.Denominacion, f.Trabajador, d.Importe, f.FormaPago, f.TipoIdentificador, d.Cantidad " &
                                       "FROM FacturasABono f INNER JOIN FacturasABono_Det d ON d.IdFactura = f.IdFactura WHERE f.Cliente = ? ORDER BY f.FechaFactura DESC", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", CStr(_rateSettings.Codigo))
+            cmd.Parameters.AddWithValue("?", CStr(_clienteVenta.Codigo))
             Using dr As OleDbDataReader = cmd.ExecuteReader()
                 While dr.Read
                     gridConsumo.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), dr(5), "", dr(6), dr(7))
@@ -549,7 +549,7 @@ Partial Public Class frm_Caja
 
     Private Sub CargarObservaciones()
         Using cmd As New OleDbCommand("SELECT texto FROM observaciones WHERE id_observacion = ? AND tipo_observacion = ? ORDER BY linea", AppState.Database.conexion)
-            cmd.Parameters.AddWithValue("?", CStr(_rateSettings.Codigo))
+            cmd.Parameters.AddWithValue("?", CStr(_clienteVenta.Codigo))
             cmd.Parameters.AddWithValue("?", Tipos_Transaccion.Observaciones)
             Dim tabla As New DataTable
             Using dr As OleDbDataReader = cmd.ExecuteReader()
@@ -578,7 +578,7 @@ Partial Public Class frm_Caja
         If txtobs.Tag Is Nothing AndAlso lb_Observaciones.DataSource IsNot Nothing Then
             texto = String.Join("", CType(lb_Observaciones.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("texto").ToString)) & " " & texto
         End If
-        AppState.ItemLookup.SaveSplitLocalData(AppState.Database, _rateSettings.Codigo, Trim(texto), False, False)
+        AppState.ItemLookup.SaveSplitLocalData(AppState.Database, _clienteVenta.Codigo, Trim(texto), False, False)
         cmdCancelarMod_Click(sender, e)
         CargarObservaciones()
     End Sub

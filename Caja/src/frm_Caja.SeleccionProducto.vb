@@ -34,10 +34,10 @@ Partial Public Class frm_Caja
             Else
                 Me.txtPrecio.Text = FormatNumber(producto.dPrecio, NumberFormat)
                 Dim precioP As Double
-                If _rateSettings.tarifa > 0 Then
+                If _clienteVenta.tarifa > 0 Then
                     ' When the customer has a rate, the rate price replaces the list price shown
                     ' above.
-                    ItemLookup.CalcularPrecioEnTarifa(Database, _rateSettings.tarifa, producto.iID_C_Productos, PriceMode, 0, 0, precioP)
+                    ItemLookup.CalcularPrecioEnTarifa(Database, _clienteVenta.tarifa, producto.iID_C_Productos, PriceMode, 0, 0, precioP)
                     Me.txtPrecio.Text = precioP
 
                 End If
@@ -176,9 +176,9 @@ Partial Public Class frm_Caja
                 ' Per-kilo mode expects txtPeso.Tag to already hold the weighed product.
                 Dim producto As SaleLine = Me.txtPeso.Tag
                 Me.txtPrecio.Text = FormatNumber(producto.dPrecio, NumberFormat)
-                If _rateSettings.tarifa > 0 Then
+                If _clienteVenta.tarifa > 0 Then
                     Dim precioP As Double
-                    ItemLookup.CalcularPrecioEnTarifa(Database, _rateSettings.tarifa, producto.iID_C_Productos, PriceMode, 0, 0, precioP)
+                    ItemLookup.CalcularPrecioEnTarifa(Database, _clienteVenta.tarifa, producto.iID_C_Productos, PriceMode, 0, 0, precioP)
                     Me.txtPrecio.Text = precioP
                 End If
             Else

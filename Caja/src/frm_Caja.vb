@@ -23,7 +23,7 @@ Partial Public Class frm_Caja
     Inherits System.Windows.Forms.Form
 
     Private _inputBox As TextBox
-    Private _rateSettings As CajaHelpers.AppState.CustomerRecord
+    Private _clienteVenta As CajaHelpers.AppState.CustomerRecord
     Private _seccionElegida As CajaHelpers.AppState.SaleLine
     Private _proveedorElegido As CajaHelpers.AppState.SaleLine
     ''' <summary>
