@@ -116,11 +116,11 @@ Public Class frmSelClienteFactura
     Friend WithEvents gridClientes As DataGridView
 
     ''' <summary>The customer chosen (Nothing until accepted).</summary>
-    Public _salesTicket As AppState.CustomerRecord
+    Public _clienteElegido As AppState.CustomerRecord
 
     Public ReadOnly Property iClienteSel As AppState.CustomerRecord
         Get
-            Return _salesTicket
+            Return _clienteElegido
         End Get
     End Property
 
@@ -153,7 +153,7 @@ Public Class frmSelClienteFactura
     Protected Overrides Function Aceptar() As Boolean
         If gridClientes.CurrentRow Is Nothing Then Return False
         Dim fila As DataRowView = CType(gridClientes.CurrentRow.DataBoundItem, DataRowView)
-        _salesTicket = New AppState.CustomerRecord With {.Codigo = CLng(fila("Codigo")), .Nombre = fila("Nombre").ToString()}
+        _clienteElegido = New AppState.CustomerRecord With {.Codigo = CLng(fila("Codigo")), .Nombre = fila("Nombre").ToString()}
         Return True
     End Function
 End Class

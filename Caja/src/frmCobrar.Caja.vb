@@ -16,9 +16,9 @@ Partial Public Class frmCobrar
         Left = posicion.X
         _saleNumber = numVenta
         _totalAmount = total
-        _salesTicket = cliente
+        _cliente = cliente
         _customerName = If(cliente Is Nothing, "", cliente.Nombre)
-        _customerAccount = empleado
+        _empleado = empleado
         _saleDate = fecha
         _isSaleLocked = True
         optBoleta.Checked = AppState.DefaultSaleType <> "Fac"
@@ -57,7 +57,7 @@ Partial Public Class frmCobrar
         If Not _isTicketPending AndAlso entrega < _totalAmount Then entrega = _totalAmount
         Dim ultimo As Object = AppState.Database.ConsultaBD_Rapida("SELECT MAX(IdFactura) FROM FacturasABono", 0)
         Dim numFactura As Long = If(ultimo Is Nothing OrElse IsDBNull(ultimo), 0, CLng(ultimo)) + 1
-        Dim venta As New Caja.Venta With {.trabajador = If(_customerAccount, New AppState.CajaInfo), .Forma_Pago = _paymentMethodName,
+        Dim venta As New Caja.Venta With {.trabajador = If(_empleado, New AppState.CajaInfo), .Forma_Pago = _paymentMethodName,
                                           .visa = _paymentMethodName IsNot Nothing AndAlso _paymentMethodName.ToUpper.Contains("TARJETA")}
         Dim tarjeta As Double = If(venta.visa, _totalAmount, 0)
         venta.GrabarDetalle_Factura(AppState.Database, numFactura, _saleNumber, False, _customerName, venta.trabajador.codigo, False)

@@ -161,12 +161,12 @@ Partial Public Class frmCobrar
         ' The picker opens only when no ticket with a nonzero Codigo is held. Cancelling unchecks
         ' the sender, which raises CheckedChanged again with Checked False, so the picker does not
         ' reopen.
-        If _salesTicket Is Nothing OrElse _salesTicket.Codigo = 0 Then
+        If _cliente Is Nothing OrElse _cliente.Codigo = 0 Then
             Dim locCoord As New Point(Me.Left + fr_SeparacionV.Left + fr_SeparacionV.Width, Me.Top + fr_SeparacionH1.Height)
             Dim tamanyo As New Drawing.Size(Me.Left + Me.Width - locCoord.X, Me.Height - fr_SeparacionH1.Height)
-            Dim frSelCliente As New frmSelClienteFactura(locCoord, tamanyo, _customerAccount)
+            Dim frSelCliente As New frmSelClienteFactura(locCoord, tamanyo, _empleado)
             If frSelCliente.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                _salesTicket = frSelCliente._salesTicket
+                _cliente = frSelCliente._clienteElegido
             Else
                 sender.Checked = False
             End If

@@ -14,9 +14,9 @@ Partial Public Class frmCobrar
     ''' </summary>
     Private _customerName As String
     Private _isCreditSale As Boolean
-    Private _salesTicket As CajaHelpers.AppState.CustomerRecord
+    Private _cliente As CajaHelpers.AppState.CustomerRecord
     Private _saleDate As DateTime
-    Private _customerAccount As CajaHelpers.AppState.CajaInfo
+    Private _empleado As CajaHelpers.AppState.CajaInfo
 
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
