@@ -53,7 +53,7 @@ Partial Public Class frmCobrar
     ''' open sale is removed, and the ticket goes to the printer when tickets are printed.
     ''' </summary>
     Private Sub FinalizarVenta()
-        Dim entrega As Double = If(IsNumeric(txtEntrega.Text), CDbl(txtEntrega.Text), 0) + _changeAmount + _cashReceivedAmount
+        Dim entrega As Double = If(IsNumeric(txtEntrega.Text), CDbl(txtEntrega.Text), 0) + _importeTarjetasRegalo + _importeValesDescuento
         If Not _isTicketPending AndAlso entrega < _totalAmount Then entrega = _totalAmount
         Dim ultimo As Object = AppState.Database.ConsultaBD_Rapida("SELECT MAX(IdFactura) FROM FacturasABono", 0)
         Dim numFactura As Long = If(ultimo Is Nothing OrElse IsDBNull(ultimo), 0, CLng(ultimo)) + 1
@@ -64,7 +64,7 @@ Partial Public Class frmCobrar
         venta.GrabarCabecera_Factura(AppState.Database, AppState.IdCaja, numFactura, _saleNumber, CStr(lblNomFPago.Tag), tarjeta, False,
                                      _isTicketPending, _saleDate, txtObsVenta.Text, If(_isTicketPending, entrega, _totalAmount), optBoleta.Checked)
         ' What was handed in, by kind, for the payment lines of the ticket (document type 0, a sale).
-        Dim vales As Double = _changeAmount + _cashReceivedAmount
+        Dim vales As Double = _importeTarjetasRegalo + _importeValesDescuento
         Using cmd As New OleDbCommand("INSERT INTO FormasPago (tipoDocumento, numDocumento, total_efectivo, total_cheques, total_tarjeta, total_otros, total_vale) VALUES (0, ?, ?, 0, ?, 0, ?)", AppState.Database.conexion)
             cmd.Parameters.AddWithValue("?", numFactura)
             cmd.Parameters.AddWithValue("?", If(venta.visa, 0, entrega - vales))
@@ -120,7 +120,7 @@ Partial Public Class frmCobrar
 
     ''' <summary>"Total recibido": the customer hands in exactly the total.</summary>
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
-        txtEntrega.Text = CStr(_totalAmount - _changeAmount - _cashReceivedAmount)
+        txtEntrega.Text = CStr(_totalAmount - _importeTarjetasRegalo - _importeValesDescuento)
     End Sub
 
     ''' <summary>"Confirmar" finishes the sale, as the finish button does.</summary>
@@ -136,13 +136,13 @@ Partial Public Class frmCobrar
     Private Sub cmdEntregaTarjetaRegalo_Click(sender As Object, e As EventArgs) Handles cmdEntregaTarjetaRegalo.Click, cmdEntregaValeDescuento.Click
         If Not IsNumeric(txtEntrega.Text) OrElse CDbl(txtEntrega.Text) <= 0 Then Return
         If sender Is cmdEntregaTarjetaRegalo Then
-            _saleItemCount += 1
-            _changeAmount += CDbl(txtEntrega.Text)
+            _numTarjetasRegalo += 1
+            _importeTarjetasRegalo += CDbl(txtEntrega.Text)
         Else
-            _discountCount += 1
-            _cashReceivedAmount += CDbl(txtEntrega.Text)
+            _numValesDescuento += 1
+            _importeValesDescuento += CDbl(txtEntrega.Text)
         End If
-        Label14.Text = FormatNumber(_changeAmount + _cashReceivedAmount, AppState.NumberFormat)
+        Label14.Text = FormatNumber(_importeTarjetasRegalo + _importeValesDescuento, AppState.NumberFormat)
         frValeDesc.Visible = True
         txtEntrega.Text = ""
     End Sub

@@ -112,11 +112,11 @@ Partial Public Class frmCobrar
         End If
         ' Amounts already taken for this sale are added to the cash typed in before it is compared
         ' with the total.
-        If _saleItemCount > 0 And _changeAmount > 0 Then
-            Entrega += _changeAmount
+        If _numTarjetasRegalo > 0 And _importeTarjetasRegalo > 0 Then
+            Entrega += _importeTarjetasRegalo
         End If
-        If _discountCount > 0 And _cashReceivedAmount > 0 Then
-            Entrega += _cashReceivedAmount
+        If _numValesDescuento > 0 And _importeValesDescuento > 0 Then
+            Entrega += _importeValesDescuento
         End If
 
         Dim Total As Double = CDbl(txtTotal.Text)

@@ -71,11 +71,11 @@ Partial Public Class frmCobrar
     Private _isDiscountApplied As Boolean
     Private _totalAmount As Double
     Private _paymentMethodName As String
-    Private _saleItemCount As Long
-    Private _changeAmount As Double
-    Private _discountCount As Long
+    Private _numTarjetasRegalo As Long
+    Private _importeTarjetasRegalo As Double
+    Private _numValesDescuento As Long
     Private _subtotalAmount As Double
-    Private _cashReceivedAmount As Double
+    Private _importeValesDescuento As Double
     Private _customerTaxId As String
     Private _ticketFooter As String
     Private _voucherCode As String
