@@ -75,11 +75,11 @@ Partial Public Class frmCobrar
         venta.BorrarDetalle_Factura_Temp(AppState.Database, _saleNumber)
         venta.BorrarCabecera_Factura_Temp(AppState.Database, _saleNumber)
         NumFacturaCobrada = numFactura
-        _depositAmount = entrega
-        _debtAmount = _totalAmount
-        _cashDepositAmount = If(_isTicketPending, 0, entrega - _totalAmount)
+        _entregaCobrada = entrega
+        _totalCobrado = _totalAmount
+        _devolucion = If(_isTicketPending, 0, entrega - _totalAmount)
         If chk_Cajetin.Checked Then AppState.AbrirCajon()
-        If chkImprimirTicket.Checked Or ImprimirFactura Then AppState.ImprimirTicketVenta(numFactura, entrega, _cashDepositAmount)
+        If chkImprimirTicket.Checked Or ImprimirFactura Then AppState.ImprimirTicketVenta(numFactura, entrega, _devolucion)
     End Sub
 
     ''' <summary>The on-screen keys write into the amount box in use ("C" empties it).</summary>

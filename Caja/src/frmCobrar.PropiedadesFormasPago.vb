@@ -15,19 +15,19 @@ Partial Public Class frmCobrar
 
     Public ReadOnly Property Entrega As Double
         Get
-            Entrega = _depositAmount
+            Entrega = _entregaCobrada
         End Get
     End Property
 
     Public ReadOnly Property Total As Double
         Get
-            Total = _debtAmount
+            Total = _totalCobrado
         End Get
     End Property
 
     Public ReadOnly Property Devolucion As Double
         Get
-            Devolucion = _cashDepositAmount
+            Devolucion = _devolucion
         End Get
     End Property
 

@@ -82,8 +82,8 @@ Partial Public Class frmCobrar
     Private _isDeliveryConfirmed As Boolean
     Private _receiptNumber As Long
     Private _paymentReference As String
-    Private _depositAmount As Double
-    Private _debtAmount As Double
-    Private _cashDepositAmount As Double
+    Private _entregaCobrada As Double
+    Private _totalCobrado As Double
+    Private _devolucion As Double
     Private _giftCardAmount As Double
 End Class
