@@ -37,7 +37,7 @@ Partial Public Class frmPrincipal
             chkMostrarObsPago.Checked = IIf(IsDBNull(dr("MostrarObsPago")), True, dr("MostrarObsPago"))
 
             cmdPidePWActivo.Visible = dr("PidePWCliente")
-            _hasChanges = dr("PidePWCliente")
+            _pidePWCliente = dr("PidePWCliente")
 
             ' A4 is checked first and stays selected unless the a4 column holds an empty string,
             ' in which case A5 replaces it.

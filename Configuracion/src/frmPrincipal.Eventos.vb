@@ -210,16 +210,16 @@ Partial Public Class frmPrincipal
     End Sub
 
     ''' <summary>
-    ''' Toggles the active indicator. _hasChanges follows its visibility. The save button is shown
+    ''' Toggles the active indicator. _pidePWCliente follows its visibility. The save button is shown
     ''' here without checking _canSave.
     ''' </summary>
     Private Sub cmdPidePW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPidePW.Click
         If cmdPidePWActivo.Visible Then
             cmdPidePWActivo.Visible = False
-            _hasChanges = False
+            _pidePWCliente = False
         Else
             cmdPidePWActivo.Visible = True
-            _hasChanges = True
+            _pidePWCliente = True
             cmdPidePWActivo.BackColor = _accentColor
         End If
         cmdGuardar.Visible = True

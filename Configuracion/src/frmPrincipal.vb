@@ -24,9 +24,9 @@ Partial Public Class frmPrincipal
 
     Private _options As PanelData
     ''' <summary>
-    ''' A Boolean starts as False, so a new form reports no changes until code sets this.
+    ''' A Boolean starts as False, so a new form asks for no password until the settings load.
     ''' </summary>
-    Private _hasChanges As Boolean
+    Private _pidePWCliente As Boolean
 
     Dim _colorizador As Redimensionar.Colorear
     Dim _utilities As Utilidades.Utilidades1
