@@ -30,10 +30,10 @@ Partial Public Class frmPrincipal
             frmDis.ShowDialog()
         End Using
     End Sub
-    Private Sub HandleEmptyClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdBloqueaVentaActivo.Click
+    Private Sub cmdBloqueaVentaActivo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdBloqueaVentaActivo.Click
     End Sub
 
-    Private Sub HandleEmptyLoad(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPidePWActivo.Click
+    Private Sub cmdPidePWActivo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPidePWActivo.Click
     End Sub
     Private Sub OpenLanguageSelector(ByVal sender As System.Object, ByVal e As EventArgs) Handles cmdIdiomas.Click
         Dim frmIdiomas = CambioIdiomas.frm_Idiomas.Instance(_conexionBd, _utilities)
