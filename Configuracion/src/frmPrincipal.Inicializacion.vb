@@ -26,7 +26,7 @@ Partial Public Class frmPrincipal
 
         'PONEMOS EN COLOR LOS CONTROLES
         _colorizador = New Redimensionar.Colorear(_conexionBd.conexion, _utilities.disco_num, _utilities.proc)
-        _colorizador.ColorearFormulario(CType(Me, Form))
+        _colorizador.ColorearFormulario(Me)
         ' The first match wins, so the order of these checks decides the path when the connection
         ' string holds more than one key. The checks ignore case. Only the clientea/clienteb
         ' branch sets _isEnabled, and with no match _selectedPath stays "CERRTPV".
@@ -70,7 +70,7 @@ Partial Public Class frmPrincipal
 
         'PONEMOS EN COLOR LOS CONTROLES
         _colorizador = New Redimensionar.Colorear(_conexionBd.conexion, _utilities.disco_num, _utilities.proc)
-        _colorizador.ColorearFormulario(CType(Me, Form))
+        _colorizador.ColorearFormulario(Me)
         InhabilitarControlesEmpleadosSinAcceso()
     End Sub
 
