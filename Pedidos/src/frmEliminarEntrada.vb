@@ -11,11 +11,11 @@ Public Class frmEliminarEntrada
         Me.Location = posicion
         Dim Redimensionar As Redimensionar.Redimensionar
         Redimensionar = New Redimensionar.Redimensionar
-        Redimensionar.CambiarTamaño(CType(Me, Form), Me.Width, Me.Height, CDbl(tam.Width), CDbl(tam.Height))
+        Redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, tam.Width, tam.Height)
 
         ' The theme is optional; nothing is recoloured when none is set.
         If Not IsNothing(OrderDispatch.ColorearModule.Colorizer) Then
-            OrderDispatch.ColorearModule.Colorizer.ColorearFormulario(CType(Me, Form))
+            OrderDispatch.ColorearModule.Colorizer.ColorearFormulario(Me)
         End If
     End Sub
 
