@@ -38,7 +38,7 @@ Public Class frmListados
         Call InitializeComponent()
         d_cl = New Redimensionar.Colorear(p_ConexionBD.conexion, c_ut.disco_num, c_ut.proc)
         d_cl.ColorearFormulario(Me)
-        d_re.CambiarTamaño(CType(Me, Form), Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        d_re.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         p_AnchoForm = Me.Width
         p_AltoForm = Me.Height
 
