@@ -113,7 +113,7 @@ Public Class frmCopiaSeguridad
 
         Using myZip As New Ionic.Zip.ZipFile(fic_Salida)
             ' An empty directory path stores the database file at the archive root.
-            Dim e As ZipEntry = myZip.AddFile(bd.conexion.DataSource, "")
+            myZip.AddFile(bd.conexion.DataSource, "")
             myZip.Save()
         End Using
         MsgBox(App.Resources.StringTable.ReadEncodedString(1835), MsgBoxStyle.Information, App.Resources.StringTable.ReadEncodedString(2099))

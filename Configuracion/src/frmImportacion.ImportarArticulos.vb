@@ -35,7 +35,7 @@ Partial Public Class frmImportacion
                 Case DialogResult.Yes ' Reemplazar Datos
                     sql_comando = Cons_IDIOMA(903) & _targetTable
                     sql_comando_IMPORET = New OleDbCommand(sql_comando, _connection)
-                    Dim fi As Integer = sql_comando_IMPORET.ExecuteNonQuery()
+                    sql_comando_IMPORET.ExecuteNonQuery()
                     sql_comando_IMPORET.Dispose()
 
                 Case DialogResult.No    ' Insertar a las ya existentes
@@ -157,7 +157,7 @@ Partial Public Class frmImportacion
 
                 While lect.Read
                     Dim comandoRegistro As New OleDbCommand("" & lect("") & "", _connection)
-                    Dim cw As Integer = comandoRegistro.ExecuteNonQuery()
+                    comandoRegistro.ExecuteNonQuery()
                     comandoRegistro.Dispose()
                 End While
 

@@ -22,7 +22,7 @@ Partial Public Class frmImportacion
             ' answer cancels the import before the source file is opened.
             If Rp = Windows.Forms.DialogResult.Yes Then
                 CMD = New OleDb.OleDbCommand("delete * from " & _targetTable, _connection)
-                Dim R As Integer = CMD.ExecuteNonQuery
+                CMD.ExecuteNonQuery
                 CMD.Dispose()
             ElseIf Rp = Windows.Forms.DialogResult.No Then
                 ' If GetRecordCount returns 120, the first imported row gets id 121.
@@ -61,7 +61,7 @@ Partial Public Class frmImportacion
                 Dim D_Origen As New DataTable
                 Dim DA_Origen As New OleDb.OleDbDataAdapter(CMD_Access)
                 ' The whole source table is loaded into memory before any insert.
-                Dim Nreg As Integer = DA_Origen.Fill(D_Origen)
+                DA_Origen.Fill(D_Origen)
                 For Each DR As DataRow In D_Origen.Rows
                     Dim Act_Nombre As String = GetFieldText(DR, Campo_Nombre, 0, False)
                     Dim Act_Comercial As String = GetFieldText(DR, Campo_Comercial, 0, False)
@@ -170,7 +170,7 @@ Partial Public Class frmImportacion
 
                 Dim D_Origen As New DataTable
                 Dim DA_Origen As New OleDb.OleDbDataAdapter(CMD_Access)
-                Dim Nreg As Integer = DA_Origen.Fill(D_Origen)
+                DA_Origen.Fill(D_Origen)
                 For Each DR As DataRow In D_Origen.Rows
                     Dim Act_Descripcion As String = GetFieldText(DR, Campo_Descripcion, 0, False)
                     ' Assigning to Double converts the field text. A non-numeric value throws, and

@@ -86,7 +86,7 @@ Partial Public Class frmPrincipal
     Private Sub OpenImportDataForm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdImportaDatos.Click
         Dim f As New frmImporta_Datos(_conexionBd.conexion, _utilities)
 
-        Dim res As DialogResult = f.ShowDialog()
+        f.ShowDialog()
 
     End Sub
 #End Region
@@ -120,7 +120,7 @@ Partial Public Class frmPrincipal
     Private Sub OpenContractConfigForm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdContratro.Click
         Dim f As New frm_ContratoConfi(_conexionBd, _utilities)
 
-        Dim res As DialogResult = f.ShowDialog()
+        f.ShowDialog()
     End Sub
 #End Region
 

@@ -181,7 +181,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub AbrirEnlaceExterno(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdYoutube.Click
-        Dim sitioWeb As Process = Process.Start("https://www.youtube.com/watch?v=XXC17_Ez1t8")
+        Process.Start("https://www.youtube.com/watch?v=XXC17_Ez1t8")
     End Sub
     Private Sub CerrarDialogo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSalir.Click
         ' Closing with Cancel lets a caller using ShowDialog tell this exit apart from a save.

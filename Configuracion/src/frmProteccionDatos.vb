@@ -110,7 +110,7 @@ Public Class frmProteccionDatos
 
         ' Moves focus to the check box so the notice box is not focused and tinted yellow on
         ' activation.
-        Dim ok = chImprimir.Focus
+        chImprimir.Focus
     End Sub
 
     Private Sub frmProteccionDatos_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -301,8 +301,8 @@ Public Class frmProteccionDatos
         If chImprimir.Checked Then
             ' The old row is deleted before inserting, so repeated saves leave at most one row.
             ' Unticking just deletes it, which loading reads as unticked.
-            Dim borrado = bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImw))
-            Dim insertado As Integer = bd.Insert_BD_Local(SO(ConfiguracionCentral), SO(ProteccionDatosBandeImValores), "")
+            bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImw))
+            bd.Insert_BD_Local(SO(ConfiguracionCentral), SO(ProteccionDatosBandeImValores), "")
         Else
             bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImw))
 
@@ -311,7 +311,7 @@ Public Class frmProteccionDatos
 
         If chkticket.Checked Then
             Dim borradoa = bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImo))
-            Dim insertadoa As Integer = bd.Insert_BD_Local(SO(ConfiguracionCentral), SO(ProteccionDatosTicketValores), "")
+            bd.Insert_BD_Local(SO(ConfiguracionCentral), SO(ProteccionDatosTicketValores), "")
         Else
             Dim borradoa = bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImo))
 
