@@ -63,7 +63,7 @@ Partial Public Class Venta
                     ' Line numbers start at 1.
                     consulta += "linea@" + CStr(cont_i + 1) + ";"
                     consulta += "texto@" + texto_insert.Replace("'", "''") + ";"
-                    Dim lecturas As Integer = LocalDatabase.Insert_BD_Local(ConexionBD.clsTipo_BD.BD_observaciones, consulta, "")
+                    LocalDatabase.Insert_BD_Local(ConexionBD.clsTipo_BD.BD_observaciones, consulta, "")
                 Next
             End If
         End If

@@ -178,7 +178,7 @@ Partial Public Class frmCobrar
             Dim Tick As String
             Tick = IIf(chkImprimirTicket.Checked, "Si", "No")
             ImprimirTicket = chkImprimirTicket.Checked
-            Dim resp As Integer = Database.GrabacionBD("UPDATE Usuario SET ImprimirTicket='" & Tick & "'")
+            Database.GrabacionBD("UPDATE Usuario SET ImprimirTicket='" & Tick & "'")
         End If
     End Sub
     ''' <summary>
@@ -195,7 +195,7 @@ Partial Public Class frmCobrar
         Dim ACtivar As String
         ACtivar = IIf(chk_Cajetin.Checked, "Si", "No")
         TableroElectronico = chk_Cajetin.Checked
-        Dim resp As Integer = Database.GrabacionBD("UPDATE Usuario SET cajetin='" & ACtivar & "'")
+        Database.GrabacionBD("UPDATE Usuario SET cajetin='" & ACtivar & "'")
     End Sub
 
 

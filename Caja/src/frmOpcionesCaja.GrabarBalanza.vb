@@ -13,7 +13,7 @@ Partial Public Class frmOpcionesCaja
 
             ' Delete first so only one Balanza row remains among the till's options.
             AppState.Database.Delete_BD_Local("C_ConfiguracionCampos", "sTabla = 'Balanza'")
-            Dim IDInsert = AppState.Database.Insert_BD_Local("C_ConfiguracionCampos", "sTabla@Balanza;sNombreCampo@Balanza;sValorCampo@" & IIf(AppState.DecimalMode, "S", "N") & ";")
+            AppState.Database.Insert_BD_Local("C_ConfiguracionCampos", "sTabla@Balanza;sNombreCampo@Balanza;sValorCampo@" & IIf(AppState.DecimalMode, "S", "N") & ";")
         End If
 
     End Sub

@@ -128,7 +128,7 @@ Partial Public Class frmOpcionesCaja
             If AppState.DefaultSaleType = EncodedStringTable.DecodeString(10234) Then
                 ' CInt throws if Valor does not fit in an Integer.
                 _displayMode = CInt(frmVentasCerradas.Valor)
-                Dim sincronizado As Boolean = SyncCajaOption(_displayMode, EncodedStringTable.DecodeString(10234))
+                SyncCajaOption(_displayMode, EncodedStringTable.DecodeString(10234))
                 ApplyAction(_displayMode, EncodedStringTable.DecodeString(10234))
             Else
                 'Cuando borramos ventas hist puede que se haya reintegrado, y el nº nos lo devuelve el DevolverVenta para poder volver a borrar.

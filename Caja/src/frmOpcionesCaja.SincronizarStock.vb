@@ -19,7 +19,6 @@ Partial Public Class frmOpcionesCaja
         End If
         Dim r As OleDbDataReader = Nothing
         Try
-            Dim Correcto2 As Boolean = True
             where = My.Resources.IdCliente
 
             RefreshStockLocal(idcliente)
@@ -58,7 +57,6 @@ Partial Public Class frmOpcionesCaja
         Dim where As String = ""
         Dim sql As String
         Dim r As OleDbDataReader
-        Dim encontrado As Boolean = False
         where = My.Resources.CamposStock
         sql = My.Resources.SELECT_ + where + My.Resources.FROMStockWHEREIdCliente + idCliente.ToString
         If Lookup.AppState.Database.idCliente > 0 Then

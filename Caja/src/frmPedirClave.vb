@@ -72,7 +72,7 @@ Public Class frmPedirClave
             Else
                 numClavesIncorrectas = numClavesIncorrectas + 1
                 If numClavesIncorrectas < AppState.redimensionarFormulario.num_intentos_mal_clave Then
-                    Dim resp = MsgBox("Clave incorrecta", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
+                    MsgBox("Clave incorrecta", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
                 Else
                     DialogResult = Windows.Forms.DialogResult.No
                     Me.Close()
@@ -120,7 +120,7 @@ Public Class frmPedirClave
         lblEmpSeleccionado.Text = If(String.IsNullOrEmpty(empleado.Apellidos), empleado.Nombre, empleado.Nombre & " " & empleado.Apellidos.Substring(0, 1) & ".")
         lblEmpSeleccionado.Tag = empleado
         txtClaveEmpleado.Tag = empleado.Clave
-        Dim resultado As Boolean = txtClaveEmpleado.Focus()
+        txtClaveEmpleado.Focus()
     End Sub
 
     Private Sub txtClave_keypress(sender As Object, e As KeyPressEventArgs) Handles txtClave.KeyPress, txtClaveEmpleado.KeyPress

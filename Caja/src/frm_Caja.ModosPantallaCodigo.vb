@@ -153,7 +153,7 @@ Partial Public Class frm_Caja
                 _gridBindingSource.RemoveFilter()
                 Dim nElementos As Integer = LoadItemsByCode(txtCod.Text.Trim())
             ElseIf txtCod.Text.Length > 16 Then
-                Dim filtrado10 As Integer = Filtrar_DataGridView(txtCod.Text.Trim(), ArticulosBD.campoNomArticulo, gridItems)
+                Filtrar_DataGridView(txtCod.Text.Trim(), ArticulosBD.campoNomArticulo, gridItems)
             End If
 
             ' The list only drops down while the text is longer than 13 characters.

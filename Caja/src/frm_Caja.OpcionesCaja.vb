@@ -120,7 +120,7 @@ Partial Public Class frm_Caja
                 Dim tipo As String = "Venta"
                 If formOpciones.esBoleta = True Then tipo = "Boleta"
                 Dim formAbono As Object = FormularioVentas("frmAbono", AppState.Database, AppState.ID_CAJA, idv, AppState.ItemLookup.obtenerCodClienteVentaCerrada(AppState.Database, idv, formOpciones.esBoleta), tipo, AppState.LatinCodPais)
-                Dim resul As DialogResult = formAbono.ShowDialog()
+                formAbono.ShowDialog()
                 formAbono.Dispose()
                 ' The screen is cleared whatever the part-payment dialog returns.
                 LimpiarPantalla()

@@ -251,7 +251,7 @@ Partial Public Class frm_Caja
         AppState.Database.GrabacionBD("Update devolucion set tiva=null")
 
         'grabar que tipo de documento se va generar(tickets, facturas)
-        Dim resultado As Integer = AppState.Database.GrabacionBD("Update devolucion set id_tipoventa='" & CStr(slTipoVenta.Value) & "'")
+        AppState.Database.GrabacionBD("Update devolucion set id_tipoventa='" & CStr(slTipoVenta.Value) & "'")
 
         cmdTarjetaRegalo.Visible = False
 

@@ -60,7 +60,7 @@ Partial Public Class frm_Caja
                 Me.txtPrecio_KeyPress(Me.txtPrecio, New KeyPressEventArgs(Convert.ToChar(13)))
             Else
                 Me.txtPeso.Text = ""
-                Dim b = Me.txtPeso.Focus()
+                Me.txtPeso.Focus()
             End If
 
 
@@ -141,7 +141,7 @@ Partial Public Class frm_Caja
 
     Private Sub FocusCodeIfSelected(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If CurrentMode = "Cod:" Then
-            Dim b = Me.txtCod.Focus()
+            Me.txtCod.Focus()
         End If
     End Sub
     Private Sub RouteKeyPress(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAceptarNum.Click
@@ -196,8 +196,8 @@ Partial Public Class frm_Caja
 
         ' Deleting both mode keys before inserting keeps a single row. The key name itself records
         ' the chosen mode.
-        Dim iAfectados = Database.Delete_BD_Local("C_ConfiguracionCampos", "sTabla IN ('PedirPrecioKilo', 'PedirPrecioTotal')")
-        Dim iCreados = Database.Insert_BD_Local("C_ConfiguracionCampos", "(sTabla, sNombreCampo, sValorCampo) VALUES ('" & sTipo & "', '" & sTipo & "', '" & valor & "')", "")
+        Database.Delete_BD_Local("C_ConfiguracionCampos", "sTabla IN ('PedirPrecioKilo', 'PedirPrecioTotal')")
+        Database.Insert_BD_Local("C_ConfiguracionCampos", "(sTabla, sNombreCampo, sValorCampo) VALUES ('" & sTipo & "', '" & sTipo & "', '" & valor & "')", "")
 
 
     End Sub
