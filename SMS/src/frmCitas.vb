@@ -331,7 +331,7 @@ Public Class frmCitas
             Dim soloDado As String = App.ResourceStrings.ReadString(7955)
 
             Dim sql2 As String = App.ResourceStrings.ReadString(7994) & ccod_citas
-            Dim rs2 As Integer = bd.Update_BD_Local(App.ResourceStrings.ReadString(8017), soloDado, sql2)
+            bd.Update_BD_Local(App.ResourceStrings.ReadString(8017), soloDado, sql2)
 
         End If
     End Sub

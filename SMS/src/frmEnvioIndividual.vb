@@ -210,7 +210,7 @@ Public Class frmEnvioIndividual
         txtTelefono.Focus()
       End If
     Else
-      Dim r As MsgBoxResult = MsgBox("Debe contener un remitente", vbInformation, "Datos incompletos")
+      MsgBox("Debe contener un remitente", vbInformation, "Datos incompletos")
       txtRemitente.Focus()
     End If
     Return retorno

@@ -280,7 +280,7 @@ Public Class frmListaClientesPromos
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If DatabaseHelpers.IsServerReachable() Then
-            Dim webPage As Process = Process.Start("landing_estadisticas_promo.html")
+            Process.Start("landing_estadisticas_promo.html")
         Else
             MsgBox("La plataforma de envio los informes no esta activa." + Chr(13) +
                         "Para poder acceder a los informes necesita poner en contacto con el administrador para activar el servicio." +
@@ -391,7 +391,7 @@ Public Class frmListaClientesPromos
         ' "sms_Promos" becomes promos.pdf. If the file is missing, nothing happens.
         If IO.File.Exists(Application.StartupPath & "\ayudas\" + LCase(Replace(NOM_AYUDA, "sms_", "")) & ".pdf") Then
 
-            Dim streamprocess As System.Diagnostics.Process = System.Diagnostics.Process.Start(Application.StartupPath & "\ayudas\" + LCase(Replace(NOM_AYUDA, "sms_", "")) & ".pdf")
+            System.Diagnostics.Process.Start(Application.StartupPath & "\ayudas\" + LCase(Replace(NOM_AYUDA, "sms_", "")) & ".pdf")
         End If
         Exit Sub
 

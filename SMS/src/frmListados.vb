@@ -80,7 +80,7 @@ Public Class frmListados
                                 & Format(mcHasta.SelectionEnd, pValFecha) & "')) order by fecha,Hora desc"
         Dim DataAdapter As New OleDbDataAdapter(strSql, p_ConexionBD.conexion)
         Dim i As New DataSet
-        Dim intRecords As Integer = DataAdapter.Fill(i, "historicos_mensajes_sms")
+        DataAdapter.Fill(i, "historicos_mensajes_sms")
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         ' The grid shows the readable status from the hidden cod_estado column, and an empty or
         ' "#" recipient becomes PUB_textoVacio.
@@ -108,7 +108,7 @@ Public Class frmListados
 
         Dim DataAdapter As New OleDbDataAdapter(strSql, p_ConexionBD.conexion)
         Dim i As New DataSet
-        Dim intRecords As Integer = DataAdapter.Fill(i, "historicos_mensajes_sms")
+        DataAdapter.Fill(i, "historicos_mensajes_sms")
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
@@ -131,7 +131,7 @@ Public Class frmListados
         & ") ORDER BY fecha desc, hora desc"
         Dim DataAdapter As New OleDbDataAdapter(strSql, p_ConexionBD.conexion)
         Dim i As New DataSet
-        Dim intRecords As Integer = DataAdapter.Fill(i, "historicos_mensajes_sms")
+        DataAdapter.Fill(i, "historicos_mensajes_sms")
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)

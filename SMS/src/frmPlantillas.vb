@@ -146,7 +146,7 @@ Public Class frmPlantillas
         Dim eliminando As Boolean = lblEliminar.Visible
         If lblEliminar.Visible = True Then
             'ELIMINAR
-            Dim res As Integer = bd.Delete_BD_Local("plantillas", "numero=" & numPlantilla)
+            bd.Delete_BD_Local("plantillas", "numero=" & numPlantilla)
         Else
             ' A value of -1 means a new record. inicializarEdicion sets it, and a grid click
             ' replaces it with the row's numero.
@@ -156,14 +156,14 @@ Public Class frmPlantillas
                 ' the quoted SQL literal early. The name gets only the single-quote substitution.
                 Dim stconsulta As String = "INSERT INTO plantillas(numero,texto,idioma,nombre) VALUES(" & autoNum & ",'" & txtTexto.Text.Replace("""", "´").Replace("'", "`") & "','" & idEdicion & "','" & txtNombre.Text.Replace("'", "`") & "')"
 
-                Dim result As Integer = bd.GrabacionBD(stconsulta)
+                bd.GrabacionBD(stconsulta)
             Else
                 ''EDITAR ACTIVIDAD
                 Dim stconsulta As String = "UPDATE plantillas SET texto='" & txtTexto.Text.Replace("""", "´").Replace("'", "`") & "'"
                 stconsulta &= ",nombre='" & txtNombre.Text.Replace("'", "`") & "'"
 
                 Dim condicion As String = "numero=" & numPlantilla
-                Dim resultado As Integer = bd.Update_BD_Local("plantillas", stconsulta, condicion)
+                bd.Update_BD_Local("plantillas", stconsulta, condicion)
             End If
 
 

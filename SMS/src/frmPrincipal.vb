@@ -255,7 +255,7 @@ Public Class frmPrincipal
         Dim _sz As Size = fr_menu.Size
         _sz.Height = frHijo.Height - fr_menu.Top
         Dim frm As frmEnvioIndividual = frmEnvioIndividual.Instance(_bd, _ut, _loc, _sz, -1, "")
-        Dim dr As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
 
     End Sub
 
@@ -282,7 +282,7 @@ Public Class frmPrincipal
 
         Dim frm As frmListaClientesPromos = frmListaClientesPromos.Instance(_bd, _ut, cmdCumples.Text, _datos, cmdCumples.Text)
 
-        Dim dr As DialogResult = frm.ShowDialog
+        frm.ShowDialog
     End Sub
 
 
@@ -291,9 +291,9 @@ Public Class frmPrincipal
         Dim _datos As New DataSet
         Dim strSQL As String = "SELECT na AS Nombre, apellido1 AS Apellido1,telef AS Telefono FROM sms_deudas "
         Dim da As New OleDbDataAdapter(strSQL, _bd.conexion)
-        Dim nc = da.Fill(_datos, "sms_deudas")
+        da.Fill(_datos, "sms_deudas")
         Dim frmC As frmListaClientesPromos = New frmListaClientesPromos(_bd, _ut, cmdDeudas.Text, _datos, cmdDeudas.Text)
-        Dim dr As DialogResult = frmC.ShowDialog
+        frmC.ShowDialog
         frmC.Dispose()
     End Sub
 
@@ -305,7 +305,7 @@ Public Class frmPrincipal
         ' "dd.MM.yyyy HH-mm-ss" for trenes and bowling connections.
         Dim strSQL As String = "SELECT * FROM sms_bonos WHERE fval BETWEEN #" & Format(Date.Now, _Convertir) & "# AND #" & Format(Date.Now.AddDays(30), _Convertir) & "# "
         Dim da As New OleDbDataAdapter(strSQL, _bd.conexion)
-        Dim nc = da.Fill(_datos, "sms_deudas")
+        da.Fill(_datos, "sms_deudas")
         Dim frm As New frmListaClientesPromos(_bd, _ut, cmdCadBonos.Text, _datos, cmdCadBonos.Text)
         frm.ShowDialog()
         frm.Dispose()
@@ -316,9 +316,9 @@ Public Class frmPrincipal
         Dim _datos As New DataSet
         Dim strSQL As String = "SELECT * FROM sms_generica"
         Dim da As New OleDbDataAdapter(strSQL, _bd.conexion)
-        Dim nc = da.Fill(_datos, "sms_deudas")
+        da.Fill(_datos, "sms_deudas")
         Dim frmC As frmListaClientesPromos = New frmListaClientesPromos(_bd, _ut, cmdGenericos.Text, _datos, cmdGenericos.Text)
-        Dim dr As DialogResult = frmC.ShowDialog
+        frmC.ShowDialog
         frmC.Dispose()
     End Sub
 

@@ -125,8 +125,8 @@ Public Class frmPromociones
             _recS = myDataAdapter.Fill(myDataSet, "Cliente")
             LlamarFormularioPromo(lblCodPostal.Text, myDataSet, Me.lblCodPostal.Text)
         Else
-            Dim cdi As MsgBoxResult = MsgBox("Debes introducir un código postal.", MsgBoxStyle.Information, "Error código postal")
-            Dim Bfoco As Boolean = Me.txtCodPostal.Focus()
+            MsgBox("Debes introducir un código postal.", MsgBoxStyle.Information, "Error código postal")
+            Me.txtCodPostal.Focus()
         End If
 
     End Sub
@@ -135,7 +135,7 @@ Public Class frmPromociones
         Dim f_promoClientesEnvioSMS As New frmListaClientesPromos(c_bd, c_ut, cadTitulo, dts, cadTituloOriginal)
 
         ' This is modal, so this screen waits until the customer list is closed.
-        Dim cdr As DialogResult = f_promoClientesEnvioSMS.ShowDialog()
+        f_promoClientesEnvioSMS.ShowDialog()
         f_promoClientesEnvioSMS.Dispose()
 
     End Sub
@@ -144,7 +144,7 @@ Public Class frmPromociones
         Dim _recS As Integer
         If Me.txtConsumoDesde.Text.Length = 0 And Me.txtConsumoHasta.Text.Length = 0 Then
             MsgBox("Debes completar algún texto en Cantidad de consumo.", MsgBoxStyle.Information, "Cantidad consumida")
-            Dim bfoco As Boolean = txtConsumoDesde.Focus()
+            txtConsumoDesde.Focus()
         Else
             ' The Euros range is inclusive at both ends and limited to rows updated in the last
             ' year. For example, 100 and 500 match 100 <= Euros <= 500; an empty box leaves that end
@@ -200,11 +200,11 @@ Public Class frmPromociones
             Dim strSql As String = "SELECT * FROM Cliente WHERE Cliente.Fecha_Actualizacion <=#" + Format(DateTime.Now.AddMonths(-CInt(Me.txtVisitas.Text)), Me.Formato_Fecha) + "# AND DNI NOT IN(Nombre, "" "")" + "order by DNI"
             Dim myDataAdapter As New OleDbDataAdapter(strSql, c_bd.conexion)
             Dim myDataSet As New DataSet
-            Dim _recS As Integer = myDataAdapter.Fill(myDataSet, "Cliente")
+            myDataAdapter.Fill(myDataSet, "Cliente")
             LlamarFormularioPromo(Me.lblVisitas.Text + ": " + txtVisitas.Text + " meses", myDataSet, Me.lblVisitas.Text)
         Else
-            Dim cdi As MsgBoxResult = MsgBox("Debes introducir el número de meses", MsgBoxStyle.Information, "Error meses")
-            Dim Bfoco As Boolean = Me.txtVisitas.Focus()
+            MsgBox("Debes introducir el número de meses", MsgBoxStyle.Information, "Error meses")
+            Me.txtVisitas.Focus()
         End If
     End Sub
 
@@ -220,7 +220,7 @@ Public Class frmPromociones
             myDataAdapter.Fill(myDataSet, "Cliente")
             LlamarFormularioPromo(Me.lblCompras.Text + ": " + txtCompras.Text, myDataSet, Me.lblCompras.Text)
         Else
-            Dim cdi As MsgBoxResult = MsgBox("Debes introducir algún valor.", MsgBoxStyle.Information, "Error Compras")
+            MsgBox("Debes introducir algún valor.", MsgBoxStyle.Information, "Error Compras")
             txtCompras.Focus()
         End If
 

@@ -168,7 +168,7 @@ Module DatabaseHelpers
         ' Every text field passes through EscaparSql. The date and time use the current culture's
         ' short formats. PtRecuent is stored as -1 for true and 0 for false.
         Dim Query As String = "Insert Into ENVIOS_FALLIDOS values(" & idUnicoSMS & ResourceStrings.ReadString(7540) & idEnvio & ResourceStrings.ReadString(16369) & EscaparSql(tipo) & ResourceStrings.ReadString(16384) & EscaparSql(telefono) & ResourceStrings.ReadString(16384) & System.DateTime.Now.ToShortDateString & ResourceStrings.ReadString(16384) & System.DateTime.Now.ToShortTimeString & ResourceStrings.ReadString(31465) & EscaparSql(idCliente) & ResourceStrings.ReadString(16369) & EscaparSql(mensaje) & ResourceStrings.ReadString(31465) & EscaparSql(db) & ResourceStrings.ReadString(16369) & EscaparSql(referencia.Replace(Chr(213) & Chr(200), " ")) & ResourceStrings.ReadString(31465) & EscaparSql(Text) & ResourceStrings.ReadString(7540) & IIf(PtRecuent, -1, 0) & ResourceStrings.ReadString(31472)
-        Dim r As Integer = bd.GrabacionBD(Query)
+        bd.GrabacionBD(Query)
 
     End Sub
 
@@ -252,7 +252,7 @@ Module DatabaseHelpers
         Dim consulta As String = "SELECT * FROM COMUNIDADES ORDER BY IDCOMUNI DESC"
         Dim adaptador As New OleDbDataAdapter(consulta, conexion)
         Dim datos As New DataSet
-        Dim C4 As Integer = adaptador.Fill(datos, "COMUNIDADES")
+        adaptador.Fill(datos, "COMUNIDADES")
 
         ' An empty result leaves the grid's current DataSource unchanged.
         If datos.Tables("COMUNIDADES").Rows.Count > 0 Then
@@ -269,7 +269,7 @@ Module DatabaseHelpers
             ' and both 12 January and 2 November give CPOSTAL112.
             Query = "SELECT VALOR FROM CONTADOR WHERE IDENT= 'CPOSTAL" & Date.Now.Month & "" & Date.Now.Day & "'"
             Dim adaptador As New OleDbDataAdapter(Query, bd.conexion)
-            Dim cont As Integer = adaptador.Fill(DSdatos, "CONTADOR")
+            adaptador.Fill(DSdatos, "CONTADOR")
             GetDailyDataSet = DSdatos
 
         Catch ex As Exception
