@@ -43,7 +43,7 @@ Partial Public Class frmOpcionesCaja
                     texto = texto & EncodedStringTable.DecodeString(22656) & IIf(IsDBNull(dr(EncodedStringTable.DecodeString(22691))), dr(EncodedStringTable.DecodeString(22118)), dr(EncodedStringTable.DecodeString(22691))) & EncodedStringTable.DecodeString(3434)
                     texto = texto & EncodedStringTable.DecodeString(22724) & DateTime.Now.ToString(EncodedStringTable.DecodeString(22749)) & EncodedStringTable.DecodeString(3434)
                     AppState.Database.Insert_BD_Local(EncodedStringTable.DecodeString(22770), texto, "")
-                    AppState.Database.GenerarIncidencia(EncodedStringTable.DecodeString(22827), EncodedStringTable.DecodeString(22868) & _cajaInfo.codigo, "", "", CajaHelpers.Constants.GetInt(17764), _cajaInfo.codigo, EncodedStringTable.DecodeString(22897) & id & EncodedStringTable.DecodeString(22926) & dr(EncodedStringTable.DecodeString(8819)))
+                    AppState.Database.GenerarIncidencia(EncodedStringTable.DecodeString(22827), EncodedStringTable.DecodeString(22868) & _empleado.codigo, "", "", CajaHelpers.Constants.GetInt(17764), _empleado.codigo, EncodedStringTable.DecodeString(22897) & id & EncodedStringTable.DecodeString(22926) & dr(EncodedStringTable.DecodeString(8819)))
                 End If
                 Finally
                 dr.Close()

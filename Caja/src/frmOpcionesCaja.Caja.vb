@@ -81,7 +81,7 @@ Partial Public Class frmOpcionesCaja
 
     ''' <summary>Another customer for the sale (the till shows their notes).</summary>
     Private Sub cmdObservaciones_Click(sender As Object, e As EventArgs) Handles cmdObservaciones.Click
-        Dim dlg As New frmSelClienteFactura(Location, Size, _cajaInfo)
+        Dim dlg As New frmSelClienteFactura(Location, Size, _empleado)
         If dlg.ShowDialog() <> DialogResult.OK Then Return
         ClienteMostrar = dlg.iClienteSel.Codigo
         Accion = "cambiarCliente"

@@ -133,7 +133,7 @@ Partial Public Class frmOpcionesCaja
             Else
                 'Cuando borramos ventas hist puede que se haya reintegrado, y el nº nos lo devuelve el DevolverVenta para poder volver a borrar.
                 AppState.ItemLookup.DevolverVenta(AppState.Database, frmVentasCerradas.Valor, idVenta, TipoVentas)
-                AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, idVenta, AppState.ModoHistoricoBoleta, esBoleta, CLng(_cajaInfo.codigo))
+                AppState.ItemLookup.BorrarVentaTemporal(AppState.Database, idVenta, AppState.ModoHistoricoBoleta, esBoleta, CLng(_empleado.codigo))
             End If
             ' Shown after either branch once a sale has been picked.
             MsgBox("SE HA BORRADO LA VENTA:" & CStr(frmVentasCerradas.Valor), CType(CajaHelpers.Constants.GetInt(17636), MsgBoxStyle), "Borrado de la venta.")

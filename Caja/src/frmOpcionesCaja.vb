@@ -8,7 +8,7 @@ Imports System.Windows.Forms.ToolTip
 Partial Public Class frmOpcionesCaja
     Inherits System.Windows.Forms.Form
 
-    Dim _cajaInfo As CajaHelpers.AppState.CajaInfo
+    Dim _empleado As CajaHelpers.AppState.CajaInfo
 
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
@@ -86,7 +86,7 @@ Partial Public Class frmOpcionesCaja
         ' emp is converted to CajaInfo at run time, so a value of another type throws here, after
         ' the form is already built. Until this line the field is unset, so nothing run during
         ' InitializeComponent can rely on it.
-        _cajaInfo = emp
+        _empleado = emp
         Me.Text = lblTitulo.Text
     End Sub
 #End Region
