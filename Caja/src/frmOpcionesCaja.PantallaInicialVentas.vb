@@ -127,9 +127,9 @@ Partial Public Class frmOpcionesCaja
             ' the dialog.
             If AppState.DefaultSaleType = EncodedStringTable.DecodeString(10234) Then
                 ' CInt throws if Valor does not fit in an Integer.
-                _displayMode = CInt(frmVentasCerradas.Valor)
-                SyncCajaOption(_displayMode, EncodedStringTable.DecodeString(10234))
-                ApplyAction(_displayMode, EncodedStringTable.DecodeString(10234))
+                _ventaElegida = CInt(frmVentasCerradas.Valor)
+                SyncCajaOption(_ventaElegida, EncodedStringTable.DecodeString(10234))
+                ApplyAction(_ventaElegida, EncodedStringTable.DecodeString(10234))
             Else
                 'Cuando borramos ventas hist puede que se haya reintegrado, y el nº nos lo devuelve el DevolverVenta para poder volver a borrar.
                 AppState.ItemLookup.DevolverVenta(AppState.Database, frmVentasCerradas.Valor, idVenta, TipoVentas)

@@ -65,7 +65,7 @@ Partial Public Class frmOpcionesCaja
     ''' </summary>
     Dim _initialized As Boolean = CajaHelpers.Constants.GetInt(18080) <> 0
     Dim _cajaCodigo As Integer
-    Dim _displayMode As Integer
+    Dim _ventaElegida As Integer
     Dim _loadComplete As Boolean
     Dim _suppressEvents As Boolean
     Dim _pendingMessage As String = ""
