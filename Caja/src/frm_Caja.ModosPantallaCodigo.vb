@@ -39,7 +39,7 @@ Partial Public Class frm_Caja
 #End Region
 
 #Region "Clásica o tactil"
-    Private Sub OnBarcodeModeClick(sender As Object, e As EventArgs) Handles cmdTactil.Click
+    Private Sub OnTactilModeClick(sender As Object, e As EventArgs) Handles cmdTactil.Click
         AppState.CurrentMode = EncodedStringTable.DecodeString(20286)
         cmdCBarras.BackColor = Color.White
         cmdLista.BackColor = Color.White
@@ -79,7 +79,7 @@ Partial Public Class frm_Caja
         RefreshVisibility(cmdProductos, EventArgsHolder.Args)
     End Sub
 
-    Private Sub OnTactilModeClick(sender As Object, e As EventArgs) Handles cmdCBarras.Click
+    Private Sub OnBarcodeModeClick(sender As Object, e As EventArgs) Handles cmdCBarras.Click
         AppState.CurrentMode = EncodedStringTable.DecodeString(20299)
         cmdCBarras.BackColor = AppState.BarcodeActiveColor
         cmdLista.BackColor = Color.White
