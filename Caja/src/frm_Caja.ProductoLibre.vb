@@ -138,7 +138,7 @@ Partial Public Class frm_Caja
         lblHora.Text = Date.Now.ToShortTimeString
     End Sub
 
-    Private Sub ShowSuppliersFilter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFiltroSecciones.Click
+    Private Sub ShowSectionsFilter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFiltroSecciones.Click
         panelProveedores.Visible = False
         panelSecciones.Visible = True
         cmdFiltroSecciones.BackColor = AppState.ActiveButtonColor
@@ -151,7 +151,7 @@ Partial Public Class frm_Caja
         End If
     End Sub
 
-    Private Sub ShowSectionsFilter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFiltroProveedor.Click
+    Private Sub ShowSuppliersFilter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFiltroProveedor.Click
         panelProveedores.Visible = True
         panelSecciones.Visible = False
         cmdFiltroProveedor.BackColor = AppState.ActiveButtonColor
