@@ -3,7 +3,7 @@ Imports CajaHelpers
 Partial Public Class frmOpcionesCaja
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveBalanceOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBalanza.CheckedChanged
+    Private Sub SaveScaleOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBalanza.CheckedChanged
 
         ' CheckedChanged also fires when code sets the box, so nothing is saved until the form is
         ' ready.

@@ -164,7 +164,7 @@ Partial Public Class frm_Caja
         End If
     End Sub
 
-    Private Sub OnIdleEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCantidad.TextChanged
+    Private Sub txtCantidad_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCantidad.TextChanged
 
     End Sub
     Private Sub OnPricingOptionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optPXKilo.CheckedChanged, optPTotal.CheckedChanged
