@@ -4,7 +4,7 @@ Public Class frmCambioRemitente
     Dim miRedimensionador As New Redimensionar.Redimensionar
     Dim old_size_x As Double
     Dim old_size_y As Double
-    Dim barra As ConexionBD.ConexionBD
+    Dim _conexionBD As ConexionBD.ConexionBD
     Dim colores As Redimensionar.Colorear
     Dim _utilidades As Utilidades.Utilidades1
     Private Shared _instance As frmCambioRemitente
@@ -26,16 +26,16 @@ Public Class frmCambioRemitente
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD,
                    ByVal _ut As Utilidades.Utilidades1,
                    ByVal posicion As Point, ByVal tamaño As Size)
-        Me.barra = _bd
+        Me._conexionBD = _bd
         Me._utilidades = _ut
-        ' Store both dependencies before this call, because lanzarPrincipal reads barra and
+        ' Store both dependencies before this call, because lanzarPrincipal reads _conexionBD and
         ' _utilidades to build the colouring.
         lanzarPrincipal(posicion, tamaño)
     End Sub
 
     Public Sub lanzarPrincipal(ByVal posicion As Point, ByVal tamaño As Size)
         InitializeComponent()
-        colores = New Redimensionar.Colorear(barra.conexion, _utilidades.disco_num, _utilidades.proc)
+        colores = New Redimensionar.Colorear(_conexionBD.conexion, _utilidades.disco_num, _utilidades.proc)
         colores.ColorearFormulario(Me)
         miRedimensionador = New Redimensionar.Redimensionar
         'Aquí redimensionamos.
@@ -72,12 +72,12 @@ Public Class frmCambioRemitente
         Dim consulta As String = "RemitenteCliente='" & txtNuevoRemitente.Text.Replace("'", "''") & "'"
         consulta = consulta + ", TamanioRemitente='" & txtTelefono.Text.Length & "'"
         consulta = consulta + ", Telefono='" & txtTelefono.Text.Replace("'", "''") & "'"
-        barra.Update_BD_Local("ConfigRemitente", consulta, "")
+        _conexionBD.Update_BD_Local("ConfigRemitente", consulta, "")
         _instance = Nothing
         Me.Close()
     End Sub
     Private Sub cargaInicial()
-        Dim datael = barra.ConsultaBD_DataTableReader("SELECT * FROM ConfigRemitente")
+        Dim datael = _conexionBD.ConsultaBD_DataTableReader("SELECT * FROM ConfigRemitente")
         If (datael.Read) Then
             ' A null column shows as an empty box. Only the first row is read, and an empty table
             ' leaves both boxes blank.
