@@ -85,7 +85,7 @@ Public Class frmPromociones
 
     End Sub
 
-    Private Sub NOSE(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPromociones_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim consCaracteres As DataTableReader = c_bd.ConsultaBD_DataTableReader("SELECT * from Tabla_Propiedades")
 
