@@ -285,7 +285,7 @@ Public Class frmCitas
         ' colours are reset.
         If ccfrmConfirmarEnvio.ShowDialog() = DialogResult.OK Then
 
-            ccDatos_SMS_LISTA_Click(rowAgre.Cells(App.ResourceStrings.ReadString(5161)).Value, rowAgre.Cells(App.ResourceStrings.ReadString(7687)).Value,
+            EnviarSMSCita(rowAgre.Cells(App.ResourceStrings.ReadString(5161)).Value, rowAgre.Cells(App.ResourceStrings.ReadString(7687)).Value,
                                         textoSMS, rowAgre.Cells(App.ResourceStrings.ReadString(5308)).Value)
             App.DatabaseHelpers.SaveSequenceState(bd)
 
@@ -295,7 +295,7 @@ Public Class frmCitas
 
     End Sub
 
-    Private Sub ccDatos_SMS_LISTA_Click(ctelf As String, ccod_cliente As Long, textoSMS As String, ccod_citas As Long)
+    Private Sub EnviarSMSCita(ctelf As String, ccod_cliente As Long, textoSMS As String, ccod_citas As Long)
         Dim auxFrase As String = ""
         Dim auxResultado As String = ""
         Dim auxcoderror As String = ""
@@ -463,7 +463,7 @@ Public Class frmCitas
                     Dim textoSMS As String = CrearMensaje(fechaCita, horaCita, motivoCita)
 
                     'Añadimos el mensaje a la tabla:
-                    ccDatos_SMS_LISTA_Click(CStr(.Cells(App.ResourceStrings.ReadString(5161)).Value), CLng(.Cells(App.ResourceStrings.ReadString(5340)).Value), textoSMS, CLng(.Cells(App.ResourceStrings.ReadString(5308)).Value))
+                    EnviarSMSCita(CStr(.Cells(App.ResourceStrings.ReadString(5161)).Value), CLng(.Cells(App.ResourceStrings.ReadString(5340)).Value), textoSMS, CLng(.Cells(App.ResourceStrings.ReadString(5308)).Value))
                 End If
             End With
         Next
