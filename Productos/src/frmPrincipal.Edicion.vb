@@ -339,7 +339,7 @@ Partial Public Class frmPrincipal
             cmdOtrosProveedores.Visible = Not SeEstaModificando
             cmdNuevoCodigo.Visible = Not SeEstaModificando
             cmdCopiarProducto.Visible = Not SeEstaModificando
-            If Me._componentsEnabled Then cmdComponentes.Visible = Not SeEstaModificando
+            If Me._esElaborado Then cmdComponentes.Visible = Not SeEstaModificando
 
             frOkCancel.Visible = SeEstaModificando
         End If

@@ -47,7 +47,7 @@ Partial Public Class frmPrincipal
             sentencia = sentencia & "Columna@" & txtColumna.Text.Replace("'", "") & ";"
             sentencia = sentencia & "Fila@" & txtFila.Text.Replace("'", "") & ";"
             sentencia = sentencia & "Serie@" & txtSerie.Text.Replace("'", "") & ";"
-            sentencia = sentencia & "Bien_Servicio@" & _componentsEnabled & ";"
+            sentencia = sentencia & "Bien_Servicio@" & _esElaborado & ";"
 
             If picImagenTPV.Tag <> "" Then
                 'Si se va a grabar alguna imagen, la copiamos a la carpeta de la aplicación
@@ -114,7 +114,7 @@ Partial Public Class frmPrincipal
             lblDescClonar.Visible = False
 
             ' When the components flag is on, the components screen opens right after saving.
-            If _componentsEnabled Then
+            If _esElaborado Then
                 cmdComponentes.PerformClick()
             End If
 

@@ -19,7 +19,7 @@ Partial Public Class frmPrincipal
     Dim _closeOnSave As Boolean = False
     Dim _appMode As String = "2010"
     Dim _hasPermission As Boolean = False
-    Dim _componentsEnabled As Boolean = False
+    Dim _esElaborado As Boolean = False
 
     Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         _instance = Nothing
@@ -30,7 +30,7 @@ Partial Public Class frmPrincipal
         _utilities = _ut
         _closeOnSave = _vieneCaja
         _employeePermissions = _empAcceso
-        _componentsEnabled = _EsProductoElaborado
+        _esElaborado = _EsProductoElaborado
         ConfigureForm()
     End Sub
 
@@ -60,7 +60,7 @@ Partial Public Class frmPrincipal
             ' with a 120 px panel becomes 380 px.
             Me.gridProductos.Height -= Me.panelCR.Height 'Hago más pequeña la rejilla del artículo para que se vea completa porque no cabe
         End If
-        If _componentsEnabled Then
+        If _esElaborado Then
             Me.lblTitulo.Text = "Recetas / Elaborados"
             Me.Label8.Text = "Recetas a confeccionar"
         End If
@@ -190,7 +190,7 @@ Partial Public Class frmPrincipal
         optUnidades.Checked = True
         chkActivo.Checked = True
         chkElaborado.Checked = False
-        cmdComponentes.Visible = _componentsEnabled
+        cmdComponentes.Visible = _esElaborado
         codigo = -1
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class frmPrincipal
         ' Concatenating a Boolean puts True or False into the SQL text, so products and recipes
         ' are listed apart.
         Dim consulta As String = "select  * " +
-            " from productos_familias where elaborado=" & Me._componentsEnabled
+            " from productos_familias where elaborado=" & Me._esElaborado
 
         If _dbConnection.idCliente > -1 Then
             consulta += " and idcliente=" & _dbConnection.idCliente
@@ -273,7 +273,7 @@ Partial Public Class frmPrincipal
     Private Sub LoadProductsFiltered(cadena_like As String)
         ' Quotes are doubled so typed text stays inside the literal. Any % or _ the user types
         ' still acts as a LIKE wildcard.
-        Dim consulta As String = "select idfamilia, nombre, idproveedor, aplicardescuento, margen, activo, boton, padre, consumicion , codigobarras, email, existenciasminimas from productos_familias where nombre like '%" & Replace(cadena_like, "'", "''") & "%' and elaborado=" & Me._componentsEnabled
+        Dim consulta As String = "select idfamilia, nombre, idproveedor, aplicardescuento, margen, activo, boton, padre, consumicion , codigobarras, email, existenciasminimas from productos_familias where nombre like '%" & Replace(cadena_like, "'", "''") & "%' and elaborado=" & Me._esElaborado
 
         If _dbConnection.idCliente > -1 Then
             consulta += PooledStringReader.ReadPooledString(5715) & _dbConnection.idCliente & PooledStringReader.ReadPooledString(5768) & _dbConnection.idCliente
