@@ -5,7 +5,7 @@ Imports Comprobaciones
 Partial Public Class frmPagosPendientes
     Inherits System.Windows.Forms.Form
 
-    Private _connectionKind As String
+    Private _formatoFecha As String
     Private _conexionBD As ConexionBD.ConexionBD
     Private _codeValue As Long
 
@@ -119,9 +119,8 @@ Partial Public Class frmPagosPendientes
     Private Sub SavePayment(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
 
         Dim idPrepedido As Long = gridHistorico.CurrentRow.Cells("Pan_Con_idPREPEDIDO").Value
-        ' _connectionKind is used as the date format string, and the result goes between # marks
-        ' as a date literal in the SQL.
-        Dim fechapa As String = Me.dtpFecha.Value.ToString(_connectionKind)
+        ' The result goes between # marks as a date literal in the SQL.
+        Dim fechapa As String = Me.dtpFecha.Value.ToString(_formatoFecha)
         Dim importe As Double
         ' The amount is parsed with the invariant culture, so only a dot works as the decimal
         ' separator; unparsable text leaves without saving or any message.
