@@ -41,7 +41,7 @@ Partial Public Class frmPagosPendientes
     End Sub
 
     Private Sub OnFormLoad(sender As System.Object, e As System.EventArgs)
-        _codeValue = LoadRemesaNumber()
+        _numRemesa = LoadRemesaNumber()
 
         ' Must be set before LoadHistory, which reads dtpDesde to build its date range; the
         ' default range starts one month back.

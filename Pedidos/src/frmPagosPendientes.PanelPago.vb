@@ -7,7 +7,7 @@ Partial Public Class frmPagosPendientes
 
     Private _formatoFecha As String
     Private _conexionBD As ConexionBD.ConexionBD
-    Private _codeValue As Long
+    Private _numRemesa As Long
 
     Private Sub LayoutPaymentControls()
 
@@ -135,7 +135,7 @@ Partial Public Class frmPagosPendientes
         c &= importe.ToString(CultureInfo.InvariantCulture) & ", "
         ' Vcto is always stored as 1/1/1990 and Pagado as 0 for a new payment.
         c &= Me.cbBancos.SelectedValue & ", #1/1/1990#, 0, "
-        c &= Me._codeValue & ") "
+        c &= Me._numRemesa & ") "
         Me._conexionBD.GrabacionBD(c)
 
         'actualizamos el grid de prepedidos,

@@ -21,7 +21,7 @@ Partial Public Class frmPagosPendientes
         posImprimir.Y = Me.Top + desplazar + (Me.Height - Me.ClientSize.Height) + fr_botones.Top
 
         Dim f1 As New MostrarReport(posImprimir, fr_botones.Size)
-        f1.ImprimirRemesa(_conexionBD, _codeValue, Date.Now)
+        f1.ImprimirRemesa(_conexionBD, _numRemesa, Date.Now)
     End Sub
 
 
@@ -45,7 +45,7 @@ Partial Public Class frmPagosPendientes
     End Function
 
     Private Sub RefreshRemesaView()
-        lblNumRemesa.Text = _codeValue
+        lblNumRemesa.Text = _numRemesa
         LoadRemesaGrid()
     End Sub
 
@@ -53,7 +53,7 @@ Partial Public Class frmPagosPendientes
         Dim consulta As String = " select idRemesa, FechaRemesa,Entidades.Nombre as Proveedor, FormasPago.Nombre as 'tipo pago',Importe, Entidades.idProveedor " _
                                 & " from (RelPedidosRemesa RRR inner join Remesas on RRR.IdRemesa = Remesas.IdRemesa) inner join Entidades on (RRR.IdProveedor = entidades.idProveedor and RRR.IdTienda = Entidades.idTienda) " _
                                 & " inner join FormasPago on RRR.idTipoPago = FormasPago.idFormaPago and RRR.idTienda = Formaspago.IdTienda " _
-                                & " where RRR.IdRemesa=" & _codeValue
+                                & " where RRR.IdRemesa=" & _numRemesa
 
         ' Zero means no client filter, and the store filter is applied only inside a client
         ' filter.
@@ -88,7 +88,7 @@ Partial Public Class frmPagosPendientes
     End Sub
 
     Private Sub InitializeRemesa(sender As System.Object, e As System.EventArgs) Handles cmdNuevaRemesa.Click
-        _codeValue = Me.IncrementRemesaNumber
+        _numRemesa = Me.IncrementRemesaNumber
         RefreshRemesaView()
     End Sub
 
@@ -143,7 +143,7 @@ Partial Public Class frmPagosPendientes
                 ' history reflect the removal.
                 If dr = DialogResult.OK Then
                     Dim idFormaPago As Long = gridRemesa.CurrentRow.Cells(ConstantesModuloCompras.CAMPO_IDFORMAPAGOREMESA).Value
-                    _conexionBD.Delete_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_RELPEDIDOREMESA, ConstantesModuloCompras.CAMPO_IDPROVEEDOR & " = " & idProveedor & " and " & ConstantesModuloCompras.CAMPO_IDFORMAPAGOREMESA & " = " & idFormaPago & " and " & ConstantesModuloCompras.CAMPO_IDREMESA & " = " & Me._codeValue)
+                    _conexionBD.Delete_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_RELPEDIDOREMESA, ConstantesModuloCompras.CAMPO_IDPROVEEDOR & " = " & idProveedor & " and " & ConstantesModuloCompras.CAMPO_IDFORMAPAGOREMESA & " = " & idFormaPago & " and " & ConstantesModuloCompras.CAMPO_IDREMESA & " = " & Me._numRemesa)
                     RefreshRemesaView()
                     LoadHistory()
 
