@@ -83,7 +83,7 @@ Partial Public Class frmHistorico
         lineas.Columns.Add("PrecioEntrega", GetType(Double))
         lineas.Columns.Add("Num_Entrega", GetType(String))
         lineas.Columns.Add("FechaEntrada", GetType(String))
-        _balance = 0
+        _totalEntregado = 0
         For Each fila As DataRow In lineas.Rows
             Dim llegadas() As DataRow = recibido.Select("cod_producto = " & CLng(fila("cod_producto")))
             fila("Cant_Entrega") = llegadas.Sum(Function(r) CDbl(r("unidades")))
@@ -92,12 +92,12 @@ Partial Public Class frmHistorico
                 fila("Num_Entrega") = String.Join(", ", llegadas.Select(Function(r) CStr(r("cod_pedido"))).Distinct())
                 fila("FechaEntrada") = CDate(llegadas.Last()("fecha")).ToShortDateString
             End If
-            _balance += llegadas.Sum(Function(r) CDbl(If(IsDBNull(r("importe")), 0, r("importe"))))
+            _totalEntregado += llegadas.Sum(Function(r) CDbl(If(IsDBNull(r("importe")), 0, r("importe"))))
         Next
         gridPedido.DataSource = lineas
         lblNomProvDetalles.Text = _initialSupplier.nombre
         txtTotalPedido.Text = FormatNumber(_totalAmount, 2)
-        txtTotalEntrega.Text = FormatNumber(_balance, 2)
+        txtTotalEntrega.Text = FormatNumber(_totalEntregado, 2)
         frEstadoPedido.Left = Panel1.Width
         frEstadoPedido.Visible = True
         frEstadoPedido.BringToFront()

@@ -43,7 +43,7 @@ Partial Public Class frmHistorico
 
 #Region "Propiedades"
     Private _totalAmount As Double
-    Private _balance As Double
+    Private _totalEntregado As Double
     ''' <summary>
     ''' The starting value is read from OrderDispatch.BinaryDataReader when the field is
     ''' initialised, not written as a literal.
