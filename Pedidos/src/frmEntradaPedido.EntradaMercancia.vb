@@ -162,7 +162,7 @@ Partial Public Class frmEntradaPedido
 
     'busca el producto por su código o su código de barras y lo deja listo para recibirlo
     Private Sub compruebaProducto(ByVal codigo As String)
-        _selectedCode = Nothing
+        _codigoProducto = Nothing
         lblNomProducto.Text = ""
         lblCodBarras.Text = ""
         If codigo.Trim.Length = 0 Then Exit Sub
@@ -170,7 +170,7 @@ Partial Public Class frmEntradaPedido
                                     CLng(Val(codigo)), codigo.Trim)
         If dt.Rows.Count = 0 Then Exit Sub
         With dt.Rows(0)
-            _selectedCode = CStr(.Item("Codigo_Cliente"))
+            _codigoProducto = CStr(.Item("Codigo_Cliente"))
             lblNomProducto.Text = If(IsDBNull(.Item("Nombre")), "", CStr(.Item("Nombre")))
             lblCodBarras.Text = If(IsDBNull(.Item("Codigo")), "", CStr(.Item("Codigo")))
             txtCoste.Tag = If(IsDBNull(.Item("Porcentaje_IVA")), 0, .Item("Porcentaje_IVA"))
@@ -202,7 +202,7 @@ Partial Public Class frmEntradaPedido
             MsgBox("Elija primero un pedido o pulse 'Entrada sin pedido'", MsgBoxStyle.Exclamation, "Entrada")
             Exit Sub
         End If
-        If _selectedCode Is Nothing Then
+        If _codigoProducto Is Nothing Then
             MsgBox("No existe ningún producto con ese código", MsgBoxStyle.Exclamation, "Entrada")
             txtCodProducto.Focus()
             Exit Sub
@@ -220,11 +220,11 @@ Partial Public Class frmEntradaPedido
 
         Comando(_connection, "INSERT INTO LineasPedido (Cod_Pedido, Cod_Detalle, cod_producto, nomprod_pedido, descripcion, ubicación, unidades, coste, precio, importe, impuesto) " &
                              "VALUES (?, ?, ?, ?, ?, '', ?, ?, ?, ?, ?)",
-                _entryId, cod_detalle, CLng(_selectedCode), lblNomProducto.Text, lblNomProducto.Text, unidades, coste, precio, Math.Round(unidades * coste, 2), CDbl(txtCoste.Tag)).ExecuteNonQuery()
+                _entryId, cod_detalle, CLng(_codigoProducto), lblNomProducto.Text, lblNomProducto.Text, unidades, coste, precio, Math.Round(unidades * coste, 2), CDbl(txtCoste.Tag)).ExecuteNonQuery()
         Comando(_connection, "UPDATE Producto SET Stock = Stock + ?, Precio_Coste = ?, Precio_Venta = ? WHERE Codigo_Cliente = ?",
-                unidades, coste, precio, CLng(_selectedCode)).ExecuteNonQuery()
+                unidades, coste, precio, CLng(_codigoProducto)).ExecuteNonQuery()
 
-        insertaLineaPedido(cod_detalle, lblNomProducto.Text, "", coste, precio, unidades, _selectedCode)
+        insertaLineaPedido(cod_detalle, lblNomProducto.Text, "", coste, precio, unidades, _codigoProducto)
         SyncOrderTotal()
         frEntrada.Visible = True
         txtCodProducto.Text = ""

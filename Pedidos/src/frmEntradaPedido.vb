@@ -12,7 +12,7 @@ Partial Public Class frmEntradaPedido
     ''' Starts as Nothing, not an empty string, so checks before it is assigned must test for
     ''' Nothing.
     ''' </summary>
-    Private _selectedCode As String
+    Private _codigoProducto As String
     'Creamos una instancia de la clase de conexión
     Private _connection As ConexionBD.ConexionBD
     'Creamos objeto de utilidades
