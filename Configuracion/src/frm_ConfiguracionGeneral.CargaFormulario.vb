@@ -27,7 +27,7 @@ Partial Public Class frm_ConfiguracionGeneral
             picLogoSolver.Visible = 1
         End If
         ' Substring match, unlike the exact "fenixhome" and "fenixam" comparisons below.
-        If _countryCode.Contains("rentetec") = True Then
+        If _version.Contains("rentetec") = True Then
             PicLogoGrati.Location = picLogo.Location
             picLogo.Visible = 0
             picLogoSolver.Visible = 0
@@ -39,11 +39,11 @@ Partial Public Class frm_ConfiguracionGeneral
         cmdYoutube.Visible = 1
         ' The YouTube button takes the help button's position.
         cmdYoutube.Location = cmdAyuda.Location
-        If _countryCode = "fenixhome" Then
+        If _version = "fenixhome" Then
             cmdAyuda.Visible = 0
             cmdYoutube.Visible = 0
         End If
-        If _countryCode = "fenixam" Then
+        If _version = "fenixam" Then
             cmdAyuda.Visible = 0
             cmdYoutube.Visible = 0
         End If

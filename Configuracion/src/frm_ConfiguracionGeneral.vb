@@ -18,7 +18,7 @@ Partial Public Class frm_ConfiguracionGeneral
     ''' This is the default, and the constructor replaces it when the connection string matches one
     ''' of the checks.
     ''' </summary>
-    Private _countryCode As String = App.Resources.StringTable.ReadEncodedString(2709)
+    Private _version As String = App.Resources.StringTable.ReadEncodedString(2709)
     Private _colorScheme As Redimensionar.Colorear
 
     Private _utilities As Utilidades1
@@ -80,12 +80,12 @@ Partial Public Class frm_ConfiguracionGeneral
         ' Only the connection string is upper-cased and Contains is case-sensitive, so a match
         ' needs the looked-up text to be upper case.
         If UCase(_database.conexion.ConnectionString).Contains(App.Resources.StringTable.ReadEncodedString(2734)) Then
-            _countryCode = App.Resources.StringTable.ReadEncodedString(1603)
+            _version = App.Resources.StringTable.ReadEncodedString(1603)
         End If
         ' Both checks always run, so a connection string that matches both leaves the second
-        ' country code in place.
+        ' version in place.
         If UCase(_database.conexion.ConnectionString).Contains(App.Resources.StringTable.ReadEncodedString(2775)) Then
-            _countryCode = App.Resources.StringTable.ReadEncodedString(2822)
+            _version = App.Resources.StringTable.ReadEncodedString(2822)
         End If
 
         CargarIdiomas()
