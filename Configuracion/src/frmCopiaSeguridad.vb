@@ -9,7 +9,7 @@ Public Class frmCopiaSeguridad
     Dim Version As String = App.Resources.StringTable.ReadEncodedString(2709)
     Dim ut As Utilidades1
 
-    Dim idioma As Redimensionar.Colorear
+    Dim colores As Redimensionar.Colorear
 
     Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades1)
         bd = _bd
@@ -30,8 +30,8 @@ Public Class frmCopiaSeguridad
             Version = App.Resources.StringTable.ReadEncodedString(2822)
         End If
         ' Idioma
-        idioma = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
-        idioma.ColorearFormulario(Me)
+        colores = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
+        colores.ColorearFormulario(Me)
 
         ' Cargamos las imagenes de los botones
         CargarImagenes()
@@ -48,7 +48,7 @@ Public Class frmCopiaSeguridad
     End Sub
 
     Private Sub frmCopiaSeguridad_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = idioma.ObtenerColor_Barras
+        Me.BackColor = colores.ObtenerColor_Barras
 
         ' Situamos el frame del login de usuarío
         frInfo.Location = Panel3.Location
