@@ -256,7 +256,7 @@ Partial Public Class frmPrincipal
         SetEditMode(False)
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles cmdCancelar.Click
+    Private Sub CancelEdit(sender As Object, e As EventArgs) Handles cmdCancelar.Click
         ClearFields()
         borrarLineaPedido()
         SetEditMode(False)
@@ -266,7 +266,7 @@ Partial Public Class frmPrincipal
         Me._canModify = _employeePermissions.ObtenerRestriccionModificar(_dbConnection, Me.Name, "cmdNuevo")
     End Sub
 
-    Private Sub HandleFormActivated(sender As Object, e As EventArgs) Handles txtObservaciones.TextChanged, txtCodigo.TextChanged, txtCoste.TextChanged, txtDescripcion.TextChanged, txtImpuesto.TextChanged, txtPrecio.TextChanged, txtStockMinimo.TextChanged, txtStock.TextChanged, txtColumna.TextChanged, txtFila.TextChanged, txtPasillo.TextChanged, txtSerie.TextChanged
+    Private Sub HandleFieldTextChanged(sender As Object, e As EventArgs) Handles txtObservaciones.TextChanged, txtCodigo.TextChanged, txtCoste.TextChanged, txtDescripcion.TextChanged, txtImpuesto.TextChanged, txtPrecio.TextChanged, txtStockMinimo.TextChanged, txtStock.TextChanged, txtColumna.TextChanged, txtFila.TextChanged, txtPasillo.TextChanged, txtSerie.TextChanged
         ' Text changes raised while the form is loading are ignored, so filling the fields does
         ' not switch to edit mode.
         If Me._isLoaded Then

@@ -226,13 +226,13 @@ Partial Public Class frmPrincipal
     End Function
 
 
-    Private Sub ApplyEditStateOnLoad(ByVal sender As Object, ByVal e As EventArgs) Handles optPeso.CheckedChanged
+    Private Sub optPeso_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optPeso.CheckedChanged
         If _isLoaded Then
             SetEditMode(True)
         End If
     End Sub
 
-    Private Sub ApplyEditStateOnChange(ByVal sender As Object, ByVal e As EventArgs) Handles optUnidades.CheckedChanged
+    Private Sub optUnidades_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optUnidades.CheckedChanged
         If _isLoaded Then
             SetEditMode(True)
         End If
