@@ -104,7 +104,7 @@ Partial Public Class frmStockBase
 
     End Sub
 
-    Private Sub OnInventoryAlertClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdComenzarInventario.Click
+    Private Sub cmdComenzarInventario_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdComenzarInventario.Click
 
         Dim Aviso As New frmAvisoInventario
 
