@@ -206,12 +206,12 @@ Partial Public Class frmStockBase
 
         Select Case _currentMode
             Case stockENTRADA
-                OperadorBD = OperadorBD + " + " + CStr(GetInboundTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
-                OperadorBD = OperadorBD + "" + CStr(GetOutboundTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + " + " + CStr(GetPendingOrderTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + "" + CStr(GetReceivedTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
 
             Case stockSALIDA
-                OperadorBD = OperadorBD + " - " + CStr(GetReservedTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
-                OperadorBD = OperadorBD + "" + CStr(GetOutboundTotal(_codigoProducto) - CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + " - " + CStr(GetSoldTotal(_codigoProducto) + CDbl(text_Unidades.Text)) + ", "
+                OperadorBD = OperadorBD + "" + CStr(GetReceivedTotal(_codigoProducto) - CDbl(text_Unidades.Text)) + ", "
             Case stockSALIDA + 1
                 OperadorBD = OperadorBD + "=" + CStr(CDbl(text_Unidades.Text)) + ", "
                 OperadorBD = OperadorBD + "" + CStr(CDbl(text_Unidades.Text)) + ", "

@@ -15,7 +15,7 @@ Partial Public Class frmStockBase
 
 #Region "Funciones públicas"
 
-    Private Function GetInboundTotal(ByVal IDArticulo As Int64) As Double
+    Private Function GetPendingOrderTotal(ByVal IDArticulo As Int64) As Double
         Dim Compras As Double = 0
         Dim Consulta As String
         Dim Resultado As OleDb.OleDbDataReader
@@ -36,7 +36,7 @@ Partial Public Class frmStockBase
 
     End Function
 
-    Private Function GetOutboundTotal(ByVal IDArticulo As Int64) As Double
+    Private Function GetReceivedTotal(ByVal IDArticulo As Int64) As Double
         Dim Recibido As Double = 0
         Dim Consulta As String
         Dim Resultado As OleDb.OleDbDataReader
@@ -54,7 +54,7 @@ Partial Public Class frmStockBase
 
     End Function
 
-    Private Function GetReservedTotal(ByVal IDArticulo As Int64) As Double
+    Private Function GetSoldTotal(ByVal IDArticulo As Int64) As Double
         Dim Ventas As Double = 0
         Dim Consulta As String
         Dim Resultado As OleDb.OleDbDataReader
