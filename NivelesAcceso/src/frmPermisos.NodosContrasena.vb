@@ -9,10 +9,10 @@ Partial Public Class frmPermisos
     End Function
 
     Private Sub OnPermissionNodeChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvPermisos.AfterCheck
-        If _isDirty = False Then
-            _isDirty = True
+        If _marcandoNodos = False Then
+            _marcandoNodos = True
             SetNodeCheckedRecursive(e.Node, e.Node.Checked)
-            _isDirty = False
+            _marcandoNodos = False
         End If
 
         cmdAplicarCambios.Visible = True
@@ -32,15 +32,15 @@ Partial Public Class frmPermisos
     Private Sub OnSelectAllNodesChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Evento de marcar todos los nodos
 
-        If _isDirty = False Then
-            _isDirty = True
+        If _marcandoNodos = False Then
+            _marcandoNodos = True
             For Each nodo As TreeNode In trvPermisos.Nodes()
                 ' Si se marca el nodo, tambien se van a marcar todos los
                 ' nodos hijos que hay debajo
                 nodo.Checked = True
                 SetNodeCheckedRecursive(nodo, True)
             Next
-            _isDirty = False
+            _marcandoNodos = False
         End If
     End Sub
 

@@ -56,7 +56,7 @@ Partial Public Class frmPermisos
     Friend WithEvents cmdYoutube As System.Windows.Forms.Button
 
     Dim _database As ConexionBD.ConexionBD
-    Dim _isDirty As Boolean
+    Dim _marcandoNodos As Boolean
     Dim _userName As String
     Private _hasPermission As Boolean
     Dim _employee As Empleado = Nothing
