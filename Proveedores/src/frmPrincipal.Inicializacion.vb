@@ -12,7 +12,7 @@ Partial Public Class frmPrincipal
    ''' overwrite it.
    ''' </summary>
    Public codigo As Long = EmbeddedBlob.ReadInt32(6880)
-   Private _isSaving As Boolean = EmbeddedBlob.ReadInt32(6884) <> 0
+   Private _cameFromExpenses As Boolean = EmbeddedBlob.ReadInt32(6884) <> 0
    ''' <summary>
    ''' Starts as the same constant that ApplyPanelVisibility tests second. The constructors may
    ''' replace it after checking the connection string.
@@ -21,14 +21,14 @@ Partial Public Class frmPrincipal
 
    ''' <summary>
    ''' Uses the caller's connection, utilities and permissions. The optional flag is stored in
-   ''' _isSaving.
+   ''' _cameFromExpenses.
    ''' </summary>
    Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empleadoAcceso As PermisosEmpleado.PermisosEmpleado, Optional ByVal _vieneDeGastos As Boolean = False)
 
       _database = _bd
       _utilities = _ut
       _employeePermissions = _empleadoAcceso
-      _isSaving = _vieneDeGastos
+      _cameFromExpenses = _vieneDeGastos
 
       ' Llamada necesaria para el Diseñador.
       InitializeComponent()
