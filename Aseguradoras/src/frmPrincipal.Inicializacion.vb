@@ -224,19 +224,19 @@ Partial Public Class frmPrincipal
     Private Sub LoadProviders()
 
         ' borrado=0 keeps only rows not marked deleted.
-        Dim cuenta As String = "SELECT * from Aseguradoras WHERE borrado=0"
+        Dim sql As String = "SELECT * from Aseguradoras WHERE borrado=0"
 
         If _database.idCliente > -1 Then
-            cuenta = cuenta & " AND idCliente=" & _database.idCliente
+            sql = sql & " AND idCliente=" & _database.idCliente
 
             ' The shop filter is added only when a client is set. A tienda without idCliente is
             ' ignored.
             If _database.tienda > -1 Then
-                cuenta = cuenta & " AND tienda=" & _database.tienda
+                sql = sql & " AND tienda=" & _database.tienda
             End If
         End If
 
-        Dim dt As DataTable = _database.ConsultaBD_DataTable(cuenta)
+        Dim dt As DataTable = _database.ConsultaBD_DataTable(sql)
 
         gridProveedores.DataSource = dt
         ' The grid and the binding source share the same DataTable.
