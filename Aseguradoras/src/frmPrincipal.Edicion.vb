@@ -197,7 +197,7 @@ Partial Public Class frmPrincipal
         End Using
 
         Dim guardado As Long = codigo
-        LoadProviders()
+        LoadInsurers()
         For Each fila As DataGridViewRow In gridProveedores.Rows
             If CLng(fila.Cells("codAseguradora").Value) = guardado Then gridProveedores.CurrentCell = fila.Cells("nombre")
         Next
@@ -261,7 +261,7 @@ Partial Public Class frmPrincipal
             cmd.ExecuteNonQuery()
         End Using
         ClearFields()
-        LoadProviders()
+        LoadInsurers()
         CargarAseguradora()
         MostrarOkCancel(False)
     End Sub

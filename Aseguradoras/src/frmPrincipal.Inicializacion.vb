@@ -110,7 +110,7 @@ Partial Public Class frmPrincipal
 
         ClearFields()
 
-        LoadProviders()
+        LoadInsurers()
 
         ' Preselection happens only when the constructor was given an insurer code. The other
         ' constructors leave -1.
@@ -221,7 +221,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub LoadProviders()
+    Private Sub LoadInsurers()
 
         ' borrado=0 keeps only rows not marked deleted.
         Dim sql As String = "SELECT * from Aseguradoras WHERE borrado=0"
