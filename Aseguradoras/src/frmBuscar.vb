@@ -121,7 +121,7 @@ Public Class frmBuscar
 
     Private Sub textBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtBuscaNombre.KeyPress, txtBuscaCif.KeyPress, txtBuscaTelefono.KeyPress
         ' Pressing Enter (char 13) in any search box runs the same search as the button.
-        If (e.KeyChar = Convert.ToChar(13)) Then
+        If (e.KeyChar = Convert.ToChar(Keys.Enter)) Then
             buscar()
         End If
     End Sub
