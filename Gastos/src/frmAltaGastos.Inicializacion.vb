@@ -15,7 +15,7 @@ Partial Public Class frmAltaGastos
 
     Dim ruta_imagenes As String = ""
     Dim _conexion As ConexionBD.ConexionBD
-    Dim proc As Utilidades.Utilidades1
+    Dim ut As Utilidades.Utilidades1
     Dim cColores As Redimensionar.Colorear
 
     Private Shared miInstancia As frmAltaGastos
@@ -45,14 +45,14 @@ Partial Public Class frmAltaGastos
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades1)
         MyBase.New()
         _conexion = _bd
-        proc = _ut
+        ut = _ut
         InicializaVariables()
     End Sub
     Public Sub New()
         MyBase.New()
         ' Without injected objects, the form opens its own connection.
         _conexion = ConexionBD.ConexionBD.AbrirConexion
-        proc = New Utilidades.Utilidades1(_conexion.conexion, "CGARMELIO-PC\MSSQLSERVER2", My.Application.Info.ProductName, "SINPERMISOS", Application.StartupPath)
+        ut = New Utilidades.Utilidades1(_conexion.conexion, "CGARMELIO-PC\MSSQLSERVER2", My.Application.Info.ProductName, "SINPERMISOS", Application.StartupPath)
 
         InicializaVariables()
 
@@ -81,7 +81,7 @@ Partial Public Class frmAltaGastos
 
     ''' <summary>
     ''' Order matters: InitializeComponent must run first, because the resize and colour steps act
-    ''' on the controls it creates. Both constructors set _conexion and proc before calling this,
+    ''' on the controls it creates. Both constructors set _conexion and ut before calling this,
     ''' since the colouring reads them.
     ''' </summary>
     Private Sub InicializaVariables()
@@ -95,7 +95,7 @@ Partial Public Class frmAltaGastos
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         'cambia los colores
-        cColores = New Colorear(_conexion.conexion, proc.disco_num, proc.proc)
+        cColores = New Colorear(_conexion.conexion, ut.disco_num, ut.proc)
         cColores.ColorearFormulario(Me)
         ' The matching ignores case and the first branch that matches wins. If nothing matches,
         ' the image path stays empty and _bdatos stays "Academia".
