@@ -73,9 +73,9 @@ Partial Public Class LocucionVoz
     ''' </summary>
     Private Sub boton_Click(sender As Object, e As EventArgs) Handles boton.Click
         If _IdAudio.Length > 0 Then
-            Dim Poder As New NarradorTexto(_IdAudio)
+            Dim narrador As New NarradorTexto(_IdAudio)
 
-            Poder.Reproducir()
+            narrador.Reproducir()
         Else
             Dim Consultas As frmConsultas = frmConsultas.Instance(_AudiosBotonAyuda, _AudiosTipoProgramaAyuda, _AudiosNomPrograma)
 
@@ -92,9 +92,9 @@ Partial Public Class LocucionVoz
     Private Sub boton_MouseDown(sender As Object, e As MouseEventArgs) Handles boton.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If _IdAudio.Length > 0 Then
-                Dim Poder As New NarradorId(_IdAudio)
+                Dim narrador As New NarradorId(_IdAudio)
 
-                Poder.Reproducir()
+                narrador.Reproducir()
             End If
 
         End If
