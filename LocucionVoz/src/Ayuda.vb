@@ -115,24 +115,24 @@ Public Class NarradorId
 
 
     Public Sub Reproducir()
-        Dim sinVoz As SpeechSynthesizer = Nothing
+        Dim sintetizador As SpeechSynthesizer = Nothing
 
         Try
 
             If _IdAudio.Length > 0 Then
-                sinVoz = New SpeechSynthesizer()
-                AddHandler sinVoz.SpeakCompleted, AddressOf Voz_SpeakCompleted
+                sintetizador = New SpeechSynthesizer()
+                AddHandler sintetizador.SpeakCompleted, AddressOf Voz_SpeakCompleted
                 ' SelectVoice throws when this voice is not installed, which sends control to the
                 ' install prompt below.
-                sinVoz.SelectVoice("Microsoft Elena Desktop")
-                sinVoz.Rate = 0
+                sintetizador.SelectVoice("Microsoft Elena Desktop")
+                sintetizador.Rate = 0
 
 
-                sinVoz.SpeakAsync(_IdAudio)
+                sintetizador.SpeakAsync(_IdAudio)
             End If
 
         Catch ex As Exception
-            If sinVoz IsNot Nothing Then sinVoz.Dispose()
+            If sintetizador IsNot Nothing Then sintetizador.Dispose()
             ' Any exception in the Try block shows this prompt, not only a missing voice.
             Dim Respuesta As MsgBoxResult = MsgBox("Ejecuta el comando de dicción para instalar Windows LocutorActivo", MsgBoxStyle.YesNo, "¿Desea instalar el programa?")
 
@@ -262,7 +262,7 @@ Public Class NarradorTexto
     End Sub
 
     Sub Reproducir()
-        Dim sinVoz As SpeechSynthesizer = Nothing
+        Dim sintetizador As SpeechSynthesizer = Nothing
 
         Try
 
@@ -273,15 +273,15 @@ Public Class NarradorTexto
                 ' fails.
                 Dim _Existe As Boolean = ejecutarComando()
 
-                sinVoz = New SpeechSynthesizer()
-                AddHandler sinVoz.SpeakCompleted, AddressOf Voz_SpeakCompleted
-                sinVoz.SelectVoice("Microsoft Elena Desktop")
-                sinVoz.Rate = 0
-                sinVoz.SpeakAsync(_Texto)
+                sintetizador = New SpeechSynthesizer()
+                AddHandler sintetizador.SpeakCompleted, AddressOf Voz_SpeakCompleted
+                sintetizador.SelectVoice("Microsoft Elena Desktop")
+                sintetizador.Rate = 0
+                sintetizador.SpeakAsync(_Texto)
             End If
 
         Catch ex As Exception
-            If sinVoz IsNot Nothing Then sinVoz.Dispose()
+            If sintetizador IsNot Nothing Then sintetizador.Dispose()
             Dim Respuesta As MsgBoxResult = MsgBox("Ejecuta el comando de dicción para instalar Windows LocutorActivo", MsgBoxStyle.YesNo, "¿Desea instalar el programa?")
 
             If Respuesta = MsgBoxResult.Yes Then
