@@ -69,7 +69,7 @@ Public Class frmConsultas
         AbrirConexionNuevo = abrioConexion
     End Function
     Public Sub CargarGridConsultas()
-        Dim conns As DataTable = Nothing
+        Dim tablaConsultas As DataTable = Nothing
         Dim connsaux As OleDb.OleDbConnection = Nothing
         Dim dbAdapter As OleDb.OleDbDataAdapter
         Dim nomTablaReporte As String = My.Settings.TablaReporte
@@ -87,9 +87,9 @@ Public Class frmConsultas
             If m_boton.Length > 0 Then
                 dbAdapter.SelectCommand.Parameters.AddWithValue("@Boton", m_boton)
             End If
-            conns = New DataTable
-            dbAdapter.Fill(conns)
-            gridConsultas.DataSource = conns
+            tablaConsultas = New DataTable
+            dbAdapter.Fill(tablaConsultas)
+            gridConsultas.DataSource = tablaConsultas
             ' The grid and the binding source share one table, so the Filter set in FiltrarGrid
             ' shows in the grid.
             _bindingSource.DataSource = gridConsultas.DataSource
