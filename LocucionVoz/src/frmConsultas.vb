@@ -70,17 +70,17 @@ Public Class frmConsultas
     End Function
     Public Sub CargarGridConsultas()
         Dim tablaConsultas As DataTable = Nothing
-        Dim connsaux As OleDb.OleDbConnection = Nothing
+        Dim conexion As OleDb.OleDbConnection = Nothing
         Dim dbAdapter As OleDb.OleDbDataAdapter
         Dim nomTablaReporte As String = My.Settings.TablaReporte
-        If AbrirConexionNuevo(connsaux) Then
+        If AbrirConexionNuevo(conexion) Then
             Try
             Dim condicion As String = "SELECT * from " + nomTablaReporte + " where TipoProg=? and Total=" & btn
             If m_boton.Length > 0 Then
                 condicion += " OR Boton=?"
             End If
             condicion += ""
-            dbAdapter = New OleDb.OleDbDataAdapter(condicion, connsaux)
+            dbAdapter = New OleDb.OleDbDataAdapter(condicion, conexion)
             ' OLE DB matches ? placeholders by position, so parameters must be added in the same
             ' order as they appear in the SQL text.
             dbAdapter.SelectCommand.Parameters.AddWithValue("@TipoProg", tipoPrograma)
@@ -97,7 +97,7 @@ Public Class frmConsultas
             gridConsultas.Columns("Mensaje").DisplayIndex = 0
             gridConsultas.ClearSelection()
             Finally
-                connsaux.Dispose()
+                conexion.Dispose()
             End Try
         End If
     End Sub
@@ -105,12 +105,12 @@ Public Class frmConsultas
     Public Function ejecutarComando(id_Audio As String) As Boolean
         Dim conexionOK As Boolean = False
         Dim cmd As OleDb.OleDbCommand
-        Dim connsaux As OleDb.OleDbConnection = Nothing
+        Dim conexion As OleDb.OleDbConnection = Nothing
         Dim nomTablaPrincipal As String = My.Settings.TablaReporte
-        If AbrirConexionNuevo(connsaux) Then
+        If AbrirConexionNuevo(conexion) Then
             Try
             Dim condicion As String = "DELETE from " + nomTablaPrincipal + " where IdAudio=?"
-            cmd = New OleDb.OleDbCommand(condicion, connsaux)
+            cmd = New OleDb.OleDbCommand(condicion, conexion)
             cmd.Parameters.AddWithValue("@IdAudio", id_Audio)
             ' True only when at least one row was removed. It is False if the connection fails or
             ' no IdAudio matches.
@@ -118,7 +118,7 @@ Public Class frmConsultas
                 conexionOK = True
             End If
             Finally
-                connsaux.Dispose()
+                conexion.Dispose()
             End Try
         End If
         Return conexionOK
