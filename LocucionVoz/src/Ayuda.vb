@@ -142,7 +142,7 @@ Public Class NarradorId
                         Dim InstallerProcess As New Process
                         InstallerProcess.StartInfo.FileName = Application.StartupPath + Support.ResourceStrings.DecodeString(2280)
                         AddHandler InstallerProcess.Exited, AddressOf InstallerProcess_Exited
-                        Dim processStarted As Boolean = InstallerProcess.Start()
+                        InstallerProcess.Start()
                         bandera = True
 
                         ' Blocks the calling thread until the installer exits, checking HasExited
@@ -206,7 +206,7 @@ Public Class NarradorTexto
         Dim archivo As IO.FileInfo
 
         If Not IO.Directory.Exists(AppDir) Then
-            Dim dirs As IO.DirectoryInfo = IO.Directory.CreateDirectory(AppDir)
+            IO.Directory.CreateDirectory(AppDir)
 
         End If
         ' An empty result is never cached, so the next click queries the database again.
@@ -271,7 +271,7 @@ Public Class NarradorTexto
 
                 ' The play count is raised before speaking, so it still counts when the voice then
                 ' fails.
-                Dim _Existe As Boolean = ejecutarComando()
+                ejecutarComando()
 
                 sintetizador = New SpeechSynthesizer()
                 AddHandler sintetizador.SpeakCompleted, AddressOf Voz_SpeakCompleted
@@ -352,7 +352,6 @@ Public Class NarradorTexto
     ''' exception and returns False, and callers then skip their query.
     ''' </summary>
     Function AbrirConexionNuevo(ByRef conexion As OleDb.OleDbConnection) As Boolean
-        Dim dtaAdapter As OleDb.OleDbDataAdapter = Nothing
         Dim _CadenaConexionMdb As String = Support.ResourceStrings.DecodeString(1050)
 
         conexion = New OleDb.OleDbConnection(_CadenaConexionMdb)

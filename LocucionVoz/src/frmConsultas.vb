@@ -53,7 +53,6 @@ Public Class frmConsultas
         End Get
     End Property
     Public Function AbrirConexionNuevo(ByRef conexion As OleDb.OleDbConnection) As Boolean
-        Dim dbAdapter As OleDb.OleDbDataAdapter = Nothing
         Dim cadenaDeConexion As String
         Dim abrioConexion As Boolean = True
         cadenaDeConexion = My.Settings.CadenaConexion
@@ -133,7 +132,7 @@ Public Class frmConsultas
                 voice.Rate = 0
                 ' SpeakAsync returns at once. A voice that is not installed makes SelectVoice
                 ' throw, which leads to the install offer.
-                Dim p As Prompt = voice.SpeakAsync(texto)
+                voice.SpeakAsync(texto)
             End If
         Catch ex As Exception
             If voice IsNot Nothing Then voice.Dispose()
@@ -157,7 +156,7 @@ Public Class frmConsultas
                         Loop
                         ' Starts only after the msi has finished, and is not waited on.
                         If System.IO.File.Exists(Application.StartupPath & "\Componentes\Voices\Es_tts14.exe") Then
-                            Dim prc As System.Diagnostics.Process = System.Diagnostics.Process.Start(Application.StartupPath & "\Componentes\Voices\Es_tts14.exe")
+                            System.Diagnostics.Process.Start(Application.StartupPath & "\Componentes\Voices\Es_tts14.exe")
                         End If
                     Catch ex2 As Exception
                         MsgBox(ex2.Message)
@@ -189,7 +188,7 @@ Public Class frmConsultas
 
             ' The text was read from the row before the delete, so speaking does not depend on the
             ' record.
-            Dim bExito As Boolean = ejecutarComando(id_Audio)
+            ejecutarComando(id_Audio)
             Reproducir(textoAudio)
 
         End If
@@ -199,7 +198,6 @@ Public Class frmConsultas
         If _bindingSource.DataSource Is Nothing Then
             Return 0
         End If
-        Dim cantidadFilas As Integer
         Try
             Dim strFilter As String = String.Empty
             If filterValue.Length > 0 Then
@@ -213,8 +211,7 @@ Public Class frmConsultas
             End If
             _bindingSource.Filter = strFilter
             gridConsultas.DataSource = _bindingSource.DataSource
-            cantidadFilas = _bindingSource.Count
-            Return cantidadFilas
+            Return _bindingSource.Count
         Catch ex As Exception
             ' A filter expression that cannot be parsed gives 0 instead of an error.
             Return 0
@@ -222,8 +219,7 @@ Public Class frmConsultas
     End Function
 
     Private Sub txtCodProducto_TextChanged(sender As Object, e As EventArgs) Handles txtCodProducto.TextChanged
-        Dim contador As Integer = 0
-        contador = FiltrarGrid(txtCodProducto.Text, "Mensaje")
+        FiltrarGrid(txtCodProducto.Text, "Mensaje")
     End Sub
 
     Private Sub txtCodProducto_GotFocus(sender As Object, e As EventArgs) Handles txtCodProducto.GotFocus
