@@ -136,7 +136,7 @@ Public Class frmBuscar
 
     Private Sub frmBuscar_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
         ' Focus is set in Shown because a control cannot take focus before the form is visible.
-        Dim r As Boolean = Me.txtBuscaNombre.Focus()
+        Me.txtBuscaNombre.Focus()
     End Sub
 
     Private Sub frmBuscar_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
