@@ -32,7 +32,6 @@ Partial Public Class EnviarCorreo
             nombreCorr = Literals.GetString(89215) + nombreCorr
         End If
 
-        Dim firma As String = ""
         Dim elementosFirma() As String = ArrayFactory.CreateStringArray(ConstantResolver.Resolve(2396))
         elementosFirma(ConstantResolver.Resolve(2400)) = Literals.GetString(89256)
         elementosFirma(ConstantResolver.Resolve(2404)) = nombreCorr
@@ -47,9 +46,7 @@ Partial Public Class EnviarCorreo
 
         ' String.Concat joins the slots in index order, so the resolved indices, not the
         ' assignment order, decide the layout; any slot left unassigned adds nothing.
-        firma = String.Concat(elementosFirma) & GetSignature() & "<br />" & "<br />" & "<br />"
-
-        Return firma
+        Return String.Concat(elementosFirma) & GetSignature() & "<br />" & "<br />" & "<br />"
 
     End Function
 

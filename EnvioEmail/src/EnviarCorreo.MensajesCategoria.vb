@@ -31,7 +31,6 @@ Partial Public Class EnviarCorreo
 	End Function
 
 	Private Function BuildMessageHeader(ByVal nombre As String, ByVal tipo As String, ByVal detalle As String) As String
-		Dim output As String = ""
 		' Slot order is the order of the message text. Changing an index reorders the message.
 		Dim correoLineas(0 To 10) As String
 		correoLineas(0) = s561
@@ -46,8 +45,7 @@ Partial Public Class EnviarCorreo
 		correoLineas(9) = detalle
 		correoLineas(10) = s1454
 		' All three builders end with the same signature and closing sequence.
-		output = String.Concat(correoLineas) & GetSignature() & s1110 & s1145 & s1244
-		Return output
+		Return String.Concat(correoLineas) & GetSignature() & s1110 & s1145 & s1244
 	End Function
 
 	Private Function MapCategoryLabel(ByVal tipo As String) As String
@@ -90,7 +88,6 @@ Partial Public Class EnviarCorreo
 	End Function
 
 	Private Function BuildMessageBody(ByVal nombre As String, ByVal referencia As String, ByVal tipo As String, ByVal detalle As String) As String
-		Dim output As String = ""
 		Dim correoLineas(0 To 12) As String
 		correoLineas(0) = s561
 		correoLineas(1) = nombre
@@ -105,20 +102,17 @@ Partial Public Class EnviarCorreo
 		correoLineas(10) = ""
 		correoLineas(11) = detalle
 		correoLineas(12) = s1454
-		output = String.Concat(correoLineas) & GetSignature() & s1110 & s1145 & s1244
-		Return output
+		Return String.Concat(correoLineas) & GetSignature() & s1110 & s1145 & s1244
 	End Function
 
 	Private Function BuildMessageFooter(ByVal nombre As String, ByVal referencia As String, ByVal tipo As String, ByVal detalle As String) As String
-		Dim output As String = ""
 		Dim correoLineas(0 To 4) As String
 		correoLineas(0) = s561
 		correoLineas(1) = nombre
 		correoLineas(2) = ""
 		correoLineas(3) = detalle
 		correoLineas(4) = s1454
-		output = String.Concat(correoLineas) & GetSignature() & s1110 & s1145 & s1244
-		Return output
+		Return String.Concat(correoLineas) & GetSignature() & s1110 & s1145 & s1244
 	End Function
 
 #End Region

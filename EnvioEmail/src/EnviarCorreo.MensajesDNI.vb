@@ -9,7 +9,6 @@ Partial Public Class EnviarCorreo
 
 
     Private Function BuildMessageText(ByVal Correo As String, ByVal Nombre As String, ByVal DNI As String) As String
-        Dim Msg As String = ""
         ' The resolver supplies slot positions, so the text follows those index values, not the
         ' order of these assignments. String.Concat joins any slot left unset as empty.
         Dim p() As String = ArrayFactory.Create(ConstantResolver.Resolve(1864))
@@ -22,12 +21,10 @@ Partial Public Class EnviarCorreo
         p(ConstantResolver.Resolve(1892)) = Literals.Get(62790)
         ' All three builders append the same signature and three closing literals, so change them
         ' together.
-        Msg = String.Concat(p) & GetSignature() & Literals.Get(43835) & Literals.Get(43862) & Literals.Get(43877)
-        Return Msg
+        Return String.Concat(p) & GetSignature() & Literals.Get(43835) & Literals.Get(43862) & Literals.Get(43877)
     End Function
 
     Private Function BuildMessageTextWithPriority(ByVal Correo As String, ByVal Nombre As String, ByVal DNI As String) As String
-        Dim Msg As String = ""
         Dim firma As String = Literals.Get(62905)
         ' Or evaluates both sides, so a Nothing DNI throws even when Nombre already holds the
         ' marker. Either argument being Nothing raises NullReferenceException. Contains matches
@@ -47,12 +44,10 @@ Partial Public Class EnviarCorreo
         p(ConstantResolver.Resolve(1936)) = DNI
         p(ConstantResolver.Resolve(1940)) = Literals.Get(62790)
         ' GetSignature is still appended after firma, so this variant carries both.
-        Msg = String.Concat(p) & GetSignature() & Literals.Get(43835) & Literals.Get(43862) & Literals.Get(43877)
-        Return Msg
+        Return String.Concat(p) & GetSignature() & Literals.Get(43835) & Literals.Get(43862) & Literals.Get(43877)
     End Function
 
     Private Function BuildMessageTextAlt(ByVal Correo As String, ByVal Nombre As String, ByVal DNI As String) As String
-        Dim Msg As String = ""
         Dim p() As String = ArrayFactory.Create(ConstantResolver.Resolve(1944))
         p(ConstantResolver.Resolve(1948)) = Literals.Get(66177)
         p(ConstantResolver.Resolve(1952)) = Correo
@@ -61,8 +56,7 @@ Partial Public Class EnviarCorreo
         p(ConstantResolver.Resolve(1964)) = Literals.Get(67329)
         p(ConstantResolver.Resolve(1968)) = DNI
         p(ConstantResolver.Resolve(1972)) = Literals.Get(62790)
-        Msg = String.Concat(p) & GetSignature() & Literals.Get(43835) & Literals.Get(43862) & Literals.Get(43877)
-        Return Msg
+        Return String.Concat(p) & GetSignature() & Literals.Get(43835) & Literals.Get(43862) & Literals.Get(43877)
     End Function
 
 #End Region

@@ -227,7 +227,6 @@ Partial Public Class EnviarCorreo
     Private Function BuildMessage(ByVal idPlantilla As Long, ByVal nombre As String, ByVal texto As String) As String
         ' This call must come first because _label, read below, is filled by the template choice.
         SelectTemplate(idPlantilla)
-        Dim resultado As String = ""
         ' The array length and every slot index come from resolved constants. A slot index at or
         ' past the length throws IndexOutOfRangeException, and two equal indices would let the
         ' later write replace the earlier one.
@@ -244,16 +243,14 @@ Partial Public Class EnviarCorreo
         partes(ConstantResolver.Resolve(2020)) = Literals.GetText(57718)
         ' String.Concat treats Nothing elements as empty, so a missing name or content leaves
         ' blank spots instead of throwing.
-        resultado = String.Concat(partes) & GetSignature() & Literals.GetText(43835) & Literals.GetText(43862) & Literals.GetText(43877)
-        Return resultado
+        Return String.Concat(partes) & GetSignature() & Literals.GetText(43835) & Literals.GetText(43862) & Literals.GetText(43877)
     End Function
 
     ''' <summary>
     ''' The signature is one fixed text, the same for every template.
     ''' </summary>
     Private Function GetSignature() As Object
-        Dim firma As String = Literals.GetText(76091)
-        Return firma
+        Return Literals.GetText(76091)
     End Function
 
 End Class
