@@ -58,7 +58,6 @@ Partial Public Class EnviarCorreo
                     Dim envioCorrecto As Boolean = False
                     _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoTicket.SendMail()))
                     _hiloEnvio.Start()
-                    Dim texto As String = "Enviando ticket de " & tipoVenta
                     ' The thread is started before this call, so sending may already be under way
                     ' while the UI changes.
                     ToggleWaitForm(False)
@@ -172,7 +171,6 @@ Partial Public Class EnviarCorreo
                     Dim envioCorrecto As Boolean = False
                     _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoEnvio.SendMail()))
                     _hiloEnvio.Start()
-                    Dim texto As String = "Enviando mensaje de estado de abono"
                     ToggleWaitForm(False)
                     Dim esperaHilo As Boolean = True
                     Do
@@ -225,7 +223,6 @@ Partial Public Class EnviarCorreo
                     Dim envioCorrecto As Boolean = False
                     _hiloEnvio = New Thread(New ThreadStart(Sub() envioCorrecto = correoEnvio.SendMail()))
                     _hiloEnvio.Start()
-                    Dim texto As String = "Enviando mensaje de pedido"
                     ToggleWaitForm(False)
                     Dim esperaHilo As Boolean = True
                     Do
