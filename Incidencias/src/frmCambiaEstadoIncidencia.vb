@@ -144,7 +144,7 @@ Public Class frmCambiaEstadoIncidencia
         End If
 
         ' The WHERE clause needs lblID.Text to still hold the numeric id.
-        Dim resultado As Integer = DatosUsuario.usuarioActual.Update_BD_Local("t_Incidencia", sql, " WHERE ID=" & Me.lblID.Text)
+        DatosUsuario.usuarioActual.Update_BD_Local("t_Incidencia", sql, " WHERE ID=" & Me.lblID.Text)
         ResultadoFormulario = DialogResult.OK
     End Sub
     Private Sub chkCerrado_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkCerrado.CheckedChanged
@@ -177,7 +177,7 @@ Public Class frmCambiaEstadoIncidencia
 
     Private Sub cmdSi_Click(sender As System.Object, e As System.EventArgs) Handles cmdSi.Click
         If (Me.chkCerrado.Checked = True) Then
-            Dim resp As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Para que se apliquen los cambios, la ventana se cerrará, ¿desea continuar?", vbOKCancel, "Aviso")
+            MsgBox("Para que se apliquen los cambios, la ventana se cerrará, ¿desea continuar?", vbOKCancel, "Aviso")
         End If
         ' Set before Close so ShowDialog returns this value to the caller.
         Me.DialogResult = ResultadoFormulario

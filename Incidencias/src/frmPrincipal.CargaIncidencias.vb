@@ -112,9 +112,9 @@ Partial Public Class frmPrincipal
 
     Private Sub cmdYoutube_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdYoutube.Click
         If inglés Then
-            Dim process As System.Diagnostics.Process = System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=ZVPv0lqYBoE")
+            System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=ZVPv0lqYBoE")
         Else
-            Dim process As System.Diagnostics.Process = System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=LClaA73Gd0Q")
+            System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=LClaA73Gd0Q")
         End If
     End Sub
 
