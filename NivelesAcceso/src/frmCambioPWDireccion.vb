@@ -107,9 +107,9 @@ Public Class frmCambioPWDireccion
 
     Private Sub cmdAyuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAyuda.Click
         If System.IO.File.Exists(Application.StartupPath + "\Ayuda.chm") Then
-            Dim proc As Process = Process.Start(Application.StartupPath + "\Ayuda.chm")
+            Process.Start(Application.StartupPath + "\Ayuda.chm")
         Else
-            Dim intMsgBox As MsgBoxResult = MsgBox("No se encuentra el fichero Ayuda.CHM en la carpeta " + Application.StartupPath + ".", MsgBoxStyle.Critical)
+            MsgBox("No se encuentra el fichero Ayuda.CHM en la carpeta " + Application.StartupPath + ".", MsgBoxStyle.Critical)
         End If
     End Sub
 
@@ -133,7 +133,7 @@ Public Class frmCambioPWDireccion
                 Panel7.Visible = False
                 Panel6.Visible = True
             Else
-                Dim intMsgBox As MsgBoxResult = MsgBox("La claves son distintas, introducelas de nuevo.", MsgBoxStyle.Exclamation, "Aviso")
+                MsgBox("La claves son distintas, introducelas de nuevo.", MsgBoxStyle.Exclamation, "Aviso")
                 txtPwNueva.Text = ""
                 txtPwConf.Text = ""
                 txtPwNueva.Focus()
@@ -155,7 +155,7 @@ Public Class frmCambioPWDireccion
             fecha1 = New Date(Convert.ToInt32(numAnyo.Value), Convert.ToInt32(numMes.Value), Convert.ToInt32(numDia.Value))
         Catch ex As Exception
             sw = True
-            Dim Msg As MsgBoxResult = MsgBox("La fecha que ha recuperado no es correcta.", MsgBoxStyle.Exclamation)
+            MsgBox("La fecha que ha recuperado no es correcta.", MsgBoxStyle.Exclamation)
         End Try
 
         If sw = False = True Then
@@ -205,7 +205,7 @@ Public Class frmCambioPWDireccion
                 "values (1, '', 0, False, 0, '', '', '', '', " +
                 "'', '" + Replace(Me.txtPwNueva.Text, "'", "''") + "', 0, 0, 0, '', #01/01/1900#, " + CType(bd.idCliente, String) + ")")
             Else
-                Dim bdteh As Integer = bd.GrabacionBD("" +
+                bd.GrabacionBD("" +
                 "insert into empleados (id_empleado, nombre, desabilitado, registro, horas_mes, empresa, cif, direccion, cp, " +
                 "localidad, pwd, iva, cota, permisos, Provincia,  fecha_cambio_pwd) " +
                 "values (1, '', 0, False, 0, '', '', '', '', " +
@@ -232,7 +232,7 @@ Public Class frmCambioPWDireccion
                 "values (1, '', 0, False, 0, '', '', '', '', " +
                 "'', 0, 0, 0, #" + fecha + "#, '" + Replace(apellidoMadre, "'", "''") + "', " + CType(bd.idCliente, String) + ")")
             Else
-                Dim bdteh As Integer = bd.GrabacionBD("" +
+                bd.GrabacionBD("" +
                 "insert into empleados (id_empleado, nombre, desabilitado, registro, horas_mes, empresa, cif, direccion, cp, " +
                 "localidad,iva,cota,permisos, Provincia, fecha_cambio_pwd, apellido_madre_cambio_pwd ) " +
                 "values (1, '', 0, False, 0, '', '', '', '', " +
@@ -246,7 +246,7 @@ Public Class frmCambioPWDireccion
 
     Private Sub cmdRecuerdaPW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRecuerdaPW.Click
         If cargar_pwAnt() = "" = True Then
-            Dim intMsgBox As MsgBoxResult = MsgBox("Recuerda la contraseña y cuando te acuerdes, asegúrate de apuntar los datos de recuperación.", MsgBoxStyle.Information, "Aviso")
+            MsgBox("Recuerda la contraseña y cuando te acuerdes, asegúrate de apuntar los datos de recuperación.", MsgBoxStyle.Information, "Aviso")
         Else
             recordando = False
             cmdRecuerdaPW.Visible = False

@@ -187,7 +187,7 @@ Public Class frmPrincipal
         Else
             'Si el password introducido no es el correcto salta un MsgBox y al 3r fallo cierra el programa.
             If numMaxIntentos < 3 Then
-                Dim respuesta = MsgBox("El Password introducido no es correcto." & vbCrLf & "Vuelve a intentarlo.", vbOKOnly + vbExclamation, "Seguridad de Acceso")
+                MsgBox("El Password introducido no es correcto." & vbCrLf & "Vuelve a intentarlo.", vbOKOnly + vbExclamation, "Seguridad de Acceso")
                 numMaxIntentos += 1
             Else
                 Me.DialogResult = System.Windows.Forms.DialogResult.Abort
