@@ -33,8 +33,8 @@ Public Class frmPrincipal
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
 
-        Dim _giraFormulario As New Redimensionar.Redimensionar
-        _giraFormulario.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         'Creamos el objeto PaletaColores que nos ayudará a cambiar los colores de los objetos y formularios.
         misColores = New Redimensionar.Colorear(mibd.conexion, mi_ut.disco_num, mi_ut.proc)
@@ -62,8 +62,8 @@ Public Class frmPrincipal
         _bd = "Server=" & "172.16.1.25\SQLEXPRESS2005" & ";" & "User Id=" & "app_login" & ";" & "Password=" & "CLAVE_BD"
         _proc = "é¦É}8!ù¨Ö|ÞïÌ)Þ×Õà8Àñꙸ"
 
-        Dim _giraFormulario As New Redimensionar.Redimensionar
-        _giraFormulario.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         'Creamos el objeto PaletaColores que nos ayudará a cambiar los colores de los objetos y formularios.
         misColores = New Redimensionar.Colorear(mibd.conexion, _bd, _proc)
