@@ -33,12 +33,12 @@ Partial Public Class frmHistoricoGastos
         ut = _ut
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
-        Dim Ventana As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
 
 
         ' This runs after InitializeComponent, so it scales the designer size to the primary
         ' screen's working area.
-        Ventana.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
                               Screen.PrimaryScreen.WorkingArea.Height)
 
         cColorear = New Colorear(bd.conexion, ut.disco_num, ut.proc)
@@ -79,10 +79,10 @@ Partial Public Class frmHistoricoGastos
         bd = ConexionBD.ConexionBD.AbrirConexion
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
-        Dim Ventana As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
 
 
-        Ventana.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
                               Screen.PrimaryScreen.WorkingArea.Height)
 
         ' Empty strings are passed because there is no Utilidades instance to take these values
