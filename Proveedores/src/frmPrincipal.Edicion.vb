@@ -150,7 +150,7 @@ Partial Public Class frmPrincipal
             System.Diagnostics.Process.Start(Application.StartupPath & Strings.carpeta_documentos & LCase(Replace(lblTitulo.Text, Strings.espacio, "")) & Strings.extension_documento)
 
         Else
-            Dim res As MsgBoxResult = MsgBox(Strings.aviso_documento_no_existe & LCase(Replace(lblTitulo.Text, Strings.espacio, "")) & Strings.extension_documento & vbNewLine & vbNewLine & Strings.aviso_documento_busque & vbNewLine & vbNewLine & Application.StartupPath & Strings.carpeta_documentos, MsgBoxStyle.Exclamation, Strings.aviso)
+            MsgBox(Strings.aviso_documento_no_existe & LCase(Replace(lblTitulo.Text, Strings.espacio, "")) & Strings.extension_documento & vbNewLine & vbNewLine & Strings.aviso_documento_busque & vbNewLine & vbNewLine & Application.StartupPath & Strings.carpeta_documentos, MsgBoxStyle.Exclamation, Strings.aviso)
         End If
 
     End Sub
