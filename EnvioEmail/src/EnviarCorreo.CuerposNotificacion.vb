@@ -24,7 +24,6 @@ Partial Public Class EnviarCorreo
         ' texts.
         Dim inicio As String = Literals.GetString(15704)
         Dim final As String = Literals.GetString(15719)
-        Dim cuerpo As String
 
         ' The state is upper-cased before comparing, so only literals stored in upper case can
         ' ever match.
@@ -46,10 +45,9 @@ Partial Public Class EnviarCorreo
                 final = Literals.GetString(15986)
         End Select
 
-        cuerpo = ""
         ' The closing text goes in before the opening one; keep this order when editing the
         ' layout.
-        cuerpo = Literals.GetString(16025) _
+        Return Literals.GetString(16025) _
                 & final _
                 & Literals.GetString(16715) _
                 & inicio _
@@ -68,14 +66,12 @@ Partial Public Class EnviarCorreo
                 & Literals.GetString(8056) _
                 & Footer _
                 & Literals.GetString(8436)
-        Return cuerpo
     End Function
 
     Private Function BuildAccountRequestText() As String
-        Dim cuerpo As String = ""
         ' The tail from SenderName onward is the same in every builder, so a change to it has to
         ' be repeated in each one.
-        cuerpo = Literals.GetString(19117) _
+        Return Literals.GetString(19117) _
                 & SenderName _
                 & Literals.GetString(6587) _
                 & SenderEmail _
@@ -90,14 +86,12 @@ Partial Public Class EnviarCorreo
                 & Literals.GetString(8056) _
                 & Footer _
                 & Literals.GetString(8436)
-        Return cuerpo
     End Function
 
     Private Function BuildSupplierContactText() As String
-        Dim cuerpo As String = ""
         ' nomContacto and nomProveedor are public and must be set before this call; a field left
         ' as Nothing concatenates as an empty string.
-        cuerpo = Literals.GetString(22269) _
+        Return Literals.GetString(22269) _
                 & SenderName _
                 & Literals.GetString(22975) _
                 & nomContacto _
@@ -118,11 +112,9 @@ Partial Public Class EnviarCorreo
                 & Literals.GetString(8056) _
                 & Footer _
                 & Literals.GetString(8436)
-        Return cuerpo
     End Function
 
     Private Function BuildMailPayload(ByVal titulo As String, ByVal contenido As String, ByVal tipo As String) As String
-        Dim cuerpo As String = ""
         ' Throws NullReferenceException when titulo or contenido is Nothing.
         titulo = titulo.Replace(Literals.GetString(2687), Literals.GetString(2692))
         contenido = contenido.Replace(Literals.GetString(2687), Literals.GetString(2692))
@@ -157,14 +149,13 @@ Partial Public Class EnviarCorreo
             pie = ""
         End If
 
-        cuerpo = Literals.GetString(27901) _
+        Return Literals.GetString(27901) _
                 & titulo _
                 & Literals.GetString(30103) _
                 & contenido _
                 & Literals.GetString(31279) _
                 & pie _
                 & Literals.GetString(31649)
-        Return cuerpo
     End Function
 #End Region
 
