@@ -11,10 +11,9 @@ Partial Public Class EnviarCorreo
     ''' cleared.
     ''' </summary>
     Private Sub SelectTemplate(ByVal idPlantilla As Long)
-        Dim codigo As Long = idPlantilla
         ' Cases are keyed by offset from a base code resolved at runtime, so changing that base
         ' shifts every template without touching the Case list.
-        Dim indice As Long = codigo - ConstantResolver.Resolve(1976)
+        Dim indice As Long = idPlantilla - ConstantResolver.Resolve(1976)
         Select Case indice
             Case 0
                 _label = Literals.GetText(70577)
