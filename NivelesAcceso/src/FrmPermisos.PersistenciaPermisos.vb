@@ -41,8 +41,7 @@ Partial Public Class frmPermisos
 
     Private Sub OpenHelpClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdYoutube.Click
 
-        Dim proceso As Process
-        proceso = Process.Start(StringResourceReader.GetString(5873))
+        Process.Start(StringResourceReader.GetString(5873))
 
 
     End Sub
@@ -52,8 +51,7 @@ Partial Public Class frmPermisos
         ' The file is checked first, because Process.Start on a missing file throws instead of
         ' showing the message.
         If IO.File.Exists(Application.StartupPath & StringResourceReader.GetString(5960)) Then
-            Dim proceso As Process
-            proceso = Process.Start(Application.StartupPath & StringResourceReader.GetString(5960))
+            Process.Start(Application.StartupPath & StringResourceReader.GetString(5960))
 
         Else
             MsgBox(StringResourceReader.GetString(6021) & Application.StartupPath & StringResourceReader.GetString(2925), CType(EmbeddedDataReader.ReadInt32(2604), MsgBoxStyle), SharedObjectHolder.SharedObject)
