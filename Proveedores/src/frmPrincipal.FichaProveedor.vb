@@ -168,14 +168,14 @@ Partial Public Class frmPrincipal
         ' appears.
         If txtNombre.Text.Length > 0 Then
             If txtCIF.Text.Length = 0 Then
-                Dim Rta As MsgBoxResult = MsgBox("El proveedor debe tener un C.I.F. ó N.I.F.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "C.I.F.")
+                MsgBox("El proveedor debe tener un C.I.F. ó N.I.F.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "C.I.F.")
                 txtCIF.Focus()
             Else
                 ' The result is True only when both the name and the tax ID are filled in.
                 ValidateForm = (1 = 1)
             End If
         Else
-            Dim Rta As MsgBoxResult = MsgBox("Se debe indicar el nombre del Proveedor", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "C.I.F.")
+            MsgBox("Se debe indicar el nombre del Proveedor", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "C.I.F.")
             txtNombre.Focus()
         End If
 
