@@ -172,7 +172,7 @@ Partial Public Class frmPrincipal
                 txtCIF.Focus()
             Else
                 ' The result is True only when both the name and the tax ID are filled in.
-                ValidateForm = (1 = 1)
+                ValidateForm = True
             End If
         Else
             MsgBox("Se debe indicar el nombre del Proveedor", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "C.I.F.")
