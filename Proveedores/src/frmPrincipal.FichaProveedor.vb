@@ -144,7 +144,7 @@ Partial Public Class frmPrincipal
             LoadSelectedProvider()
         End If
     End Sub
-    Private Function GetNextClientId() As Long
+    Private Function GetNextProviderId() As Long
         Dim Cantidad As Long = 1
         Dim sql As String = "SELECT MAX(idProveedor) AS N FROM tbProveedores"
         ' When idCliente is 0 or less, the maximum is taken across all companies.
