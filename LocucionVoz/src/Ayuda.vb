@@ -106,7 +106,7 @@ End Class
 ''' </summary>
 Public Class NarradorId
     Dim _IdAudio As String = ""
-    Dim bandera As Boolean
+    Dim instalando As Boolean
 
     Public Sub New(_id As String)
         _IdAudio = _id
@@ -143,15 +143,15 @@ Public Class NarradorId
                         InstallerProcess.StartInfo.FileName = Application.StartupPath + Support.ResourceStrings.DecodeString(2280)
                         AddHandler InstallerProcess.Exited, AddressOf InstallerProcess_Exited
                         InstallerProcess.Start()
-                        bandera = True
+                        instalando = True
 
                         ' Blocks the calling thread until the installer exits, checking HasExited
                         ' every 10 ms.
-                        Do While bandera = True
+                        Do While instalando = True
                             InstallerProcess.Refresh()
                             System.Threading.Thread.Sleep(10)
                             If InstallerProcess.HasExited = True Then
-                                bandera = False
+                                instalando = False
                             End If
                         Loop
 
@@ -171,7 +171,7 @@ Public Class NarradorId
     End Sub
 
     Private Sub InstallerProcess_Exited(ByVal sender As Object, ByVal e As EventArgs)
-        bandera = False
+        instalando = False
     End Sub
 
     Private Sub Voz_SpeakCompleted(ByVal sender As Object, ByVal e As SpeakCompletedEventArgs)
@@ -184,7 +184,7 @@ End Class
 ''' The text is loaded in the constructor, so Reproducir only speaks what was already fetched.
 ''' </summary>
 Public Class NarradorTexto
-    Dim bandera As Boolean
+    Dim instalando As Boolean
     Dim _Texto As String
     Dim _IdAudio As String = ""
 
@@ -291,13 +291,13 @@ Public Class NarradorTexto
                         InstallerProcess.StartInfo.FileName = Application.StartupPath + Support.ResourceStrings.DecodeString(2280)
                         AddHandler InstallerProcess.Exited, AddressOf InstallerProcess_Exited
                         InstallerProcess.Start()
-                        bandera = True
+                        instalando = True
 
-                        Do While bandera = True
+                        Do While instalando = True
                             InstallerProcess.Refresh()
                             System.Threading.Thread.Sleep(10)
                             If InstallerProcess.HasExited = True Then
-                                bandera = False
+                                instalando = False
                             End If
                         Loop
 
@@ -315,7 +315,7 @@ Public Class NarradorTexto
     End Sub
 
     Private Sub InstallerProcess_Exited(ByVal sender As Object, ByVal e As EventArgs)
-        bandera = False
+        instalando = False
     End Sub
 
     Private Sub Voz_SpeakCompleted(ByVal sender As Object, ByVal e As SpeakCompletedEventArgs)

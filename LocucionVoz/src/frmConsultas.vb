@@ -5,7 +5,7 @@ Public Class frmConsultas
     Dim tipoPrograma As String = ""
     Dim m_programa As String = ""
     Dim btn As Integer = 0
-    Dim reproduciendo As Boolean
+    Dim instalando As Boolean
     Dim _bindingSource As BindingSource = New BindingSource()
     Private Sub frmConsultas_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.BackColor = Color.FromArgb(103, 115, 118)
@@ -144,14 +144,14 @@ Public Class frmConsultas
                         p.StartInfo.FileName = Application.StartupPath & "\Componentes\Voices\spVoice.msi"
                         AddHandler p.Exited, New EventHandler(AddressOf Process_Exited)
                         p.Start()
-                        reproduciendo = True
+                        instalando = True
                         ' Polls every 10 ms until the installer exits. This runs on the UI thread,
                         ' so the form does not respond meanwhile.
-                        Do While reproduciendo
+                        Do While instalando
                             p.Refresh()
                             Threading.Thread.Sleep(10)
                             If p.HasExited Then
-                                reproduciendo = False
+                                instalando = False
                             End If
                         Loop
                         ' Starts only after the msi has finished, and is not waited on.
@@ -168,7 +168,7 @@ Public Class frmConsultas
     End Sub
 
     Private Sub Process_Exited(ByVal sender As Object, ByVal e As EventArgs)
-        reproduciendo = False
+        instalando = False
     End Sub
 
     Private Sub Voz_SpeakCompleted(ByVal sender As Object, ByVal e As SpeakCompletedEventArgs)
