@@ -56,9 +56,9 @@ Module PanelLoader
             pan.TextoLabel = dr.Item("Nombre") & " " & dr.Item("Apellido1")
             pan.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
             pan.ColorMarcoBoton = Color.Silver
-            Dim _fam As New NivelesAcceso.Empleado(dr.Item("idEmpleado").ToString, dr.Item("Nombre").ToString, dr.Item("Apellido1").ToString, dr.Item("codigo").ToString, dr.Item("Login").ToString, dr.Item("Contraseña").ToString)
+            Dim datosEmpleado As New NivelesAcceso.Empleado(dr.Item("idEmpleado").ToString, dr.Item("Nombre").ToString, dr.Item("Apellido1").ToString, dr.Item("codigo").ToString, dr.Item("Login").ToString, dr.Item("Contraseña").ToString)
             pan.MostrarImagen = _MostrarIconos
-            pan.Valor = _fam
+            pan.Valor = datosEmpleado
             LoadPanelObjects.Add(pan)
             col += 1
         End While
