@@ -18,7 +18,7 @@ Module PanelLoader
         If UseLocalImages And DataAccess.idCliente = 1 Then
             rutaImagenes = Application.StartupPath + "\ImagenesTFs\"
         End If
-        Dim col As Integer = 0
+        Dim indiceFila As Integer = 0
         Dim sql As String = "SELECT * FROM Empleado "
         ' With idCliente zero or below, no filter applies and every employee loads. Tienda narrows
         ' the list only when a client is set.
@@ -46,8 +46,8 @@ Module PanelLoader
                 ' opaque red, not transparent.
                 pan.ColorBoton = Color.FromArgb(255, Color.FromArgb(CInt(dr.Item("Color"))))
             Else
-                ' col counts every row, so fallback colours cycle by row position.
-                pan.ColorBoton = ColorFromIndex(col Mod 5)
+                ' indiceFila counts every row, so fallback colours cycle by row position.
+                pan.ColorBoton = ColorFromIndex(indiceFila Mod 5)
             End If
             pan.AlineacionTextoLabel = ContentAlignment.MiddleCenter
             pan.ColorLetraLabel = Color.Black
@@ -60,7 +60,7 @@ Module PanelLoader
             pan.MostrarImagen = _MostrarIconos
             pan.Valor = datosEmpleado
             LoadPanelObjects.Add(pan)
-            col += 1
+            indiceFila += 1
         End While
         dr.Close()
 
