@@ -118,18 +118,18 @@ Public Class frmNotificar
         com = e
         Dim emp As VG.empleados = CType(com.Valor, VG.empleados)
 
-        Dim icono As Boolean = False
+        Dim encontrado As Boolean = False
         Dim cont As Integer = 0
         ' Linear search by codigo. A tap on a picked employee removes them and any other tap adds
         ' them, so the list never holds the same codigo twice and keeps the order of picking.
-        Do While icono = False And cont < VG.listaFormulSelecciEmple.Count
+        Do While encontrado = False And cont < VG.listaFormulSelecciEmple.Count
             If emp.codigo = VG.listaFormulSelecciEmple(cont).codigo Then
-                icono = True
+                encontrado = True
             Else
                 cont += 1
             End If
         Loop
-        If icono Then
+        If encontrado Then
             'esta seleccionado
             VG.listaFormulSelecciEmple.RemoveAt(cont)
         Else
