@@ -12,8 +12,8 @@ Public Class frmPermisoDenegado
     InitializeComponent()
     Pintar()
     ' Luego, realice cualquier inicialización en InitializeComponent().
-    Dim clase As New Redimensionar.Redimensionar
-    clase.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+    Dim redimensionador As New Redimensionar.Redimensionar
+    redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
   End Sub
 
   Sub New(ByVal solver As Boolean)
@@ -22,8 +22,8 @@ Public Class frmPermisoDenegado
     InitializeComponent()
     Pintar()
     ' Luego, realice cualquier inicialización en InitializeComponent().
-    Dim clase As New Redimensionar.Redimensionar
-    clase.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+    Dim redimensionador As New Redimensionar.Redimensionar
+    redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
     If solver = True Then
       ' The designer leaves this panel below the visible area, so it takes Panel5's place.
       frGarravio.Location = Panel5.Location
