@@ -48,11 +48,11 @@ Public Class frmPermisoDenegado
 
   Private Sub tmrResalto_Tick(sender As Object, e As EventArgs) Handles tmrResalto.Tick
     If Contador < 9003 Then
-      Dim Color As Drawing.Color = ArrayColor(1)
+      Dim aux As Drawing.Color = ArrayColor(1)
       ArrayColor(1) = ArrayColor(2)
       ArrayColor(2) = ArrayColor(0)
       ArrayColor(0) = ArrayColor(3)
-      ArrayColor(3) = Color
+      ArrayColor(3) = aux
       frPadre.BackColor = ArrayColor(0)
       frhijo.BackColor = ArrayColor(1)
       frNieto.BackColor = ArrayColor(2)
