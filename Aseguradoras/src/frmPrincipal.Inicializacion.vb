@@ -8,7 +8,7 @@ Partial Public Class frmPrincipal
     Dim _currentKey As String = ""
     Dim _cameFromExpenses As Boolean = False
 
-    Dim _searchText As String = ""
+    Dim _databaseKind As String = ""
 
     Dim _insuranceCode As Long = -1
 
@@ -31,10 +31,10 @@ Partial Public Class frmPrincipal
         'colorear form
 
         If UCase(_database.conexion.ConnectionString).Contains("GC-PV") Then
-            _searchText = "Aseguradoras-PV"
+            _databaseKind = "Aseguradoras-PV"
         Else
             If UCase(_database.conexion.ConnectionString).Contains("GC-VET") Then
-                _searchText = "Aseguradoras-VET"
+                _databaseKind = "Aseguradoras-VET"
             End If
         End If
     End Sub
@@ -55,10 +55,10 @@ Partial Public Class frmPrincipal
         'colorear form
 
         If UCase(_database.conexion.ConnectionString).Contains("GC-PV") Then
-            _searchText = "Aseguradoras-PV"
+            _databaseKind = "Aseguradoras-PV"
         Else
             If UCase(_database.conexion.ConnectionString).Contains("GC-VET") Then
-                _searchText = "Aseguradoras-VET"
+                _databaseKind = "Aseguradoras-VET"
             End If
         End If
     End Sub
@@ -81,7 +81,7 @@ Partial Public Class frmPrincipal
         'colorear form
 
         If UCase(_database.conexion.ConnectionString).Contains("GC-PV") Then
-            _searchText = "Aseguradoras-PV"
+            _databaseKind = "Aseguradoras-PV"
         End If
 
 
@@ -161,11 +161,11 @@ Partial Public Class frmPrincipal
         cmdYoutube.Location = cmdAyuda.Location
         ' Only PV swaps help for the video button, and "" forces the help button. VET matches
         ' neither branch and keeps the designer visibility.
-        If _searchText = "Aseguradoras-PV" Then
+        If _databaseKind = "Aseguradoras-PV" Then
             cmdAyuda.Visible = False
             cmdYoutube.Visible = True
         End If
-        If _searchText = "" Then
+        If _databaseKind = "" Then
 
             cmdAyuda.Visible = True
             cmdYoutube.Visible = False
