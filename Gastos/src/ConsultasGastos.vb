@@ -48,13 +48,13 @@ Module ConsultasGastos
     Friend Sub LlenarPanel(ByVal panel As PanelTactil.PanelTactil, ByVal filas As DataTable, ByVal pulsar As PanelTactil.ObjetoPanel.ClickBotonEventHandler)
         Dim lista As New List(Of Object)
         For Each fila As DataRow In filas.Rows
-            Dim obj As New PanelTactil.ObjetoPanel
-            obj.TextoBoton = CStr(fila(1))
-            obj.Valor = fila(0)
-            obj.ColorBoton = Color.WhiteSmoke
-            obj.ColorMarcoBoton = Color.Silver
-            AddHandler obj.ClickBoton, pulsar
-            lista.Add(obj)
+            Dim boton As New PanelTactil.ObjetoPanel
+            boton.TextoBoton = CStr(fila(1))
+            boton.Valor = fila(0)
+            boton.ColorBoton = Color.WhiteSmoke
+            boton.ColorMarcoBoton = Color.Silver
+            AddHandler boton.ClickBoton, pulsar
+            lista.Add(boton)
         Next
         panel.MostrarLista(lista)
     End Sub
