@@ -104,8 +104,8 @@ Public Class frmPrincipal
 
         'Mostramos los empleados en el panelEmpleados
         lista_objetos = EmbeddedResources.PanelLoader.LoadPanelObjects(mibd)
-        For Each obj As ObjetoPanel In lista_objetos
-            AddHandler obj.ClickBoton, AddressOf MostrarPassword
+        For Each objeto As ObjetoPanel In lista_objetos
+            AddHandler objeto.ClickBoton, AddressOf MostrarPassword
         Next
 
         panelEmpleados.MostrarLista(lista_objetos)
