@@ -19,14 +19,14 @@ Partial Public Class frmPermisos
         lblCambios.Visible = True
     End Sub
 
-    Private Sub SetNodeCheckedRecursive(ByVal nodo As TreeNode, ByVal flag As Boolean)
+    Private Sub SetNodeCheckedRecursive(ByVal nodo As TreeNode, ByVal marcado As Boolean)
         ' Se marcan los nodos hijo del que se está cambiando a checked
         If nodo.Nodes.Count > 0 Then
             For Each hijo As TreeNode In nodo.Nodes
-                SetNodeCheckedRecursive(hijo, flag)
+                SetNodeCheckedRecursive(hijo, marcado)
             Next
         End If
-        nodo.Checked = flag
+        nodo.Checked = marcado
     End Sub
 
     Private Sub OnSelectAllNodesChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
