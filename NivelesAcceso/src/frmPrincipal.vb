@@ -7,7 +7,7 @@ Public Class frmPrincipal
     Friend WithEvents objPanel_Empleado As ObjetoPanel
     Dim autoaceptar As Boolean = False
     Dim numMaxIntentos As Integer = 1
-    Dim _aceptado As String = ""
+    Dim _rutaImagen As String = ""
 
     Public permisoEmp As PermisosEmpleado.PermisosEmpleado
     'Variables generales de la Clase
@@ -96,7 +96,7 @@ Public Class frmPrincipal
         Dim lista_objetos As List(Of Object)
 
         Me.BackColor = misColores.ObtenerColor_Barras
-        _aceptado = Application.StartupPath & "\Dorrovex.jpg"
+        _rutaImagen = Application.StartupPath & "\Dorrovex.jpg"
 
         'Nombre de la empresa
         MostrarEmpresa()
