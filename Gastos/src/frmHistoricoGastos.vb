@@ -24,7 +24,7 @@ Partial Public Class frmHistoricoGastos
     ''' that raises NullReferenceException.
     ''' </summary>
     Dim util As Utilidades1
-    Private miRedimensionar As Colorear
+    Private miColorear As Colorear
     ''' <summary>
     ''' Shared, so there is one value for the whole application rather than one per form instance;
     ''' any instance that assigns it replaces what every other instance reads.
