@@ -6,7 +6,7 @@ Partial Public Class frmListadosContables
 
     ''' <summary>Allowed unless the employee's restrictions hold this button of this form (a notice is shown then).</summary>
     Private Function ComprobarPermisos(ByVal nombreBoton As String) As Boolean
-        Return BotonPermitido(EmpAcceso, Me.Name, nombreBoton, c39aec42158f39b126630c6d3594ed343)
+        Return BotonPermitido(EmpAcceso, Me.Name, nombreBoton, accesoTotal)
     End Function
 
     Private Sub MostrarPanelProcesando(ByVal mostrar As Boolean)
@@ -26,7 +26,7 @@ Partial Public Class frmListadosContables
     Private Sub frmListadosContables_Load(sender As Object, e As EventArgs) Handles Me.Load
         For Each titulo As Label In {Label1, Label15, Label16, Label24}
             titulo.ForeColor = Color.White
-            titulo.BackColor = cd2965f9587991264464a2c52eaa7cb7d.ObtenerColor_Barras
+            titulo.BackColor = coloreador.ObtenerColor_Barras
         Next
         Panel5.Top = bt_sto.Top
         Panel5.Left = bt_sto.Left
@@ -34,7 +34,7 @@ Partial Public Class frmListadosContables
 
     ''' <summary>A closed menu is not handed out again: the next Instance builds a new one.</summary>
     Private Sub frmListadosContables_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        c4c920c32a0a4236fcca610ec869a74c3 = Nothing
+        instancia = Nothing
         frmInstancia = Nothing
     End Sub
 

@@ -130,9 +130,9 @@ Partial Public Class frmListadosContables
         Me.ut = _ut
         Me.EmpAcceso = _empAcceso
         con = _bd : padre = _ut
-        c8c325b12392febcfa2a4701dd2b933cf = _bd : c977c2c1fdd746ee3efecac75a3da0dd3 = _ut : c60d242242178b2641d76a9fb31886dfd = _empAcceso
+        conexion = _bd : utiles = _ut : permisos = _empAcceso
         InicializarFormulario()
-        Redi = cd2965f9587991264464a2c52eaa7cb7d
+        Redi = coloreador
     End Sub
 
 End Class
