@@ -142,7 +142,7 @@ Partial Public Class GenerarListado
                     Dim lnMinutos As Long = (lnTempSumaSegundosDia Mod 3600) \ 60
 
                     Dim bdTempHoras2Decimales As Double
-                    bdTempHoras2Decimales = Math.Round(CDbl(lnTempSumaSegundosDia / 3600), 2)
+                    bdTempHoras2Decimales = Math.Round(lnTempSumaSegundosDia / 3600, 2)
 
                     QFichInvDia.Item("horas") = bdTempHoras2Decimales
                     QFichInvDia.Item("fecha_hora") = CStr(lnHoras) & My.Resources.Horas_y & CStr(lnMinutos) & My.Resources.Minutos
@@ -158,7 +158,7 @@ Partial Public Class GenerarListado
             lnTempSumaSegundosTotales += bdTempSegundosDia.Value
         Next
         Dim bdTempTotalHorasHasta1Decimales As Double
-        bdTempTotalHorasHasta1Decimales = Math.Round(CDbl(lnTempSumaSegundosTotales / 3600), 2)
+        bdTempTotalHorasHasta1Decimales = Math.Round(lnTempSumaSegundosTotales / 3600, 2)
 
         ' Ahora en los otros hashtable hay días sin dobles entradas que no son completos
         Dim numDiasCompletos As Integer
@@ -168,7 +168,7 @@ Partial Public Class GenerarListado
 
         Dim bdTempHorasMedioDiaTrabajado As Double = 0
         If numDiasCompletos > 0 Then
-            bdTempHorasMedioDiaTrabajado = Math.Round(CDbl(bdTempTotalHorasHasta1Decimales / numDiasCompletos), 2)
+            bdTempHorasMedioDiaTrabajado = Math.Round(bdTempTotalHorasHasta1Decimales / numDiasCompletos, 2)
         End If
 
         Dim stringdiasaanadir As String

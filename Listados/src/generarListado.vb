@@ -122,7 +122,7 @@ Partial Public Class GenerarListado
                         If tabla(cdb.CampoEsDevolucion) = True Then cantAparc = cantAparc - tabla2(cdb.CampoAparcado)
                         ' A null IVA amount is passed as 0.
                         Dim importeIvaAparc As Double = FuncIVA(IIf(IsDBNull(tabla2(cdb.CampoIvaImporte)), 0, tabla2(cdb.CampoIvaImporte)), cantAparc)
-                        datos3.Texto3 = cdb.TextoBlanco + CStr(FormatDinamico(CStr(IIf(IsDBNull(tabla2(cdb.CampoIvaImporte)), 0, tabla2(cdb.CampoIvaImporte))))) + cdb.TextoParentesis
+                        datos3.Texto3 = cdb.TextoBlanco + FormatDinamico(CStr(IIf(IsDBNull(tabla2(cdb.CampoIvaImporte)), 0, tabla2(cdb.CampoIvaImporte)))) + cdb.TextoParentesis
                         datos3.Numerico2 = 0
                         datos3.Numerico3 = importeIvaAparc
                         datos3.Numerico4 = importeIvaAparc
@@ -251,7 +251,7 @@ Partial Public Class GenerarListado
                         Dim cantAparc As Double = tabla2(cdb.CampoCantidad)
                         If tabla(cdb.CampoEsDevolucion) = True Then cantAparc = cantAparc - tabla2(cdb.CampoAparcado)
                         Dim importeIvaAparc As Double = FuncIVA(IIf(IsDBNull(tabla2(cdb.CampoIvaImporte)), 0, tabla2(cdb.CampoIvaImporte)), cantAparc)
-                        datos3.Texto3 = cdb.TextoBlanco + CStr(FormatDinamico(CStr(IIf(IsDBNull(tabla2(cdb.CampoIvaImporte)), 0, tabla2(cdb.CampoIvaImporte))))) + cdb.TextoParentesis
+                        datos3.Texto3 = cdb.TextoBlanco + FormatDinamico(CStr(IIf(IsDBNull(tabla2(cdb.CampoIvaImporte)), 0, tabla2(cdb.CampoIvaImporte)))) + cdb.TextoParentesis
                         datos3.Numerico2 = 0
                         datos3.Numerico3 = importeIvaAparc
                         datos3.Numerico4 = importeIvaAparc
@@ -296,9 +296,9 @@ Partial Public Class GenerarListado
 
         'Recorro los resultados para corregir el identificador almacén
         For Each datos2 In Lista
-            datos2.Texto35 = CStr(alma)
-            datos2.Texto34 = CStr(nomAlma)
-            datos2.Texto33 = CStr(nomEmpr)
+            datos2.Texto35 = alma
+            datos2.Texto34 = nomAlma
+            datos2.Texto33 = nomEmpr
             datos2.Texto30 = identificador
             datos2.Texto31 = filtroListado
             ' ToShortDateString follows the current culture's short date format.
