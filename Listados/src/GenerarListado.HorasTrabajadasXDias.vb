@@ -86,9 +86,9 @@ Partial Public Class GenerarListado
 
             ' 1.- Defino si es completo
             If bolEntradaDia AndAlso bolSalidaDia Then
-                Dim nada04 As Boolean = HashEntradasSalidasDiasCompletos.Add(datTempDiaRegFich)
+                HashEntradasSalidasDiasCompletos.Add(datTempDiaRegFich)
             Else
-                Dim nada05 As Boolean = HashEntradasSalidasDiasIncompletos.Add(datTempDiaRegFich)
+                HashEntradasSalidasDiasIncompletos.Add(datTempDiaRegFich)
 
                 If Not bolEntradaDia AndAlso bolSalidaDia Then
                     ListaDiasCorrectos.Add("El " & datTempDiaRegFich.ToString(My.Resources.dd_MM_yyyy) & My.Resources.Loquedeae_sin_reg_entrad)
@@ -150,7 +150,7 @@ Partial Public Class GenerarListado
             End If
         Next
 
-        Dim nuvariables As Integer = AD.Update(metabla)
+        AD.Update(metabla)
 
         ' Mostrar el total de horas trabajadas
         Dim lnTempSumaSegundosTotales As Long = 0
@@ -181,25 +181,25 @@ Partial Public Class GenerarListado
         ' 1: 10 horas trabajadas 
         ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab & QuitarComillaSimple(My.Resources.daTOTAL_h_t & bdTempTotalHorasHasta1Decimales.ToString(My.Resources.number_N2)) & My.Resources.pMMM)
         ' 2: 5 días completos 
-        Dim nu3 As Integer = ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
-                                               QuitarComillaSimple(My.Resources.daMEDIA_d & CStr(numDiasCompletos)) & My.Resources.pMMM)
+        ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
+                          QuitarComillaSimple(My.Resources.daMEDIA_d & CStr(numDiasCompletos)) & My.Resources.pMMM)
         ' 3: 5.5 media de horas trabajadas por día
-        Dim nu25 As Integer = ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
-                                               QuitarComillaSimple(My.Resources.daBIEN_d & bdTempHorasMedioDiaTrabajado.ToString(My.Resources.number_N2)) & My.Resources.pMMM)
+        ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
+                          QuitarComillaSimple(My.Resources.daBIEN_d & bdTempHorasMedioDiaTrabajado.ToString(My.Resources.number_N2)) & My.Resources.pMMM)
         ' 4: 3 días incompletos sin fichajes de entrada o salida 
         ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
                           QuitarComillaSimple(My.Resources.daMAL_d & CStr(numDiasIncompletos)) & My.Resources.pMMM)
         ' 5: El 1 de Agosto de 2012 no se registró la hora de salida (el 11 Agosto...
-        Dim nu4 As Integer = ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
-                                               QuitarComillaSimple(My.Resources.daD_m & stringdiasaanadir) & My.Resources.pMMM)
+        ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab &
+                          QuitarComillaSimple(My.Resources.daD_m & stringdiasaanadir) & My.Resources.pMMM)
         ' Finalmente las opciones comunes
-        Dim nu5 As Integer = ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab & QuitarComillaSimple(CadenaBDGeneral) &
-                                             My.Resources.pN & desde.ToShortDateString & "" &
-                                             hasta.ToShortDateString & My.Resources.horasCONFIG_parahuecos1 &
-                                             desde.ToShortDateString & My.Resources.f_ &
-                                             hasta.ToShortDateString & My.Resources.pMMM)
+        ClsBD.GrabacionBD(My.Resources.del_horasimputparadatostrab & QuitarComillaSimple(CadenaBDGeneral) &
+                          My.Resources.pN & desde.ToShortDateString & "" &
+                          hasta.ToShortDateString & My.Resources.horasCONFIG_parahuecos1 &
+                          desde.ToShortDateString & My.Resources.f_ &
+                          hasta.ToShortDateString & My.Resources.pMMM)
         ' titulogrupo
-        Dim nu8 As Integer = ClsBD.GrabacionBD(My.Resources.horasCONFIG_parahuecos2 & QuitarComillaSimple(TituloListado) & "")
+        ClsBD.GrabacionBD(My.Resources.horasCONFIG_parahuecos2 & QuitarComillaSimple(TituloListado) & "")
 
     End Sub
 
