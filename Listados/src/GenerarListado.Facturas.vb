@@ -369,7 +369,7 @@ Partial Public Class GenerarListado
                 While odt_DataTableReaderInterno.Read
                     ' A missing FV is turned into _SinFacturaVenta, and that value drives the sign
                     ' of the amounts below.
-                    Dim nufaactura As String = IIf(IsDBNull(odt_DataTableReader("FV")), Constantes._SinFacturaVenta, odt_DataTableReader("FV"))
+                    Dim facturaVenta As String = IIf(IsDBNull(odt_DataTableReader("FV")), Constantes._SinFacturaVenta, odt_DataTableReader("FV"))
                     Dim DatoLinea As New DatosListados
                     DatoLinea.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                     DatoLinea.Texto10 = odt_DataTableReader("Id") & " " & odt_DataTableReader("Codigo") 'Basura
@@ -378,7 +378,7 @@ Partial Public Class GenerarListado
                     DatoLinea.Texto3 = Mid(odt_DataTableReaderInterno(Constantes._NumeroTicket), 1, 120) 'Numero ticket
                     ' With no linked sales invoice, amounts keep the same sign and use the same
                     ' paid and unpaid split as sales.
-                    If nufaactura = Constantes._SinFacturaVenta Then
+                    If facturaVenta = Constantes._SinFacturaVenta Then
                         DatoLinea.Numerico2 = odt_DataTableReaderInterno("Importe") - odt_DataTableReaderInterno("ImporteIva")
                         DatoLinea.Numerico3 = odt_DataTableReaderInterno("ImporteIva")
                         DatoLinea.Numerico4 = odt_DataTableReaderInterno("Importe")
@@ -503,14 +503,14 @@ Partial Public Class GenerarListado
                 tablaAParecer = "SELECT " & alias_tabla2 & ".NumeroTicket, " & alias_tabla2 & ".Importe, " & alias_tabla2 & ".ImporteIva, " & alias_tabla2 & ".FormaPago As Texto6, " & alias_tabla2 & ".PorcentajeGasto As Numerico22, IvaPlugin As Numerico6 From " & alias_tabla2 & " Where " & alias_tabla2 & ".IdRectificativa = " & odt_DataTableReader("Id")
                 Dim odt_DataTableReaderInterno As System.Data.DataTableReader = _ConsultasBD.ConsultaBD_DataTableReader(tablaAParecer)
                 While odt_DataTableReaderInterno.Read
-                    Dim nufaactura As String = IIf(IsDBNull(odt_DataTableReader("FV")), Constantes._SinFacturaVenta, odt_DataTableReader("FV"))
+                    Dim facturaVenta As String = IIf(IsDBNull(odt_DataTableReader("FV")), Constantes._SinFacturaVenta, odt_DataTableReader("FV"))
                     Dim DatoLinea As New DatosListados
                     DatoLinea.Fecha3 = odt_DataTableReader("Fecha3") 'FechaID )asumimos que la fecha de creacion de id es igual a fecha de venta
                     DatoLinea.Texto10 = odt_DataTableReader("Id") & " " & odt_DataTableReader("Codigo") 'Basura
                     DatoLinea.Texto2 = IIf(IsDBNull(odt_DataTableReader("Texto3")), Constantes._SinNombre, odt_DataTableReader("Texto3")) 'Cliente 
                     DatoLinea.Texto4 = IIf(odt_DataTableReader("Texto2") = Constantes._TicketSimplificado, _SinNombre, odt_DataTableReader("Texto2")) 'Nombre
                     DatoLinea.Texto3 = Mid(odt_DataTableReaderInterno(Constantes._NumeroTicket), 1, 120) 'Numero ticket
-                    If nufaactura = Constantes._SinFacturaVenta Then
+                    If facturaVenta = Constantes._SinFacturaVenta Then
                         DatoLinea.Numerico2 = odt_DataTableReaderInterno("Importe") - odt_DataTableReaderInterno("ImporteIva")
                         DatoLinea.Numerico3 = odt_DataTableReaderInterno("ImporteIva")
                         DatoLinea.Numerico4 = odt_DataTableReaderInterno("Importe")

@@ -73,7 +73,7 @@ Partial Public Class GenerarListado
         While dr.Read()
             ' calcularIva runs before the line query for each header, and its result goes on every
             ' line of that header.
-            Dim cior As String = calcularIva(tipoVenta, dr("idTrabajoTaller"))
+            Dim tiposIva As String = calcularIva(tipoVenta, dr("idTrabajoTaller"))
 
 
             ' The inner JOIN drops lines whose tipoIva has no row in tmpIvas. The CROSS JOIN
@@ -125,7 +125,7 @@ Partial Public Class GenerarListado
                 d.Numerico22 = CDbl(IIf(IsDBNull(drL("codigo")), 0, drL("codigo")))
 
 
-                d.Texto23 = cior
+                d.Texto23 = tiposIva
                 d.Texto24 = tipoVenta
                 listaResultado.Add(d)
 
@@ -228,7 +228,7 @@ Partial Public Class GenerarListado
 
             dr = conexion.ConsultaBD_DataTableReader(consulta)
             While dr.Read()
-                Dim cior As String = calcularIva(tipoVenta, dr("idNominaTaller"))
+                Dim tiposIva As String = calcularIva(tipoVenta, dr("idNominaTaller"))
 
                 consulta = "SELECT tmpIvas.impo1 as baseImponible, tmpIvas.iva1 as tipoIva, " & tablaL & ".codigoArticulo, codigo, tmpIvas.cuota1 as iValor, " &
                                     "descuentoLinea , dtoPpago , importeDtoPpago, " & tablaL & ".cantidad as cantidad, " & tablaL & ".importeLinea as total from " & tablaL &
@@ -281,7 +281,7 @@ Partial Public Class GenerarListado
                     d.Texto21 = IIf(IsDBNull(drL("dtoPpago")), "", drL("dtoPpago"))
                     d.Texto22 = IIf(IsDBNull(drL("importeDtoPpago")), "", drL("importeDtoPpago"))
                     d.Numerico22 = CDbl(IIf(IsDBNull(drL("codigo")), 0, drL("codigo")))
-                    d.Texto23 = cior
+                    d.Texto23 = tiposIva
                     ' Payroll lines leave Texto24 blank, while document lines carry tipoVenta
                     ' there.
                     d.Texto24 = ""
