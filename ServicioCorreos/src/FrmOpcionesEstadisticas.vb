@@ -6,8 +6,8 @@ Public Class FrmOpcionesEstadisticas
 
     Private _bd As ConexionBD.ConexionBD
     Private _ut As Utilidades.Utilidades1
-    Private ZM As Redimensionar.Redimensionar
-    Private CL As Redimensionar.Colorear
+    Private redimensionador As Redimensionar.Redimensionar
+    Private coloreador As Redimensionar.Colorear
     Private Shared _instance As FrmOpcionesEstadisticas
     Private tabla_maestros As String = My.Resources.correo_maestros
 
@@ -69,12 +69,12 @@ Public Class FrmOpcionesEstadisticas
         InitializeComponent()
 
         'Redimensionamiento del form
-        ZM = New Redimensionar.Redimensionar()
-        ZM.CambiarTamaño(Me, MyBase.Width, MyBase.Height, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador = New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, MyBase.Width, MyBase.Height, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height)
 
         'Coloreado del form
-        CL = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
-        CL.ColorearFormulario(Me)
+        coloreador = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
+        coloreador.ColorearFormulario(Me)
 
         ' The connection string is upper-cased before matching, so the resource texts must be
         ' upper case. Localhost wins over the demo domain. Anything else keeps the default table.
@@ -95,12 +95,12 @@ Public Class FrmOpcionesEstadisticas
         InitializeComponent()
 
         'Redimensionamiento del form
-        ZM = New Redimensionar.Redimensionar()
-        ZM.CambiarTamaño(Me, MyBase.Width, MyBase.Height, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador = New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, MyBase.Width, MyBase.Height, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height)
 
         'Coloreado del form
-        CL = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
-        CL.ColorearFormulario(Me)
+        coloreador = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
+        coloreador.ColorearFormulario(Me)
 
         If UCase(_bd.conexion.ConnectionString).Contains(My.Resources.localhost) Then
             tabla_maestros = My.Resources.correo_maestro_prueba

@@ -100,21 +100,21 @@ Partial Public Class frmListadoClientesGestion
 
         If bResult Then
             Dim sql As String = My.Resources.TipoCuenta4
-            Dim dt1 As New DataTable
+            Dim tabla As New DataTable
             Dim oData As OleDbDataAdapter = New OleDbDataAdapter(sql, ConexionNueva)
-            Dim filasCargadas As Integer = oData.Fill(dt1)
+            Dim filasCargadas As Integer = oData.Fill(tabla)
             ' Rows.Add appends, so the query must return three columns in this order (id, text,
             ' extra) for the prompt row to fit.
-            Dim row As DataRow = dt1.Rows.Add(-1, My.Resources.IDComboEmailCompletoSeleccionar, "")
+            Dim row As DataRow = tabla.Rows.Add(-1, My.Resources.IDComboEmailCompletoSeleccionar, "")
 
-            Me.cbTipoPrograma.DataSource = dt1
+            Me.cbTipoPrograma.DataSource = tabla
             Me.cbTipoPrograma.DisplayMember = My.Resources.IDTipoPrograma
             Me.cbTipoPrograma.ValueMember = My.Resources.TablaIDTipoPrograma
             oData.Dispose()
             ConexionNueva.Close()
 
             ' The prompt row is last, so this selects it as the starting choice.
-            Me.cbTipoPrograma.SelectedIndex = dt1.Rows.Count - 1
+            Me.cbTipoPrograma.SelectedIndex = tabla.Rows.Count - 1
 
         End If
     End Sub
