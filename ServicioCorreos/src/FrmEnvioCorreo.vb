@@ -106,7 +106,6 @@ Public Class FrmEnvioCorreo
                 MessageBox.Show(StringTable2.GetString(112916))
             End If
         Catch ex As Exception
-            Dim e2 As Exception = ex
             MessageBox.Show(ex.Message)
         End Try
     End Sub

@@ -579,7 +579,7 @@ Public Class frmPlantillas
     End Sub
     Private Sub frmPlantillas2_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         ' Moves focus to the name box on every activation. The result of Focus is not used.
-        Dim dummy_bool As Boolean = txtNomPlantilla.Focus
+        txtNomPlantilla.Focus()
     End Sub
 
     ''' <summary>
