@@ -135,30 +135,30 @@ Public Class frmAlbaranesBorrados
         Try
             Dim consulta As System.Data.DataTableReader
 
-            Dim hh As String = "Select * from " & tablaalbaranes & " where numalbaran = " & numalbaran
+            Dim consultaAlbaran As String = "Select * from " & tablaalbaranes & " where numalbaran = " & numalbaran
             ' The tienda filter applies only when idCliente is also set.
             If BD.idCliente > -1 Then
-                hh = hh & " and codigo_cliente = " & BD.idCliente
+                consultaAlbaran = consultaAlbaran & " and codigo_cliente = " & BD.idCliente
                 If BD.tienda > -1 Then
-                    hh = hh & " and tienda = " & BD.tienda
+                    consultaAlbaran = consultaAlbaran & " and tienda = " & BD.tienda
                 End If
             End If
-            consulta = BD.ConsultaBD_DataTableReader(hh)
+            consulta = BD.ConsultaBD_DataTableReader(consultaAlbaran)
             Do While consulta.Read
-                Dim hhh As String = "Insert into ALBARANES set num_registro='" & numregistro & "'"
-                hhh = hhh & ", codigo_cliente='" & consulta.Item("codigo_cliente") & "'"
-                hhh = hhh & ", fechaalbaran='" & consulta.Item("fechaalbaran") & "'"
-                hhh = hhh & ", tipo_descuento='" & consulta.Item("tipo_descuento") & "'"
-                hhh = hhh & ", total_iva='" & consulta.Item("total_iva") & "'"
-                hhh = hhh & ", total_sin_iva='" & consulta.Item("total_sin_iva") & "'"
-                hhh = hhh & ", forma_de_pago='" & consulta.Item("forma_de_pago") & "'"
-                hhh = hhh & ", descuento='" & consulta.Item("descuento") & "'"
-                hhh = hhh & ", porc_dto='" & consulta.Item("porc_dto") & "'"
-                hhh = hhh & ", modificado='" & consulta.Item("modificado") & "'"
-                hhh = hhh & ", num_factura='" & consulta.Item("num_factura") & "'"
-                hhh = hhh & ", coste='" & consulta.Item("coste") & "'"
+                Dim insercionAlbaran As String = "Insert into ALBARANES set num_registro='" & numregistro & "'"
+                insercionAlbaran = insercionAlbaran & ", codigo_cliente='" & consulta.Item("codigo_cliente") & "'"
+                insercionAlbaran = insercionAlbaran & ", fechaalbaran='" & consulta.Item("fechaalbaran") & "'"
+                insercionAlbaran = insercionAlbaran & ", tipo_descuento='" & consulta.Item("tipo_descuento") & "'"
+                insercionAlbaran = insercionAlbaran & ", total_iva='" & consulta.Item("total_iva") & "'"
+                insercionAlbaran = insercionAlbaran & ", total_sin_iva='" & consulta.Item("total_sin_iva") & "'"
+                insercionAlbaran = insercionAlbaran & ", forma_de_pago='" & consulta.Item("forma_de_pago") & "'"
+                insercionAlbaran = insercionAlbaran & ", descuento='" & consulta.Item("descuento") & "'"
+                insercionAlbaran = insercionAlbaran & ", porc_dto='" & consulta.Item("porc_dto") & "'"
+                insercionAlbaran = insercionAlbaran & ", modificado='" & consulta.Item("modificado") & "'"
+                insercionAlbaran = insercionAlbaran & ", num_factura='" & consulta.Item("num_factura") & "'"
+                insercionAlbaran = insercionAlbaran & ", coste='" & consulta.Item("coste") & "'"
 
-                Dim idinsertado As Integer = BD.Insert_BD_Local("albaranes", hhh, "")
+                Dim idinsertado As Integer = BD.Insert_BD_Local("albaranes", insercionAlbaran, "")
 
             Loop
 
@@ -180,34 +180,34 @@ Public Class frmAlbaranesBorrados
 
         Try
             Dim consulta As System.Data.DataTableReader
-            Dim h1 As String = "Select * from " & tablapedidos & " where num_pedido = " & numpedido
+            Dim consultaPedido As String = "Select * from " & tablapedidos & " where num_pedido = " & numpedido
             If BD.idCliente > -1 Then
-                h1 = h1 & " and codigo_cliente = " & BD.idCliente
+                consultaPedido = consultaPedido & " and codigo_cliente = " & BD.idCliente
                 If BD.tienda > -1 Then
-                    h1 = h1 & " and tienda = " & BD.tienda
+                    consultaPedido = consultaPedido & " and tienda = " & BD.tienda
                 End If
             End If
-            consulta = BD.ConsultaBD_DataTableReader(h1)
+            consulta = BD.ConsultaBD_DataTableReader(consultaPedido)
             If consulta.Read Then
-                Dim hh1 As String = "Insert into PEDIDOS set idPedido='" & numregistro & "'"
-                hh1 = hh1 & ", fechapedido='" & fechapedido.ToString(FORMATO_MYSQL) & "'"
-                hh1 = hh1 & ", codigo_cliente='" & consulta.Item("Cliente") & "'"
-                hh1 = hh1 & ", tipo_iva='" & consulta.Item("tipo_iva") & "'"
-                hh1 = hh1 & ", estado='" & consulta.Item("estado") & "'"
-                hh1 = hh1 & ", FECHAALBARAN='" & consulta.Item("FECHAALBARAN") & "'"
-                hh1 = hh1 & ", fechafactura='" & consulta.Item("fechafactura") & "'"
-                hh1 = hh1 & ", idinterno='" & consulta.Item("idinterno") & "'"
-                hh1 = hh1 & ", total='" & consulta.Item("TOTAL") & "'"
-                hh1 = hh1 & ", num_albaran='" & consulta.Item("num_albaran") & "'"
-                hh1 &= ", num_factura=null"
-                hh1 = hh1 & ", num_pedido='" & consulta.Item("num_pedido") & "'"
-                hh1 = hh1 & ", num_pedido_proveedor='" & consulta.Item("num_pedido_proveedor") & "'"
-                hh1 = hh1 & ", modificado='" & consulta.Item("modificado") & "'"
-                hh1 &= ", usuario=null"
-                hh1 = hh1 & ", Aprovado='" & 1 & "'"
+                Dim insercionPedido As String = "Insert into PEDIDOS set idPedido='" & numregistro & "'"
+                insercionPedido = insercionPedido & ", fechapedido='" & fechapedido.ToString(FORMATO_MYSQL) & "'"
+                insercionPedido = insercionPedido & ", codigo_cliente='" & consulta.Item("Cliente") & "'"
+                insercionPedido = insercionPedido & ", tipo_iva='" & consulta.Item("tipo_iva") & "'"
+                insercionPedido = insercionPedido & ", estado='" & consulta.Item("estado") & "'"
+                insercionPedido = insercionPedido & ", FECHAALBARAN='" & consulta.Item("FECHAALBARAN") & "'"
+                insercionPedido = insercionPedido & ", fechafactura='" & consulta.Item("fechafactura") & "'"
+                insercionPedido = insercionPedido & ", idinterno='" & consulta.Item("idinterno") & "'"
+                insercionPedido = insercionPedido & ", total='" & consulta.Item("TOTAL") & "'"
+                insercionPedido = insercionPedido & ", num_albaran='" & consulta.Item("num_albaran") & "'"
+                insercionPedido &= ", num_factura=null"
+                insercionPedido = insercionPedido & ", num_pedido='" & consulta.Item("num_pedido") & "'"
+                insercionPedido = insercionPedido & ", num_pedido_proveedor='" & consulta.Item("num_pedido_proveedor") & "'"
+                insercionPedido = insercionPedido & ", modificado='" & consulta.Item("modificado") & "'"
+                insercionPedido &= ", usuario=null"
+                insercionPedido = insercionPedido & ", Aprovado='" & 1 & "'"
                 ' A null fecha_alta falls back to the current time.
-                hh1 = hh1 & ", fecha_alta='" & IIf(IsDBNull(consulta.Item("fecha_alta")), Date.Now.ToString("yyyy-MM-dd HH:mm:ss"), consulta.Item("fecha_alta")) & "'"
-                BD.Insert_BD_Local("pedidos", hh1, "")
+                insercionPedido = insercionPedido & ", fecha_alta='" & IIf(IsDBNull(consulta.Item("fecha_alta")), Date.Now.ToString("yyyy-MM-dd HH:mm:ss"), consulta.Item("fecha_alta")) & "'"
+                BD.Insert_BD_Local("pedidos", insercionPedido, "")
             End If
 
         Catch ex As Exception

@@ -26,12 +26,12 @@ Module DocumentHelper
     ''' </summary>
     Public Function RecordExists(ByVal conexion As ConexionBD.ConexionBD)
         Dim result As Boolean = ColumnMappings.cda2c99b7740b715a29659e22515443e8(77312)
-        Dim dr2 As OleDb.OleDbDataReader
-        dr2 = conexion.ConsultaBD(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88193))
-        If dr2.Read() Then
+        Dim lector As OleDb.OleDbDataReader
+        lector = conexion.ConsultaBD(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88193))
+        If lector.Read() Then
             result = ColumnMappings.cda2c99b7740b715a29659e22515443e8(77316)
         End If
-        dr2.Close()
+        lector.Close()
         Return result
     End Function
 
@@ -46,22 +46,22 @@ Module DocumentHelper
         ' The id is appended directly to the query text. As a Long, it can only add digits and a
         ' minus sign.
         Dim query As String = ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88357) & id
-        Dim dr2 As OleDb.OleDbDataReader
-        dr2 = conexion.ConsultaBD(query)
-        If dr2.Read() Then
+        Dim lector As OleDb.OleDbDataReader
+        lector = conexion.ConsultaBD(query)
+        If lector.Read() Then
             ' IIf evaluates both branches, so the column is read even when it holds DBNull. Only
             ' the chosen value is assigned.
-            firstTotal = IIf(IsDBNull(dr2(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88571))), ColumnMappings.cda2c99b7740b715a29659e22515443e8(77344), dr2(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88571)))
+            firstTotal = IIf(IsDBNull(lector(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88571))), ColumnMappings.cda2c99b7740b715a29659e22515443e8(77344), lector(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88571)))
         End If
-        ' Each reader is closed before dr2 is reused for the next query, so no reader is left open
+        ' Each reader is closed before lector is reused for the next query, so no reader is left open
         ' on the connection.
-        dr2.Close()
+        lector.Close()
         query = ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(88592) & id
-        dr2 = conexion.ConsultaBD(query)
-        If dr2.Read() Then
-            secondTotal = IIf(IsDBNull(dr2(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(89098))), ColumnMappings.cda2c99b7740b715a29659e22515443e8(77348), dr2(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(89098)))
+        lector = conexion.ConsultaBD(query)
+        If lector.Read() Then
+            secondTotal = IIf(IsDBNull(lector(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(89098))), ColumnMappings.cda2c99b7740b715a29659e22515443e8(77348), lector(ColumnNameResolver.c01c3d9aad2bb6ae2a06cfafbb5935243(89098)))
         End If
-        dr2.Close()
+        lector.Close()
         ' DecimalPlaces must be between 0 and 15, or Math.Round throws
         ' ArgumentOutOfRangeException. For example, totals of 150.456 and 20.1 with two places
         ' give 130.36.
