@@ -59,7 +59,7 @@ Partial Public Class frmClientes
                     texto &= traduccion.getTraduccion(47171) & usuario & traduccion.getTraduccion(8220)
 
                     Dim n As Integer = conBD.Insert_BD_Local(traduccion.getTraduccion(47791), texto, "")
-                    conBD.GenerarIncidencia(tablaContacto, traduccion.getTraduccion(8276) & idCliente, "", "", CStr(idTipo), CLng(permisos.codigo),
+                    conBD.GenerarIncidencia(tablaContacto, traduccion.getTraduccion(8276) & idCliente, "", "", CStr(idTipo), permisos.codigo,
                                             textoAuditoria & idCliente & traduccion.getTraduccion(47848) & lector1.Item(traduccion.getTraduccion(24048)))
                 End If
                 lector1.Close()

@@ -71,12 +71,12 @@ Public Class frmEnviarEmail
             If modServidorCorreo.ServicioCorreosActivado = True Then
                 Dim sc As New ServicioCorreos.EnviarCorreo(db, ut)
                 sc.EnviarMensajeSimple(txtDirEnvio.Text, txtAsunto.Text, txtMensajeCorreo.Text, usuario.nombre)
-                sc.GuardarHistoricoEnvios(codigoCliente, "CL", txtDirEnvio.Text, "Enviado Correo: " + txtAsunto.Text, CLng(usuario.codigo))
+                sc.GuardarHistoricoEnvios(codigoCliente, "CL", txtDirEnvio.Text, "Enviado Correo: " + txtAsunto.Text, usuario.codigo)
             Else
 
                 Dim sc As New EnvioEmail.EnviarCorreo(db, ut)
                 sc.EnviarMensajeSimple(txtDirEnvio.Text, txtAsunto.Text, txtMensajeCorreo.Text, usuario.nombre)
-                sc.GuardarHistoricoEnvios(codigoCliente, "CL", txtDirEnvio.Text, "Enviado Correo: " + txtAsunto.Text, CLng(usuario.codigo))
+                sc.GuardarHistoricoEnvios(codigoCliente, "CL", txtDirEnvio.Text, "Enviado Correo: " + txtAsunto.Text, usuario.codigo)
             End If
             Me.Close()
 
