@@ -1,7 +1,7 @@
 Public Class frmPlantillaReserva
 #Region "frmPlantillaGeneral"
 
-    Private q As Redimensionar.Redimensionar
+    Private redimensionador As Redimensionar.Redimensionar
     Private colorear As Redimensionar.Colorear
     Private util As Utilidades.Utilidades1
     Private appName As String = "frmPlantillaReserva"
@@ -16,9 +16,9 @@ Public Class frmPlantillaReserva
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim q As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Scales the form from its designed size to the primary screen's working area.
-        q.CambiarTamaño(Me, Width, Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño(Me, Width, Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         Dim colorear = New Redimensionar.Colorear(bd.conexion, util.disco_num, util.proc)
         colorear.ColorearFormulario(Me)
@@ -42,8 +42,8 @@ Public Class frmPlantillaReserva
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim q As New Redimensionar.Redimensionar
-        q.CambiarTamaño(Me, Width, Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Width, Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         Dim colorear = New Redimensionar.Colorear(bd.conexion, util.disco_num, util.proc)
         colorear.ColorearFormulario(Me)
@@ -148,13 +148,13 @@ Public Class frmPlantillaReserva
     End Sub
 
     Private Sub CargarHtml()
-        Dim q As String = "Select t.* from plantilla t where t.des_plantilla='Melrevio'"
-        Dim d As DataTableReader = bd.ConsultaBD_DataTableReader(q)
-        If d.Read() Then
+        Dim consulta As String = "Select t.* from plantilla t where t.des_plantilla='Melrevio'"
+        Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
+        If lector.Read() Then
             Dim snombre As String = "Melrevio"
             If (System.IO.File.Exists(System.Windows.Forms.Application.StartupPath + "\PlantillaBase.htm") = True) Then
                 ' Only rows with language 4 fill the editors. Any other row leaves them empty.
-                If d("IDIOMA") = 4 Then
+                If lector("IDIOMA") = 4 Then
                     Dim referenciaPrincipal As String = System.Windows.Forms.Application.StartupPath + "\PlantillaBase.htm"
                     Dim html As String = System.IO.File.ReadAllText(referenciaPrincipal)
                     referenciaPrincipal = System.Windows.Forms.Application.StartupPath + "\PiePlantillaBase.htm"
@@ -166,7 +166,7 @@ Public Class frmPlantillaReserva
                 End If
             End If
         End If
-        d.Close()
+        lector.Close()
     End Sub
 
     Private Sub frmPlantillaCorreo_Load(sender As Object, e As EventArgs) Handles MyBase.Load

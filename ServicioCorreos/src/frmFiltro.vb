@@ -98,13 +98,13 @@ Partial Public Class frmFiltro
             End If
         End If
 
-        Dim mrs As DataTableReader = Connection.ConsultaBD_DataTableReader(sql)
+        Dim lector As DataTableReader = Connection.ConsultaBD_DataTableReader(sql)
         ' Only the first row returned is used.
-        If mrs.Read Then
+        If lector.Read Then
             ' The BANDERA value is a file name under the startup folder. If the file is missing,
             ' the flag stays hidden.
-            If System.IO.File.Exists(Application.StartupPath & "\Imagenes_campañas\Banderas\" & mrs("Bandera")) Then
-                Bandera.Load(Application.StartupPath & "\Imagenes_campañas\Banderas\" & mrs("Bandera"))
+            If System.IO.File.Exists(Application.StartupPath & "\Imagenes_campañas\Banderas\" & lector("Bandera")) Then
+                Bandera.Load(Application.StartupPath & "\Imagenes_campañas\Banderas\" & lector("Bandera"))
                 Bandera.Visible = True
             End If
         End If
@@ -277,10 +277,10 @@ SinBandera:
 
     Public Sub CargarDatosIniciales()
         ' A null DECIMALES_LITERALES means no decimals.
-        Dim mrs As DataTableReader = Connection.ConsultaBD_DataTableReader("SELECT DECIMALES_LITERALES, IDIOMA FROM PARAMETROS")
-        If mrs.Read() Then
-            StoredValue = IIf(IsDBNull(mrs("idioma")), "", mrs("idioma"))
-            DecimalDigits = IIf(IsDBNull(mrs("DECIMALES_LITERALES")), 0, mrs("DECIMALES_LITERALES"))
+        Dim lector As DataTableReader = Connection.ConsultaBD_DataTableReader("SELECT DECIMALES_LITERALES, IDIOMA FROM PARAMETROS")
+        If lector.Read() Then
+            StoredValue = IIf(IsDBNull(lector("idioma")), "", lector("idioma"))
+            DecimalDigits = IIf(IsDBNull(lector("DECIMALES_LITERALES")), 0, lector("DECIMALES_LITERALES"))
         End If
     End Sub
 
