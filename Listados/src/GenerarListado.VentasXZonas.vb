@@ -450,7 +450,7 @@ Partial Public Class GenerarListado
         While dtrX.Read = True
             Dim VentasZonas As DataRow = TablaTemporalGnerar.NewRow
             ' A null FechaEntrega becomes "-", which is the value tested below to choose the sign.
-            Dim esa As String = IIf(IsDBNull(dtrX.Item("FechaEntrega")), "-", dtrX.Item("FechaEntrega"))
+            Dim fechaEntrega As String = IIf(IsDBNull(dtrX.Item("FechaEntrega")), "-", dtrX.Item("FechaEntrega"))
 
             ' "-Rectf" marks the rows from this pass in the temporary table.
             VentasZonas("CodArticulo") = "-Rectf"
@@ -465,7 +465,7 @@ Partial Public Class GenerarListado
             ' A corrective line with no FechaEntrega keeps its amounts as they are. Any delivery
             ' date flips the sign of Neto, PrecioCosteHistorico and Total. For example, a non-kit
             ' line with margin 40 and cost 60 is stored as Total -40, Neto -100 and cost -60.
-            If esa = "-" Then
+            If fechaEntrega = "-" Then
                 VentasZonas("Neto") = dtrX.Item("MargenMenosDevoluciones")
                 VentasZonas("PrecioCosteHistorico") = dtrX.Item("CosteTotal")
                 VentasZonas("Total") = dtrX.Item("ImporteFicticio") - dtrX.Item("CosteTotal")
