@@ -50,8 +50,8 @@ Public Class frmBuscarClientesTalleres
 
         InitializeComponent()
 
-        Dim a As New Redimensionar.Redimensionar
-        a.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         If Not LCase(bdIncidencias.conexion.ConnectionString).Contains("") Or LCase(bdIncidencias.conexion.ConnectionString).Contains("") Then
             If LCase(bdIncidencias.conexion.ConnectionString).Contains("") Or LCase(bdIncidencias.conexion.ConnectionString).Contains("") Then
@@ -59,8 +59,8 @@ Public Class frmBuscarClientesTalleres
             End If
         End If
 
-        Dim b As New Redimensionar.Colorear(bdIncidencias.conexion, ut.disco_num, ut.proc)
-        b.ColorearFormulario(Me)
+        Dim coloreador As New Redimensionar.Colorear(bdIncidencias.conexion, ut.disco_num, ut.proc)
+        coloreador.ColorearFormulario(Me)
     End Sub
 
     Private Sub frmBuscarClientes_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -5,10 +5,10 @@ Public Class frmEliminar
         ' Location only takes effect because the designer sets StartPosition to Manual.
         Me.Location = posicion
 
-        Dim ac As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Passes the designer size as the starting size, so this must run after
         ' InitializeComponent.
-        ac.CambiarTamaño(Me, Me.Width, Me.Height, tamaño.Width, tamaño.Height)
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, tamaño.Width, tamaño.Height)
 
         Me.lblTitulo.Text = titulo
         Me.lblInfo.Text = pregunta

@@ -21,10 +21,10 @@ Public Class frmEnviarEmail
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim a As New Redimensionar.Colorear(db.conexion, ut.disco_num, ut.proc)
+        Dim coloreador As New Redimensionar.Colorear(db.conexion, ut.disco_num, ut.proc)
         ' Must run after InitializeComponent so the form's controls exist when it is passed, and
         ' after db and ut are set.
-        a.ColorearFormulario(Me)
+        coloreador.ColorearFormulario(Me)
 
         codigoCliente = codCliente
         txtDirEnvio.Text = email

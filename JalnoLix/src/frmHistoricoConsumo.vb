@@ -15,12 +15,12 @@ Public Class frmHistoricoConsumo
         Me.idCliente = _codCliente
         InitializeComponent()
 
-        Dim ob As New Redimensionar.Redimensionar()
-        ob.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         'Coloreamos el formulario
-        Dim c As New Redimensionar.Colorear(BD.conexion, Utilidades.disco_num, Utilidades.proc)
-        c.ColorearFormulario(Me)
+        Dim coloreador As New Redimensionar.Colorear(BD.conexion, Utilidades.disco_num, Utilidades.proc)
+        coloreador.ColorearFormulario(Me)
 
     End Sub
 
@@ -45,8 +45,8 @@ Public Class frmHistoricoConsumo
         BD = ConexionBD.ConexionBD.AbrirConexion()
         idCliente = 1
         InitializeComponent()
-        Dim ob As New Redimensionar.Redimensionar()
-        ob.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
     End Sub
 
     Private Sub cmdSalir_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click

@@ -36,8 +36,8 @@ Public Class frmSelVehiculo
         End If
 
 
-        Dim c As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
-        c.ColorearFormulario(Me)
+        Dim coloreador As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
+        coloreador.ColorearFormulario(Me)
     End Sub
 
     Public Sub New()
