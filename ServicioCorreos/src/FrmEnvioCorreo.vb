@@ -6,7 +6,7 @@ Imports EnvioEmail
 Public Class FrmEnvioCorreo
 
 #Region "Declaraciones"
-    Private rd As Redimensionar.Redimensionar
+    Private redimensionador As Redimensionar.Redimensionar
     Private colFrm As Redimensionar.Colorear
     Private ut_e As Utilidades.Utilidades1
     Private Traducir As String = StringTable2.GetString(105639)
@@ -42,9 +42,9 @@ Public Class FrmEnvioCorreo
         Me.Destino = _correo
         Me.txtDes = _mensaje
         InitializeComponent()
-        Dim rd As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Rescales the form from its designed size to the primary screen's working area.
-        rd.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         colFrm = New Redimensionar.Colorear(Me.bd.conexion, ut_e.disco_num, ut_e.proc)
         Me.colFrm.ColorearFormulario(Me)
         ' Upper-casing makes the match case-insensitive. The first match wins; otherwise the
@@ -61,8 +61,8 @@ Public Class FrmEnvioCorreo
         Me.bd = ConexionBD.ConexionBD.AbrirConexion()
         Me.ut_e = New Utilidades.Utilidades1(Me.bd.conexion, StringTable2.GetString(107300), StringTable2.GetString(107321), StringTable2.GetString(107342), Application.StartupPath)
         InitializeComponent()
-        Dim rd As New Redimensionar.Redimensionar
-        rd.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         colFrm = New Redimensionar.Colorear(Me.bd.conexion, ut_e.disco_num, ut_e.proc)
         Me.colFrm.ColorearFormulario(Me)
         If UCase(Me.bd.conexion.ConnectionString).Contains(StringTable2.GetString(105664)) = True Then

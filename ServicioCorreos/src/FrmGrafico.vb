@@ -11,8 +11,8 @@ Public Class FrmGrafico
         bd = _bd
         ut = _ut
         InitializeComponent()
-        Dim re As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
-        re.ColorearFormulario(Me)
+        Dim coloreador As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
+        coloreador.ColorearFormulario(Me)
     End Sub
 
     Private Sub FrmGrafico_Load(sender As Object, e As EventArgs) Handles MyBase.Load

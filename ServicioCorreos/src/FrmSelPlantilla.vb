@@ -17,12 +17,12 @@ Public Class FrmSelPlantilla
 
         ' Añada cualquier inicialización después de la llamada a InitializeComponent().
 
-        Dim rs As New Redimensionar.Redimensionar
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         'Colorear el formulario
-        Dim re As New Redimensionar.Colorear(db.conexion, Utils.disco_num, Utils.proc)
-        re.ColorearFormulario(Me)
+        Dim coloreador As New Redimensionar.Colorear(db.conexion, Utils.disco_num, Utils.proc)
+        coloreador.ColorearFormulario(Me)
 
         ' The database host in the connection string picks _databaseKind. A host starting with 26.
         ' also sets clientes_grupo_tienda, which sends template clicks to the customer list
@@ -48,12 +48,12 @@ Public Class FrmSelPlantilla
 
         ' Añada cualquier inicialización después de la llamada a InitializeComponent().
 
-        Dim rs As New Redimensionar.Redimensionar
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         'Colorear el formulario
-        Dim re As New Redimensionar.Colorear(db.conexion, Utils.disco_num, Utils.proc)
-        re.ColorearFormulario(Me)
+        Dim coloreador As New Redimensionar.Colorear(db.conexion, Utils.disco_num, Utils.proc)
+        coloreador.ColorearFormulario(Me)
 
         ' This constructor checks only the two named hosts, so clientes_grupo_tienda keeps its
         ' default False.

@@ -16,8 +16,8 @@ Public Class frmPlantillas
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim rs As New Redimensionar.Redimensionar()
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         ' Colorear needs bdconx and wsUtilidad already assigned. ColorearFormulario needs the
         ' controls, so it must follow InitializeComponent.
@@ -43,8 +43,8 @@ Public Class frmPlantillas
         InitializeComponent()
 
         ' Agregue cualquier otra inicialización después de la llamada a InitializeComponent().
-        Dim rs As New Redimensionar.Redimensionar()
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         wdColor = New Redimensionar.Colorear(bdconx.conexion, wsUtilidad.disco_num, wsUtilidad.proc)
         wdColor.ColorearFormulario(Me)
 
@@ -69,8 +69,8 @@ Public Class frmPlantillas
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim rs As New Redimensionar.Redimensionar()
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         wdColor = New Redimensionar.Colorear(bdconx.conexion, wsUtilidad.disco_num, wsUtilidad.proc)
         wdColor.ColorearFormulario(Me)
