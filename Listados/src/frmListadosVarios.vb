@@ -166,12 +166,12 @@ Partial Public Class frmListadosVarios
         setConfiguracionBotonesGuardar()
         nombreBD = obtenerNombreBD()
 
-        Dim r As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
+        Dim redimensionador As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
 
         ' Rescales every control from the current size to the primary screen's working area, which
         ' excludes the taskbar. For example, a 1024x768 form on a 1920x1040 working area grows by
         ' about 1.875 horizontally and 1.354 vertically.
-        r.CambiarTamaño(Me, Me.Width, Me.Height, (Screen.PrimaryScreen.WorkingArea.Width), (Screen.PrimaryScreen.WorkingArea.Height))
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, (Screen.PrimaryScreen.WorkingArea.Width), (Screen.PrimaryScreen.WorkingArea.Height))
 
         'hay que colorear los distintos botones
         Me.c = New Colorear(c_conexion.conexion, _ut.disco_num, _ut.proc)
