@@ -117,8 +117,8 @@ Partial Public Class frmClientes
         frEliminar.Visible = False
         ' The customer row and its phone rows are both keyed on codigo; the log text takes the
         ' name still shown in txtNombre.
-        Dim Elim1 = frmppal.Delete_BD_Local("Clientes", "Código=" & codigo)
-        Dim Elim2 = frmppal.Delete_BD_Local("Tlf_Clientes", "Cliente=" & codigo)
+        frmppal.Delete_BD_Local("Clientes", "Código=" & codigo)
+        frmppal.Delete_BD_Local("Tlf_Clientes", "Cliente=" & codigo)
         frmppal.GenerarIncidencia("Clientes", "", "", "", "Eliminar", regUsuarios.codigo, "Eliminó la ficha de cliente " & txtNombre.Text)
         PulsarFlecha()
         OcultarEmergentes()
