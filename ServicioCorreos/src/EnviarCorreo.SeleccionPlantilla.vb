@@ -171,8 +171,7 @@ Partial Public Class EnviarCorreo
     ''' String.
     ''' </summary>
     Private Function GetDefaultValue() As Object
-        Dim valor As String = StringTable2.GetString(82876)
-        Return valor
+        Return StringTable2.GetString(82876)
     End Function
 
     ''' <summary>
