@@ -210,12 +210,12 @@ Partial Public Class frmPrincipal
         Dim permUsu As String = Embedded.ResourceStrings.ReadPrefixedString(2676)
         If idEmp > 0 Then
             Dim sentencia As String = Embedded.ResourceStrings.ReadPrefixedString(2693) & idEmp
-            Dim dt1 As DataTableReader = _database.ConsultaBD_DataTableReader(sentencia)
-            If dt1.Read Then
-                permUsu = IIf(IsDBNull(dt1(Embedded.ResourceStrings.ReadPrefixedString(153))), Embedded.ResourceStrings.ReadPrefixedString(2676), dt1(Embedded.ResourceStrings.ReadPrefixedString(153)))
-                permUsu = permUsu & Embedded.ResourceStrings.ReadPrefixedString(2394) & IIf(IsDBNull(dt1(Embedded.ResourceStrings.ReadPrefixedString(2804))), "", dt1(Embedded.ResourceStrings.ReadPrefixedString(2804)))
+            Dim lector As DataTableReader = _database.ConsultaBD_DataTableReader(sentencia)
+            If lector.Read Then
+                permUsu = IIf(IsDBNull(lector(Embedded.ResourceStrings.ReadPrefixedString(153))), Embedded.ResourceStrings.ReadPrefixedString(2676), lector(Embedded.ResourceStrings.ReadPrefixedString(153)))
+                permUsu = permUsu & Embedded.ResourceStrings.ReadPrefixedString(2394) & IIf(IsDBNull(lector(Embedded.ResourceStrings.ReadPrefixedString(2804))), "", lector(Embedded.ResourceStrings.ReadPrefixedString(2804)))
             End If
-            dt1.Close()
+            lector.Close()
         End If
 
         Dim permises As New PermisosEmpleado.PermisosEmpleado(idEmp, permUsu)
@@ -238,9 +238,9 @@ Partial Public Class frmPrincipal
     Public Function ObtenerEmpleadoAcceso() As Long
         Dim idEmpleado As Long = -1
         Dim sentencia As String = Embedded.ResourceStrings.ReadPrefixedString(2823) & _utilities.disco_num & _utilities.proc & Embedded.ResourceStrings.ReadPrefixedString(2948)
-        Dim dt1 As DataTableReader = _database.ConsultaBD_DataTableReader(sentencia)
-        If dt1.Read Then idEmpleado = IIf(IsDBNull(dt1(Embedded.ResourceStrings.ReadPrefixedString(2951))), -1, dt1(Embedded.ResourceStrings.ReadPrefixedString(2951)))
-        dt1.Close()
+        Dim lector As DataTableReader = _database.ConsultaBD_DataTableReader(sentencia)
+        If lector.Read Then idEmpleado = IIf(IsDBNull(lector(Embedded.ResourceStrings.ReadPrefixedString(2951))), -1, lector(Embedded.ResourceStrings.ReadPrefixedString(2951)))
+        lector.Close()
         Return idEmpleado
     End Function
 

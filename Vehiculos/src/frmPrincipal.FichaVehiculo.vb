@@ -87,9 +87,9 @@ Partial Public Class frmPrincipal
     Private Function GetNextVehicleCode() As Long
         Dim codigo As Long = -1
         Dim s As String = "SELECT max(" & colVehCodigo.HeaderText & ") from " & viVehiculos
-        Dim xx = _database.ConsultaBD_DataTableReader(s)
-        If xx.Read Then
-            codigo = IIf(IsDBNull(xx.Item(0)), 0, xx.Item(0))
+        Dim lector = _database.ConsultaBD_DataTableReader(s)
+        If lector.Read Then
+            codigo = IIf(IsDBNull(lector.Item(0)), 0, lector.Item(0))
             codigo = codigo + 1
         End If
 
