@@ -13,7 +13,7 @@ Partial Public Class frmPrincipal
         Else
 
             Dim frm As New Avisos.frmAvisoLimite(Embedded.ResourceStrings.ReadPrefixedString(2338))
-            Dim result As DialogResult = frm.ShowDialog()
+            frm.ShowDialog()
         End If
     End Sub
 
@@ -61,9 +61,7 @@ Partial Public Class frmPrincipal
         If System.IO.File.Exists(Application.StartupPath & Embedded.ResourceStrings.ReadPrefixedString(2377) & LCase(Replace(lblTitulo.Text, Embedded.ResourceStrings.ReadPrefixedString(2394), "")) & Embedded.ResourceStrings.ReadPrefixedString(2397)) Then
 
 
-            Dim objetoShell As System.Diagnostics.Process
-
-            objetoShell = System.Diagnostics.Process.Start(Application.StartupPath & Embedded.ResourceStrings.ReadPrefixedString(2377) & LCase(Replace(lblTitulo.Text, Embedded.ResourceStrings.ReadPrefixedString(2394), "")) & Embedded.ResourceStrings.ReadPrefixedString(2397))
+            System.Diagnostics.Process.Start(Application.StartupPath & Embedded.ResourceStrings.ReadPrefixedString(2377) & LCase(Replace(lblTitulo.Text, Embedded.ResourceStrings.ReadPrefixedString(2394), "")) & Embedded.ResourceStrings.ReadPrefixedString(2397))
 
         Else
 
@@ -95,7 +93,6 @@ Partial Public Class frmPrincipal
 
 
     Private Sub OnFilterTextChanged(sender As Object, e As EventArgs) Handles txtBuscaNombre.TextChanged
-        Dim nTextBox1 As TextBox = sender
         ' The filter text is read through a late-bound property call on sender.
         Filtrar_DataGridView(CallByName(sender, Embedded.ResourceStrings.ReadPrefixedString(2560), CallType.Get), Embedded.ResourceStrings.ReadPrefixedString(351), gridVehiculos)
 
@@ -124,7 +121,7 @@ Partial Public Class frmPrincipal
 
     Private Sub EditBrandsClicked(sender As Object, e As EventArgs) Handles PictureBox3.Click
         Dim frm As Marcas.frmPrincipal = Marcas.frmPrincipal.Instance(_database, _utilities)
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         ' Captured before LoadMarcas rebinds the list, so the brand chosen before editing is
         ' selected again if it still exists.
         Dim anterior = cbMarca.SelectedValue
@@ -149,7 +146,7 @@ Partial Public Class frmPrincipal
 
     Private Sub EditVehicleTypesClicked(sender As Object, e As EventArgs) Handles PictureBox4.Click
         Dim frm As TipoVehiculo.frmPrincipal = TipoVehiculo.frmPrincipal.Instance(_database, _utilities)
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         Dim anterior = cbTipoVehiculo.SelectedValue
         Call LoadTiposVehiculo()
         cbTipoVehiculo.SelectedValue = IIf(anterior = Nothing, -1, anterior)
@@ -160,7 +157,7 @@ Partial Public Class frmPrincipal
 
     Private Sub EditModelsClicked(sender As Object, e As EventArgs) Handles PictureBox2.Click
         Dim frm As Modelos.frmPrincipal = Modelos.frmPrincipal.Instance(_database, _utilities)
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         Dim anterior = cbModelos.SelectedValue
         Call LoadModelos()
         cbModelos.SelectedValue = IIf(anterior = Nothing, -1, anterior)
@@ -170,7 +167,7 @@ Partial Public Class frmPrincipal
 
     Private Sub EditFuelTypesClicked(sender As Object, e As EventArgs) Handles PictureBox6.Click
         Dim frm As TipoCombustible.frmPrincipal = TipoCombustible.frmPrincipal.Instance(_database, _utilities)
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         Dim anterior = cbTipoCombustible.SelectedValue
         Call LoadTiposCombustible()
         cbTipoCombustible.SelectedValue = IIf(anterior = Nothing, -1, anterior)
@@ -180,7 +177,7 @@ Partial Public Class frmPrincipal
 
     Private Sub EditGearTypesClicked(sender As Object, e As EventArgs) Handles PictureBox5.Click
         Dim frm As TipoCambio.frmPrincipal = TipoCambio.frmPrincipal.Instance(_database, _utilities)
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         Dim anterior = cbTipoCambio.SelectedValue
         Call LoadTiposCambio()
         cbTipoCambio.SelectedValue = IIf(anterior = Nothing, -1, anterior)
@@ -220,7 +217,7 @@ Partial Public Class frmPrincipal
 
         Dim permises As New PermisosEmpleado.PermisosEmpleado(idEmp, permUsu)
         Dim frm As Aseguradoras.frmPrincipal = Aseguradoras.frmPrincipal.Instance(_database, _utilities, permises, False)
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         ' The selection is read after the dialog closes but before the reload. LoadInsurers
         ' replaces the DataSource, which would otherwise drop the current choice. -1 leaves
         ' nothing selected.
