@@ -56,7 +56,7 @@ Module GridLoader
         ' The standard table and its second variant add at most one row each. The tourism and
         ' commercial tables add one row for every matching record.
         If DataReader1.Read = True Then
-            Dim Fila As Integer = GridTemp.Rows.Add
+            GridTemp.Rows.Add()
             With GridTemp.Rows(GridTemp.RowCount - 1)
                 .Cells("CEstado").Value = DataReader1("Estado")
                 .Cells("CArticulo").Value = DataReader1("Descripcion")
@@ -85,7 +85,7 @@ Module GridLoader
         Consulta1 = "SELECT * FROM ProductosPreciosCP WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         If DataReader1.Read = True Then
-            Dim Fila As Integer = GridTemp.Rows.Add
+            GridTemp.Rows.Add()
             With GridTemp.Rows(GridTemp.RowCount - 1)
                 .Cells("CEstado").Value = DataReader1("Estado")
                 .Cells("CArticulo").Value = DataReader1("Descripcion")
@@ -110,7 +110,7 @@ Module GridLoader
         Consulta1 = "SELECT * FROM ProductosPreciosTurismo WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
-            Dim Fila As Integer = GridTemp.Rows.Add
+            GridTemp.Rows.Add()
             With GridTemp.Rows(GridTemp.RowCount - 1)
                 .Cells("CEstado").Value = DataReader1("Estado")
                 .Cells("CArticulo").Value = DataReader1("Descripcion")
@@ -135,7 +135,7 @@ Module GridLoader
         Consulta1 = "SELECT * FROM ProductosPreciosTurismoCP WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
-            Dim Fila As Integer = GridTemp.Rows.Add
+            GridTemp.Rows.Add()
             With GridTemp.Rows(GridTemp.RowCount - 1)
                 .Cells("CEstado").Value = DataReader1("Estado")
                 .Cells("CArticulo").Value = DataReader1("Descripcion")
@@ -185,7 +185,7 @@ Module GridLoader
         Consulta1 = "SELECT * FROM ProductosPreciosComercialCP WHERE ProductoCodigo=" & Codigo & ";"
         DataReader1 = _database.ConsultaBD(Consulta1)
         While DataReader1.Read = True
-            Dim Fila As Integer = GridTemp.Rows.Add
+            GridTemp.Rows.Add()
             With GridTemp.Rows(GridTemp.RowCount - 1)
                 .Cells("CEstado").Value = DataReader1("Estado")
                 .Cells("CArticulo").Value = DataReader1("Descripcion")
