@@ -388,17 +388,17 @@ Public Class PanelTactil
     Private Sub MuevePanelDerecha()
         ' Paints the next panel in the cycle 0 to 1 to 2 to 0 with the items that follow
         ' _IndObjDer. It wraps to index 0 after the last item.
-        Dim TraceObj As Integer = _IndObjDer + 1
-        If (TraceObj > (_listaObjetos.Count - 1)) Then
-            TraceObj = 0
+        Dim indiceSiguiente As Integer = _IndObjDer + 1
+        If (indiceSiguiente > (_listaObjetos.Count - 1)) Then
+            indiceSiguiente = 0
         End If
         Select Case _indicePanelActual
             Case 0
-                PintarPanel(Panel_2, TraceObj)
+                PintarPanel(Panel_2, indiceSiguiente)
             Case 1
-                PintarPanel(Panel_3, TraceObj)
+                PintarPanel(Panel_3, indiceSiguiente)
             Case 2
-                PintarPanel(Panel_1, TraceObj)
+                PintarPanel(Panel_1, indiceSiguiente)
         End Select
     End Sub
 
