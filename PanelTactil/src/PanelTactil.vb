@@ -372,8 +372,7 @@ Public Class PanelTactil
     'devuelve el numero de controles presentes en el panel interno
     Private Function ObtieneNumObjetosPanel() As Integer
         ' Any value other than 0, 1 or 2 gives 0.
-        Dim panelActual As Integer = _indicePanelActual
-        Select Case panelActual
+        Select Case _indicePanelActual
             Case 0
                 Return Panel_1.Controls.Count
             Case 1
