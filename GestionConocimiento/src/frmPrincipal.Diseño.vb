@@ -7,7 +7,7 @@ Partial Class frmPrincipal
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.components2 = New System.ComponentModel.Container()
+        Me.components = New System.ComponentModel.Container()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.lblNomCliente = New System.Windows.Forms.Label()
@@ -79,7 +79,7 @@ Partial Class frmPrincipal
         Me.cmdAyuda = New System.Windows.Forms.Button()
         Me.cmdYoutube = New System.Windows.Forms.Button()
         Me.cmdSalir = New System.Windows.Forms.Button()
-        Me.tmrMovimiento = New System.Windows.Forms.Timer(Me.components2)
+        Me.tmrMovimiento = New System.Windows.Forms.Timer(Me.components)
         Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
         Me.FontDialog1 = New System.Windows.Forms.FontDialog()
         Me.SuspendLayout()

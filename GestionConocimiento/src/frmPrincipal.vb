@@ -42,7 +42,7 @@ Partial Public Class frmPrincipal
     ''' </summary>
     Private _formTitle As String = ResourceDecoding.EncodedStringTable.ReadPrefixedString(36632)
     Private Shared _defaultInstance As frmPrincipal
-    Private components2 As System.ComponentModel.IContainer
+    Private components As System.ComponentModel.IContainer
 
     ''' <summary>
     ''' The customer code is optional. Leaving it out stores -1, so callers can open the window
