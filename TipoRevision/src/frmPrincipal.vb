@@ -91,7 +91,7 @@ Public Class frmPrincipal
         limpiarRegistro()
         ' The grid is loaded before actualizaListado, which copies the current or first row into
         ' the fields.
-        prueba()
+        cargarLista()
         actualizaListado()
 
     End Sub
@@ -130,7 +130,7 @@ Public Class frmPrincipal
     ''' <summary>
     ''' The store filter is applied only when a client is set. Rows are sorted by name.
     ''' </summary>
-    Private Sub prueba()
+    Private Sub cargarLista()
 
 
         Dim sql As String = "select p.codigo, p.nombre From nombre_tabla p where p.borrado=0"
@@ -238,7 +238,7 @@ Public Class frmPrincipal
             ' If the form was opened with ShowDialog, setting this closes it.
             Me.DialogResult = Windows.Forms.DialogResult.OK
 
-            prueba()
+            cargarLista()
             montarOkCancel(False)
         End If
     End Sub
@@ -297,7 +297,7 @@ Public Class frmPrincipal
         ' The row is only marked as deleted. frmRecuperar can bring it back.
         conexionBaseDatos.Update_BD_Local("nombre_tabla", "borrado@1;", "codigo=" & codigo)
         limpiarRegistro()
-        prueba()
+        cargarLista()
         actualizaListado()
         montarOkCancel(False)
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -396,7 +396,7 @@ Public Class frmPrincipal
         Dim rec As New frmRecuperar(conexionBaseDatos, ut)
         If rec.ShowDialog = Windows.Forms.DialogResult.OK Then
             limpiarRegistro()
-            prueba()
+            cargarLista()
             actualizaListado()
         End If
     End Sub
