@@ -230,7 +230,7 @@ Public Class frmPrincipal
             If codigo = -1 Then
                 codigo = obtenerCodigo()
                 valores = valores & "codigo@" & codigo & ";"
-                Dim retorno As Integer = conexionBaseDatos.Insert_BD_Local("nombre_tabla", valores, "")
+                conexionBaseDatos.Insert_BD_Local("nombre_tabla", valores, "")
             Else
                 conexionBaseDatos.Update_BD_Local("nombre_tabla", valores, "codigo=" & codigo)
             End If
@@ -250,8 +250,8 @@ Public Class frmPrincipal
         If (txtNombre.Text.Length > 0) Then
             retorno = True
         Else
-            Dim mr As MsgBoxResult = MsgBox("ATENCION", MsgBoxStyle.Information, "Dato reuerid")
-            Dim b As Boolean = txtNombre.Focus
+            MsgBox("ATENCION", MsgBoxStyle.Information, "Dato reuerid")
+            txtNombre.Focus()
         End If
 
         Return retorno
@@ -262,11 +262,11 @@ Public Class frmPrincipal
         ' A return value of True means the licence limit for the table has been reached.
         If Not ut.ComprobarLimiteItems("nombre_tabla") Then
             limpiarRegistro()
-            Dim b As Boolean = txtNombre.Focus
+            txtNombre.Focus()
             montarOkCancel(True)
         Else
             Dim f As New Avisos.frmAvisoLimite("nombre_tabla")
-            Dim mr As DialogResult = f.ShowDialog
+            f.ShowDialog()
         End If
 
 
@@ -275,7 +275,7 @@ Public Class frmPrincipal
     Private Sub cmdEliminar_Click(sender As Object, e As EventArgs) Handles cmdEliminar.Click
         If ut.ObtenerTipoLic = Licencias.modoCaducado Then
             Dim f As New Avisos.frmModCaducado
-            Dim mr As DialogResult = f.ShowDialog
+            f.ShowDialog()
             Exit Sub
         End If
 
@@ -308,7 +308,7 @@ Public Class frmPrincipal
         If System.IO.File.Exists(Application.StartupPath & "\ayuda\" & LCase(Replace(lblTitulo.Text, " ", "")) & ".pdf") Then
             Process.Start(Application.StartupPath & "\ayuda\" & LCase(Replace(lblTitulo.Text, " ", "")) & ".pdf")
         Else
-            Dim mr As MsgBoxResult = MsgBox("No existe fichero de ayuda" & vbLf & LCase(Replace(lblTitulo.Text, " ", "")) & ".pdf" & vbLf & "La consulta """ & Application.StartupPath & "\ayuda\"" no ha devuelto ningun valor", MsgBoxStyle.Information, "Sin datos")
+            MsgBox("No existe fichero de ayuda" & vbLf & LCase(Replace(lblTitulo.Text, " ", "")) & ".pdf" & vbLf & "La consulta """ & Application.StartupPath & "\ayuda\"" no ha devuelto ningun valor", MsgBoxStyle.Information, "Sin datos")
         End If
     End Sub
     Private Sub montarOkCancel(valor As Boolean)
@@ -328,8 +328,7 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub txtBuscaNombre_TextChanged(sender As Object, e As EventArgs) Handles txtBuscaNombre.TextChanged
-        Dim f As TextBox = sender
-        Dim n As Integer = Filtrar_DataGridView(sender.Text, "nombre", gridSecciones)
+        Filtrar_DataGridView(sender.Text, "nombre", gridSecciones)
     End Sub
 
     ''' <summary>
@@ -351,7 +350,7 @@ Public Class frmPrincipal
     End Function
 
     Private Sub cmdYoutube_Click(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Dim f As Process = Process.Start("https://www.youtube.com/playlist?list=YOUR_PLAYLIST_ID")
+        Process.Start("https://www.youtube.com/playlist?list=YOUR_PLAYLIST_ID")
     End Sub
 
     ''' <summary>
