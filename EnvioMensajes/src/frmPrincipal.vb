@@ -299,9 +299,9 @@ Public Class frmPrincipal
 
     Private Sub bt_Alta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_Alta.Click, lblAlta.Click
 
-        Dim Casa As New frmAltaServicio(BD, util)
+        Dim alta As New frmAltaServicio(BD, util)
         Dim rst As DialogResult
-        rst = Casa.ShowDialog
+        rst = alta.ShowDialog
         ' Only an OK result marks data as present and redraws the menu. PantallaInicial also runs
         ' CargarDatos again.
         If rst = DialogResult.OK Then
@@ -314,7 +314,7 @@ Public Class frmPrincipal
     ''' Runs at Load, after the constructor has coloured the form, so the bar colours set in
     ''' PantallaInicial override that colouring.
     ''' </summary>
-    Private Sub frmPrincipal_Load1(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmPrincipal_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         PantallaInicial()
     End Sub
 End Class
