@@ -278,7 +278,7 @@ Public Class frmPrincipal
     Private Sub btnEnvioPuntual_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEnvioPuntual.Click, lblEnvioPuntual.Click
         Dim envioPuntual As New frmMensaje(BD, util)
         ' The sending dialog is modal, and its result does not change the menu state.
-        Dim res As DialogResult = envioPuntual.ShowDialog
+        envioPuntual.ShowDialog()
     End Sub
 
     Private Sub btnPlantillas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlantillas.Click, lblPlantilas.Click
@@ -300,11 +300,9 @@ Public Class frmPrincipal
     Private Sub bt_Alta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_Alta.Click, lblAlta.Click
 
         Dim alta As New frmAltaServicio(BD, util)
-        Dim rst As DialogResult
-        rst = alta.ShowDialog
         ' Only an OK result marks data as present and redraws the menu. PantallaInicial also runs
         ' CargarDatos again.
-        If rst = DialogResult.OK Then
+        If alta.ShowDialog = DialogResult.OK Then
             trabajar = True
             PantallaInicial()
         End If
