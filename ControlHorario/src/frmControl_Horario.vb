@@ -182,9 +182,9 @@ Public Class frmControl_Horario
     End Function
 
 
-    Private Sub Clickempleado(ByVal sender As System.Object, ByVal e0 As Object)
+    Private Sub Clickempleado(ByVal sender As System.Object, ByVal contenedor As Object)
         Dim obj As New ObjetoPanel
-        obj = e0
+        obj = contenedor
         Dim v As Empleado = obj.Valor
         ' Shows the first letter of the surname; with no surname the first name stands alone.
         lblEmpSeleccionado.Text = If(String.IsNullOrEmpty(v.apellidos), v.nombre, v.nombre & " " & v.apellidos.Substring(0, 1) & ".")
@@ -202,9 +202,9 @@ Public Class frmControl_Horario
         Panel_teclado.Visible = True
         txtClaveEmpleado.Focus()
     End Sub
-    Private Sub AccionBotonMovimiento(ByVal sender As System.Object, ByVal e0 As Object)
+    Private Sub AccionBotonMovimiento(ByVal sender As System.Object, ByVal contenedor As Object)
         Dim obj As New ObjetoPanel
-        obj = e0
+        obj = contenedor
         Dim texto As String
         If obj.Valor Is Nothing Then
             texto = ""
