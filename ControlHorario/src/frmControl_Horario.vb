@@ -469,17 +469,17 @@ Public Class frmControl_Horario
     End Sub
 
     Private Sub PicboxUsrPass_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel_contras.Paint
-        Dim i As Integer = 0
+        Dim yPos As Integer = 0
 
-        Dim Y As Integer = 0
-        Dim H As Integer = sender.Width
-        Dim W As Integer = sender.Height
+        Dim xPos As Integer = 0
+        Dim rectWidth As Integer = sender.Width
+        Dim rectHeight As Integer = sender.Height
         Dim colorInicio As Color = Color.White
         Dim colorFIN As Color
-        Dim oBrush As New Drawing2D.LinearGradientBrush(New Point(Y, i), New Point(Y, i + W), colorInicio, colorFIN)
-        e.Graphics.FillRectangle(oBrush, Y, i, H, W)
+        Dim oBrush As New Drawing2D.LinearGradientBrush(New Point(xPos, yPos), New Point(xPos, yPos + rectHeight), colorInicio, colorFIN)
+        e.Graphics.FillRectangle(oBrush, xPos, yPos, rectWidth, rectHeight)
         oBrush.Dispose()
-        i = i + (W + 10)
+        yPos = yPos + (rectHeight + 10)
     End Sub
 
 
