@@ -141,7 +141,6 @@ Public Class frmControl_Horario
                 ' 16711680 still paints as opaque red.
                 objpanel_Empleado.ColorBoton = Color.FromArgb(255, Color.FromArgb(reader("COLOR")))
             Else
-                Dim l As Integer = con Mod 4
                 ' Tiles without a stored colour take col.ObtenercolorHijo.
                 objpanel_Empleado.ColorBoton = col.ObtenercolorHijo
             End If
@@ -266,7 +265,7 @@ Public Class frmControl_Horario
                     textoInsertMovimiento = textoInsertMovimiento & "FECHAINICIO@" & auxFecha & ";"
                     textoInsertMovimiento = textoInsertMovimiento & "HORAINICIO@" & FechaEntrada & ";"
                     textoInsertMovimiento = textoInsertMovimiento & "TIPOMOVIMIENTO@" & iTipoMovimiento & ";"
-                    Dim iresult As Integer = BD.Insert_BD_Local("movimiento", textoInsertMovimiento, "")
+                    BD.Insert_BD_Local("movimiento", textoInsertMovimiento, "")
 
 
                 ElseIf iTipoMovimiento = 2 Then
@@ -280,10 +279,10 @@ Public Class frmControl_Horario
                         textoInsertMovimiento = textoInsertMovimiento & "FECHAINICIO@" & auxFecha & ";"
                         textoInsertMovimiento = textoInsertMovimiento & "TIPOMOVIMIENTO@" & iTipoMovimiento & ";"
                         textoInsertMovimiento = textoInsertMovimiento & "FECHAFIN@" & FechaEntrada & ";"
-                        Dim iresult As Integer = BD.Insert_BD_Local("movimiento", textoInsertMovimiento, "")
+                        BD.Insert_BD_Local("movimiento", textoInsertMovimiento, "")
                     Else
                         Dim textoUpdateMovimiento As String = "FECHAFIN@" & FechaEntrada & ";"
-                        Dim iresult As Integer = BD.Update_BD_Local("movimiento", textoUpdateMovimiento, "ID=" & iFechaSalidaAnterior)
+                        BD.Update_BD_Local("movimiento", textoUpdateMovimiento, "ID=" & iFechaSalidaAnterior)
                     End If
                 End If
 
@@ -292,7 +291,7 @@ Public Class frmControl_Horario
                 m_Instance = Nothing
                 Me.Close()
             Else
-                Dim myMsgBoxResult As MsgBoxResult = MsgBox("Debe seleccionar el tipo de movimiento que va a realizar.", MsgBoxStyle.OkOnly)
+                MsgBox("Debe seleccionar el tipo de movimiento que va a realizar.", MsgBoxStyle.OkOnly)
             End If
 
 
@@ -301,7 +300,7 @@ Public Class frmControl_Horario
             ' passwords (2 and 3) show the message, and the third (4) closes the form with Cancel.
             iContadorContrasErroneas += 1
             If iContadorContrasErroneas < 4 Then
-                Dim myMsgBoxResult As MsgBoxResult = MsgBox("La contraseña no es correcta. " & vbCrLf & "Por favor vuelva a introducirla.", MsgBoxStyle.Critical, "Error de acceso.")
+                MsgBox("La contraseña no es correcta. " & vbCrLf & "Por favor vuelva a introducirla.", MsgBoxStyle.Critical, "Error de acceso.")
                 txtClaveEmpleado.Focus()
                 ' Focus comes first so GotFocus selects the old text, and then the box is emptied
                 ' for the retry.
@@ -462,7 +461,7 @@ Public Class frmControl_Horario
         ' The help file name is the title lower-cased without spaces, so "Control de Asistencias"
         ' looks for controldeasistencias.chm in the Ayuda folder.
         If System.IO.File.Exists(Application.StartupPath & "\Ayuda\" & LCase(Replace(lblTitulo.Text, " ", "")) & ".chm") Then
-            Dim proceso As Process = Process.Start(Application.StartupPath & "\Ayuda\" & LCase(Replace(lblTitulo.Text, " ", "")) & ".chm")
+            Process.Start(Application.StartupPath & "\Ayuda\" & LCase(Replace(lblTitulo.Text, " ", "")) & ".chm")
         Else
             MsgBox("No se encuentra el archivo de ayuda " & LCase(Replace(lblTitulo.Text, " ", "")) & ".chm en la carpeta " & Application.StartupPath & "\Ayuda", MsgBoxStyle.Information, "Ayuda")
         End If
