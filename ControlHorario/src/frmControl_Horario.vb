@@ -182,8 +182,7 @@ Public Class frmControl_Horario
 
 
     Private Sub Clickempleado(ByVal sender As System.Object, ByVal contenedor As Object)
-        Dim obj As New ObjetoPanel
-        obj = contenedor
+        Dim obj As ObjetoPanel = contenedor
         Dim v As Empleado = obj.Valor
         ' Shows the first letter of the surname; with no surname the first name stands alone.
         lblEmpSeleccionado.Text = If(String.IsNullOrEmpty(v.apellidos), v.nombre, v.nombre & " " & v.apellidos.Substring(0, 1) & ".")
@@ -202,8 +201,7 @@ Public Class frmControl_Horario
         txtClaveEmpleado.Focus()
     End Sub
     Private Sub AccionBotonMovimiento(ByVal sender As System.Object, ByVal contenedor As Object)
-        Dim obj As New ObjetoPanel
-        obj = contenedor
+        Dim obj As ObjetoPanel = contenedor
         Dim texto As String
         If obj.Valor Is Nothing Then
             texto = ""
