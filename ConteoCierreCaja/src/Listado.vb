@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 ''' Clase que genera el listado de Cuadre y Cierre de Caja de Empleado sobre un periodo dado de tiempo
 ''' </summary>
 Public Class Listado
-    Private m_f As Utilidades.frmEspera
+    Private ventanaEspera As Utilidades.frmEspera
     Private tiendaD As String = ""
     Private tiendaC As String = ""
     Private bdTemporal As ConexionBD.ConexionBD 'Base de datos temporal
@@ -120,16 +120,16 @@ Public Class Listado
     End Sub
 
     ''' <summary>
-    ''' Passing False requires an earlier call with True, because m_f is created only there.
+    ''' Passing False requires an earlier call with True, because ventanaEspera is created only there.
     ''' </summary>
     Private Sub ComprobarTreadListado(ByVal mostrar As Boolean)
         If mostrar Then
             'Mostramos la información de una espera
-            m_f = New Utilidades.frmEspera("Generando Listado de caja diaria general")
-            m_f.Show()
+            ventanaEspera = New Utilidades.frmEspera("Generando Listado de caja diaria general")
+            ventanaEspera.Show()
         Else
             'Ocultamos la información de una espera
-            m_f.Cerrar()
+            ventanaEspera.Cerrar()
         End If
     End Sub
 
