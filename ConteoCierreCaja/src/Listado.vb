@@ -164,8 +164,7 @@ Public Class Listado
             End If
         Loop While SeguirTread
         Dim frmTicket As New frmTicketPantalla(Me.listadoAuxiliar.texto, Me.tipoCierre, Me.tipoLetra)
-        Dim resultado As DialogResult
-        resultado = frmTicket.ShowDialog
+        frmTicket.ShowDialog()
     End Sub
 
     ''' <summary>
@@ -533,7 +532,6 @@ Public Class Listado
 
     'Coloca los caracteres sin especificar a la izda de la cadena de entrada
     Private Function TextoValorIzquierda(ByVal texto As String, ByVal valor As Double, ByVal numCaracteres As Integer) As String
-        Dim texto_final As String = ""
         Dim valor_txt As String = FormatNumber(valor, decimalesTactilCuadre)
         valor_txt = " " + valor_txt
 
@@ -553,7 +551,6 @@ Public Class Listado
 
     'Coloca los caracteres sin especificar a la dcha de la cadena de entrada
     Private Function TextoValorDerecha(ByVal texto As String, ByVal valor As Double, ByVal numCaracteres As Integer) As String
-        Dim texto_final As String = ""
         Dim valor_txt As String = FormatNumber(valor, decimalesTactilCuadre)
 
         While valor_txt.Length < 14
@@ -609,11 +606,10 @@ Public Class Listado
         Dim TextoIntroducido As String = ""
         If texto.Contains(vbCrLf) = True Then
             'Separa el texto por saltos de linea
-            Dim aux As String = texto
             ' The split is on LF only, so every piece except the last keeps its trailing CR, and
             ' that CR counts toward the line length.
             Dim chars As Char() = {ChrW(10)}
-            Dim words As String() = aux.Split(chars)
+            Dim words As String() = texto.Split(chars)
             For Each word As String In words
                 TextoIntroducido += PartirTexto(numCaracteres, word)
             Next
@@ -626,14 +622,11 @@ Public Class Listado
     End Function
 
     Private Overloads Function UltComprobarPagoDevolucion(ByVal bd As ConexionBD.ConexionBD, ByVal key As Object, ByVal devolucion As Double) As Boolean
-        Dim resultado As Boolean
-        resultado = True
-        Return resultado
+        Return True
     End Function
 
     Private Overloads Function ultComprobarObsPedidos(ByVal bd As ConexionBD.ConexionBD, ByVal key As Object) As String
-        Dim texto As String = ""
-        Return texto
+        Return ""
     End Function
 
     ''' <summary>
