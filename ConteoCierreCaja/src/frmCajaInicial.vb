@@ -106,7 +106,7 @@ Public Class frmCajaInicial
 
     Private Sub txtCajaInicial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCajaInicial.KeyPress
 
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
 
             ' Enter goes through the same check as the Accept button.
             Call cmd_Aceptar_Click(cmd_Aceptar, System.EventArgs.Empty)
