@@ -260,7 +260,7 @@ Public Class frmPrincipal
                 _BaseDatos.Insert_BD_Local("FYA_SECCIONES", insert, "")
             Else
 
-                Dim actualizados As Integer = _BaseDatos.Update_BD_Local("FYA_SECCIONES", insert,
+                _BaseDatos.Update_BD_Local("FYA_SECCIONES", insert,
                                                "codigo_secc=" & codigo)
 
             End If
@@ -279,8 +279,8 @@ Public Class frmPrincipal
         If txtNombre.Text.Length > 0 Then
             _ok = True
         Else
-            Dim _r = MsgBox("Falta el nombre de la sección", MsgBoxStyle.Information, "Atención")
-            Dim _f = txtNombre.Focus
+            MsgBox("Falta el nombre de la sección", MsgBoxStyle.Information, "Atención")
+            txtNombre.Focus()
         End If
 
 
@@ -298,7 +298,7 @@ Public Class frmPrincipal
             OkCancelPanel(True)
         Else
             Dim _frm As Avisos.frmAvisoLimite = New Avisos.frmAvisoLimite("FYA_SECCIONES")
-            Dim resp = _frm.ShowDialog
+            _frm.ShowDialog()
         End If
     End Sub
 
@@ -335,7 +335,7 @@ Public Class frmPrincipal
 
         ' Deletes by the current codigo. The form then clears and reloads so codigo points at a
         ' row that exists.
-        Dim eliminadas As Integer = _BaseDatos.Delete_BD_Local("FYA_SECCIONES", "codigo_secc=" & codigo)
+        _BaseDatos.Delete_BD_Local("FYA_SECCIONES", "codigo_secc=" & codigo)
 
         Limpiarcontrolesdedatos()
         Cargarlistadoitems()
@@ -350,7 +350,7 @@ Public Class frmPrincipal
         If System.IO.File.Exists(Application.StartupPath & "/AYUDAS/" & LCase(Replace(lblTitulo.Text, Chr(10), "")) & ".pdf") Then
             System.Diagnostics.Process.Start(Application.StartupPath & "/AYUDAS/" & LCase(Replace(lblTitulo.Text, Chr(10), "")) & ".pdf")
         Else
-            Dim _result As MsgBoxResult = MsgBox("No existe el archivo de ayuda: '" & LCase(Replace(lblTitulo.Text, Chr(10), "")) & ".pdf'" & vbCrLf &
+            MsgBox("No existe el archivo de ayuda: '" & LCase(Replace(lblTitulo.Text, Chr(10), "")) & ".pdf'" & vbCrLf &
                                                  "Debe crear dicho archivo de audio y colocarlo en el directorio de la aplicación: " & Application.StartupPath & "\ayudas\", MsgBoxStyle.Information, "Ayuda no disponible")
         End If
 
@@ -381,8 +381,6 @@ Public Class frmPrincipal
 #Region "Buscar proveedor por el nombre"
 
     Private Sub txtBuscaNombre_TextChanged(sender As Object, e As System.EventArgs) Handles txtBuscaNombre.TextChanged
-        Dim txt As TextBox = sender
-
         Filtrar_DataGridView(sender.Text, "nombre", gridSecciones)
 
     End Sub
@@ -436,6 +434,6 @@ Public Class frmPrincipal
     End Function
 
     Private Sub cmdYoutube_Click(sender As Object, e As EventArgs) Handles cmdYoutube.Click
-        Dim _mpr As Process = System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=cqo11B_R3y4")
+        System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=cqo11B_R3y4")
     End Sub
 End Class
