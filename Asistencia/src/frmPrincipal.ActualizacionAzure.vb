@@ -19,9 +19,9 @@ Partial Public Class frmPrincipal
 #Region " Actualización WebService Azure "
 
     Private Async Function ReloadAzureQueriesAsync(forceRefresh As Boolean) As Task
-        ' The _initialized flag stops a second reload from starting while one is running. A call
+        ' The _recargando flag stops a second reload from starting while one is running. A call
         ' made during a reload returns at once and does nothing.
-        If _initialized OrElse dgvConsultasAzure Is Nothing Then Return
+        If _recargando OrElse dgvConsultasAzure Is Nothing Then Return
 
         Dim keyword As String = GetKeyword().Trim()
         Dim period As String = (_diskName & _procedureName).Trim()
@@ -30,7 +30,7 @@ Partial Public Class frmPrincipal
 
         ' The flag is set before the first Await, so a click that arrives while the download is
         ' pending sees it.
-        _initialized = True
+        _recargando = True
         If btnActualizarAzure IsNot Nothing Then btnActualizarAzure.Enabled = False
 
         Try
@@ -111,7 +111,7 @@ Partial Public Class frmPrincipal
                 End If
             End Try
         Finally
-            _initialized = False
+            _recargando = False
             If btnActualizarAzure IsNot Nothing Then btnActualizarAzure.Enabled = True
         End Try
     End Function

@@ -11,7 +11,7 @@ Partial Public Class frmPrincipal
 
     Private Const AzureApiUrl As String = "https://support-api.example/api"
 
-    Private _initialized As Boolean = False
+    Private _recargando As Boolean = False
     Private WithEvents tmrActualizarAzure As New Timer
     Private _connection As OleDbConnection
     Private Shared _instance As frmPrincipal
