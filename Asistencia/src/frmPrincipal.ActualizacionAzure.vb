@@ -54,7 +54,7 @@ Partial Public Class frmPrincipal
 
                 ' The selected id is read before the rows are cleared, so the same query can be
                 ' selected again afterwards.
-                Dim sequenceNumber As Long = GetSelectedQueryId()
+                Dim idSeleccionado As Long = GetSelectedQueryId()
                 dgvConsultasAzure.Rows.Clear()
 
                 For Each currentElement As XElement In document.Root.Elements(StringTable.DecodeString(13682))
@@ -71,15 +71,15 @@ Partial Public Class frmPrincipal
                     entry.QueryText = If(currentElement.Element(StringTable.DecodeString(12876)) Is Nothing, "", currentElement.Element(StringTable.DecodeString(12876)).Value)
                     entry.ResponseText = If(currentElement.Element(StringTable.DecodeString(13743)) Is Nothing, "", currentElement.Element(StringTable.DecodeString(13743)).Value)
 
-                    Dim code As String = entry.QueryText.Replace(StringTable.DecodeString(580), StringTable.DecodeString(3472)).Replace(StringTable.DecodeString(577), StringTable.DecodeString(3472)).Trim()
+                    Dim resumen As String = entry.QueryText.Replace(StringTable.DecodeString(580), StringTable.DecodeString(3472)).Replace(StringTable.DecodeString(577), StringTable.DecodeString(3472)).Trim()
                     ' Texts longer than 72 characters are cut. For example, a 100-character text
                     ' shows its first 69 characters plus the suffix.
-                    If code.Length > 72 Then code = code.Substring(0, 69) & StringTable.DecodeString(13762)
+                    If resumen.Length > 72 Then resumen = resumen.Substring(0, 69) & StringTable.DecodeString(13762)
 
                     Dim rowIndex As Integer = dgvConsultasAzure.Rows.Add(entry.UserId,
                                                                          entry.QueryDate,
                                                                          entry.QueryTime,
-                                                                         code,
+                                                                         resumen,
                                                                          NormalizeDefaultStatus(entry.Status),
                                                                          StringTable.DecodeString(973)
                                                                          )
@@ -100,7 +100,7 @@ Partial Public Class frmPrincipal
                     End If
                 Next
 
-                SelectRowById(sequenceNumber)
+                SelectRowById(idSeleccionado)
                 If dgvConsultasAzure.Rows.Count = 0 Then txtRespuestaAzure.Text = StringTable.DecodeString(13769)
             Catch ex As Exception
                 ' When forceRefresh is set, errors are not shown. After a send, the label keeps
