@@ -34,7 +34,7 @@ Partial Public Class frmPrincipal
         Dim cNombre As String = TraerDatosPersonales().Trim
         Dim cNombreConsulta As String = (_diskName & _procedureName).Trim
         If cNombre.Length = 0 Then
-            Dim result = MessageBox.Show($"No se han encontrado datos personales correctamente.{vbLf}No podemos identificar el empleado que hace la consulta{vbLf}Pruebe a buscando localizando su nombre en el cuadro de Código de credencial, y antes de borrarlo pulsa en el botón de buscar", "Información", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show($"No se han encontrado datos personales correctamente.{vbLf}No podemos identificar el empleado que hace la consulta{vbLf}Pruebe a buscando localizando su nombre en el cuadro de Código de credencial, y antes de borrarlo pulsa en el botón de buscar", "Información", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Function
         End If
         ' Disabled before any await so a second click cannot post the same question twice; the
@@ -79,7 +79,7 @@ Partial Public Class frmPrincipal
         Catch ex As Exception
             lblEstadoAzure.ForeColor = Color.Firebrick
             lblEstadoAzure.Text = "No hemos podido enviar el correo con la consulta"
-            Dim res = MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             cmdEnviar.Enabled = True
         End Try
