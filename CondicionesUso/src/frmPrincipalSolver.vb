@@ -19,9 +19,6 @@ Public Class frmPrincipalSolver
 
         Dim Color As New Redimensionar.Colorear(cnn, "", "")
         Color.ColorearFormulario(Me)
-        Dim strRasgos As String
-
-        strRasgos = Application.StartupPath
 
     End Sub
 
