@@ -315,7 +315,7 @@ namespace BaseRestaurarCopiaSeguridad
             {
                 try
                 {
-                    string fichero = Conversions.ToString(openFileDialog1.FileName);
+                    string fichero = openFileDialog1.FileName;
                     {
                         if (fichero.Length > 0)
                         {
