@@ -64,7 +64,6 @@ Partial Public Class ConexionBD
     End Function
     Private Function ReabrirConexion() As ConexionBD
 
-        Dim idCliente As Long = 5
         Dim FicheroConfig As String = conexion.ConnectionString
         If FicheroConfig.Length > 0 Then
             Try
@@ -136,7 +135,7 @@ Partial Public Class ConexionBD
         Catch ex As System.Data.OleDb.OleDbException
             If esConectorADO Then
                 If ex.ErrorCode = -2147467259 Then
-                    Dim aConexion As ConexionBD = ReabrirConexion()
+                    ReabrirConexion()
                     Try
                         Comando_open.Dispose()
                         Comando_open = New System.Data.OleDb.OleDbCommand(consulta, conexion)
@@ -176,7 +175,7 @@ Partial Public Class ConexionBD
         Catch ex As System.Data.OleDb.OleDbException
             If esConectorADO Then
                 If ex.ErrorCode = -2147467259 Then
-                    Dim aConexion As ConexionBD = ReabrirConexion()
+                    ReabrirConexion()
                 End If
             End If
         Catch ex As Exception
@@ -209,7 +208,7 @@ Partial Public Class ConexionBD
                 Dim Resp As MsgBoxResult = MsgBox("consulta: " & consulta & vbCrLf & "error:" & ex.ToString, vbRetryCancel + vbExclamation, "error")
 
                 If ex.ErrorCode = -2147467259 Then
-                    Dim aConexion As ConexionBD = ReabrirConexion()
+                    ReabrirConexion()
                 End If
                 If Resp = MsgBoxResult.Retry Then
                     Comando_open.Dispose()
@@ -405,7 +404,6 @@ Partial Public Class ConexionBD
     'Métodos auxiliares para la creación de las consultas
     Private Function EsquemaInsert(ByVal Tabla As String, ByVal arCampos1() As String, ByVal arCampos2() As String) As String
         Dim i As Integer
-        Dim resultado As String = ""
         Dim strComando As String = ""
         Dim lTabla As New DataSet
         Dim Comando As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
@@ -468,13 +466,11 @@ Partial Public Class ConexionBD
         Next
 
         strComando = Mid(strComando, 1, Len(strComando) - 2)
-        resultado = strComando
-        Return resultado
+        Return strComando
 
     End Function
     Private Function EsquemaSqlExpressADO(ByVal Tabla As String, ByVal arCampos1() As String, ByVal arCampos2() As String) As String
         Dim i As Integer
-        Dim resultado As String = ""
         Dim strComando As String = ""
         Dim lTabla As New DataSet
         Dim Comando As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
@@ -537,14 +533,12 @@ Partial Public Class ConexionBD
         Next
 
         strComando = Mid(strComando, 1, Len(strComando) - 2)
-        resultado = strComando
-        Return resultado
+        Return strComando
 
     End Function
     Private Function EsquemaSqlExpress(ByVal Tabla As String, ByVal arCampos1() As String, ByVal arCampos2() As String) As String
         Dim prefijo As String = " "
         Dim i As Integer
-        Dim resultado As String = ""
         Dim strComando As String = ""
         Dim lTabla As New DataSet
         Dim Comando As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
@@ -607,8 +601,7 @@ Partial Public Class ConexionBD
         Next
 
         strComando = Mid(strComando, 1, Len(strComando) - 2)
-        resultado = strComando
-        Return resultado
+        Return strComando
 
     End Function
 
@@ -639,7 +632,7 @@ Partial Public Class ConexionBD
             If TomarValores(Tabla, condicion, cadenaValores, PrimaryKey, valorPrimaryKey, CampoC, CampoTratamiento, CampoV, ConsultaC, valorCampoTratamiento, ConsultaV, valorFinal) = True Then
                 sConsultaI = "INSERT INTO INCIDENCIAS (FECHA_INCIDENCIA, HORA_INCIDENCIA,COD_INCIDENCIA, ID_TABLA_AFECTADA, CONDICION_CAMBIO, CAMPO_PRIMARY_KEY, valor_CampoPK, CAMPO_CAMBIADO, VALOR_CAMPO_INICIAL, CAMPO_CAMBIADO2, VALOR_CAMPO_INICIAL2, textolibre, CODIGO_EMPLEADO_AUTOR ) VALUES ('"
                 sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoTratamiento & "','" & CampoV & "','" & valorCampoTratamiento & "','" & ConsultaV & "','" & Replace(textolibreincidencia, "'", "''") & "'," & codEmpleado_Autor & ");"
-                Dim resultado As Integer = GrabacionBD(sConsultaI)
+                GrabacionBD(sConsultaI)
             End If
         End If
 
