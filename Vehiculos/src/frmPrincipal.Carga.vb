@@ -6,7 +6,7 @@ Partial Public Class frmPrincipal
     Inherits System.Windows.Forms.Form
 
     Private Const viVehiculos As String = "vehiculos"
-    Private Const COE As String = "Vehículos"
+    Private Const TITULO As String = "Vehículos"
 
     Friend WithEvents colVehCodigo As DataGridViewTextBoxColumn
     Friend WithEvents colVehMatricula As DataGridViewTextBoxColumn

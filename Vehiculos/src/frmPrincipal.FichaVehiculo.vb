@@ -144,28 +144,28 @@ Partial Public Class frmPrincipal
                             If Not cbTipoCambio.SelectedIndex = -1 Then
                                 devolver = True
                             Else
-                                MsgBox("Seleccione un tipo de cambio", MsgBoxStyle.Information, COE)
+                                MsgBox("Seleccione un tipo de cambio", MsgBoxStyle.Information, TITULO)
                                 cbTipoCambio.Focus()
                             End If
                         Else
-                            MsgBox("Seleccione un tipo de combustible", MsgBoxStyle.Information, COE)
+                            MsgBox("Seleccione un tipo de combustible", MsgBoxStyle.Information, TITULO)
                             cbTipoCombustible.Focus()
                         End If
                     Else
-                        MsgBox("Seleccione un tipo de vehiculo", MsgBoxStyle.Information, COE)
+                        MsgBox("Seleccione un tipo de vehiculo", MsgBoxStyle.Information, TITULO)
                         cbTipoVehiculo.Focus()
                     End If
                 Else
-                    MsgBox("Seleccione un modelo", MsgBoxStyle.Information, COE)
+                    MsgBox("Seleccione un modelo", MsgBoxStyle.Information, TITULO)
                     cbModelos.Focus()
                 End If
 
             Else
-                MsgBox("Seleccione una marca", MsgBoxStyle.Information, COE)
+                MsgBox("Seleccione una marca", MsgBoxStyle.Information, TITULO)
                 cbMarca.Focus()
             End If
         Else
-            MsgBox("Debe escribir al menos la matricula para guardar", MsgBoxStyle.Information, COE)
+            MsgBox("Debe escribir al menos la matricula para guardar", MsgBoxStyle.Information, TITULO)
             txtMatricula.Focus()
         End If
         Return devolver
