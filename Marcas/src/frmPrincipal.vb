@@ -102,7 +102,7 @@ Public Class frmPrincipal
 
     Private Sub frmPrincipal_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         _RutaMDB = _BaseDatos.conexion.DataSource.Replace(IO.Path.GetFileName(_BaseDatos.conexion.DataSource), "") & "\COMPROBANTES.jpg"
-        colorcarPaneles()
+        colocarPaneles()
         Limpiarcontrolesdedatos()
         Cargarlistadoitems()
         Obteneritemdelalista()
@@ -114,7 +114,7 @@ Public Class frmPrincipal
         Panel2.Top = Panel1.Height + Panel3.Height + 2
     End Sub
 
-    Sub colorcarPaneles()
+    Sub colocarPaneles()
         frOkCancel.Top = cmdAyuda.Top
         frOkCancel.Left = 0
         frOkCancel.Width = ClientSize.Width

@@ -65,7 +65,7 @@ Partial Public Class frmPrincipal
             Me.Label8.Text = "Recetas a confeccionar"
         End If
 
-        colorcarPaneles()
+        colocarPaneles()
 
         ' ClearFields comes first because it also resets codigo to -1 and the combos to no
         ' selection.
@@ -137,7 +137,7 @@ Partial Public Class frmPrincipal
     ''' frProveedores goes to Panel4's top-right corner with a 4 px inset. Example: Left 10, Width
     ''' 600, panel width 200 gives Left 406.
     ''' </summary>
-    Public Sub colorcarPaneles()
+    Public Sub colocarPaneles()
         Me.frOkCancel.Top = Me.cmdAyuda.Top
         Me.frOkCancel.Left = 0
         Me.frOkCancel.Width = Me.ClientSize.Width

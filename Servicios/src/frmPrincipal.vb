@@ -55,7 +55,7 @@ Partial Public Class frmPrincipal
     ''' </summary>
     Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = _colorScheme.ObtenerColor_Barras
-        colorcarPaneles()
+        colocarPaneles()
         LoadSections()
         ClearFields()
         LoadDecimalPlaces()
@@ -78,7 +78,7 @@ Partial Public Class frmPrincipal
         Panel2.Top = Panel3.Height + Panel1.Height + 5
     End Sub
 
-    Sub colorcarPaneles()
+    Sub colocarPaneles()
         frOkCancel.Top = cmdAyuda.Top
         frOkCancel.Left = 0
         frOkCancel.Width = ClientSize.Width

@@ -42,7 +42,7 @@ Public Class frmPrincipal
         Dim color As New Colorear(conexionBaseDatos.conexion, ut.disco_num, ut.proc)
         color.ColorearFormulario(Me)
 
-        ' The title is picked from the connection string. colorcarPaneles reads it to choose
+        ' The title is picked from the connection string. colocarPaneles reads it to choose
         ' between the help PDF button and the video button.
         If UCase(conexionBaseDatos.conexion.ConnectionString).Contains("SERVIDOR") Then
             titulo = "Español"
@@ -87,7 +87,7 @@ Public Class frmPrincipal
         ' gives "C:\datos\Ayuda\".
         dataPath = conexionBaseDatos.conexion.DataSource.Replace(System.IO.Path.GetFileName(conexionBaseDatos.conexion.DataSource), "") & "Ayuda\"
 
-        colorcarPaneles()
+        colocarPaneles()
         limpiarRegistro()
         ' The grid is loaded before actualizaListado, which copies the current or first row into
         ' the fields.
@@ -100,7 +100,7 @@ Public Class frmPrincipal
     ''' Both buttons share one position. Any title other than "Español" or "English" leaves both as
     ''' the designer set them, which is hidden.
     ''' </summary>
-    Public Sub colorcarPaneles()
+    Public Sub colocarPaneles()
         frOkCancel.Top = cmdAyuda.Top
         frOkCancel.Left = 0
         frOkCancel.Width = ClientSize.Width
