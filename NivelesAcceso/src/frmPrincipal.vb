@@ -6,7 +6,7 @@ Public Class frmPrincipal
 
     Friend WithEvents objPanel_Empleado As ObjetoPanel
     Dim autoaceptar As Boolean = False
-    Dim numMaxIntentos As Integer = 1
+    Dim numIntentos As Integer = 1
     Dim _rutaImagen As String = ""
 
     Public permisoEmp As PermisosEmpleado.PermisosEmpleado
@@ -186,9 +186,9 @@ Public Class frmPrincipal
             Me.Close()
         Else
             'Si el password introducido no es el correcto salta un MsgBox y al 3r fallo cierra el programa.
-            If numMaxIntentos < 3 Then
+            If numIntentos < 3 Then
                 MsgBox("El Password introducido no es correcto." & vbCrLf & "Vuelve a intentarlo.", vbOKOnly + vbExclamation, "Seguridad de Acceso")
-                numMaxIntentos += 1
+                numIntentos += 1
             Else
                 Me.DialogResult = System.Windows.Forms.DialogResult.Abort
                 Me.Close()
