@@ -27,12 +27,12 @@ Partial Public Class frmPermisos
         ' Both buttons share one position, so their visibility decides which one shows.
         Me.cmdYoutube.Location = Me.cmdAyuda.Location
 
-        If CompilerServices.Operators.CompareString(_accessLevel, StringResourceReader.GetString(2563), EmbeddedDataReader.ReadInt32(2572) <> 0) = EmbeddedDataReader.ReadInt32(2576) Then
+        If CompilerServices.Operators.CompareString(_databaseKind, StringResourceReader.GetString(2563), EmbeddedDataReader.ReadInt32(2572) <> 0) = EmbeddedDataReader.ReadInt32(2576) Then
             Me.cmdAyuda.Visible = (EmbeddedDataReader.ReadInt32(2580) <> 0)
             Me.cmdYoutube.Visible = (EmbeddedDataReader.ReadInt32(2584) <> 0)
         End If
         ' This check runs after the previous one, so if both match, these visibility values win.
-        If CompilerServices.Operators.CompareString(_accessLevel, StringResourceReader.GetString(2592), EmbeddedDataReader.ReadInt32(2588) <> 0) = EmbeddedDataReader.ReadInt32(2592) Then
+        If CompilerServices.Operators.CompareString(_databaseKind, StringResourceReader.GetString(2592), EmbeddedDataReader.ReadInt32(2588) <> 0) = EmbeddedDataReader.ReadInt32(2592) Then
             Me.cmdAyuda.Visible = (EmbeddedDataReader.ReadInt32(2596) <> 0)
             Me.cmdYoutube.Visible = (EmbeddedDataReader.ReadInt32(2600) <> 0)
         End If

@@ -6,7 +6,7 @@ Partial Public Class frmPermisos
 
     ''' <summary>
     ''' Rebuilds the whole permission tree. Some groups are always shown. Others, or single entries
-    ''' in them, are added only when the access level passes a stored test, when the current user
+    ''' in them, are added only when the database kind passes a stored test, when the current user
     ''' may edit permissions, or when PanelLoader.UseLocalImages is set. Groups are added in the
     ''' order they should appear.
     ''' </summary>
@@ -43,11 +43,11 @@ Partial Public Class frmPermisos
         trvPermisos.Nodes.Add(permisosSitio)
 
         ' The comparison result is widened to Long and masked to 32 bits, so the test is unsigned.
-        ' A result of 1 stays 1 and 0 stays 0, but -1 becomes 4294967295. So an access level that
+        ' A result of 1 stays 1 and 0 stays 0, but -1 becomes 4294967295. So a database kind that
         ' sorts before the stored string passes against any threshold below 4294967295. The stored
         ' threshold is masked the same way, so a negative stored value becomes a large positive
         ' one.
-        If (CLng(Operators.CompareString(_accessLevel, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2732) <> 0)) And &HFFFFFFFFL) > (CLng(EmbeddedDataReader.ReadInt32(2736)) And &HFFFFFFFFL) Then
+        If (CLng(Operators.CompareString(_databaseKind, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2732) <> 0)) And &HFFFFFFFFL) > (CLng(EmbeddedDataReader.ReadInt32(2736)) And &HFFFFFFFFL) Then
             permisosSitio = CreatePermissionNode(New Permisos(StringResourceReader.GetString(6713), StringResourceReader.GetString(6732), StringResourceReader.GetString(7814)), StringResourceReader.GetString(7833))
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(7877)), StringResourceReader.GetString(7892)))
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(7965)), StringResourceReader.GetString(7984)))
@@ -56,7 +56,7 @@ Partial Public Class frmPermisos
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(7158)), StringResourceReader.GetString(8128)))
             trvPermisos.Nodes.Add(permisosSitio)
 
-            ' Still inside the first access-level test. This group and the next two appear or
+            ' Still inside the first database-kind test. This group and the next two appear or
             ' disappear together with the group above.
             permisosSitio = CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(8157)), StringResourceReader.GetString(8186))
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(8229)), StringResourceReader.GetString(8268)))
@@ -96,12 +96,12 @@ Partial Public Class frmPermisos
         ' This test reads its own pair of stored values, separate from the ones guarding the
         ' groups above, so the two tests can pass independently. The unsigned mapping is the same:
         ' -1 becomes 4294967295.
-        If (CLng(Operators.CompareString(_accessLevel, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2740) <> 0)) And &HFFFFFFFFL) > (CLng(EmbeddedDataReader.ReadInt32(2744)) And &HFFFFFFFFL) Then
+        If (CLng(Operators.CompareString(_databaseKind, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2740) <> 0)) And &HFFFFFFFFL) > (CLng(EmbeddedDataReader.ReadInt32(2744)) And &HFFFFFFFFL) Then
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(9719)), StringResourceReader.GetString(9762)))
         End If
         permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(9811)), StringResourceReader.GetString(9856)))
         permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(7864), StringResourceReader.GetString(6732), StringResourceReader.GetString(9903)), StringResourceReader.GetString(9944)))
-        ' The same entry is also built in both branches of the later access-level split, each time
+        ' The same entry is also built in both branches of the later database-kind split, each time
         ' behind this flag. Keeping all three guards aligned stops the option from showing in one
         ' group while hidden in another.
         If permisosAdmin Then
@@ -148,10 +148,10 @@ Partial Public Class frmPermisos
         permisosSitio = CreatePermissionNode(New Permisos(StringResourceReader.GetString(6713), StringResourceReader.GetString(6732), StringResourceReader.GetString(11569)), StringResourceReader.GetString(11602))
         trvPermisos.Nodes.Add(permisosSitio)
 
-        ' Unlike the other access-level tests, this one checks the raw -1, 0 or 1 result for
+        ' Unlike the other database-kind tests, this one checks the raw -1, 0 or 1 result for
         ' equality, with no masking. CompareString returns only those three values, so a stored
         ' value outside them sends every user to the Else branch.
-        If Operators.CompareString(_accessLevel, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2748) <> 0) = EmbeddedDataReader.ReadInt32(2752) Then
+        If Operators.CompareString(_databaseKind, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2748) <> 0) = EmbeddedDataReader.ReadInt32(2752) Then
             ' Both branches build a group with the same key and label and largely the same
             ' children in the same order. This branch passes a different second Permisos argument
             ' throughout, and it leaves out several entries that the Else branch adds. A change to
@@ -222,7 +222,7 @@ Partial Public Class frmPermisos
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(11728), StringResourceReader.GetString(6732), StringResourceReader.GetString(12696)), StringResourceReader.GetString(12725)))
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(11728), StringResourceReader.GetString(6732), StringResourceReader.GetString(9611)), StringResourceReader.GetString(9664)))
             ' This entry is unconditional here. The first branch omits it, and the earlier group
-            ' adds it only when its own access-level test passes.
+            ' adds it only when its own database-kind test passes.
             permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(11728), StringResourceReader.GetString(6732), StringResourceReader.GetString(9719)), StringResourceReader.GetString(9762)))
             If permisosAdmin Then
                 permisosSitio.Nodes.Add(CreatePermissionNode(New Permisos(StringResourceReader.GetString(11728), StringResourceReader.GetString(6732), StringResourceReader.GetString(9987)), StringResourceReader.GetString(10030)))
@@ -262,7 +262,7 @@ Partial Public Class frmPermisos
 
         ' The last conditional group, with its own pair of stored values and the same unsigned
         ' comparison as the earlier tests.
-        If (CLng(Operators.CompareString(_accessLevel, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2756) <> 0)) And &HFFFFFFFFL) > (CLng(EmbeddedDataReader.ReadInt32(2760)) And &HFFFFFFFFL) Then
+        If (CLng(Operators.CompareString(_databaseKind, StringResourceReader.GetString(5168), EmbeddedDataReader.ReadInt32(2756) <> 0)) And &HFFFFFFFFL) > (CLng(EmbeddedDataReader.ReadInt32(2760)) And &HFFFFFFFFL) Then
             permisosSitio = CreatePermissionNode(New Permisos(StringResourceReader.GetString(6713), StringResourceReader.GetString(6732), StringResourceReader.GetString(14451)), StringResourceReader.GetString(7892))
             trvPermisos.Nodes.Add(permisosSitio)
         End If

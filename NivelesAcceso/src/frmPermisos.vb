@@ -11,7 +11,7 @@ Partial Public Class frmPermisos
     ''' <summary>
     ''' Stays as the hotel value when no branch below matches the connection string.
     ''' </summary>
-    Private _accessLevel As String = LeerInfoAplicacion("sHOTEL")
+    Private _databaseKind As String = LeerInfoAplicacion("sHOTEL")
     Private _utilities As Utilidades1
     Private _colorizer As Redimensionar.Colorear
     Private Shared _instance As frmPermisos
@@ -108,11 +108,11 @@ Partial Public Class frmPermisos
         ' Branches are tried in order and the first match wins. Contains is case-sensitive, so the
         ' upper-cased connection string only matches names stored in upper case.
         If UCase(_database.conexion.ConnectionString).Contains(LeerInfoAplicacion("sBDHotel")) Then
-            _accessLevel = My.Resources.sMenu
+            _databaseKind = My.Resources.sMenu
         ElseIf UCase(_database.conexion.ConnectionString).Contains(LeerInfoAplicacion("sBDSeguro")) Then
-            _accessLevel = LeerInfoAplicacion("sSeguro")
+            _databaseKind = LeerInfoAplicacion("sSeguro")
         ElseIf UCase(_database.conexion.ConnectionString).Contains(LeerInfoAplicacion("sBDAgro")) Then
-            _accessLevel = LeerInfoAplicacion("sBDAgro")
+            _databaseKind = LeerInfoAplicacion("sBDAgro")
         ElseIf LCase(_database.conexion.ConnectionString).Contains(LeerInfoAplicacion("sBDInmobiliaria")) Or LCase(_database.conexion.ConnectionString).Contains(LeerInfoAplicacion("sBDLuz")) Then
             EmbeddedResources.PanelLoader.UseLocalImages = (EmbeddedResources.EmbeddedDataReader.ReadInt32(2208) <> 0)
         End If
