@@ -28,7 +28,7 @@ Partial Public Class frmPermisos
 
     Private Function CanEditPermissions() As Boolean
         ' Stays False when no row matches or Permiso_Modificar is null.
-        Dim PermisoPermitido As Boolean = 0
+        Dim PermisoPermitido As Boolean = False
         ' Apostrophes in the user name are doubled so the name stays inside the SQL string
         ' literal.
         Dim strSql As String = "Select Permiso_Modificar from Usuarios where Usuario='" + Replace(_userName, "'", "''") + "'"
@@ -46,7 +46,7 @@ Partial Public Class frmPermisos
                 ' Only the values "Administrador" and "Modificador" grant editing rights; any
                 ' other value leaves the result False.
                 If (datos("Permiso_Modificar") = "Administrador" Or datos("Permiso_Modificar") = "Modificador") Then
-                    PermisoPermitido = 1
+                    PermisoPermitido = True
                 End If
             End If
         End If
@@ -63,8 +63,8 @@ Partial Public Class frmPermisos
         ' InvalidCastException.
         o = DirectCast(objeto, PanelTactil.ObjetoPanel)
         _employee = DirectCast(o.Valor, Empleado)
-        frSelEmpleado.Visible = 0
-        frPermisos.Visible = 1
+        frSelEmpleado.Visible = False
+        frPermisos.Visible = True
 
         lblTitulo.Text = lblTitulo.Text & _employee.nombre
         ' Adds the first two letters of the surname and a period, e.g. "Lopez" becomes "Lo.".
