@@ -66,8 +66,8 @@ Module PanelLoader
 
     End Function
 
-    Public Function ColorFromIndex(ByVal colorDefecto As Object) As Color
-        Select Case colorDefecto
+    Public Function ColorFromIndex(ByVal indice As Object) As Color
+        Select Case indice
             Case 0
                 ColorFromIndex = Color.Silver
             Case 1
