@@ -5,7 +5,7 @@ Partial Public Class frmPrincipal
 
 #Region "Variables"
 
-    Private Sub ObtenerFechaTope()
+    Private Sub CargarIncidenciasCerradas()
         Dim SQL As String = "SELECT DISTINCT incidencias.*, usuarios.nombre, ordenesTrabajo.observacionesAnteriores, ordenesTrabajo.idOrdenTrabajo " _
                           & " , iif(ordenesTrabajo.entregadoCliente, 'Entregado a cliente', 'No entregado a cliente') as estadoEntrega" _
                           & " FROM (incidencias INNER JOIN ordenesTrabajo ON incidencias.idOrdenTrabajo = ordenesTrabajo.idOrdenTrabajo) INNER JOIN usuarios ON incidencias.idUsuario = usuarios.idUsuario" _
