@@ -200,17 +200,17 @@ Partial Public Class frmPrincipal
    ''' </summary>
    Private Sub LoadProviders()
 
-      Dim orden As String = StringConstants.GetString(3008)
+      Dim sql As String = StringConstants.GetString(3008)
 
       If _database.idCliente > EmbeddedBlob.ReadInt32(1352) Then
-         orden = orden & StringConstants.GetString(3866) & _database.idCliente
+         sql = sql & StringConstants.GetString(3866) & _database.idCliente
          If _database.tienda > EmbeddedBlob.ReadInt32(1356) Then
-            orden = orden & StringConstants.GetString(2733) & _database.tienda
+            sql = sql & StringConstants.GetString(2733) & _database.tienda
          End If
 
       End If
 
-      Dim dt As DataTable = _database.ConsultaBD_DataTable(orden)
+      Dim dt As DataTable = _database.ConsultaBD_DataTable(sql)
       gridProveedores.DataSource = dt
 
       ' The grid and the binding source share one DataTable, so both see the same rows.
