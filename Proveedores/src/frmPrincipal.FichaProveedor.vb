@@ -145,7 +145,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
     Private Function GetNextProviderId() As Long
-        Dim Cantidad As Long = 1
+        Dim siguienteId As Long = 1
         Dim sql As String = "SELECT MAX(idProveedor) AS N FROM tbProveedores"
         ' When idCliente is 0 or less, the maximum is taken across all companies.
         If _database.idCliente > 0 Then
@@ -156,11 +156,11 @@ Partial Public Class frmPrincipal
         If reg.Read Then
             ' An empty result gives a NULL MAX, which counts as 0, so the first supplier gets 1.
             ' If the highest stored id is 41, the next one is 42.
-            Cantidad = IIf(IsDBNull(reg("N")), 0, reg("N"))
-            Cantidad = Cantidad + 1
+            siguienteId = IIf(IsDBNull(reg("N")), 0, reg("N"))
+            siguienteId = siguienteId + 1
         End If
         reg.Close()
-        Return (Cantidad)
+        Return (siguienteId)
     End Function
     Private Function ValidateForm() As Boolean
         ValidateForm = False
