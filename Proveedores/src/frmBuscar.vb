@@ -1,7 +1,7 @@
 Public Class frmBuscar
     'Var para mensajes del sistema
     Dim ut As Utilidades.Utilidades1
-    Dim col As Redimensionar.Colorear
+    Dim colores As Redimensionar.Colorear
 
     'conexión con la base de datos
     Dim cn As ConexionBD.ConexionBD
@@ -25,9 +25,9 @@ Public Class frmBuscar
                             System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, _
                             System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height)
 
-        col = New Redimensionar.Colorear(cn.conexion, "", "")
+        colores = New Redimensionar.Colorear(cn.conexion, "", "")
 
-        col.ColorearFormulario(Me)
+        colores.ColorearFormulario(Me)
     End Sub
 
     Public Sub New()
@@ -44,9 +44,9 @@ Public Class frmBuscar
                             System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width, _
                             System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height)
 
-        col = New Redimensionar.Colorear(cn.conexion, ut.disco_num, ut.proc)
+        colores = New Redimensionar.Colorear(cn.conexion, ut.disco_num, ut.proc)
 
-        col.ColorearFormulario(Me)
+        colores.ColorearFormulario(Me)
     End Sub
     Private Sub cmdBuscar_Click(sender As System.Object, e As System.EventArgs) Handles cmdBuscar.Click
         Buscar()
@@ -140,6 +140,6 @@ Public Class frmBuscar
     End Sub
 
     Private Sub frmBuscar_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = col.ObtenerColor_Barras
+        Me.BackColor = colores.ObtenerColor_Barras
     End Sub
 End Class
