@@ -115,13 +115,13 @@ Partial Public Class frmPrincipal
         ' Preselection happens only when the constructor was given an insurer code. The other
         ' constructors leave -1.
         If _insuranceCode > 0 Then
-            Dim col As Long = 0
+            Dim indiceFila As Long = 0
 
             For i As Long = 0 To gridProveedores.Rows.Count - 1
-                ' Rows are matched on the codAseguradora cell. If no row matches, col stays 0, so
-                ' the first row becomes current.
+                ' Rows are matched on the codAseguradora cell. If no row matches, indiceFila stays 0,
+                ' so the first row becomes current.
                 If gridProveedores.Rows(i).Cells("codAseguradora").Value = _insuranceCode Then
-                    col = i
+                    indiceFila = i
                     Exit For
                 End If
             Next
@@ -129,7 +129,7 @@ Partial Public Class frmPrincipal
             gridProveedores.ClearSelection()
             ' ClearSelection runs before CurrentCell is set so the preselected row does not sit
             ' alongside an earlier selection.
-            gridProveedores.CurrentCell = gridProveedores.Rows(col).Cells(EmbeddedStrings.StringTable.ReadString(202))
+            gridProveedores.CurrentCell = gridProveedores.Rows(indiceFila).Cells(EmbeddedStrings.StringTable.ReadString(202))
             gridProveedores.Refresh()
         End If
 
