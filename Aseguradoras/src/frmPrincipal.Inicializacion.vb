@@ -24,8 +24,8 @@ Partial Public Class frmPrincipal
         _cameFromExpenses = _vieneDeGastos
         InitializeComponent()
 
-        Dim rClases As New Redimensionar.Redimensionar
-        rClases.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         _colorizer = New Redimensionar.Colorear(_database.conexion, _utilities.disco_num, _utilities.proc)
         _colorizer.ColorearFormulario(Me)
         'colorear form
@@ -48,8 +48,8 @@ Partial Public Class frmPrincipal
 
         InitializeComponent()
 
-        Dim rClases As New Redimensionar.Redimensionar
-        rClases.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         _colorizer = New Redimensionar.Colorear(_database.conexion, _utilities.disco_num, _utilities.proc)
         _colorizer.ColorearFormulario(Me)
         'colorear form
@@ -74,8 +74,8 @@ Partial Public Class frmPrincipal
 
         InitializeComponent()
 
-        Dim rClases As New Redimensionar.Redimensionar
-        rClases.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         _colorizer = New Redimensionar.Colorear(_database.conexion, _utilities.disco_num, _utilities.proc)
         _colorizer.ColorearFormulario(Me)
         'colorear form
