@@ -102,7 +102,7 @@ Public Class frmConsultas
     End Sub
 
     Public Function ejecutarComando(id_Audio As String) As Boolean
-        Dim conexionOK As Boolean = False
+        Dim borrado As Boolean = False
         Dim cmd As OleDb.OleDbCommand
         Dim conexion As OleDb.OleDbConnection = Nothing
         Dim nomTablaPrincipal As String = My.Settings.TablaReporte
@@ -114,13 +114,13 @@ Public Class frmConsultas
             ' True only when at least one row was removed. It is False if the connection fails or
             ' no IdAudio matches.
             If cmd.ExecuteNonQuery() > 0 Then
-                conexionOK = True
+                borrado = True
             End If
             Finally
                 conexion.Dispose()
             End Try
         End If
-        Return conexionOK
+        Return borrado
     End Function
     Public Sub Reproducir(ByVal texto As String)
         Dim voice As SpeechSynthesizer = Nothing
