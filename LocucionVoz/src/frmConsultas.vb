@@ -74,12 +74,12 @@ Public Class frmConsultas
         Dim nomTablaReporte As String = My.Settings.TablaReporte
         If AbrirConexionNuevo(conexion) Then
             Try
-            Dim condicion As String = "SELECT * from " + nomTablaReporte + " where TipoProg=? and Total=" & btn
+            Dim sql As String = "SELECT * from " + nomTablaReporte + " where TipoProg=? and Total=" & btn
             If m_boton.Length > 0 Then
-                condicion += " OR Boton=?"
+                sql += " OR Boton=?"
             End If
-            condicion += ""
-            dbAdapter = New OleDb.OleDbDataAdapter(condicion, conexion)
+            sql += ""
+            dbAdapter = New OleDb.OleDbDataAdapter(sql, conexion)
             ' OLE DB matches ? placeholders by position, so parameters must be added in the same
             ' order as they appear in the SQL text.
             dbAdapter.SelectCommand.Parameters.AddWithValue("@TipoProg", tipoPrograma)
@@ -108,8 +108,8 @@ Public Class frmConsultas
         Dim nomTablaPrincipal As String = My.Settings.TablaReporte
         If AbrirConexionNuevo(conexion) Then
             Try
-            Dim condicion As String = "DELETE from " + nomTablaPrincipal + " where IdAudio=?"
-            cmd = New OleDb.OleDbCommand(condicion, conexion)
+            Dim sql As String = "DELETE from " + nomTablaPrincipal + " where IdAudio=?"
+            cmd = New OleDb.OleDbCommand(sql, conexion)
             cmd.Parameters.AddWithValue("@IdAudio", id_Audio)
             ' True only when at least one row was removed. It is False if the connection fails or
             ' no IdAudio matches.
