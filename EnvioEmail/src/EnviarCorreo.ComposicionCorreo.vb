@@ -23,8 +23,8 @@ Partial Public Class EnviarCorreo
         ComposeMailBody = String.Concat(renglonH)
     End Function
 
-    Private Sub ToggleWaitForm(ByVal pBnd As Boolean)
-        If Not pBnd Then
+    Private Sub ToggleWaitForm(ByVal terminado As Boolean)
+        If Not terminado Then
             ' The senders call False once the send has started and True when it has ended. Each
             ' call with False makes a new window and keeps only the latest in _ventanaEspera.
             _ventanaEspera = New Utilidades.frmEspera("Enviando el correo.")
