@@ -7,7 +7,7 @@ Partial Public Class frmPrincipal
 
     Private Const TABLA As String = "Aseguradoras"
 
-    Private Sub crearColumnasGridPresupuestos()
+    Private Sub crearColumnasGridAseguradoras()
         gridProveedores.AutoGenerateColumns = False
         gridProveedores.Columns.Clear()
         codigo_prov = Columna("codAseguradora", "Código", False)

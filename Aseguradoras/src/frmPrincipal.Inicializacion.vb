@@ -104,7 +104,7 @@ Partial Public Class frmPrincipal
 
         Me.BackColor = _colorizer.ObtenerColor_Barras
 
-        crearColumnasGridPresupuestos()
+        crearColumnasGridAseguradoras()
 
         ArrangePanels()
 
