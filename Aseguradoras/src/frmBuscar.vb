@@ -4,8 +4,8 @@ Imports Redimensionar
 
 Public Class frmBuscar
     Dim ut As Utilidades1
-    Dim cl As Colorear
-    Dim bd1 As ConexionBD.ConexionBD
+    Dim colores As Colorear
+    Dim bd As ConexionBD.ConexionBD
 
     ''' <summary>
     ''' These stay -1 and "" unless a row is clicked, so callers should check for DialogResult.OK
@@ -15,31 +15,31 @@ Public Class frmBuscar
     Public nomProvSeleccionado As String = ""
 
     Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades1)
-        Me.bd1 = _bd
+        Me.bd = _bd
         Me.ut = _ut
         InitializeComponent()
 
         Dim r As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
-        Me.cl = New Redimensionar.Colorear(bd1.conexion, "", "")
+        Me.colores = New Redimensionar.Colorear(bd.conexion, "", "")
 
         ' aplicamos la funcion ColorearFormulario pasando le el formulario
-        cl.ColorearFormulario(Me)
+        colores.ColorearFormulario(Me)
     End Sub
 
     Sub New()
-        Me.bd1 = ConexionBD.ConexionBD.AbrirConexion
-        Me.ut = New Utilidades1(bd1.conexion, "msg_Bases", "msg_Usuarios", "msg_Entorno", Application.StartupPath)
+        Me.bd = ConexionBD.ConexionBD.AbrirConexion
+        Me.ut = New Utilidades1(bd.conexion, "msg_Bases", "msg_Usuarios", "msg_Entorno", Application.StartupPath)
 
         InitializeComponent()
         Dim r As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
-        Me.cl = New Redimensionar.Colorear(bd1.conexion, ut.disco_num, ut.proc)
+        Me.colores = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
 
         ' aplicamos la funcion ColorearFormulario pasando le el formulario
-        cl.ColorearFormulario(Me)
+        colores.ColorearFormulario(Me)
     End Sub
 
     Private Sub cmdBuscar_Click(sender As Object, e As EventArgs) Handles cmdBuscar.Click
@@ -68,14 +68,14 @@ Public Class frmBuscar
 
         ' A value of -1 means no filter. The tienda filter is applied only when idCliente is also
         ' set.
-        If (bd1.idCliente > -1) Then
-            sql = sql + " and idCliente=" + CStr(bd1.idCliente)
-            If (bd1.tienda > -1) Then
-                sql = sql + "  and tienda=" + CStr(bd1.tienda)
+        If (bd.idCliente > -1) Then
+            sql = sql + " and idCliente=" + CStr(bd.idCliente)
+            If (bd.tienda > -1) Then
+                sql = sql + "  and tienda=" + CStr(bd.tienda)
             End If
         End If
 
-        gridProveedores.DataSource = bd1.ConsultaBD_DataTable(sql)
+        gridProveedores.DataSource = bd.ConsultaBD_DataTable(sql)
     End Sub
 
     Private Sub cmdNuevaBusqueda_Click(sender As Object, e As EventArgs) Handles cmdNuevaBusqueda.Click
@@ -131,7 +131,7 @@ Public Class frmBuscar
     End Sub
 
     Private Sub frmBuscar_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Me.BackColor = cl.ObtenerColor_Barras
+        Me.BackColor = colores.ObtenerColor_Barras
 
         ' Stacks the panels with 1-pixel gaps after resizing, for example 109+1=110 and
         ' 109+523+2=634.
