@@ -32,11 +32,11 @@ Partial Public Class frmPrincipal
 
     Private Sub OnSendEmailClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEnviarEmail.Click
         Dim enviar As Boolean
-        enviar = 1
+        enviar = True
         If txtDirEnvio.Text.Length <= 0 Then
             MsgBox("Tiene que especificar la dirección a la que desea enviar el mensaje.")
             txtDirEnvio.Focus()
-            enviar = 0
+            enviar = False
         ElseIf txtAsunto.Text.Length <= 0 Then
             Dim resp As MsgBoxResult = MsgBox("El asunto del mensaje está vacío. ¿Desea continuar?", MsgBoxStyle.YesNo, "Enviar correo")
             txtAsunto.Focus()
@@ -44,7 +44,7 @@ Partial Public Class frmPrincipal
         ElseIf txtMensajeCorreo.Text.Length <= 0 Then
             MsgBox("No ha indicado mensaje, no es necesario hacer nada mas")
             txtMensajeCorreo.Focus()
-            enviar = 0
+            enviar = False
         End If
 
         If enviar Then
