@@ -9,7 +9,7 @@ Public Class frmCambioPWDireccion
     Private recordando As Boolean = False
     Private cadenaConexion As String = EmbeddedResources.StringResourceReader.GetString(4938)
     Private ut As Utilidades1
-    Private col As Colorear
+    Private colores As Colorear
 #End Region
 
 #Region "Constructores"
@@ -21,8 +21,8 @@ Public Class frmCambioPWDireccion
         InitializeComponent()
         Dim r As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        col = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
-        col.ColorearFormulario(Me)
+        colores = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
+        colores.ColorearFormulario(Me)
         If (UCase(bd.conexion.ConnectionString).Contains("ANDROMEDA")) Then
             cadenaConexion = "andromeda"
         ElseIf (UCase(bd.conexion.ConnectionString).Contains("LEONIS")) Then
@@ -37,8 +37,8 @@ Public Class frmCambioPWDireccion
         InitializeComponent()
         Dim r As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        col = New Redimensionar.Colorear(bd.conexion, "", "")
-        col.ColorearFormulario(Me)
+        colores = New Redimensionar.Colorear(bd.conexion, "", "")
+        colores.ColorearFormulario(Me)
         If (UCase(bd.conexion.ConnectionString).Contains("ANDROMEDA")) Then
             cadenaConexion = "andromeda"
         ElseIf (UCase(bd.conexion.ConnectionString).Contains("LEONIS")) Then
@@ -69,7 +69,7 @@ Public Class frmCambioPWDireccion
     End Sub
 
     Private Sub FrmCambioPW_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = col.ObtenerColor_Barras
+        Me.BackColor = colores.ObtenerColor_Barras
         PantallaInicial()
     End Sub
 
