@@ -175,7 +175,7 @@ Public Class frmCambioPWDireccion
                         panelError.Visible = True
                     End If
                 Else
-                    guardar_fecha()
+                    guardar_pw()
                     guardar_fecha(Format(fecha1, "MM/dd/yyyy"), txtApellidoMadre.Text)
                     Panel3.Location = Panel7.Location
                     Panel7.Visible = False
@@ -188,7 +188,7 @@ Public Class frmCambioPWDireccion
         End If
     End Sub
 
-    Private Sub guardar_fecha()
+    Private Sub guardar_pw()
         Dim tbl As String = "select * from empleados where id_empleado=1"
         Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
         Dim existe As Boolean = rs.Read
