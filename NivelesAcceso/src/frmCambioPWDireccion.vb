@@ -113,7 +113,7 @@ Public Class frmCambioPWDireccion
         End If
     End Sub
 
-    Private Sub limpiar_txtApellidoMadre()
+    Private Sub limpiar_txtPWAnt()
         txtPWAnt.Text = ""
     End Sub
 
