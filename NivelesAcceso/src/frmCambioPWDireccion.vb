@@ -148,17 +148,17 @@ Public Class frmCambioPWDireccion
     End Sub
 
     Private Sub cmb_ComprobarDates(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAceptarFin.Click
-        Dim sw As Boolean = False
+        Dim fechaErronea As Boolean = False
         Dim fecha1 As Date = Date.Now
 
         Try
             fecha1 = New Date(Convert.ToInt32(numAnyo.Value), Convert.ToInt32(numMes.Value), Convert.ToInt32(numDia.Value))
         Catch ex As Exception
-            sw = True
+            fechaErronea = True
             MsgBox("La fecha que ha recuperado no es correcta.", MsgBoxStyle.Exclamation)
         End Try
 
-        If sw = False = True Then
+        If fechaErronea = False = True Then
             If txtApellidoMadre.Text.Length > 0 Then
                 If recordando Then
                     If cargar_fecha(Format(fecha1, "MM/dd/yyyy"), txtApellidoMadre.Text) Then
