@@ -189,8 +189,8 @@ Public Class frmCambioPWDireccion
     End Sub
 
     Private Sub guardar_pw()
-        Dim tbl As String = "select * from empleados where id_empleado=1"
-        Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
+        Dim sql As String = "select * from empleados where id_empleado=1"
+        Dim rs As OleDbDataReader = bd.ConsultaBD(sql)
         Dim existe As Boolean = rs.Read
         rs.Close()
         If existe Then
@@ -215,8 +215,8 @@ Public Class frmCambioPWDireccion
     End Sub
 
     Private Sub guardar_fecha(ByVal fecha As String, ByVal apellidoMadre As String)
-        Dim tbl As String = "select * from empleados where id_empleado=1"
-        Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
+        Dim sql As String = "select * from empleados where id_empleado=1"
+        Dim rs As OleDbDataReader = bd.ConsultaBD(sql)
         Dim existe As Boolean = rs.Read
         rs.Close()
         If existe Then
@@ -259,8 +259,8 @@ Public Class frmCambioPWDireccion
     Private Function cargar_fecha(ByVal fecha As String, ByVal apellidoMadre As String) As Boolean
         Dim resul As Boolean = False
 
-        Dim tbl As String = "select * from empleados where id_empleado=1"
-        Dim rs As OleDbDataReader = bd.ConsultaBD(tbl)
+        Dim sql As String = "select * from empleados where id_empleado=1"
+        Dim rs As OleDbDataReader = bd.ConsultaBD(sql)
         If rs.Read Then
             If Convert.ToDateTime(rs.Item("fecha_cambio_pwd")).Date = Date.ParseExact(fecha, "MM/dd/yyyy", System.Globalization.CultureInfo.CurrentCulture).Date And LCase(rs.Item("apellido_madre_cambio_pwd").ToString) = LCase(apellidoMadre) = True Then
                 resul = True
