@@ -33,8 +33,8 @@ Public Class frmMostrarDescripcion
         ElseIf UCase(conexionBDLocal.conexion.ConnectionString).Contains("DEMODOS") Then
         End If
 
-        Dim color As New Redimensionar.Colorear(conexionBDLocal.conexion, "", "")
-        color.ColorearFormulario(Me)
+        Dim colores As New Redimensionar.Colorear(conexionBDLocal.conexion, "", "")
+        colores.ColorearFormulario(Me)
 
     End Sub
     Private Sub cmdSalir_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click
