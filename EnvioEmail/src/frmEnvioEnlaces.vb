@@ -17,8 +17,8 @@ Public Class frmEnvioEnlaces
         empleado = _empleado
         codCliente = _codCliente
         InitializeComponent()
-        Dim re As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
-        re.ColorearFormulario(Me)
+        Dim colores As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
+        colores.ColorearFormulario(Me)
     End Sub
 
     Private Sub frmEnvioEnlaces_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -15,8 +15,8 @@ Public Class frmOpciones
         ut = _ut
         desdeEnvio = _desdeEnvio
         InitializeComponent()
-        Dim re As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
-        re.ColorearFormulario(Me)
+        Dim colores As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
+        colores.ColorearFormulario(Me)
     End Sub
 
     Private Sub frmOpciones_Load(sender As Object, e As EventArgs) Handles MyBase.Load
