@@ -41,7 +41,7 @@ Public Class frmEnvioEnlaces
         End If
         Dim envio As New EnviarCorreo(bd, ut)
         envio.EnviarEnlace(txtEmail.Text.Trim, Application.ProductName, nomCliente, empleado.nombre, 0, txtDescripcion.Text.Trim, txtEnlace.Text.Trim, txtMensaje.Text)
-        envio.GuardarHistoricoEnvios(codCliente, "Clientes", txtEmail.Text.Trim, "Enlace: " & txtDescripcion.Text.Trim, CLng(empleado.codigo))
+        envio.GuardarHistoricoEnvios(codCliente, "Clientes", txtEmail.Text.Trim, "Enlace: " & txtDescripcion.Text.Trim, empleado.codigo)
         Me.Close()
     End Sub
 
