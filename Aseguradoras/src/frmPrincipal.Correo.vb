@@ -23,13 +23,13 @@ Partial Public Class frmPrincipal
             ec.posicionEspera = posEspera
             ec.tamEspera = Panel2.Size
             ec.EnviarMensajeSimple(txtDirEnvio.Text, txtAsunto.Text, txtMensajeCorreo.Text, _employeePermissions.nombre)
-            ec.GuardarHistoricoEnvios(codigo, "Aseguradoras", txtDirEnvio.Text, "Aseguradoras: " & txtAsunto.Text, CLng(_employeePermissions.codigo))
+            ec.GuardarHistoricoEnvios(codigo, "Aseguradoras", txtDirEnvio.Text, "Aseguradoras: " & txtAsunto.Text, _employeePermissions.codigo)
         Else
             Dim ec As New EnvioEmail.EnviarCorreo(_database, _utilities)
             ec.posicionEspera = posEspera
             ec.tamEspera = Panel2.Size
             ec.EnviarMensajeSimple(txtDirEnvio.Text, txtAsunto.Text, txtMensajeCorreo.Text, _employeePermissions.nombre)
-            ec.GuardarHistoricoEnvios(codigo, "Aseguradoras", txtDirEnvio.Text, "Aseguradoras: " & txtAsunto.Text, CLng(_employeePermissions.codigo))
+            ec.GuardarHistoricoEnvios(codigo, "Aseguradoras", txtDirEnvio.Text, "Aseguradoras: " & txtAsunto.Text, _employeePermissions.codigo)
         End If
         frEnviarEmail.Visible = False
     End Sub
