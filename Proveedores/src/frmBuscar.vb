@@ -79,9 +79,9 @@ Public Class frmBuscar
         ' A zero idCliente adds no client or shop filter, and the shop filter is applied only
         ' together with a client.
         If cn.idCliente > 0 Then
-            SQL &= " AND proveedores.idcliente = " & CStr(cn.idCliente)
+            SQL &= " AND proveedores.idcliente = " & cn.idCliente
             If cn.tienda > 0 Then
-                SQL &= " AND proveedores.tienda = " & CStr(cn.tienda)
+                SQL &= " AND proveedores.tienda = " & cn.tienda
             End If
         End If
 

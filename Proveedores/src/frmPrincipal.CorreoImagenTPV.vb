@@ -68,7 +68,7 @@ Partial Public Class frmPrincipal
                                        txtMensajeCorreo.Text, _employeePermissions.nombre)
 
                 ' Logged under this supplier's code, with the subject prefixed "Proveedores: ".
-                ec.GuardarHistoricoEnvios(codigo, "Proveedores", txtDirEnvio.Text, "Proveedores: " & txtAsunto.Text, CLng(_employeePermissions.codigo))
+                ec.GuardarHistoricoEnvios(codigo, "Proveedores", txtDirEnvio.Text, "Proveedores: " & txtAsunto.Text, _employeePermissions.codigo)
                 frEnviarEmail.Visible = False
             Else
                 Dim ec As New EnvioEmail.EnviarCorreo(_database, _utilities)
@@ -77,7 +77,7 @@ Partial Public Class frmPrincipal
                 ec.EnviarMensajeSimple(txtDirEnvio.Text, txtAsunto.Text,
                                        txtMensajeCorreo.Text, _employeePermissions.nombre)
 
-                ec.GuardarHistoricoEnvios(codigo, "Proveedores", txtDirEnvio.Text, "Proveedores: " & txtAsunto.Text, CLng(_employeePermissions.codigo))
+                ec.GuardarHistoricoEnvios(codigo, "Proveedores", txtDirEnvio.Text, "Proveedores: " & txtAsunto.Text, _employeePermissions.codigo)
                 frEnviarEmail.Visible = False
 
             End If
