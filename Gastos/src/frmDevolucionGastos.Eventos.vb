@@ -6,11 +6,11 @@ Partial Public Class frmDevolucionGastos
 #Region "Inicio"
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1)
         ConexionPPAL = _bd
-        util1 = _ut
+        ut = _ut
         InitializeComponent()
         Dim r As New Redimensionar.Redimensionar
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        colorear = New Redimensionar.Colorear(ConexionPPAL.conexion, util1.disco_num, util1.proc)
+        colorear = New Redimensionar.Colorear(ConexionPPAL.conexion, ut.disco_num, ut.proc)
         colorear.ColorearFormulario(Me)
         instance = Me
     End Sub

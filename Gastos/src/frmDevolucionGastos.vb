@@ -23,7 +23,7 @@ Partial Public Class frmDevolucionGastos
 
 #Region "VARIABLES"
     Dim modoInicio As String
-    Dim util1 As Utilidades1
+    Dim ut As Utilidades1
     Dim colorear As Redimensionar.Colorear
     ''' <summary>
     ''' Shared, so there is one slot for the whole type rather than one per form object. Whatever
