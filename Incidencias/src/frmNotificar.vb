@@ -24,8 +24,8 @@ Public Class frmNotificar
         Dim red As New Redimensionar.Redimensionar
 
         red.CambiarTamaño(Me, Me.Width, Me.Height, tamaño.Width, tamaño.Height)
-        Dim colo As New Redimensionar.Colorear(VG.conexion.conexion, "", "")
-        colo.ColorearFormulario(Me)
+        Dim colores As New Redimensionar.Colorear(VG.conexion.conexion, "", "")
+        colores.ColorearFormulario(Me)
 
     End Sub
 
