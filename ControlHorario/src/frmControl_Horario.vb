@@ -29,7 +29,7 @@ Public Class frmControl_Horario
     Dim Formato As String = "yyyy\/MM\/dd HH:mm:ss"
     Dim FormatoConHoras As String = "yyyy\/MM\/dd HH:mm"
     Private Shared m_Instance As frmControl_Horario
-    Dim EsAccess As Boolean = False
+    Dim EsSqlServer As Boolean = False
     Public col As Colorear
     ''' <summary>
     ''' Takes an already open connection. The sizing and colouring run after InitializeComponent
@@ -45,19 +45,19 @@ Public Class frmControl_Horario
         col = New Colorear(BD.conexion, "", "")
         col.ColorearFormulario(Me)
         ' The provider in the connection string picks the date formats. Jet gets a day-first
-        ' FormatoConHoras. The SQL Server providers set EsAccess and a Formato without seconds,
+        ' FormatoConHoras. The SQL Server providers set EsSqlServer and a Formato without seconds,
         ' which changes the query text in TieneFechaSalida.
         If UCase(BD.conexion.ConnectionString).Contains("PROVIDER=MICROSOFT.JET") Then FormatoConHoras = "dd/MM/yyyy HH:mm:ss"
         If UCase(BD.conexion.ConnectionString).Contains("PROVIDER=MICROSOFT.JET") Then
             FormatoConHoras = "dd\/MM\/yyyy HH:mm:ss"
         ElseIf LCase(BD.conexion.ConnectionString).Contains("provider=sqloledb") Or LCase(BD.conexion.ConnectionString).Contains("provider=sqlncli") Then
-            EsAccess = True
+            EsSqlServer = True
             Formato = "yyyy\/MM\/dd HH:mm"
         End If
     End Sub
 
     ''' <summary>
-    ''' Opens its own connection and applies only the Jet format rule, so EsAccess stays False and
+    ''' Opens its own connection and applies only the Jet format rule, so EsSqlServer stays False and
     ''' Formato keeps seconds whatever the provider.
     ''' </summary>
     Public Sub New()
@@ -339,7 +339,7 @@ Public Class frmControl_Horario
         Dim Instruccion As String = "SELECT ID, FECHAFIN FROM MOVIMIENTO WHERE (FECHAINICIO=#" & Format(fecha, Formato) & "#) AND CODIGOEMPLEADO=" & Val(Label2.Text)
         Instruccion += " AND TIPOMOVIMIENTO=1"
 
-        If EsAccess Then
+        If EsSqlServer Then
             Instruccion = "SELECT ID, FECHAFIN FROM MOVIMIENTO WHERE (FECHAINICIO=#" & Format(fecha, Formato) & "#) AND CODIGOEMPLEADO=" & Val(Label2.Text)
             Instruccion += " AND TIPOMOVIMIENTO=1"
         End If
