@@ -466,17 +466,17 @@ Public Class frmControl_Horario
     End Sub
 
     Private Sub PicboxUsrPass_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel_contras.Paint
-        Dim yPos As Integer = 0
+        Dim posicionY As Integer = 0
 
-        Dim xPos As Integer = 0
-        Dim rectWidth As Integer = sender.Width
-        Dim rectHeight As Integer = sender.Height
+        Dim posicionX As Integer = 0
+        Dim ancho As Integer = sender.Width
+        Dim alto As Integer = sender.Height
         Dim colorInicio As Color = Color.White
         Dim colorFIN As Color
-        Dim oBrush As New Drawing2D.LinearGradientBrush(New Point(xPos, yPos), New Point(xPos, yPos + rectHeight), colorInicio, colorFIN)
-        e.Graphics.FillRectangle(oBrush, xPos, yPos, rectWidth, rectHeight)
+        Dim oBrush As New Drawing2D.LinearGradientBrush(New Point(posicionX, posicionY), New Point(posicionX, posicionY + alto), colorInicio, colorFIN)
+        e.Graphics.FillRectangle(oBrush, posicionX, posicionY, ancho, alto)
         oBrush.Dispose()
-        yPos = yPos + (rectHeight + 10)
+        posicionY = posicionY + (alto + 10)
     End Sub
 
 
