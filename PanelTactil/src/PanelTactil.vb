@@ -7,7 +7,7 @@ Public Class PanelTactil
     ''' Index of the panel in view or sliding in: 0 is Panel_1, 1 is Panel_2, 2 is Panel_3.
     ''' </summary>
     Private _indicePanelActual As Integer
-    Private _NumPaneles As Integer
+    Private _objetosPorPanel As Integer
     ''' <summary>
     ''' Number of pages as a fraction, set by MostrarLista. For example, 10 items at 4 per page
     ''' gives 2.5.
@@ -28,7 +28,7 @@ Public Class PanelTactil
 
         ' The page size stays at 3 until NumFilasPanelInterno or NumColumnasPanelInterno is set.
         ' The designer's 2 x 2 grid does not change it.
-        _NumPaneles = 3
+        _objetosPorPanel = 3
 
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
@@ -159,7 +159,7 @@ Public Class PanelTactil
             limpiaFilas(Panel_3, a_cambiar)
             ' This multiplies by the current column count, so 3 rows by 2 columns gives 6 items
             ' per page. _porcion keeps the value from the last MostrarLista call.
-            _NumPaneles = Num_Filas * Me.NumColumnasPanelInterno
+            _objetosPorPanel = Num_Filas * Me.NumColumnasPanelInterno
         End Set
     End Property
     ''' <summary>
@@ -192,7 +192,7 @@ Public Class PanelTactil
             limpiaColumnas(Panel_1, a_cambiar)
             limpiaColumnas(Panel_2, a_cambiar)
             limpiaColumnas(Panel_3, a_cambiar)
-            _NumPaneles = Num_Columnas * Me.NumFilasPanelInterno
+            _objetosPorPanel = Num_Columnas * Me.NumFilasPanelInterno
         End Set
     End Property
 
@@ -265,7 +265,7 @@ Public Class PanelTactil
             panel.Controls.RemoveAt(0)
         End While
         'añadimos nuevos controles
-        While (limite < _NumPaneles) And (indicelista < _listaObjetos.Count)
+        While (limite < _objetosPorPanel) And (indicelista < _listaObjetos.Count)
             addObjetoPanel(panel, _listaObjetos(indicelista))
             indicelista += 1
             limite += 1
@@ -286,7 +286,7 @@ Public Class PanelTactil
         Dim indexPanel As Long
         NumeroObjetosLista = lista.Count
         indexPanel = 0
-        _porcion = CDbl(NumeroObjetosLista) / CDbl(_NumPaneles)
+        _porcion = CDbl(NumeroObjetosLista) / CDbl(_objetosPorPanel)
         ' Only the reference is kept, so later changes to the caller's list show up when pages are
         ' repainted.
         _listaObjetos = lista
@@ -295,8 +295,8 @@ Public Class PanelTactil
 
         'si hay mas de una porcion
         If (_porcion > 1.0) Then
-            ' More than one page: the second page starts at index _NumPaneles.
-            indexPanel = _NumPaneles
+            ' More than one page: the second page starts at index _objetosPorPanel.
+            indexPanel = _objetosPorPanel
             PintarPanel(Panel_3, indexPanel)
             'si son mas de dos porciones
             If (_porcion > 2.0) Then
@@ -304,7 +304,7 @@ Public Class PanelTactil
                 ' first page wraps around.
                 Dim resto As Long
                 'calculamos el resto de objetos
-                resto = NumeroObjetosLista Mod _NumPaneles
+                resto = NumeroObjetosLista Mod _objetosPorPanel
                 'sumamos el resto para cambiar el punto de inicio
                 'si el resto es mayor que 0 queremos retroceder, pero al ser negativo habra que sumarle al numero de objetos
                 If resto > 0 Then
@@ -313,7 +313,7 @@ Public Class PanelTactil
                     ' 4 = 4.
                     indexPanel = NumeroObjetosLista - resto
                 Else
-                    indexPanel = NumeroObjetosLista - _NumPaneles
+                    indexPanel = NumeroObjetosLista - _objetosPorPanel
                 End If
                 PintarPanel(Panel_1, indexPanel)
 
@@ -406,7 +406,7 @@ Public Class PanelTactil
         ' Despite the name, this paints the panel before the current one (0 to Panel_3, 1 to
         ' Panel_1, 2 to Panel_2) with the page that precedes _IndObjIzq.
         Dim ValorInicio As Integer
-        ValorInicio = (_IndObjIzq - _NumPaneles)
+        ValorInicio = (_IndObjIzq - _objetosPorPanel)
         If (ValorInicio < 0) Then
             Dim TamañoLista As Long
             Dim puntoActual As Integer
@@ -414,11 +414,11 @@ Public Class PanelTactil
             TamañoLista = _listaObjetos.Count
             ' A negative start wraps to the last page. For example, with 10 items at 4 per page,
             ' 10 Mod 4 = 2, so the page starts at 8.
-            puntoActual = TamañoLista Mod _NumPaneles
+            puntoActual = TamañoLista Mod _objetosPorPanel
             If (puntoActual > 0) Then
                 ValorInicio = TamañoLista - puntoActual
             Else
-                ValorInicio = TamañoLista - _NumPaneles
+                ValorInicio = TamañoLista - _objetosPorPanel
             End If
         End If
 
