@@ -402,8 +402,8 @@ Public Class PanelTactil
     End Sub
 
     'muestra objetos hacia la derecha
-    Private Sub Timer_Mueve_Siguiente()
-        ' Despite the name, this paints the panel before the current one (0 to Panel_3, 1 to
+    Private Sub MuevePanelIzquierda()
+        ' Paints the panel before the current one (0 to Panel_3, 1 to
         ' Panel_1, 2 to Panel_2) with the page that precedes _IndObjIzq.
         Dim ValorInicio As Integer
         ValorInicio = (_IndObjIzq - _objetosPorPanel)
@@ -479,7 +479,7 @@ Public Class PanelTactil
         End If
 
         If (_porcion > 1.0) Then
-            Timer_Mueve_Siguiente()
+            MuevePanelIzquierda()
         Else
         End If
     End Sub
