@@ -409,14 +409,14 @@ Public Class PanelTactil
         ValorInicio = (_IndObjIzq - _objetosPorPanel)
         If (ValorInicio < 0) Then
             Dim TamañoLista As Long
-            Dim puntoActual As Integer
+            Dim resto As Integer
 
             TamañoLista = _listaObjetos.Count
             ' A negative start wraps to the last page. For example, with 10 items at 4 per page,
             ' 10 Mod 4 = 2, so the page starts at 8.
-            puntoActual = TamañoLista Mod _objetosPorPanel
-            If (puntoActual > 0) Then
-                ValorInicio = TamañoLista - puntoActual
+            resto = TamañoLista Mod _objetosPorPanel
+            If (resto > 0) Then
+                ValorInicio = TamañoLista - resto
             Else
                 ValorInicio = TamañoLista - _objetosPorPanel
             End If
