@@ -6,7 +6,7 @@ Public Class ObjetoPanel
     ''' <summary>
     ''' Valor returns an empty string, not Nothing, until it is first set.
     ''' </summary>
-    Private CadenaAgregada As Object = ""
+    Private _valor As Object = ""
 
     'delegados 
     Public Delegate Sub ClickBotonEventHandler(ByVal sender As Object, ByVal contenedor As ObjetoPanel)
@@ -52,10 +52,10 @@ Public Class ObjetoPanel
 #Region "Propiedades Panel"
     Public Property Valor As Object
         Get
-            Return (CadenaAgregada)
+            Return (_valor)
         End Get
         Set(ByVal value As Object)
-            CadenaAgregada = value
+            _valor = value
         End Set
     End Property
 #End Region
