@@ -124,7 +124,7 @@ Partial Public Class frmPrincipal
         _movementPosition = desde
         _movementStepX = (hasta.X - desde.X) / PASOS_MOVIMIENTO
         _movementStepY = (hasta.Y - desde.Y) / PASOS_MOVIMIENTO
-        _messageIndex = 0
+        _movementStepIndex = 0
         lblMovRespuesta.Text = _currentTitle
         lblMovRespuesta.Location = desde
         lblMovRespuesta.Visible = True
@@ -133,9 +133,9 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub tmrMovimiento_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrMovimiento.Tick
-        _messageIndex += 1
-        lblMovRespuesta.Location = New Point(CInt(_movementPosition.X + _movementStepX * _messageIndex), CInt(_movementPosition.Y + _movementStepY * _messageIndex))
-        If _messageIndex >= PASOS_MOVIMIENTO Then
+        _movementStepIndex += 1
+        lblMovRespuesta.Location = New Point(CInt(_movementPosition.X + _movementStepX * _movementStepIndex), CInt(_movementPosition.Y + _movementStepY * _movementStepIndex))
+        If _movementStepIndex >= PASOS_MOVIMIENTO Then
             tmrMovimiento.Stop()
             lblMovRespuesta.Visible = False
         End If

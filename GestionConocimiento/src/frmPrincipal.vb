@@ -13,7 +13,7 @@ Partial Public Class frmPrincipal
     Private _movementPosition As Point
     Private _movementStepX As Double
     Private _movementStepY As Double
-    Private _messageIndex As Integer
+    Private _movementStepIndex As Integer
     Private _isEditing As Boolean = False
     Private _isNewRecord As Boolean = False
     ''' <summary>
