@@ -23,35 +23,35 @@ Partial Public Class ConexionBD
 
         Dim Opcion As String
         Opcion = InputBox("No se encuentra el fichero de control " + vbCrLf + " 0 - Salir del programa" + vbCrLf + " 1 - Existe en otra carpeta" + vbCrLf + "2 - Conexion con datos BELMEMEX", "ERROR", "")
-        Dim NombreFichero As String = ""
+        Dim cadenaConexion As String = ""
         Dim idCliente As Long = 0
 
         Select Case Trim(Opcion)
             Case "ClienteA"
-                NombreFichero = "Provider=MSDASQL;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=Showroom"""
+                cadenaConexion = "Provider=MSDASQL;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=Showroom"""
             Case "ClienteB"
-                NombreFichero = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE= sqlserver1.example,1433\SQLEXPRESS;DATABASE=belmemex_tienda_5;User ID=belmemex;Initial Catalog=belmemex_tienda_5"""
+                cadenaConexion = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE= sqlserver1.example,1433\SQLEXPRESS;DATABASE=belmemex_tienda_5;User ID=belmemex;Initial Catalog=belmemex_tienda_5"""
             Case "1"
-                NombreFichero = ObtenerIDClienteYBD(idCliente)
+                cadenaConexion = ObtenerIDClienteYBD(idCliente)
             Case "2"
-                NombreFichero = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=belmemex_tienda_5"""
+                cadenaConexion = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=belmemex_tienda_5"""
                 idCliente = 5
             Case "ClienteC"
-                NombreFichero = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=belmemex_tienda_4"""
+                cadenaConexion = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=belmemex_tienda_4"""
                 idCliente = 4
             Case "ClienteD"
-                NombreFichero = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE=sqlserver2.example,49706\SQLEXPRESS;DATABASE=belmemex_tienda_7;User ID=belmemex;Initial Catalog=belmemex_tienda_7"""
+                cadenaConexion = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE=sqlserver2.example,49706\SQLEXPRESS;DATABASE=belmemex_tienda_7;User ID=belmemex;Initial Catalog=belmemex_tienda_7"""
             Case "ClienteE"
-                NombreFichero = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE=sqlserver2.example,49706\SQLEXPRESS;DATABASE=belmemex_tienda_9;User ID=belmemex;Initial Catalog=belmemex_tienda_9"""
+                cadenaConexion = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE=sqlserver2.example,49706\SQLEXPRESS;DATABASE=belmemex_tienda_9;User ID=belmemex;Initial Catalog=belmemex_tienda_9"""
             Case "Belmemex_master"
-                NombreFichero = "Provider=MSDASQL;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex_master"""
+                cadenaConexion = "Provider=MSDASQL;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex_master"""
             Case "ClienteF"
-                NombreFichero = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE=sqlserver2.example,49706\SQLEXPRESS;DATABASE=belmemex_tienda_12;User ID=belmemex;Initial Catalog=belmemex_tienda_12"""
+                cadenaConexion = "Provider=SQLNCLI10;Password=<password>;Persist Security Info=True;Extended Properties=""DATA SOURCE=sqlserver2.example,49706\SQLEXPRESS;DATABASE=belmemex_tienda_12;User ID=belmemex;Initial Catalog=belmemex_tienda_12"""
             Case Else
-                NombreFichero = ""
+                cadenaConexion = ""
         End Select
-        If NombreFichero.Length > 0 Then
-            Dim aConexion As New System.Data.OleDb.OleDbConnection(NombreFichero)
+        If cadenaConexion.Length > 0 Then
+            Dim aConexion As New System.Data.OleDb.OleDbConnection(cadenaConexion)
             Try
                 aConexion.Open()
                 Return New ConexionBD(aConexion, idCliente, 0)
@@ -64,8 +64,8 @@ Partial Public Class ConexionBD
     End Function
     Private Function ReabrirConexion() As ConexionBD
 
-        Dim FicheroConfig As String = conexion.ConnectionString
-        If FicheroConfig.Length > 0 Then
+        Dim cadenaConexion As String = conexion.ConnectionString
+        If cadenaConexion.Length > 0 Then
             Try
                 conexion.Close()
                 conexion.Open()
@@ -79,7 +79,7 @@ Partial Public Class ConexionBD
     Public Shared Function ObtenerIDClienteYBD(ByRef idCliente As Long) As String
         idCliente = 0
 
-        Dim ConfigFile As String = ""
+        Dim cadenaConexion As String = ""
 
         Dim nombreServidorBD As String = InputBox("Introduzca el nombre del servidor de la base de datos", "datos BD", "")
         Dim instanciaBD As String = InputBox("Introduzca el nombre de la instancia de la base de datos", "datos BD", "")
@@ -98,7 +98,7 @@ Partial Public Class ConexionBD
                 oDR = oConexion.ConsultaBD(strConsulta)
                 If oDR.Read Then
                     idCliente = oDR("ID_TIENDA")
-                    ConfigFile = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=" & oDR("BASE_DE_DATOS") & """"
+                    cadenaConexion = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=" & oDR("BASE_DE_DATOS") & """"
                 End If
                 oDR.Close()
                 aConexion.Close()
@@ -111,7 +111,7 @@ Partial Public Class ConexionBD
 
         End If
 
-        Return ConfigFile
+        Return cadenaConexion
     End Function
     Public Function ConsultaBD(ByVal consulta As String) As System.Data.OleDb.OleDbDataReader
 
