@@ -237,7 +237,7 @@ Partial Public Class ConexionBD
         'Una lista de valores entre paréntesis (sin pares campo@valor) llena las columnas de la tabla en su orden.
         If Campos_Valores.TrimStart().StartsWith("(") AndAlso InStr(Campos_Valores, "@") = 0 Then Return GrabacionBD("INSERT INTO " & Tabla & " VALUES " & Campos_Valores)
 
-        Dim strCondición As String = ""
+        Dim listaCampos As String = ""
 
         Dim arCampos_Valores() As String
         arCampos_Valores = Microsoft.VisualBasic.Split(Campos_Valores, ";")
@@ -263,21 +263,21 @@ Partial Public Class ConexionBD
             arCampos_Valores1(0) = Split(arCampos_Valores(0), "@")(0)
             Dim s = arCampos_Valores(0).Substring(InStr(arCampos_Valores(0), "@"))
             arCampos_Valores2(0) = s.Replace("@", "'")
-            strCondición = arCampos_Valores1(0)
+            listaCampos = arCampos_Valores1(0)
         End If
         For i = 1 To UBound(arCampos_Valores) - 1
             If arCampos_Valores(i) <> "" Then
                 arCampos_Valores1(i) = Split(arCampos_Valores(i), "@")(0)
                 Dim s = arCampos_Valores(i).Substring(InStr(arCampos_Valores(i), "@"))
                 arCampos_Valores2(i) = s.Replace("@", "'")
-                strCondición += "," + arCampos_Valores1(i)
+                listaCampos += "," + arCampos_Valores1(i)
             End If
         Next
         If idCliente > 0 Then
-            strCondición += ",ID_CLIENTE"
+            listaCampos += ",ID_CLIENTE"
         End If
         If tienda > 0 Then
-            strCondición += ",TIENDA"
+            listaCampos += ",TIENDA"
         End If
 
         Dim sConsulta As String = EsquemaInsert(Tabla, arCampos_Valores1, arCampos_Valores2)
@@ -286,7 +286,7 @@ Partial Public Class ConexionBD
             If tienda > 0 Then sConsulta = sConsulta & "," & tienda
 
             Dim strComandoInsert As String
-            strComandoInsert = "INSERT INTO " & Tabla & " (" & strCondición & ") VALUES (" & sConsulta & ")"
+            strComandoInsert = "INSERT INTO " & Tabla & " (" & listaCampos & ") VALUES (" & sConsulta & ")"
             Op = GrabacionBD(strComandoInsert)
         End If
         Return Op
