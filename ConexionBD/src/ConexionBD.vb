@@ -609,14 +609,14 @@ Partial Public Class ConexionBD
         Dim sConsultaI As String = ""
 
         Dim valorPrimaryKey As String = ""
-        Dim CampoC As String = ""
-        Dim CampoV As String = ""
-        Dim ConsultaC As String = ""
-        Dim ConsultaV As String = ""
-        Dim valorFinal As String = ""
+        Dim valorNuevoPK As String = ""
+        Dim valorInicial As String = ""
+        Dim valorNuevo As String = ""
+        Dim valorInicial2 As String = ""
+        Dim valorNuevo2 As String = ""
         Dim PrimaryKey As String = ""
         Dim CampoTratamiento As String = ""
-        Dim valorCampoTratamiento As String = ""
+        Dim CampoTratamiento2 As String = ""
 
 
         sConsultaI = ""
@@ -627,11 +627,11 @@ Partial Public Class ConexionBD
         Else
             PrimaryKey = Split(DetalleModificacion, ";")(1)
             CampoTratamiento = Split(DetalleModificacion, ";")(2)
-            valorCampoTratamiento = Split(DetalleModificacion, ";")(3)
+            CampoTratamiento2 = Split(DetalleModificacion, ";")(3)
 
-            If TomarValores(Tabla, condicion, cadenaValores, PrimaryKey, valorPrimaryKey, CampoC, CampoTratamiento, CampoV, ConsultaC, valorCampoTratamiento, ConsultaV, valorFinal) = True Then
+            If TomarValores(Tabla, condicion, cadenaValores, PrimaryKey, valorPrimaryKey, valorNuevoPK, CampoTratamiento, valorInicial, valorNuevo, CampoTratamiento2, valorInicial2, valorNuevo2) = True Then
                 sConsultaI = "INSERT INTO INCIDENCIAS (FECHA_INCIDENCIA, HORA_INCIDENCIA,COD_INCIDENCIA, ID_TABLA_AFECTADA, CONDICION_CAMBIO, CAMPO_PRIMARY_KEY, valor_CampoPK, CAMPO_CAMBIADO, VALOR_CAMPO_INICIAL, CAMPO_CAMBIADO2, VALOR_CAMPO_INICIAL2, textolibre, CODIGO_EMPLEADO_AUTOR ) VALUES ('"
-                sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoTratamiento & "','" & CampoV & "','" & valorCampoTratamiento & "','" & ConsultaV & "','" & Replace(textolibreincidencia, "'", "''") & "'," & codEmpleado_Autor & ");"
+                sConsultaI = sConsultaI & DateTime.Now.ToShortDateString & "','" & DateTime.Now.ToShortTimeString & "','" & codigoIncidencia & "','" & Tabla & "','" & Replace(condicion, "'", "*") & "','" & PrimaryKey & "','" & valorPrimaryKey & "','" & CampoTratamiento & "','" & valorInicial & "','" & CampoTratamiento2 & "','" & valorInicial2 & "','" & Replace(textolibreincidencia, "'", "''") & "'," & codEmpleado_Autor & ");"
                 GrabacionBD(sConsultaI)
             End If
         End If
