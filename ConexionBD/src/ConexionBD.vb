@@ -406,10 +406,10 @@ Partial Public Class ConexionBD
         Dim i As Integer
         Dim strComando As String = ""
         Dim lTabla As New DataSet
-        Dim Comando As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
+        Dim adaptador As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
 
         lTabla.Reset()
-        Comando.Fill(lTabla, "Tabla")
+        adaptador.Fill(lTabla, "Tabla")
 
         For i = 0 To UBound(arCampos1) - 1
             If arCampos1(i) = "" Then
@@ -473,10 +473,10 @@ Partial Public Class ConexionBD
         Dim i As Integer
         Dim strComando As String = ""
         Dim lTabla As New DataSet
-        Dim Comando As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
+        Dim adaptador As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
 
         lTabla.Reset()
-        Comando.Fill(lTabla, "Tabla")
+        adaptador.Fill(lTabla, "Tabla")
 
         For i = 0 To UBound(arCampos1) - 1
             If arCampos1(i) = "" Then
@@ -541,10 +541,10 @@ Partial Public Class ConexionBD
         Dim i As Integer
         Dim strComando As String = ""
         Dim lTabla As New DataSet
-        Dim Comando As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
+        Dim adaptador As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM " & Tabla, conexion)
 
         lTabla.Reset()
-        Comando.Fill(lTabla, "Tabla")
+        adaptador.Fill(lTabla, "Tabla")
 
         For i = 0 To UBound(arCampos1) - 1
             If arCampos1(i) = "" Then
