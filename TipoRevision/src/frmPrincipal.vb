@@ -390,7 +390,7 @@ Public Class frmPrincipal
     ''' <summary>
     ''' The list is reloaded only when the restore dialog returns OK.
     ''' </summary>
-    Private Sub cmdEliminarSec_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub cmdRecuperar_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         Dim rec As New frmRecuperar(conexionBaseDatos, ut)
         If rec.ShowDialog = Windows.Forms.DialogResult.OK Then
