@@ -3,7 +3,7 @@ Public Class frmPrincipal
     ''' While False, text changes in txtNombre come from loading a row, so they must not open the
     ''' Save/Cancel panel.
     ''' </summary>
-    Dim _Cargando As Boolean = False
+    Dim _Cargado As Boolean = False
     Dim _BaseDatos As ConexionBD.ConexionBD
     ''' <summary>
     ''' Shares the grid's DataTable, so setting its Filter narrows the rows shown in gridSecciones.
@@ -168,7 +168,7 @@ Public Class frmPrincipal
 
     Private Sub Obteneritemdelalista()
         ' Suspends the TextChanged reaction while txtNombre is filled from the row.
-        _Cargando = False
+        _Cargado = False
         If gridSecciones.Rows.Count > 0 Then
             'Obtenemos el cliente seleccionado
             Dim indiceActual As Long    'Para saber que fila está seleccionada
@@ -191,7 +191,7 @@ Public Class frmPrincipal
         Else
             Limpiarcontrolesdedatos()
         End If
-        _Cargando = True
+        _Cargado = True
     End Sub
 
     Private Sub txtNombre_GotFocus(sender As Object, e As EventArgs) Handles txtNombre.GotFocus
@@ -372,7 +372,7 @@ Public Class frmPrincipal
     ''' This handles TextChanged, not a button. Any user edit shows Save/Cancel.
     ''' </summary>
     Private Sub cmdEditar_Click(sender As Object, e As System.EventArgs) Handles txtNombre.TextChanged
-        If _Cargando Then OkCancelPanel(True)
+        If _Cargado Then OkCancelPanel(True)
     End Sub
 
 
