@@ -369,9 +369,9 @@ Public Class frmPrincipal
     End Sub
 
     ''' <summary>
-    ''' This handles TextChanged, not a button. Any user edit shows Save/Cancel.
+    ''' Any user edit shows Save/Cancel.
     ''' </summary>
-    Private Sub cmdEditar_Click(sender As Object, e As System.EventArgs) Handles txtNombre.TextChanged
+    Private Sub txtNombre_TextChanged(sender As Object, e As System.EventArgs) Handles txtNombre.TextChanged
         If _Cargado Then OkCancelPanel(True)
     End Sub
 
