@@ -99,35 +99,35 @@ Partial Public Class frmPrincipal
     ' boton guardar*
     Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdGuardar.Click
         If ValidateRequiredFields() Then
-            Dim sqlSe As String = ""
+            Dim valores As String = ""
             ' Insert_BD_Local and Update_BD_Local take "campo@valor;" pairs; each column's HeaderText is its field.
-            sqlSe = sqlSe & colVehMatricula.HeaderText & "@" & txtMatricula.Text & ";"
-            sqlSe = sqlSe & colVehIdMarca.HeaderText & "@" & cbMarca.SelectedValue & ";"
-            sqlSe = sqlSe & colVehIdModelo.HeaderText & "@" & cbModelos.SelectedValue & ";"
-            sqlSe = sqlSe & colVehIdTipoVehiculo.HeaderText & "@" & cbTipoVehiculo.SelectedValue & ";"
-            sqlSe = sqlSe & colVehIdTipoCombustible.HeaderText & "@" & cbTipoCombustible.SelectedValue & ";"
-            sqlSe = sqlSe & colVehIdTipoCambio.HeaderText & "@" & cbTipoCambio.SelectedValue & ";"
-            sqlSe = sqlSe & colVehNumeroChasis.HeaderText & "@" & txtNroChasis.Text & ";"
-            sqlSe = sqlSe & colVehVersion.HeaderText & "@" & txtVersion.Text & ";"
-            sqlSe = sqlSe & colVehCoRadio.HeaderText & "@" & txtCodRadio.Text & ";"
-            sqlSe = sqlSe & colVehCodigoColor.HeaderText & "@" & txtCodColor.Text & ";"
-            sqlSe = sqlSe & colVehLlave.HeaderText & "@" & txtCodLlave.Text & ";"
-            sqlSe = sqlSe & colVehMotor.HeaderText & "@" & txtMotor.Text & ";"
-            sqlSe = sqlSe & colVehNroPuertas.HeaderText & "@" & IIf(txtNroPuertas.Text.Length > 0, txtNroPuertas.Text, 0) & ";"
-            sqlSe = sqlSe & colVehKilometros.HeaderText & "@" & IIf(txtKilometros.Text.Length > 0, txtKilometros.Text, 0) & ";"
-            sqlSe = sqlSe & colVehColor.HeaderText & "@" & txtColor.Text & ";"
-            sqlSe = sqlSe & colVehNota.HeaderText & "@" & txtNota.Text & ";"
-            sqlSe = sqlSe & colVehIdCliente.HeaderText & "@" & _clientCode & ";"
-            sqlSe = sqlSe & colVehIdAseguradora.HeaderText & "@" & IIf(IsNothing(cbAseguradora.SelectedValue), -1, cbAseguradora.SelectedValue) & ";"
+            valores = valores & colVehMatricula.HeaderText & "@" & txtMatricula.Text & ";"
+            valores = valores & colVehIdMarca.HeaderText & "@" & cbMarca.SelectedValue & ";"
+            valores = valores & colVehIdModelo.HeaderText & "@" & cbModelos.SelectedValue & ";"
+            valores = valores & colVehIdTipoVehiculo.HeaderText & "@" & cbTipoVehiculo.SelectedValue & ";"
+            valores = valores & colVehIdTipoCombustible.HeaderText & "@" & cbTipoCombustible.SelectedValue & ";"
+            valores = valores & colVehIdTipoCambio.HeaderText & "@" & cbTipoCambio.SelectedValue & ";"
+            valores = valores & colVehNumeroChasis.HeaderText & "@" & txtNroChasis.Text & ";"
+            valores = valores & colVehVersion.HeaderText & "@" & txtVersion.Text & ";"
+            valores = valores & colVehCoRadio.HeaderText & "@" & txtCodRadio.Text & ";"
+            valores = valores & colVehCodigoColor.HeaderText & "@" & txtCodColor.Text & ";"
+            valores = valores & colVehLlave.HeaderText & "@" & txtCodLlave.Text & ";"
+            valores = valores & colVehMotor.HeaderText & "@" & txtMotor.Text & ";"
+            valores = valores & colVehNroPuertas.HeaderText & "@" & IIf(txtNroPuertas.Text.Length > 0, txtNroPuertas.Text, 0) & ";"
+            valores = valores & colVehKilometros.HeaderText & "@" & IIf(txtKilometros.Text.Length > 0, txtKilometros.Text, 0) & ";"
+            valores = valores & colVehColor.HeaderText & "@" & txtColor.Text & ";"
+            valores = valores & colVehNota.HeaderText & "@" & txtNota.Text & ";"
+            valores = valores & colVehIdCliente.HeaderText & "@" & _clientCode & ";"
+            valores = valores & colVehIdAseguradora.HeaderText & "@" & IIf(IsNothing(cbAseguradora.SelectedValue), -1, cbAseguradora.SelectedValue) & ";"
             If Not IsNothing(lblTipoSeguro.Tag) Then
-                sqlSe = sqlSe & colVehTipoSeguro.HeaderText & "@" & lblTipoSeguro.Tag & ";"
+                valores = valores & colVehTipoSeguro.HeaderText & "@" & lblTipoSeguro.Tag & ";"
             End If
             If codigo = -1 Then ' nuevo
                 codigo = GetNextVehicleCode()
-                sqlSe = sqlSe & colVehCodigo.HeaderText & "@" & codigo & ";"
-                _database.Insert_BD_Local(viVehiculos, sqlSe, "")
+                valores = valores & colVehCodigo.HeaderText & "@" & codigo & ";"
+                _database.Insert_BD_Local(viVehiculos, valores, "")
             Else ' modificar
-                _database.Update_BD_Local(viVehiculos, sqlSe, colVehCodigo.HeaderText & "=" & codigo)
+                _database.Update_BD_Local(viVehiculos, valores, colVehCodigo.HeaderText & "=" & codigo)
             End If
             LoadVehiculos()
             SetOkCancelVisible(False)
