@@ -40,18 +40,18 @@ Partial Public Class frmAltaTarifa
             fila.Cells("DgTipoCliente").Value = DatosTarifa("nombre")
             ' The price columns are checked in a fixed order, and the first positive one wins. For
             ' example, if precio_especacional is 0 and precio_especseguros is 12.5, the row shows
-            ' 12.5 and _selectedIndex becomes 1. If none is positive, DgPrecio stays empty and
-            ' _selectedIndex keeps its earlier value.
+            ' 12.5 and _tipoPrecio becomes 1. If none is positive, DgPrecio stays empty and
+            ' _tipoPrecio keeps its earlier value.
             If DatosTarifa("precio_especacional") > 0 Then
-                ' _selectedIndex is overwritten on every row that has a positive price. The value
+                ' _tipoPrecio is overwritten on every row that has a positive price. The value
                 ' used at the end comes from the last such row, across all sections.
-                _selectedIndex = 0
+                _tipoPrecio = 0
                 fila.Cells("DgPrecio").Value = DatosTarifa("precio_especacional")
             ElseIf DatosTarifa("precio_especseguros") > 0 Then
-                _selectedIndex = 1
+                _tipoPrecio = 1
                 fila.Cells("DgPrecio").Value = DatosTarifa("precio_especseguros")
             ElseIf DatosTarifa("precio_especorganismos") > 0 Then
-                _selectedIndex = 2
+                _tipoPrecio = 2
                 fila.Cells("DgPrecio").Value = DatosTarifa("precio_especorganismos")
             End If
             ' Cost, cost with tax, unit profit and margin are copied from the row as stored.
@@ -74,13 +74,13 @@ Partial Public Class frmAltaTarifa
             fila2.Cells("DgTipoIDTL").Value = DatosTarifa2("id")
             fila2.Cells("DgTipoCliente").Value = DatosTarifa2("nombre")
             If DatosTarifa2("precio_especacional") > 0 Then
-                _selectedIndex = 0
+                _tipoPrecio = 0
                 fila2.Cells("DgPrecio").Value = DatosTarifa2("precio_especacional")
             ElseIf DatosTarifa2("precio_especseguros") > 0 Then
-                _selectedIndex = 1
+                _tipoPrecio = 1
                 fila2.Cells("DgPrecio").Value = DatosTarifa2("precio_especseguros")
             ElseIf DatosTarifa2("precio_especorganismos") > 0 Then
-                _selectedIndex = 2
+                _tipoPrecio = 2
                 fila2.Cells("DgPrecio").Value = DatosTarifa2("precio_especorganismos")
             End If
             fila2.Cells("DgCoste").Value = DatosTarifa2("coste")
@@ -104,13 +104,13 @@ Partial Public Class frmAltaTarifa
             fila3.Cells("DgTipoIDTL").Value = DatosTarifa3("id")
             fila3.Cells("DgTipoCliente").Value = DatosTarifa3("nombre")
             If DatosTarifa3("precio_especacional") > 0 Then
-                _selectedIndex = 0
+                _tipoPrecio = 0
                 fila3.Cells("DgPrecio").Value = DatosTarifa3("precio_especacional")
             ElseIf DatosTarifa3("precio_especseguros") > 0 Then
-                _selectedIndex = 1
+                _tipoPrecio = 1
                 fila3.Cells("DgPrecio").Value = DatosTarifa3("precio_especseguros")
             ElseIf DatosTarifa3("precio_especorganismos") > 0 Then
-                _selectedIndex = 2
+                _tipoPrecio = 2
                 fila3.Cells("DgPrecio").Value = DatosTarifa3("precio_especorganismos")
             End If
             fila3.Cells("DgCoste").Value = DatosTarifa3("coste")
@@ -131,13 +131,13 @@ Partial Public Class frmAltaTarifa
             fila4.Cells("DgTipoIDTL").Value = DatosTarifa4("id")
             fila4.Cells("DgTipoCliente").Value = DatosTarifa4("nombre")
             If DatosTarifa4("precio_especacional") > 0 Then
-                _selectedIndex = 0
+                _tipoPrecio = 0
                 fila4.Cells("DgPrecio").Value = DatosTarifa4("precio_especacional")
             ElseIf DatosTarifa4("precio_especseguros") > 0 Then
-                _selectedIndex = 1
+                _tipoPrecio = 1
                 fila4.Cells("DgPrecio").Value = DatosTarifa4("precio_especseguros")
             ElseIf DatosTarifa4("precio_especorganismos") > 0 Then
-                _selectedIndex = 2
+                _tipoPrecio = 2
                 fila4.Cells("DgPrecio").Value = DatosTarifa4("precio_especorganismos")
             End If
             fila4.Cells("DgCoste").Value = DatosTarifa4("coste")
@@ -160,13 +160,13 @@ Partial Public Class frmAltaTarifa
             fila5.Cells("DgTipoIDTL").Value = DatosTarifa5("id")
             fila5.Cells("DgTipoCliente").Value = DatosTarifa5("nombre")
             If DatosTarifa5("precio_especacional") > 0 Then
-                _selectedIndex = 0
+                _tipoPrecio = 0
                 fila5.Cells("DgPrecio").Value = DatosTarifa5("precio_especacional")
             ElseIf DatosTarifa5("precio_especseguros") > 0 Then
-                _selectedIndex = 1
+                _tipoPrecio = 1
                 fila5.Cells("DgPrecio").Value = DatosTarifa5("precio_especseguros")
             ElseIf DatosTarifa5("precio_especorganismos") > 0 Then
-                _selectedIndex = 2
+                _tipoPrecio = 2
                 fila5.Cells("DgPrecio").Value = DatosTarifa5("precio_especorganismos")
             End If
             fila5.Cells("DgCoste").Value = DatosTarifa5("coste")
@@ -187,13 +187,13 @@ Partial Public Class frmAltaTarifa
             fila6.Cells("DgTipoIDTL").Value = DatosTarifa6("id")
             fila6.Cells("DgTipoCliente").Value = DatosTarifa6("nombre")
             If DatosTarifa6("precio_especacional") > 0 Then
-                _selectedIndex = 0
+                _tipoPrecio = 0
                 fila6.Cells("DgPrecio").Value = DatosTarifa6("precio_especacional")
             ElseIf DatosTarifa6("precio_especseguros") > 0 Then
-                _selectedIndex = 1
+                _tipoPrecio = 1
                 fila6.Cells("DgPrecio").Value = DatosTarifa6("precio_especseguros")
             ElseIf DatosTarifa6("precio_especorganismos") > 0 Then
-                _selectedIndex = 2
+                _tipoPrecio = 2
                 fila6.Cells("DgPrecio").Value = DatosTarifa6("precio_especorganismos")
             End If
             fila6.Cells("DgCoste").Value = DatosTarifa6("coste")
@@ -202,9 +202,9 @@ Partial Public Class frmAltaTarifa
             fila6.Cells("DgMargen").Value = DatosTarifa6("margen")
         End While
 
-        ' Only types 0 and 1 change the screen. When _selectedIndex is 2, the labels and the
+        ' Only types 0 and 1 change the screen. When _tipoPrecio is 2, the labels and the
         ' DgPrecio header are left as they were.
-        Select Case _selectedIndex
+        Select Case _tipoPrecio
             Case 0
                 ' In PVP mode, the select-all button is hidden, and Label16 and the price column
                 ' are both headed "PVP".

@@ -11,10 +11,10 @@ Partial Public Class frmAltaTarifa
 
     Dim _colorizer As Colorear
     ''' <summary>
-    ''' Starts at 0, which is also the index of a first row, so this value alone cannot tell "no
-    ''' selection" from "first row selected".
+    ''' The price type of the tariff's lines (0 PVP, 1 company, 2 bodies). Starts at 0, which is also
+    ''' the first type, so this value alone cannot tell "no priced line" from "PVP".
     ''' </summary>
-    Dim _selectedIndex As Integer
+    Dim _tipoPrecio As Integer
     ''' <summary>
     ''' Class-level Dim is Private here. String fields start as Nothing, not an empty string, so
     ''' comparisons and Length calls must allow for Nothing before first assignment.
