@@ -33,7 +33,7 @@ Public Class Listado
     Private decimalesTactilCuadre As Integer = 2
     Private texto As String = "" 'donde guarda la cadena de salida
     Private listadoAuxiliar As Listado 'Objeto listado para ejecutar en hilo secundario
-    Private th As System.Threading.Thread 'Hilo donde ejecutaré el listado
+    Private hiloListado As System.Threading.Thread 'Hilo donde ejecutaré el listado
 
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, _
@@ -146,8 +146,8 @@ Public Class Listado
         listadoAuxiliar.desde = desde
         listadoAuxiliar.hasta = hasta
         listadoAuxiliar.cierreCaja = numCierre
-        Me.th = New System.Threading.Thread(AddressOf listadoAuxiliar.ThreadSecundarioCajaDiariaGeneralTicket)
-        th.Start()
+        Me.hiloListado = New System.Threading.Thread(AddressOf listadoAuxiliar.ThreadSecundarioCajaDiariaGeneralTicket)
+        hiloListado.Start()
 
 
         Me.ComprobarTreadListado(True)
@@ -156,7 +156,7 @@ Public Class Listado
         ' this thread. The wait form is closed in the same pass that sees the thread finished, and
         ' texto is read only after the thread has ended.
         Do
-            SeguirTread = Me.th.IsAlive
+            SeguirTread = Me.hiloListado.IsAlive
             Application.DoEvents()
 
             If SeguirTread = False Then
