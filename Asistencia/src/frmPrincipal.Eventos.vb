@@ -302,13 +302,13 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub OnKhakiColorClick(sender As Object, e As EventArgs) Handles txtEmail.GotFocus, txtTelefono.GotFocus, txtConsulta.GotFocus
+    Private Sub OnFieldGotFocus(sender As Object, e As EventArgs) Handles txtEmail.GotFocus, txtTelefono.GotFocus, txtConsulta.GotFocus
         ' sender is late bound, so BackColor is resolved at run time and fails for a sender
         ' without that property.
         sender.BackColor = Color.Khaki
     End Sub
 
-    Private Sub OnWhiteColorClick(sender As Object, e As EventArgs) Handles txtEmail.LostFocus, txtTelefono.LostFocus, txtConsulta.LostFocus
+    Private Sub OnFieldLostFocus(sender As Object, e As EventArgs) Handles txtEmail.LostFocus, txtTelefono.LostFocus, txtConsulta.LostFocus
         sender.BackColor = Color.White
     End Sub
 
