@@ -187,9 +187,9 @@ Public Class frmPrincipal
         ' Needs cn to be set first; Load reads NombreBD.
         NombreBD = obtenerNombreBD()
 
-        Dim PantallaInicial As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Must follow InitializeComponent, since it scales from the designed Width and Height.
-        PantallaInicial.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         ColorearForm = New Colorear(cn, disco, proc)
         ColorearForm.ColorearFormulario(Me)
@@ -205,8 +205,8 @@ Public Class frmPrincipal
         InitializeComponent()
         NombreBD = obtenerNombreBD()
 
-        Dim PantallaInicial As New Redimensionar.Redimensionar
-        PantallaInicial.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         ColorearForm = New Colorear(cn, _Disco, Procesador)
         ColorearForm.ColorearFormulario(Me)
