@@ -8,7 +8,7 @@ Public Class frmPrincipalSolver
     Private latipo As String = ObtenerValorCampoString(4567)
     Private BaseDiscoDatos, BasedeDatos, SQLInstalacion As String
     Public Property HaRegistrado As Boolean = ExisteValorConfig(4684)
-    Private miProyecto As Redimensionar.Colorear
+    Private ColorearForm As Redimensionar.Colorear
     Private Shared m_vb6FormDefInstance As frmPrincipalSolver
 
     Public Shared ReadOnly Property Instance(_con As OleDb.OleDbConnection, disco As String, proc As String, procAzure As String) As frmPrincipalSolver
@@ -40,8 +40,8 @@ Public Class frmPrincipalSolver
         ' InitializeComponent.
         Redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         ' Colorear reads conBD and the database names, so they must be assigned before this line.
-        miProyecto = New Redimensionar.Colorear(conBD, BaseDiscoDatos, BasedeDatos)
-        miProyecto.ColorearFormulario(Me)
+        ColorearForm = New Redimensionar.Colorear(conBD, BaseDiscoDatos, BasedeDatos)
+        ColorearForm.ColorearFormulario(Me)
     End Sub
 
     Sub New()
@@ -60,8 +60,8 @@ Public Class frmPrincipalSolver
 
         Dim Redimensionar As New Redimensionar.Redimensionar
         Redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        miProyecto = New Redimensionar.Colorear(conBD, BaseDiscoDatos, BasedeDatos)
-        miProyecto.ColorearFormulario(Me)
+        ColorearForm = New Redimensionar.Colorear(conBD, BaseDiscoDatos, BasedeDatos)
+        ColorearForm.ColorearFormulario(Me)
     End Sub
 
     Private Sub frmPrincipal_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -115,7 +115,7 @@ Public Class frmPrincipalSolver
     End Function
 
     Private Sub frmPrincipal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.BackColor = miProyecto.ObtenerColor_Barras()
+        Me.BackColor = ColorearForm.ObtenerColor_Barras()
         PantallaInicial()
         ' Thin separator lines: Panel5 is one pixel high, the others are four pixels wide.
         Panel5.Height = 1
