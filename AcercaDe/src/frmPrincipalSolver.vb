@@ -173,7 +173,7 @@ Public Class frmPrincipalSolver
 
     End Sub
 
-    Private Sub Label10_Paint(sender As Object, e As PaintEventArgs) Handles lblInfoMto.Paint, lblFechaCad.Paint, lblFechaInst.Paint, lblInfoFecha2.Paint, lblInfoFecha1.Paint, lblTipoReg.Paint, Label22.Paint
+    Private Sub EtiquetasTransparentes_Paint(sender As Object, e As PaintEventArgs) Handles lblInfoMto.Paint, lblFechaCad.Paint, lblFechaInst.Paint, lblInfoFecha2.Paint, lblInfoFecha1.Paint, lblTipoReg.Paint, Label22.Paint
         ' Reset on every paint so these labels show Panel3's color behind them.
         sender.BackColor = Color.Transparent
     End Sub
