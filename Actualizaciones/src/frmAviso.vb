@@ -388,9 +388,9 @@ Public Class frmAviso
 
 
         Dim ubicacion As String = ""
-        Dim x As String = ""
-        ObtenerLinkHTML(glb_TipoPrograma, ubicacion, x)
-        Dim URL As String = glb_TipoPrograma & "_File/Archivos+actualizado+www_archivos/" & obtenerNumero() & ".htm" & x & "" & ubicacion
+        Dim archivo As String = ""
+        ObtenerLinkHTML(glb_TipoPrograma, ubicacion, archivo)
+        Dim URL As String = glb_TipoPrograma & "_File/Archivos+actualizado+www_archivos/" & obtenerNumero() & ".htm" & archivo & "" & ubicacion
         System.Diagnostics.Process.Start(URL) 'la ventana del IExplorer.
 
         _Instance = Nothing
