@@ -83,19 +83,19 @@ Public Class frmReActivacion
     ''' edges of cmdImprimir.
     ''' </summary>
     Private Sub tmrMovDescuento_Tick(sender As Object, e As EventArgs) Handles tmrMovDescuento.Tick
-        Dim numRandom = 3
+        Dim desplazamiento = 3
         If m_MovAumento Then
             If (m_PicMovible.Left + m_PicMovible.Width) >= (cmdImprimir.Left + cmdImprimir.Width) Then
                 m_MovAumento = False
             Else
-                m_PicMovible.Left = m_PicMovible.Left + numRandom
+                m_PicMovible.Left = m_PicMovible.Left + desplazamiento
             End If
         Else
-            numRandom = -3
+            desplazamiento = -3
             If m_PicMovible.Left <= cmdImprimir.Left Then
                 m_MovAumento = True
             Else
-                m_PicMovible.Left = m_PicMovible.Left + numRandom
+                m_PicMovible.Left = m_PicMovible.Left + desplazamiento
             End If
         End If
     End Sub
