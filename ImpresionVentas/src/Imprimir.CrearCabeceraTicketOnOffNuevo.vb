@@ -294,7 +294,7 @@ Partial Public Class Imprimir
         linea = CADENA_ESPACIO_LINEA
 
         Dim printVariosImpuestos As Boolean = False
-        Dim skcIva As Boolean = False
+        Dim desglosarIva As Boolean = False
 
         Dim totaliva As String = ""
         Dim textoTotalNeto As String = ""
@@ -324,7 +324,7 @@ Partial Public Class Imprimir
             ' These columns are converted directly to Boolean, String or Integer. A DBNull in any
             ' of them throws InvalidCastException.
             printVariosImpuestos = reader1(CAMPO_VARIOS_IMPUESTOS)
-            skcIva = reader1(CAMPO_DESGLOSE_IVA)
+            desglosarIva = reader1(CAMPO_DESGLOSE_IVA)
             totaliva = reader1(CAMPO_TEXTO_IVA)
             textoTotalNeto = reader1(CAMPO_TEXTO_TOTAL)
             textoEntrega = reader1(CAMPO_TEXTO_ENTREGA)
@@ -437,7 +437,7 @@ Partial Public Class Imprimir
 
         ' The base and tax lines appear only when the tax-breakdown flag is set. The grand total
         ' is always printed.
-        If skcIva Then
+        If desglosarIva Then
             impresion.IrTabs()
             linea_aux = LineaTotales(total, totalImponible)
             linea = TextoDerecha(linea_aux, numCaracteres)
