@@ -40,29 +40,29 @@ Partial Public Class GenerarListado
         End If
         Dim regImpuesto As String = ObtenerRegTaller(_connection)
         impuestoIncluido = ObtenerImpuestoIncluidoXNumVenta(NumeroOferta, NumeroVentaImprimir)
-        Dim regaRegistrar As String
-        regaRegistrar = StringTable.GetString(45248) & CamposFactura & StringTable.GetString(95776) & CamposFactura & StringTable.GetString(95815) & CamposFactura & StringTable.GetString(95858) & CamposFactura &
+        Dim consultaCabecera As String
+        consultaCabecera = StringTable.GetString(45248) & CamposFactura & StringTable.GetString(95776) & CamposFactura & StringTable.GetString(95815) & CamposFactura & StringTable.GetString(95858) & CamposFactura &
          StringTable.GetString(95895) & CamposFactura & StringTable.GetString(95944) & CamposFactura & StringTable.GetString(95983) & CamposFactura & StringTable.GetString(96028) & CamposFactura & StringTable.GetString(96194)
         If If(esPresupuesto, 1, 0) = NumericConstants.GetInt32(53172) Then
-            regaRegistrar &= StringTable.GetString(96211)
+            consultaCabecera &= StringTable.GetString(96211)
         End If
-        regaRegistrar &= StringTable.GetString(96469) & CamposFactura & StringTable.GetString(67266) & CamposFactura & StringTable.GetString(96484) & NumeroVentaImprimir
+        consultaCabecera &= StringTable.GetString(96469) & CamposFactura & StringTable.GetString(67266) & CamposFactura & StringTable.GetString(96484) & NumeroVentaImprimir
         ' The store filter sits inside the client filter, so it is never applied unless the client
         ' filter is also applied.
         If _connection.idCliente > NumericConstants.GetInt32(53208) Then
-            regaRegistrar &= StringTable.GetString(90280) & CamposFactura & StringTable.GetString(90202) & _connection.idCliente
+            consultaCabecera &= StringTable.GetString(90280) & CamposFactura & StringTable.GetString(90202) & _connection.idCliente
             If _connection.tienda > NumericConstants.GetInt32(53236) Then
-                regaRegistrar &= StringTable.GetString(90280) & CamposFactura & StringTable.GetString(90291) & _connection.tienda
+                consultaCabecera &= StringTable.GetString(90280) & CamposFactura & StringTable.GetString(90291) & _connection.tienda
             End If
         End If
         If seccion > NumericConstants.GetInt32(53264) Then
-            regaRegistrar &= StringTable.GetString(90280) & CamposFactura & StringTable.GetString(98938) & seccion
+            consultaCabecera &= StringTable.GetString(90280) & CamposFactura & StringTable.GetString(98938) & seccion
         End If
 
         ' Each row gives one report row and adds to the running totals. For example, two rows with
         ' column 11074 of 100 and 50 and column 11774 of 21 and 10.5 give Suma 150, sumaNeto 181.5
         ' and sumaImpuestos 31.5.
-        Dim dtr As DataTableReader = _connection.ConsultaBD_DataTableReader(regaRegistrar)
+        Dim dtr As DataTableReader = _connection.ConsultaBD_DataTableReader(consultaCabecera)
         While dtr.Read
             Dim reg As DatosListados = New DatosListados
             reg.Numerico1 = NumeroVentaImprimir
@@ -320,7 +320,7 @@ Partial Public Class GenerarListado
         GuardarObsVentaInforme()
         Dim mostrarPagos As Boolean = NumericConstants.GetInt32(53796) <> 0
         If If(esPresupuesto, 1, 0) = NumericConstants.GetInt32(53800) Then
-            Dim soporte As Double = CDbl(lista(NumericConstants.GetInt32(53804)).Numerico11)
+            Dim saldoPendiente As Double = CDbl(lista(NumericConstants.GetInt32(53804)).Numerico11)
             Dim consultarPagos As Boolean = NumericConstants.GetInt32(53808) <> 0
             consulta = StringTable.GetString(102305) & NumeroVentaImprimir
             If _connection.idCliente > NumericConstants.GetInt32(53812) Then
@@ -357,16 +357,16 @@ Partial Public Class GenerarListado
                 End If
                 consulta &= StringTable.GetString(103592)
                 dtr = _connection.ConsultaBD_DataTableReader(consulta)
-                Dim tuLineaResumen As DataTable = _connection.ConsultaBD_DataTable(consulta)
-                If tuLineaResumen.Rows.Count > NumericConstants.GetInt32(53936) Then
+                Dim tablaPagos As DataTable = _connection.ConsultaBD_DataTable(consulta)
+                If tablaPagos.Rows.Count > NumericConstants.GetInt32(53936) Then
                     mostrarPagos = NumericConstants.GetInt32(53940) <> 0
-                    For Each lin As DataRow In tuLineaResumen.Rows
+                    For Each lin As DataRow In tablaPagos.Rows
                         ' Running balance: each payment is subtracted and rounded in turn. For
                         ' example, a start of 300 with payments of 100 and 50 prints 200, then
                         ' 150.
-                        soporte = Redondear(soporte - lin(StringTable.GetString(103637)), numDecimales, CType(NumericConstants.GetInt32(53960), MidpointRounding))
+                        saldoPendiente = Redondear(saldoPendiente - lin(StringTable.GetString(103637)), numDecimales, CType(NumericConstants.GetInt32(53960), MidpointRounding))
                         Dim reg As DatosListados = New DatosListados
-                        reg.Texto1 = lin(StringTable.GetString(46102)) & StringTable.GetString(103648) & lin(StringTable.GetString(103637)) & StringTable.GetString(103673) & lin(StringTable.GetString(103678)) & StringTable.GetString(103695) & soporte
+                        reg.Texto1 = lin(StringTable.GetString(46102)) & StringTable.GetString(103648) & lin(StringTable.GetString(103637)) & StringTable.GetString(103673) & lin(StringTable.GetString(103678)) & StringTable.GetString(103695) & saldoPendiente
                         listaObservaciones.Add(reg)
                     Next
                 End If
