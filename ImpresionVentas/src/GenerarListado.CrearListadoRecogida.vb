@@ -320,7 +320,7 @@ Partial Public Class GenerarListado
         GuardarObsVentaInforme()
         Dim mostrarPagos As Boolean = NumericConstants.GetInt32(53796) <> 0
         If If(esPresupuesto, 1, 0) = NumericConstants.GetInt32(53800) Then
-            Dim saldoPendiente As Double = CDbl(lista(NumericConstants.GetInt32(53804)).Numerico11)
+            Dim saldoPendiente As Double = lista(NumericConstants.GetInt32(53804)).Numerico11
             Dim consultarPagos As Boolean = NumericConstants.GetInt32(53808) <> 0
             consulta = StringTable.GetString(102305) & NumeroVentaImprimir
             If _connection.idCliente > NumericConstants.GetInt32(53812) Then
