@@ -504,21 +504,21 @@ Partial Public Class GenerarListado
             ' The QR is built only for quotes with the fiscal system active. The simplified text
             ' goes to Texto32 and the full tbai_qr text is encoded.
             If TicketbaiActivado Then
-                Dim vuelta = ""
+                Dim qrSimplificado = ""
                 Dim tbaiQR = ""
 
                 If TicketbaiActivado Then
                     Dim dtrFactura As DataTableReader = _connection.ConsultaBD_DataTableReader("select * from FACTURAS_EMITIDAS where NUM_FACTURA = " & NumeroVentaImprimir)
                     If dtrFactura.Read Then
-                        vuelta = IIf(IsDBNull(dtrFactura.Item("tbai_qrSimplificado")), "", dtrFactura.Item("tbai_qrSimplificado"))
+                        qrSimplificado = IIf(IsDBNull(dtrFactura.Item("tbai_qrSimplificado")), "", dtrFactura.Item("tbai_qrSimplificado"))
                         tbaiQR = IIf(IsDBNull(dtrFactura.Item("tbai_qr")), "", dtrFactura.Item("tbai_qr"))
                     End If
                     dtrFactura.Close()
 
-                    If vuelta.Length > 0 Then
+                    If qrSimplificado.Length > 0 Then
 
                         For Each oResultadoListado In listadoResultado
-                            oResultadoListado.Texto32 = vuelta
+                            oResultadoListado.Texto32 = qrSimplificado
                         Next
 
                     End If
