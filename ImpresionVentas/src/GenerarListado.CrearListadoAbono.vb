@@ -10,7 +10,6 @@ Partial Public Class GenerarListado
         Dim baseTotal As Double = 0
         Dim cuotaTotal As Double = 0
         Dim importeTotal As Double = 0
-        Dim fechaInicio As Date = Date.Now
         Dim sSerieAbono As String = StringTable.GetString(113405)
         Dim obsVenta As String = ""
 

@@ -19,7 +19,6 @@ Partial Public Class GenerarListado
         Dim CuotaREcTotal As Double = 0
         Dim TotalBaseImp As Double = 0
         Dim TotalBaseImpDtos As Double = 0
-        Dim fechaFras As Date = Date.Now
         Dim SerieFactura As String = ""
         Dim NumeroFactura As String = ""
         Dim FormaPago As String = "FormaPago"

@@ -13,7 +13,6 @@ Partial Public Class GenerarListado
         Dim totalFactura As Double = 0
         Dim BaseImponible As Double = 0
 
-        Dim fechaEmision As Date = Date.Now
         Dim textoMontaje As String = ""
         Dim descripcionReparacion As String = ""
 

@@ -26,7 +26,6 @@ Partial Public Class GenerarListado
         Dim ImporteTotal As Double = NumericConstants.GetDouble(60720)
         Dim ImporteTotalTra As Double = NumericConstants.GetDouble(60728)
         Dim ImpuestoTotal As Double = NumericConstants.GetDouble(60736)
-        Dim Fecha_Hoy As Date = Date.Now
 
         Dim textoVentasPorVencimiento As String = ""
         Dim condicionesPago As String = ""

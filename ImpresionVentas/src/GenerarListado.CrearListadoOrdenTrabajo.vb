@@ -26,7 +26,6 @@ Partial Public Class GenerarListado
         Dim sumaBase As Double = NumericConstants.GetDouble(52116)
         Dim sumaTotalFactura As Double = NumericConstants.GetDouble(52124)
         Dim sumaIva As Double = NumericConstants.GetDouble(52132)
-        Dim fechaFactura As Date = DateTime.Now
         Dim estadoDocumento As String = ""
         Dim datosPresupuesto As String = ""
         Dim nomTablaPrincipal As String = StringTable.GetString(97131)

@@ -19,7 +19,6 @@ Partial Public Class GenerarListado
         Dim impuestoAcumulado As Double = NumericConstants.GetDouble(54052)
         Dim totalAcumulado As Double = NumericConstants.GetDouble(54060)
         Dim netoAcumulado As Double = NumericConstants.GetDouble(54068)
-        Dim Fecha As Date = Date.Now
         Dim Observacion1 As String = ""
         Dim Observacion2 As String = ""
         Dim UsarDatosEnvioPresupuesto As Boolean = NumericConstants.GetInt32(54076) <> 0

@@ -23,7 +23,6 @@ Partial Public Class GenerarListado
         Dim Suma As Double = NumericConstants.GetDouble(53064)
         Dim sumaNeto As Double = NumericConstants.GetDouble(53072)
         Dim sumaImpuestos As Double = NumericConstants.GetDouble(53080)
-        Dim fechaReparacion As Date = Date.Now
         Dim Concepto As String = ""
         Dim vehiculo As String = ""
         Dim NumeroOferta As String = StringTable.GetString(105973)

@@ -22,7 +22,6 @@ Partial Public Class GenerarListado
         Dim baseImponible As Double = 0
         Dim totalBI As Double = 0
         Dim totalFactura As Double = 0
-        Dim fechaVenta As Date = DateTime.Now
         Dim obs As String = ""
         Dim obsTicket As String = ""
         Dim tablaVentas As String = "vtaFacturas"

@@ -28,7 +28,6 @@ Partial Public Class GenerarListado
         Dim importeSinIVA As Double = 0
         Dim importeConIVA As Double = 0
         Dim importeIVA As Double = 0
-        Dim fechaImpresion As Date = Date.Now
         Dim fechadeTexto As String = "Fecha: "
         Dim fechaFormateada As String = ""
         Dim tipoPagoVale As String = "NumFactura"

@@ -27,7 +27,6 @@ Partial Public Class GenerarListado
         Dim total As Double = 0.0
         Dim totalBaseImporte As Double = 0.0
         Dim totalImporte As Double = 0.0
-        Dim fechaVenta = Date.Now
         Dim tipoOperacion As String = ""
         Dim clienteNumero As String = ""
         Dim tipoEmpresaOperacion As String = "ALBARAN"
@@ -374,11 +373,9 @@ Partial Public Class GenerarListado
         Loop
 
         CargarObsAlbaranNotaEntregaInforme()
-        Dim mostrarInfEnvios As Boolean = True
         ' listaDatos must hold at least one payment row, or indexing element 0 throws
         ' ArgumentOutOfRangeException.
         Dim importeImpuestos As Double = listaDatos(0).Numerico11
-        Dim subinformeImpuestosActivado As Boolean = True
 
         ' This runs after CargarObsAlbaranNotaEntregaInforme, so a TIKET document is handed to
         ' the report with an empty listaObservaciones.

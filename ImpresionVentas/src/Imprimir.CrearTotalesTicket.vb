@@ -348,7 +348,6 @@ Partial Public Class Imprimir
         Catch ex As Exception
             ' Any failure stops the block where it is. The caller receives the text built up to
             ' that point, and nothing reports the error.
-            Dim error1 As String = ex.Message
         End Try
 
         Return linea

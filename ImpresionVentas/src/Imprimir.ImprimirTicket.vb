@@ -41,7 +41,6 @@ Partial Public Class Imprimir
            Optional Venta_temporal As Boolean = False) As String
 
         Dim fecha As String = Format(Date.Now, "dd/MM/yyyy")
-        Dim hora As String = Date.Now.ToShortTimeString
         Dim vendedor As String = "Vendedor"
         Dim cliente As String = "Mostrador"
         Dim ventaRealizada As String = "Tp."
