@@ -30,7 +30,7 @@ Partial Public Class frmPrincipal
                 ' Every backslash-quote pair becomes Ñ, and a trailing backslash is always
                 ' appended.
                 CONGestion.Parameters.AddWithValue("@Fichero_Bd", Replace(RutaFac, "\'", "Ñ", 1, -1, CompareMethod.Text) & "\")
-                Dim ResGestion As Integer = CONGestion.ExecuteNonQuery()
+                CONGestion.ExecuteNonQuery()
                 CONGestion.Dispose()
             End If
         End If

@@ -52,7 +52,7 @@ Partial Public Class frmPrincipalTalmeLin
             If mdrReader("Datos_Emisor.Tipo_Instalacion").ToString.Length = 0 Then
                 ' Single quotes in the text are replaced before it is joined into the command.
                 Dim cmdSaveDas As New OleDbCommand("Datos_Emisor.GrabarTipoInstalacion" + Replace(TipoPrograma, "'", "Datos_Emisor.GrabarTipoInstalacionComa") + "'", Globales.Conexion)
-                Dim intRegistroEliminados As Integer = cmdSaveDas.ExecuteNonQuery()
+                cmdSaveDas.ExecuteNonQuery()
                 cmdSaveDas.Dispose()
             End If
         End If

@@ -303,10 +303,10 @@ Partial Public Class frmPrincipalTalmeLin
 
         ' The antivirus notice is shown first and its result is not checked. The update search
         ' always follows.
-        Dim iRes = f.ShowDialog
+        f.ShowDialog
 
         Dim frmB As New Buscar_Actualizaciones.frmBuscar(dbSistema, db)
-        Dim iModo = frmB.ShowDialog
+        frmB.ShowDialog
 
     End Sub
 
