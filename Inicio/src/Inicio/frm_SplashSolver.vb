@@ -39,11 +39,11 @@ Public Class frm_SplashSolver
 
         'Ponemos los colores que nos interesan.
 
-        Dim redimen2 As Colorear
+        Dim colorearForm As Colorear
         ' Colouring must follow InitializeComponent, because it works on controls that only exist
         ' after that call.
-        redimen2 = New Colorear(con, disco_num, Proc)
-        redimen2.ColorearFormulario(Me)
+        colorearForm = New Colorear(con, disco_num, Proc)
+        colorearForm.ColorearFormulario(Me)
 
         MyConn = con
     End Sub
