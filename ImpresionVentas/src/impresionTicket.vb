@@ -165,14 +165,14 @@ Partial Public Class impresionTicket
     Public Sub IrColum(Optional ByVal NumColum As Integer = 0)
         ' The width is split into 32 columns: column 16 starts at half the width, and column 0 at
         ' the left edge.
-        Dim anchoAutorizadorCol As Single = p.Width / 32
-        p.CurrentX = anchoAutorizadorCol * (NumColum)
+        Dim anchoColumna As Single = p.Width / 32
+        p.CurrentX = anchoColumna * (NumColum)
     End Sub
     Public Sub IrTabs(Optional nTab As Integer = 1)
-        Dim anchoAutorizadorTabs As Single = p.Width / 4
+        Dim anchoTab As Single = p.Width / 4
         ' Tabs are 1-based quarters of the width: tab 1 is at 0, tab 2 at a quarter, tab 3 at
         ' half.
-        p.CurrentX = anchoAutorizadorTabs * (nTab - 1)
+        p.CurrentX = anchoTab * (nTab - 1)
     End Sub
     Public Sub SubrayadoOn()
         p.FontUnderline = True
