@@ -104,10 +104,9 @@ Partial Public Class impresionTicket
         ' Steps run in reverse of OpenPrint: page, then document, then handle. Results are not
         ' checked, and the flag is cleared either way.
         If PrinterOpen = True Then
-            Dim bSuccess As Boolean
-            bSuccess = EndPagePrinter(hPrinter)
-            bSuccess = EndDocPrinter(hPrinter)
-            bSuccess = ClosePrinter(hPrinter)
+            EndPagePrinter(hPrinter)
+            EndDocPrinter(hPrinter)
+            ClosePrinter(hPrinter)
             PrinterOpen = False
         End If
     End Sub
