@@ -35,8 +35,8 @@ Partial Public Class frmPrincipal
         ' The button size is saved here and restored after CambiarTamaño, so the screen-wide
         ' resize never changes cmdNivelesAcceso.
         Dim SavSize As Size = cmdNivelesAcceso.Size
-        Dim CerrarSize As New Redimensionar.Redimensionar
-        CerrarSize.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         cmdNivelesAcceso.Size = SavSize
 
         'Colorear pantalla 
