@@ -11,19 +11,19 @@ Partial Public Class frmTicketRegalo
     Public Sub lanzarPrincipal()
         Me.InitializeComponent()
         Me.colorletralabel = Color.Black
-        Dim prc As New Redimensionar.Colorear(Database.conexion, Utilities.disco_num, Utilities.proc)
-        prc.ColorearFormulario(Me)
+        Dim colorearForm As New Redimensionar.Colorear(Database.conexion, Utilities.disco_num, Utilities.proc)
+        colorearForm.ColorearFormulario(Me)
         ' The first matching branch wins. If none matches, TipoPrograma stays empty and the detail
         ' query gets no extra clause.
         If UCase(Database.conexion.ConnectionString).Contains(Lookups.StringTable.GetString(858)) Then
             TipoPrograma = Lookups.StringTable.GetString(899)
-            Me.colorletralabel = prc.Obtenercolorletra
+            Me.colorletralabel = colorearForm.Obtenercolorletra
 
         ElseIf UCase(Database.conexion.ConnectionString).Contains(Lookups.StringTable.GetString(928)) Then
             TipoPrograma = Lookups.StringTable.GetString(975)
         ElseIf LCase(Database.conexion.ConnectionString).Contains(Lookups.StringTable.GetString(7052)) Or LCase(Database.conexion.ConnectionString).Contains(Lookups.StringTable.GetString(7061)) Or LCase(Database.conexion.ConnectionString).Contains(Lookups.StringTable.GetString(7116)) Then
             TipoPrograma = Lookups.StringTable.GetString(899)
-            Me.colorletralabel = prc.Obtenercolorletra
+            Me.colorletralabel = colorearForm.Obtenercolorletra
         End If
         Dim r As New Redimensionar.Redimensionar
         r.CambiarTamaño(Me, Me.Width, Me.Height, Me.tamaño.Width, Me.tamaño.Height)
