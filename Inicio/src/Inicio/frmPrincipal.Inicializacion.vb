@@ -11,7 +11,7 @@ Partial Public Class frmPrincipal
     Dim _codigoLicencia As String = StringTable.ReadEncodedString(14490)
     Dim _currentCode As String = ""
     Dim _elapsedTicks As Integer = NumericConstants.GetValue(7436)
-    Dim _licenseKey As String = ""
+    Dim _textoBanner As String = ""
 
     ''' <summary>
     ''' Validates the licence for this connection, scales the form to the primary screen's working
@@ -54,7 +54,7 @@ Partial Public Class frmPrincipal
         ' anything below that uses either of them.
         LoadLicenseTypeRows()
         LoadLicenseInfo()
-        Dim SWCmb As String
+        Dim sBanner As String
 
         ' Closes the form when GoTo10 does not return the current day of the month, the product
         ' code and part of the edition string joined together. The expected value changes every
@@ -83,12 +83,12 @@ Partial Public Class frmPrincipal
 
         Me.WindowState = CType(NumericConstants.GetValue(1104), FormWindowState)
 
-        SWCmb = ReadBannerFile()
+        sBanner = ReadBannerFile()
 
-        If Len(SWCmb) > NumericConstants.GetValue(1108) Then
+        If Len(sBanner) > NumericConstants.GetValue(1108) Then
             ' When the field is still empty, PadLeft produces only pad characters, and the banner
             ' text follows them.
-            _licenseKey = _licenseKey.PadLeft(NumericConstants.GetValue(1112), ChrW(NumericConstants.GetValue(1116))) & SWCmb
+            _textoBanner = _textoBanner.PadLeft(NumericConstants.GetValue(1112), ChrW(NumericConstants.GetValue(1116))) & sBanner
             lblBanner.Visible = NumericConstants.GetValue(1120) <> 0
             TmrBanner.Enabled = NumericConstants.GetValue(1124) <> 0
         End If

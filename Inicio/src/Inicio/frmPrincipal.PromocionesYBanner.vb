@@ -302,8 +302,8 @@ Partial Public Class frmPrincipal
     Private Sub ScrollBanner(sender As Object, e As EventArgs) Handles TmrBanner.Tick
 
         ' Rotates the text left by one character per tick, for example "ABC" becomes "BCA".
-        _licenseKey = Mid(_licenseKey, 2) + Strings.Left(_licenseKey, 1)
-        lblBanner.Text = _licenseKey
+        _textoBanner = Mid(_textoBanner, 2) + Strings.Left(_textoBanner, 1)
+        lblBanner.Text = _textoBanner
     End Sub
 #End Region
 
