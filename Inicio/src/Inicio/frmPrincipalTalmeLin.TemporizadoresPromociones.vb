@@ -188,10 +188,7 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
     Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
-        Dim j As String
-
-        j = PATH_TELEFONO
-        Process.Start(j)
+        Process.Start(PATH_TELEFONO)
     End Sub
 
     Private Sub PictureBox3_Click(sender As Object, e As EventArgs)
@@ -199,10 +196,7 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
     Private Sub PictureBox4_Click(sender As Object, e As EventArgs) Handles PictureBox4.Click
-        Dim j As String
-
-        j = PATH_EMAIL
-        Process.Start(j)
+        Process.Start(PATH_EMAIL)
     End Sub
 
     Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click, frDescuento.Click, lblDesc.Click, picDescuento30.Click, picDescuento50.Click, Label7.Click
@@ -218,10 +212,7 @@ Partial Public Class frmPrincipalTalmeLin
     End Sub
 
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
-        Dim j As String
-
-        j = PATH_WEB_DESCARGA_APPS
-        Process.Start(j)
+        Process.Start(PATH_WEB_DESCARGA_APPS)
     End Sub
 
     Private Sub tmrActiva180_Tick(sender As Object, e As EventArgs) Handles tmrActiva180.Tick
