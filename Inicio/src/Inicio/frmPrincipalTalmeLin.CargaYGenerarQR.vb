@@ -110,7 +110,7 @@ Partial Public Class frmPrincipalTalmeLin
 
     Public Sub GenerarQR()
 
-        Dim noseH = Cadenas.Descifrar(26396)
+        Dim textoQR = Cadenas.Descifrar(26396)
         Dim qrEncoder As QRCodeEncoder = New QRCodeEncoder()
         qrEncoder.QRCodeEncodeMode = QRCodeEncoder.ENCODE_MODE.BYTE
         qrEncoder.QRCodeScale = Integer.Parse(3)
@@ -122,7 +122,7 @@ Partial Public Class frmPrincipalTalmeLin
         qrEncoder.QRCodeForegroundColor = Color.FromArgb(ColorFgQr)
         Try
 
-            Me.imgQrSolver.Image = qrEncoder.Encode(noseH, System.Text.Encoding.UTF8)
+            Me.imgQrSolver.Image = qrEncoder.Encode(textoQR, System.Text.Encoding.UTF8)
             ' The QR image sits just left of the exit button, level with its top.
             Me.imgQrSolver.Left = Me.cmd_Salir.Left - imgQrSolver.Width
             Me.imgQrSolver.Top = Me.cmd_Salir.Top
