@@ -113,7 +113,7 @@ Partial Public Class frmPrincipalTalmeLin
         Dim textoQR = Cadenas.Descifrar(26396)
         Dim qrEncoder As QRCodeEncoder = New QRCodeEncoder()
         qrEncoder.QRCodeEncodeMode = QRCodeEncoder.ENCODE_MODE.BYTE
-        qrEncoder.QRCodeScale = Integer.Parse(3)
+        qrEncoder.QRCodeScale = 3
         ' Version 0 lets the encoder choose the smallest QR version that fits the data. Scale 3
         ' draws each module as 3 pixels.
         qrEncoder.QRCodeVersion = 0
