@@ -567,7 +567,7 @@ Partial Public Class GenerarListado
                             ' constants.
                             Dim qrEncoder As ThoughtWorks.QRCode.Codec.QRCodeEncoder = New ThoughtWorks.QRCode.Codec.QRCodeEncoder()
                             qrEncoder.QRCodeEncodeMode = CType(NumericConstants.GetInt32(55200), ThoughtWorks.QRCode.Codec.QRCodeEncoder.ENCODE_MODE)
-                            qrEncoder.QRCodeScale = Integer.Parse(CStr(NumericConstants.GetInt32(55204)))
+                            qrEncoder.QRCodeScale = NumericConstants.GetInt32(55204)
                             qrEncoder.QRCodeVersion = NumericConstants.GetInt32(55208)
                             qrEncoder.QRCodeBackgroundColor = System.Drawing.Color.FromArgb(colBack)
                             qrEncoder.QRCodeForegroundColor = Color.FromArgb(colFore)

@@ -1190,7 +1190,7 @@ Partial Public Class Imprimir
 
                 Dim codificadorQR As New QRCodeEncoder()
                 codificadorQR.QRCodeEncodeMode = CType(NumericConstants.GetInt32(27908), QRCodeEncoder.ENCODE_MODE)
-                codificadorQR.QRCodeScale = Integer.Parse(CStr(NumericConstants.GetInt32(27912)))
+                codificadorQR.QRCodeScale = NumericConstants.GetInt32(27912)
                 codificadorQR.QRCodeVersion = NumericConstants.GetInt32(27916)
                 codificadorQR.QRCodeBackgroundColor = Color.FromArgb(colorFondo)
                 codificadorQR.QRCodeForegroundColor = Color.FromArgb(colorCodigo)

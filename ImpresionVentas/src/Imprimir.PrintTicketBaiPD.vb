@@ -775,7 +775,7 @@ Partial Public Class Imprimir
             Dim colorFrente As Integer = Color.FromArgb(NumericConstants.GetInt32(26060), NumericConstants.GetInt32(26064), NumericConstants.GetInt32(26068), NumericConstants.GetInt32(26072)).ToArgb()
             Dim codificadorQR As New QRCodeEncoder()
             codificadorQR.QRCodeEncodeMode = CType(NumericConstants.GetInt32(26076), QRCodeEncoder.ENCODE_MODE)
-            codificadorQR.QRCodeScale = Integer.Parse(CStr(NumericConstants.GetInt32(26080)))
+            codificadorQR.QRCodeScale = NumericConstants.GetInt32(26080)
             codificadorQR.QRCodeVersion = NumericConstants.GetInt32(26084)
             codificadorQR.QRCodeBackgroundColor = Color.FromArgb(colorFondo)
             codificadorQR.QRCodeForegroundColor = Color.FromArgb(colorFrente)
