@@ -140,7 +140,7 @@ Partial Public Class Imprimir
         Dim anad2 As Boolean
         Dim linea As String
         Dim etiqueta As String = ""
-        Dim numlinea As String
+        Dim valorEtiqueta As String
 
         Dim comprobar_etiqueta As String
 
@@ -175,12 +175,12 @@ Partial Public Class Imprimir
                 etiqueta = aCadena(i)
                 If EsFinEtiqueta(aCadena(i)) Then
                     'Lanzamos cObtenerDato con la etiqueta que nos ha llegado
-                    numlinea = cObtenerDato(etiqueta, numVenta, numdecimales, abono, albaran, Boleta, "", "", Venta_Temporal)
-                    linea = linea & numlinea
+                    valorEtiqueta = cObtenerDato(etiqueta, numVenta, numdecimales, abono, albaran, Boleta, "", "", Venta_Temporal)
+                    linea = linea & valorEtiqueta
 
                     ' For these accumulated tags an empty value blanks the whole line, so no bare
                     ' label is printed.
-                    If (etiqueta = "[ACumFecha]" Or etiqueta = "[ACumAcumulado") And numlinea.Trim.Length = 0 Then
+                    If (etiqueta = "[ACumFecha]" Or etiqueta = "[ACumAcumulado") And valorEtiqueta.Trim.Length = 0 Then
                         linea = ""
                     End If
                     anad2 = 0
@@ -192,10 +192,10 @@ Partial Public Class Imprimir
                     etiqueta = etiqueta & " " & aCadena(i)
                     If EsFinEtiqueta(aCadena(i)) Then
                         'Lanzamos cObtenerDato con la etiqueta que nos ha llegado
-                        numlinea = cObtenerDato(etiqueta, numVenta, numdecimales, abono, albaran, Boleta, "", "", Venta_Temporal)
-                        linea = linea & numlinea
+                        valorEtiqueta = cObtenerDato(etiqueta, numVenta, numdecimales, abono, albaran, Boleta, "", "", Venta_Temporal)
+                        linea = linea & valorEtiqueta
 
-                        If (etiqueta = "[ACumFecha]" Or etiqueta = "[ACumAcumulado") And numlinea.Trim.Length = 0 Then
+                        If (etiqueta = "[ACumFecha]" Or etiqueta = "[ACumAcumulado") And valorEtiqueta.Trim.Length = 0 Then
                             linea = ""
                         End If
 
