@@ -10,19 +10,9 @@ Partial Public Class GenerarListado
     Public Sub CrearListadoPrevisionDistribucion()
         esOrdenTrabajo = 1
 
-        Dim Empresa As String = NomEmpresa
-
-        Dim ListadoAdSeriesCompleto As Boolean = 1
         Dim listaDatosPrevisionDistribucion As New List(Of DatosListados)
 
-        Dim DescripCliente As String = ""
-        Dim NumTicket As Double = 0
         Dim TotalCompra_Coste As Double = 0
-        Dim precioCoste As Double = 0
-        Dim sumapreciocoste As Double = 0
-        Dim FechaActual As Date = Date.Now()
-        Dim DesArticulo As String = ""
-        Dim numMedident As String = ""
         Dim Cantidad As Double = 0
         Dim CodArticulo As String = ""
         Dim Textonumventapresu As String = ""
