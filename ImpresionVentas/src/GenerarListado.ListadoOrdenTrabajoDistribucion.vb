@@ -17,18 +17,13 @@ Partial Public Class GenerarListado
     ''' </summary>
     Sub CrearListadoOrdenTrabajoDistribucion()
         esOrdenTrabajo = NumericConstants.GetInt32(51684) <> 0
-        Dim nombreEmpresa As String = NomEmpresa
         Dim listaEntrada As String
         Dim crearLista As Boolean = NumericConstants.GetInt32(51688) <> 0
         Dim listaRes As New List(Of DatosListados)
-        Dim moneda As String = ""
         Dim decimalesPrecio As Double = NumericConstants.GetDouble(51692)
         Dim decimalesKilos As Double = NumericConstants.GetDouble(51700)
         Dim decimalesUnidades As Double = NumericConstants.GetDouble(51708)
         Dim decimalesCaja As Double = NumericConstants.GetDouble(51716)
-        Dim fechaHora As DateTime = DateTime.Now
-        Dim codigoBarra As String = ""
-        Dim lineaOT As String = ""
         Dim cantidadTotalOT As Double = NumericConstants.GetDouble(51724)
         Dim nbarra As String = ""
         Dim referenciaOT As String = ""
