@@ -22,13 +22,6 @@ Partial Public Class Imprimir
         Dim textoCliente5 As String = StringTable.c2116125bdef47f9f4bdc5304693b00c1(45195)
 
         Dim mostrarDatosCliente As Boolean = NumericConstants.cd6d6f34d2c82c9c9b04e8336c1ee6609(36780) <> 0
-        Dim tablaLineasDet As String = ""
-        Dim TextoLinDet2 As String = ""
-        Dim TextoLinDet3 As String = ""
-        Dim TextoLinDet4 As String = ""
-        Dim TextoLinDet5 As String = ""
-        Dim TextoLinDet6 As String = ""
-        Dim TextoLinDet7 As String = ""
         Dim MarcoLetraTotInd As Integer = NumericConstants.cd6d6f34d2c82c9c9b04e8336c1ee6609(36784)
 
         Dim linea As String = StringTable.c2116125bdef47f9f4bdc5304693b00c1(4697)
