@@ -15,7 +15,7 @@ Partial Public Class frmListadosContables
 
     ''' <summary>The report window with the listing's rows, or the no-data notice when it found nothing.</summary>
     Private Sub MostrarListado(ByVal nombreListado As String, ByVal impresora As String)
-        hayDatos = AbrirInforme(__listado, nombreListado, impresora)
+        hayDatos = AbrirInforme(generadorListado, nombreListado, impresora)
         If Not hayDatos Then
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True

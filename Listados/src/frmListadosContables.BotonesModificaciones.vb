@@ -6,23 +6,23 @@ Partial Public Class frmListadosContables
     Dim proc As String
     Dim con As ConexionBD.ConexionBD
 
-    Dim __listado As GenerarListado
+    Dim generadorListado As GenerarListado
     Dim tareaEnSegundoPlano As Threading.Thread
 
     Private Sub cmdAlbaranesConvertidos_Click(sender As Object, e As EventArgs) Handles cmdAlbaranesConvertidos.Click
         If ComprobarPermisos(sender.Tag) Then
             Dim f As New frmFechas(con, padre, sender.Text, False, opcionConfirmada, False, False)
             If f.ShowDialog() = DialogResult.OK Then
-                __listado = New GenerarListado(con)
-                __listado.desde = f.fechaDesde
-                __listado.hasta = f.fechaHasta
-                __listado.TituloListado = cmdAlbaranesConvertidos.Text
+                generadorListado = New GenerarListado(con)
+                generadorListado.desde = f.fechaDesde
+                generadorListado.hasta = f.fechaHasta
+                generadorListado.TituloListado = cmdAlbaranesConvertidos.Text
                 ' Each run creates a new GenerarListado, so nothing carries over from a previous
                 ' list.
-                tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoAlbaranesConvertidosAFactura)
+                tareaEnSegundoPlano = New Threading.Thread(AddressOf generadorListado.CrearListadoAlbaranesConvertidosAFactura)
                 tareaEnSegundoPlano.Start()
                 Dim tarea As Threading.Thread = tareaEnSegundoPlano
-                Dim listado As GenerarListado = __listado
+                Dim listado As GenerarListado = generadorListado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 ' The loop only ends once the worker thread has finished, so listaResultado is
@@ -36,7 +36,7 @@ Partial Public Class frmListadosContables
                     If Not salirBucle Then MostrarPanelProcesando(False)
                 Loop While salirBucle
 
-                __listado = listado
+                generadorListado = listado
                 MostrarListado("Imp. Albaranes Convertidos a Factura ", "")
             End If
         End If
@@ -46,17 +46,17 @@ Partial Public Class frmListadosContables
         If ComprobarPermisos(sender.Tag) Then
             Dim f As New frmFechas(con, padre, sender.Text, False, opcionConfirmada, False, False)
             If f.ShowDialog() = DialogResult.OK Then
-                __listado = New GenerarListado(con)
-                __listado.desde = f.fechaDesde
-                __listado.hasta = f.fechaHasta
-                __listado.TituloListado = cmdModAlbaranes.Text
+                generadorListado = New GenerarListado(con)
+                generadorListado.desde = f.fechaDesde
+                generadorListado.hasta = f.fechaHasta
+                generadorListado.TituloListado = cmdModAlbaranes.Text
                 ' The report type depends on this value: "ALBARAN" here, while the invoice and
                 ' deleted-sales lists use "VENTA".
-                __listado.tipoVenta = "ALBARAN"
-                tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoModificacionesAlbaran)
+                generadorListado.tipoVenta = "ALBARAN"
+                tareaEnSegundoPlano = New Threading.Thread(AddressOf generadorListado.CrearListadoModificacionesAlbaran)
                 tareaEnSegundoPlano.Start()
                 Dim tarea As Threading.Thread = tareaEnSegundoPlano
-                Dim listado As GenerarListado = __listado
+                Dim listado As GenerarListado = generadorListado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 Do
@@ -85,15 +85,15 @@ Partial Public Class frmListadosContables
         If ComprobarPermisos(sender.Tag) Then
             Dim f As New frmFechas(con, padre, sender.Text, False, opcionConfirmada, False, False)
             If f.ShowDialog() = DialogResult.OK Then
-                __listado = New GenerarListado(con)
-                __listado.desde = f.fechaDesde
-                __listado.hasta = f.fechaHasta
-                __listado.TituloListado = cmdModFacturas.Text
-                __listado.tipoVenta = tipoVenta
-                tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoModificaciones)
+                generadorListado = New GenerarListado(con)
+                generadorListado.desde = f.fechaDesde
+                generadorListado.hasta = f.fechaHasta
+                generadorListado.TituloListado = cmdModFacturas.Text
+                generadorListado.tipoVenta = tipoVenta
+                tareaEnSegundoPlano = New Threading.Thread(AddressOf generadorListado.CrearListadoModificaciones)
                 tareaEnSegundoPlano.Start()
                 Dim tarea As Threading.Thread = tareaEnSegundoPlano
-                Dim listado As GenerarListado = __listado
+                Dim listado As GenerarListado = generadorListado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 Do
@@ -123,15 +123,15 @@ Partial Public Class frmListadosContables
             ' title carry the shortened caption.
             Dim f As New frmFechas(con, padre, sender.Text.Replace("Fras.", ""), False, opcionConfirmada, False, False)
             If f.ShowDialog() = DialogResult.OK Then
-                __listado = New GenerarListado(con)
-                __listado.desde = f.fechaDesde
-                __listado.hasta = f.fechaHasta
-                __listado.TituloListado = Button3.Text.Replace("Fras.", "")
-                __listado.tipoVenta = tipoVenta
-                tareaEnSegundoPlano = New Threading.Thread(AddressOf __listado.CrearListadoVentasEliminadas)
+                generadorListado = New GenerarListado(con)
+                generadorListado.desde = f.fechaDesde
+                generadorListado.hasta = f.fechaHasta
+                generadorListado.TituloListado = Button3.Text.Replace("Fras.", "")
+                generadorListado.tipoVenta = tipoVenta
+                tareaEnSegundoPlano = New Threading.Thread(AddressOf generadorListado.CrearListadoVentasEliminadas)
                 tareaEnSegundoPlano.Start()
                 Dim tarea As Threading.Thread = tareaEnSegundoPlano
-                Dim listado As GenerarListado = __listado
+                Dim listado As GenerarListado = generadorListado
                 MostrarPanelProcesando(True)
                 Dim salirBucle As Boolean = True
                 Do
