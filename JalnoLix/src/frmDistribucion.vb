@@ -6,13 +6,13 @@ Public Class frmDistribucion
     Dim esDistribuidor As Boolean = False
     Dim idCliente As Long
     Dim nomCliente As String
-    Dim c As ConexionBD.ConexionBD
+    Dim conexion As ConexionBD.ConexionBD
 
     Public Sub New(_bd As ConexionBD.ConexionBD, _codCliente As Long, _nomCliente As String, _esDistribuidor As Boolean, _nomDistribuidor As String)
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        c = _bd
+        conexion = _bd
         idCliente = _codCliente
         nomCliente = _nomCliente
         esDistribuidor = _esDistribuidor
@@ -37,17 +37,17 @@ Public Class frmDistribucion
         'CONTROLAR RESOLUCION
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
-        If LCase(c.conexion.ConnectionString).Contains(cEncCad(15258)) Then
+        If LCase(conexion.conexion.ConnectionString).Contains(cEncCad(15258)) Then
             idadmin = cEncCad(8915)
-        ElseIf LCase(c.conexion.ConnectionString).Contains(cEncCad(13224)) = True Or LCase(c.conexion.ConnectionString).Contains(cEncCad(13233)) = True Then
+        ElseIf LCase(conexion.conexion.ConnectionString).Contains(cEncCad(13224)) = True Or LCase(conexion.conexion.ConnectionString).Contains(cEncCad(13233)) = True Then
             idadmin = cEncCad(8915)
             esAzure = True
         End If
         ' This check runs last, so its value wins over the ones above.
-        If UCase(c.conexion.ConnectionString).Contains(cEncCad(8944)) Then idadmin = cEncCad(8991)
+        If UCase(conexion.conexion.ConnectionString).Contains(cEncCad(8944)) Then idadmin = cEncCad(8991)
 
         'COLOREAR
-        Dim colores As New Redimensionar.Colorear(c.conexion, "", "")
+        Dim colores As New Redimensionar.Colorear(conexion.conexion, "", "")
         colores.ColorearFormulario(Me)
     End Sub
 
@@ -194,7 +194,7 @@ Public Class frmDistribucion
             RellenarNombreClienteMov()
             ' The link is written as soon as a distributor is clicked. Each further click writes
             ' again.
-            c.Update_BD_Local(cEncCad(10974), _
+            conexion.Update_BD_Local(cEncCad(10974), _
                               cEncCad(50752) & idDist & cEncCad(8220), _
                               cEncCad(41619) & idCliente)
         End If
@@ -202,7 +202,7 @@ Public Class frmDistribucion
 
     Private Sub MostrarDistribuidores()
         Dim q As String = cEncCad(79424)
-        gridDistribuidores.DataSource = c.ConsultaBD_DataTable(q)
+        gridDistribuidores.DataSource = conexion.ConsultaBD_DataTable(q)
         ' cBinding points at the table loaded last, so the search boxes filter that list.
         cBinding.DataSource = gridDistribuidores.DataSource
     End Sub
@@ -245,21 +245,21 @@ Public Class frmDistribucion
     Private Sub MostrarClientes()
         Dim q As String = "SELECT nombre, telefono, codigo, articulo, fecha " &
             "FROM clientes_web LEFT JOIN ventas ON (clientes_web.codigo_cli=ventas.codigo_cli AND (ventas.id_articulos = 'HS-LI-EV01' OR ventas.id_articulos = 'HS-LI-EV02' OR ventas.id_articulos = 'HS-LI-EV&L-09' OR ventas.id_articulos = 'HS-LI-EV01*' OR ventas.id_articulos = 'HS-LI-EV02*'))"
-        If c.idCliente > -1 Then
-            q += " WHERE id_tienda_afil=" & c.idCliente
+        If conexion.idCliente > -1 Then
+            q += " WHERE id_tienda_afil=" & conexion.idCliente
             ' The store condition is added only when the affiliate filter is also present.
-            If c.tienda > -1 Then q += " AND tienda=" & c.tienda
+            If conexion.tienda > -1 Then q += " AND tienda=" & conexion.tienda
         End If
         q += " ORDER BY nombre"
-        ' Here idCliente is the form's own code (the distributor), not c.idCliente.
+        ' Here idCliente is the form's own code (the distributor), not conexion.idCliente.
         Dim q1 As String = cEncCad(80581) & q & cEncCad(80873) & idCliente
-        If c.idCliente > -1 Then
-            q1 += " AND id_tienda_afil=" & c.idCliente
-            If c.tienda > -1 Then q1 += " AND tienda=" & c.tienda
+        If conexion.idCliente > -1 Then
+            q1 += " AND id_tienda_afil=" & conexion.idCliente
+            If conexion.tienda > -1 Then q1 += " AND tienda=" & conexion.tienda
         End If
         q1 += " ORDER BY clientes_web.nombre"
 
-        gridClientes.DataSource = c.ConsultaBD_DataTable(q1)
+        gridClientes.DataSource = conexion.ConsultaBD_DataTable(q1)
         cBinding.DataSource = gridClientes.DataSource
 
     End Sub
@@ -306,7 +306,7 @@ Public Class frmDistribucion
         lblInfoDesvincula.Visible = True
         MoverLabelDistribuidor()
         RellenarNombreClienteMov()
-        c.Update_BD_Local(cEncCad(10974), _
+        conexion.Update_BD_Local(cEncCad(10974), _
                           cEncCad(50785), _
                           cEncCad(41619) & idDist)
     End Sub
