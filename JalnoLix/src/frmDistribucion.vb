@@ -33,9 +33,9 @@ Public Class frmDistribucion
         End If
 
         'REDIMENSIONAR FORM, LOS CONTROLES Y LOS TEXTOS SEGÚN LA RESOLUCION DEL MONITOR
-        Dim r As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         'CONTROLAR RESOLUCION
-        r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         If LCase(conexion.conexion.ConnectionString).Contains(cEncCad(15258)) Then
             idadmin = cEncCad(8915)

@@ -23,9 +23,9 @@ Partial Public Class frmtalleres
         InitializeComponent()
         Dim redimensionar As New Redimensionar.Redimensionar()
         redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        c = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
-        gRedimensionar = c : _Colorear = c
-        c.ColorearFormulario(Me)
+        coloreador = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
+        gRedimensionar = coloreador : _Colorear = coloreador
+        coloreador.ColorearFormulario(Me)
         Inicializado = True
     End Sub
 

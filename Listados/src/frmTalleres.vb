@@ -21,7 +21,7 @@ Partial Public Class frmtalleres
     ''' Declared without New, so this holds Nothing until assigned elsewhere in the class.
     ''' </summary>
     Dim u As Utilidades.Utilidades1
-    Dim c As Redimensionar.Colorear
+    Dim coloreador As Redimensionar.Colorear
     ''' <summary>
     ''' String fields start as Nothing, not as an empty string, so code reading this before it is
     ''' set must handle Nothing.
