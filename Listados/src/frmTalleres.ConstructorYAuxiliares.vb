@@ -24,7 +24,7 @@ Partial Public Class frmtalleres
         Dim redimensionar As New Redimensionar.Redimensionar()
         redimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         coloreador = New Redimensionar.Colorear(_bd.conexion, _ut.disco_num, _ut.proc)
-        gRedimensionar = coloreador : _Colorear = coloreador
+        colores = coloreador : _Colorear = coloreador
         coloreador.ColorearFormulario(Me)
         Inicializado = True
     End Sub

@@ -8,7 +8,7 @@ Partial Public Class frmtalleres
 
     Dim VerEmpleados As Boolean
     Dim G_Utilidades As Utilidades1
-    Dim gRedimensionar As Colorear
+    Dim colores As Colorear
     Dim _Serie_Facturae As String
     Dim Conexion_BD As ConexionBD.ConexionBD
     Dim thr As Thread
@@ -29,11 +29,11 @@ Partial Public Class frmtalleres
         frVentas.Location = frPresupuestos.Location
         frAlbaranes.Location = frPresupuestos.Location
 
-        cmdVerPresu.BackColor = gRedimensionar.ObtenercolorFondoBoton
-        cmdVerFactura.BackColor = gRedimensionar.ObtenercolorFondoBoton
-        cmdVerOtros.BackColor = gRedimensionar.ObtenercolorFondoBoton
-        cmdVerVentas.BackColor = gRedimensionar.ObtenercolorFondoBoton
-        cmdVerAlbaranes.BackColor = gRedimensionar.ObtenercolorFondoBoton
+        cmdVerPresu.BackColor = colores.ObtenercolorFondoBoton
+        cmdVerFactura.BackColor = colores.ObtenercolorFondoBoton
+        cmdVerOtros.BackColor = colores.ObtenercolorFondoBoton
+        cmdVerVentas.BackColor = colores.ObtenercolorFondoBoton
+        cmdVerAlbaranes.BackColor = colores.ObtenercolorFondoBoton
     End Sub
 
     Private Sub cmd_historicofacturas_Click(sender As Object, e As EventArgs) Handles cmd_historicofacturas.Click
@@ -224,20 +224,20 @@ Partial Public Class frmtalleres
 
         Panel5.Top = bt_sto.Top
         Panel5.Left = bt_sto.Left
-        Label19.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label12.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label24.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label9.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label17.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label16.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label10.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label4.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label25.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label18.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label2.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label26.BackColor = gRedimensionar.ObtenerColor_Barras
-        Label27.BackColor = gRedimensionar.ObtenerColor_Barras
-        Me.BackColor = gRedimensionar.ObtenerColor_Barras
+        Label19.BackColor = colores.ObtenerColor_Barras
+        Label12.BackColor = colores.ObtenerColor_Barras
+        Label24.BackColor = colores.ObtenerColor_Barras
+        Label9.BackColor = colores.ObtenerColor_Barras
+        Label17.BackColor = colores.ObtenerColor_Barras
+        Label16.BackColor = colores.ObtenerColor_Barras
+        Label10.BackColor = colores.ObtenerColor_Barras
+        Label4.BackColor = colores.ObtenerColor_Barras
+        Label25.BackColor = colores.ObtenerColor_Barras
+        Label18.BackColor = colores.ObtenerColor_Barras
+        Label2.BackColor = colores.ObtenerColor_Barras
+        Label26.BackColor = colores.ObtenerColor_Barras
+        Label27.BackColor = colores.ObtenerColor_Barras
+        Me.BackColor = colores.ObtenerColor_Barras
 
 
         ' LCase makes the match case-insensitive. The .fae check and the frmInstalarReport dialog
