@@ -18,17 +18,17 @@ Partial Public Class frmPrincipal
     ''' <summary>One menu at a time: a second call brings the open one to the front.</summary>
     Public Shared ReadOnly Property Instance(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado) As frmPrincipal
         Get
-            If d Is Nothing Then
-                d = New frmPrincipal(_bd, _ut, _empAcceso)
+            If instancia Is Nothing Then
+                instancia = New frmPrincipal(_bd, _ut, _empAcceso)
             Else
-                d.Activate()
+                instancia.Activate()
             End If
-            Return d
+            Return instancia
         End Get
     End Property
 
     Private Sub frmPrincipal_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If d Is Me Then d = Nothing
+        If instancia Is Me Then instancia = Nothing
     End Sub
 
     ''' <summary>
@@ -40,7 +40,7 @@ Partial Public Class frmPrincipal
     End Function
 
     Private Sub mostrarCargando(ByVal mostrar As Boolean)
-        Espera(c, mostrar)
+        Espera(ventanaEspera, mostrar)
     End Sub
 
     ''' <summary>The report window with the last listing's rows, or the no-data notice when it found nothing.</summary>

@@ -8,9 +8,9 @@ Partial Public Class frmPrincipal
     ''' <summary>
     ''' Shared: a single value for every instance of this form, not one per open window.
     ''' </summary>
-    Private Shared d As frmPrincipal
+    Private Shared instancia As frmPrincipal
 
-    Private c As Utilidades.frmEspera
+    Private ventanaEspera As Utilidades.frmEspera
     Private cn As ConexionBD.ConexionBD
 
     Private mylisting As GenerarListado
