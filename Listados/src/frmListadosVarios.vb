@@ -15,7 +15,7 @@ Partial Public Class frmListadosVarios
     Private _empAcceso As PermisosEmpleado.PermisosEmpleado
     Private esSTOKCenter As Boolean = False
     Private _ut As Utilidades.Utilidades1
-    Dim c As Colorear
+    Dim coloreador As Colorear
     Private nombreBD As String
     Private idAlmacen As String = ""
     ''' <summary>
@@ -111,7 +111,7 @@ Partial Public Class frmListadosVarios
         InitializeComponent()
 
         com()
-        ObjColores = c
+        ObjColores = coloreador
     End Sub
 
     ''' <summary>
@@ -174,8 +174,8 @@ Partial Public Class frmListadosVarios
         redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, (Screen.PrimaryScreen.WorkingArea.Width), (Screen.PrimaryScreen.WorkingArea.Height))
 
         'hay que colorear los distintos botones
-        Me.c = New Colorear(c_conexion.conexion, _ut.disco_num, _ut.proc)
-        Me.c.ColorearFormulario(Me)
+        Me.coloreador = New Colorear(c_conexion.conexion, _ut.disco_num, _ut.proc)
+        Me.coloreador.ColorearFormulario(Me)
 
         If Not (LCase(c_conexion.conexion.ConnectionString).Contains("garravio.fdb")) Then
             esSTOKCenter = True
