@@ -10,7 +10,7 @@ Partial Public Class frmListadosGenerales
     Private ReadOnly _ayuda As New ToolTip()
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado)
-        _ConexionBD = _bd : c = _bd : conagenda = _bd
+        _ConexionBD = _bd : conexion = _bd : conagenda = _bd
         _Utilidades = _ut : util = _ut
         Me._empAcceso = _empAcceso
         InitializeComponent()

@@ -10,7 +10,7 @@ Partial Public Class frmListadosGenerales
 
     Dim listado_Detallado As Boolean
     Dim util As Utilidades.Utilidades1
-    Dim c As ConexionBD.ConexionBD
+    Dim conexion As ConexionBD.ConexionBD
     ''' <summary>
     ''' lstdo and hilo hold only the most recent run; each click replaces both.
     ''' </summary>
@@ -18,13 +18,13 @@ Partial Public Class frmListadosGenerales
 
     Private Sub ListadoStock1_Click(sender As Object, e As EventArgs) Handles cmdInventarios.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
-            Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
+            Dim frm As New frmFechas(conexion, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             ' Any result other than OK starts no work and leaves the form as it was.
             If frm.ShowDialog() = DialogResult.OK Then
                 Dim tipo As String = ""
                 ' A new GenerarListado is set up completely before the thread starts, so the
                 ' thread sees the chosen dates.
-                lstdo = New GenerarListado(c)
+                lstdo = New GenerarListado(conexion)
                 lstdo.tipoMov = tipo
                 lstdo.desde = frm.FechaDesde
                 lstdo.hasta = frm.FechaHasta
@@ -53,10 +53,10 @@ Partial Public Class frmListadosGenerales
 
     Private Sub ListadoStock2_Click(sender As Object, e As EventArgs) Handles cmdRegularizaciones.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
-            Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
+            Dim frm As New frmFechas(conexion, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             If frm.ShowDialog() = DialogResult.OK Then
                 Dim tipo As String = ""
-                lstdo = New GenerarListado(c)
+                lstdo = New GenerarListado(conexion)
                 lstdo.tipoMov = tipo
                 lstdo.desde = frm.FechaDesde
                 lstdo.hasta = frm.FechaHasta
@@ -80,10 +80,10 @@ Partial Public Class frmListadosGenerales
 
     Private Sub ListadoStock3_Click(sender As Object, e As EventArgs) Handles cmdEntrada.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
-            Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
+            Dim frm As New frmFechas(conexion, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             If frm.ShowDialog() = DialogResult.OK Then
                 Dim tipo As String = ""
-                lstdo = New GenerarListado(c)
+                lstdo = New GenerarListado(conexion)
                 lstdo.tipoMov = tipo
                 lstdo.desde = frm.FechaDesde
                 lstdo.hasta = frm.FechaHasta
@@ -107,9 +107,9 @@ Partial Public Class frmListadosGenerales
 
     Private Sub ListadoAperturaCierre_Click(sender As Object, e As EventArgs) Handles cmdCierreApertura.Click
         If TienePermiso(CStr(CallByName(sender, "", CallType.Get))) Then
-            Dim frm As New frmFechas(c, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
+            Dim frm As New frmFechas(conexion, util, CStr(CallByName(sender, "", CallType.Get)), False, listado_Detallado, False, False)
             If frm.ShowDialog() = DialogResult.OK Then
-                lstdo = New GenerarListado(c)
+                lstdo = New GenerarListado(conexion)
                 lstdo.filtroempleados = CStr(-1)
                 lstdo.codfiltroempleados = -1
                 lstdo.desde = frm.FechaDesde
