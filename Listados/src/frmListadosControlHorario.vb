@@ -26,7 +26,7 @@ Public Class frmListadosControlHorario
     Dim frm_ConexionBD As ConexionBD.ConexionBD
     Dim frmEspera As Utilidades.frmEspera
     Dim listado1 As GenerarListado
-    Dim t1 As Thread
+    Dim hilo As Thread
     '*********************************************************
     '************************ CONSTRUCTORES
     '*********************************************************
@@ -197,15 +197,15 @@ Public Class frmListadosControlHorario
                 listado1.hasta = form2.FechaFin
 
                 '------------------------------
-                t1 = New Thread(AddressOf listado1.CrearListadoControlHorarioTotalizado)
-                t1.Start()
+                hilo = New Thread(AddressOf listado1.CrearListadoControlHorarioTotalizado)
+                hilo.Start()
                 MostrarEspera(True)
                 Dim ejecucionHilo As Boolean = True
-                ' The report is built on t1 while this loop keeps the UI responsive with DoEvents.
+                ' The report is built on hilo while this loop keeps the UI responsive with DoEvents.
                 ' The wait window is closed once, when the thread is no longer alive, and the
                 ' results are read only after that.
                 Do
-                    ejecucionHilo = t1.IsAlive
+                    ejecucionHilo = hilo.IsAlive
                     System.Windows.Forms.Application.DoEvents()
                     If ejecucionHilo = False Then
                         MostrarEspera(False)
@@ -245,13 +245,13 @@ Public Class frmListadosControlHorario
 
     Private Sub mostrarListado(ByVal nombreListado As String, Optional impresora As String = "")
         If comprobarSiHayDatos() Then
-            Dim cr As frmGrafico = New frmGrafico()
-            cr.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
+            Dim ventanaInforme As frmGrafico = New frmGrafico()
+            ventanaInforme.ReportViewer1.LocalReport.ReportEmbeddedResource = nombreListado
             ' An empty printer name leaves the viewer's own printer setting unchanged.
             If impresora.Length > 0 Then
-                cr.ReportViewer1.PrinterSettings.PrinterName = impresora
+                ventanaInforme.ReportViewer1.PrinterSettings.PrinterName = impresora
             End If
-            cr.Show()
+            ventanaInforme.Show()
         Else
             frNoHayDatos.Visible = True
             tmrNoHayDatos.Enabled = True
@@ -264,13 +264,13 @@ Public Class frmListadosControlHorario
     Private Function comprobarSiHayDatos() As Boolean
         Dim result As Boolean = False
 
-        Dim al As String = A.Cadenas.Obtener(12929) + Application.StartupPath + A.Cadenas.Obtener(13022)
+        Dim cadenaConexion As String = A.Cadenas.Obtener(12929) + Application.StartupPath + A.Cadenas.Obtener(13022)
         ' When this provider appears in the connection string, a different connection string
         ' replaces the one built from the startup path.
         If LCase(frm_ConexionBD.conexion.ConnectionString).Contains(A.Cadenas.Obtener(13111)) Then 'busca el proveedor en caso de oleDbConnection
-            al = A.Cadenas.Obtener(13130)
+            cadenaConexion = A.Cadenas.Obtener(13130)
         End If
-        Dim oleDbConnection1 As OleDb.OleDbConnection = New OleDb.OleDbConnection(al)
+        Dim oleDbConnection1 As OleDb.OleDbConnection = New OleDb.OleDbConnection(cadenaConexion)
         oleDbConnection1.Open()
 
         Dim sqlDa_Lineas As String = A.Cadenas.Obtener(13356)
@@ -349,12 +349,12 @@ Public Class frmListadosControlHorario
 
 
             '------------------------------
-            t1 = New Thread(AddressOf listado1.CrearListadoHorasTrabajadasXDias)
-            t1.Start()
+            hilo = New Thread(AddressOf listado1.CrearListadoHorasTrabajadasXDias)
+            hilo.Start()
             MostrarEspera(True)
             Dim ejecucionHilo As Boolean = True
             Do
-                ejecucionHilo = t1.IsAlive
+                ejecucionHilo = hilo.IsAlive
                 System.Windows.Forms.Application.DoEvents()
                 If ejecucionHilo = False Then
                     MostrarEspera(False)
