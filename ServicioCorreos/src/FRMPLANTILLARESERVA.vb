@@ -79,18 +79,18 @@ Public Class frmPlantillaReserva
         ' an earlier call.
         Bandera.Image = Nothing
         Bandera.Visible = False
-        Dim s As String = "SELECT Id_bandera, Imagen FROM FNT_Idiomas"
+        Dim consulta As String = "SELECT Id_bandera, Imagen FROM FNT_Idiomas"
         ' A value of -1 means no filter. TIENDA is only filtered when a language id is also set.
         If bd.idCliente > -1 Then
-            s = s & " WHERE Id_idioma = " & bd.idCliente
+            consulta = consulta & " WHERE Id_idioma = " & bd.idCliente
             If bd.tienda > -1 Then
-                s = s & " AND TIENDA = " & bd.tienda
+                consulta = consulta & " AND TIENDA = " & bd.tienda
             End If
         End If
-        Dim c As DataTableReader = bd.ConsultaBD_DataTableReader(s)
-        If (c.Read()) Then
-            If (System.IO.File.Exists(Application.StartupPath & "\Banderas\" & c("Imagen")) = True) Then
-                Bandera.Load(Application.StartupPath & "\Banderas\" & c("Imagen"))
+        Dim lector As DataTableReader = bd.ConsultaBD_DataTableReader(consulta)
+        If (lector.Read()) Then
+            If (System.IO.File.Exists(Application.StartupPath & "\Banderas\" & lector("Imagen")) = True) Then
+                Bandera.Load(Application.StartupPath & "\Banderas\" & lector("Imagen"))
                 Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If

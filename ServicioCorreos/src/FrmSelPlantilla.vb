@@ -97,11 +97,11 @@ Public Class FrmSelPlantilla
                 sql = sql & " And tf_tienda=" & db.tienda
             End If
         End If
-        Dim t As DataTableReader = db.ConsultaBD_DataTableReader(sql)
+        Dim lector As DataTableReader = db.ConsultaBD_DataTableReader(sql)
         ' Only the first matching row is used.
-        If t.Read() Then
-            If IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\Fotos\" & t("tf_foto")) Then
-                Bandera.Load(System.Windows.Forms.Application.StartupPath & "\Fotos\" & t("tf_foto"))
+        If lector.Read() Then
+            If IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\Fotos\" & lector("tf_foto")) Then
+                Bandera.Load(System.Windows.Forms.Application.StartupPath & "\Fotos\" & lector("tf_foto"))
                 Bandera.Visible = Bandera.Image IsNot Nothing
             End If
         End If
@@ -119,17 +119,17 @@ Public Class FrmSelPlantilla
     Public Sub CargarDatos()
 
         Dim sql As String = "SELECT MAX(tf_id) as ID FROM correos_enviados"
-        Dim t As DataTableReader = db.ConsultaBD_DataTableReader(sql)
+        Dim lector As DataTableReader = db.ConsultaBD_DataTableReader(sql)
 
         ' MAX without GROUP BY always returns one row. With no mailings the ID shows empty, and
         ' this block still runs.
-        If t.Read Then
+        If lector.Read Then
 
-            lblID.Text = IIf(IsDBNull(t("ID")), "", t("ID"))
+            lblID.Text = IIf(IsDBNull(lector("ID")), "", lector("ID"))
 
-            lblDisponibles.Text = IIf(IsDBNull(t("tr_disponibles")), "No disponibles", t("tr_disponibles"))
+            lblDisponibles.Text = IIf(IsDBNull(lector("tr_disponibles")), "No disponibles", lector("tr_disponibles"))
 
-            lblEnviados.Text = IIf(IsDBNull(t("tr_enviados")), "No disponibles", t("tr_enviados"))
+            lblEnviados.Text = IIf(IsDBNull(lector("tr_enviados")), "No disponibles", lector("tr_enviados"))
 
             lblID.Visible = True
             lblDisponibles.Visible = True
@@ -141,7 +141,7 @@ Public Class FrmSelPlantilla
 
         End If
 
-        t.Close()
+        lector.Close()
     End Sub
 
     Private Sub dgvPlantillas()
