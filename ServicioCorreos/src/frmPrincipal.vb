@@ -11,7 +11,7 @@ Public Class frmPrincipal
 	Private ColorApp2 As Color
 	Private Pantalla As Redimensionar.Redimensionar
 	Private regcolor As Redimensionar.Colorear
-	Private txt As Utilidades.Utilidades1
+	Private utiles As Utilidades.Utilidades1
 	Private TPV As String = ""
 
     Private Shared m_Instance As frmPrincipal
@@ -23,14 +23,14 @@ Public Class frmPrincipal
 
     Public Sub New(_bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1)
         BD = _bd
-        txt = _ut
+        utiles = _ut
 
         InitializeComponent()
         'Redimensionamos la pantalla
         Dim ajuste As New Redimensionar.Redimensionar
         ' The form is scaled from its design size to the primary screen's working area.
         ajuste.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        regcolor = New Redimensionar.Colorear(BD.conexion, txt.disco_num, txt.proc)
+        regcolor = New Redimensionar.Colorear(BD.conexion, utiles.disco_num, utiles.proc)
         regcolor.ColorearFormulario(Me)
         ' First match wins, so the short "GDA" is tested last and longer names are not shadowed by
         ' it. The match is on the upper-cased connection string. If nothing matches, TPV stays ""
@@ -58,12 +58,12 @@ Public Class frmPrincipal
     Public Sub New()
 
         BD = AbrirConexion()
-        txt = New Utilidades.Utilidades1(BD.conexion, "<CLAVE>", "<PARAMETRO>", "<CADENA_CONEXION_ODBC>", Application.StartupPath)
+        utiles = New Utilidades.Utilidades1(BD.conexion, "<CLAVE>", "<PARAMETRO>", "<CADENA_CONEXION_ODBC>", Application.StartupPath)
         InitializeComponent()
         'Redimensionamos la pantalla
         Dim ajuste As New Redimensionar.Redimensionar
         ajuste.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        regcolor = New Redimensionar.Colorear(BD.conexion, txt.disco_num, txt.proc)
+        regcolor = New Redimensionar.Colorear(BD.conexion, utiles.disco_num, utiles.proc)
         regcolor.ColorearFormulario(Me)
         ' First match wins, so the short "GDA" is tested last. If nothing matches, TPV stays "".
         If UCase(BD.conexion.ConnectionString).Contains("GESCADADEMO") Then
@@ -280,7 +280,7 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub bt_Alta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_Alta.Click, lblAlta.Click
-        Dim alta As New FrmAltaServicio(BD, txt)
+        Dim alta As New FrmAltaServicio(BD, utiles)
         Dim resultado As DialogResult = alta.ShowDialog()
         If resultado = Windows.Forms.DialogResult.OK Then
             ' CargarDatos never clears blnCliente, so it is reset first. Otherwise a client could
@@ -302,34 +302,34 @@ Public Class frmPrincipal
     ''' </summary>
 
     Private Sub btnEnvioPuntual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnvioPuntual.Click, lblEnvioPuntual.Click
-        Dim correo As New FrmEnvioCorreo(BD, txt, "", "")
+        Dim correo As New FrmEnvioCorreo(BD, utiles, "", "")
         correo.Show()
 
     End Sub
 
 	Private Sub btnEstadisticas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEstadisticas.Click, lblEstadisticas.Click
-		Dim estadisticas As New FrmOpcionesEstadisticas(BD, txt)
+		Dim estadisticas As New FrmOpcionesEstadisticas(BD, utiles)
 		estadisticas.Show()
 	End Sub
     Private Sub btnPlantillas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlantillas.Click, lblPlantilas.Click
-        Dim PlantIHor As New frmPlantillas(BD, txt)
+        Dim PlantIHor As New frmPlantillas(BD, utiles)
         PlantIHor.Show()
     End Sub
 
     Private Sub btnPlantillaReservas_Click(sender As Object, e As EventArgs) Handles btnPlantillaReservas.Click, lblPlantillaReservas.Click
-        Dim PlantReserva As New frmPlantillaReserva(BD, txt)
+        Dim PlantReserva As New frmPlantillaReserva(BD, utiles)
         PlantReserva.Show()
     End Sub
 
     Private Sub btnEnvioPromocion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnvioPromocion.Click, lblEnvioPromocion.Click
-        Dim selPlantIhor As New FrmSelPlantilla(BD, txt)
+        Dim selPlantIhor As New FrmSelPlantilla(BD, utiles)
         selPlantIhor.Show()
     End Sub
     Private Sub btnCorreosEnviados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCorreosEnviados.Click, lblCorreosEnviados.Click
-        Dim VerFechas As New FrmFechas(BD, txt)
+        Dim VerFechas As New FrmFechas(BD, utiles)
         ' The statistics screen opens only when the date dialog returns OK.
         If VerFechas.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim estadisticas As New FrmEstadisticas(BD, txt, VerFechas.fechaDesde, VerFechas.fechaHasta)
+            Dim estadisticas As New FrmEstadisticas(BD, utiles, VerFechas.fechaDesde, VerFechas.fechaHasta)
             estadisticas.Show()
         End If
     End Sub
@@ -337,7 +337,7 @@ Public Class frmPrincipal
 
     Private Sub lblGrafico_Click(sender As Object, e As EventArgs) Handles btnGrafico.Click, lblGrafico.Click
 
-        Dim grafico As New FrmGrafico(BD, txt)
+        Dim grafico As New FrmGrafico(BD, utiles)
         grafico.Show()
 
     End Sub
@@ -363,7 +363,7 @@ Public Class frmPrincipal
 
     Private Sub btnEnvioAutomatico_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblConf.Click, btnConf.Click
 
-        Dim frmConf As New frmConfEnvioAuto(BD, txt)
+        Dim frmConf As New frmConfEnvioAuto(BD, utiles)
 
         ' The dialog is modal, and the menu is not reloaded after it closes.
         frmConf.ShowDialog()
