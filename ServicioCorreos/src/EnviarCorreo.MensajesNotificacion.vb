@@ -267,18 +267,18 @@ Partial Public Class EnviarCorreo
             _sendThread.Start()
             Dim c As String = Idioma.S_PQ_E_Mail_Box
             ToggleWaitForm(True)
-            Dim t As Boolean = True
+            Dim hiloVivo As Boolean = True
             ' Polls until the send thread ends. DoEvents keeps the form responsive while this
             ' caller waits, and the wait form is hidden once the thread is no longer alive.
             Do
-                t = _sendThread.IsAlive
+                hiloVivo = _sendThread.IsAlive
                 Application.DoEvents()
-                If t = False Then
+                If hiloVivo = False Then
                     ToggleWaitForm(False)
                 Else
                     If _sendThread.ThreadState = Threading.ThreadState.Stopped Then ToggleWaitForm(False)
                 End If
-            Loop While t
+            Loop While hiloVivo
             ' Shown only after the loop has exited, so the completion notice comes after the send
             ' thread has ended.
             _waitForm = New Utilidades.frmEspera(Idioma.S_PQ_envio_de_email_terminado)
