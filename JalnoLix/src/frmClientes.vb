@@ -132,11 +132,11 @@ Partial Public Class frmClientes
         ' If no row matches, the default store 11 is returned. Only the first row is read.
         Dim valor As Long = 11
         Dim consulta As String = Chr(83) & "E" & Chr(76) & "E" & Chr(67) & Chr(84) & " " & Chr(42) & " " & Chr(70) & Chr(82) & Chr(79) & Chr(77) & Chr(32) & Chr(102) & "a" & Chr(99) & Chr(116) & "o" & "r" & Chr(101) & Chr(115) & " " & Chr(119) & Chr(104) & "e" & Chr(114) & "e" & " " & Chr(99) & "o" & "d" & "i" & "G" & Chr(111) & "_" & Chr(102) & "actor" & Chr(61) & Chr(49) & " " & Chr(65) & Chr(78) & Chr(68) & Chr(32) & Chr(68) & Chr(69) & Chr(70) & "e" & Chr(99) & "t" & Chr(111) & "_" & Chr(102) & "a" & Chr(99) & Chr(116) & Chr(111) & "r" & " " & Chr(61) & " " & Chr(49)
-        Dim tr As OleDbDataReader = bd.ConsultaBD(consulta)
-        If tr.Read() Then
-            valor = CLng(tr.Item("tienda_factor"))
+        Dim lector As OleDbDataReader = bd.ConsultaBD(consulta)
+        If lector.Read() Then
+            valor = CLng(lector.Item("tienda_factor"))
         End If
-        tr.Close()
+        lector.Close()
         Return valor
     End Function
 
@@ -174,16 +174,16 @@ Partial Public Class frmClientes
             End If
         End If
 
-        Dim tr As OleDbDataReader = bd.ConsultaBD(consulta)
-        If tr.Read Then
+        Dim lector As OleDbDataReader = bd.ConsultaBD(consulta)
+        If lector.Read Then
             ' The logo path is relative to the startup folder, and the image is loaded only if
             ' that file exists.
-            If System.IO.File.Exists(Application.StartupPath & Chr(92) & tr.Item(Chr(76) & Chr(111) & Chr(103) & "o")) Then
-                Bandera.Load(Application.StartupPath & Chr(92) & tr.Item(Chr(76) & Chr(111) & Chr(103) & "o"))
+            If System.IO.File.Exists(Application.StartupPath & Chr(92) & lector.Item(Chr(76) & Chr(111) & Chr(103) & "o")) Then
+                Bandera.Load(Application.StartupPath & Chr(92) & lector.Item(Chr(76) & Chr(111) & Chr(103) & "o"))
                 Bandera.Visible = True
             End If
         End If
-        tr.Close()
+        lector.Close()
         On Error GoTo 0
     End Sub
 
