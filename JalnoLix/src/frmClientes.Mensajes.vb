@@ -58,7 +58,7 @@ Partial Public Class frmClientes
                     texto &= traduccion.getTraduccion(47766) & DateTime.Now.ToString(traduccion.getTraduccion(41083)) & traduccion.getTraduccion(8220)
                     texto &= traduccion.getTraduccion(47171) & usuario & traduccion.getTraduccion(8220)
 
-                    Dim n As Integer = conBD.Insert_BD_Local(traduccion.getTraduccion(47791), texto, "")
+                    conBD.Insert_BD_Local(traduccion.getTraduccion(47791), texto, "")
                     conBD.GenerarIncidencia(tablaContacto, traduccion.getTraduccion(8276) & idCliente, "", "", CStr(idTipo), permisos.codigo,
                                             textoAuditoria & idCliente & traduccion.getTraduccion(47848) & lector1.Item(traduccion.getTraduccion(24048)))
                 End If
@@ -108,7 +108,7 @@ Partial Public Class frmClientes
     Private Sub cmdGuardarMensaje_Click(sender As Object, e As EventArgs) Handles cmdGuardarMensaje.Click
         Dim Mensaje As String = traduccion.getTraduccion(47955) & txtMensaje.Text.Replace("'", "''") & traduccion.getTraduccion(8220)
 
-        Dim n As Integer = conBD.Update_BD_Local(traduccion.getTraduccion(10974), Mensaje, traduccion.getTraduccion(47972) & codigo)
+        conBD.Update_BD_Local(traduccion.getTraduccion(10974), Mensaje, traduccion.getTraduccion(47972) & codigo)
 
         cmdGuardarMensaje.Visible = False
         cmdNuevoMensaje.Visible = True
@@ -134,7 +134,7 @@ Partial Public Class frmClientes
 
         Dim Mensaje As String = traduccion.getTraduccion(48006)
 
-        Dim n As Integer = conBD.Update_BD_Local(traduccion.getTraduccion(10974), Mensaje, traduccion.getTraduccion(47972) & codigo)
+        conBD.Update_BD_Local(traduccion.getTraduccion(10974), Mensaje, traduccion.getTraduccion(47972) & codigo)
         cmdMensaje.BackColor = Color.White
         tmrResaltoMensaje.Enabled = False
     End Sub
