@@ -89,7 +89,7 @@ Public Class frmBuscarClientes
 
         adaptador = New OleDbDataAdapter(sSQL, bd.conexion.ConnectionString)
         dsConsultaBD = New DataSet
-        Dim registrosRecuperados As Integer = adaptador.Fill(dsConsultaBD, numeroPrimerRegistro, registrosPorPagina, "vista")
+        adaptador.Fill(dsConsultaBD, numeroPrimerRegistro, registrosPorPagina, "vista")
 
         gridClientes.DataSource = dsConsultaBD.Tables("vista")
 
@@ -115,7 +115,7 @@ Public Class frmBuscarClientes
         ' Fill appends to the existing table, so it is emptied first; the grid stays bound to that
         ' same table and shows the new page.
         dsConsultaBD.Clear()
-        Dim regrecup As Integer = adaptador.Fill(dsConsultaBD, numeroPrimerRegistro, registrosPorPagina, "vista")
+        adaptador.Fill(dsConsultaBD, numeroPrimerRegistro, registrosPorPagina, "vista")
 
     End Sub
     Dim adaptador As OleDbDataAdapter
@@ -129,7 +129,7 @@ Public Class frmBuscarClientes
         numeroPrimerRegistro = numeroPrimerRegistro - registrosPorPagina
         If numeroPrimerRegistro < 0 Then numeroPrimerRegistro = 0
         dsConsultaBD.Clear()
-        Dim regrecup As Integer = adaptador.Fill(dsConsultaBD, numeroPrimerRegistro, registrosPorPagina, "vista")
+        adaptador.Fill(dsConsultaBD, numeroPrimerRegistro, registrosPorPagina, "vista")
 
     End Sub
 

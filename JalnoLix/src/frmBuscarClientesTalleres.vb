@@ -139,7 +139,7 @@ Public Class frmBuscarClientesTalleres
         ' The grid stays bound to this same table, so clearing it and filling it again updates the
         ' grid in place. Without the Clear, the new page would be appended to the old rows.
         dataSet_Productos_Ordenado.Clear()
-        Dim s As Integer = dataAdapter_Productos_Ordenado.Fill(dataSet_Productos_Ordenado, paginacion_oInicio, paginacion_oFin, "TablaListaProductos")
+        dataAdapter_Productos_Ordenado.Fill(dataSet_Productos_Ordenado, paginacion_oInicio, paginacion_oFin, "TablaListaProductos")
 
     End Sub
 
@@ -152,7 +152,7 @@ Public Class frmBuscarClientesTalleres
         End If
 
         dataSet_Productos_Ordenado.Clear()
-        Dim s As Integer = dataAdapter_Productos_Ordenado.Fill(dataSet_Productos_Ordenado, paginacion_oInicio, paginacion_oFin, "TablaListaProductos")
+        dataAdapter_Productos_Ordenado.Fill(dataSet_Productos_Ordenado, paginacion_oInicio, paginacion_oFin, "TablaListaProductos")
     End Sub
 
 

@@ -266,7 +266,7 @@ Partial Public Class frmClientes
             If e.ColumnIndex = gridObservaciones.Columns("Borrar").Index Then
                 Dim Result = MsgBox("¿Seguro que desea borrar la observación del listado?", vbOKCancel, "Borrar observación")
                 If Result = MsgBoxResult.Ok Then
-                    Dim Resultado As Integer = frmppal.Delete_BD_Local("Notas_Clientes", "ID=" & gridObservaciones.CurrentRow.Cells("ID").Value)
+                    frmppal.Delete_BD_Local("Notas_Clientes", "ID=" & gridObservaciones.CurrentRow.Cells("ID").Value)
                     CargarNotasCliente()
                 End If
             End If
@@ -278,7 +278,7 @@ Partial Public Class frmClientes
         If e.RowIndex > -1 Then
             If e.ColumnIndex = gridHistEnvios.Columns("Borrar").Index Then
                 ' Unlike notes, sent documents are removed without a confirmation.
-                Dim Result = frmppal.Delete_BD_Local("Fichero", "ID=" & gridHistEnvios.CurrentRow.Cells("ID").Value)
+                frmppal.Delete_BD_Local("Fichero", "ID=" & gridHistEnvios.CurrentRow.Cells("ID").Value)
                 CargarHistorialEnvios()
 
             ElseIf e.ColumnIndex = gridHistEnvios.Columns("Info").Index Then 'Abrir información del envío (Para)
