@@ -29,7 +29,7 @@ Partial Public Class GenerarListado
         Dim cb As OleDbCommandBuilder = New OleDbCommandBuilder(da)
         ' Passing True makes the generated parameters take the column names.
         da.InsertCommand = cb.GetInsertCommand(True)
-        Dim rowsAffected As Integer = da.Fill(dt)
+        da.Fill(dt)
 
         ' Los abonos se han producido en el periodo con fecha
         sql = "Insert Into TTrabajos
@@ -408,7 +408,7 @@ Partial Public Class GenerarListado
         Comando.Parameters.AddWithValue("@Titulo", TituloListado & "")
         Comando.Parameters.AddWithValue("@Empresa", NombreEmpresa & "")
         Comando.Parameters.AddWithValue("@Usuario", NombreUsuario & "")
-        Dim rowsAffected2 As Integer = Comando.ExecuteNonQuery()
+        Comando.ExecuteNonQuery()
         Finally
             conn.Close()
         End Try

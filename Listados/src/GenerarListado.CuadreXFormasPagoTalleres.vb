@@ -302,7 +302,7 @@ Partial Public Class GenerarListado
         myConsulta.Parameters.AddWithValue("@Total", BaseImponible)
         myConsulta.Parameters.AddWithValue("@Cobrado", difBaseImponible)
         myConsulta.Parameters.AddWithValue("@Redondeo", BaseImponibleMenos)
-        Dim nRowsing As Integer = myConsulta.ExecuteNonQuery
+        myConsulta.ExecuteNonQuery
         Finally
         CONTA3.Close()
         End Try

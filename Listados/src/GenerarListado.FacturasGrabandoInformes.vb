@@ -31,7 +31,7 @@ Partial Public Class GenerarListado
         Dim AdaptadorDB As OleDb.OleDbDataAdapter = New OleDbDataAdapter("", Conexion)
         Dim constructor As OleDbCommandBuilder = New OleDbCommandBuilder(AdaptadorDB)
         AdaptadorDB.InsertCommand = constructor.GetInsertCommand(True) ' Para que se recojan los nombres de campo
-        Dim AdaptadorDB_numRows As Integer = AdaptadorDB.Fill(TablaDatosBD)
+        AdaptadorDB.Fill(TablaDatosBD)
 
         Dim Tabla As String = "tempFacturas"
         Dim TablaCab As String = "tempFacturasCab"

@@ -31,7 +31,7 @@ Partial Public Class GenerarListado
         Dim Cmd As OleDb.OleDbCommandBuilder = New OleDbCommandBuilder(AD)
         AD.InsertCommand = Cmd.GetInsertCommand(True)
 
-        Dim nfilasact As Integer = AD.Fill(metabla)
+        AD.Fill(metabla)
 
         desde = Format(desde, FormatoFecha)
         hasta = Format(hasta, FormatoFecha)

@@ -36,7 +36,7 @@ Partial Public Class GenerarListado
         ' write to must exist in that select or the row assignments fail. The True argument names
         ' parameters after the columns.
         DataAdapter.InsertCommand = cb.GetInsertCommand(True)
-        Dim i As Integer = DataAdapter.Fill(DataSetIvaFactura)
+        DataAdapter.Fill(DataSetIvaFactura)
 
         'Primero añadimos abonos positivos
         sql = _

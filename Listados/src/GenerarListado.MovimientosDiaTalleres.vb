@@ -414,7 +414,7 @@ Partial Public Class GenerarListado
             ' culture.
             cmdRPV.Parameters.AddWithValue("@Desde", desde.ToShortDateString())
             cmdRPV.Parameters.AddWithValue("@Hasta", hasta.ToShortDateString())
-            Dim sqlRPV As Integer = cmdRPV.ExecuteNonQuery()
+            cmdRPV.ExecuteNonQuery()
 
             ' The same connection served the adapter and the header update, so it is closed only
             ' after both.

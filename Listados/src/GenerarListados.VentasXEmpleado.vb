@@ -44,7 +44,7 @@ Partial Public Class GenerarListado
         Dim da As New System.Data.OleDb.OleDbDataAdapter("select * from [" & sNombreTablaListados & "] where id = ''", comercio_conectado)
         Dim com_codes As New System.Data.OleDb.OleDbCommandBuilder(da)
         da.InsertCommand = com_codes.GetInsertCommand(True)
-        Dim n_filas As Integer = da.Fill(dt)
+        da.Fill(dt)
 
         ' Both date bounds are inclusive and are written as #...# literals. FormatFecha must
         ' therefore produce a date form the OLE DB provider parses inside those delimiters.
@@ -513,7 +513,7 @@ Partial Public Class GenerarListado
         ' header fields, the title and the record count.
         sSql = "" & sCampoCabecera1 & "" & sCampoCabecera2 & "" & sCampoCabecera3 & "" & desde.ToShortDateString & "" & hasta.ToShortDateString & "" & total_efectivo & "" & total_tarjeta & "" & total_vales & "" & TituloListado & "" & total_registros & ""
         cmd_ins = New OleDbCommand(sSql, comercio_conectado)
-        Dim filas_insertadas As Integer = cmd_ins.ExecuteNonQuery()
+        cmd_ins.ExecuteNonQuery()
         Finally
         comercio_conectado.Close()
         End Try

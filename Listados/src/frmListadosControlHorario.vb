@@ -280,7 +280,7 @@ Public Class frmListadosControlHorario
         'Creamos el DataTable 
         Dim DataTable_Lineas As DataTable = New DataTable
 
-        Dim tmp_Lineas As Integer = DataAdapter_Lineas.Fill(DataTable_Lineas)
+        DataAdapter_Lineas.Fill(DataTable_Lineas)
 
         Dim DataTableReader As DataTableReader = DataTable_Lineas.CreateDataReader()
 
