@@ -236,7 +236,7 @@ Partial Public Class EnviarCorreo
                         Dim querylog As String = "Servicio Activo: "
                         querylog += "Correos Consumidos: 1. "
 
-                        Dim resultd As Integer = _database.Update_BD_Local("INSERT INTO LOG_EVENTS (INFO)", querylog, "")
+                        _database.Update_BD_Local("INSERT INTO LOG_EVENTS (INFO)", querylog, "")
 
                         'Guardar_registro
                         GuardarRegistroCorreos(_senderName, BccRecipient, MessageSubject, MessageBody, ResultStatus, MailType, -1)

@@ -141,7 +141,7 @@ Partial Public Class EnviarCorreo
         Dim dtr As System.Data.DataTableReader = _database.ConsultaBD_DataTableReader(consulta)
         If dtr.Read Then
             idRemesa = dtr.Item(StringTable2.GetString(213))
-            Dim act As Integer = _database.Update_BD_Local(StringTable2.GetString(224), _
+            _database.Update_BD_Local(StringTable2.GetString(224), _
                                                      StringTable2.GetString(257) & CStr(idRemesa + 1) & _
                                                      StringTable2.GetString(270), StringTable2.GetString(273))
         End If
@@ -166,7 +166,7 @@ Partial Public Class EnviarCorreo
         consulta += StringTable2.GetString(469) & codEmpleado & StringTable2.GetString(270)
 
 
-        Dim tr As Integer = _database.Insert_BD_Local(StringTable2.GetString(494), consulta, "")
+        _database.Insert_BD_Local(StringTable2.GetString(494), consulta, "")
     End Sub
     ''' <summary>
     ''' This is the same record as the shorter overload, plus the question and answer codes.
@@ -184,7 +184,7 @@ Partial Public Class EnviarCorreo
         consulta += StringTable2.GetString(537) & codPregunta & StringTable2.GetString(270)
         consulta += StringTable2.GetString(562) & codRespuesta & StringTable2.GetString(270)
 
-        Dim tr As Integer = _database.Insert_BD_Local(StringTable2.GetString(494), consulta, "")
+        _database.Insert_BD_Local(StringTable2.GetString(494), consulta, "")
     End Sub
 
     ''' <summary>

@@ -138,8 +138,8 @@ Public Class frmPlantillaReserva
             consulta = consulta & "VALUES (" & idioma & ","
             consulta = consulta & "'" & Date.Now.ToShortDateString & ","
 
-            Dim borrados As Integer = bd.Delete_BD_Local("Plantilla", "DES_PLANTILLA = 'Melrevio'")
-            Dim ev As Integer = bd.Insert_BD_Local("Plantilla", consulta, "")
+            bd.Delete_BD_Local("Plantilla", "DES_PLANTILLA = 'Melrevio'")
+            bd.Insert_BD_Local("Plantilla", consulta, "")
 
             lblEnviado.Visible = True
         Else

@@ -170,7 +170,7 @@ Public Class FrmSelPlantilla
                 If boton_borrarpulsado = MsgBoxResult.Yes Then
                     ' Quotes are doubled so the name stays inside the SQL literal. Every template
                     ' with that name is deleted.
-                    Dim num_borrados As Integer = db.Delete_BD_Local("tf_plantilla_email", "tf_nombre_plantilla='" & row.Cells("Nombre").Value.ToString.Replace("'", "''") & "'")
+                    db.Delete_BD_Local("tf_plantilla_email", "tf_nombre_plantilla='" & row.Cells("Nombre").Value.ToString.Replace("'", "''") & "'")
                     dgvPlantillas()
                 End If
             Else

@@ -272,14 +272,14 @@ Public Class frmConfEnvioAuto
         bd.GrabacionBD(StringTable2.GetString(111557))
 
         'Citas
-        Dim cita = bd.GrabacionBD(StringTable2.GetString(111672) & IIf(chkCitas.Checked, StringTable2.GetString(100831), StringTable2.GetString(111537)) & StringTable2.GetString(111542) & cmbCitas.SelectedValue & StringTable2.GetString(111828))
+        bd.GrabacionBD(StringTable2.GetString(111672) & IIf(chkCitas.Checked, StringTable2.GetString(100831), StringTable2.GetString(111537)) & StringTable2.GetString(111542) & cmbCitas.SelectedValue & StringTable2.GetString(111828))
         bd.GrabacionBD(StringTable2.GetString(111831))
         'Bonos
-        Dim bono = bd.GrabacionBD(StringTable2.GetString(111946) & IIf(chkBonos.Checked, StringTable2.GetString(100831), StringTable2.GetString(111537)) & StringTable2.GetString(111542) & cmbBonos.SelectedValue & StringTable2.GetString(111828))
+        bd.GrabacionBD(StringTable2.GetString(111946) & IIf(chkBonos.Checked, StringTable2.GetString(100831), StringTable2.GetString(111537)) & StringTable2.GetString(111542) & cmbBonos.SelectedValue & StringTable2.GetString(111828))
 
         ' The no-remind entry is always rewritten. When the box is unchecked, one dated tomorrow
         ' is added so the prompt returns the next day.
-        Dim noRecordar = bd.GrabacionBD(StringTable2.GetString(112102))
+        bd.GrabacionBD(StringTable2.GetString(112102))
         If chkNoRecordar.Checked = False Then
             ' The date is written in the machine's short-date format, so its layout follows the
             ' Windows regional settings.

@@ -102,7 +102,7 @@ Partial Public Class frmListadoClientesGestion
             Dim sql As String = My.Resources.TipoCuenta4
             Dim tabla As New DataTable
             Dim oData As OleDbDataAdapter = New OleDbDataAdapter(sql, ConexionNueva)
-            Dim filasCargadas As Integer = oData.Fill(tabla)
+            oData.Fill(tabla)
             ' Rows.Add appends, so the query must return three columns in this order (id, text,
             ' extra) for the prompt row to fit.
             Dim row As DataRow = tabla.Rows.Add(-1, My.Resources.IDComboEmailCompletoSeleccionar, "")
@@ -216,7 +216,7 @@ Partial Public Class frmListadoClientesGestion
 
         ' Reset drops the old tables and schema so Fill builds the table fresh from this query.
         Me._clientData.Reset()
-        Dim fc As Integer = sqlAdaptador.Fill(_clientData, My.Resources.sqlTablaMarketing)
+        sqlAdaptador.Fill(_clientData, My.Resources.sqlTablaMarketing)
 
         Me.grid_Clientes.DataSource = _clientData.Tables(My.Resources.sqlTablaMarketing)
         Me.txtCantidad.Text = _clientData.Tables(My.Resources.sqlTablaMarketing).Rows.Count

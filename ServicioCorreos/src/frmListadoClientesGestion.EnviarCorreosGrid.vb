@@ -38,7 +38,7 @@ Partial Public Class frmListadoClientesGestion
                     Dim sentencia As String = ""
                     sentencia = StringTable2.GetString(126942) & (email.Replace("'", "''")) & StringTable2.GetString(270)
                     sentencia += StringTable2.GetString(100074) & System.DateTime.Now.ToShortDateString() & StringTable2.GetString(270)
-                    Dim consulta As Integer = _database.Insert_BD_Local(StringTable2.GetString(127128), sentencia, "")
+                    _database.Insert_BD_Local(StringTable2.GetString(127128), sentencia, "")
 
                     _sentCount += 1
                     txtEnviados.Text = _sentCount

@@ -45,7 +45,7 @@ Partial Public Class frmListadoClientesGestion
         ' Reset drops the old table and its schema, so this Fill does not append to the rows of
         ' the last load.
         Me._clientData.Reset()
-        Dim filled As Integer = adapter.Fill(_clientData, "DataEnviados")
+        adapter.Fill(_clientData, "DataEnviados")
         ' Filtering works on a copy, so the DataSet keeps every fetched row and only the grid
         ' loses the invalid addresses.
         Dim table As DataTable = _clientData.Tables("DataEnviados").Copy

@@ -233,7 +233,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
             Dim dt As New DataTable
             ' Fill loads the whole result into a disconnected table first, so the DELETEs issued
             ' on the same connection inside the loop do not disturb the rows being read.
-            Dim i As Integer = da.Fill(dt)
+            da.Fill(dt)
             Dim dr As DataTableReader = dt.CreateDataReader
             While dr.Read
                 Dim correo As String = IIf(IsDBNull(dr("Email")), "", dr("Email"))
@@ -278,7 +278,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
 
             Dim da As New OleDbDataAdapter(str_sql, conexion)
             Dim dt As New DataTable
-            Dim i As Integer = da.Fill(dt)
+            da.Fill(dt)
             Dim dr As DataTableReader = dt.CreateDataReader
             While dr.Read
 
@@ -352,7 +352,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
 
             Dim da As New OleDbDataAdapter(str_sql, conexion)
             Dim dt As New DataTable
-            Dim i As Integer = da.Fill(dt)
+            da.Fill(dt)
             Dim dr As DataTableReader = dt.CreateDataReader
             While dr.Read
 

@@ -206,7 +206,7 @@ Public Class frmTextoEnvioFacturas
         ' the insert below replaces it.
         bd.Delete_BD_Local("textoPdf", " Tipo='" & _imagen_in & "'")
 
-        Dim n As Integer = bd.GrabacionBD(cadena)
+        bd.GrabacionBD(cadena)
 
 
         Dim msg As MsgBoxResult = MsgBox("base de datos actualizada correctamente")
