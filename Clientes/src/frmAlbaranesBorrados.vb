@@ -158,7 +158,7 @@ Public Class frmAlbaranesBorrados
                 insercionAlbaran = insercionAlbaran & ", num_factura='" & consulta.Item("num_factura") & "'"
                 insercionAlbaran = insercionAlbaran & ", coste='" & consulta.Item("coste") & "'"
 
-                Dim idinsertado As Integer = BD.Insert_BD_Local("albaranes", insercionAlbaran, "")
+                BD.Insert_BD_Local("albaranes", insercionAlbaran, "")
 
             Loop
 
@@ -233,7 +233,7 @@ Public Class frmAlbaranesBorrados
                     Dim fecha As String = gridRegistros.Rows(fila).Cells("fecha_albaran").Value.ToString
                     If GuardarAlbaran("menu.albaranes", BD, numalbaran, numcontador, fecha) Then
                         If GuardarPedido("menu.albaranes", BD, numalbaran, numcontador, fecha) Then
-                            Dim resupdate As Integer = BD.Update_BD_Local("ALBARANES_BORRADOS", "num_albaran='" & numalbaran & "'", "calvidor.num_albaran=" & numcontador)
+                            BD.Update_BD_Local("ALBARANES_BORRADOS", "num_albaran='" & numalbaran & "'", "calvidor.num_albaran=" & numcontador)
 
                             MsgBox("Albarán recuperado")
                             ' Reloading drops the restored note, since existeAlbaran now finds it.
