@@ -299,9 +299,9 @@ Partial Public Class frmClientes
                 ' Without an IDEmail there is nothing to look up, so a fixed message is shown.
                 If Not IsDBNull(gridHistEnvios.Rows(e.RowIndex).Cells("IDEmail").Value) Then
                     Dim infoHistEnvios As String = BDRemota_LeerCampoFich(gridHistEnvios.Rows(e.RowIndex).Cells("IDEmail").Value)
-                    Dim Resp As MsgBoxResult = MsgBox(infoHistEnvios, MsgBoxStyle.Information, "Documento enviado a:")
+                    MsgBox(infoHistEnvios, MsgBoxStyle.Information, "Documento enviado a:")
                 Else
-                    Dim Resp As MsgBoxResult = MsgBox("No se ha encontrado información de la comunicación enviada", MsgBoxStyle.Information, "Documento enviado a:")
+                    MsgBox("No se ha encontrado información de la comunicación enviada", MsgBoxStyle.Information, "Documento enviado a:")
                 End If
 
             End If

@@ -50,17 +50,17 @@ Public Class frmEnviarEmail
                 If txtMensajeCorreo.Text.Length > 0 Then
                     EnviarEmail = True
                 Else
-                    Dim result = MsgBox("El mensaje esta vacío.", MsgBoxStyle.Information, "Enviar Correo")
+                    MsgBox("El mensaje esta vacío.", MsgBoxStyle.Information, "Enviar Correo")
                     txtMensajeCorreo.Focus()
                 End If
             Else
-                Dim result = MsgBox("El Asunto esta vacío.", MsgBoxStyle.Information, "Enviar Correo")
+                MsgBox("El Asunto esta vacío.", MsgBoxStyle.Information, "Enviar Correo")
                 txtAsunto.Focus()
 
             End If
 
         Else
-            Dim result = MsgBox("No se ha definido ninguna dirección de Email.", MsgBoxStyle.Information, "Enviar Correo")
+            MsgBox("No se ha definido ninguna dirección de Email.", MsgBoxStyle.Information, "Enviar Correo")
             txtDirEnvio.Focus()
 
         End If

@@ -141,7 +141,7 @@ Public Class frmHistoricoConsumo
                 correo.GuardarHistoricoEnvios(idCliente, "", correoCliente, "Envio de Facturas desde el panel pequeiro = " & codVenta, -1)
             End If
         Else
-            Dim R = MsgBox("No se ha encontrado el correo del cliente", MsgBoxStyle.Information, "Correo desconocido")
+            MsgBox("No se ha encontrado el correo del cliente", MsgBoxStyle.Information, "Correo desconocido")
         End If
 
     End Sub
