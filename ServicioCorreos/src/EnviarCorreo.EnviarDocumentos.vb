@@ -455,7 +455,7 @@ Partial Public Class EnviarCorreo
                 If envioPersonalizado.Enviar Then
                 Else
                     Dim CadAviso As String = m48
-                    Dim Ans As MsgBoxResult = MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
+                    MsgBox(CadAviso, MsgBoxStyle.Information, Warning)
                 End If
 
             End If

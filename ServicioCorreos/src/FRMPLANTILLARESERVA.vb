@@ -143,7 +143,7 @@ Public Class frmPlantillaReserva
 
             lblEnviado.Visible = True
         Else
-            Dim rs As MsgBoxResult = MsgBox("Debe de rellenar tanto el cuerpo como el pie de reserva", MsgBoxStyle.Information, "ATENCION")
+            MsgBox("Debe de rellenar tanto el cuerpo como el pie de reserva", MsgBoxStyle.Information, "ATENCION")
         End If
     End Sub
 

@@ -133,7 +133,7 @@ Public Class FrmEnvioCorreo
         End If
 
         If _CorreoValido = False Then
-            Dim msg As MsgBoxResult = MsgBox(StringTable2.GetString(112965), MsgBoxStyle.Information, StringTable2.GetString(86691))
+            MsgBox(StringTable2.GetString(112965), MsgBoxStyle.Information, StringTable2.GetString(86691))
         End If
         Return _CorreoValido
     End Function

@@ -43,7 +43,7 @@ Public Class frmActualizarCorreo
     Private Sub cmdGuardar_Click(sender As Object, e As EventArgs) Handles cmdGuardar.Click
         ' Whitespace-only input is rejected and the dialog stays open.
         If txtEmail.Text.Trim = "" Then
-            Dim openForm As DialogResult = MessageBox.Show("Debes teclear el nuevo correo!", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Debes teclear el nuevo correo!", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         correoNuevo = txtEmail.Text.Trim

@@ -86,7 +86,7 @@ Partial Public Class frmListadoClientesGestion
         Try
             conexion.Open()
         Catch ex As Exception
-            Dim options As MsgBoxResult = MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
+            MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
             bResult = False
         End Try
 

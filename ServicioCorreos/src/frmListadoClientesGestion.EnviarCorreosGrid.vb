@@ -266,7 +266,7 @@ Partial Public Class frmListadoClientesGestion
             DataGridView.DataSource = BindingSource.DataSource
             Return BindingSource.Count
         Catch ex As Exception
-            Dim r As MsgBoxResult = MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical)
+            MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical)
         End Try
 
         Return 0

@@ -93,7 +93,7 @@ Partial Public Class frmListadoClientesGestion
         ' Potenciales
         Me.ExportarCorreosPorTipo(Me.Connection, "Potenciales", System.IO.Path.Combine(startupPath, "Clientes\" & "Potenciales.txt"))
 
-        Dim result As DialogResult = MessageBox.Show("Archivos de correos copiados en la siguiente dirección: " & startupPath)
+        MessageBox.Show("Archivos de correos copiados en la siguiente dirección: " & startupPath)
     End Sub
 
     Public Sub ExportarCorreosPorTipo(ByVal con As System.Data.OleDb.OleDbConnection, ByVal tipo As String, ByVal rutaArchivo As String)

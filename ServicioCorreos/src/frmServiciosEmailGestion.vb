@@ -428,7 +428,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
         Try
             conexion.Open()
         Catch ex As Exception
-            Dim resp As MsgBoxResult = MsgBox(ex.ToString)
+            MsgBox(ex.ToString)
             ok = False
 
         End Try
@@ -461,7 +461,7 @@ FROM (PROGRAMAS INNER JOIN CLIENTE_NEW ON PROGRAMAS.ID_PROGRAMA = CLIENTE_NEW.PR
         Try
             conexion.Open()
         Catch ex As Exception
-            Dim resp As MsgBoxResult = MsgBox(ex.ToString)
+            MsgBox(ex.ToString)
             ok = False
 
         End Try

@@ -209,7 +209,7 @@ Public Class frmTextoEnvioFacturas
         bd.GrabacionBD(cadena)
 
 
-        Dim msg As MsgBoxResult = MsgBox("base de datos actualizada correctamente")
+        MsgBox("base de datos actualizada correctamente")
     End Sub
 
     ''' <summary>
