@@ -319,12 +319,12 @@ Public Class frmListadosControlHorario
         ' cbAnyo stays empty when cargarAnyos finds no rows. This check stops the report before
         ' CInt(cbAnyo.Text) is reached.
         If cbAnyo.SelectedIndex() = -1 Then
-            Dim resultado = MsgBox(A.Cadenas.Obtener(15983), vbInformation, A.Cadenas.Obtener(16030))
+            MsgBox(A.Cadenas.Obtener(15983), vbInformation, A.Cadenas.Obtener(16030))
             Return
         End If
 
         If cbMeses.SelectedIndex() = -1 Then
-            Dim resultado = MsgBox(A.Cadenas.Obtener(16079), vbInformation, A.Cadenas.Obtener(16030))
+            MsgBox(A.Cadenas.Obtener(16079), vbInformation, A.Cadenas.Obtener(16030))
             Return
         End If
 
