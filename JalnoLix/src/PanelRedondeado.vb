@@ -47,23 +47,19 @@ Public Class PanelRedondeado
     ''' The corner square has side s, so s is the arc's diameter. Edge 50 gives a radius of 25.
     ''' </summary>
     Private Function GetArcRectTopLeft(ByVal s As Integer) As Rectangle
-        Dim baseRect As New Rectangle(0, 0, s, s)
-        Return baseRect
+        Return New Rectangle(0, 0, s, s)
     End Function
     Private Function GetArcRectTopRight(ByVal s As Integer) As Rectangle
 
-        Dim baseRect As New Rectangle(Width - s, 0, s, s)
-        Return baseRect
+        Return New Rectangle(Width - s, 0, s, s)
     End Function
     Private Function GetArcRectBottomRight(ByVal s As Integer) As Rectangle
 
-        Dim baseRect As New Rectangle(Width - s, Height - s, s, s)
-        Return baseRect
+        Return New Rectangle(Width - s, Height - s, s, s)
     End Function
     Private Function GetArcRectBottomLeft(ByVal s As Integer) As Rectangle
 
-        Dim baseRect As New Rectangle(0, Height - s, s, s)
-        Return baseRect
+        Return New Rectangle(0, Height - s, s, s)
     End Function
     Private Sub OnBeforePaint(ByVal e As PaintEventArgs)
 
