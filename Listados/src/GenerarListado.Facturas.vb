@@ -160,15 +160,15 @@ Partial Public Class GenerarListado
                         End If
 
                         ' A missing PorcentajeGasto on the line is passed as 0.
-                        Dim GF As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
+                        Dim gastoFinanciero As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
 
                         DatoLinea2.Texto3 = "Gasto financiero plugin " & NumeroADosDecimales(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22"))) & " %"
 
                         ' The finance cost row has no base. The whole amount goes into both tax
                         ' and total, so Numerico2 + Numerico3 = Numerico4 still holds.
                         DatoLinea2.Numerico2 = 0
-                        DatoLinea2.Numerico3 = GF
-                        DatoLinea2.Numerico4 = GF
+                        DatoLinea2.Numerico3 = gastoFinanciero
+                        DatoLinea2.Numerico4 = gastoFinanciero
                         DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                         DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                         DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
@@ -298,13 +298,13 @@ Partial Public Class GenerarListado
                                 numero -= odt_DataTableReaderInterno("Numerico6")
                             End If
 
-                            Dim GF As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
+                            Dim gastoFinanciero As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
 
                             DatoLinea2.Texto3 = "Gasto financiero plugin " & NumeroADosDecimales(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22"))) & " %"
 
                             DatoLinea2.Numerico2 = 0
-                            DatoLinea2.Numerico3 = GF
-                            DatoLinea2.Numerico4 = GF
+                            DatoLinea2.Numerico3 = gastoFinanciero
+                            DatoLinea2.Numerico4 = gastoFinanciero
                             DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                             DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                             DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
@@ -439,13 +439,13 @@ Partial Public Class GenerarListado
                                 numero -= odt_DataTableReaderInterno("Numerico6")
                             End If
 
-                            Dim GF As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
+                            Dim gastoFinanciero As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
 
                             DatoLinea2.Texto3 = "Gasto financiero plugin " & NumeroADosDecimales(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22"))) & " %"
 
                             DatoLinea2.Numerico2 = 0
-                            DatoLinea2.Numerico3 = GF
-                            DatoLinea2.Numerico4 = GF
+                            DatoLinea2.Numerico3 = gastoFinanciero
+                            DatoLinea2.Numerico4 = gastoFinanciero
                             DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                             DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                             DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
@@ -565,13 +565,13 @@ Partial Public Class GenerarListado
                                 numero -= odt_DataTableReaderInterno("Numerico6")
                             End If
 
-                            Dim GF As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
+                            Dim gastoFinanciero As Double = devolverCantidadGastoFinanciero(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22")), numero)
 
                             DatoLinea2.Texto3 = "Gasto financiero plugin " & NumeroADosDecimales(IIf(IsDBNull(odt_DataTableReaderInterno("Numerico22")), 0, odt_DataTableReaderInterno("Numerico22"))) & " %"
 
                             DatoLinea2.Numerico2 = 0
-                            DatoLinea2.Numerico3 = GF
-                            DatoLinea2.Numerico4 = GF
+                            DatoLinea2.Numerico3 = gastoFinanciero
+                            DatoLinea2.Numerico4 = gastoFinanciero
                             DatoLinea2.Texto5 = IIf(IsDBNull(odt_DataTableReader("Texto5")), "", odt_DataTableReader("Texto5"))
                             DatoLinea2.Numerico20 = odt_DataTableReader("Numerico20")
                             DatoLinea2.Numerico21 = odt_DataTableReader("Numerico21")
