@@ -7,7 +7,7 @@ Partial Public Class frmFiltro
     Friend StoredValue As String
     Private Resizer As Redimensionar.Redimensionar
 
-    Private oColor1 As Redimensionar.Colorear
+    Private coloreador As Redimensionar.Colorear
     Private Utilities As Utilidades.Utilidades1
     Private Connection As ConexionBD.ConexionBD
     Private DatabaseType As String = "1" 'Establecer numeros españoles, decimales = , miles = .
@@ -42,8 +42,8 @@ Partial Public Class frmFiltro
         ' screen's working area.
         oRedimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         ' Colouring needs Connection and Utilities, so they are assigned before this point.
-        oColor1 = New Redimensionar.Colorear(Connection.conexion, Utilities.disco_num, Utilities.proc)
-        oColor1.ColorearFormulario(Me)
+        coloreador = New Redimensionar.Colorear(Connection.conexion, Utilities.disco_num, Utilities.proc)
+        coloreador.ColorearFormulario(Me)
 
         ' The match ignores case but needs the trailing semicolon after the database name.
         If UCase(Connection.conexion.ConnectionString).Contains("DATABASE=DRARIVAN;") Then
@@ -68,8 +68,8 @@ Partial Public Class frmFiltro
         'Abrir Redimensionar.Cambiar estos dos parametros.
         Dim oRedimensionar As New Redimensionar.Redimensionar
         oRedimensionar.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        oColor1 = New Redimensionar.Colorear(Connection.conexion, Utilities.disco_num, Utilities.proc)
-        oColor1.ColorearFormulario(Me)
+        coloreador = New Redimensionar.Colorear(Connection.conexion, Utilities.disco_num, Utilities.proc)
+        coloreador.ColorearFormulario(Me)
 
         If UCase(Connection.conexion.ConnectionString).Contains("DATABASE=DRARIVAN;") Then
             DatabaseType = "2" 'Establecer numeros INGLESES, decimales = . , miles = ,
@@ -250,7 +250,7 @@ SinBandera:
     Private Sub Text_GotFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCP.GotFocus, txtConsumo.GotFocus, txtVisitas.GotFocus
 
         ' eventSender is Object, so BackColor is set through late binding.
-        eventSender.BackColor = oColor1.ObtenerColor_Foco
+        eventSender.BackColor = coloreador.ObtenerColor_Foco
 
     End Sub
 
@@ -271,7 +271,7 @@ SinBandera:
 
     Private Sub Text_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCP.LostFocus, txtConsumo.LostFocus, txtVisitas.LostFocus
 
-        eventSender.BackColor = oColor1.ObtenercolorTextBox
+        eventSender.BackColor = coloreador.ObtenercolorTextBox
 
     End Sub
 

@@ -95,11 +95,11 @@ Partial Public Class frmListadoClientesGestion
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
 
-        Dim caumento As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Scales the form from its designed Width and Height to the primary screen's working area.
         ' This must run after InitializeComponent, so Me.Width and Me.Height are still the
         ' designer values.
-        caumento.CambiarTamaño(Me, Me.Width, Me.Height,
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height,
           Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
 
