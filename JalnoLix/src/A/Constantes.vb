@@ -158,14 +158,13 @@ Module Constantes
     ''' exception.
     ''' </summary>
     Public Function conectarBD(ByRef bd As OleDb.OleDbConnection) As Boolean
-        Dim dataAdapter As OleDb.OleDbDataAdapter = Nothing
         Dim sConectarBD As String = CadenasCifradas.Descifrar(105932)
         bd = New OleDb.OleDbConnection(sConectarBD)
         Dim exito As Boolean = True
         Try
             bd.Open()
         Catch ex As Exception
-            Dim resp = MsgBox(ex.ToString)
+            MsgBox(ex.ToString)
             exito = False
         End Try
         Return exito
