@@ -17,7 +17,7 @@ Partial Public Class frmtalleres
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1, ByVal _empAcceso As PermisosEmpleado.PermisosEmpleado)
         cnn = _bd : _con = _bd : BaseDatos = _bd : conBD = _bd : Conexion_BD = _bd : _Conexion = _bd : conexion = _bd : sqlBD = _bd
-        u = _ut : u1 = _ut : bd = _ut : usuario = _ut : G_Utilidades = _ut : _Utilidades = _ut : disco = _ut : Utilidades = _ut
+        u = _ut : u1 = _ut : utiles = _ut : usuario = _ut : G_Utilidades = _ut : _Utilidades = _ut : disco = _ut : Utilidades = _ut
         PermisosEmpleado = _empAcceso : permisos = _empAcceso
         cadena_conexion = _bd.conexion.ConnectionString
         InitializeComponent()

@@ -9,7 +9,7 @@ Partial Public Class frmtalleres
 
   Private permisos As PermisosEmpleado.PermisosEmpleado
   Private bloquearMenu As Boolean
-  Private bd As Utilidades1
+  Private utiles As Utilidades1
   Private BaseDatos As ConexionBD.ConexionBD
 
 #Region "METODOS PRIVADOS"
@@ -54,7 +54,7 @@ Partial Public Class frmtalleres
         tipoVenta = "A"
     End Select
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
 
 
@@ -92,7 +92,7 @@ Partial Public Class frmtalleres
 
   Private Sub cmdAbonosTalleres_Click(sender As Object, e As EventArgs) Handles cmdAbonos.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
 
         Me.listado = New GenerarListado(Me.BaseDatos)
@@ -124,11 +124,11 @@ Partial Public Class frmtalleres
 
   Private Sub cmdBeneficiosAgrupados_Click(sender As Object, e As EventArgs) Handles cmdBeneficiosXProductos.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
         ' The product filter is asked for only after the date range is accepted. Cancelling
         ' either dialog skips the report.
-        Dim msg2 As New frmFiltroProductos(Me.BaseDatos, bd)
+        Dim msg2 As New frmFiltroProductos(Me.BaseDatos, utiles)
         If msg2.ShowDialog = DialogResult.OK Then
           Me.listado = New GenerarListado(Me.BaseDatos)
 
@@ -163,7 +163,7 @@ Partial Public Class frmtalleres
 
   Private Sub cmdProductosNoVendidos_Click(sender As Object, e As EventArgs) Handles cmdProductosNoVendidos.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
 
         Me.listado = New GenerarListado(Me.BaseDatos)
@@ -200,15 +200,15 @@ Partial Public Class frmtalleres
 
   Private Sub cmdHistoricoClientes_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXCliente.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim Msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim Msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If Msg.ShowDialog = DialogResult.OK Then
         ' Stays -1 when "all customers" is chosen or the customer search is cancelled. In both
         ' cases the report still runs with -1.
         Dim codCli As Long = -1
-        Dim msg2 As New frmHistoricoClientes(Me.BaseDatos, bd)
+        Dim msg2 As New frmHistoricoClientes(Me.BaseDatos, utiles)
         If msg2.ShowDialog = DialogResult.OK Then
           If msg2.todos = False Then
-            Dim msg3 As New Clientes.frmBuscarClientes(Me.BaseDatos, bd)
+            Dim msg3 As New Clientes.frmBuscarClientes(Me.BaseDatos, utiles)
             If msg3.ShowDialog = DialogResult.OK Then
               codCli = msg3.codigoSeleccionado
             End If
@@ -244,7 +244,7 @@ Partial Public Class frmtalleres
 
   Private Sub cmdDiarioMovimientos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCajaDiariaGeneral.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim Msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim Msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If Msg.ShowDialog = DialogResult.OK Then
 
 
@@ -280,7 +280,7 @@ Partial Public Class frmtalleres
 
       ' Only the numeric argument differs from the invoice reprint below, which passes 3 instead
       ' of 4.
-      Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, bd, 4, bd.disco_num & bd.proc)
+      Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, utiles, 4, utiles.disco_num & utiles.proc)
       msg.Show()
 
     End If
@@ -288,7 +288,7 @@ Partial Public Class frmtalleres
 
   Private Sub cmdReimpresionFacturas_Click(sender As Object, e As EventArgs) Handles cmdReimpresionFacturas.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, bd, 3, bd.disco_num & bd.proc)
+      Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, utiles, 3, utiles.disco_num & utiles.proc)
       msg.Show()
     End If
   End Sub
@@ -301,7 +301,7 @@ Partial Public Class frmtalleres
 
   Private Sub cmdVentasXFamilia_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXEmpleado.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, False, False)
+      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
       If msg.ShowDialog = DialogResult.OK Then
         Me.listado = New GenerarListado(Me.BaseDatos)
 
@@ -341,7 +341,7 @@ Partial Public Class frmtalleres
     If pComprobarPermisos(sender.Tag) Then
       ' The sixth argument is True here, unlike the other reports. The terminal chosen in the
       ' dialog is then passed to the report as Terminal.
-      Dim msg As New frmFechas(BaseDatos, bd, sender.Text, False, bloquearMenu, True, False)
+      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, True, False)
       If msg.ShowDialog = DialogResult.OK Then
         Me.listado = New GenerarListado(Me.BaseDatos)
 
