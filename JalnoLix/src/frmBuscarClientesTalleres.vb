@@ -325,8 +325,7 @@ Public Class frmBuscarClientesTalleres
             ' Tamaño mínimo de cadena: 2
             Buscar()
         Else
-            Dim res As MsgBoxResult
-            res = MsgBox("Debe introducir alguna característica para buscar", MsgBoxStyle.Information, "Información")
+            MsgBox("Debe introducir alguna característica para buscar", MsgBoxStyle.Information, "Información")
             txtNombre.Focus()
         End If
 
