@@ -205,8 +205,7 @@ Partial Public Class EnviarCorreo
 
         ' Every False result shows a modal box to the user, so this must run on the UI thread.
         If _cadenasalida = False Then
-            Dim msgresult As MsgBoxResult
-            msgresult = MsgBox("No existe cadena con el formato correcto", vbInformation, "Envio de email")
+            MsgBox("No existe cadena con el formato correcto", vbInformation, "Envio de email")
         End If
 
         Return _cadenasalida
