@@ -26,8 +26,8 @@ Partial Public Class frmtalleres
         Dim restriccion As New PermisosEmpleado.Permisos(715, Me.Name, nombreBoton)
         ' Whether an entry matches depends on how Permisos compares its instances.
         If permisos.ListaRestricciones.Contains(restriccion) Then
-          Dim msg As New Avisos.frmPermisoDenegado(bloquearMenu)
-          msg.ShowDialog()
+          Dim aviso As New Avisos.frmPermisoDenegado(bloquearMenu)
+          aviso.ShowDialog()
           permitir = False
         End If
       End If
@@ -54,14 +54,14 @@ Partial Public Class frmtalleres
         tipoVenta = "A"
     End Select
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
 
 
         ' The report fields are set before Start so the worker thread reads the chosen range.
         Me.listado = New GenerarListado(Me.BaseDatos)
-        Me.listado.desde = msg.desde
-        Me.listado.hasta = msg.hasta
+        Me.listado.desde = fechas.desde
+        Me.listado.hasta = fechas.hasta
         Me.listado.tipoVenta = tipoVenta
 
         Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoFacturasXEstadoPago)
@@ -92,12 +92,12 @@ Partial Public Class frmtalleres
 
   Private Sub cmdAbonosTalleres_Click(sender As Object, e As EventArgs) Handles cmdAbonos.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
 
         Me.listado = New GenerarListado(Me.BaseDatos)
-        Me.listado.desde = msg.desde
-        Me.listado.hasta = msg.hasta
+        Me.listado.desde = fechas.desde
+        Me.listado.hasta = fechas.hasta
 
         Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoAbonosTalleres)
         Me.hilo.Start()
@@ -124,8 +124,8 @@ Partial Public Class frmtalleres
 
   Private Sub cmdBeneficiosAgrupados_Click(sender As Object, e As EventArgs) Handles cmdBeneficiosXProductos.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
         ' The product filter is asked for only after the date range is accepted. Cancelling
         ' either dialog skips the report.
         Dim msg2 As New frmFiltroProductos(Me.BaseDatos, utiles)
@@ -134,8 +134,8 @@ Partial Public Class frmtalleres
 
           Me.listado.codFiltroProveedor = msg2.codProveedor
           Me.listado.codFiltroSeccion = msg2.codSeccion
-          Me.listado.desde = msg.desde
-          Me.listado.hasta = msg.hasta
+          Me.listado.desde = fechas.desde
+          Me.listado.hasta = fechas.hasta
 
           Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoBeneficiosXProductos)
           Me.hilo.Start()
@@ -163,12 +163,12 @@ Partial Public Class frmtalleres
 
   Private Sub cmdProductosNoVendidos_Click(sender As Object, e As EventArgs) Handles cmdProductosNoVendidos.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
 
         Me.listado = New GenerarListado(Me.BaseDatos)
-        Me.listado.desde = msg.desde
-        Me.listado.hasta = msg.hasta
+        Me.listado.desde = fechas.desde
+        Me.listado.hasta = fechas.hasta
 
         Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoProductosNoVendidos)
         Me.hilo.Start()
@@ -200,8 +200,8 @@ Partial Public Class frmtalleres
 
   Private Sub cmdHistoricoClientes_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXCliente.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim Msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If Msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
         ' Stays -1 when "all customers" is chosen or the customer search is cancelled. In both
         ' cases the report still runs with -1.
         Dim codCli As Long = -1
@@ -214,8 +214,8 @@ Partial Public Class frmtalleres
             End If
           End If
           Me.listado = New GenerarListado(Me.BaseDatos)
-          Me.listado.desde = Msg.desde
-          Me.listado.hasta = Msg.hasta
+          Me.listado.desde = fechas.desde
+          Me.listado.hasta = fechas.hasta
           Me.listado.codCliente = codCli
 
           Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoHistoricoClientes)
@@ -244,13 +244,13 @@ Partial Public Class frmtalleres
 
   Private Sub cmdDiarioMovimientos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCajaDiariaGeneral.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim Msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If Msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
 
 
         Me.listado = New GenerarListado(Me.BaseDatos)
-        Me.listado.desde = Msg.desde
-        Me.listado.hasta = Msg.hasta
+        Me.listado.desde = fechas.desde
+        Me.listado.hasta = fechas.hasta
 
         Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoMovimientosDiaTalleres)
         Me.hilo.Start()
@@ -280,16 +280,16 @@ Partial Public Class frmtalleres
 
       ' Only the numeric argument differs from the invoice reprint below, which passes 3 instead
       ' of 4.
-      Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, utiles, 4, utiles.disco_num & utiles.proc)
-      msg.Show()
+      Dim reimpresion As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, utiles, 4, utiles.disco_num & utiles.proc)
+      reimpresion.Show()
 
     End If
   End Sub
 
   Private Sub cmdReimpresionFacturas_Click(sender As Object, e As EventArgs) Handles cmdReimpresionFacturas.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, utiles, 3, utiles.disco_num & utiles.proc)
-      msg.Show()
+      Dim reimpresion As ImpresionVentas.frmReimpresion = ImpresionVentas.frmReimpresion.Instance(BaseDatos, utiles, 3, utiles.disco_num & utiles.proc)
+      reimpresion.Show()
     End If
   End Sub
 
@@ -301,12 +301,12 @@ Partial Public Class frmtalleres
 
   Private Sub cmdVentasXFamilia_Click(sender As Object, e As EventArgs) Handles cmdHistVentasXEmpleado.Click
     If pComprobarPermisos(sender.Tag) Then
-      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
-      If msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, False, False)
+      If fechas.ShowDialog = DialogResult.OK Then
         Me.listado = New GenerarListado(Me.BaseDatos)
 
-        Me.listado.desde = msg.desde
-        Me.listado.hasta = msg.hasta
+        Me.listado.desde = fechas.desde
+        Me.listado.hasta = fechas.hasta
         ' The title comes from the sales-per-employee button's text, not from the sender.
         Me.listado.TituloListado = Me.cmdHistVentasXEmpleado.Text
 
@@ -341,13 +341,13 @@ Partial Public Class frmtalleres
     If pComprobarPermisos(sender.Tag) Then
       ' The sixth argument is True here, unlike the other reports. The terminal chosen in the
       ' dialog is then passed to the report as Terminal.
-      Dim msg As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, True, False)
-      If msg.ShowDialog = DialogResult.OK Then
+      Dim fechas As New frmFechas(BaseDatos, utiles, sender.Text, False, bloquearMenu, True, False)
+      If fechas.ShowDialog = DialogResult.OK Then
         Me.listado = New GenerarListado(Me.BaseDatos)
 
-        Me.listado.desde = msg.desde
-        Me.listado.hasta = msg.hasta
-        Me.listado.Terminal = msg.NetboxSeleccionado
+        Me.listado.desde = fechas.desde
+        Me.listado.hasta = fechas.hasta
+        Me.listado.Terminal = fechas.NetboxSeleccionado
 
         Me.hilo = New System.Threading.Thread(AddressOf Me.listado.CrearListadoCuadreXFormasPagoTalleres)
         Me.hilo.Start()
