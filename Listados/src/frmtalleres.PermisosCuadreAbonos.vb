@@ -128,12 +128,12 @@ Partial Public Class frmtalleres
       If fechas.ShowDialog = DialogResult.OK Then
         ' The product filter is asked for only after the date range is accepted. Cancelling
         ' either dialog skips the report.
-        Dim msg2 As New frmFiltroProductos(Me.BaseDatos, utiles)
-        If msg2.ShowDialog = DialogResult.OK Then
+        Dim filtro As New frmFiltroProductos(Me.BaseDatos, utiles)
+        If filtro.ShowDialog = DialogResult.OK Then
           Me.listado = New GenerarListado(Me.BaseDatos)
 
-          Me.listado.codFiltroProveedor = msg2.codProveedor
-          Me.listado.codFiltroSeccion = msg2.codSeccion
+          Me.listado.codFiltroProveedor = filtro.codProveedor
+          Me.listado.codFiltroSeccion = filtro.codSeccion
           Me.listado.desde = fechas.desde
           Me.listado.hasta = fechas.hasta
 
@@ -188,10 +188,10 @@ Partial Public Class frmtalleres
         Loop While enProceso = True
 
         'como el listado está como gráfico lo abrimos en un formulario
-        Dim msg2 As New frmGrafico_Nube
-        msg2.tabla = Me.listado.listaResultado
-        msg2.ReportViewer1.LocalReport.ReportEmbeddedResource = "Listados.informePRODUCTOSNOVENDIDOS.rdlc"
-        msg2.Show()
+        Dim informe As New frmGrafico_Nube
+        informe.tabla = Me.listado.listaResultado
+        informe.ReportViewer1.LocalReport.ReportEmbeddedResource = "Listados.informePRODUCTOSNOVENDIDOS.rdlc"
+        informe.Show()
 
       End If
     End If
@@ -205,12 +205,12 @@ Partial Public Class frmtalleres
         ' Stays -1 when "all customers" is chosen or the customer search is cancelled. In both
         ' cases the report still runs with -1.
         Dim codCli As Long = -1
-        Dim msg2 As New frmHistoricoClientes(Me.BaseDatos, utiles)
-        If msg2.ShowDialog = DialogResult.OK Then
-          If msg2.todos = False Then
-            Dim msg3 As New Clientes.frmBuscarClientes(Me.BaseDatos, utiles)
-            If msg3.ShowDialog = DialogResult.OK Then
-              codCli = msg3.codigoSeleccionado
+        Dim historico As New frmHistoricoClientes(Me.BaseDatos, utiles)
+        If historico.ShowDialog = DialogResult.OK Then
+          If historico.todos = False Then
+            Dim buscador As New Clientes.frmBuscarClientes(Me.BaseDatos, utiles)
+            If buscador.ShowDialog = DialogResult.OK Then
+              codCli = buscador.codigoSeleccionado
             End If
           End If
           Me.listado = New GenerarListado(Me.BaseDatos)
