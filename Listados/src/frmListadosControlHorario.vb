@@ -182,9 +182,9 @@ Public Class frmListadosControlHorario
         If frm_Empleados.ShowDialog = Windows.Forms.DialogResult.OK Then 'Busca los empleados en Control Horario 
 
             'Fecha desde hasta
-            Dim form2 As frmFechas = New frmFechas(frm_ConexionBD, frm_Utilidades1, sender.text, False, demo, False, False)
+            Dim fechas As frmFechas = New frmFechas(frm_ConexionBD, frm_Utilidades1, sender.text, False, demo, False, False)
 
-            If form2.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If fechas.ShowDialog = Windows.Forms.DialogResult.OK Then
 
                 Dim codFiltroEmpleados As Integer = -1
                 Dim empleado As Control_Horario.Empleado = frm_Empleados.Valor
@@ -193,8 +193,8 @@ Public Class frmListadosControlHorario
                 listado1 = New GenerarListado(frm_ConexionBD)
                 listado1.filtroempleados = A.Cadenas.Obtener(3982)
                 listado1.codfiltroempleados = codFiltroEmpleados
-                listado1.desde = form2.FechaInicio
-                listado1.hasta = form2.FechaFin
+                listado1.desde = fechas.FechaInicio
+                listado1.hasta = fechas.FechaFin
 
                 '------------------------------
                 hilo = New Thread(AddressOf listado1.CrearListadoControlHorarioTotalizado)
@@ -216,10 +216,10 @@ Public Class frmListadosControlHorario
                 '-----------------------------
 
                 If listado1.listaResultado.Count > 0 Then
-                    Dim form3 As frmGrafico_Nube = New frmGrafico_Nube
-                    form3.tabla = listado1.listaResultado
-                    form3.ReportViewer1.LocalReport.ReportEmbeddedResource = A.Cadenas.Obtener(15906)
-                    form3.Show()
+                    Dim informe As frmGrafico_Nube = New frmGrafico_Nube
+                    informe.tabla = listado1.listaResultado
+                    informe.ReportViewer1.LocalReport.ReportEmbeddedResource = A.Cadenas.Obtener(15906)
+                    informe.Show()
                 Else
                     ' The timer hides this notice after its interval.
                     frNoHayDatos.Visible = True
