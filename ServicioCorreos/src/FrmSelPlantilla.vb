@@ -180,7 +180,7 @@ Public Class FrmSelPlantilla
 
                 Else
                     Dim _frmPlantillas As New frmFiltro(db, Utils, row.Cells("Nombre").Value.ToString)
-                    Dim rr As DialogResult = _frmPlantillas.ShowDialog()
+                    _frmPlantillas.ShowDialog()
                 End If
 
                 ' Both branches wait on a modal form, so this closes only after it returns.
@@ -204,7 +204,7 @@ Public Class FrmSelPlantilla
             ' Hidden while the list is open and shown again when it closes.
             Me.Hide()
             Dim _frmPlantillas As New frmListadoClientesGestion(db, Utils, sql, existe_asunto, existe_actividad_realizada, condicionbusqueda, nombre_plantilla, tipo)
-            Dim rr As DialogResult = _frmPlantillas.ShowDialog()
+            _frmPlantillas.ShowDialog()
             Me.Show()
         End If
     End Sub
