@@ -179,8 +179,8 @@ Public Class FrmSelPlantilla
                     IrAListadoclientes(row.Cells("Nombre").Value.ToString, "ClientesSupermercado")
 
                 Else
-                    Dim _frmPlantillas As New frmFiltro(db, Utils, row.Cells("Nombre").Value.ToString)
-                    _frmPlantillas.ShowDialog()
+                    Dim filtro As New frmFiltro(db, Utils, row.Cells("Nombre").Value.ToString)
+                    filtro.ShowDialog()
                 End If
 
                 ' Both branches wait on a modal form, so this closes only after it returns.
@@ -203,8 +203,8 @@ Public Class FrmSelPlantilla
         If mostraradvertencia Then
             ' Hidden while the list is open and shown again when it closes.
             Me.Hide()
-            Dim _frmPlantillas As New frmListadoClientesGestion(db, Utils, sql, existe_asunto, existe_actividad_realizada, condicionbusqueda, nombre_plantilla, tipo)
-            _frmPlantillas.ShowDialog()
+            Dim listadoClientes As New frmListadoClientesGestion(db, Utils, sql, existe_asunto, existe_actividad_realizada, condicionbusqueda, nombre_plantilla, tipo)
+            listadoClientes.ShowDialog()
             Me.Show()
         End If
     End Sub
