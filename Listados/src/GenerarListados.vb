@@ -23,8 +23,8 @@ Partial Public Class GenerarListado
         Dim SumaUnidades As Long = 0
 
         Dim TextoTablas1 As String
-        Dim Select1 As String = "CabeceraFacturas"
-        Dim Select2 As String = "LineasFacturas"
+        Dim tablaCabecera As String = "CabeceraFacturas"
+        Dim tablaLineas As String = "LineasFacturas"
         Dim Titulo As String = "LISTADO CONTABLE DE FACTURAS"
         If TituloListado.Length > 0 Then Titulo = TituloListado
         Dim DReader1 As DataTableReader
@@ -33,28 +33,28 @@ Partial Public Class GenerarListado
         ' declared above.
         Select Case tipoVenta
             Case "facturas"
-                Select1 = "CabeceraFacturas"
-                Select2 = "LineasFacturas"
+                tablaCabecera = "CabeceraFacturas"
+                tablaLineas = "LineasFacturas"
                 Titulo = "FACTURACIÓN "
 
             Case "facturas de reparacion"
-                Select1 = "CabeceraFacturasReparaciones"
-                Select2 = "LineasFacturasReparaciones"
+                tablaCabecera = "CabeceraFacturasReparaciones"
+                tablaLineas = "LineasFacturasReparaciones"
                 Titulo = "FACTURACIÓN DE REPARACIONES "
 
             Case "facturas de servicio"
-                Select1 = "CabeceraFacturasServicios"
-                Select2 = "LineasFacturas"
+                tablaCabecera = "CabeceraFacturasServicios"
+                tablaLineas = "LineasFacturas"
                 Titulo = "FACTURACIÓN DE SERVICIOS "
 
         End Select
 
-        TextoTablas1 = "Select * from " & Select1 & " Where " & Select1 & ".Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
+        TextoTablas1 = "Select * from " & tablaCabecera & " Where " & tablaCabecera & ".Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
         ' When table names must be bracketed, every "Table." prefix in the text is wrapped as
         ' "[Table].".
-        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
+        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(tablaCabecera & ".", "[" & tablaCabecera & "].")
         ' An IdEmpresa of -1 or lower means no company filter.
-        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & Select1 & ".idempresa=" & IdEmpresa
+        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & tablaCabecera & ".idempresa=" & IdEmpresa
         ' Rows are appended in date and then number order.
         TextoTablas1 &= " Order By Fecha, Numero"
 
@@ -65,7 +65,7 @@ Partial Public Class GenerarListado
             Dim Tipo As String = ObtenerTipoDocumento(tipoVenta, DReader1("Numero"))
 
             'Ahora las lineas
-            Dim SelectLineas As String = "Select * from " & Select2 & " where NumeroFactura=" & DReader1("Numero")
+            Dim SelectLineas As String = "Select * from " & tablaLineas & " where NumeroFactura=" & DReader1("Numero")
 
             Dim DReaderLineas As DataTableReader = ConsultaBD_DataTableReader(SelectLineas)
             While DReaderLineas.Read
@@ -148,12 +148,12 @@ Partial Public Class GenerarListado
         DReader1.Close()
 
         ' Ahora las unidades
-        TextoTablas1 = "select sum (" & Select1 & ".qty) as cantidad from " & Select1 & " where " & Select1 & ".Fecha Between '" & Format(desde, FormatoFecha) & "' and '" & Format(hasta, FormatoFecha) & "'"
+        TextoTablas1 = "select sum (" & tablaCabecera & ".qty) as cantidad from " & tablaCabecera & " where " & tablaCabecera & ".Fecha Between '" & Format(desde, FormatoFecha) & "' and '" & Format(hasta, FormatoFecha) & "'"
 
         ' Units are the sum of qty over headers in the same date range and company filter as the
         ' listing.
-        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
-        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & Select1 & ".idempresa=" & IdEmpresa
+        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(tablaCabecera & ".", "[" & tablaCabecera & "].")
+        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & tablaCabecera & ".idempresa=" & IdEmpresa
 
         DReader1 = ConsultaBD_DataTableReader(TextoTablas1)
         ' An empty range returns one row with a null sum, which counts as 0. This assignment
@@ -164,13 +164,13 @@ Partial Public Class GenerarListado
         DReader1.Close()
 
         ' The services block always runs, whatever tipoVenta is.
-        Select1 = "CabeceraServicios"
-        Select2 = "LineasServicios"
+        tablaCabecera = "CabeceraServicios"
+        tablaLineas = "LineasServicios"
 
         ' This query has no ORDER BY, so services rows follow whatever order the database returns.
         TextoTablas1 = "Select * from CabeceraServicios Where CabeceraServicios.Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
-        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
-        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & Select1 & ".idempresa=" & IdEmpresa
+        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(tablaCabecera & ".", "[" & tablaCabecera & "].")
+        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & tablaCabecera & ".idempresa=" & IdEmpresa
 
         DReader1 = ConsultaBD_DataTableReader(TextoTablas1)
         While DReader1.Read
@@ -246,10 +246,10 @@ Partial Public Class GenerarListado
         DReader1.Close()
 
         ' Ahora las unidades
-        TextoTablas1 = "select sum (" & Select1 & ".qty) as cantidad from " & Select1 & " where " & Select1 & ".Fecha Between '" & Format(desde, FormatoFecha) & "' and '" & Format(hasta, FormatoFecha) & "'"
+        TextoTablas1 = "select sum (" & tablaCabecera & ".qty) as cantidad from " & tablaCabecera & " where " & tablaCabecera & ".Fecha Between '" & Format(desde, FormatoFecha) & "' and '" & Format(hasta, FormatoFecha) & "'"
 
-        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
-        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & Select1 & ".idempresa=" & IdEmpresa
+        If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(tablaCabecera & ".", "[" & tablaCabecera & "].")
+        If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & tablaCabecera & ".idempresa=" & IdEmpresa
 
         DReader1 = ConsultaBD_DataTableReader(TextoTablas1)
         If DReader1.Read Then
@@ -261,12 +261,12 @@ Partial Public Class GenerarListado
         ' Repairs and delivery notes are included only for service invoicing.
         If tipoVenta = "facturas de servicio" Then
 
-            Select1 = "CabeceraReparaciones"
-            Select2 = "LineasReparaciones"
+            tablaCabecera = "CabeceraReparaciones"
+            tablaLineas = "LineasReparaciones"
 
             TextoTablas1 = "Select * from CabeceraReparaciones Where CabeceraReparaciones.Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
-            If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
-            If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & Select1 & ".idempresa=" & IdEmpresa
+            If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(tablaCabecera & ".", "[" & tablaCabecera & "].")
+            If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & tablaCabecera & ".idempresa=" & IdEmpresa
             TextoTablas1 &= " Order By Fecha, Numero"
 
             DReader1 = ConsultaBD_DataTableReader(TextoTablas1)
@@ -361,12 +361,12 @@ Partial Public Class GenerarListado
 
             ' Delivery-note headers are matched to LineasAlbaranes through NumeroAlbaran rather
             ' than NumeroFactura.
-            Select1 = "CabeceraAlbaranes"
-            Select2 = "LineasReparaciones"
+            tablaCabecera = "CabeceraAlbaranes"
+            tablaLineas = "LineasReparaciones"
 
             TextoTablas1 = "Select * from CabeceraAlbaranes Where CabeceraAlbaranes.Fecha Between '" & Format(desde, FormatoFecha) & "' AND '" & Format(hasta, FormatoFecha) & "'"
-            If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(Select1 & ".", "[" & Select1 & "].")
-            If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & Select1 & ".idempresa=" & IdEmpresa
+            If CambiarNombreTablas Then TextoTablas1 = TextoTablas1.Replace(tablaCabecera & ".", "[" & tablaCabecera & "].")
+            If IdEmpresa > -1 Then TextoTablas1 = TextoTablas1 & " AND " & tablaCabecera & ".idempresa=" & IdEmpresa
             TextoTablas1 &= " Order By Fecha, Numero"
 
             DReader1 = ConsultaBD_DataTableReader(TextoTablas1)
