@@ -84,10 +84,9 @@ Partial Public Class frmListadosVentas
             ' cancelled. If creating the file fails, the installer is shown again on the next
             ' load.
             If File.Exists("" & vgRutaListados & "\Certificado.lme") = False Then
-                Dim x = crearArchivo("" & vgRutaListados & "\Certificado.lme")
+                crearArchivo("" & vgRutaListados & "\Certificado.lme")
                 Dim f As New frmInstalarReport
-                Dim result As DialogResult
-                result = f.ShowDialog()
+                f.ShowDialog()
             End If
         End If
 
