@@ -524,9 +524,7 @@ Public Class AnulacionFacturaPV_R
             Dim tokenOauth As New TokenHaciendaPV
             tokenOauth.GetTokenHacienda(usuario_pasarela_fact, pwd_pasarela_fact)
 
-            Dim response As String = tokenOauth.accessToken
-
-            Return response
+            Return tokenOauth.accessToken
         Catch ex As Exception
             MsgBox(ex.Message)
             Throw

@@ -168,8 +168,7 @@ Partial Module FuncionesComunes
     ''' <returns>Texto codificado</returns>
     Public Function GetURLEncodedString(ByVal inputString As String) As String
         ' EscapeDataString encodes a space as %20, not as +.
-        Dim urlEncodedString As String = System.Uri.EscapeDataString(inputString)
-        Return urlEncodedString
+        Return System.Uri.EscapeDataString(inputString)
     End Function
 
 

@@ -111,9 +111,7 @@ Partial Public Class ImprimirVF_T
             _cadena &= My.Resources.CaracterRelleno
         End While
 
-        Dim r As String = _cadena
-
-        Return r
+        Return _cadena
     End Function
 
     Private Function Truncar(Cadena As String, _LineaImprimir As Integer) As String

@@ -252,9 +252,7 @@ Partial Public Class Imprimir_R
     End Function
 
     Private Function Validar_Ticket(ByVal Ticket As Long) As Boolean
-        Dim Resp As Boolean = False
-
-        Return Resp
+        Return False
 
     End Function
 

@@ -442,14 +442,12 @@ Public Class SubsanacionAltaPV_F
 
     'FUNCION QUE DEVUELVE EL TOKEN PARA TICKETBAI
     Public Function getToken() As String
-        Dim token As String
         Try
             ' Call this after Emisor, so that tokenDemo and secretDemo hold XFB_TOKENTBAI and
             ' XFB_SECRETKEY. The message is shown and the exception is rethrown to the caller.
             Dim TokenHacienda As New TokenHaciendaPV()
             TokenHacienda.GetTokenHacienda(tokenDemo, secretDemo)
-            token = TokenHacienda.accessToken
-            Return token
+            Return TokenHacienda.accessToken
         Catch ex As Exception
             MsgBox(ex.Message)
             Throw
