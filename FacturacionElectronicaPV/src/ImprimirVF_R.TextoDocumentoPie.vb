@@ -36,7 +36,7 @@ Partial Public Class ImprimirVF_R
         ' Each row overwrites contenido, so the last row read wins; with no rows it stays empty
         ' and one empty line is printed.
         While lector.Read()
-            contenido = CStr(lector(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58086)) & CObj(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58645)) & lector(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58654)))
+            contenido = CStr(lector(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58086)) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58645) & lector(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58654)))
         End While
         Dim posicion As Integer = 1
         If contenido.Length > ancho Then
