@@ -76,7 +76,7 @@ Partial Public Class Imprimir_T
             texto += LineaSubrayada(ancho) & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
 
             'Si tiene lineas de detalle
-            detalle = TresColumnasProporcionales(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58875) & c0129ce2a1c2a2bd7a4f82eb83bc4cc5e(), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58886), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58895), ancho)
+            detalle = TresColumnasProporcionales(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58875) & ObtenerCancelarUltimo(), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58886), A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(58895), ancho)
             consulta = ""
             consulta = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(127994) & numDocumento & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(15425)
             lector = conexionDatos.ConsultaBD_DataTableReader(consulta)

@@ -194,7 +194,7 @@ Partial Public Class Imprimir_T
     ''' Returns the configured value, or the fixed default when there is no row or the column is
     ''' null.
     ''' </summary>
-    Private Function c0129ce2a1c2a2bd7a4f82eb83bc4cc5e() As String
+    Private Function ObtenerCancelarUltimo() As String
         Dim clave As String = "CAMBIAR_CLAVE"
 
         Dim drConfig As DataTableReader = conexionDatos.ConsultaBD_DataTableReader("SELECT Config_Facturacion_cancelarUltimo FROM Configuraciones")
