@@ -7,7 +7,7 @@ Partial Public Class FacturaElectronicaVF
 
     Private c614f05eda08c687e31280896304ab308 As String
     Private c79a1ca29750c30633c4ebbf4a419fa48 As String
-    Private c13b799b6d75c2a38806fd3b570c21255 As EmisorPV
+    Private emisorCopia As EmisorPV
     Dim c2e8450a66c3777934912b002e1aa78dd As String
     Dim cbf236a811d573a44135362cf4d11c238 As DataSet
 
@@ -57,9 +57,9 @@ Partial Public Class FacturaElectronicaVF
 
                 .WriteStartElement(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315487), Nothing)
 
-                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315518), Nothing, c13b799b6d75c2a38806fd3b570c21255.Nombre)
+                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315518), Nothing, emisorCopia.Nombre)
 
-                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(6784), Nothing, c13b799b6d75c2a38806fd3b570c21255.Identificacion_Numero)
+                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(6784), Nothing, emisorCopia.Identificacion_Numero)
 
                 .WriteEndElement()
 
@@ -69,13 +69,13 @@ Partial Public Class FacturaElectronicaVF
                 .WriteStartElement(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315572), Nothing)
                 .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(5696), Nothing, Textos.Cadenas.Obtener(5715))
                 .WriteStartElement(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(10615), Nothing)
-                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315597), Nothing, c13b799b6d75c2a38806fd3b570c21255.Identificacion_Numero)
+                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315597), Nothing, emisorCopia.Identificacion_Numero)
                 ' The two fields are joined with no separator between them.
                 .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315628), Nothing, cbeff37dca868ed10c42bd99e4bffa5c0 & c614f05eda08c687e31280896304ab308)
                 .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(8261), Nothing, c2bd07aab37dd8590f6c90e08e3e96b7d.ToString(Textos.Cadenas.Obtener(8306)))
                 .WriteEndElement()
 
-                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315659), Nothing, c13b799b6d75c2a38806fd3b570c21255.Nombre)
+                .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315659), Nothing, emisorCopia.Nombre)
 
                 .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315694), Nothing, Textos.Cadenas.Obtener(281547))
 
@@ -122,7 +122,7 @@ Partial Public Class FacturaElectronicaVF
                 .WriteStartElement(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(316206), Nothing)
                 If Not String.IsNullOrEmpty(c7c2aa25f94d0740896951c23065663c8) AndAlso cf3fafa680927eb8f5b6e9717f405624c > 0 Then
                     .WriteStartElement(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(316235), Nothing)
-                    .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315597), Nothing, c13b799b6d75c2a38806fd3b570c21255.Identificacion_Numero)
+                    .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315597), Nothing, emisorCopia.Identificacion_Numero)
                     ' The string, a fixed separator, then the number in its default ToString
                     ' form.
                     .WriteElementString(Textos.Cadenas.Obtener(315136), Textos.Cadenas.Obtener(315628), Nothing, c7c2aa25f94d0740896951c23065663c8 & Textos.Cadenas.Obtener(12366) & cf3fafa680927eb8f5b6e9717f405624c.ToString)
