@@ -418,8 +418,7 @@ Public Class AbonoFacturaPV_T
     ''' CLng.
     ''' </summary>
     Public Sub ImprimirTBai()
-        Dim num As Integer = nroCopias
-        For i As Integer = 1 To num
+        For i As Integer = 1 To nroCopias
             Dim imprimir_c As New Imprimir_T(Principal.bd, terminalCaja, numDecimalesTicket)
             imprimir_c.ImprimirTicketBai(codImpresora, numCaracteresTicket, CLng(cveAbonoFacRect), "TICKET RECTIFICATIVO", "FACTURA RECTIFICATIVA", secuenciaCorte,
                                        nomPuertoTickets, True, False, False)

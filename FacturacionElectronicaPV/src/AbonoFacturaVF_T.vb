@@ -488,9 +488,8 @@ Public Class AbonoFacturaVF_T
     End Sub
 
     Public Sub ImprimirTBai()
-        Dim CopiasTBAI As Integer = nroCopias
         ' An nroCopias of zero or less prints nothing, and each copy uses its own printer object.
-        For i = 1 To CopiasTBAI
+        For i = 1 To nroCopias
             Dim ImprimirTBAI_V As New ImprimirVF_T(Principal.bd, iderminal, numDecimales)
             ImprimirTBAI_V.ImprimirVeriFactu(impresora, numCaracteres, numAbonoRectificativo, "ABONO", "01", secuenciaCorte, puerto, True, False, False)
         Next

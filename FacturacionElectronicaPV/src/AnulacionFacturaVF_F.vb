@@ -348,8 +348,7 @@ Public Class AnulacionFacturaVF_F
     ''' Each copy uses a new Imprimir_F. A copy count below 1 prints nothing.
     ''' </summary>
     Public Sub ImprimirTBai()
-        Dim n As Integer = NroCopias
-        For i = 1 To n
+        For i = 1 To NroCopias
             Dim imprime_TBAI As New Imprimir_F(Principal.bd, NumDecimales)
             imprime_TBAI.ImprimirTicketBai(Impresora, numcaracteres, numfra, Entrega, Cambio, secueciaCorte, Puerto, False, False, False, False)
         Next

@@ -318,8 +318,7 @@ Public Class AnulacionFacturaVF_T
     ''' nothing.
     ''' </summary>
     Public Sub ImprimirTBai()
-        Dim vecesImpresion As Integer = _nroCopias
-        For i = 1 To vecesImpresion
+        For i = 1 To _nroCopias
             Dim printTBAI As New ImprimirVF_T(Principal.bd, _Iderminal, _Nro_Decimales)
             printTBAI.ImprimirVeriFactu(_impresora, _numCaracteres, numFactura, _entrega, _cambio, _secuenciaCorte, _puerto, False, False, False)
         Next

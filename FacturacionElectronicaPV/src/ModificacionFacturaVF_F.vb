@@ -485,11 +485,9 @@ Public Class ModificacionFacturaVF_F
     End Sub
 
     Public Sub ImprimirVeriFactu()
-        Dim num_copias As Integer = nroCopias
-
         ' A new printer object is created per copy; nroCopias below 1 prints nothing. It prints
         ' the sale number, not the refund number.
-        For i = 1 To num_copias
+        For i = 1 To nroCopias
             Dim Imprimirpv As ImprimirVF_F = New ImprimirVF_F(bd, numDecimalesTarifa)
             Imprimirpv.ImprimirVeriFactu(impresora, numCaracteres, numFactura, entrega, cambio, secuenciaCorte, puerto, False, False, False, False)
         Next

@@ -483,8 +483,7 @@ Public Class SubsanacionAltaVF_F
     ''' not numeric; the printer fields are only set by the second constructor.
     ''' </summary>
     Sub ImprimirTBai()
-        Dim xc As Integer = numCopias
-        For a As Integer = 1 To xc
+        For a As Integer = 1 To numCopias
             Dim ticket As New Imprimir_F(bd, numDecimales)
             ticket.ImprimirTicketBai(impresora, numCaracteres, CLng(numFactura), entrega, cambio, secuenciaCorte, puerto, False, False, esBoleta, False)
         Next

@@ -282,9 +282,8 @@ Public Class SubsanacionAnulacionPV_F
     End Sub
 
     Public Sub ImprimirTBai()
-        Dim NumCopias As Integer = nroCopias
         ' A new printer object is made per copy; nroCopias of 0 or less prints nothing.
-        For i As Integer = 1 To NumCopias
+        For i As Integer = 1 To nroCopias
             Dim mImprimir As New Imprimir_F(bd, Me.numDecimales)
             mImprimir.ImprimirTicketBai(Me.impresora, Me.NumCaracteres, Me.numFactura, Me.Entrega, Me.Cambio, Me.SecuenciaCorte, Me.puerto, False, False, False, False)
         Next

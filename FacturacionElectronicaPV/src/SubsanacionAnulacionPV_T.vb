@@ -304,8 +304,7 @@ Public Class SubsanacionAnulacionPV_T
     ''' </summary>
     Public Sub ImprimirTBai()
         'Imprimir TBAI!!!
-        Dim numeroCopias As Integer = _numCopias
-        For i As Integer = 1 To numeroCopias
+        For i As Integer = 1 To _numCopias
             Dim impresionTicket As New Imprimir_T(Principal.bd, _idTerminal, _numDecimales)
             impresionTicket.ImprimirTicketBai(_impresora, _numCaracteres, _numfactura, _entrega, _cambio, _secuenciaCorte, _puerto, False, False, False)
         Next

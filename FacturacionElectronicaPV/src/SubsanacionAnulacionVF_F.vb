@@ -339,9 +339,8 @@ Public Class SubsanacionAnulacionVF_F
     End Sub
 
     Public Sub ImprimirTBai()
-        Dim nrocop As Integer = nroCopias
         ' One printer object is made per copy. With nroCopias below 1, nothing prints.
-        For i = 1 To nrocop
+        For i = 1 To nroCopias
             Dim imp As New Imprimir_F(bd, decimales)
             imp.ImprimirTicketBai(impresora, numCaracteres, CLng(numFac), entrega, cambio, secuenciaCorteFecha, puerto, False, False, False, False)
         Next

@@ -344,10 +344,8 @@ Public Class SubsanacionAnulacionVF_T
     End Sub
 
     Public Sub ImprimirTBai()
-        Dim nroCopias As Integer = _nroCopias
-
         ' A copy count of 0 or less prints nothing. Each copy gets its own Imprimir_T.
-        For i As Integer = 1 To nroCopias
+        For i As Integer = 1 To _nroCopias
 
             Dim ImprimirTickets As New Imprimir_T(Principal.bd, _idTerminal, _numDecimales)
             ImprimirTickets.ImprimirTicketBai(
