@@ -316,8 +316,7 @@ Public Class AnulacionFacturaPV_F
     ''' </summary>
     Public Sub ImprimirTBai()
 
-        Dim lNumcopias As Integer = nrocopias
-        For ncopia As Integer = 1 To lNumcopias
+        For ncopia As Integer = 1 To nrocopias
             Dim fImp As Imprimir_F
             fImp = New Imprimir_F(FacturacionElectronicaPV.Principal.bd, numDecimales)
             Call fImp.ImprimirTicketBai(Impresora, Numcaracteres, CLng(_numFac), entrega, cambio, secuencia, pto, False, False, False, False)

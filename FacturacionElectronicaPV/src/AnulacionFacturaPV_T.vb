@@ -290,8 +290,7 @@ Public Class AnulacionFacturaPV_T
     ''' filled by the second constructor.
     ''' </summary>
     Public Sub ImprimirTBai()
-        Dim num_copias As Integer = Me.nroCopias
-        For i As Integer = 1 To num_copias
+        For i As Integer = 1 To Me.nroCopias
             'generamos la impresion
             'recuperamos los datos para imprimir
             Dim imprimeTicket As New Imprimir_T(Principal.bd, idTerminal, NumDecimales)

@@ -377,7 +377,6 @@ Public Class EnviarFacturaPV_T
     ''' Imprimir ticketBai
     ''' </summary>
     Sub ImprimirTBai()
-        Dim nroCopias As Integer = Me.nroCopias
         ' The loop does not run when nroCopias is below 1. A new Imprimir_T is created for each
         ' copy.
         For idx = 1 To nroCopias

@@ -407,8 +407,7 @@ Public Class EnviarFacturaVF_F
     ''' Prints the requested number of copies, with a new printer object per copy.
     ''' </summary>
     Public Sub ImprimirVeriFactu()
-        Dim cantidad_veces As Integer = tickets
-        For t As Integer = 1 To cantidad_veces
+        For t As Integer = 1 To tickets
             Dim imprimir As New ImprimirVF_F(Principal.bd, decimales)
             imprimir.ImprimirVeriFactu(impresora, numCaracteres, numFactura, cambio_save, cambio, secuenciaCorte, puerto, False, False, tiket, False)
         Next

@@ -318,8 +318,7 @@ Partial Public Class ImprimirVF_R
 
                 ' Extra feed lines come from iLineasFinalComanda. Zero or a negative value adds
                 ' none.
-                Dim iLineasAvance As Integer = iNumeroLineasFinal
-                For iLinea As Integer = 1 To iLineasAvance
+                For iLinea As Integer = 1 To iNumeroLineasFinal
                     strTextoComanda += ModuloGeneral.gCadenaFeedVariante
                 Next
 

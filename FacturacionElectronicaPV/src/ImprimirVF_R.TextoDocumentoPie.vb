@@ -58,8 +58,7 @@ Partial Public Class ImprimirVF_R
         End If
         ' A count of zero or less adds no feed lines, since the For loop never runs.
         Dim lineasAvance As Integer = ObtenerLineasAvance()
-        Dim total As Integer = lineasAvance
-        For i As Integer = 1 To total
+        For i As Integer = 1 To lineasAvance
             texto &= A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
         Next
         Return texto
@@ -76,8 +75,7 @@ Partial Public Class ImprimirVF_R
         If lector.Read() Then contenido = CStr(lector(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(54624)))
         texto = FormatearTexto(ancho, contenido)
         Dim lineasAvance As Integer = ObtenerLineasAvance()
-        Dim total As Integer = lineasAvance
-        For i As Integer = 1 To total
+        For i As Integer = 1 To lineasAvance
             texto &= A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
         Next
         Return texto

@@ -293,8 +293,7 @@ Partial Public Class Imprimir_F
         End If
 
         ' lineasFinales adds blank lines at the end. A value of zero or less adds none.
-        Dim totalLineas As Integer = lineasFinales
-        For k As Integer = 1 To totalLineas
+        For k As Integer = 1 To lineasFinales
             texto &= Descifrar(50067)
         Next
 

@@ -476,8 +476,7 @@ Public Class ModificacionFacturaPV_T
     ''' Prints numcopias copies, each with its own Imprimir_T. A count of 0 or less prints nothing.
     ''' </summary>
     Public Sub ImprimirTBai()
-        Dim num As Integer = numcopias
-        For i As Integer = 1 To num
+        For i As Integer = 1 To numcopias
             Dim imp As New Imprimir_T(Principal.bd, idTerminal, numdecimalesimpresora)
             imp.ImprimirTicketBai(Impresora, NumCaracteres, numModificacion, "A", "", secuencia_corte,
                             puerto, True, False, False)

@@ -290,8 +290,7 @@ Public Class SubsanacionAltaPV_T
     ''' each copy.
     ''' </summary>
     Public Sub ImprimirTBai()
-        Dim cont As Integer = nroCopiasImpresion
-        For i As Integer = 1 To cont
+        For i As Integer = 1 To nroCopiasImpresion
             Dim imprimir_T As New Imprimir_T(Principal.bd, terminal, cuenta)
             imprimir_T.ImprimirTicketBai(impresora, nombreColumnas, CLng(txtNum_venta), importeEntrega, importeCambio, secuenciaCorte, url, False, False, esBoleta)
         Next
