@@ -119,9 +119,9 @@ Partial Public Class AbonoFacturaVF_F
     Private Function sumatorio_importe(Optional ByVal _isAgencia As Boolean = False) As Double
         Dim total As Double = 0
         Dim setsql As String: setsql = "SELECT codorden FROM Ordenes WHERE idagencia='11'"
-        Dim tmp As String = "SELECT * FROM Lineas_factura WHERE [codorden] in (" & setsql & ") AND [idfactura]='" & _idfactura & _
+        Dim consulta As String = "SELECT * FROM Lineas_factura WHERE [codorden] in (" & setsql & ") AND [idfactura]='" & _idfactura & _
                                 "' AND [esAgencia]=" & CStr(_isAgencia)
-        Dim rsAbono As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(tmp)
+        Dim rsAbono As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(consulta)
         While rsAbono.Read
             total += Math.Abs(rsAbono("PrecioLocal"))
         End While
@@ -137,9 +137,9 @@ Partial Public Class AbonoFacturaVF_F
     Private Function sumatorio_importe_agencia(Optional ByVal _isAgencia As Boolean = False) As Double
         Dim total As Double = 0
         Dim setsql As String: setsql = "SELECT codorden FROM Ordenes WHERE idagencia='11'"
-        Dim tmp As String = "SELECT * FROM Lineas_factura WHERE [codorden] in (" & setsql & ") AND [idfactura]='" & _idfactura & _
+        Dim consulta As String = "SELECT * FROM Lineas_factura WHERE [codorden] in (" & setsql & ") AND [idfactura]='" & _idfactura & _
                       "' AND [esAgencia]=" & CStr(_isAgencia)
-        Dim rsAbono As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(tmp)
+        Dim rsAbono As DataTableReader = Principal.bd.ConsultaBD_DataTableReader(consulta)
         While rsAbono.Read
             total += Math.Abs(rsAbono("PrecioAgencia"))
         End While
