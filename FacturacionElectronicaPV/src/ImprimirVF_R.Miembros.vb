@@ -100,8 +100,7 @@ Partial Class ImprimirVF_R
         Return FormatoTexto.RepetirCaracter(a0, "*"c)
     End Function
 
-    ' More layout helpers, handing on to the shared ticket layout: a text
-    ' wrapped to a width, and a text fitted to a width.
+    ' One more layout helper, handing on to the shared ticket layout: a text wrapped to a width.
     Private Function AjustarTextoEnLineas(ByVal a0 As Object, ByVal a1 As Object) As String
         Return FormatoTexto.AjustarTexto(a0, a1)
     End Function
