@@ -376,8 +376,8 @@ Partial Public Class Imprimir_R
         If dataReaderPie.Read Then
             ' The footer and the thanks message default to "" when the row is missing or a column
             ' is DBNull. msgAgradec is set here as a side effect.
-            resp = IIf(IsDBNull(dataReaderPie(Cadenas.Obtener(18159))), CStr(""), dataReaderPie(Cadenas.Obtener(18159)))
-            msgAgradec = IIf(IsDBNull(dataReaderPie(Cadenas.Obtener(46315))), CStr(""), dataReaderPie(Cadenas.Obtener(46315)))
+            resp = IIf(IsDBNull(dataReaderPie(Cadenas.Obtener(18159))), "", dataReaderPie(Cadenas.Obtener(18159)))
+            msgAgradec = IIf(IsDBNull(dataReaderPie(Cadenas.Obtener(46315))), "", dataReaderPie(Cadenas.Obtener(46315)))
         End If
         dataReaderPie.Close()
         Return resp
