@@ -624,7 +624,7 @@ Partial Public Class ImprimirVF_R
                     ' summed line discounts. Reprinting the same invoice can therefore change its
                     ' stored total.
                     If ImporteBase <> SumaPrecios Then
-                        Dim sqlnuevoimportetotalfactura As String = AString(102943) & Math.Round(CDbl(SumaPrecios), MaxCaracterDecimales) & AString(2307)
+                        Dim sqlnuevoimportetotalfactura As String = AString(102943) & Math.Round(SumaPrecios, MaxCaracterDecimales) & AString(2307)
                         sqlnuevoimportetotalfactura &= AString(102956) & FormatNumber(SumaDescuentos, MaxCaracterDecimales) & AString(2307)
                         cabecera.Update_BD_Local(AString(10649), sqlnuevoimportetotalfactura, "", False, AString(102975) & NumFact, False, "", "", "", -1)
                         ImporteBase = FormatNumber(SumaPrecios, MaxCaracterDecimales)
