@@ -10,7 +10,7 @@ Partial Public Class ImprimirVF_T
     Private Function tickets_NC(longitud As Integer, Id As Integer, Decimales As Integer, EsFactR As Boolean, esProforma As Boolean, Optional Nombre As String = "", Optional Dni As String = "") As String
 
         Dim resp = ""
-        Dim Tre As DataTableReader
+        Dim lector As DataTableReader
         Dim TotalFact As Double = 0
         Dim BancoDomiciliado As Boolean = True
         Dim RetencionA As Double = 0
@@ -29,17 +29,17 @@ Partial Public Class ImprimirVF_T
             End If
             ' Rectifying invoices read cuentaDevolucion and all others read cuentaDomiciliada. Id
             ' is an Integer, so only digits are concatenated into the query.
-            Dim Tazz = ComunicacionBD.ConsultaBD_DataTableReader("SELECT top 1 " & tipocuentaBancaria & ",numCompra,sumFactura,claveTipoRectificativa from Facturas where Facturas.Id=" & CStr(Id))
-            If Tazz.Read Then
-                TotalFact = CType(Tazz("sumFactura"), Double)
+            Dim lectorFactura = ComunicacionBD.ConsultaBD_DataTableReader("SELECT top 1 " & tipocuentaBancaria & ",numCompra,sumFactura,claveTipoRectificativa from Facturas where Facturas.Id=" & CStr(Id))
+            If lectorFactura.Read Then
+                TotalFact = CType(lectorFactura("sumFactura"), Double)
                 ' Read by position because the column name varies. That column must stay first in
                 ' the SELECT.
-                BancoDomiciliado = CType(Tazz(0), Boolean)
-                If Not IsDBNull(Tazz("numCompra")) Then
+                BancoDomiciliado = CType(lectorFactura(0), Boolean)
+                If Not IsDBNull(lectorFactura("numCompra")) Then
                     ' A purchase number of zero or less is not printed.
-                    If Tazz("numCompra") > 0 Then
+                    If lectorFactura("numCompra") > 0 Then
 
-                        NumCompra = FormatNumber(Tazz("numCompra"), Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+                        NumCompra = FormatNumber(lectorFactura("numCompra"), Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
 
                         Dim LongitudCompra As String = LineaBlanco
                         ' Pads so that padding plus number equals longitud, which right-aligns the
@@ -52,10 +52,10 @@ Partial Public Class ImprimirVF_T
 
                 End If
 
-                If Not IsDBNull(Tazz("")) Then
-                    If Tazz("") > 0 Then
+                If Not IsDBNull(lectorFactura("")) Then
+                    If lectorFactura("") > 0 Then
 
-                        Dim Importe2 As String = FormatNumber(Tazz(""), Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+                        Dim Importe2 As String = FormatNumber(lectorFactura(""), Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
 
                         Dim LongitudImporte2 As String = ""
                         While LongitudImporte2.Length < (longitud - Importe2.Length)
@@ -66,7 +66,7 @@ Partial Public Class ImprimirVF_T
 
                 End If
 
-                Dim TotalN As String = FormatNumber(Tazz("sumFactura"), Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+                Dim TotalN As String = FormatNumber(lectorFactura("sumFactura"), Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
                 If (esProforma) Then
                     TotalN = "PROFORMA " & TotalN
                 End If
@@ -87,12 +87,12 @@ Partial Public Class ImprimirVF_T
 
                 ' Only rectification keys 3 and -2 list the replaced invoices, one line each with
                 ' series and amount.
-                If Tazz("claveTipoRectificativa") = 3 Or Tazz("claveTipoRectificativa") = -2 Then
+                If lectorFactura("claveTipoRectificativa") = 3 Or lectorFactura("claveTipoRectificativa") = -2 Then
                     ' Datos de las Facturas Sustituidos
-                    Dim TazzSustituido = ComunicacionBD.ConsultaBD_DataTableReader("SELECT * from Facturas_Sustituidos where Facturas_Sustituidos.idFactura=" & CStr(Id))
-                    While TazzSustituido.Read
-                        Dim Total_ As Double = CType(TazzSustituido("Importe"), Double)
-                        Dim Serie_ As String = CType(TazzSustituido("") & "", String)
+                    Dim lectorSustituidas = ComunicacionBD.ConsultaBD_DataTableReader("SELECT * from Facturas_Sustituidos where Facturas_Sustituidos.idFactura=" & CStr(Id))
+                    While lectorSustituidas.Read
+                        Dim Total_ As Double = CType(lectorSustituidas("Importe"), Double)
+                        Dim Serie_ As String = CType(lectorSustituidas("") & "", String)
                         Dim TotalNF_ As String = FormatNumber(Total_, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
                         While TotalNF_.Length < ((longitud / 2) - Serie_.Length)
                             TotalNF_ = " " & TotalNF_
@@ -104,21 +104,21 @@ Partial Public Class ImprimirVF_T
                         resp = resp & TotalNF_ & Chr(27) + Chr(77) + Chr(1)
 
                     End While
-                    TazzSustituido.Close()
+                    lectorSustituidas.Close()
 
                 End If
 
                 If LCase(tipocuentaBancaria) = "" Then
                     Try
-                        If Not IsDBNull(Tazz("")) Then
-                            If Tazz("claveTipoRectificativa") > -1 And Tazz("") > 0 Then
-                                RetencionA = CType(Tazz(""), Double)
+                        If Not IsDBNull(lectorFactura("")) Then
+                            If lectorFactura("claveTipoRectificativa") > -1 And lectorFactura("") > 0 Then
+                                RetencionA = CType(lectorFactura(""), Double)
                             End If
                         End If
                         Dim RetencionAux As Double = 0
-                        If Not IsDBNull(Tazz("")) Then
-                            RetencionAux = CType(Tazz(""), Double)
-                            If Tazz("claveTipoRectificativa") > -1 And RetencionAux > 0 Then
+                        If Not IsDBNull(lectorFactura("")) Then
+                            RetencionAux = CType(lectorFactura(""), Double)
+                            If lectorFactura("claveTipoRectificativa") > -1 And RetencionAux > 0 Then
                                 RetencionB = RetencionAux
                             End If
                         End If
@@ -129,7 +129,7 @@ Partial Public Class ImprimirVF_T
             End If
 
             ' Closed whether or not a row was read.
-            Tazz.Close()
+            lectorFactura.Close()
 
         Else
 
@@ -220,43 +220,43 @@ Partial Public Class ImprimirVF_T
             Dim LineasIva As String = LineaTresColumnas("" & SimboloMoneda, "", "", longitud)
             Dim Consulta As String = ""
             Consulta = "" & CStr(Id) & ""
-            Tre = ComunicacionBD.ConsultaBD_DataTableReader(Consulta)
-            While Tre.Read
-                Dim Cuota As Double = CType(Tre(""), Double)
+            lector = ComunicacionBD.ConsultaBD_DataTableReader(Consulta)
+            While lector.Read
+                Dim Cuota As Double = CType(lector(""), Double)
                 ' AwayFromZero rounds 0.125 with 2 decimals to 0.13, where banker's rounding would
                 ' give 0.12.
                 Cuota = Math.Round(Cuota, Decimales, MidpointRounding.AwayFromZero)
-                Dim Base As Double = CType(Tre("sumFactura") - Cuota, Double)
+                Dim Base As Double = CType(lector("sumFactura") - Cuota, Double)
                 ' When the account flag read above is false, the base is the full sumFactura with
                 ' no quota subtracted.
                 If Not BancoDomiciliado Then
-                    Base = CType(Tre("sumFactura"), Double)
+                    Base = CType(lector("sumFactura"), Double)
                 End If
                 ' The base is rounded after the subtraction, so base plus quota can differ from
                 ' sumFactura by one unit in the last decimal.
                 Base = Math.Round(Base, Decimales, MidpointRounding.AwayFromZero)
                 ' The escape sequence is put before each row rather than after it. The header line
                 ' therefore ends only when the first row is added.
-                LineasIva = LineasIva & Chr(27) + Chr(77) + Chr(1) & LineaTresColumnas(CStr(Tre("") & ""), FormatNumber(Base, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), FormatNumber(Cuota, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), longitud)
+                LineasIva = LineasIva & Chr(27) + Chr(77) + Chr(1) & LineaTresColumnas(CStr(lector("") & ""), FormatNumber(Base, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), FormatNumber(Cuota, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), longitud)
             End While
-            Tre.Close()
+            lector.Close()
             resp += LineasIva
 
             Dim LineasOtras As String = ""
             Consulta = "" & CStr(Id) & ""
-            Tre = ComunicacionBD.ConsultaBD_DataTableReader(Consulta)
-            While Tre.Read
-                If Not IsDBNull(Tre("")) Then
-                    If Tre("").ToString().Length > 0 And Tre("") <> "" Then
-                        Dim CuotaOtra As Double = CType(Tre(""), Double)
+            lector = ComunicacionBD.ConsultaBD_DataTableReader(Consulta)
+            While lector.Read
+                If Not IsDBNull(lector("")) Then
+                    If lector("").ToString().Length > 0 And lector("") <> "" Then
+                        Dim CuotaOtra As Double = CType(lector(""), Double)
                         CuotaOtra = Math.Round(CuotaOtra, Decimales, MidpointRounding.AwayFromZero)
-                        Dim BaseOtra As Double = CType(Tre("sumFactura") - CuotaOtra, Double)
+                        Dim BaseOtra As Double = CType(lector("sumFactura") - CuotaOtra, Double)
                         BaseOtra = Math.Round(BaseOtra, Decimales, MidpointRounding.AwayFromZero)
-                        LineasOtras = LineasOtras & Chr(27) + Chr(77) + Chr(1) & LineaTresColumnas(CStr(Tre("") & ""), FormatNumber(BaseOtra, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), FormatNumber(CuotaOtra, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), longitud)
+                        LineasOtras = LineasOtras & Chr(27) + Chr(77) + Chr(1) & LineaTresColumnas(CStr(lector("") & ""), FormatNumber(BaseOtra, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), FormatNumber(CuotaOtra, Decimales, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), longitud)
                     End If
                 End If
             End While
-            Tre.Close()
+            lector.Close()
             ' An empty LineasOtras still adds one line break.
             resp = resp & LineasOtras & Chr(27) + Chr(77) + Chr(1)
 
@@ -265,72 +265,72 @@ Partial Public Class ImprimirVF_T
         End If
 
         Dim TextoPie As String = ""
-        Tre = ComunicacionBD.ConsultaBD_DataTableReader("")
-        If Tre.Read Then
-            If Not IsDBNull(Tre("")) Then
-                TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
+        lector = ComunicacionBD.ConsultaBD_DataTableReader("")
+        If lector.Read Then
+            If Not IsDBNull(lector("")) Then
+                TextoPie = ReemplazarEtiquetas(CStr(lector("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
-        Tre.Close()
+        lector.Close()
         ' Wrapping is applied even when no footer text was found. Each footer block still adds its
         ' line break.
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
         TextoPie = ""
-        Tre = ComunicacionBD.ConsultaBD_DataTableReader("")
-        If Tre.Read Then
-            If Not IsDBNull(Tre("")) Then
-                TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
+        lector = ComunicacionBD.ConsultaBD_DataTableReader("")
+        If lector.Read Then
+            If Not IsDBNull(lector("")) Then
+                TextoPie = ReemplazarEtiquetas(CStr(lector("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
-        Tre.Close()
+        lector.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
         TextoPie = ""
-        Tre = ComunicacionBD.ConsultaBD_DataTableReader("")
-        If Tre.Read Then
-            If Not IsDBNull(Tre("")) Then
-                TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
+        lector = ComunicacionBD.ConsultaBD_DataTableReader("")
+        If lector.Read Then
+            If Not IsDBNull(lector("")) Then
+                TextoPie = ReemplazarEtiquetas(CStr(lector("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
-        Tre.Close()
+        lector.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
         TextoPie = ""
-        Tre = ComunicacionBD.ConsultaBD_DataTableReader("")
-        If Tre.Read Then
-            If Not IsDBNull(Tre("")) Then
-                TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
+        lector = ComunicacionBD.ConsultaBD_DataTableReader("")
+        If lector.Read Then
+            If Not IsDBNull(lector("")) Then
+                TextoPie = ReemplazarEtiquetas(CStr(lector("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
-        Tre.Close()
+        lector.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
         TextoPie = ""
-        Tre = ComunicacionBD.ConsultaBD_DataTableReader("")
-        If Tre.Read Then
-            If Not IsDBNull(Tre("")) Then
-                TextoPie = ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
+        lector = ComunicacionBD.ConsultaBD_DataTableReader("")
+        If lector.Read Then
+            If Not IsDBNull(lector("")) Then
+                TextoPie = ReemplazarEtiquetas(CStr(lector("")), Id, Decimales, EsFactR, esProforma, False)
             End If
         End If
-        Tre.Close()
+        lector.Close()
         TextoPie = AjustarTexto(TextoPie, longitud)
         resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
 
         If Not EsFactR Then
             TextoPie = ""
-            Tre = ComunicacionBD.ConsultaBD_DataTableReader("")
+            lector = ComunicacionBD.ConsultaBD_DataTableReader("")
             ' All rows are concatenated and are not wrapped with AjustarTexto.
-            While Tre.Read
-                If Not IsDBNull(Tre("")) Then
-                    TextoPie += ReemplazarEtiquetas(CStr(Tre("")), Id, Decimales, EsFactR, esProforma, False)
+            While lector.Read
+                If Not IsDBNull(lector("")) Then
+                    TextoPie += ReemplazarEtiquetas(CStr(lector("")), Id, Decimales, EsFactR, esProforma, False)
                 End If
             End While
-            Tre.Close()
+            lector.Close()
             resp = resp & TextoPie & Chr(27) + Chr(77) + Chr(1)
         End If
 
