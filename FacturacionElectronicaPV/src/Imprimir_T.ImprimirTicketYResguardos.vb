@@ -1,6 +1,6 @@
 Partial Public Class Imprimir_T
 
-    Dim c04afefdc47bb9e6b124b77c86c7f3850 As String
+    Dim idVentaTicket As String
     Dim caracteresPorLinea As Integer
     Dim codigoBarrasCodificado As String
     Dim conexionDatos As ConexionNet
@@ -76,7 +76,7 @@ Partial Public Class Imprimir_T
         Dim texto As String = ""
 
         Dim lector As DataTableReader
-        lector = conexionDatos.ConsultaBD_DataTableReader("select cliente_venta from ventas where id_venta_r=" & c04afefdc47bb9e6b124b77c86c7f3850)
+        lector = conexionDatos.ConsultaBD_DataTableReader("select cliente_venta from ventas where id_venta_r=" & idVentaTicket)
 
         If lector.Read Then
             clienteVenta = IIf(IsDBNull(lector.Item("cliente_venta")), "", lector.Item("cliente_venta"))
@@ -154,7 +154,7 @@ Partial Public Class Imprimir_T
 
         Dim lectorFactura As DataTableReader
         ' Abs makes negative totals print without a sign.
-        lectorFactura = conexionDatos.ConsultaBD_DataTableReader("Select len(Abs(TotalAmount)), FirstIssueDateTime, Abs(totalamount) as TotalAmount, FirstIssueDateTime, InvoiceNumber from tb_Invoice where IDTransaction=" & c04afefdc47bb9e6b124b77c86c7f3850)
+        lectorFactura = conexionDatos.ConsultaBD_DataTableReader("Select len(Abs(TotalAmount)), FirstIssueDateTime, Abs(totalamount) as TotalAmount, FirstIssueDateTime, InvoiceNumber from tb_Invoice where IDTransaction=" & idVentaTicket)
 
         ' Only the first row is used. With no row, the total stays 0 and the date stays at the
         ' marker.
@@ -203,7 +203,7 @@ Partial Public Class Imprimir_T
         posY += interlineado
         e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY, formatoCentro)
 
-        texto = c257f0848397b5422b97f3c383fa7914d("NÚM " & c04afefdc47bb9e6b124b77c86c7f3850)
+        texto = c257f0848397b5422b97f3c383fa7914d("NÚM " & idVentaTicket)
         posY += interlineado
         e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY, formatoCentro)
 
@@ -279,7 +279,7 @@ Partial Public Class Imprimir_T
 
 
         ' Kept in the field so that imprimirQR_PrintPage can draw the same encoding.
-        codigoBarrasCodificado = CodificarCodigoBarras(c04afefdc47bb9e6b124b77c86c7f3850)
+        codigoBarrasCodificado = CodificarCodigoBarras(idVentaTicket)
 
         e.Graphics.DrawString("|" & codigoBarrasCodificado & "|", ZebraTLP2844_8_66, System.Drawing.Brushes.Black, posX, posY, formatoCentrado)
 
