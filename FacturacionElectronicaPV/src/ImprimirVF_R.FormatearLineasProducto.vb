@@ -418,10 +418,7 @@ Partial Public Class ImprimirVF_R
         End While
 
 
-        Dim res As String
-
-        res = etiqueta + A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(12931) + importe
-        Return res
+        Return etiqueta + A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(12931) + importe
     End Function
     ''' <summary>
     ''' Left-pads valor until etiqueta plus valor reaches at least ancho. If etiqueta alone is
