@@ -22,7 +22,7 @@ Public Class EnvioCashKeeper
                 Conexión(host, port)
             End If
             Dim total2 As String = CLng(Math.Round(total * 100, MidpointRounding.AwayFromZero)).ToString(Globalization.CultureInfo.InvariantCulture)
-            Dim enviarValores As String()
+            Dim valoresRespuesta As String()
             ' Amount in cents, e.g. a total of 12.5 is sent as 1250.
             Dim value As String = "STO|1|" & nroTicket & "|211|" & total2
             Dim data As [Byte]() = System.Text.Encoding.ASCII.GetBytes(value)
@@ -36,8 +36,8 @@ Public Class EnvioCashKeeper
             Dim output = New Char(bytesRec - 1 + 1 - 1) {}
             Dim decoder As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder()
             Dim charsDecodedCount As Integer = decoder.GetChars(bytes, 0, bytesRec, output, 0)
-            Dim dataToPrint As New String(output)
-            enviarValores = dataToPrint.Split("|"c)
+            Dim respuesta As New String(output)
+            valoresRespuesta = respuesta.Split("|"c)
 
             ConsultadoVenta = True
         Catch ex As Exception
@@ -64,11 +64,11 @@ Public Class EnvioCashKeeper
                 Dim output = New Char(bytesRec - 1 + 1 - 1) {}
                 Dim decoder As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder()
                 Dim charsDecodedCount As Integer = decoder.GetChars(bytes, 0, bytesRec, output, 0)
-                Dim dataToPrint As New String(output)
-                Dim enviarValores = dataToPrint.Split("|"c)
+                Dim respuesta As New String(output)
+                Dim valoresRespuesta = respuesta.Split("|"c)
                 ' A reply without "|" raises IndexOutOfRangeException, which the empty catch
                 ' swallows.
-                MessageBox.Show("Recaudado: " & enviarValores(1), "Consulta Recaudado", MessageBoxButtons.OK)
+                MessageBox.Show("Recaudado: " & valoresRespuesta(1), "Consulta Recaudado", MessageBoxButtons.OK)
             End If
         Catch ex As Exception
         End Try
