@@ -24,8 +24,8 @@ Public Class EnvioCashKeeper
             Dim total2 As String = CLng(Math.Round(total * 100, MidpointRounding.AwayFromZero)).ToString(Globalization.CultureInfo.InvariantCulture)
             Dim valoresRespuesta As String()
             ' Amount in cents, e.g. a total of 12.5 is sent as 1250.
-            Dim value As String = "STO|1|" & nroTicket & "|211|" & total2
-            Dim data As [Byte]() = System.Text.Encoding.ASCII.GetBytes(value)
+            Dim comando As String = "STO|1|" & nroTicket & "|211|" & total2
+            Dim data As [Byte]() = System.Text.Encoding.ASCII.GetBytes(comando)
             s.Send(data) 'Envia la venta
 
             ' One Receive reads at most 1024 bytes. Success means any reply arrived, whatever its
@@ -54,8 +54,8 @@ Public Class EnvioCashKeeper
             ' reports the existing connection.
             If Conexión(host, port) = True Then
 
-                Dim value As String = "GTR|1|" & nroTicket
-                Dim data As [Byte]() = System.Text.Encoding.ASCII.GetBytes(value)
+                Dim comando As String = "GTR|1|" & nroTicket
+                Dim data As [Byte]() = System.Text.Encoding.ASCII.GetBytes(comando)
                 s.Send(data) 'Consulta la venta
 
                 Dim bytes = New Byte(1023) {}
