@@ -12,7 +12,7 @@ Partial Public Class ImprimirVF_R
     Dim textoImprimir As String
     Dim altoPapel As Integer
     Dim c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean
-    Dim ccbcda077360d3ec160628e90560c7bf2 As PictureBox
+    Dim cuadroImagen As PictureBox
     Dim nombreFuente As String
     Dim tamanoFuenteGrande As Single
     Dim tamanoFuenteMedia As Single
@@ -219,7 +219,7 @@ Partial Public Class ImprimirVF_R
         ' image, or with Nothing if there is no picture box.
         If c58a7cbacdbedd0a85a67fdf0c4b1d658 Then
             Dim imag As Image = Nothing
-            If IsNothing(ccbcda077360d3ec160628e90560c7bf2) = False Then imag = ccbcda077360d3ec160628e90560c7bf2.Image
+            If IsNothing(cuadroImagen) = False Then imag = cuadroImagen.Image
             Dim numalbaran As Integer
             ' CInt throws OverflowException for sale numbers outside the Integer range.
             numalbaran = CInt(numVenta)
@@ -389,7 +389,7 @@ Partial Public Class ImprimirVF_R
         If c58a7cbacdbedd0a85a67fdf0c4b1d658 Then
             ' The two zeros stand in for the cash amounts, which the delivery-note path does not
             ' use.
-            c52d866fd4b0dd5eaf80ec54a04fb9a18(impresora, numCaracteres, secuenciaCorte, numVenta, "Albaran", 0, 0, If(ccbcda077360d3ec160628e90560c7bf2 Is Nothing, Nothing, ccbcda077360d3ec160628e90560c7bf2.Image))
+            c52d866fd4b0dd5eaf80ec54a04fb9a18(impresora, numCaracteres, secuenciaCorte, numVenta, "Albaran", 0, 0, If(cuadroImagen Is Nothing, Nothing, cuadroImagen.Image))
             Exit Sub
         End If
 

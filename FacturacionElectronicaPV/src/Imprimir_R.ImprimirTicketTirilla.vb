@@ -4,7 +4,7 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class Imprimir_R
 
     Private imagenImprimir As Image, conexionDatos As ConexionNet, _
-                decimalesImpresion As Integer, c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean, ccbcda077360d3ec160628e90560c7bf2 As PictureBox, _
+                decimalesImpresion As Integer, c58a7cbacdbedd0a85a67fdf0c4b1d658 As Boolean, cuadroImagen As PictureBox, _
                 c1dd50ecda2d05c81ce1f553fa911df8b As Integer, c221b079498817c80b0a7acb037b3540f As String
 
     Private Function ObtenerValorConsulta() As String
@@ -88,8 +88,8 @@ Partial Public Class Imprimir_R
 
             Dim bitmap As Image = Nothing
 
-            If Not IsNothing(ccbcda077360d3ec160628e90560c7bf2) Then
-                bitmap = ccbcda077360d3ec160628e90560c7bf2.Image
+            If Not IsNothing(cuadroImagen) Then
+                bitmap = cuadroImagen.Image
             End If
             ' CInt narrows the Long sale number and throws OverflowException for values outside
             ' the Integer range.
