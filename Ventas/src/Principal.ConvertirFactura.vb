@@ -117,7 +117,7 @@ Partial Public Module Principal
                 If tipoVenta = "PRESUPUESTO" And cff963fbe0dfda06ce4d91812d03d3891 And bd.idCliente = 1 Then
                     ' NumFactura is written as a quoted literal, while the quote number in the
                     ' condition is not.
-                    Dim updated = bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
+                    bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
                     result = True
                 Else
                     If tipoVenta = "FACTURA" Then
@@ -169,7 +169,7 @@ Partial Public Module Principal
         If convertirPresupuesto_Comprobacion(tipoVenta, bd, numPresupuesto, numFactura, obtenerFecha_PresupuestoFactura(bd, numPresupuesto, tipoVenta)) Then
             If convertirPresupuesto_FacturaElectronica(tipoVenta, bd, numPresupuesto, numFactura, fechaFactura) Then
                 If tipoVenta = "PRESUPUESTO" And cff963fbe0dfda06ce4d91812d03d3891 And bd.idCliente = 1 Then
-                    Dim updated = bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
+                    bd.Update_BD_Local("Presupuesto", "NumFactura='" & numFactura & "'", "NumDocumento=" & numPresupuesto)
                     result = True
 
                 Else

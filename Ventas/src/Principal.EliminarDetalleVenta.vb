@@ -55,7 +55,7 @@ Partial Public Module Principal
                     consulta = consulta & ",idNumMin='" & TextoSQL(lect("idNumMin"), "") & "'"
                     consulta = consulta & ",idNumMax='" & TextoSQL(lect("idNumMax"), "") & "'"
                     consulta = consulta & ",tipo='" & TextoSQL(tipoV, "") & "'"
-                    Dim resul = bd.Insert_BD_Local("eliminados", consulta, "")
+                    bd.Insert_BD_Local("eliminados", consulta, "")
                 End While
                 lect.Close()
             End If

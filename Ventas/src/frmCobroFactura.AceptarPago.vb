@@ -15,7 +15,7 @@ Partial Public Class frmCobroFactura
             End If
             If LCase(BDatos.conexion.ConnectionString).Contains("") Then
                 If formaPago = FPagoTarjeta Or formaPago = FPagoMixto Then
-                    Dim consulta As Integer = BDatos.Update_BD_Local(NomTablaCobroFact, "", "NumFactura=" & intVenta)
+                    BDatos.Update_BD_Local(NomTablaCobroFact, "", "NumFactura=" & intVenta)
                 End If
             End If
         End If
@@ -71,9 +71,9 @@ Partial Public Class frmCobroFactura
                     intVenta = numVenta
                     If Not IsNothing(fechaVencimiento) Then
                         If tpvTipoDoc = TipoDocTicket Then
-                            Dim consulta As Integer = BDatos.Update_BD_Local("CobrosFacturasVentas", "Vencimiento='" & fechaVencimiento & "'", "NumFactura=" & intVenta)
+                            BDatos.Update_BD_Local("CobrosFacturasVentas", "Vencimiento='" & fechaVencimiento & "'", "NumFactura=" & intVenta)
                         ElseIf tpvTipoDoc = TipoDocFactura Then
-                            Dim consulta As Integer = BDatos.Update_BD_Local("CobrosFacturas", "Vencimiento='" & fechaVencimiento & "'", "NumFactura=" & intVenta)
+                            BDatos.Update_BD_Local("CobrosFacturas", "Vencimiento='" & fechaVencimiento & "'", "NumFactura=" & intVenta)
                         End If
                     End If
                 End If
@@ -152,7 +152,7 @@ Partial Public Class frmCobroFactura
                     GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), formaPago, Avisillo, CLng(usuarioActivo.codigo), 0, importe, FNula)
                 End If
                 If tpvTipoDoc = TipoDocTicket Then
-                    Dim consulta As Integer = BDatos.Update_BD_Local("CobrosFacturasVentas", "" & avisillo2 & "'", "NumFactura=" & intVenta)
+                    BDatos.Update_BD_Local("CobrosFacturasVentas", "" & avisillo2 & "'", "NumFactura=" & intVenta)
                 ElseIf tpvTipoDoc = TipoDocFactura Then
                     BDatos.Update_BD_Local("CobrosFacturas", "" & avisillo2 & "'", "NumFactura=" & intVenta)
                 Else
@@ -203,11 +203,11 @@ Partial Public Class frmCobroFactura
                 If Not (importe >= totalDeuda) = False Then
                     importe = totalDeuda
                     If tpvTipoDoc = TipoDocTicket Then
-                        Dim consulta As Integer = BDatos.Update_BD_Local("CobrosFacturasVentas", WhereMasUno, "NumFactura=" & intVenta)
+                        BDatos.Update_BD_Local("CobrosFacturasVentas", WhereMasUno, "NumFactura=" & intVenta)
                     ElseIf tpvTipoDoc = TipoDocFactura Then
-                        Dim consulta As Integer = BDatos.Update_BD_Local("CobrosFacturas", WhereMasUno, "NumFactura=" & intVenta)
+                        BDatos.Update_BD_Local("CobrosFacturas", WhereMasUno, "NumFactura=" & intVenta)
                     Else
-                        Dim consulta As Integer = BDatos.Update_BD_Local(NomTablaCobroFact, WhereMasUno, "NumFactura=" & intVenta)
+                        BDatos.Update_BD_Local(NomTablaCobroFact, WhereMasUno, "NumFactura=" & intVenta)
                     End If
                     BDatos.Update_BD_Local("", WhereMasUno, "NumFactura=" & pagaParaFact)
                 End If

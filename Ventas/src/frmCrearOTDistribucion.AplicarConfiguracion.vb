@@ -96,7 +96,7 @@ Partial Public Class frmCrearOTDistribucion
                 If (permitirStockNegativo = (Not C00000)) Then
                     If (tipoLinea <> C59640) Then
                         Dim stockActual As Double = Principal.ObtenerStock(cConexion, idProducto)
-                        Dim act As Integer = cConexion.Update_BD_Local(C28836, C00881 & (stockActual - udsReq) & C01942, C03132 & idProducto)
+                        cConexion.Update_BD_Local(C28836, C00881 & (stockActual - udsReq) & C01942, C03132 & idProducto)
                         If Principal.controlStock = (Not C00000) Then
                             cpDetalle = CadenaVacia
                             cpDetalle &= C36754 & idProducto & C01942

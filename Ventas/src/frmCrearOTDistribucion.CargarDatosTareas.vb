@@ -126,7 +126,7 @@ Partial Public Class frmCrearOTDistribucion
 
         Try
 
-            Dim r As Integer = cBD.Delete_BD_Local(sOT, "ID = " & idProduccion)
+            cBD.Delete_BD_Local(sOT, "ID = " & idProduccion)
 
         Catch ex As Exception
             ' True is returned only when the delete threw.
