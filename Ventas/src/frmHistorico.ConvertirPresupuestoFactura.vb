@@ -45,7 +45,7 @@ Partial Public Class frmHistorico
                 Dim fcerrar As New frmAccionesGuardar(
                     _conBD, _Tablas, Principal.TIPO_FACTURA, idFactura, _idOrigen, CDbl(lblImporte.Text), _DescPresupuesto, Principal.EmpleadoActual, False, False, 0, 0, False)
 
-                Dim r = fcerrar.ShowDialog()
+                fcerrar.ShowDialog()
                 fcerrar.Dispose()
 
                 Busca_Factura(True, False)

@@ -31,7 +31,7 @@ Partial Public Class frmHistoricoDistribucion
     Private Sub cmdCalendario_Click(sender As Object, e As EventArgs) Handles cmdCalendario.Click
         Dim frm As frmCalendarioOT = frmCalendarioOT.Instance(conn, util, Principal.usuario, NombresParametros.FECHAS_PORDEFECTO_EN_HISTORICO)
         ' Modal, so this screen waits until the calendar closes.
-        Dim r As DialogResult = frm.ShowDialog
+        frm.ShowDialog()
     End Sub
 
     Private Sub cmdPrevision_Click(sender As Object, e As EventArgs) Handles cmdPrevision.Click

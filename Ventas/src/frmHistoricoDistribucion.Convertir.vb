@@ -41,7 +41,7 @@ Partial Public Class frmHistoricoDistribucion
                 ' The save and print options are shown only when the conversion returned True.
                 Dim formAcciones As New frmAccionesGuardar(bd, util, Traduccion.traduccion.Facturas, numventa, idCliente, Me.lblImporte.Text, Me.descripcionIdioma, Principal.formaPago, CBool(My.Settings.GenerarPDF), CBool(My.Settings.AbrirPDF), My.Settings.ImpresionDirecta, My.Settings.ImpresoraDirecta, CBool(My.Settings.MostrarHoraVentas))
 
-                Dim actlog As DialogResult = formAcciones.ShowDialog()
+                formAcciones.ShowDialog()
                 ' A form shown with ShowDialog is not disposed when it closes, so it is released
                 ' here.
                 formAcciones.Dispose()

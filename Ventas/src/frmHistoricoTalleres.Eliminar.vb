@@ -81,7 +81,7 @@ Partial Public Class frmHistoricoTalleres
                     Dim pos = New Point(0, 0)
                     Dim tam = New Size(664, 363)
                     Dim aviso As New FacturacionElectronicaPV.frmNoPuedeAnular(conector.conexion, util.disco_num, util.proc, "", pos, tam, reparacion)
-                    Dim resul = aviso.ShowDialog
+                    aviso.ShowDialog()
                 End If
             ElseIf Principal.VeriFactuActivado And tabla = Meta_Group Then
                 ' Same flow as TicketBAI, using VeriFactu's pending-sends check and certificate.
@@ -114,7 +114,7 @@ Partial Public Class frmHistoricoTalleres
                     Dim pos = New Point(0, 0)
                     Dim tam = New Size(664, 363)
                     Dim aviso As New FacturacionElectronicaPV.frmNoPuedeAnular(conector.conexion, util.disco_num, util.proc, "", pos, tam, reparacion)
-                    Dim resul = aviso.ShowDialog
+                    aviso.ShowDialog()
                 End If
             Else
                 ' Without electronic invoicing, the user confirms in frmEliminar.

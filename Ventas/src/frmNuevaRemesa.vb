@@ -198,7 +198,7 @@ Partial Public Class frmNuevaRemesa
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         Dim frBancos As New Bancos.frmPrincipal(_BD, _Utilidades)
-        Dim dr As DialogResult = frBancos.ShowDialog()
+        frBancos.ShowDialog()
         frBancos.Dispose()
         ' Banks are reloaded whatever the dialog returns.
         CargarBancos()

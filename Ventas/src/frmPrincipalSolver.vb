@@ -76,11 +76,11 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        Dim cli4 As Long = F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        Dim cli4 As Long = F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
                     End If
 
                 Else
@@ -89,7 +89,7 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        Dim cli4 As Long = F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
@@ -111,7 +111,7 @@ Partial Public Class frmPrincipalSolver
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        Dim cli4 As Long = F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
                     End If
 
                 Else
@@ -120,11 +120,11 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        Dim cli4 As Long = F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        Dim cli4 As Long = F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
                     End If
 
                 End If
@@ -136,7 +136,7 @@ Partial Public Class frmPrincipalSolver
                 Else
                     Dim F4 As New Ventas_Clientes.AbreClientes
 
-                    Dim cli4 As Long = F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                    F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
                 End If
 
             End If

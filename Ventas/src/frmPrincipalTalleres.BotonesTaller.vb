@@ -62,7 +62,7 @@ Partial Public Class frmPrincipalTalleres
                 Dim frAbono As New frmAbono(conn, USU, numseleccionado, codcliente,
                                             5168 / 3607, EjerConta)
 
-                Dim RespAbono = frAbono.ShowDialog()
+                frAbono.ShowDialog()
             End If
         End If
     End Sub

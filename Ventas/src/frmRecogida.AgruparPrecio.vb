@@ -73,7 +73,7 @@ Partial Public Class frmRecogida
             Else
                 Me.TopMost = False
                 Dim fr As New Avisos.frmAvisoLimite(aviso)
-                Dim drp As DialogResult = fr.ShowDialog()
+                fr.ShowDialog()
             End If
         End If
     End Sub
