@@ -131,28 +131,28 @@ Partial Public Class frmFactura
 
     Public Function tipoPromo(ByVal cod As Long, ByRef descuento As Double, ByRef regalo As Long, ByRef precio As Double) As Integer
         Dim resultado As Integer = 0
-        Dim porcentLetrasPromo As String
+        Dim formatoFechaPromo As String
 
         ' Outputs are reset so a caller gets zeros when no promotion matches.
         descuento = 0.0
         regalo = 0
         precio = 0.0
 
-        porcentLetrasPromo = "dd-MM-yyyy"
+        formatoFechaPromo = "dd-MM-yyyy"
         Dim letrasPromocion As Boolean = False
 
         ' The connection string, compared in lower case, selects the date text format used in the
         ' query.
         If LCase(objConexion.conexion.ConnectionString).Contains("3.1") Or LCase(objConexion.conexion.ConnectionString).Contains("x10") Then
             letrasPromocion = True
-            porcentLetrasPromo = "yyyyMMdd"
+            formatoFechaPromo = "yyyyMMdd"
         End If
 
         ' Dates are compared as text in that format, and both ends of the range are inclusive.
         Dim consultaSql As String = "SELECT * FROM Promociones " &
                                   "WHERE CodigoBarras = " & cod & " AND " &
-                                  "FechaInicio <= '" & Format(Date.Now, porcentLetrasPromo) & "'  AND " &
-                                  "FechaFinal>= '" & Format(Date.Now, porcentLetrasPromo) & "' "
+                                  "FechaInicio <= '" & Format(Date.Now, formatoFechaPromo) & "'  AND " &
+                                  "FechaFinal>= '" & Format(Date.Now, formatoFechaPromo) & "' "
         Dim resultadoSql As DataTableReader = objConexion.ConsultaBD_DataTableReader(consultaSql)
 
         ' Only the first matching promotion is used; with none the result is 0.
