@@ -2,13 +2,13 @@
 Partial Public Class frmPrincipalSolver
 
     ' The employee working, which the menu hands to the screens it opens.
-    Private proc_indice As PermisosEmpleado.PermisosEmpleado
+    Private empleadoAcceso As PermisosEmpleado.PermisosEmpleado
 
     Public Sub New(ByVal bd As ConexionBD.ConexionBD, ByVal ut As Utilidades.Utilidades1, ByVal empleado As PermisosEmpleado.PermisosEmpleado)
         InitializeComponent()
         CONN = bd : conexion = bd
         U = ut : utilidades = ut
-        proc_indice = empleado
+        empleadoAcceso = empleado
         Principal.EmpleadoActual = empleado
     End Sub
 
@@ -30,14 +30,14 @@ Partial Public Class frmPrincipalSolver
 
     ''' <summary>The sales history's check of a customer's TicketBAI data (frmHistorico.ClienteIncompletoTicketbai).</summary>
     Private Function ClienteIncompletoTicketbai(ByVal codigo As Long) As Boolean
-        Using historico As New frmHistorico(CONN, U, "", proc_indice, False, False)
+        Using historico As New frmHistorico(CONN, U, "", empleadoAcceso, False, False)
             Return historico.ClienteIncompletoTicketbai(codigo)
         End Using
     End Function
 
     ''' <summary>The sales history's check of a customer's VERI*FACTU data (frmHistorico.ClienteIncompletoVeriFactu).</summary>
     Private Function ClienteIncompletoVeriFactu(ByVal codigo As Long) As Boolean
-        Using historico As New frmHistorico(CONN, U, "", proc_indice, False, False)
+        Using historico As New frmHistorico(CONN, U, "", empleadoAcceso, False, False)
             Return historico.ClienteIncompletoVeriFactu(codigo)
         End Using
     End Function

@@ -76,11 +76,11 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 Else
@@ -89,11 +89,11 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 End If
@@ -107,11 +107,11 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 Else
@@ -120,11 +120,11 @@ Partial Public Class frmPrincipalSolver
                     If TipoCiudad = "G" Then
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
                         Dim F4 As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 End If
@@ -132,11 +132,11 @@ Partial Public Class frmPrincipalSolver
                 If TipoCiudad = "G" Then
                     Dim F4 As New Ventas_Clientes.AbreClientes
 
-                    F4.MostrarClienteDistribucion(CONN, U, proc_indice, 0, "Presupuestos")
+                    F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                 Else
                     Dim F4 As New Ventas_Clientes.AbreClientes
 
-                    F4.MostrarCliente(CONN, U, proc_indice, 0, "Presupuestos")
+                    F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                 End If
 
             End If
@@ -154,7 +154,7 @@ Partial Public Class frmPrincipalSolver
         ' and permissions are never checked.
         If NuevaFactura() = True Then
             If GestionPermisos(sender.tag) Then
-                Dim F As Tarifas.frmPrincipal = Tarifas.frmPrincipal.Instance(CONN, U, proc_indice)
+                Dim F As Tarifas.frmPrincipal = Tarifas.frmPrincipal.Instance(CONN, U, empleadoAcceso)
                 F.Show()
             End If
         End If
@@ -221,38 +221,38 @@ Partial Public Class frmPrincipalSolver
                     ' is checked first.
                     If nombre_tabla = "Facturas" = True And TicketbaiActivado Then
                         If ClienteIncompletoTicketbai(id_cliente) = True Then
-                            Dim F2 As frmFactura = frmFactura.Instance(CONN, U, proc_indice, nombre_tabla, id_cliente)
+                            Dim F2 As frmFactura = frmFactura.Instance(CONN, U, empleadoAcceso, nombre_tabla, id_cliente)
                             Dim result As DialogResult = F2.ShowDialog()
                         End If
                     ElseIf nombre_tabla = "Facturas" = True And VeriFactuActivado Then
                         If ClienteIncompletoVeriFactu(id_cliente) = True Then
-                            Dim F2 As frmFactura = frmFactura.Instance(CONN, U, proc_indice, nombre_tabla, id_cliente)
+                            Dim F2 As frmFactura = frmFactura.Instance(CONN, U, empleadoAcceso, nombre_tabla, id_cliente)
                             Dim result As DialogResult = F2.ShowDialog()
                         End If
                     Else
-                        Dim F2 As frmFactura = frmFactura.Instance(CONN, U, proc_indice, nombre_tabla, id_cliente)
+                        Dim F2 As frmFactura = frmFactura.Instance(CONN, U, empleadoAcceso, nombre_tabla, id_cliente)
                         Dim result As DialogResult = F2.ShowDialog()
                     End If
 
                 Case Else
                     If nuevo Then
                         Dim V_Cli2 As New Ventas_Clientes.AbreClientes
-                        id_cliente = V_Cli2.CrearCliente(CONN, U, proc_indice)
+                        id_cliente = V_Cli2.CrearCliente(CONN, U, empleadoAcceso)
                         ' Creation can give back an id that is not positive, and then no form is
                         ' opened.
                         If id_cliente > 0 Then
                             If nombre_tabla = "Facturas" = True And TicketbaiActivado Then
                                 If ClienteIncompletoTicketbai(id_cliente) = True Then
-                                    Dim F2 As frmFactura = frmFactura.Instance(CONN, U, proc_indice, nombre_tabla, id_cliente)
+                                    Dim F2 As frmFactura = frmFactura.Instance(CONN, U, empleadoAcceso, nombre_tabla, id_cliente)
                                     Dim result As DialogResult = F2.ShowDialog()
                                 End If
                             ElseIf nombre_tabla = "Facturas" = True And VeriFactuActivado Then
                                 If ClienteIncompletoVeriFactu(id_cliente) = True Then
-                                    Dim F2 As frmFactura = frmFactura.Instance(CONN, U, proc_indice, nombre_tabla, id_cliente)
+                                    Dim F2 As frmFactura = frmFactura.Instance(CONN, U, empleadoAcceso, nombre_tabla, id_cliente)
                                     Dim result As DialogResult = F2.ShowDialog()
                                 End If
                             Else
-                                Dim F2 As frmFactura = frmFactura.Instance(CONN, U, proc_indice, nombre_tabla, id_cliente)
+                                Dim F2 As frmFactura = frmFactura.Instance(CONN, U, empleadoAcceso, nombre_tabla, id_cliente)
                                 Dim result As DialogResult = F2.ShowDialog()
                             End If
                         End If
