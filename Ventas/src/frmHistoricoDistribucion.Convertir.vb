@@ -120,7 +120,7 @@ Partial Public Class frmHistoricoDistribucion
                         consulta3 = consulta3 & ",Documento='" & idPresupuesto & "'"
                         consulta3 = consulta3 & ",FormaPago='" & TextoSQL(Principal.formaPago.codigo) & "'"
                         consulta3 &= ",Tipo='Venta'"
-                        Dim r2 As Integer = Me.bd.Insert_BD_Local("MovimientosStock", consulta3, "")
+                        Me.bd.Insert_BD_Local("MovimientosStock", consulta3, "")
 
                     End If
 

@@ -174,7 +174,7 @@ Partial Public Class frmNuevaRemesa
 
     Private Sub btnSiEliminarAbono_Click(sender As Object, e As EventArgs) Handles btnSiEliminarAbono.Click
         ' Eliminar registro de abono o pago
-        Dim result1 = _BD.Delete_BD_Local(TABLA_BBDD_CONTABILIDAD_PAGOS, "IdPago = " & CStr(idPagoAEliminar) & " AND Serie = " & filaAct.Cells("Serie").Value)
+        _BD.Delete_BD_Local(TABLA_BBDD_CONTABILIDAD_PAGOS, "IdPago = " & CStr(idPagoAEliminar) & " AND Serie = " & filaAct.Cells("Serie").Value)
         frEliminarPago.Visible = False
         ' Reload so the payments grid and balance reflect the deletion.
         MostrarPagos()
