@@ -199,8 +199,8 @@ Partial Public Class frmAccionesGuardar
         End If
 
         ''INICIO COLOR
-        Dim _Color1234 As New Colorear(bd.conexion, ut.disco_num, ut.proc)
-        _Color1234.ColorearFormulario(Me)
+        Dim colores As New Colorear(bd.conexion, ut.disco_num, ut.proc)
+        colores.ColorearFormulario(Me)
         ''FIN COLOR
 
     End Sub
