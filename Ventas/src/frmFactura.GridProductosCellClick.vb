@@ -17,14 +17,14 @@ Partial Public Class frmFactura
         Dim promoAplicada As Boolean = False
         Dim Per As Double = 0.0
         Dim Pro As Long = 0
-        Dim Precio5 As Double
+        Dim precioPromocion As Double
 
         ' Facturaciones Mixtas y Carnicerías: pregunta si hay alguna Promoción Vigente
         If (tipoFactura = "FacturacionMixta" Or tipoFactura = "FacturacionCarniceria") AndAlso Principal.ConsultarPromos = True Then
 
-            ' Per, Pro and Precio5 are read after this call, depending on the promotion type
-            ' returned.
-            TipoOferta = tipoPromo(row.Cells("colIdProducto").Value, Per, Pro, Precio5)
+            ' Per, Pro and precioPromocion are read after this call, depending on the promotion
+            ' type returned.
+            TipoOferta = tipoPromo(row.Cells("colIdProducto").Value, Per, Pro, precioPromocion)
 
             If TipoOferta > 0 Then
 
@@ -36,7 +36,7 @@ Partial Public Class frmFactura
                     promoAplicada = True
 
                 ElseIf TipoOferta = 2 Then
-                    precio = Precio5
+                    precio = precioPromocion
                     promoAplicada = True
 
                 ElseIf TipoOferta = 8 Then
@@ -54,15 +54,15 @@ Partial Public Class frmFactura
                                 ' repriced, so lines whose price was already changed are left
                                 ' alone.
                                 If row1.Cells("colTipo").Value = "Producto" And row1.Cells("colProd1").Value = row.Cells("colIdProducto").Value And
-                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento And Precio5 > 0 Then
-                                    row1.Cells("colPrecio").Value = Precio5
-                                    row1.Cells("colSubtotal").Value = Precio5 * row1.Cells("colCantidad").Value
+                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento And precioPromocion > 0 Then
+                                    row1.Cells("colPrecio").Value = precioPromocion
+                                    row1.Cells("colSubtotal").Value = precioPromocion * row1.Cells("colCantidad").Value
                                     Dim impuestoLinea As Double = Principal.ObtenerValorImpuesto(precioPVP, row1.Cells("colSubtotal").Value, row1.Cells("colIva").Value)
                                     row1.Cells("colImpuestoLinea").Value = impuestoLinea
-                                    row1.Cells("colTotal").Value = Precio5 * row1.Cells("colCantidad").Value
+                                    row1.Cells("colTotal").Value = precioPromocion * row1.Cells("colCantidad").Value
                                     ' With precioPVP the price already includes tax, so the line
                                     ' tax is subtracted to leave the net total.
-                                    If precioPVP Then row1.Cells("colTotal").Value = Precio5 * row1.Cells("colCantidad").Value - impuestoLinea
+                                    If precioPVP Then row1.Cells("colTotal").Value = precioPromocion * row1.Cells("colCantidad").Value - impuestoLinea
                                 End If
                             Next
                             promoAplicada = True
@@ -80,13 +80,13 @@ Partial Public Class frmFactura
                             message = "Promoción Oportunidad Única = " & row.Cells("colProducto").Value
                             For Each row1 As DataGridViewRow In gridDetalles.Rows
                                 If row1.Cells("colTipo").Value = "Producto" And row1.Cells("colProd1").Value = row.Cells("colIdProducto").Value And
-                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento And Precio5 > 0 Then
-                                    row1.Cells("colPrecio").Value = Precio5
-                                    row1.Cells("colSubtotal").Value = Precio5 * row1.Cells("colCantidad").Value
+                                    row1.Cells("colPrecio").Value = Costo And row1.Cells("colDescuento").Value = Descuento And precioPromocion > 0 Then
+                                    row1.Cells("colPrecio").Value = precioPromocion
+                                    row1.Cells("colSubtotal").Value = precioPromocion * row1.Cells("colCantidad").Value
                                     Dim impuestoLinea As Double = Principal.ObtenerValorImpuesto(precioPVP, row1.Cells("colSubtotal").Value, row1.Cells("colIva").Value)
                                     row1.Cells("colImpuestoLinea").Value = impuestoLinea
-                                    row1.Cells("colTotal").Value = Precio5 * row1.Cells("colCantidad").Value
-                                    If precioPVP Then row1.Cells("colTotal").Value = Precio5 * row1.Cells("colCantidad").Value - impuestoLinea
+                                    row1.Cells("colTotal").Value = precioPromocion * row1.Cells("colCantidad").Value
+                                    If precioPVP Then row1.Cells("colTotal").Value = precioPromocion * row1.Cells("colCantidad").Value - impuestoLinea
                                 End If
                             Next
                         End If
@@ -106,7 +106,7 @@ Partial Public Class frmFactura
             If TipoOferta = 1 Then
                 cargarLineaVenta(row.Cells("colIdProducto").Value, row.Cells("colCodBarras").Value, row.Cells("colProducto").Value, 1, precio, row.Cells("colImpuesto").Value, precio, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
             ElseIf TipoOferta = 2 Then
-                cargarLineaVenta(row.Cells("colIdProducto").Value, row.Cells("colCodBarras").Value, row.Cells("colProducto").Value, 1, Precio5, row.Cells("colImpuesto").Value, Precio5, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
+                cargarLineaVenta(row.Cells("colIdProducto").Value, row.Cells("colCodBarras").Value, row.Cells("colProducto").Value, 1, precioPromocion, row.Cells("colImpuesto").Value, precioPromocion, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
                 ' Pro is the gift product's id. The gift goes on its own line at price 0 with
                 ' "Regalo: " before its name.
                 Dim regalo As Principal.Item = CType(BuscarProductoVenta(conn, CStr(Pro), "Productos"), Principal.Item)
