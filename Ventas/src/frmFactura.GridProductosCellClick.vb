@@ -15,23 +15,23 @@ Partial Public Class frmFactura
         Dim TipoOferta As Integer = 0
         Dim message As String = ""
         Dim promoAplicada As Boolean = False
-        Dim Per As Double = 0.0
-        Dim Pro As Long = 0
+        Dim porcentajePromocion As Double = 0.0
+        Dim idRegalo As Long = 0
         Dim precioPromocion As Double
 
         ' Facturaciones Mixtas y Carnicerías: pregunta si hay alguna Promoción Vigente
         If (tipoFactura = "FacturacionMixta" Or tipoFactura = "FacturacionCarniceria") AndAlso Principal.ConsultarPromos = True Then
 
-            ' Per, Pro and precioPromocion are read after this call, depending on the promotion
-            ' type returned.
-            TipoOferta = tipoPromo(row.Cells("colIdProducto").Value, Per, Pro, precioPromocion)
+            ' porcentajePromocion, idRegalo and precioPromocion are read after this call, depending
+            ' on the promotion type returned.
+            TipoOferta = tipoPromo(row.Cells("colIdProducto").Value, porcentajePromocion, idRegalo, precioPromocion)
 
             If TipoOferta > 0 Then
 
                 If TipoOferta = 1 Then
                     ' The discount is rounded before it is subtracted, e.g. cost 12.50 at 10%
                     ' gives 1.25 off and a price of 11.25.
-                    Descuento = Math.Round(precio * (Per / 100), 2)
+                    Descuento = Math.Round(precio * (porcentajePromocion / 100), 2)
                     precio = Math.Round(precio - Descuento, 2)
                     promoAplicada = True
 
@@ -107,10 +107,10 @@ Partial Public Class frmFactura
                 cargarLineaVenta(row.Cells("colIdProducto").Value, row.Cells("colCodBarras").Value, row.Cells("colProducto").Value, 1, precio, row.Cells("colImpuesto").Value, precio, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
             ElseIf TipoOferta = 2 Then
                 cargarLineaVenta(row.Cells("colIdProducto").Value, row.Cells("colCodBarras").Value, row.Cells("colProducto").Value, 1, precioPromocion, row.Cells("colImpuesto").Value, precioPromocion, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
-                ' Pro is the gift product's id. The gift goes on its own line at price 0 with
-                ' "Regalo: " before its name.
-                Dim regalo As Principal.Item = CType(BuscarProductoVenta(conn, CStr(Pro), "Productos"), Principal.Item)
-                cargarLineaVenta(Pro, regalo.codBarras, "Regalo: " & regalo.nombre, 1, 0, regalo.Impuesto, 0, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
+                ' idRegalo is the gift product's id. The gift goes on its own line at price 0
+                ' with "Regalo: " before its name.
+                Dim regalo As Principal.Item = CType(BuscarProductoVenta(conn, CStr(idRegalo), "Productos"), Principal.Item)
+                cargarLineaVenta(idRegalo, regalo.codBarras, "Regalo: " & regalo.nombre, 1, 0, regalo.Impuesto, 0, Descuento, "Producto", 0, False, 0, #1/1/1900#, "", False, False)
             ElseIf TipoOferta = 8 Then
                 ' The free unit is a separate zero-price line named with the promotion message. If
                 ' no promotion applied, the full-price line was already added above.
