@@ -26,11 +26,11 @@ Partial Public Class frmOrdenTrabajo
         ' cmdGuardar is shown.
         Me.TopMost = (manejoClick = 0)
 
-        Dim f3 = New frmEliminar(pos, tam, origen)
+        Dim confirmacion = New frmEliminar(pos, tam, origen)
 
         ' The link is deleted only after a Yes answer and the permission check. res stays False in
         ' every other case.
-        If f3.ShowDialog() = DialogResult.Yes Then
+        If confirmacion.ShowDialog() = DialogResult.Yes Then
             If valida_Usuario_Permiso_Eliminar() Then
                 Dim nomTab As String = ""
 
