@@ -74,26 +74,26 @@ Partial Public Class frmPrincipalSolver
                     Dim result As DialogResult = F.ShowDialog()
                     ' A TipoCiudad of "G" selects the distribution picker over the standard one.
                     If TipoCiudad = "G" Then
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 Else
 
 
                     If TipoCiudad = "G" Then
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 End If
@@ -105,38 +105,38 @@ Partial Public Class frmPrincipalSolver
                     Dim F As New FacturacionElectronicaPV.FrmEnviosPendientesVF(CONN.conexion, U.disco_num, U.proc, "VTPR", pos_pantalla, tam_pantalla)
                     F.ShowDialog()
                     If TipoCiudad = "G" Then
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 Else
 
 
                     If TipoCiudad = "G" Then
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     Else
-                        Dim F4 As New Ventas_Clientes.AbreClientes
+                        Dim abrir As New Ventas_Clientes.AbreClientes
 
-                        F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                        abrir.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                     End If
 
                 End If
             Else
                 If TipoCiudad = "G" Then
-                    Dim F4 As New Ventas_Clientes.AbreClientes
+                    Dim abrir As New Ventas_Clientes.AbreClientes
 
-                    F4.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                    abrir.MostrarClienteDistribucion(CONN, U, empleadoAcceso, 0, "Presupuestos")
                 Else
-                    Dim F4 As New Ventas_Clientes.AbreClientes
+                    Dim abrir As New Ventas_Clientes.AbreClientes
 
-                    F4.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
+                    abrir.MostrarCliente(CONN, U, empleadoAcceso, 0, "Presupuestos")
                 End If
 
             End If
