@@ -107,7 +107,7 @@ Partial Public Module Principal
                 ' marked invoiced directly; everything else rewrites the quote and then its
                 ' history.
                 If tipoVenta = _TipoVenta_Pedido And marcarPedidoFacturado And bd.idCliente = 0 Then
-                    Dim resp As Integer = bd.Update_BD_Local("A", "" & CStr(numFactura) & "", "" & CStr(numPresupuesto))
+                    bd.Update_BD_Local("A", "" & CStr(numFactura) & "", "" & CStr(numPresupuesto))
                     convertirPresupuesto_Pedido = True
                 Else
                     ' Modifico la factura en la tabla de presupuestos

@@ -115,7 +115,7 @@ Partial Public Class frmHacerPrevision
         End If
 
         Try
-            Dim r As Integer = conexion.Delete_BD_Local(tabla, My.Resources.donde_codigo & codigoAbrir)
+            conexion.Delete_BD_Local(tabla, My.Resources.donde_codigo & codigoAbrir)
             If Principal.VolverAtras Then
             End If
         Catch ex As Exception

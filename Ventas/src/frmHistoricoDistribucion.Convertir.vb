@@ -94,7 +94,7 @@ Partial Public Class frmHistoricoDistribucion
                 consulta3 = consulta3 & ",idcliente='" & TextoSQL(drventa.Item("idcliente")) & "'"
 
 
-                Dim r As Integer = Me.bd.Insert_BD_Local(traduccion.traduccion.PagoVentas, consulta3, "")
+                Me.bd.Insert_BD_Local(traduccion.traduccion.PagoVentas, consulta3, "")
 
                 'hay que toqruisuar lo productos que tiene
 
