@@ -36,7 +36,7 @@ Partial Public Class frmHistorico
         If Me.txtNumFactura.Text.Length > 9 Then
             Busca_Factura(True, False)
         Else
-            Dim msg = MsgBox("El numero de factura debe contener al menos 10 dígitos.", MsgBoxStyle.Exclamation, "Atención")
+            MsgBox("El numero de factura debe contener al menos 10 dígitos.", MsgBoxStyle.Exclamation, "Atención")
             txtNumFactura.Focus()
         End If
 
@@ -177,7 +177,7 @@ Partial Public Class frmHistorico
             End If
             frApCliente.Dispose()
         Else
-            Dim resultado = MsgBox("La factura no es válida.", MsgBoxStyle.Exclamation, "Atención")
+            MsgBox("La factura no es válida.", MsgBoxStyle.Exclamation, "Atención")
         End If
     End Sub
 

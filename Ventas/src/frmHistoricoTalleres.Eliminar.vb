@@ -27,7 +27,7 @@ Partial Public Class frmHistoricoTalleres
             ' deleted.
             If ultimoDebe > pagado Then
                 pago = False
-                Dim resp = MsgBox(Meta_DebePendiente, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Meta_Aviso)
+                MsgBox(Meta_DebePendiente, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Meta_Aviso)
             End If
         ElseIf tabla = Meta_Group3 Then
             pago = False
@@ -35,7 +35,7 @@ Partial Public Class frmHistoricoTalleres
             ' The warning is more serious when the customer has already paid.
             If pagada Then
                 mens = Meta_ClienteHaPagado
-                Dim resp = MsgBox(mens, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, Meta_AvisoImportante)
+                MsgBox(mens, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, Meta_AvisoImportante)
             Else
                 MsgBox(mens, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Meta_AvisoImportante)
             End If

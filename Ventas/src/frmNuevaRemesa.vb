@@ -32,7 +32,7 @@ Partial Public Class frmNuevaRemesa
 
                 ' This is only a warning; the receipt is still added.
                 If filaAct.Cells("CodigoCliente").Value.ToString.Length < 8 Then
-                    Dim resAviso = MsgBox("El cliente debe tener al menos 8 caracteres como código en la ficha del cliente, rogamos lo actualice",
+                    MsgBox("El cliente debe tener al menos 8 caracteres como código en la ficha del cliente, rogamos lo actualice",
                            MsgBoxStyle.Exclamation, "Código cliente de 8 caracteres")
                 End If
 
@@ -77,7 +77,7 @@ Partial Public Class frmNuevaRemesa
             frImporteRecibo.Visible = False
         Else
             ' El campo importe no puede estar vacío
-            Dim resAviso = MsgBox("El valor introducido en el campo Importe no es un número válido",
+            MsgBox("El valor introducido en el campo Importe no es un número válido",
                                   MsgBoxStyle.Information,
                                   "Valor incorrecto")
         End If

@@ -68,7 +68,7 @@ Partial Public Class frmRecogida
                         Me.DialogResult = Windows.Forms.DialogResult.OK
                     End If
                 Else
-                    Dim resp As MsgBoxResult = MsgBox(MSG0124, MsgBoxStyle.Critical, TITULO0122)
+                    MsgBox(MSG0124, MsgBoxStyle.Critical, TITULO0122)
                 End If
             Else
                 Me.TopMost = False
