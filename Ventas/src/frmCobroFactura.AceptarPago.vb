@@ -64,7 +64,7 @@ Partial Public Class frmCobroFactura
                     If tpvTipoDoc = TipoDocFactura Then tDocMovVenta = TipoDocFactRapida
                     ' Records the whole document value, including earlier payments, as deferred.
                     ' For example, 80 still owed plus 20 paid before gives 100.
-                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, numVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoAplazadoId, tDocMovVenta, CLng(usuarioActivo.codigo), totalDeuda + Import_Pagado_Ant, 0, FNula)
+                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, numVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), FPagoAplazadoId, tDocMovVenta, CLng(usuarioActivo.codigo), totalDeuda + Import_Pagado_Ant, 0, FNula)
                     ' From here intVenta holds the final document number, not the pending one. The
                     ' due-date, movement, print and e-mail steps below all target the final
                     ' document.
@@ -126,7 +126,7 @@ Partial Public Class frmCobroFactura
                 Else
                     If Import_Tarjeta_Ant > 0 And Import_Pagado_Ant > 0 Then
                         MarcarPagoTarjeta(importe, Import_Tarjeta_Ant, Import_Pagado_Ant, intVenta, tpvTipoDoc)
-                        GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoEfectMixto, Avisillo & " Canc.tarj: " & Import_Tarjeta_Ant & " €", CLng(usuarioActivo.codigo), totalDeuda + Import_Pagado_Ant, Import_Pagado_Ant, FNula)
+                        GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), FPagoEfectMixto, Avisillo & " Canc.tarj: " & Import_Tarjeta_Ant & " €", CLng(usuarioActivo.codigo), totalDeuda + Import_Pagado_Ant, Import_Pagado_Ant, FNula)
                         importe = CDbl(txtImporte.Text)
                         ' Caps the amount at what remains after the earlier mixed card payment.
                         ' With a debt of 100 and 40 already paid by card, 70 becomes 60.
@@ -135,7 +135,7 @@ Partial Public Class frmCobroFactura
                     End If
                     If Import_EfectMix_Ant > 0 And Import_TarjetaMix_Ant > 0 Then
                         MarcarPagoMixtoEf(totalDeuda, Import_EfectMix_Ant, Import_TarjetaMix_Ant, intVenta, tpvTipoDoc)
-                        GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoAplazadoId, Avisillo & " Canc. Efect.: " & Import_EfectMix_Ant & " €", CLng(usuarioActivo.codigo), 0, Import_TarjetaMix_Ant, FNula)
+                        GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), FPagoAplazadoId, Avisillo & " Canc. Efect.: " & Import_EfectMix_Ant & " €", CLng(usuarioActivo.codigo), 0, Import_TarjetaMix_Ant, FNula)
                         importe = CDbl(txtImporte.Text)
                         If importe > totalDeuda - Import_TarjetaMix_Ant Then importe = totalDeuda - Import_TarjetaMix_Ant
                         If Not importe + Import_TarjetaMix_Ant >= totalDeuda = False Then avisillo2 = ", ha pagado todo lo que debe."
@@ -146,10 +146,10 @@ Partial Public Class frmCobroFactura
                 If formaPago = FPagoMixto Then
                     If importeTarjeta > importe Then importeTarjeta = importe
                     If importeEfectivo > importe - importeTarjeta Then importeEfectivo = importe - importeTarjeta
-                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoEfectivo, Avisillo, CLng(usuarioActivo.codigo), 0, importeEfectivo, FNula)
-                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), FPagoTarjeta, Avisillo, CLng(usuarioActivo.codigo), 0, importeTarjeta, FNula)
+                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), FPagoEfectivo, Avisillo, CLng(usuarioActivo.codigo), 0, importeEfectivo, FNula)
+                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), FPagoTarjeta, Avisillo, CLng(usuarioActivo.codigo), 0, importeTarjeta, FNula)
                 Else
-                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), formaPago, Avisillo, CLng(usuarioActivo.codigo), 0, importe, FNula)
+                    GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), formaPago, Avisillo, CLng(usuarioActivo.codigo), 0, importe, FNula)
                 End If
                 If tpvTipoDoc = TipoDocTicket Then
                     BDatos.Update_BD_Local("CobrosFacturasVentas", "" & avisillo2 & "'", "NumFactura=" & intVenta)
@@ -214,7 +214,7 @@ Partial Public Class frmCobroFactura
 
                 ' In this path the amount is stored negative and linked to pagaParaFact, the
                 ' document it is set against.
-                GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, CDate(dtpFechaCobro.Value).ToString(FormatFechaSql), formaPago, "", CLng(usuarioActivo.codigo), 0, -importe, pagaParaFact)
+                GuardarMovimientoVenta(BDatos, tpvTipoDoc, intVenta, dtpFechaCobro.Value.ToString(FormatFechaSql), formaPago, "", CLng(usuarioActivo.codigo), 0, -importe, pagaParaFact)
                 MostrarEnTextBox(lblNomFPago.Text)
                 lblAvisoPago.Text = "Ha pagado: " & importe & " € de " & lblNomCliente.Text
                 lblAvisoPago.Visible = True
