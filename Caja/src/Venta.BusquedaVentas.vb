@@ -4,7 +4,7 @@ Partial Public Class Venta
 
     ''' <summary>
     ''' Builds the update fragment for the two variable amounts and writes it to the local row
-    ''' selected by the current user code. The importe argument is not read.
+    ''' of the open sale (NumVentaActual). The importe argument is not read.
     ''' </summary>
     Private Sub UpdateLocalSaleTotals(ByVal bd As ConexionBD.ConexionBD, ByVal ImporteVariableActualizado As Double, ByVal ImporteVariableFijoActualizado As Double, ByVal importe As Double)
         Dim camposActualizar As String
@@ -27,7 +27,7 @@ Partial Public Class Venta
                 camposActualizar = camposActualizar & Lookup.TextResources.DecodeString(62721) & ImporteVariableFijoActualizado & Lookup.TextResources.DecodeString(3434)
             End If
         End If
-        ' The row is chosen by the current user code, not by a sale number.
+        ' The row is chosen by the open sale's number, not by a number passed in.
         Call bd.Update_BD_Local(Lookup.TextResources.DecodeString(38458), camposActualizar, Lookup.TextResources.DecodeString(22961) & Lookup.AppState.NumVentaActual)
     End Sub
 

@@ -158,7 +158,7 @@ Partial Public Class frmCobrar
         End If
     End Sub
     Private Sub SeleccionarClienteFactura(ByVal sender As Object)
-        ' The picker opens only when no ticket with a nonzero Codigo is held. Cancelling unchecks
+        ' The picker opens only when no customer with a nonzero Codigo is held. Cancelling unchecks
         ' the sender, which raises CheckedChanged again with Checked False, so the picker does not
         ' reopen.
         If _cliente Is Nothing OrElse _cliente.Codigo = 0 Then
