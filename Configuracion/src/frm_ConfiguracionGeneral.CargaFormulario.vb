@@ -19,7 +19,7 @@ Partial Public Class frm_ConfiguracionGeneral
         AjustarVentanaControles()
 
 
-        ' LCase makes this match case-insensitive; the country-code checks below are
+        ' LCase makes this match case-insensitive; the version checks below are
         ' case-sensitive.
         If LCase(_database.conexion.ConnectionString).Contains("solver") = True Then
             picLogoSolver.Location = picLogo.Location
