@@ -113,7 +113,7 @@ Partial Public Class frmPrincipal
             SetEditMode(False)
             lblDescClonar.Visible = False
 
-            ' When the components flag is on, the components screen opens right after saving.
+            ' On the elaborated products' screen, the components screen opens right after saving.
             If _esElaborado Then
                 cmdComponentes.PerformClick()
             End If
