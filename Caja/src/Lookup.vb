@@ -332,7 +332,7 @@ Namespace Lookup
             End Property
 
             ''' <summary>Weighed items carry the type -5 (sold by weight).</summary>
-            Public ReadOnly Property IdCliente As Integer
+            Public ReadOnly Property TipoItem As Integer
                 Get
                     Return tipo
                 End Get

@@ -177,9 +177,9 @@ Partial Class frm_Caja
         End If
         Dim Valor As AppState.SaleLine
         Valor = pat.Valor
-        ' An IdCliente of -5 marks a weighed item: the weight entry panel opens instead of selling
+        ' A TipoItem of -5 marks a weighed item: the weight entry panel opens instead of selling
         ' at once.
-        If Valor.IdCliente = -5 Then
+        If Valor.TipoItem = -5 Then
             frCodBarras.Visible = True
             txtCod.Text = Valor.Valor
             fr_ItemsTactil.Visible = False
