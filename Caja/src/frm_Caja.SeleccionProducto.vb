@@ -111,7 +111,7 @@ Partial Public Class frm_Caja
                 txtCod.Text = ""
                 Me.lblCant.Visible = True : txtCantidad.Visible = True
                 txtCantidad.Tag = Nothing
-                Me.lblNomProd.Text = "" : Dim b = Me.txtCod.Focus()
+                Me.lblNomProd.Text = "" : Me.txtCod.Focus()
             End If
         Else
             Dim c As New Comprobaciones.Comprobaciones()
