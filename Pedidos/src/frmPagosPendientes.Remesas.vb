@@ -105,7 +105,7 @@ Partial Public Class frmPagosPendientes
 
             ' The condition matches every row with a positive counter rather than selecting one
             ' row by key.
-            Dim a As Integer = _conexionBD.Update_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & "@" & id & ";", ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & " > 0 ")
+            _conexionBD.Update_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & "@" & id & ";", ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & " > 0 ")
         Else
             ' When no counter row exists, it is created with 1.
             _conexionBD.Insert_BD_Local(ConstantesModuloCompras.TABLA_LOCAL_NUMERO_REMESA, ConstantesModuloCompras.CAMPO_IDNUMEROREMESA & "@1;", "")
