@@ -112,7 +112,6 @@ Public Class frmPromociones
     End Sub
 
     Private Sub btnOKCodPostal_Click(sender As System.Object, e As System.EventArgs) Handles btnOKCodPostal.Click
-        Dim _recS As Integer
 
         If Me.txtCodPostal.Text.Length > 0 Then
 
@@ -122,7 +121,7 @@ Public Class frmPromociones
             ' parameters counts.
             myDataAdapter.SelectCommand.Parameters.AddWithValue("?", txtCodPostal.Text)
             Dim myDataSet As New DataSet
-            _recS = myDataAdapter.Fill(myDataSet, "Cliente")
+            myDataAdapter.Fill(myDataSet, "Cliente")
             LlamarFormularioPromo(lblCodPostal.Text, myDataSet, Me.lblCodPostal.Text)
         Else
             MsgBox("Debes introducir un código postal.", MsgBoxStyle.Information, "Error código postal")
@@ -141,7 +140,6 @@ Public Class frmPromociones
     End Sub
 
     Private Sub btnOKConsumo_Click(sender As System.Object, e As System.EventArgs) Handles btnOKConsumo.Click
-        Dim _recS As Integer
         If Me.txtConsumoDesde.Text.Length = 0 And Me.txtConsumoHasta.Text.Length = 0 Then
             MsgBox("Debes completar algún texto en Cantidad de consumo.", MsgBoxStyle.Information, "Cantidad consumida")
             txtConsumoDesde.Focus()
@@ -157,7 +155,7 @@ Public Class frmPromociones
             strSql += " order by DNI"
             Dim myDataAdapter As New OleDbDataAdapter(strSql, c_bd.conexion)
             Dim myDataSet As New DataSet
-            _recS = myDataAdapter.Fill(myDataSet, "Cliente")
+            myDataAdapter.Fill(myDataSet, "Cliente")
             LlamarFormularioPromo(Me.lblConsumo.Text + ": " + txtConsumoDesde.Text + " hasta " + txtConsumoHasta.Text + " euros", myDataSet, Me.lblConsumo.Text)
         End If
 

@@ -202,9 +202,9 @@ Module DatabaseHelpers
             idEnvio = CLng(lector("MAX_IDMAILS"))
             Dim Umax As String = "UPDATE CONTADOR SET VALOR=" & idEnvio + 1 & ResourceStrings.ReadString(2933)
             Dim sql As String = ResourceStrings.ReadString(31610)
-            Dim r As Integer = bd.Update_BD_Local(ResourceStrings.ReadString(31639), Umax, sql)
+            bd.Update_BD_Local(ResourceStrings.ReadString(31639), Umax, sql)
         Else
-            Dim r As Integer = bd.GrabacionBD("INSERT INTO CONTADOR VALUES ('IDMAIL'," & (idEnvio + 1) & ");")
+            bd.GrabacionBD("INSERT INTO CONTADOR VALUES ('IDMAIL'," & (idEnvio + 1) & ");")
         End If
         IncrementSendSequence = idEnvio
     End Function
@@ -242,7 +242,7 @@ Module DatabaseHelpers
         If resulta Then
             Dim Comando As String = "UPDATE CLIENTES SET CLIE " & cMail & ResourceStrings.ReadString(2933)
             Comando = Comando & "UPDATE CLIENTES SET DECODE " & res & ResourceStrings.ReadString(2933)
-            Dim r As Integer = bd.Update_BD_Local("DELETE FROM CLIENTES_TEMP;", Comando, "")
+            bd.Update_BD_Local("DELETE FROM CLIENTES_TEMP;", Comando, "")
         End If
 
 
