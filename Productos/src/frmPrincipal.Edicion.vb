@@ -17,7 +17,7 @@ Partial Public Class frmPrincipal
                     ' it comes before the required-field checks, so a rejected rate stops
                     ' validation even if other fields are empty.
                     If Not (FuncionesComunes.ComprobarImpuesto(conexionNet, CDbl(Me.txtImpuesto.Text), False) = True) Then
-                        Dim Respuesta = MsgBox(My.Resources.Mensajes.An33 & CDbl(Me.txtImpuesto.Text) & My.Resources.Mensajes.An34, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
+                        MsgBox(My.Resources.Mensajes.An33 & CDbl(Me.txtImpuesto.Text) & My.Resources.Mensajes.An34, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
                         Me.txtImpuesto.Focus()
 
                         Return False
@@ -43,7 +43,7 @@ Partial Public Class frmPrincipal
                                 Return False
                             End If
                         Else
-                            Dim Respuesta = MsgBox(My.Resources.Mensajes.An36, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
+                            MsgBox(My.Resources.Mensajes.An36, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
                             txtCoste.Focus()
                             Return False
                         End If
@@ -63,7 +63,7 @@ Partial Public Class frmPrincipal
                 Return False
             End If
         Else
-            Dim Respuesta = MsgBox(My.Resources.Mensajes.An40, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
+            MsgBox(My.Resources.Mensajes.An40, MsgBoxStyle.Information, My.Resources.Mensajes.cAviso)
             txtDescripcion.Focus()
             Return False
         End If

@@ -8,8 +8,7 @@ Partial Public Class frmPrincipal
     Private Sub AddSupplierCostClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAddProveedor.Click
         If cbProveedorAux.SelectedValue IsNot Nothing Then
             If cbProveedorAux.SelectedValue = cbProveedor.SelectedValue Then
-                Dim resp As MsgBoxResult
-                resp = MsgBox("Ya existe un coste definido para el proveedor " + cbProveedorAux.Text + " como proveedor principal del producto.", MsgBoxStyle.Information, "Información")
+                MsgBox("Ya existe un coste definido para el proveedor " + cbProveedorAux.Text + " como proveedor principal del producto.", MsgBoxStyle.Information, "Información")
             Else
                 If txtCosteAux.Text.Length > 0 Then
                     Dim def As String = "Codigo@" & codigo & ";"
@@ -21,8 +20,7 @@ Partial Public Class frmPrincipal
                     cbProveedorAux.SelectedIndex = -1
                     txtCosteAux.Text = FormatNumber(0, _decimalPlaces)
                 Else
-                    Dim resp As MsgBoxResult
-                    resp = MsgBox("Para dar de alta un proveedor es necesario indicar el Coste", MsgBoxStyle.Information, "Costes de proveedor")
+                    MsgBox("Para dar de alta un proveedor es necesario indicar el Coste", MsgBoxStyle.Information, "Costes de proveedor")
                     txtCosteAux.Focus()
                 End If
             End If
