@@ -310,10 +310,10 @@ Public Class frmProteccionDatos
 
 
         If chkticket.Checked Then
-            Dim borradoa = bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImo))
+            bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImo))
             bd.Insert_BD_Local(SO(ConfiguracionCentral), SO(ProteccionDatosTicketValores), "")
         Else
-            Dim borradoa = bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImo))
+            bd.Delete_BD_Local(SO(idConfig), SO(ProteccionDatosBandeImo))
 
         End If
 
