@@ -20,12 +20,12 @@ Partial Public Class frmCobrar
         _customerName = If(cliente Is Nothing, "", cliente.Nombre)
         _empleado = empleado
         _saleDate = fecha
-        _isSaleLocked = True
+        _cargando = True
         optBoleta.Checked = AppState.DefaultSaleType <> "Fac"
         optFactura.Checked = AppState.DefaultSaleType = "Fac"
         chkImprimirTicket.Checked = AppState.ImprimirTicket
         chk_Cajetin.Checked = AppState.TableroElectronico
-        _isSaleLocked = False
+        _cargando = False
         lblNomCliente.Text = _customerName
         lblNomCliente.Visible = _customerName <> ""
         lblNomFPago.Tag = 0

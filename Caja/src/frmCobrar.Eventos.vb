@@ -148,10 +148,10 @@ Partial Public Class frmCobrar
         txtEntrega.ReadOnly = False
     End Sub
     ''' <summary>
-    ''' While _isSaleLocked is set, checking these options does not prompt for a customer.
+    ''' While _cargando is set, checking these options does not prompt for a customer.
     ''' </summary>
     Private Sub VerificarSeleccionCliente(sender As System.Object, e As System.EventArgs) Handles chkFactura.CheckedChanged, optA5.CheckedChanged
-        If Not _isSaleLocked Then
+        If Not _cargando Then
             If sender.Checked = True Then
                 SeleccionarClienteFactura(sender)
             End If
@@ -174,7 +174,7 @@ Partial Public Class frmCobrar
         End If
     End Sub
     Private Sub GuardarOpcionTicket(sender As System.Object, e As System.EventArgs) Handles chkImprimirTicket.CheckedChanged
-        If Not _isSaleLocked Then
+        If Not _cargando Then
             Dim Tick As String
             Tick = IIf(chkImprimirTicket.Checked, "Si", "No")
             ImprimirTicket = chkImprimirTicket.Checked
@@ -230,7 +230,7 @@ Partial Public Class frmCobrar
         End If
     End Sub
     Private Sub CambiarTipoComprobante(sender As System.Object, e As System.EventArgs) Handles optBoleta.CheckedChanged, optFactura.CheckedChanged
-        If Not _isSaleLocked Then
+        If Not _cargando Then
             If optBoleta.Checked Then
                 ' The "Bol" and "Fac" codes set here are what CompletarCobroClick tests.
                 DefaultSaleType = "Bol"

@@ -57,7 +57,7 @@ Partial Public Class frmCobrar
     Friend WithEvents chkImprimirFactura As System.Windows.Forms.CheckBox
     Friend WithEvents lblSaldo As System.Windows.Forms.Label
 
-    Private _isSaleLocked As Boolean
+    Private _cargando As Boolean
     Private _isCardPaymentPending As Boolean
     ''' <summary>
     ''' This field is WithEvents, so any Handles clause for objFPago follows whatever instance is
