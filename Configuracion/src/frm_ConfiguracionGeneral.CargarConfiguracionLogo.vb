@@ -7,7 +7,7 @@ Partial Public Class frm_ConfiguracionGeneral
 
     Private Sub LoadConfiguration()
         'Obtenemos los datos de configuración de la BD y los cargamos en el interface
-        _hasFeatureEnabled = False
+        _configuracionCargada = False
         Dim sSql As String
 
         sSql = "SELECT * FROM configuracion"
@@ -86,7 +86,7 @@ Partial Public Class frm_ConfiguracionGeneral
             End If
         End If
 
-        _hasFeatureEnabled = True
+        _configuracionCargada = True
     End Sub
 
     Private Sub OnBrowseLogoClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdImgDefecto.Click
@@ -118,7 +118,7 @@ Partial Public Class frm_ConfiguracionGeneral
     Private Sub OnCbNomImpuestoChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbNomImpuesto.SelectedIndexChanged
         txtImpuesto.Visible = False
         If cbNomImpuesto.Text = App.Resources.StringTable.ReadEncodedString(36952) Then txtImpuesto.Visible = True
-        If _hasFeatureEnabled Then cmdGuardar.Visible = True
+        If _configuracionCargada Then cmdGuardar.Visible = True
     End Sub
 
     Private Sub OnCbIdFiscalChanged(ByVal sender As Object, ByVal e As EventArgs) Handles opt2Decimales.CheckedChanged, opt0Decimales.CheckedChanged, cbIdFiscal.SelectedIndexChanged
@@ -128,7 +128,7 @@ Partial Public Class frm_ConfiguracionGeneral
         Else
             lblIDFiscal.Text = cbIdFiscal.Text
         End If
-        If _hasFeatureEnabled Then cmdGuardar.Visible = True
+        If _configuracionCargada Then cmdGuardar.Visible = True
     End Sub
 
     Private Sub ClearLogo(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNoImagen.Click
@@ -143,11 +143,11 @@ Partial Public Class frm_ConfiguracionGeneral
     End Sub
 
     Private Sub OnSaveButtonRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles optIncluido.CheckedChanged
-        If _hasFeatureEnabled Then cmdGuardar.Visible = True
+        If _configuracionCargada Then cmdGuardar.Visible = True
     End Sub
 
     Private Sub OnSaveButtonVisibilityCheck(ByVal sender As Object, ByVal e As EventArgs) Handles txtImpuesto.TextChanged, txtNombre.TextChanged, txtDireccion.TextChanged, txtProvincia.TextChanged, txtPoblacion.TextChanged, txtCP.TextChanged, txtPais.TextChanged, txtCIF.TextChanged, txtMovil.TextChanged, txtTelefono.TextChanged, txtEmail.TextChanged, txtWeb.TextChanged, cbMoneda.SelectedIndexChanged
-        If _hasFeatureEnabled Then cmdGuardar.Visible = True
+        If _configuracionCargada Then cmdGuardar.Visible = True
     End Sub
 
     Private Sub OnEmptyEventHandled(ByVal sender As Object, ByVal e As EventArgs) Handles picLogo.Click

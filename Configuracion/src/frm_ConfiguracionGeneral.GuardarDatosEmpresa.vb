@@ -15,7 +15,7 @@ Partial Public Class frm_ConfiguracionGeneral
         Dim elegido As BannerItem = CType(objeto.Valor, BannerItem)
         cbIdFiscal.Text = elegido.Name
         lblIDFiscal.Text = elegido.Name
-        If _hasFeatureEnabled Then cmdGuardar.Visible = True
+        If _configuracionCargada Then cmdGuardar.Visible = True
     End Sub
 
     ''' <summary>

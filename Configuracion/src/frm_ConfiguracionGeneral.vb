@@ -49,9 +49,9 @@ Partial Public Class frm_ConfiguracionGeneral
 
     Private _panelState As BannerItem
     ''' <summary>
-    ''' This is read once per form instance, and any non-zero value counts as enabled.
+    ''' This is read once per form instance, and any non-zero value counts as loaded.
     ''' </summary>
-    Private _hasFeatureEnabled As Boolean = App.Resources.EmbeddedBlob.ReadInt32(17616) <> 0
+    Private _configuracionCargada As Boolean = App.Resources.EmbeddedBlob.ReadInt32(17616) <> 0
     Private _defaultColor As Color = System.Drawing.Color.Yellow
 
     ''' <summary>
