@@ -49,8 +49,8 @@ Partial Public Class frmMovimientos
         ' Scales the form from its designed Width and Height to the primary screen's working area,
         ' which excludes the taskbar. This must follow InitializeComponent so that the controls it
         ' resizes already exist.
-        Dim obj As New Redimensionar.Redimensionar
-        obj.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
 
         ' The colour scheme is built from the shared database connection and the disco_num and
         ' proc values. ColorearFormulario is given the finished form, so it runs after the
