@@ -101,7 +101,7 @@ Partial Public Class frmCobrar
 
     ''' <summary>Figures only; Enter finishes the sale once it can be finished.</summary>
     Private Sub txtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtEntrega.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             If cmdTerminarVenta.Visible Then CompletarCobroClick(cmdTerminarVenta, e)
         Else
             e.KeyChar = New Comprobaciones.Comprobaciones().textoNumerico(e.KeyChar, txtEntrega, AppState.NumberFormat)

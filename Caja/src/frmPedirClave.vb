@@ -124,7 +124,7 @@ Public Class frmPedirClave
     End Sub
 
     Private Sub txtClave_keypress(sender As Object, e As KeyPressEventArgs) Handles txtClave.KeyPress, txtClaveEmpleado.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Button1_Click(sender, Nothing)
         End If
     End Sub

@@ -363,7 +363,7 @@ Partial Public Class frm_Caja
 
     ''' <summary>Enter in the weight or price box sells the weighed item (price per kilo, or the total typed); other keys must be figures.</summary>
     Private Sub txtPrecio_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtPrecio.KeyPress, txtPeso.KeyPress
-        If e.KeyChar <> Convert.ToChar(13) Then
+        If e.KeyChar <> ControlChars.Cr Then
             e.KeyChar = New Comprobaciones.Comprobaciones().textoNumerico(e.KeyChar, sender, AppState.NumberFormat)
             Return
         End If

@@ -182,7 +182,7 @@ Partial Public Class frm_Caja
         If txtCod.Text.Length > 13 OrElse IsNumeric(txtCod.Text) Then
             ' Only Enter (char 13) starts a lookup: for a numeric code of any length, or for
             ' text longer than 13 characters.
-            If e.KeyChar = Convert.ToChar(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 strCodigo = txtCod.Text.Trim()
                 If AppState.DecimalMode = True Then
                     'Para la balanza quitamos los últimos dígitos

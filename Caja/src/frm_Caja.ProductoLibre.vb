@@ -34,7 +34,7 @@ Partial Public Class frm_Caja
         ' Enter (character 13) accepts the product from any of the three numeric boxes. The
         ' description box is not wired here. Other keys go through textoNumerico, which may
         ' replace the typed character.
-        If (e.KeyChar = Convert.ToChar(13)) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             AcceptFreeProduct(cmdAceptarProductoLibre, New System.EventArgs())
         Else
             Dim objcomprobaciones As New Comprobaciones.Comprobaciones

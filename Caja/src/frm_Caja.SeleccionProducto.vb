@@ -57,7 +57,7 @@ Partial Public Class frm_Caja
                 ' The price field is switched to total-price mode before the simulated Enter, so
                 ' the weighed line is submitted at once with the scale weight.
                 AskTotalPrice = True
-                Me.txtPrecio_KeyPress(Me.txtPrecio, New KeyPressEventArgs(Convert.ToChar(13)))
+                Me.txtPrecio_KeyPress(Me.txtPrecio, New KeyPressEventArgs(ControlChars.Cr))
             Else
                 Me.txtPeso.Text = ""
                 Me.txtPeso.Focus()
