@@ -211,7 +211,7 @@ Public Class frmBuscar
     End Sub
     Private Sub txtCodigo_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtCodigo.KeyPress
         Select Case e.KeyChar
-            Case Convert.ToChar(13)
+            Case ControlChars.Cr
                 ' The handlers ignore their EventArgs, so passing Nothing is enough.
                 cmdBuscarCodigo_Click(sender, Nothing)
             Case Convert.ToChar(27)
@@ -228,7 +228,7 @@ Public Class frmBuscar
 
     Private Sub txtnombre_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtnombre.KeyPress
         Select Case e.KeyChar
-            Case Convert.ToChar(13)
+            Case ControlChars.Cr
                 cmdBuscarNombre_Click(sender, Nothing)
             Case Convert.ToChar(27)
                 cmdLimpiarNombre_Click(sender, Nothing)
