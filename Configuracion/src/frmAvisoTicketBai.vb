@@ -12,7 +12,7 @@ Public Class frmAvisoTicketBai
 
     Dim NombreArchivo_Municipio As String
     Dim CarpetaMunicipio As String
-    Dim Imagenes As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
+    Dim redimensionador As Redimensionar.Redimensionar = New Redimensionar.Redimensionar
 
     Public Sub New(ByVal _bd As ConexionBD.ConexionBD, _ut As Utilidades.Utilidades1,
          ByVal posicion As Drawing.Point, ByVal tamaño As Drawing.Size)
@@ -35,7 +35,7 @@ Public Class frmAvisoTicketBai
 
         ' Scales from the designer size to the requested size. It reads Me.Width and Me.Height, so
         ' it has to run after InitializeComponent.
-        Me.Imagenes.CambiarTamaño(Me, Me.Width, Me.Height, tamaño.Width, tamaño.Height)
+        Me.redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, tamaño.Width, tamaño.Height)
 
     End Sub
 
