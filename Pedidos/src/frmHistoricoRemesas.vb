@@ -11,8 +11,8 @@ Public Class frmHistoricoRemesas
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim myFunc As New Redimensionar.Redimensionar
-        myFunc.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
                              Screen.PrimaryScreen.WorkingArea.Height)
 
         If IsNothing(ColorearModule.Colorizer) = False Then ColorearModule.Colorizer.ColorearFormulario(Me)
@@ -27,8 +27,8 @@ Public Class frmHistoricoRemesas
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        Dim myFunc As New Redimensionar.Redimensionar
-        myFunc.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width,
                              Screen.PrimaryScreen.WorkingArea.Height)
         If LCase$(cBD_Conexion.conexion.ConnectionString).Contains("pedidos_tpv") = True _
         Or LCase$(cBD_Conexion.conexion.ConnectionString).Contains("pedidos_prruebas") = True Then
