@@ -20,10 +20,10 @@ Public Class frmPrincipal
         ' This must run after bd is assigned, because the name is read from its connection.
         NombreBD = obtenerNombreBD()
 
-        Dim t As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Scaling runs after InitializeComponent so that it starts from the designer size of the
         ' form.
-        t.CambiarTamaño((Me), Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño((Me), Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         ' The Load handler reads its background colour from this object.
         coloreador = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
         coloreador.ColorearFormulario(Me)
@@ -38,8 +38,8 @@ Public Class frmPrincipal
         ut = New Utilidades.Utilidades1(bd.conexion, cifrar.False_S, cifrar.Si_S, cifrar.No_S, Application.StartupPath)
         InitializeComponent()
         NombreBD = obtenerNombreBD()
-        Dim tt As New Redimensionar.Redimensionar
-        tt.CambiarTamaño((Me), Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar
+        redimensionador.CambiarTamaño((Me), Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         coloreador = New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
         CambiarColorGrati()
 

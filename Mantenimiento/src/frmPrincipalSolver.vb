@@ -21,10 +21,10 @@ Public Class frmPrincipalSolver
         ' Add any initialization after the InitializeComponent() call.
 
         'Redimensiona todos los componentes del formulario
-        Dim rs As New Redimensionar.Redimensionar()
+        Dim redimensionador As New Redimensionar.Redimensionar()
         ' This scales every control from the designed size to the primary screen's working area.
         ' It has to run after InitializeComponent so the controls exist.
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         'Inicio a colorear
         Dim cf As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
         ' Colouring runs after resizing and before InicializarFormulario, on the finished control
@@ -49,8 +49,8 @@ Public Class frmPrincipalSolver
         InitializeComponent()
 
         'Redimensiona todos los componentes del formulario
-        Dim rs As New Redimensionar.Redimensionar()
-        rs.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Dim redimensionador As New Redimensionar.Redimensionar()
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         'Inicio a colorear
         Dim cf As New Redimensionar.Colorear(bd.conexion, ut.disco_num, ut.proc)
         cf.ColorearFormulario(Me)
