@@ -14,12 +14,12 @@ Partial Public Class frmImportacion
         lblTitulo.Text = App.Resources.StringTable.ReadEncodedString(12091) + tablaDestino
 
         'REDIMENSIONAMOS
-        Dim ReDim1 As New Redimensionar.Redimensionar
+        Dim redimensionador As New Redimensionar.Redimensionar
         ' Scales from the designed size to the primary screen's working area, which leaves out the
         ' taskbar.
-        ReDim1.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        redimensionador.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
         'COLOREAMOS
-        Dim t As New Redimensionar.Colorear(con, _utilidades.disco_num, _utilidades.proc)
-        t.ColorearFormulario(Me)
+        Dim colores As New Redimensionar.Colorear(con, _utilidades.disco_num, _utilidades.proc)
+        colores.ColorearFormulario(Me)
     End Sub
 End Class
