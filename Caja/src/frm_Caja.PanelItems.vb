@@ -135,10 +135,10 @@ Partial Class frm_Caja
         ' The reader is closed whether or not a row was found.
         rs2.Close()
     End Sub
-    Private Function HasDiscountRule(ByVal id As Integer) As Boolean
+    Private Function TieneStock(ByVal id As Integer) As Boolean
         ' This default holds when there is no stock row, the stock is null or not positive, or the
         ' price mode is neither products nor services.
-        HasDiscountRule = CajaHelpers.Constants.GetInt(23524) <> 0
+        TieneStock = CajaHelpers.Constants.GetInt(23524) <> 0
         Dim Sql As String
         ' Products read stock from Existencias, services from Servicio; only stock above zero sets
         ' True.
@@ -149,7 +149,7 @@ Partial Class frm_Caja
             If rs5.Read Then
                 If IsDBNull(rs5.Item("Stock")) = False Then
                     If rs5.Item("Stock") > 0 Then
-                        HasDiscountRule = True
+                        TieneStock = True
                     End If
                 End If
             End If
@@ -162,7 +162,7 @@ Partial Class frm_Caja
             If rs5.Read Then
                 If IsDBNull(rs5.Item("Stock")) = False Then
                     If rs5.Item("Stock") > 0 Then
-                        HasDiscountRule = True
+                        TieneStock = True
                     End If
                 End If
             End If
