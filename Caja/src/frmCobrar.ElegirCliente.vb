@@ -25,7 +25,7 @@ Partial Public Class frmCobrar
         End If
     End Sub
 
-    Private Sub OnPlaceholderClick(sender As Object, e As EventArgs) Handles chkEnviarEmail.CheckedChanged
+    Private Sub chkEnviarEmail_CheckedChanged(sender As Object, e As EventArgs) Handles chkEnviarEmail.CheckedChanged
     End Sub
 
 End Class

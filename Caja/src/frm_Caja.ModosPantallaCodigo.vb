@@ -15,7 +15,7 @@ Partial Public Class frm_Caja
 #End Region
 
 #Region "Importe"
-    Private Sub OnPaymentClick(sender As Object, e As EventArgs) Handles cmdTarjetaRegalo.Click
+    Private Sub cmdTarjetaRegalo_Click(sender As Object, e As EventArgs) Handles cmdTarjetaRegalo.Click
         Dim pos As New Point(ChildPanel.Left + CajaHelpers.Constants.GetInt(26200), ChildPanel.Top + CajaHelpers.Constants.GetInt(26204) + fr_SeparacionH1.Top)
         Dim tam As New Size(ChildPanel.Width, ChildPanel.Height - fr_SeparacionH1.Top)
         Dim frmImporte As New frmImporteDinDep(AppState.ColorSettings, pos, tam, CajaHelpers.Constants.GetInt(26208) <> 0)
