@@ -33,7 +33,7 @@ Public Class frmAvisoClienteIncompleto
 
     End Sub
 
-    Private Sub Form3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmAvisoClienteIncompleto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Color
         Me.BackColor = Principal.ColorPrincipal.ObtenerColor_Barras
 

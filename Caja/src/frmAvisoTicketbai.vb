@@ -24,7 +24,7 @@ Public Class frmAvisoTicketbai
         Me.Close()
     End Sub
 
-    Private Sub frmTablet_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmAvisoTicketbai_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Load follows the constructor, so this overrides any form colour set there.
         Me.BackColor = Colorear.ObtenerColor_Barras
     End Sub
