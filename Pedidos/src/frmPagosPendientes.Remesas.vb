@@ -121,7 +121,7 @@ Partial Public Class frmPagosPendientes
         Me.Button3.Visible = Me.cmdNuevoPago.Visible
     End Sub
 
-    Private Sub OnPlaceholderChanged(sender As Object, e As EventArgs) Handles cbBancos.SelectedIndexChanged
+    Private Sub cbBancos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbBancos.SelectedIndexChanged
     End Sub
 
     Private Sub HandleRemesaCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridRemesa.CellClick
