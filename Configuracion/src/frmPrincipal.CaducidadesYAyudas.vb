@@ -427,7 +427,7 @@ Partial Public Class frmPrincipal
         txtHelp.Text = "Eliminara todos los datos de prueba y dejara limpia la BBDD" & vbCrLf & "Para versiones DEMO"
     End Sub
 
-    Private Sub HandleUnusedEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHelp.TextChanged
+    Private Sub txtHelp_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHelp.TextChanged
 
 
     End Sub

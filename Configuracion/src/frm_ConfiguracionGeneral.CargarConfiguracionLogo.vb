@@ -150,7 +150,7 @@ Partial Public Class frm_ConfiguracionGeneral
         If _configuracionCargada Then cmdGuardar.Visible = True
     End Sub
 
-    Private Sub OnEmptyEventHandled(ByVal sender As Object, ByVal e As EventArgs) Handles picLogo.Click
+    Private Sub picLogo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles picLogo.Click
     End Sub
 
     Private Class BannerItem
