@@ -27,6 +27,7 @@ Partial Public Class frm_ConfCajetin
             ' below have a string to test.
             Dim datos_ext As String = IIf(IsDBNull(dtr.Item("datos_extra")) = True, "", dtr.Item("datos_extra"))
             impresora = IIf(IsDBNull(dtr.Item("impresora")) = True, "", dtr.Item("impresora"))
+            Dim campos As String() = Split(impresora, "|", 9)
             Select Case datos_ext
                 Case "Com1"
                     opt_Com1.Checked = True
@@ -63,11 +64,11 @@ Partial Public Class frm_ConfCajetin
                         Panel3.BackColor = ColorFoco
                         ' Indexes 1 to 4 are read only when the value has that many
                         ' "|"-separated fields.
-                        TextBox11.Text = Split(dtr.Item("impresora"), "|", 9)(0)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 1 Then TextBox12.Text = Split(dtr.Item("impresora"), "|", 9)(1)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 2 Then TextBox13.Text = Split(dtr.Item("impresora"), "|", 9)(2)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 3 Then TextBox14.Text = Split(dtr.Item("impresora"), "|", 9)(3)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 4 Then TextBox15.Text = Split(dtr.Item("impresora"), "|", 9)(4)
+                        TextBox11.Text = campos(0)
+                        If UBound(campos) >= 1 Then TextBox12.Text = campos(1)
+                        If UBound(campos) >= 2 Then TextBox13.Text = campos(2)
+                        If UBound(campos) >= 3 Then TextBox14.Text = campos(3)
+                        If UBound(campos) >= 4 Then TextBox15.Text = campos(4)
                     End If
                 End If
             ElseIf datos_ext = "LPT1" Or datos_ext = "LPT2" Then
@@ -78,11 +79,11 @@ Partial Public Class frm_ConfCajetin
                         Panel5.BackColor = ColorFoco
                     Else
                         Panel6.BackColor = ColorFoco
-                        TextBox16.Text = Split(dtr.Item("impresora"), "|", 9)(0)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 1 Then TextBox17.Text = Split(dtr.Item("impresora"), "|", 9)(1)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 2 Then TextBox18.Text = Split(dtr.Item("impresora"), "|", 9)(2)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 3 Then TextBox19.Text = Split(dtr.Item("impresora"), "|", 9)(3)
-                        If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 4 Then TextBox20.Text = Split(dtr.Item("impresora"), "|", 9)(4)
+                        TextBox16.Text = campos(0)
+                        If UBound(campos) >= 1 Then TextBox17.Text = campos(1)
+                        If UBound(campos) >= 2 Then TextBox18.Text = campos(2)
+                        If UBound(campos) >= 3 Then TextBox19.Text = campos(3)
+                        If UBound(campos) >= 4 Then TextBox20.Text = campos(4)
                     End If
                 End If
             Else
@@ -101,11 +102,11 @@ Partial Public Class frm_ConfCajetin
                         Else
                             ' Each field is set only when the split is long enough, so a shorter
                             ' value leaves the other fields with their previous text.
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 0 Then TextBox29.Text = Split(dtr.Item("impresora"), "|", 9)(0)
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 1 Then TextBox30.Text = Split(dtr.Item("impresora"), "|", 9)(1)
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 2 Then TextBox31.Text = Split(dtr.Item("impresora"), "|", 9)(2)
-                            If UBound(Split(dtr.Item("impresora"), "|", 9)) >= 3 Then TextBox32.Text = Split(dtr.Item("impresora"), "|", 9)(3)
-                            If (UBound(Split(dtr.Item("impresora"), "|", 9)) < 4) = False Then TextBox33.Text = Split(dtr.Item("impresora"), "|", 9)(4)
+                            If UBound(campos) >= 0 Then TextBox29.Text = campos(0)
+                            If UBound(campos) >= 1 Then TextBox30.Text = campos(1)
+                            If UBound(campos) >= 2 Then TextBox31.Text = campos(2)
+                            If UBound(campos) >= 3 Then TextBox32.Text = campos(3)
+                            If (UBound(campos) < 4) = False Then TextBox33.Text = campos(4)
                         End If
                     End If
                 End If
