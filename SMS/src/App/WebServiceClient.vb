@@ -138,8 +138,6 @@ Module WebServiceClient
                     ' responseText is set only after the whole body has been read.
                     responseText = body
                     result = True
-                    reader.Close()
-                    response.Close()
                 End Using
             End Using
         End If
