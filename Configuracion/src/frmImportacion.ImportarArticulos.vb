@@ -215,7 +215,6 @@ Partial Public Class frmImportacion
             Dim msg As MsgBoxResult
             msg = MsgBox(Cons_IDIOMA(10367), MsgBoxStyle.Exclamation, Cons_IDIOMA(6))
         Finally
-            conOrigen.Close()
             conOrigen.Dispose()
         End Try
 
