@@ -136,7 +136,7 @@ Partial Public Class frmReimpresion
         Me.chkMostrarDesglose.Checked = False
         Me.chkMostrarObsPago.Checked = False
 
-        Dim consulta As String = "SELECT desglose_bases, mostrar_obs_pagos FROM " & "impresion where id_cliente" & ""
+        Dim consulta As String = "SELECT desglose_bases, mostrar_obs_pagos FROM impresion where id_cliente"
         If bd.idCliente > 0 Then
             consulta &= " = " & bd.idCliente
             If bd.tienda > 0 Then consulta &= " AND tienda=" & bd.tienda
