@@ -54,7 +54,6 @@ Partial Public Class frmPrincipalTalmeLin
     End Function
 
     Private Sub EnviarAvisos()
-        Dim hayAvisos As Boolean = False
         Dim idsEnviados As New List(Of Long)
         Dim strconsultaAvisos As String
 
@@ -92,10 +91,9 @@ Partial Public Class frmPrincipalTalmeLin
             'actualizamos el estado
             miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0,resultadoAviso = 'enviado " & Date.Now & "'", "ID=" & IDOrigen)
 
-            ' Sets the row's own state again so the delete after the loop picks it up as well.
+            ' Sets the row's own state again.
             miConexion.Update_BD_Local("ConstanciaAvisosSMS_Email", "EstadoAviso=0", "ID=" & ID)
 
-            hayAvisos = True
             idsEnviados.Add(ID)
 
         Loop
@@ -104,7 +102,7 @@ Partial Public Class frmPrincipalTalmeLin
 
         ' Runs only after the reader is closed, and only if at least one notice was sent. It
         ' deletes only the rows read and sent above.
-        If hayAvisos Then
+        If idsEnviados.Count > 0 Then
             'Eliminamos los ya enviados
             miConexion.Delete_BD_Local("ConstanciaAvisosSMS_Email", "ID IN (" & String.Join(",", idsEnviados) & ")")
         End If
