@@ -86,7 +86,7 @@ Public Class frmListados
         ' "#" recipient becomes PUB_textoVacio.
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
-            If fila.Cells(destinatario.Name).Value Is Nothing OrElse IsDBNull(fila.Cells(destinatario.Name).Value) OrElse fila.Cells(destinatario.Name).Value.ToString = "" Then
+            If Convert.ToString(fila.Cells(destinatario.Name).Value) = "" Then
                 fila.Cells(destinatario.Name).Value = PUB_textoVacio
 
             ElseIf fila.Cells(destinatario.Name).Value.ToString = "#" Then
@@ -112,7 +112,7 @@ Public Class frmListados
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
-            If fila.Cells(destinatario.Name).Value Is Nothing OrElse IsDBNull(fila.Cells(destinatario.Name).Value) OrElse fila.Cells(destinatario.Name).Value.ToString = "" Then
+            If Convert.ToString(fila.Cells(destinatario.Name).Value) = "" Then
                 fila.Cells(destinatario.Name).Value = PUB_textoVacio
 
             ElseIf fila.Cells(destinatario.Name).Value.ToString = "#" Then
@@ -135,7 +135,7 @@ Public Class frmListados
         gridInformes.DataSource = i.Tables("historicos_mensajes_sms")
         For Each fila As DataGridViewRow In gridInformes.Rows
             fila.Cells(estado.Name).Value = _estadomensaje(fila.Cells(cod_estado.Name).Value)
-            If fila.Cells(destinatario.Name).Value Is Nothing OrElse IsDBNull(fila.Cells(destinatario.Name).Value) OrElse fila.Cells(destinatario.Name).Value.ToString = "" Then
+            If Convert.ToString(fila.Cells(destinatario.Name).Value) = "" Then
                 fila.Cells(destinatario.Name).Value = PUB_textoVacio
 
             ElseIf fila.Cells(destinatario.Name).Value.ToString = "#" Then
