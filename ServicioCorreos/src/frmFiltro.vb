@@ -195,20 +195,6 @@ SinBandera:
             ' Mid from position 5 drops the leading " OR " left by the loop.
             conMeses = Mid(conMeses, 5)
 
-            Dim ndia As Integer = DateDiff("d", dtpDesde.Value, dtpHasta.Value)
-            Dim dia As Integer
-            Dim condDias As String = ""
-            ' The loop runs NDias+1 times and wraps days past 31. Starting on day 30 across 3 days
-            ' gives 30,31,1,2.
-            For i = 0 To ndia
-                dia = dtpDesde.Value.Day + i
-                If dia > 31 Then
-                    dia = dtpDesde.Value.Day + (i - 31)
-                End If
-                condDias &= "," & dia
-            Next
-            condDias = Mid(condDias, 2)
-
             wheresql &= " AND (" & conMeses & ")"
 
             condicion = True
