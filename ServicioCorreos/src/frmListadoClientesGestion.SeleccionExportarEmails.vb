@@ -141,28 +141,6 @@ Partial Public Class frmListadoClientesGestion
         End Using
     End Sub
 
-    ''' <summary>
-    ''' True only with a "/": text before the first "/" must be non-empty, and the part after it
-    ''' must have text on both sides of its first "@". "abc/x@y" passes, "x@y" fails. Anything after
-    ''' a second "/" is ignored.
-    ''' </summary>
-    Private Function IsWellFormedEmail(correo As String) As Boolean
-        Dim result As Boolean = False
-        If correo.Length > 0 Then
-            If correo.Contains("/") Then
-                Dim firstPart As String = Split(correo, "/")(0)
-                Dim secondPart As String = Split(correo, "/")(1)
-                If firstPart.Length > 0 And secondPart.Length > 0 Then
-                    If secondPart.Contains("@") Then
-                        If Split(secondPart, "@")(0).Length > 0 And Split(secondPart, "@")(1).Length > 0 Then
-                            result = True
-                        End If
-                    End If
-                End If
-            End If
-        End If
-        Return result
-    End Function
 
 
     Private Sub ClearSelection(sender As Object, e As EventArgs) Handles Button1.Click
