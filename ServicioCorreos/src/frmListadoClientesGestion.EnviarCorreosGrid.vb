@@ -36,7 +36,7 @@ Partial Public Class frmListadoClientesGestion
                     GuardarHistoricoEnvios(-1, StringTable2.GetString(127086), email, StringTable2.GetString(127089) & AsuntoCorreo, 1)
 
                     Dim sentencia As String = ""
-                    sentencia = StringTable2.GetString(126942) & (email.Replace("'", "''")) & StringTable2.GetString(270)
+                    sentencia = StringTable2.GetString(126942) & (Replace(email, "'", "''")) & StringTable2.GetString(270)
                     sentencia += StringTable2.GetString(100074) & System.DateTime.Now.ToShortDateString() & StringTable2.GetString(270)
                     _database.Insert_BD_Local(StringTable2.GetString(127128), sentencia, "")
 
@@ -78,10 +78,10 @@ Partial Public Class frmListadoClientesGestion
         Dim sentencia As String = StringTable2.GetString(322) & ObtenerSiguienteCodigoHistorico() & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(341) & codDestinatario & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(364) & tipoDestinatario & StringTable2.GetString(270)
-        sentencia += StringTable2.GetString(389) & direccion.Replace("'", "''") & StringTable2.GetString(270)
+        sentencia += StringTable2.GetString(389) & Replace(direccion, "'", "''") & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(410) & System.DateTime.Now.ToString(strFormato) & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(423) & System.DateTime.Now.ToShortTimeString & StringTable2.GetString(270)
-        sentencia += StringTable2.GetString(434) & descripcion.Replace("'", "''") & StringTable2.GetString(270)
+        sentencia += StringTable2.GetString(434) & Replace(descripcion, "'", "''") & StringTable2.GetString(270)
         sentencia += StringTable2.GetString(469) & codEmpleado & StringTable2.GetString(270)
 
         _database.Insert_BD_Local(StringTable2.GetString(494), sentencia, "")
@@ -189,9 +189,9 @@ Partial Public Class frmListadoClientesGestion
 
         Dim strSentencia As String = ""
         strSentencia = StringTable2.GetString(99979) & codigo & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(99994) & remitente.Replace("'", "''") & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(100015) & destinatario.Replace("'", "''") & StringTable2.GetString(270)
-        strSentencia += StringTable2.GetString(100042) & asunto.Replace("'", "''") & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(99994) & Replace(remitente, "'", "''") & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(100015) & Replace(destinatario, "'", "''") & StringTable2.GetString(270)
+        strSentencia += StringTable2.GetString(100042) & Replace(asunto, "'", "''") & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100057) & mensajeLimpiado & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100074) & System.DateTime.Now.ToShortDateString() & StringTable2.GetString(270)
         strSentencia += StringTable2.GetString(100087) & System.DateTime.Now.ToShortTimeString & StringTable2.GetString(270)
