@@ -83,7 +83,6 @@ Partial Public Class GenerarListado
                 filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") - dataReader("SumaDeCoste_uni")
             End If
             ' A null section is passed on as -1.
-            seccion = ""
             seccion = ObtenerNombreSeccion(CLng(IIf(IsDBNull(dataReader("seccion")), -1, dataReader("seccion"))), CStr(dataReader("codigo_familia")))
             filaDR(NOMBRE_CAMPO_CLIENTE) = seccion
             tablaTemporal.Rows.Add(filaDR)
@@ -146,7 +145,6 @@ Partial Public Class GenerarListado
                 filaDR(NOMBRE_CAMPO_MARGENPORC) = dataReader("SumaDeimporte_iva") / dataReader("SumaDeCoste_uni")
                 filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("SumaDeimporte_iva") - dataReader("SumaDeCoste_uni")
             End If
-            seccion = ""
             seccion = ObtenerNombreSeccion(CLng(IIf(IsDBNull(dataReader("seccion")), -1, dataReader("seccion"))), CStr(dataReader("codigo_familia")))
             filaDR(NOMBRE_CAMPO_CLIENTE) = seccion
             tablaTemporal.Rows.Add(filaDR)
@@ -218,7 +216,6 @@ Partial Public Class GenerarListado
                     filaDR(NOMBRE_CAMPO_MARGEN) = dataReader("VentasIva") - dataReader("Ventas")
                 End If
             End If
-            seccion = ""
             seccion = ObtenerNombreSeccion(CLng(IIf(IsDBNull(dataReader("seccion")), -1, dataReader("seccion"))), CStr(dataReader("codigo_familia")))
             filaDR(NOMBRE_CAMPO_CLIENTE) = seccion
             tablaTemporal.Rows.Add(filaDR)
