@@ -17,11 +17,7 @@ Partial Public Class frmListadosContables
     Dim conexion As ConexionBD.ConexionBD
 
     Public Sub New()
-        Try
-            conexion = ConexionBD.ConexionBD.AbrirConexion()
-        Catch ex As Exception
-            Throw
-        End Try
+        conexion = ConexionBD.ConexionBD.AbrirConexion()
         If conexion IsNot Nothing AndAlso conexion.conexion.State = ConnectionState.Open Then
             ' The utilities and the form setup run only on an open connection, because the setup
             ' reads the connection and the utilities' disco_num and proc.

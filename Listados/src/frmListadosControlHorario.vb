@@ -38,11 +38,7 @@ Public Class frmListadosControlHorario
         Me.inciarFormulario()
     End Sub
     Public Sub New()
-        Try
-            frm_ConexionBD = ConexionBD.ConexionBD.AbrirConexion()
-        Catch ex As Exception
-            Throw
-        End Try
+        frm_ConexionBD = ConexionBD.ConexionBD.AbrirConexion()
 
         ' The controls are built only when the connection opened. A failure in AbrirConexion is
         ' passed on to the caller.
