@@ -85,7 +85,8 @@ Partial Public Class GenerarListado
             tablaResultado.Rows.Add(registro)
         End While
         rsAux.Close()
-        ' From here, errors raise normally again, so a failing total query stops the method.
+        ' From here, a failing statement closes the connection and rethrows, so a failing total
+        ' query stops the method.
         On Error GoTo CerrarConexion
 
         ' The corrective total takes no section filter, only dates, customer and store.
