@@ -551,7 +551,6 @@ Partial Public Class EnviarCorreo
                 ToggleWaitForm(False)
             Else
                 If _sendThread.ThreadState = System.Threading.ThreadState.Aborted Then
-                    cancelado = True
                     ToggleWaitForm(False)
 
                 ElseIf _sendThread.ThreadState = System.Threading.ThreadState.Stopped Then
@@ -563,8 +562,8 @@ Partial Public Class EnviarCorreo
 
         Loop While isAlive
 
-        ' cancelado is set only by the Aborted check inside the loop. Every other ending shows the
-        ' m72 form instead of the m48 warning.
+        ' cancelado is set when the thread was asked to abort or has aborted. Every other ending
+        ' shows the m72 form instead of the m48 warning.
         MostrarResultadoEnvio(Not cancelado)
 
 
