@@ -50,23 +50,23 @@ Partial Public Module Principal
             If dr.Read Then
                 Dim sql As String = "Factura@" + CStr(idFactura) + ";"
                 sql += "FechaAlta@" + fecha.ToString(formatoFechaRegistro) + ";"
-                sql &= "CFDI@" & TextoSQLLogCFDI(dr.Item("CFDI")) & ";"
+                sql &= "CFDI@" & literalSQL(dr.Item("CFDI")) & ";"
                 sql &= "FechaHora@" & dr.Item("FechaHora") & ";"
-                sql &= "C_Digital@" & TextoSQLLogCFDI(dr.Item("C_Digital")) & ";"
-                sql &= "C_Original@" & TextoSQLLogCFDI(dr.Item("C_Original")) & ";"
-                sql &= "Serie_Emisor@" & TextoSQLLogCFDI(dr.Item("Serie_Emisor")) & ";"
-                sql &= "Serie_SAT@" & TextoSQLLogCFDI(dr.Item("Serie_SAT")) & ";"
-                sql &= "Estado_SAT@" & TextoSQLLogCFDI(dr.Item("Estado_SAT")) & ";"
+                sql &= "C_Digital@" & literalSQL(dr.Item("C_Digital")) & ";"
+                sql &= "C_Original@" & literalSQL(dr.Item("C_Original")) & ";"
+                sql &= "Serie_Emisor@" & literalSQL(dr.Item("Serie_Emisor")) & ";"
+                sql &= "Serie_SAT@" & literalSQL(dr.Item("Serie_SAT")) & ";"
+                sql &= "Estado_SAT@" & literalSQL(dr.Item("Estado_SAT")) & ";"
                 sql &= "FechaTimbrado@" & dr.Item("FechaTimbrado") & ";"
                 sql += "Estado@Correcto;"
-                sql &= "Error@" & TextoSQLLogCFDI(dr.Item("Error")) & ";"
-                sql &= "UUID@" & TextoSQLLogCFDI(dr.Item("UUID")) & ";"
-                sql &= "Version@" & TextoSQLLogCFDI(dr.Item("Version")) & ";"
+                sql &= "Error@" & literalSQL(dr.Item("Error")) & ";"
+                sql &= "UUID@" & literalSQL(dr.Item("UUID")) & ";"
+                sql &= "Version@" & literalSQL(dr.Item("Version")) & ";"
                 sql += "Empleado@" + CStr(idTrabajador) + ";"
                 sql &= "Fecha_Receptor@" & IIf(IsDBNull(dr.Item("Fecha_Receptor")), 0, dr.Item("Fecha_Receptor")) & ";"
                 sql &= "C_Original_SAT@" & IIf(IsDBNull(dr.Item("C_Original_SAT")), 0, dr.Item("C_Original_SAT")) & ";"
                 sql &= "Importe_Total@" & IIf(IsDBNull(dr.Item("Importe_Total")), "", dr.Item("Importe_Total")) & ";"
-                If IsDBNull(dr.Item("Concepto_Cancelar")) = False Then sql &= "Concepto_Cancelar@" & TextoSQLLogCFDI(dr.Item("Concepto_Cancelar")) & ";"
+                If IsDBNull(dr.Item("Concepto_Cancelar")) = False Then sql &= "Concepto_Cancelar@" & literalSQL(dr.Item("Concepto_Cancelar")) & ";"
                 conexion.Insert_BD_Local("CFDI_Log", sql, "")
             End If
         Catch ex As Exception
@@ -76,8 +76,5 @@ Partial Public Module Principal
         Return resultado
     End Function
 
-    Private Function TextoSQLLogCFDI(ByVal valor As Object) As String
-        Return valor.ToString().Replace("'", "''")
-    End Function
 
 End Module
