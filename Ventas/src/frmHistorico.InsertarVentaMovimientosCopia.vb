@@ -49,16 +49,16 @@ Partial Public Class frmHistorico
                 strInsertMovimientos = strInsertMovimientos & ConstantesBD.InsertVentas & CStr(CodigoVenta) & ConstantesBD.ComillaComaComilla
                 strInsertMovimientos = strInsertMovimientos & "" & FechaCopia & ConstantesBD.ComillaComaComilla
                 strInsertMovimientos = strInsertMovimientos & "" & CStr(idCliente) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(strFormaPago) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(strFormaPago) & ConstantesBD.ComillaComaComilla
                 'Concatenamos el resto de los campos del movimiento original
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoDNI)), 0, readTabla.Item(ConstantesBD.CampoDNI))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoNombre)), 0, readTabla.Item(ConstantesBD.CampoNombre))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoDireccion)), 0, readTabla.Item(ConstantesBD.CampoDireccion))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoLocalidad)), 0, readTabla.Item(ConstantesBD.CampoLocalidad))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoProvincia)), 0, readTabla.Item(ConstantesBD.CampoProvincia))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoTelefono1)), 0, readTabla.Item(ConstantesBD.CampoTelefono1))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoObservaciones)), 0, readTabla.Item(ConstantesBD.CampoObservaciones))) & ConstantesBD.ComillaComaComilla
-                strInsertMovimientos = strInsertMovimientos & "" & EscaparComillas(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoMatricula)), 0, readTabla.Item(ConstantesBD.CampoMatricula))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoDNI)), 0, readTabla.Item(ConstantesBD.CampoDNI))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoNombre)), 0, readTabla.Item(ConstantesBD.CampoNombre))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoDireccion)), 0, readTabla.Item(ConstantesBD.CampoDireccion))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoLocalidad)), 0, readTabla.Item(ConstantesBD.CampoLocalidad))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoProvincia)), 0, readTabla.Item(ConstantesBD.CampoProvincia))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoTelefono1)), 0, readTabla.Item(ConstantesBD.CampoTelefono1))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoObservaciones)), 0, readTabla.Item(ConstantesBD.CampoObservaciones))) & ConstantesBD.ComillaComaComilla
+                strInsertMovimientos = strInsertMovimientos & "" & TextoSQL(IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoMatricula)), 0, readTabla.Item(ConstantesBD.CampoMatricula))) & ConstantesBD.ComillaComaComilla
                 strInsertMovimientos = strInsertMovimientos & "" & IIf(IsDBNull(readTabla.Item(ConstantesBD.CampoAcceso)), ConstantesBD.CadenaVacia, readTabla.Item(ConstantesBD.CampoAcceso)) & ConstantesBD.ComillaComaComilla
 
                 If Principal.Trabajador Is Nothing Then
@@ -99,9 +99,5 @@ Partial Public Class frmHistorico
         Return FacturasConFechaHora
     End Function
 
-    'Duplica las comillas simples de un valor de texto
-    Private Function EscaparComillas(ByVal valor As Object) As String
-        Return CStr(valor).Replace("'", "''")
-    End Function
 
 End Class
