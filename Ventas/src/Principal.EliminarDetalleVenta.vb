@@ -30,10 +30,9 @@ Partial Public Module Principal
             campo = "numDevolucion"
         End If
         Dim filtro As String = campo & "=" & numVenta
-        If bd.idCliente > 0 Then
-            filtro &= " and ID_CLIENTE=" & bd.idCliente
-            If bd.tienda > 0 Then filtro &= " and TIENDA=" & bd.tienda
-        End If
+        ' The same client and shop filter that Delete_BD_Local adds to the delete below.
+        If bd.idCliente > 0 Then filtro &= " and ID_CLIENTE=" & bd.idCliente
+        If bd.tienda > 0 Then filtro &= " and TIENDA=" & bd.tienda
         Try
             ' Runs inside the Try, so if restoring stock fails, nothing is archived or deleted.
             If tipoV = "PRESUPUESTOS" Or tipoV = "RESERVAS" Then ActualizarStockPendiente(bd, numVenta, tipoV)
