@@ -3,7 +3,7 @@
 ' - nothing in the build calls Insert_Venta_Y_Movimientos_Copia (30 names).
 ' - nothing in the build calls VentasCliente (19 names).
 ' - nothing in the build calls InfoUltimas (18 names).
-' - nothing in the build calls RestaurarIndices (12 names).
+' - nothing in the build calls RestaurarIndices (11 names).
 ' - read in a Select that only compiles with it; the method holding it is called by nothing (4 names:
 '   gcTipoProducto, gcTipoPendiente, gcTipoCompra, gcTipoServicio).
 ' - BorrarFactura: the e-invoice cancellation of a deleted document (004's senders, which the licence
@@ -125,7 +125,6 @@ Partial Class frmHistorico
     End Class
     Friend Class ModuloVentas
         Public Shared ReadOnly ABONO_CREDITO As Object
-        Public Shared ReadOnly ABONO_N_CREDITO As Object
         Public Shared ReadOnly ABONO_SERV_OT_ANT As Object
         Public Shared ReadOnly VENTA As Object
         Public Shared ReadOnly VENTA_FACT As Object
