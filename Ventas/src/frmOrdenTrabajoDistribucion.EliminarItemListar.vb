@@ -78,7 +78,6 @@ Partial Public Class frmOrdenTrabajoDistribucion
             ItemBorrado = "VentaPlazos"
         ElseIf strItemEliminar = "Recibo" Then
             ItemBorrado = "FormaPagoRecibo"
-            ' Stock is returned only for Recibo and Factura, after the payment delete succeeds.
         ElseIf strItemEliminar = "Factura" Then
             ItemBorrado = "FormaPagoFactura"
         ElseIf strItemEliminar = "Recibo de Caja" Then
@@ -89,6 +88,7 @@ Partial Public Class frmOrdenTrabajoDistribucion
             ' The returned row count is not checked, so deleting zero rows still counts as
             ' success; only an exception gives False.
             cConexion.Delete_BD_Local(ItemBorrado, "idFormaPago=" & llngIdItemEliminar)
+            ' Stock is returned only for Recibo and Factura, after the payment delete succeeds.
             If strItemEliminar = "Recibo" OrElse strItemEliminar = "Factura" Then
                 DevolverStock(llngIdItemEliminar)
             End If
