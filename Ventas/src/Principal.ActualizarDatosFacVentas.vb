@@ -5,7 +5,7 @@ Partial Public Module Principal
 
     Private Function ActualizarDatosFacVentas(ByVal tipoVenta As String, ByVal conexion As ConexionBD.ConexionBD, ByVal idVenta As Long, idAlmacen As Long, ByVal fechaVenta As Date) As Boolean
 
-        Dim resultado As Boolean = CBool(True)
+        Dim resultado As Boolean = True
 
         Dim tablaVentas As String = Comunes.tablaVentasFacturacion
         Dim campoIdDocumento As String = Comunes.campoIdAlbaran

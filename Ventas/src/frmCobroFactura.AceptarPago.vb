@@ -34,8 +34,8 @@ Partial Public Class frmCobroFactura
             Dim importeEfectivo As Double = 0
             Dim importeTarjeta As Double = 0
             If formaPago = FPagoMixto Then
-                importeTarjeta = CDbl(If(txtMixtoTarjeta.Text.Length = 0, 0, CDbl(txtMixtoTarjeta.Text)))
-                importeEfectivo = CDbl(If(txtMixtoEfectivo.Text.Length = 0, 0, CDbl(txtMixtoEfectivo.Text)))
+                importeTarjeta = If(txtMixtoTarjeta.Text.Length = 0, 0, CDbl(txtMixtoTarjeta.Text))
+                importeEfectivo = If(txtMixtoEfectivo.Text.Length = 0, 0, CDbl(txtMixtoEfectivo.Text))
                 ' For mixed payment the typed total is ignored and the two parts are summed, so 30
                 ' cash and 20 card gives 50.
                 importe = importeEfectivo + importeTarjeta

@@ -48,7 +48,7 @@ Partial Public Class frmRecogida
         If idVentaBD = 0 Then
             Dim r = MsgBox("Antes de añadir servicios/productos al pago tienes que guardar la información del cliente." & vbNewLine & "¿Quieres ir a la ventana de búsqueda de clientes?", vbYesNo, "Información")
             If r = MsgBoxResult.Yes Then
-                Dim ok = txtBuscaCliente.Focus()
+                txtBuscaCliente.Focus()
             End If
             Exit Sub
         End If
