@@ -100,8 +100,6 @@ Partial Public Class ConexionBD
                     idCliente = oDR("ID_TIENDA")
                     cadenaConexion = "Provider=MSDASQL.1;Password=<password>;Persist Security Info=True;Extended Properties=""DSN=belmemex;DATABASE=" & oDR("BASE_DE_DATOS") & """"
                 End If
-                oDR.Close()
-                aConexion.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString, vbOKOnly)
             Finally
