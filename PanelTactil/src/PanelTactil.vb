@@ -320,20 +320,16 @@ Public Class PanelTactil
             End If
             cmd_Izq.Visible = True
             cmd_Der.Visible = True
-            Panel_1.Visible = False
-            Panel_3.Visible = False
-            Panel_2.Left = 0
-            Panel_2.Visible = True
         Else 'una porcion
-            ' With a single page only Panel_2 is shown, at the left edge, and there is nothing to
-            ' page to.
+            ' With a single page there is nothing to page to.
             cmd_Izq.Visible = False
             cmd_Der.Visible = False
-            Panel_1.Visible = False
-            Panel_3.Visible = False
-            Panel_2.Visible = True
-            Panel_2.Left = 0
         End If
+        ' Either way only Panel_2 is shown, at the left edge.
+        Panel_1.Visible = False
+        Panel_3.Visible = False
+        Panel_2.Left = 0
+        Panel_2.Visible = True
         _indicePanelActual = 1
         ' The first page covers indices 0 to count - 1. For an empty list this is -1.
         _IndObjDer = Panel_2.Controls.Count - 1
