@@ -158,7 +158,7 @@ Public Class frmCambioPWDireccion
             MsgBox("La fecha que ha recuperado no es correcta.", MsgBoxStyle.Exclamation)
         End Try
 
-        If fechaErronea = False = True Then
+        If Not fechaErronea Then
             If txtApellidoMadre.Text.Length > 0 Then
                 If recordando Then
                     If cargar_fecha(Format(fecha1, "MM/dd/yyyy"), txtApellidoMadre.Text) Then
