@@ -160,7 +160,7 @@ Partial Public Class ImprimirVF_R
 
         textoImagen = textoImagen & "                          VENTA: "
         textoImagen = textoImagen & LineaSubrayada(numCaracteres) & vbCrLf
-        textoImagen = textoImagen & AlinearEnAncho(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
+        textoImagen = textoImagen & AlinearTexto(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
 
         textoImagen = textoImagen & vbCrLf
         textoImagen = textoImagen & vbCrLf
@@ -171,7 +171,7 @@ Partial Public Class ImprimirVF_R
         textoImagen = textoImagen & vbCrLf
         textoImagen = textoImagen & " Dependiente: " & Usuario & vbCrLf
         textoImagen = textoImagen & vbCrLf
-        textoImagen = textoImagen & AlinearEnAncho(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
+        textoImagen = textoImagen & AlinearTexto(igic_, numCaracteres, False, HorizontalAlignment.Left) & vbCrLf
 
         textoImagen = textoImagen & "Cliente."
         textoImagen = textoImagen & vbCrLf

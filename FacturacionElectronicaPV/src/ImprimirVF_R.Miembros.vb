@@ -37,9 +37,6 @@ Partial Class ImprimirVF_R
     Private Function AlinearTexto(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
         Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
     End Function
-    Private Function AlinearEnAncho(ByVal a0, ByVal a1, ByVal a2, ByVal a3) As String
-        Return FormatoTexto.AlinearTexto(a0, a1, a2, a3)
-    End Function
     Private Function CentraCadena(Optional ByVal a0 = Nothing, Optional ByVal a1 = Nothing, Optional ByVal a2 = Nothing, Optional ByVal a3 = Nothing) As String
         Return FormatoTexto.Centrar(a0, a1)
     End Function

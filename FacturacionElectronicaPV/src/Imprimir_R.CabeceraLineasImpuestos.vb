@@ -11,11 +11,11 @@ Partial Public Class Imprimir_R
     ''' </summary>
     Private Function CabeceraResguardo(ByVal ancho As Integer, ByVal idDocumento As Long, ByVal fecha As Date, ByVal texto1 As String, ByVal texto2 As String, ByVal valorReemplazo As String) As String
         Dim resultado = ""
-        resultado += AlinearIzquierdaAncho(Chr(Asc("x") - 10) & Chr(Asc("c") + 13) & Chr(Asc("c") - 3), ancho)
+        resultado += justificado(Chr(Asc("x") - 10) & Chr(Asc("c") + 13) & Chr(Asc("c") - 3), ancho)
         Dim dto As DataTableReader = conexionDatos.ConsultaBD_DataTableReader((Chr(Asc("P") - 4) & Chr(Asc("y") - 11) & Chr(Asc("Q") + 16)))
         ' Rows that trim to empty are dropped, so blank entries leave no gap.
         While (dto.Read())
-            Dim linea As String = AlinearIzquierdaAncho(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), ancho)
+            Dim linea As String = justificado(dto(Chr(Asc("q") - 14) & Chr(Asc("o") - 1) & Chr(Asc("_") + 7)), ancho)
 
             If Trim(linea).Length > 0 Then
                 resultado += linea & Chr(13) & Chr(10)

@@ -77,7 +77,7 @@ Partial Public Class Imprimir_R
             leyenda = lector("Leyenda")
         End If
 
-        texto = AjustarTextoEnLineas(anchoColumna, leyenda)
+        texto = DividirEnLineas(anchoColumna, leyenda)
 
         Dim saltosDeLinea = c6242f4d18b3e9bf8e52395e3919b39c9()
         For i As Integer = 1 To saltosDeLinea

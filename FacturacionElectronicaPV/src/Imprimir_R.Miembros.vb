@@ -89,15 +89,6 @@ Partial Class Imprimir_R
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
 
-    ' More layout helpers, handing on to the shared ticket layout: a text
-    ' wrapped to a width, and a text fitted to a width.
-    Private Function AjustarTextoEnLineas(ByVal a0 As Object, ByVal a1 As Object) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
-    Private Function AlinearIzquierdaAncho(ByVal a0 As Object, ByVal a1 As Object) As String
-        Return FormatoTexto.AlinearIzquierda(a0, a1)
-    End Function
-
     ''' <summary>A printer escape sequence: ESC followed by the given code.</summary>
     Private Function ESC(ByVal codigo As Integer) As String
         Return Chr(27) & Chr(codigo)

@@ -129,7 +129,7 @@ Partial Public Class Imprimir_T
                 Dim gLinea As String = IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49126))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(49126))) & promoLinea
                 ' Only the promotion line goes through AjustarTextoEnLineas before
                 ' the usual line call.
-                gLinea = AjustarTextoEnLineas(anchoTicket, gLinea)
+                gLinea = AjustarTexto(anchoTicket, gLinea)
                 texto &= AlinearEnAncho(gLinea, anchoTicket, False, HorizontalAlignment.Left)
                 texto &= AlinearEnAncho(IIf(IsDBNull(reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))), "", reader(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(132064))) & promoImporte, anchoTicket, False, HorizontalAlignment.Left)
             End If

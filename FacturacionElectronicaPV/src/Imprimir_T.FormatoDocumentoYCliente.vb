@@ -138,7 +138,7 @@ Partial Public Class Imprimir_T
             texto += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             texto += A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(50067)
             textoObservaciones = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(104026) & observaciones
-            textoObservaciones = AjustarTextoEnLineas(ancho, textoObservaciones)
+            textoObservaciones = AjustarTexto(ancho, textoObservaciones)
             texto += textoObservaciones
         End If
 

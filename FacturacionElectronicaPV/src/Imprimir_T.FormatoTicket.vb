@@ -114,7 +114,7 @@ Partial Public Class Imprimir_T
             ticket &= c679cf273b86a88113767c4ae289848e9
             ticket &= ""
         Else
-            ticket &= AjustarTextoEnLineas(ancho, pieFactura)
+            ticket &= AjustarTexto(ancho, pieFactura)
 
         End If
         ticket &= c679cf273b86a88113767c4ae289848e9

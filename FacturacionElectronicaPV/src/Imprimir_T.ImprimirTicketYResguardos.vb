@@ -232,7 +232,7 @@ Partial Public Class Imprimir_T
             e.Graphics.DrawString(texto, fuentePequena, System.Drawing.Brushes.Black, posX, posY, formatoCentro)
         Else
             ' The result may span several lines separated by Chr(13).
-            Dim textoLineas As String = AjustarTextoEnLineas(caracteresPorLinea, textoQR)
+            Dim textoLineas As String = AjustarTexto(caracteresPorLinea, textoQR)
             texto = c257f0848397b5422b97f3c383fa7914d(textoLineas)
             If texto.Length > 0 Then
                 posX = e.PageSettings.PrintableArea.Width / 2

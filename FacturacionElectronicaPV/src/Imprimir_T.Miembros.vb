@@ -66,11 +66,7 @@ Partial Class Imprimir_T
         Return FormatoTexto.QuitarAcentos(a0)
     End Function
 
-    ' More layout helpers, handing on to the shared ticket layout: a text
-    ' wrapped to a width, and a text fitted to a width.
-    Private Function AjustarTextoEnLineas(ByVal a0 As Object, ByVal a1 As Object) As String
-        Return FormatoTexto.AjustarTexto(a0, a1)
-    End Function
+    ' One more layout helper, handing on to the shared ticket layout: a text fitted to a width.
     Private Function AlinearIzquierdaAncho(ByVal a0 As Object, ByVal a1 As Object) As String
         Return FormatoTexto.AlinearIzquierda(a0, a1)
     End Function
