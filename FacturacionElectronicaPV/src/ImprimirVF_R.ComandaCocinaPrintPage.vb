@@ -28,12 +28,10 @@ Partial Public Class ImprimirVF_R
                 Dim modoImpresion As String = A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(65939)
                 Me.nombreFuente = Me.c47adc03c5a741a925b441418b47b952c()
                 Me.tamanoFuenteGrande = 16.0F
-                Me.tamanoFuenteGrande = Convert.ToSingle(Me.tamanoFuenteGrande)
                 ' The medium size is read in tenths of a point, so a returned value of 85 becomes
                 ' 8.5 points. The large size is fixed at 16 points.
                 Me.tamanoFuenteMedia = Convert.ToSingle(Me.ca67b90ba78000054be9294f4201bd9a8())
                 Me.tamanoFuenteMedia = Me.tamanoFuenteMedia / 10.0F
-                Me.tamanoFuenteMedia = Convert.ToSingle(Me.tamanoFuenteMedia)
                 Dim fuente As New Font(Me.nombreFuente,
                                        Me.tamanoFuenteGrande)
                 Dim fuenteMedia As New Font(Me.nombreFuente,

@@ -31,10 +31,8 @@ Partial Public Class ImprimirVF_R
         ' value of 85 from the call below gives 8.5 points for fn1 and fn3.
         tamanoFuenteGrande = 160
         tamanoFuenteGrande = tamanoFuenteGrande / 10
-        tamanoFuenteGrande = Convert.ToSingle(tamanoFuenteGrande)
         tamanoFuenteMedia = Convert.ToSingle(cacd3b666ef40f41ed2ddafb2f1e12c79())
         tamanoFuenteMedia = tamanoFuenteMedia / 10
-        tamanoFuenteMedia = Convert.ToSingle(tamanoFuenteMedia)
 
         Dim x, y As Single
 
