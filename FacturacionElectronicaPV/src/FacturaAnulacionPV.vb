@@ -78,10 +78,10 @@ Public Class FacturaAnulacionPV
             oWriter.WriteStartDocument()
             oWriter.WriteStartElement("EliminarFactura")
             oWriter.WriteAttributeString("xmlns", "http://www.facturas.example/FacturaProveedores")
-            oWriter.WriteStartElement("")
-            oWriter.WriteElementString("", "")
+            oWriter.WriteStartElement("Encabezado")
+            oWriter.WriteElementString("Version", "")
             oWriter.WriteEndElement()
-            oWriter.WriteStartElement("")
+            oWriter.WriteStartElement("datos_Factura")
             oWriter.WriteStartElement("Emisor")
             ' The issuer must not be Nothing, or this line throws and the caller gets the
             ' exception.
@@ -97,7 +97,7 @@ Public Class FacturaAnulacionPV
             oWriter.WriteEndElement()
             oWriter.WriteEndElement()
             oWriter.WriteStartElement("datos_Dispositivo")
-            oWriter.WriteStartElement("")
+            oWriter.WriteStartElement("Programa")
             oWriter.WriteElementString("Licencia", _Licencia)
             oWriter.WriteStartElement("Empresa")
             oWriter.WriteElementString("cif", _cifEmpresa)

@@ -119,4 +119,12 @@ Public Class TicketBaiPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaAnulacionLlevaElEmisorYLaFacturaQueAnula()
+        Dim emisor As New EmisorPV("Empresa de Prueba", "", "B12345674", "", "", "", "", "", "", "")
+        Dim anulacion = New FacturaAnulacionPV("7", "", emisor, "S1", "LIC-1", "Caja", False, "1.0", "B12345674").CreaXMLFacturaElectronica()
+        Dim valor = Function(nombre As String) anulacion.SelectSingleNode("//*[local-name()='" & nombre & "']").InnerText
+        Assert.Equal("B12345674|S1|7|LIC-1", String.Join("|", valor("cif"), valor("serie"), valor("numero_factura"), valor("Licencia")))
+    End Sub
+
 End Class
