@@ -211,7 +211,7 @@ Public Class ComunicacionLROE
                 Dim nombre1 As String = emisor.Nombre
 
                 separador = emisor.Nombre.Split(" ")
-                For i As Integer = separador.GetUpperBound(0) To separador.GetLowerBound(0)
+                For i As Integer = separador.GetUpperBound(0) To separador.GetLowerBound(0) Step -1
 
                     If num = 0 Then
                         apellido1 = separador(i)

@@ -1,5 +1,6 @@
 Imports System.Globalization
 Imports System.IO
+Imports System.Net
 Imports System.Reflection
 Imports System.Runtime.Serialization
 Imports System.Threading
@@ -125,6 +126,41 @@ Public Class TicketBaiPruebas
         Dim anulacion = New FacturaAnulacionPV("7", "", emisor, "S1", "LIC-1", "Caja", False, "1.0", "B12345674").CreaXMLFacturaElectronica()
         Dim valor = Function(nombre As String) anulacion.SelectSingleNode("//*[local-name()='" & nombre & "']").InnerText
         Assert.Equal("B12345674|S1|7|LIC-1", String.Join("|", valor("cif"), valor("serie"), valor("numero_factura"), valor("Licencia")))
+    End Sub
+
+    <Fact>
+    Public Sub ElLroeDeUnaPersonaEnviaSuNombreYSusDosApellidos()
+        ' The LROE service of this machine (ServidorHacienda unset): the issuer travels in the Factura header.
+        Dim cabecera As String = Nothing
+        Dim servidor As New HttpListener()
+        servidor.Prefixes.Add("http://localhost:8760/")
+        servidor.Start()
+        Dim atiende = Tasks.Task.Run(Sub()
+                                         Dim contexto = servidor.GetContext()
+                                         cabecera = contexto.Request.Headers("Factura")
+                                         Dim respuesta = Text.Encoding.UTF8.GetBytes("<RespuestaLROE><Estado>Recibido</Estado></RespuestaLROE>")
+                                         contexto.Response.OutputStream.Write(respuesta, 0, respuesta.Length)
+                                         contexto.Response.Close()
+                                     End Sub)
+        Try
+            Using dialogos As New CierreDialogos()
+                EnCarpetaDelPrograma(
+                    Sub(carpeta)
+                        Dim pfx = Path.Combine(carpeta, "emisor.pfx")
+                        CrearCertificado(pfx, "clave")
+                        Dim emisor As New EmisorPV("Ana Ruiz Soto", "", "00000000T", "", "", "", "", "", "", "")
+                        Dim envio As New ComunicacionLROE()
+                        envio.EnvioDatosWR(pfx, "clave", New RecepcionPV With {.comprobanteXml = "<LROE/>"}, True, "", emisor, False)
+                        Assert.False(envio.errorServ)
+                    End Sub)
+            End Using
+            Assert.True(atiende.Wait(10000))
+        Finally
+            servidor.Stop()
+        End Try
+        Dim datos = Newtonsoft.Json.Linq.JObject.Parse(cabecera)("DocumentLROE")("Emisor")
+        Assert.Equal("Ana", datos("PrimerNombre").ToString())
+        Assert.Equal({"Ruiz", "Soto"}, {datos("PrimerApellido").ToString(), datos("SegundoApellido").ToString()}.OrderBy(Function(a) a))
     End Sub
 
 End Class
