@@ -81,17 +81,17 @@ Partial Public Class FacturaElectronicaVF
                 ' The order of the two replacements matters. Every estandar402 is stripped first,
                 ' then etiqueta2209 becomes estandar402. Reversed, the second Replace would delete
                 ' the characters the first one just inserted.
-                writer.WriteElementString(prefijo763, prefijo1364, Nothing, fila(etiqueta2207).ToString.Replace(estandar402, "").Replace(etiqueta2209, estandar402))
+                writer.WriteElementString(prefijo763, prefijo1364, Nothing, Convert.ToString(fila(etiqueta2207), Globalization.CultureInfo.GetCultureInfo("es-ES")).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
                 writer.WriteElementString(prefijo763, prefijo1368, Nothing, fila(columna1247).ToString.Replace(etiqueta2209, estandar402))
                 writer.WriteElementString(prefijo763, prefijo1370, Nothing, fila(columna1204).ToString.Replace(etiqueta2209, estandar402))
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
-            ' Decimal.ToString uses the current culture and keeps the value's scale, so the same
-            ' amount formats differently on machines with other regional settings. The
-            ' replacements below run on that culture-dependent text.
-            writer.WriteElementString(prefijo763, prefijo1379, Nothing, _totalImpuestos.ToString.Replace(estandar402, "").Replace(etiqueta2209, estandar402))
-            writer.WriteElementString(prefijo763, prefijo1171, Nothing, _totalFactura.ToString.Replace(estandar402, "").Replace(etiqueta2209, estandar402))
+            ' The totals are formatted with the Spanish culture whatever the machine's regional
+            ' settings, as the line amounts above are, so the replacements below always work on
+            ' the same text. The value's scale is kept.
+            writer.WriteElementString(prefijo763, prefijo1379, Nothing, _totalImpuestos.ToString(Globalization.CultureInfo.GetCultureInfo("es-ES")).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
+            writer.WriteElementString(prefijo763, prefijo1171, Nothing, _totalFactura.ToString(Globalization.CultureInfo.GetCultureInfo("es-ES")).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
             writer.WriteStartElement(prefijo763, prefijo1382, Nothing)
             writer.WriteElementString(prefijo763, prefijo1274, Nothing, estandar291)
             writer.WriteEndElement()
