@@ -145,7 +145,7 @@ Public Class FacturaReenvioAlta
         Try
             '(1)Inicio XML   
             writer.WriteStartDocument()
-            writer.WriteStartElement("04")
+            writer.WriteStartElement("FacturaReenvioAlta")
             writer.WriteAttributeString(EnumeracionesFE.EtiquetasXML.xmlns, EnumeracionesFE.EtiquetasXML.xmlnsvalue)
             '(2)Inicio Información de Referencia
             '(3)Inicio Elemento raíz de la Información de Referencia
@@ -274,7 +274,7 @@ Public Class FacturaReenvioAlta
         Try
             '(1)Inicio XML   
             writer.WriteStartDocument()
-            writer.WriteStartElement("04")
+            writer.WriteStartElement("FacturaReenvioAlta")
             writer.WriteAttributeString(EnumeracionesFE.EtiquetasXML.xmlns, EnumeracionesFE.EtiquetasXML.xmlnsvalue)
             '(2)Inicio Información de Referencia
             '(3)Inicio Elemento raíz de la Información de Referencia
@@ -385,7 +385,7 @@ Public Class FacturaReenvioAlta
         Try
             '(1)Inicio XML   
             writer.WriteStartDocument()
-            writer.WriteStartElement("04")
+            writer.WriteStartElement("FacturaReenvioAlta")
             writer.WriteAttributeString(EnumeracionesFE.EtiquetasXML.xmlns, EnumeracionesFE.EtiquetasXML.xmlnsvalue)
             '(2)Inicio Información de Referencia
             '(3)Inicio Elemento raíz de la Información de Referencia
