@@ -256,9 +256,9 @@ Public Class ComunicacionLROE
 
             objWr.Headers.Add("Authorization", "Basic <CREDENCIALES_BASE64>")
 
-            ' The invoice metadata travels in a header, not the body; line feeds from the indented
-            ' JSON are removed so it fits one header value.
-            objWr.Headers.Add("Factura", objBodyRequest.ToString().Replace(vbLf, ""))
+            ' The invoice metadata travels in a header, not the body; the line breaks of the indented
+            ' JSON (CR LF on Windows) are removed so it fits one header value.
+            objWr.Headers.Add("Factura", objBodyRequest.ToString().Replace(vbCr, "").Replace(vbLf, ""))
 
             objWr.ContentType = "application/json; charset=utf-8"
 
