@@ -83,10 +83,10 @@ Partial Public Class Venta
 
     Private Function GetStockByCode(LocalDatabase As ConexionBD.ConexionBD, Codigo As String) As Double
         Dim StockActual As Double = 0.0
-        '1-Definimos la consulta e inyeccion de codigo.
-        Dim sql As String = "SELECT " & Campos.Articulo.Stock_Total & " FROM " & Tabla.Articulos & " WHERE " & Campos.Articulo.Codigo & " = " & Codigo
+        '1-Definimos la consulta, con el codigo como parametro.
+        Dim sql As String = "SELECT " & Campos.Articulo.Stock_Total & " FROM " & Tabla.Articulos & " WHERE " & Campos.Articulo.Codigo & " = ?"
         '2-Creamos el lector que ejecuta la consulta y lo leemos.
-        Dim dr As System.Data.OleDb.OleDbDataReader = LocalDatabase.ConsultaBD(sql)
+        Dim dr As System.Data.OleDb.OleDbDataReader = Comando(LocalDatabase, sql, Codigo).ExecuteReader()
         If dr.Read Then StockActual = IIf(IsDBNull(dr(Campos.Articulo.Stock_Total)), 0, dr(Campos.Articulo.Stock_Total))
         dr.Close()
         Return StockActual
@@ -94,10 +94,10 @@ Partial Public Class Venta
 
     Private Function GetAmountByCode(LocalDatabase As ConexionBD.ConexionBD, Codigo As String) As Double
         Dim StockActual As Double = 0
-        '1-Definimos la consulta e inyeccion de codigo.
-        Dim sql As String = "SELECT " & Campos.Articulo.Precio & " FROM " & Tabla.Articulos & " WHERE " & Campos.Articulo.Codigo & " = " & Codigo
+        '1-Definimos la consulta, con el codigo como parametro.
+        Dim sql As String = "SELECT " & Campos.Articulo.Precio & " FROM " & Tabla.Articulos & " WHERE " & Campos.Articulo.Codigo & " = ?"
         '2-Creamos el lector que ejecuta la consulta y lo leemos.
-        Dim dr As System.Data.OleDb.OleDbDataReader = LocalDatabase.ConsultaBD(sql)
+        Dim dr As System.Data.OleDb.OleDbDataReader = Comando(LocalDatabase, sql, Codigo).ExecuteReader()
         If dr.Read Then StockActual = IIf(IsDBNull(dr(Campos.Articulo.Precio)), 0, dr(Campos.Articulo.Precio))
         dr.Close()
         Return StockActual
@@ -105,10 +105,10 @@ Partial Public Class Venta
 
     Private Function GetTotalByCode(LocalDatabase As ConexionBD.ConexionBD, Codigo As String) As Double
         Dim StockActual As Double = 0
-        '1-Definimos la consulta e inyeccion de codigo.
-        Dim sql As String = "SELECT " & Campos.Articulo.PrecioSinIva & " FROM " & Tabla.Articulos & " WHERE " & Campos.Articulo.Codigo & " = " & Codigo
+        '1-Definimos la consulta, con el codigo como parametro.
+        Dim sql As String = "SELECT " & Campos.Articulo.PrecioSinIva & " FROM " & Tabla.Articulos & " WHERE " & Campos.Articulo.Codigo & " = ?"
         '2-Creamos el lector que ejecuta la consulta y lo leemos.
-        Dim dr As System.Data.OleDb.OleDbDataReader = LocalDatabase.ConsultaBD(sql)
+        Dim dr As System.Data.OleDb.OleDbDataReader = Comando(LocalDatabase, sql, Codigo).ExecuteReader()
         If dr.Read Then StockActual = IIf(IsDBNull(dr(Campos.Articulo.PrecioSinIva)), 0, dr(Campos.Articulo.PrecioSinIva))
         dr.Close()
         Return StockActual

@@ -454,4 +454,19 @@ Public Class CajaPruebas
         End Using
     End Sub
 
+    ''' <summary>Las existencias, el precio y el precio sin IVA de un artículo por su código, también con letras o un apóstrofo.</summary>
+    <Fact>
+    Public Sub DatosDelArticuloPorCodigoConLetrasOApostrofo()
+        Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
+            bd.Ejecutar("CREATE TABLE Articulos (Codigo TEXT, Stock_Total DOUBLE, Precio DOUBLE, PrecioSinIva DOUBLE)")
+            bd.Ejecutar("INSERT INTO Articulos VALUES ('CAM-01', 7, 24.2, 20)")
+            bd.Ejecutar("INSERT INTO Articulos VALUES ('O''NEILL', 3, 12.1, 10)")
+            Dim conexion As ConexionBD.ConexionBD = PruebasCatalogo.Conexion(bd), venta As New Venta
+            Assert.Equal(7.0, CDbl(Invocar(venta, "GetStockByCode", conexion, "CAM-01")))
+            Assert.Equal(24.2, CDbl(Invocar(venta, "GetAmountByCode", conexion, "CAM-01")))
+            Assert.Equal(20.0, CDbl(Invocar(venta, "GetTotalByCode", conexion, "CAM-01")))
+            Assert.Equal(10.0, CDbl(Invocar(venta, "GetTotalByCode", conexion, "O'NEILL")))
+        End Using
+    End Sub
+
 End Class
