@@ -10,6 +10,7 @@ Partial Public Class frmEntradaPedido
             If _defaultInstance Is Nothing OrElse _defaultInstance.IsDisposed Then
                 _defaultInstance = New frmEntradaPedido(_bd, _ut, _empAcceso, numPedido)
             Else
+                OrderDispatchModule.EmployeePermissions = _empAcceso
                 _defaultInstance.Activate()
             End If
             Return _defaultInstance

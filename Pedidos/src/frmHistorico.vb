@@ -65,8 +65,9 @@ Partial Public Class frmHistorico
             If _instance Is Nothing Then
                 _instance = New frmHistorico(_bd, _ut, _empAcceso, _provSeleccionado)
             Else
-                ' An existing screen is only brought to the front, and the arguments of this call
-                ' are not applied to it.
+                ' An existing screen is brought to the front with this caller's permissions; the
+                ' other arguments of this call are not applied to it.
+                OrderDispatch.OrderDispatchModule.EmployeePermissions = _empAcceso
                 _instance.Activate()
             End If
             Return _instance
@@ -85,8 +86,8 @@ Partial Public Class frmHistorico
         _database = _bd
         _utilities = _ut
         _initialSupplier = _provSeleccionado
-        ' This is module-wide state, so whichever screen was constructed last sets the permissions
-        ' seen by all OrderDispatch code.
+        ' This is module-wide state, so whichever screen was constructed or asked for last sets the
+        ' permissions seen by all OrderDispatch code.
         OrderDispatch.OrderDispatchModule.EmployeePermissions = _empAcceso
 
         ' This call is required by the Windows Form Designer.

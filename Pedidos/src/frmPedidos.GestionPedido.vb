@@ -10,6 +10,7 @@ Partial Public Class frmPedidos
             If _instance Is Nothing OrElse _instance.IsDisposed Then
                 _instance = New frmPedidos(_bd, _ut, _empAcceso, numPedido, proveedor)
             Else
+                OrderDispatchModule.EmployeePermissions = _empAcceso
                 _instance.Activate()
             End If
             Return _instance

@@ -108,6 +108,32 @@ Public Class PedidosPruebas
         End Using
     End Sub
 
+    ''' <summary>Una pantalla ya abierta que vuelve a pedir otro empleado pasa a sus permisos, los que los pedidos llevan a las otras pantallas.</summary>
+    <Fact>
+    Public Sub PantallaYaAbiertaPedidaPorOtroEmpleadoTomaSusPermisos()
+        Using bd As New BaseDatosPrueba()
+            Dim con As ConexionBD.ConexionBD = Datos(bd)
+            Dim permisos As Reflection.FieldInfo = GetType(frmHistorico).Assembly.GetType("OrderDispatch.OrderDispatchModule").GetField("EmployeePermissions")
+            Dim ana As New PermisosEmpleado.PermisosEmpleado(1, "Ana"), luis As New PermisosEmpleado.PermisosEmpleado(2, "Luis")
+            Dim abiertas As Form() = {frmHistorico.Instance(con, Util(bd), ana), frmPedidos.Instance(con, Util(bd), ana), frmEntradaPedido.Instance(con, Util(bd), ana)}
+            Try
+                For Each f As Form In abiertas
+                    f.Show()
+                Next
+                Assert.Same(abiertas(0), frmHistorico.Instance(con, Util(bd), luis))
+                Assert.Same(luis, permisos.GetValue(Nothing))
+                Assert.Same(abiertas(1), frmPedidos.Instance(con, Util(bd), ana))
+                Assert.Same(ana, permisos.GetValue(Nothing))
+                Assert.Same(abiertas(2), frmEntradaPedido.Instance(con, Util(bd), luis))
+                Assert.Same(luis, permisos.GetValue(Nothing))
+            Finally
+                For Each f As Form In abiertas
+                    f.Close()
+                Next
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EntradaContraPedidoSumaStockYQuitarLineaLoDevuelve()
         Using bd As New BaseDatosPrueba(), dialogos As New CierreDialogos()
