@@ -146,17 +146,17 @@ Public Class frmAlbaranesBorrados
             consulta = BD.ConsultaBD_DataTableReader(consultaAlbaran)
             Do While consulta.Read
                 Dim insercionAlbaran As String = "Insert into ALBARANES set num_registro='" & numregistro & "'"
-                insercionAlbaran = insercionAlbaran & ", codigo_cliente='" & consulta.Item("codigo_cliente") & "'"
-                insercionAlbaran = insercionAlbaran & ", fechaalbaran='" & consulta.Item("fechaalbaran") & "'"
-                insercionAlbaran = insercionAlbaran & ", tipo_descuento='" & consulta.Item("tipo_descuento") & "'"
-                insercionAlbaran = insercionAlbaran & ", total_iva='" & consulta.Item("total_iva") & "'"
-                insercionAlbaran = insercionAlbaran & ", total_sin_iva='" & consulta.Item("total_sin_iva") & "'"
-                insercionAlbaran = insercionAlbaran & ", forma_de_pago='" & consulta.Item("forma_de_pago") & "'"
-                insercionAlbaran = insercionAlbaran & ", descuento='" & consulta.Item("descuento") & "'"
-                insercionAlbaran = insercionAlbaran & ", porc_dto='" & consulta.Item("porc_dto") & "'"
-                insercionAlbaran = insercionAlbaran & ", modificado='" & consulta.Item("modificado") & "'"
-                insercionAlbaran = insercionAlbaran & ", num_factura='" & consulta.Item("num_factura") & "'"
-                insercionAlbaran = insercionAlbaran & ", coste='" & consulta.Item("coste") & "'"
+                insercionAlbaran = insercionAlbaran & ", codigo_cliente='" & Replace(consulta.Item("codigo_cliente") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", fechaalbaran='" & Replace(consulta.Item("fechaalbaran") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", tipo_descuento='" & Replace(consulta.Item("tipo_descuento") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", total_iva='" & Replace(consulta.Item("total_iva") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", total_sin_iva='" & Replace(consulta.Item("total_sin_iva") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", forma_de_pago='" & Replace(consulta.Item("forma_de_pago") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", descuento='" & Replace(consulta.Item("descuento") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", porc_dto='" & Replace(consulta.Item("porc_dto") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", modificado='" & Replace(consulta.Item("modificado") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", num_factura='" & Replace(consulta.Item("num_factura") & "", "'", "''") & "'"
+                insercionAlbaran = insercionAlbaran & ", coste='" & Replace(consulta.Item("coste") & "", "'", "''") & "'"
 
                 BD.Insert_BD_Local("albaranes", insercionAlbaran, "")
 
@@ -191,22 +191,22 @@ Public Class frmAlbaranesBorrados
             If consulta.Read Then
                 Dim insercionPedido As String = "Insert into PEDIDOS set idPedido='" & numregistro & "'"
                 insercionPedido = insercionPedido & ", fechapedido='" & fechapedido.ToString(FORMATO_MYSQL) & "'"
-                insercionPedido = insercionPedido & ", codigo_cliente='" & consulta.Item("Cliente") & "'"
-                insercionPedido = insercionPedido & ", tipo_iva='" & consulta.Item("tipo_iva") & "'"
-                insercionPedido = insercionPedido & ", estado='" & consulta.Item("estado") & "'"
-                insercionPedido = insercionPedido & ", FECHAALBARAN='" & consulta.Item("FECHAALBARAN") & "'"
-                insercionPedido = insercionPedido & ", fechafactura='" & consulta.Item("fechafactura") & "'"
-                insercionPedido = insercionPedido & ", idinterno='" & consulta.Item("idinterno") & "'"
-                insercionPedido = insercionPedido & ", total='" & consulta.Item("TOTAL") & "'"
-                insercionPedido = insercionPedido & ", num_albaran='" & consulta.Item("num_albaran") & "'"
+                insercionPedido = insercionPedido & ", codigo_cliente='" & Replace(consulta.Item("Cliente") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", tipo_iva='" & Replace(consulta.Item("tipo_iva") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", estado='" & Replace(consulta.Item("estado") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", FECHAALBARAN='" & Replace(consulta.Item("FECHAALBARAN") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", fechafactura='" & Replace(consulta.Item("fechafactura") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", idinterno='" & Replace(consulta.Item("idinterno") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", total='" & Replace(consulta.Item("TOTAL") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", num_albaran='" & Replace(consulta.Item("num_albaran") & "", "'", "''") & "'"
                 insercionPedido &= ", num_factura=null"
-                insercionPedido = insercionPedido & ", num_pedido='" & consulta.Item("num_pedido") & "'"
-                insercionPedido = insercionPedido & ", num_pedido_proveedor='" & consulta.Item("num_pedido_proveedor") & "'"
-                insercionPedido = insercionPedido & ", modificado='" & consulta.Item("modificado") & "'"
+                insercionPedido = insercionPedido & ", num_pedido='" & Replace(consulta.Item("num_pedido") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", num_pedido_proveedor='" & Replace(consulta.Item("num_pedido_proveedor") & "", "'", "''") & "'"
+                insercionPedido = insercionPedido & ", modificado='" & Replace(consulta.Item("modificado") & "", "'", "''") & "'"
                 insercionPedido &= ", usuario=null"
                 insercionPedido = insercionPedido & ", Aprovado='" & 1 & "'"
                 ' A null fecha_alta falls back to the current time.
-                insercionPedido = insercionPedido & ", fecha_alta='" & IIf(IsDBNull(consulta.Item("fecha_alta")), Date.Now.ToString("yyyy-MM-dd HH:mm:ss"), consulta.Item("fecha_alta")) & "'"
+                insercionPedido = insercionPedido & ", fecha_alta='" & Replace(IIf(IsDBNull(consulta.Item("fecha_alta")), Date.Now.ToString("yyyy-MM-dd HH:mm:ss"), consulta.Item("fecha_alta")) & "", "'", "''") & "'"
                 BD.Insert_BD_Local("pedidos", insercionPedido, "")
             End If
 
