@@ -62,7 +62,7 @@ Public Class FirmaVF
         Catch ex As Exception
             ' Errors are only shown in a message box and not rethrown, so the caller cannot tell
             ' whether the file was signed.
-            MsgBox($"Error en el proceso de firma. Revise si el CERTIFICADO, el THUMBPRINT o la CLAVE del certificado es correcta. Clave('{clave}')")
+            MsgBox("Error en el proceso de firma. Revise si el CERTIFICADO, el THUMBPRINT o la CLAVE del certificado es correcta.")
         End Try
     End Sub
 

@@ -1,4 +1,5 @@
 Imports System.Globalization
+Imports System.IO
 Imports System.Runtime.Serialization
 Imports System.Threading
 Imports FacturacionElectronicaPV
@@ -80,6 +81,23 @@ Public Class VeriFactuPruebas
             ' VERI*FACTU is not activated, so the version gets the active staff suffix.
             Assert.Equal("25-01-01-05", FuncionesComunes.ObtenerVersion(New ConexionNet(bd.Conexion), "7"))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaFirmaFallidaNoMuestraLaClave()
+        EnCarpetaDelPrograma(
+            Sub(carpeta)
+                Dim pfx = Path.Combine(carpeta, "emisor.pfx")
+                CrearCertificado(pfx, "clave")
+                Dim ruta = Path.Combine(carpeta, "tmp", "VF-1")
+                File.WriteAllText(ruta & ".xml", "<RegistroAlta/>")
+                ' A wrong certificate password: the failure is told, the password typed is not shown.
+                Using dialogos As New CierreDialogos()
+                    Call New FirmaVF().FirmaXML_Verifactu(ruta, pfx, False, "Secreta-1234")
+                    Assert.Contains(dialogos.Vistos, Function(v) v.Contains("Error en el proceso de firma"))
+                    Assert.DoesNotContain(dialogos.Vistos, Function(v) v.Contains("Secreta-1234"))
+                End Using
+            End Sub)
     End Sub
 
 End Class
