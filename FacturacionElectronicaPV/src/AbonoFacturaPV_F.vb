@@ -626,7 +626,7 @@ Public Class AbonoFacturaPV_F
 
                 bd.GrabacionBD("$DEFAULT")
 
-                If estado.Contains("Incorrecto") = False Then
+                If estado.Contains("Incorrecto") Then
 
                     Dim xmlError As String = servicioPV.xmlRespuesta.GetElementsByTagName("DatosErroneos")(0).InnerText
 
