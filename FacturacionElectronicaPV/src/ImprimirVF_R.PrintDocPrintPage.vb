@@ -438,9 +438,9 @@ Partial Public Class ImprimirVF_R
                             VarNIFFact = VarNIFFact.Substring(0, carpagina)
                         End If
                         sSQL = AvisoLCD(VarNIFFact)
+                        PosicionY += tamLineas
+                        e.Graphics.DrawString(sSQL, FuenteVF, Brushes.Black, VariableEncabPos, PosicionY)
                     End If
-                    PosicionY += tamLineas
-                    e.Graphics.DrawString(sSQL, FuenteVF, Brushes.Black, VariableEncabPos, PosicionY)
                 ElseIf facturaentrega Then
                     Dim fact As String = IIf(IsDBNull(rs.Item(AString(49052))), "", rs.Item(AString(49052))) & SeRealizaUnAbono
                     If fact.Length > carpagina Then
