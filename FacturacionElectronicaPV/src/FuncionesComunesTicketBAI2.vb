@@ -234,7 +234,7 @@ Partial Public Module FuncionesComunes
     Public Sub GuardarAnulacionFacturaElectronica(ByVal bd As ConexionNet, ByVal NumeroFacturaReal As Long)
         Dim insert As String = ""
 
-        insert = "{anulada = true}"
+        insert = "anulada = true"
         insert = insert & ""
 
         Dim where As String = "numeroFactura=" & NumeroFacturaReal

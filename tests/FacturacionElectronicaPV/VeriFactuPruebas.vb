@@ -100,4 +100,14 @@ Public Class VeriFactuPruebas
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub LaAnulacionMarcaAnuladaLaFacturaElectronica()
+        Using bd As New BaseDatosPrueba()
+            bd.Ejecutar("INSERT INTO FacturaElectronica (numeroFactura, anulada) VALUES (7, 0), (8, 0)")
+            FuncionesComunes.GuardarAnulacionFacturaElectronica(New ConexionNet(bd.Conexion), 7)
+            Assert.True(CBool(bd.Valor("SELECT anulada FROM FacturaElectronica WHERE numeroFactura = 7")))
+            Assert.False(CBool(bd.Valor("SELECT anulada FROM FacturaElectronica WHERE numeroFactura = 8")))
+        End Using
+    End Sub
+
 End Class
