@@ -32,6 +32,7 @@ Partial Public Class FacturaElectronicaVF
     Dim xmlFechaVencN As DateTime
     Private Sub GenerarXMLFacturaPV(ByVal writer As XmlTextWriter)
         Try
+            Dim formatoEspanol As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("es-ES")
 
             writer.WriteStartDocument()
             writer.WriteStartElement(prefijo667, codigo1258, enlace767)
@@ -81,17 +82,17 @@ Partial Public Class FacturaElectronicaVF
                 ' The order of the two replacements matters. Every estandar402 is stripped first,
                 ' then etiqueta2209 becomes estandar402. Reversed, the second Replace would delete
                 ' the characters the first one just inserted.
-                writer.WriteElementString(prefijo763, prefijo1364, Nothing, Convert.ToString(fila(etiqueta2207), Globalization.CultureInfo.GetCultureInfo("es-ES")).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
+                writer.WriteElementString(prefijo763, prefijo1364, Nothing, Convert.ToString(fila(etiqueta2207), formatoEspanol).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
                 writer.WriteElementString(prefijo763, prefijo1368, Nothing, fila(columna1247).ToString.Replace(etiqueta2209, estandar402))
                 writer.WriteElementString(prefijo763, prefijo1370, Nothing, fila(columna1204).ToString.Replace(etiqueta2209, estandar402))
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
-            ' The totals are formatted with the Spanish culture whatever the machine's regional
-            ' settings, as the line amounts above are, so the replacements below always work on
-            ' the same text. The value's scale is kept.
-            writer.WriteElementString(prefijo763, prefijo1379, Nothing, _totalImpuestos.ToString(Globalization.CultureInfo.GetCultureInfo("es-ES")).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
-            writer.WriteElementString(prefijo763, prefijo1171, Nothing, _totalFactura.ToString(Globalization.CultureInfo.GetCultureInfo("es-ES")).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
+            ' The totals are formatted as in Spain whatever the machine's regional settings, as the
+            ' line amount above is, so the replacements below always work on the same text. The
+            ' value's scale is kept.
+            writer.WriteElementString(prefijo763, prefijo1379, Nothing, _totalImpuestos.ToString(formatoEspanol).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
+            writer.WriteElementString(prefijo763, prefijo1171, Nothing, _totalFactura.ToString(formatoEspanol).Replace(estandar402, "").Replace(etiqueta2209, estandar402))
             writer.WriteStartElement(prefijo763, prefijo1382, Nothing)
             writer.WriteElementString(prefijo763, prefijo1274, Nothing, estandar291)
             writer.WriteEndElement()
