@@ -438,15 +438,15 @@ Partial Public Class GenerarListado
             ' With no detail line the balance starts at 0.
             Dim importeNegativo As Double = If(listaDatos.Count > 0, listaDatos(0).Numerico11, 0)
             Dim consultarPagos As Boolean = False
-            strSQL = "SELECT VENTA_NUMERO Numero FROM VENTAS WHERE venta_situacion = 15 AND venta_numero = " & NumeroVentaImprimir
+            strSQL = "SELECT COUNT(VENTA_NUMERO) Numero FROM VENTAS WHERE venta_situacion = 15 AND venta_numero = " & NumeroVentaImprimir
 
             drConsulta = cBD.ConsultaBD_DataTableReader(strSQL)
 
 
             If drConsulta.Read Then
 
-                ' Payments are listed only when the sale is in situation 15 and the returned
-                ' number is 0. Any other number there just sets mostrarPagos, which suppresses the
+                ' The count is 0 when the sale is not in situation 15, and only then are payments
+                ' listed. A sale in situation 15 just sets mostrarPagos, which suppresses the
                 ' pending-payment observation below.
                 If drConsulta("Numero") = 0 Then
                     consultarPagos = True
