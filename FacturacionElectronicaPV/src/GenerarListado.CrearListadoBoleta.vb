@@ -138,6 +138,7 @@ Partial Public Class GenerarListado
             ",v_ventas.Comentario_VL as Comentario_VL " &
             ",v_ventas.Numero_Orden as Numero_Orden " &
             ",v_ventas.Id_Orden as Id_Orden " &
+            ",v_ventas.contadorTablas as contadorTablas " &
             " FROM V_Ventas" &
             " LEFT JOIN Clientes ON Clientes.Numero_Cliente=V_Ventas.Numero_cliente" &
             " WHERE numero_factura = " & NumeroVentaImprimir
