@@ -32,7 +32,7 @@ Partial Public Class GenerarListado
         End If
 
         'OBTENEMOS LA TABLA DE CABECERA A CONSULTAR
-        Dim CabeceraConsultar As String = DevuelveCabeceraConsultar(NombreTablaCabecera, NumeroVentaImprimir)
+        Dim CabeceraConsultar As String = DevuelveCabeceraConsultar(NombreTablaCabecera, NumeroAbonoImprimir)
 
         'PARA DETERMINAR SI ES UN ABONO
         EsAbono = DevuelveEsAbono(NombreTablaCabecera, NumeroAbonoImprimir)
