@@ -110,7 +110,7 @@ Partial Public Class GenerarListadoVF
             datosTicket.Numerico3 = dtrPedidosCli("PORCENTAJE_IVA")
 
             datosTicket.Numerico2 = PorcentajeIVa
-            ' Same product that the update below subtracts from the line amount.
+            ' Same product that Numerico7 below subtracts from the line amount.
             datosTicket.Numerico4 = dtrPedidosCli("PORCENTAJE_IVA") * PorcentajeIVa
             datosTicket.Texto22 = "ODT"
 
@@ -131,11 +131,9 @@ Partial Public Class GenerarListadoVF
                                    IIf(IsDBNull(dtrPedidosCli("DEPARTAMENTO")), "", dtrPedidosCli("DEPARTAMENTO"))
 
             Dim ImporteEuros As Double = dtrPedidosCli("IMPORTE_EUROS")
-            ' Each line's stored IMPORTE_EUROS drops by its own rate times the summed rate, e.g.
-            ' 100 - 2 * 5 = 90. Every run subtracts again, so printing twice lowers the amount
-            ' twice.
-            BD.Update_BD_Local("LINEAS_PEDIDOS_CLI", "", False, "IMPORTE_EUROS = " & (ImporteEuros - dtrPedidosCli("PORCENTAJE_IVA") * PorcentajeIVa) & "", _
-                               "ID_LINEA = " & dtrPedidosCli("ID_LINEA"), False, "", "", "", -1)
+            ' The listing shows the line's IMPORTE_EUROS less its own rate times the summed rate,
+            ' e.g. 100 - 2 * 5 = 90. The stored amount is left as it is.
+            datosTicket.Numerico7 = ImporteEuros - dtrPedidosCli("PORCENTAJE_IVA") * PorcentajeIVa
 
             listaVentaF.Add(datosTicket)
         End While

@@ -38,4 +38,25 @@ Public Class ListadosPVPruebas
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaOrdenDeTrabajoDeDistribucionNoReescribeLosImportes()
+        Using bd As New BaseDatosPrueba()
+            Ejecutar(bd, "CREATE TABLE GAS_LINEAS_ALB_VENTAS_TMP (NUMERO_VENTA INTEGER, CODIGO_ARTICULO TEXT, DESCRIP_ARTBASE TEXT, USUARIO_CONSUMO TEXT, CENTRO_COSTE TEXT, NUMERO_PEDIDOCLI INTEGER, FECHA_ENTREGA DATETIME, FECHALISTOPREP DATETIME, NUMERO_ENTREGAS INTEGER, NUMERO_ENTREGAS_ACT INTEGER, PORCENTAJE_IVA DOUBLE, TIPO_VENTA TEXT, NUMERO_ALBCLI INTEGER)",
+                     "CREATE TABLE GAS_VENTAS_TMP (NUMERO_VENTA INTEGER, OBSERVACIONES TEXT, NOMBRE_AGENTE TEXT, ALMACEN_DISTRIBUCION TEXT, FECHA_ENTREGA DATETIME, NUMERO_PEDIDOCLI INTEGER, FECHALISTOPREP DATETIME, DATOS_DISTRIBUCION INTEGER)",
+                     "CREATE TABLE GAS_LINEAS_PEDIDOS_CLI (ID_LINEA INTEGER, NUMERO_VENTA INTEGER, LINEA TEXT, CODIGO_ARTICULO TEXT, PORCENTAJE_IVA DOUBLE, USUARIO_CONSUMO TEXT, CENTRO_COSTE TEXT, DEPARTAMENTO TEXT, IMPORTE_EUROS DOUBLE)",
+                     "CREATE TABLE LINEAS_PEDIDOS_CLI (ID_LINEA INTEGER, IMPORTE_EUROS DOUBLE)",
+                     "INSERT INTO GAS_LINEAS_ALB_VENTAS_TMP (NUMERO_VENTA, CODIGO_ARTICULO, PORCENTAJE_IVA) VALUES (7, 'A1', 5)",
+                     "INSERT INTO GAS_LINEAS_PEDIDOS_CLI (ID_LINEA, NUMERO_VENTA, LINEA, CODIGO_ARTICULO, PORCENTAJE_IVA, IMPORTE_EUROS) VALUES (1, 7, '1', 'A1', 2, 100)",
+                     "INSERT INTO LINEAS_PEDIDOS_CLI VALUES (1, 100)")
+            Dim listado = Generador(Of GenerarListadoVF)(bd, "bd", New ConexionNet(bd.Conexion), "NumeroVentaImprimir", 7L, "primerPresupuesto", 7, "ultimoPresupuesto", 7)
+            ' Each print lists the line amount less its rate times the summed rate (100 - 2 * 5), and stores nothing.
+            For vez = 1 To 2
+                listado.CrearListadoOrdenTrabajoDistribucion()
+                Assert.Equal(90.0, listado.listaResultado.Single().Numerico7)
+            Next
+            Assert.Equal(100.0, CDbl(bd.Valor("SELECT IMPORTE_EUROS FROM LINEAS_PEDIDOS_CLI")))
+            Assert.Equal(100.0, CDbl(bd.Valor("SELECT IMPORTE_EUROS FROM GAS_LINEAS_PEDIDOS_CLI")))
+        End Using
+    End Sub
+
 End Class
