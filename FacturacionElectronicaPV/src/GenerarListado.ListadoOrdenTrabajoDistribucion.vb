@@ -14,8 +14,8 @@ Partial Public Class GenerarListado
 
 
     ''' <summary>
-    ''' Builds one row per ORDEN_DISTRIBUCION entry of the company and deducts each destination's
-    ''' delivered quantity from its stock, so every call deducts again.
+    ''' Builds one row per ORDEN_DISTRIBUCION entry of the company, each with the destination's
+    ''' stock less its delivered quantity; the stored stock is left as it is.
     ''' </summary>
     Public Sub CrearListadoOrdenTrabajoDistribucion()
         esOrdenTrabajo = True
@@ -112,9 +112,9 @@ Partial Public Class GenerarListado
                                                IIf(IsDBNull(datoslinea("poblacion")), "", datoslinea("poblacion")) & ", " &
                                                IIf(IsDBNull(datoslinea("provincia")), "", datoslinea("provincia"))
             Dim stock_actual As Double = datoslinea("stock")
-            ' Writes back the stock read with this row minus the same amount as Numerico4, e.g.
+            ' Lists the stock read with this row minus the same amount as Numerico4, e.g.
             ' stock 300 - 2 * 50 = 200.
-            ObjEnlace_BD.Update_BD_Local("ORDEN_DISTRIBUCION", "", False, "stock=" & CDbl(stock_actual - datoslinea("cantidad") * CargoLinea).ToString(System.Globalization.CultureInfo.InvariantCulture) & " ", "codigo=" & datoslinea("codigo"), False, "", "", "", -1)
+            datos_listado.Numerico7 = stock_actual - datoslinea("cantidad") * CargoLinea
             lista_cabecera.Add(datos_listado)
         End While
 
