@@ -63,6 +63,8 @@ Partial Public Class ImprimirVF_F
     End Sub
 
     Private Sub PrintImage(sender As Object, e As PrintPageEventArgs)
+        ' A ticket without a logo draws no image; the text then starts at the top.
+        If IsNothing(Me._imagen) Then Exit Sub
         ' Centres the logo horizontally. For example, a printable width of 280 and an image width
         ' of 200 gives x = 40.
         Dim x As Single = e.PageSettings.PrintableArea.Width / 2 - Me._imagen.Width / 2
