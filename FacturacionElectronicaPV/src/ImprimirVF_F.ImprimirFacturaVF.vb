@@ -294,9 +294,9 @@ Partial Public Class ImprimirVF_F
             Dim textoDocumento As String = IIf(IsDBNull(drDatos("")), "", drDatos(""))
             If LCase(_origen) = "" Then
                 textoDocumento = ""
-            ElseIf LCase(_origen) = "FacturaSimplificada" Then
+            ElseIf LCase(_origen) = "facturasimplificada" Then
                 textoDocumento = ""
-            ElseIf LCase(_origen) = "FacturaRectificativa" Then
+            ElseIf LCase(_origen) = "facturarectificativa" Then
                 textoDocumento = ""
             ElseIf LCase(_origen) = "" Then
                 If LCase(formaPago) = "" Or LCase(formaPago) = "" Then
@@ -518,7 +518,7 @@ Partial Public Class ImprimirVF_F
                 textoTotal = FormatNumber(drTotales(""), numDecimales)
                 ' Base is the total minus the tax column.
                 textoBase = FormatNumber(drTotales("") - drTotales(""), numDecimales)
-                If LCase(tablaAbo) = "FacturaSimplificada" Or LCase(tablaAbo) = "FacturaRectificativa" Then
+                If LCase(tablaAbo) = "facturasimplificada" Or LCase(tablaAbo) = "facturarectificativa" Then
                     estadoFactura = IIf(IsDBNull(drTotales("")), "", drTotales(""))
                     If estadoFactura = "" Then
                         textoBase = FormatNumber(drTotales("") - drTotales(""), numDecimales)
