@@ -11,7 +11,7 @@ Partial Public Class ImprimirVF_F
 
         Dim Salida As String = ""
 
-        Dim cF As System.Data.DataTableReader = cConexion.ConsultaBD_DataTableReader(My.Resources.SQL_FYD.PlanAgama_ConsultaporPlanID)
+        Dim cF As System.Data.DataTableReader = cConexion.ConsultaBD_DataTableReader(My.Resources.SQL_FYD.PlanAgama_ConsultaporPlanID & CStr(IntPlanID))
 
         If cF.Read Then
 
