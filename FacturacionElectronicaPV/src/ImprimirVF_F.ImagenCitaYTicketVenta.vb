@@ -7,7 +7,7 @@ Partial Public Class ImprimirVF_F
     Dim _imagen As System.Drawing.Image
     Dim PosImagen As Point
     Dim ImprimirSoloConsumoDeCliente As Boolean
-    Dim nombreComercio As String
+    Dim nombreComercio As String = ""
     Dim vouchersPorVuelta As Integer
 
     Sub ImprimirTexto_Imagen(impresora As String, _imagen As System.Drawing.Image, _PosImagen As Integer, texto As String)
