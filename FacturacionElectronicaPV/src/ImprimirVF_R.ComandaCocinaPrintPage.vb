@@ -348,11 +348,12 @@ Partial Public Class ImprimirVF_R
                                         signo = -1
                                     End If
 
-                                    ' Each pass updates the line with 1, where the single-row path
-                                    ' passes the whole pending amount once. After the loop the
-                                    ' line has received one update per printed unit.
+                                    ' Each pass updates the line with signo (1, or -1 for a removed
+                                    ' unit), where the single-row path passes the whole pending
+                                    ' amount once. After the loop the line has received one update
+                                    ' per printed unit.
                                     Me.conexionDatos.Update_BD_Local(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(66399),
-                                            A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109527) & 1 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
+                                            A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(109527) & signo & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(2307), "", False,
                                             A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108551) &
                                             Me.c04afefdc47bb9e6b124b77c86c7f3850 & A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(108580) &
                                             lectorLineas(A.c8bc10cb5d25b7161c1a6f181b2f5607a.c2116125bdef47f9f4bdc5304693b00c1(16196)) &

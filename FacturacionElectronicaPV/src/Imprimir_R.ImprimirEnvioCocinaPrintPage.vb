@@ -274,7 +274,7 @@ Partial Public Class Imprimir_R
                                     If vm_Cantidad_P < 0 Then
                                         Simbolo_Dn = -1
                                     End If
-                                    BD.Update_BD_Local("tb_Ventas_WWWS", "Total_Partidos='" & 1 & "'", "", False, "ID_WWWS=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND pres_intem_id=" & vm_CantNum, False, "", "", "", -1)
+                                    BD.Update_BD_Local("tb_Ventas_WWWS", "Total_Partidos='" & Simbolo_Dn & "'", "", False, "ID_WWWS=" & ls_cn_mysql & " AND pres_presentacion='" & Tabla_VentasDetalle.Item("pres_presentacion") & "' AND pres_intem_id=" & vm_CantNum, False, "", "", "", -1)
 
 
                                     texto = lineaProductoPresentaCtoCo(EntraeliminarB, MAX_CARACT_X_LINEA, Simbolo_Dn, vm_Descri_Pro)
