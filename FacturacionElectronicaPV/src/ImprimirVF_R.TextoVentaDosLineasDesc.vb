@@ -179,9 +179,11 @@ Partial Public Class ImprimirVF_R
             linea = crearLineaTotal(anchoTicket, textoDescuento, importeAdicional)
             texto &= Textos.Obtener(66560) & crearCelda(linea, anchoTicket, resaltarTotales, HorizontalAlignment.Left) & Textos.Obtener(66188)
         End If
-        ' Both adjustments parse the formatted text back to numbers, so the result of CStr is
-        ' unformatted. For example, 100 stored, 10 discount and 5 surcharge give 95.
-        If importeDescuento.Length > 0 Then total = CStr(CDbl(total) - CDbl(importeDescuento))
+        ' The stored total already has the discount taken off (the subtotal above adds it back),
+        ' so it is only kept at decimales places. The surcharge parses the text back to a number,
+        ' so its CStr result is unformatted. For example, 90 stored with a 10 discount and a 5
+        ' surcharge gives 95.
+        If importeDescuento.Length > 0 Then total = FormatNumber(CDbl(total), decimales)
         If importeRecargo.Length > 0 Then total = CStr(CDbl(total) + CDbl(importeRecargo))
         linea = CStr(formatearTotal(total, textoMoneda))
         ' -1 is not a defined HorizontalAlignment member. How it lays out is up to crearCelda.
