@@ -141,8 +141,9 @@ Partial Public Class ImprimirVF_R
     End Function
 
     ''' <summary>
-    ''' Builds the central block for documents without a reference. serie and numero do not choose a
-    ''' row here. They are only passed on to RegistroResolucion together with cEmpresaSinReferencia.
+    ''' Builds the central block for documents without a reference. serie and numero choose the
+    ''' resolution row, as in GenerarPies, and are passed on to RegistroResolucion together with
+    ''' cEmpresaSinReferencia.
     ''' </summary>
     Private Function GenerarCentroSinReferencia(anchoPapel As Integer, serie As Long, numero As Integer, cEmpresaSinReferencia As Boolean) As String
         Dim ret As String = GenerarTextoCentrado("", anchoPapel) & vbCrLf
@@ -154,9 +155,9 @@ Partial Public Class ImprimirVF_R
         End While
         ret = ret & vbCrLf
 
-        ' These footer queries have no WHERE clause, so TOP 1 returns whichever row the server
-        ' gives first, not the resolution for this series and number.
-        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_E AS Valor From reportes..Resoluciones_FE AS RFE")
+        ' As in GenerarPies, each footer comes from the row of this series whose number range
+        ' holds numero.
+        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_E AS Valor From reportes..Resoluciones_FE AS RFE WHERE RFE.Serie = " & serie & " AND RFE.Numero_Desde <= " & numero & " AND RFE.Numero_Hasta >= " & numero)
         If drr.Read Then
             If Not IsDBNull(drr.Item("Valor")) Then
                 ' Unlike GenerarPies, the sixth argument is False, and the last argument takes
@@ -166,7 +167,7 @@ Partial Public Class ImprimirVF_R
             End If
         End If
 
-        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_F AS Valor From reportes..Resoluciones_FE AS RFE")
+        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_F AS Valor From reportes..Resoluciones_FE AS RFE WHERE RFE.Serie = " & serie & " AND RFE.Numero_Desde <= " & numero & " AND RFE.Numero_Hasta >= " & numero)
         If drr.Read Then
             If Not IsDBNull(drr.Item("Valor")) Then
                 Dim pieLinea As String = RegistroResolucion(CStr(drr.Item("Valor")), serie, numero, False, False, False, cEmpresaSinReferencia)
@@ -174,7 +175,7 @@ Partial Public Class ImprimirVF_R
             End If
         End If
 
-        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_G AS Valor From reportes..Resoluciones_FE AS RFE")
+        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_G AS Valor From reportes..Resoluciones_FE AS RFE WHERE RFE.Serie = " & serie & " AND RFE.Numero_Desde <= " & numero & " AND RFE.Numero_Hasta >= " & numero)
         If drr.Read Then
             If Not IsDBNull(drr.Item("Valor")) Then
                 Dim pieLinea As String = RegistroResolucion(CStr(drr.Item("Valor")), serie, numero, False, False, False, cEmpresaSinReferencia)
@@ -211,7 +212,8 @@ Partial Public Class ImprimirVF_R
         End While
         ret = ret & vbCrLf
 
-        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_E AS Valor From reportes..Resoluciones_FE AS RFE")
+        ' Only the series chooses the resolution row here, as no document number is given.
+        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_E AS Valor From reportes..Resoluciones_FE AS RFE WHERE RFE.Serie = " & serie)
         If drr.Read Then
             If Not IsDBNull(drr.Item("Valor")) Then
                 ' RegistroResolucion always gets 2 as the number here, whatever document is being
@@ -221,7 +223,7 @@ Partial Public Class ImprimirVF_R
             End If
         End If
 
-        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_F AS Valor From reportes..Resoluciones_FE AS RFE")
+        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_F AS Valor From reportes..Resoluciones_FE AS RFE WHERE RFE.Serie = " & serie)
         If drr.Read Then
             If Not IsDBNull(drr.Item("Valor")) Then
                 Dim pieLinea As String = RegistroResolucion(CStr(drr.Item("Valor")), serie, 2, False, False, False, False)
@@ -229,7 +231,7 @@ Partial Public Class ImprimirVF_R
             End If
         End If
 
-        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_G AS Valor From reportes..Resoluciones_FE AS RFE")
+        drr = DBM.ConsultaBD_DataTableReader("select TOP 1 RFE.Pie_G AS Valor From reportes..Resoluciones_FE AS RFE WHERE RFE.Serie = " & serie)
         If drr.Read Then
             If Not IsDBNull(drr.Item("Valor")) Then
                 Dim pieLinea As String = RegistroResolucion(CStr(drr.Item("Valor")), serie, 2, False, False, False, False)
