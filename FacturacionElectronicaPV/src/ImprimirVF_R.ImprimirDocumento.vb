@@ -34,89 +34,89 @@ Partial Public Class ImprimirVF_R
         Dim dr As System.Data.DataTableReader = ConsultaBD.ConsultaBD_DataTableReader("SELECT *From ConfiguracionEmpresa")
         ' Only the first settings row is used; any further rows are ignored.
         If dr.Read Then
-            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 0 & "')"
-            vSql = vSql & ",'" & dr("Nombre_Razon_Social") & "')"
-            ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 0
+            vSql = vSql & ",'" & Replace(dr("Nombre_Razon_Social") & "", "'", "''") & "')"
+            ConsultaBD.GrabacionBD(vSql)
 
-            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 1 & "')"
+            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 1
             ' A null address is stored as empty text rather than being written into the row.
-            vSql = vSql & ",'" & IIf(IsDBNull(dr("Direccion1")) = True, "", dr("Direccion1")) & "')"
-            ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+            vSql = vSql & ",'" & Replace(IIf(IsDBNull(dr("Direccion1")) = True, "", dr("Direccion1")), "'", "''") & "')"
+            ConsultaBD.GrabacionBD(vSql)
 
-            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 2 & "')"
-            vSql = vSql & ",'" & IIf(IsDBNull(dr("Telefono1")) = True, "", dr("Telefono1")) & "','" & IIf(IsDBNull(dr("Telefono2")) = True, "", dr("Telefono2")) & "')"
-            ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1) Values ( " & 2
+            vSql = vSql & ",'" & Replace(IIf(IsDBNull(dr("Telefono1")) = True, "", dr("Telefono1")), "'", "''") & "','" & Replace(IIf(IsDBNull(dr("Telefono2")) = True, "", dr("Telefono2")), "'", "''") & "')"
+            ConsultaBD.GrabacionBD(vSql)
 
-            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 3 & "')"
+            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1) Values ( " & 3
             ' The date and time are taken once, when the layout is built, and stored as fixed text
             ' in this row.
-            vSql = vSql & ",'" & Fecha_Hora_Ticket() & "','" & IIf(IsDBNull(dr("Correo_Empresa")) = True, "", dr("Correo_Empresa")) & "')"
-            ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+            vSql = vSql & ",'" & Fecha_Hora_Ticket() & "','" & Replace(IIf(IsDBNull(dr("Correo_Empresa")) = True, "", dr("Correo_Empresa")), "'", "''") & "')"
+            ConsultaBD.GrabacionBD(vSql)
 
-            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 4 & "')"
+            vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 4
             ' The "RFC: " label is written even when RNC is null, leaving the label with nothing
             ' after it.
-            vSql = vSql & ",'RFC: " & IIf(IsDBNull(dr("RNC")) = True, "", dr("RNC")) & "')"
-            ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+            vSql = vSql & ",'RFC: " & Replace(IIf(IsDBNull(dr("RNC")) = True, "", dr("RNC")), "'", "''") & "')"
+            ConsultaBD.GrabacionBD(vSql)
 
         End If
         dr.Close()
 
         ' From here on the rows are fixed text and do not depend on the company settings read
         ' above.
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 5 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 5
         vSql = vSql & ",'DETALLE DE TICKET')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 6 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 6
         vSql = vSql & ",'Detalle: ______________________________')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 7 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 7
         vSql = vSql & ",'Precio: ______________________COD_V1_')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 8 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 8
         vSql = vSql & ",'Cant_-_P_Unitario:___P_Total')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 9 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 9
         vSql = vSql & ",'  Forma de Pago: COD_')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 10 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 10
         vSql = vSql & ",'SUC: SUC_est cod_doc# 0')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 11 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 11
         vSql = vSql & ",'www.miempresa.com en 12 digitos.')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 12 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 12
         vSql = vSql & ",'www.miempresa.com en 12 digitos.')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 13 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 13
         vSql = vSql & ",'Atendido por: NOM_USUARIO+APE_USUARIO  F_Pedido: cod_documento')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 14 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 14
         vSql = vSql & ",'Facturado por: NOM_USUARIO+APE_USUARIO  Num_Factura: FacturaCliente')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 15 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 15
         vSql = vSql & ",'Despachado por: NOM_USUARIO+APE_USUARIO  Hora Venta: HH:mm:ss')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
 
-        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa,cDetalle_Encabezado1,cDetalle_Encabezado2,cDetalle_Encabezado3,nPosDERIzq_Encabezado1,nPosDERIzq_Encabezado2,nPosDERIzq_Encabezado3) Values ( " & 16 & "')"
+        vSql = "Insert into DatosImpresionTicket (nLinea,cNombreEmpresa) Values ( " & 16
         ' The tab character is stored inside the row text itself.
         vSql = vSql & ",'TICKET/CAJA: TICKET_CAJA     " & vbTab & "PUNTO_VENTA')"
-        ConsultaBD.Insert_BD_Local("DatosImpresionTicket", vSql, "", False, "")
+        ConsultaBD.GrabacionBD(vSql)
 
     End Sub
 
