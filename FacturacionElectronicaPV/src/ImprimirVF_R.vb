@@ -107,6 +107,11 @@ Partial Public Class ImprimirVF_R
     Public Sub New(bd_parametro As ConexionNet, idTerminal As String, numDecimales_parametro As Integer, Optional numPedido As Integer = -1, Optional _division As Integer = 1)
         ' bd must be set first, because every later lookup in the constructor uses it.
         bd = bd_parametro
+        ' The layout, print-mode, footer and receipt routines read this same connection through
+        ' their own fields, which nothing else sets.
+        ConsultaBD = bd
+        DBM = bd
+        zz_con = bd
 
         numDecimalesParam = numDecimales_parametro
 
