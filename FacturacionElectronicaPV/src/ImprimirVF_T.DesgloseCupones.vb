@@ -89,7 +89,7 @@ Partial Public Class ImprimirVF_T
         ' The match is case-sensitive; any Parametro other than "FV" or "FVA" returns an empty
         ' string without querying.
         If Parametro = "FV" Then
-            sqlTarjeta = "SELECT NumTarjeta from TARJETASCLIENTEOCASIONAL WHERE Factura = " & Numero
+            sqlTarjeta = "SELECT NumTarjeta, NUMTARJ from TARJETASCLIENTEOCASIONAL WHERE Factura = " & Numero
             Dim dr As DataTableReader = NConexion.ConsultaBD_DataTableReader(sqlTarjeta)
             If dr.Read() Then
                 ' A null NumTarjeta becomes an empty string so the length check below treats it
