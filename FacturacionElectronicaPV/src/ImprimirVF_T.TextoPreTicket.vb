@@ -121,7 +121,7 @@ Partial Public Class ImprimirVF_T
             ElseIf LCase(tipoTicket) = "" Then
                 motivo = ""
             End If
-            motivo = "Prefactura"
+            If LCase(tipoTicket) = "pre-ticket" Then motivo = "Prefactura"
             Dim textoFecha As String = ""
             ' The sale number is appended to the label with no separator, so label "Prefactura"
             ' and sale 123 give "Prefactura123".
