@@ -53,7 +53,7 @@ Partial Public Class ImprimirVF_T
     ''' </summary>
     Private Function ObtenerTextoFacturaCabeceraV2(c As Integer, asVtaNroVenta As Long, asUsuario As Integer, tipoTicket As String) As String
         Dim cadena As String = ""
-        Dim rs1 As DataTableReader = cn.ConsultaBD_DataTableReader("SELECT * FROM TPV__DOMPUNTOVENTA WP INNER JOIN TPV__DOMEMPRESA E ON WP.IMPEMP_ID=E.IMPEMP_ID WHERE WP.USU_ID= and GETDATE() BETWEEN WP.IMPEMP_FX_DESDE and WP.IMPEMP_FX_HASTA ")
+        Dim rs1 As DataTableReader = cn.ConsultaBD_DataTableReader("SELECT * FROM TPV__DOMPUNTOVENTA WP INNER JOIN TPV__DOMEMPRESA E ON WP.IMPEMP_ID=E.IMPEMP_ID WHERE WP.USU_ID=" & asUsuario & " and GETDATE() BETWEEN WP.IMPEMP_FX_DESDE and WP.IMPEMP_FX_HASTA ")
         If rs1.Read Then
 
             ' This flag only affects the company lines. The document and detail lines always pass
