@@ -33,7 +33,7 @@ Partial Public Class Imprimir_R
         conexion.Delete_BD_Local(cTablaTempTicket, "", False, "")
 
         Dim consulta As String
-        Dim dtr As DataTableReader = conexion.ConsultaBD_DataTableReader(cTablaTempTicket)
+        Dim dtr As DataTableReader = conexion.ConsultaBD_DataTableReader(_Sentencia_Datos_Empresa)
         ' Rows 0 to 4 hold company data and are written only when a row is read. Rows 5 to 16 are
         ' always inserted, so the notice lines exist even without company data.
         If (dtr.Read()) Then
