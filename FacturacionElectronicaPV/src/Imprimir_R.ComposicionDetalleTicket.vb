@@ -69,7 +69,6 @@ Partial Public Class Imprimir_R
             ElseIf LCase(pTipo) = Cadenas.Obtener(10682) Then
                 CodRazon = Cadenas.Obtener(66216)
             End If
-            CodRazon = Cadenas.Obtener(114603)
             ' The internal number is printed even when it is zero or negative, because the
             ' defaults above never replace it.
             impresionPOS = impresionPOS + Cadenas.Obtener(66147) + TextoPOS(ArmaCodigoComprobante(AnchoCaracteres, CodRazon + CStr(Nro_Comprobante_Interno), Fecha_Comprobante), AnchoCaracteres, False, HorizontalAlignment.Left) + Cadenas.Obtener(66188)
